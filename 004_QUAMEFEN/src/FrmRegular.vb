@@ -1,0 +1,81 @@
+Imports System.Data.SqlClient
+Imports System.Math
+Imports System.Security.Permissions
+Imports System.ServiceProcess
+Imports System.Threading
+Imports System.Web
+Imports DataAccessLayer
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.Windows.Forms
+Imports Telerik.WinControls.UI
+
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class FrmRegular
+    Inherits Telerik.WinControls.UI.RadForm
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents RadMenuItem64 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem65 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem66 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem70 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem71 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents SepRegister As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem68 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem69 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadDock1 As Telerik.WinControls.UI.Docking.RadDock
+    Friend WithEvents ToolWindow1 As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents ToolTabStrip1 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Friend WithEvents DocumentContainer1 As Telerik.WinControls.UI.Docking.DocumentContainer
+    Friend WithEvents DocumentTabStrip1 As Telerik.WinControls.UI.Docking.DocumentTabStrip
+    Friend WithEvents DocumentWindow1 As Telerik.WinControls.UI.Docking.DocumentWindow
+    Friend WithEvents RadMenuItem1 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents DemoBar As Telerik.WinControls.UI.CommandBarSeparator
+    Friend WithEvents DemoLabel As Telerik.WinControls.UI.RadLabelElement
+    ''' <summary>
+    ''' A Windows Forms Timer raises Tick on the UI thread, and only while the message loop is
+    ''' running. Its handlers can update controls directly, but the window stops responding until
+    ''' each handler returns.
+    ''' </summary>
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents RadMenuItem2 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem6 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents MnuRegister As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem67 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents SepSupport As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents MnuSupport As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuItem72 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents lblVer As Telerik.WinControls.UI.RadLabelElement
+    Friend WithEvents CommandBarSeparator5 As Telerik.WinControls.UI.CommandBarSeparator
+    Friend WithEvents RadMenuItem73 As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadThemeManager1 As Telerik.WinControls.RadThemeManager
+    Friend WithEvents RadMenuItemExemptDeductionReport As Telerik.WinControls.UI.RadMenuItem
+    ''' <summary>
+    ''' This is a standard Windows Forms Label, not a Telerik element, so RadThemeManager1 does not
+    ''' style it like the surrounding Rad controls.
+    ''' </summary>
+    Friend WithEvents lblWait As System.Windows.Forms.Label
+    ''' <summary>
+    ''' Timer2 follows the same threading rule as Timer1. If both timers fire, their Tick handlers
+    ''' run one after the other on the UI thread, never at the same time.
+    ''' </summary>
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents RadMenu2 As Telerik.WinControls.UI.RadMenu
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+
+    ''' <summary>
+    ''' These are public fields with no property wrapper, so any code holding this form can
+    ''' overwrite them and nothing here checks the values. Until assigned, fTab is Nothing,
+    ''' Auth12BACheck is 0 and gAckFormName is Nothing rather than an empty string. Code that reads
+    ''' them must handle those starting values.
+    ''' </summary>
+    Public fTab As FrmMDI
+    Public gAckFormName As String
+
+
+
+End Class

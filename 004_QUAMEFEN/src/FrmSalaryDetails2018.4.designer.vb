@@ -1,0 +1,4 @@
+Partial Class FrmSalaryDetails2018
+    Inherits Telerik.WinControls.UI.RadForm
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class FrmSalaryDetails2018Revised
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label47 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Button11 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblName As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents DateTimePickerDOB As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label40 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label48 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CmbGender As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Label49 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtPAN As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TxtRebate As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label11 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtAftRebate As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label21 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Button2 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Button1 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents TxtFld17 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TxtFld16 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label12 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtFld15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label13 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label14 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtFld13III As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtFld16Edit As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label15 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtSHEC As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label50 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtEcess As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label16 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtSurcharge As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label17 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents txtTaxDed As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label23 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label22 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtTaxSal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label24 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CmbYesNo As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents txt337Total As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label26 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtWholeTax As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label27 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label28 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label29 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label30 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label31 As Telerik.WinControls.UI.RadLabel
+End Class

@@ -1,0 +1,50 @@
+Partial Class FrmSalaryDetailsRevised
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents Label20 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Button1 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Button2 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents BtnOpenSection80C As Telerik.WinControls.UI.RadButton
+    Friend WithEvents BtnOpenSectionOthers As Telerik.WinControls.UI.RadButton
+    Friend WithEvents BtnOpenAllowances As Telerik.WinControls.UI.RadButton
+    Friend WithEvents PnlAllowances As System.Windows.Forms.Panel
+    Friend WithEvents Button6 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents LabelTitle As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label42 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtFld1c As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label43 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents PnlChapVIA80C As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label44 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label45 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents BtnOKChapVIA80c As Telerik.WinControls.UI.RadButton
+    Friend WithEvents PnlChapterVIAOthers As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label47 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Button11 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents DateTimePickerDOB As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label40 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label48 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CmbGender As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Label49 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtPAN As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label50 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents TxtSHEC As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtFld16Edit As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents GroupBox1 As Telerik.WinControls.UI.RadGroupBox
+    Friend WithEvents btnDelete As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents lstviewDeductee As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Label11 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents btnCreateMaster As Telerik.WinControls.UI.RadButton
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents DGVAllowances As Telerik.WinControls.UI.RadGridView
+    Friend WithEvents DgvChapterVIAOthers As Telerik.WinControls.UI.RadGridView
+End Class

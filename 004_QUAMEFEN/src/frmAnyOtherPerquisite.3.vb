@@ -1,0 +1,3126 @@
+Imports System.IO.Compression
+Imports System.Data.SqlClient
+Imports ICSharpCode.SharpZipLib.Core
+Imports ICSharpCode.SharpZipLib.Zip
+Imports Telerik.WinControls
+Imports Telerik.WinControls.UI
+Imports Telerik.WinControls.Data
+
+Partial Public Class frmAnyOtherPerquisite
+
+    Inherits Telerik.WinControls.UI.RadForm
+
+    ''' <summary>
+    ''' Initialize Components 
+    ''' </summary>
+    ''' <remarks></remarks>
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim RadListDataItem1 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem2 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem76 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem20 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem21 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem22 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem23 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem24 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem25 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem26 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem27 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem28 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem29 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem30 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem31 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem32 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem33 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem34 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem35 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem36 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem37 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem38 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem39 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem40 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem41 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem42 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem43 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem44 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem45 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem46 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem47 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem48 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem17 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem49 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem50 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem51 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem52 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem53 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem54 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem55 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem56 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem57 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem58 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem59 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem60 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem61 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem62 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem63 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem64 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem65 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem66 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem67 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem68 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem69 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem70 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem71 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem72 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem73 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem74 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem75 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem3 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem4 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem5 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem6 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem7 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem8 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem9 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem10 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem11 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem12 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem13 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem14 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.ddFacilityProvided24 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.ddFacilityProvided23 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.SNO12 = New System.Windows.Forms.Label()
+        Me.SNO24 = New System.Windows.Forms.Label()
+        Me.ddFacilityProvided22 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.CheckBox10 = New System.Windows.Forms.CheckBox()
+        Me.txtSalary13 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided21 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtTP12 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox24 = New System.Windows.Forms.CheckBox()
+        Me.ddFacilityProvided20 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtAmoRec12 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP13 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided19 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtSalary12 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP24 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided18 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.NOP12 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP16 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided17 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtAmoRec24 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided16 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtSalary16 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided15 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.SNO11 = New System.Windows.Forms.Label()
+        Me.txtSalary24 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided14 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.SNO10 = New System.Windows.Forms.Label()
+        Me.NOP14 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided13 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.CheckBox11 = New System.Windows.Forms.CheckBox()
+        Me.NOP24 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided12 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.CheckBox12 = New System.Windows.Forms.CheckBox()
+        Me.NOP17 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided11 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtTP11 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided10 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtTP10 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary14 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided9 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtAmoRec11 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided8 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtAmoRec10 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary17 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided7 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtSalary11 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided1 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.ddFacilityProvided6 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.SNO23 = New System.Windows.Forms.Label()
+        Me.ddFacilityProvided2 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.NOP11 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided5 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtAmoRec13 = New Telerik.WinControls.UI.RadTextBox()
+        Me.ddFacilityProvided3 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.SNO22 = New System.Windows.Forms.Label()
+        Me.ddFacilityProvided4 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtSalary10 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec16 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP10 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox23 = New System.Windows.Forms.CheckBox()
+        Me.txtAmoRec14 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO9 = New System.Windows.Forms.Label()
+        Me.CheckBox22 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox7 = New System.Windows.Forms.CheckBox()
+        Me.txtAmoRec17 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP9 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP23 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec9 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP13 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary9 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP22 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP9 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP16 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec23 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP14 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO8 = New System.Windows.Forms.Label()
+        Me.txtAmoRec22 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO7 = New System.Windows.Forms.Label()
+        Me.txtTP17 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox8 = New System.Windows.Forms.CheckBox()
+        Me.txtSalary23 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox9 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox13 = New System.Windows.Forms.CheckBox()
+        Me.txtTP8 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP23 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP7 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox16 = New System.Windows.Forms.CheckBox()
+        Me.txtAmoRec8 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary22 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec7 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox14 = New System.Windows.Forms.CheckBox()
+        Me.txtSalary8 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP22 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP8 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox17 = New System.Windows.Forms.CheckBox()
+        Me.txtSalary7 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP7 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO13 = New System.Windows.Forms.Label()
+        Me.SNO21 = New System.Windows.Forms.Label()
+        Me.SNO16 = New System.Windows.Forms.Label()
+        Me.SNO6 = New System.Windows.Forms.Label()
+        Me.CheckBox21 = New System.Windows.Forms.CheckBox()
+        Me.SNO3 = New System.Windows.Forms.Label()
+        Me.SNO14 = New System.Windows.Forms.Label()
+        Me.CheckBox4 = New System.Windows.Forms.CheckBox()
+        Me.txtTP21 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox3 = New System.Windows.Forms.CheckBox()
+        Me.SNO17 = New System.Windows.Forms.Label()
+        Me.txtTP6 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec21 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP3 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec6 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary21 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec3 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary6 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP21 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary3 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP6 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP3 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP15 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO20 = New System.Windows.Forms.Label()
+        Me.NOP18 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO5 = New System.Windows.Forms.Label()
+        Me.SNO19 = New System.Windows.Forms.Label()
+        Me.SNO2 = New System.Windows.Forms.Label()
+        Me.txtSalary15 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO4 = New System.Windows.Forms.Label()
+        Me.CheckBox20 = New System.Windows.Forms.CheckBox()
+        Me.SNO1 = New System.Windows.Forms.Label()
+        Me.txtSalary18 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox5 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox19 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox()
+        Me.txtAmoRec15 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox6 = New System.Windows.Forms.CheckBox()
+        Me.txtTP20 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.txtAmoRec18 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP5 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP19 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP2 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP15 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP4 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec20 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP1 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtTP18 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec5 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec19 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec2 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox15 = New System.Windows.Forms.CheckBox()
+        Me.txtAmoRec4 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary20 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtAmoRec1 = New Telerik.WinControls.UI.RadTextBox()
+        Me.CheckBox18 = New System.Windows.Forms.CheckBox()
+        Me.txtSalary5 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP20 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary2 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO15 = New System.Windows.Forms.Label()
+        Me.NOP5 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary19 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP2 = New Telerik.WinControls.UI.RadTextBox()
+        Me.SNO18 = New System.Windows.Forms.Label()
+        Me.txtSalary4 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP19 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalary1 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP4 = New Telerik.WinControls.UI.RadTextBox()
+        Me.NOP1 = New Telerik.WinControls.UI.RadTextBox()
+        Me.AddNewRowLabel = New System.Windows.Forms.LinkLabel()
+        Me.cancelButton = New Telerik.WinControls.UI.RadButton()
+        Me.resetButton = New Telerik.WinControls.UI.RadButton()
+        Me.save_grid_changes_and_exit = New Telerik.WinControls.UI.RadButton()
+        Me.CheckBoxMain = New System.Windows.Forms.CheckBox()
+        Me.btnSave = New Telerik.WinControls.UI.RadButton()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.txtTaxablePerquisiteTotal = New Telerik.WinControls.UI.RadTextBox()
+        Me.totalLabel = New System.Windows.Forms.Label()
+        Me.txtAmoRecTotal = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSalaryTotal = New Telerik.WinControls.UI.RadTextBox()
+        Me.Panel1.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        CType(Me.ddFacilityProvided24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided22, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided21, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided20, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided19, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided18, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP24, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided12, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ddFacilityProvided4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP13, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP22, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP9, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP16, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec22, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP17, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP23, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary22, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP22, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP7, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP21, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec21, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary21, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP21, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP18, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary18, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP20, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec18, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP19, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP15, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec20, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTP18, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec19, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary20, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRec1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP20, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary19, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP19, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalary1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NOP1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cancelButton, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.resetButton, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.save_grid_changes_and_exit, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.btnSave, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTaxablePerquisiteTotal, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtAmoRecTotal, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSalaryTotal, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.Color.White
+        Me.Panel1.Controls.Add(Me.Label3)
+        Me.Panel1.Controls.Add(Me.Panel2)
+        Me.Panel1.Controls.Add(Me.AddNewRowLabel)
+        Me.Panel1.Controls.Add(Me.cancelButton)
+        Me.Panel1.Controls.Add(Me.resetButton)
+        Me.Panel1.Controls.Add(Me.save_grid_changes_and_exit)
+        Me.Panel1.Controls.Add(Me.CheckBoxMain)
+        Me.Panel1.Controls.Add(Me.btnSave)
+        Me.Panel1.Controls.Add(Me.Label2)
+        Me.Panel1.Controls.Add(Me.Label1)
+        Me.Panel1.Controls.Add(Me.Label4)
+        Me.Panel1.Controls.Add(Me.Label6)
+        Me.Panel1.Controls.Add(Me.Label5)
+        Me.Panel1.Controls.Add(Me.txtTaxablePerquisiteTotal)
+        Me.Panel1.Controls.Add(Me.totalLabel)
+        Me.Panel1.Controls.Add(Me.txtAmoRecTotal)
+        Me.Panel1.Controls.Add(Me.txtSalaryTotal)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(765, 429)
+        Me.Panel1.TabIndex = 0
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(105, 3)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(121, 15)
+        Me.Label3.TabIndex = 327
+        Me.Label3.Text = "Any other Perquisite"
+        '
+        'Panel2
+        '
+        Me.Panel2.AutoScroll = True
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided23)
+        Me.Panel2.Controls.Add(Me.SNO12)
+        Me.Panel2.Controls.Add(Me.SNO24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided22)
+        Me.Panel2.Controls.Add(Me.CheckBox10)
+        Me.Panel2.Controls.Add(Me.txtSalary13)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided21)
+        Me.Panel2.Controls.Add(Me.txtTP12)
+        Me.Panel2.Controls.Add(Me.CheckBox24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided20)
+        Me.Panel2.Controls.Add(Me.txtAmoRec12)
+        Me.Panel2.Controls.Add(Me.NOP13)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided19)
+        Me.Panel2.Controls.Add(Me.txtSalary12)
+        Me.Panel2.Controls.Add(Me.txtTP24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided18)
+        Me.Panel2.Controls.Add(Me.NOP12)
+        Me.Panel2.Controls.Add(Me.NOP16)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided17)
+        Me.Panel2.Controls.Add(Me.txtAmoRec24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided16)
+        Me.Panel2.Controls.Add(Me.txtSalary16)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided15)
+        Me.Panel2.Controls.Add(Me.SNO11)
+        Me.Panel2.Controls.Add(Me.txtSalary24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided14)
+        Me.Panel2.Controls.Add(Me.SNO10)
+        Me.Panel2.Controls.Add(Me.NOP14)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided13)
+        Me.Panel2.Controls.Add(Me.CheckBox11)
+        Me.Panel2.Controls.Add(Me.NOP24)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided12)
+        Me.Panel2.Controls.Add(Me.CheckBox12)
+        Me.Panel2.Controls.Add(Me.NOP17)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided11)
+        Me.Panel2.Controls.Add(Me.txtTP11)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided10)
+        Me.Panel2.Controls.Add(Me.txtTP10)
+        Me.Panel2.Controls.Add(Me.txtSalary14)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided9)
+        Me.Panel2.Controls.Add(Me.txtAmoRec11)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided8)
+        Me.Panel2.Controls.Add(Me.txtAmoRec10)
+        Me.Panel2.Controls.Add(Me.txtSalary17)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided7)
+        Me.Panel2.Controls.Add(Me.txtSalary11)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided1)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided6)
+        Me.Panel2.Controls.Add(Me.SNO23)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided2)
+        Me.Panel2.Controls.Add(Me.NOP11)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided5)
+        Me.Panel2.Controls.Add(Me.txtAmoRec13)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided3)
+        Me.Panel2.Controls.Add(Me.SNO22)
+        Me.Panel2.Controls.Add(Me.ddFacilityProvided4)
+        Me.Panel2.Controls.Add(Me.txtSalary10)
+        Me.Panel2.Controls.Add(Me.txtAmoRec16)
+        Me.Panel2.Controls.Add(Me.NOP10)
+        Me.Panel2.Controls.Add(Me.CheckBox23)
+        Me.Panel2.Controls.Add(Me.txtAmoRec14)
+        Me.Panel2.Controls.Add(Me.SNO9)
+        Me.Panel2.Controls.Add(Me.CheckBox22)
+        Me.Panel2.Controls.Add(Me.CheckBox7)
+        Me.Panel2.Controls.Add(Me.txtAmoRec17)
+        Me.Panel2.Controls.Add(Me.txtTP9)
+        Me.Panel2.Controls.Add(Me.txtTP23)
+        Me.Panel2.Controls.Add(Me.txtAmoRec9)
+        Me.Panel2.Controls.Add(Me.txtTP13)
+        Me.Panel2.Controls.Add(Me.txtSalary9)
+        Me.Panel2.Controls.Add(Me.txtTP22)
+        Me.Panel2.Controls.Add(Me.NOP9)
+        Me.Panel2.Controls.Add(Me.txtTP16)
+        Me.Panel2.Controls.Add(Me.txtAmoRec23)
+        Me.Panel2.Controls.Add(Me.txtTP14)
+        Me.Panel2.Controls.Add(Me.SNO8)
+        Me.Panel2.Controls.Add(Me.txtAmoRec22)
+        Me.Panel2.Controls.Add(Me.SNO7)
+        Me.Panel2.Controls.Add(Me.txtTP17)
+        Me.Panel2.Controls.Add(Me.CheckBox8)
+        Me.Panel2.Controls.Add(Me.txtSalary23)
+        Me.Panel2.Controls.Add(Me.CheckBox9)
+        Me.Panel2.Controls.Add(Me.CheckBox13)
+        Me.Panel2.Controls.Add(Me.txtTP8)
+        Me.Panel2.Controls.Add(Me.NOP23)
+        Me.Panel2.Controls.Add(Me.txtTP7)
+        Me.Panel2.Controls.Add(Me.CheckBox16)
+        Me.Panel2.Controls.Add(Me.txtAmoRec8)
+        Me.Panel2.Controls.Add(Me.txtSalary22)
+        Me.Panel2.Controls.Add(Me.txtAmoRec7)
+        Me.Panel2.Controls.Add(Me.CheckBox14)
+        Me.Panel2.Controls.Add(Me.txtSalary8)
+        Me.Panel2.Controls.Add(Me.NOP22)
+        Me.Panel2.Controls.Add(Me.NOP8)
+        Me.Panel2.Controls.Add(Me.CheckBox17)
+        Me.Panel2.Controls.Add(Me.txtSalary7)
+        Me.Panel2.Controls.Add(Me.NOP7)
+        Me.Panel2.Controls.Add(Me.SNO13)
+        Me.Panel2.Controls.Add(Me.SNO21)
+        Me.Panel2.Controls.Add(Me.SNO16)
+        Me.Panel2.Controls.Add(Me.SNO6)
+        Me.Panel2.Controls.Add(Me.CheckBox21)
+        Me.Panel2.Controls.Add(Me.SNO3)
+        Me.Panel2.Controls.Add(Me.SNO14)
+        Me.Panel2.Controls.Add(Me.CheckBox4)
+        Me.Panel2.Controls.Add(Me.txtTP21)
+        Me.Panel2.Controls.Add(Me.CheckBox3)
+        Me.Panel2.Controls.Add(Me.SNO17)
+        Me.Panel2.Controls.Add(Me.txtTP6)
+        Me.Panel2.Controls.Add(Me.txtAmoRec21)
+        Me.Panel2.Controls.Add(Me.txtTP3)
+        Me.Panel2.Controls.Add(Me.txtAmoRec6)
+        Me.Panel2.Controls.Add(Me.txtSalary21)
+        Me.Panel2.Controls.Add(Me.txtAmoRec3)
+        Me.Panel2.Controls.Add(Me.txtSalary6)
+        Me.Panel2.Controls.Add(Me.NOP21)
+        Me.Panel2.Controls.Add(Me.txtSalary3)
+        Me.Panel2.Controls.Add(Me.NOP6)
+        Me.Panel2.Controls.Add(Me.NOP3)
+        Me.Panel2.Controls.Add(Me.NOP15)
+        Me.Panel2.Controls.Add(Me.SNO20)
+        Me.Panel2.Controls.Add(Me.NOP18)
+        Me.Panel2.Controls.Add(Me.SNO5)
+        Me.Panel2.Controls.Add(Me.SNO19)
+        Me.Panel2.Controls.Add(Me.SNO2)
+        Me.Panel2.Controls.Add(Me.txtSalary15)
+        Me.Panel2.Controls.Add(Me.SNO4)
+        Me.Panel2.Controls.Add(Me.CheckBox20)
+        Me.Panel2.Controls.Add(Me.SNO1)
+        Me.Panel2.Controls.Add(Me.txtSalary18)
+        Me.Panel2.Controls.Add(Me.CheckBox5)
+        Me.Panel2.Controls.Add(Me.CheckBox19)
+        Me.Panel2.Controls.Add(Me.CheckBox2)
+        Me.Panel2.Controls.Add(Me.txtAmoRec15)
+        Me.Panel2.Controls.Add(Me.CheckBox6)
+        Me.Panel2.Controls.Add(Me.txtTP20)
+        Me.Panel2.Controls.Add(Me.CheckBox1)
+        Me.Panel2.Controls.Add(Me.txtAmoRec18)
+        Me.Panel2.Controls.Add(Me.txtTP5)
+        Me.Panel2.Controls.Add(Me.txtTP19)
+        Me.Panel2.Controls.Add(Me.txtTP2)
+        Me.Panel2.Controls.Add(Me.txtTP15)
+        Me.Panel2.Controls.Add(Me.txtTP4)
+        Me.Panel2.Controls.Add(Me.txtAmoRec20)
+        Me.Panel2.Controls.Add(Me.txtTP1)
+        Me.Panel2.Controls.Add(Me.txtTP18)
+        Me.Panel2.Controls.Add(Me.txtAmoRec5)
+        Me.Panel2.Controls.Add(Me.txtAmoRec19)
+        Me.Panel2.Controls.Add(Me.txtAmoRec2)
+        Me.Panel2.Controls.Add(Me.CheckBox15)
+        Me.Panel2.Controls.Add(Me.txtAmoRec4)
+        Me.Panel2.Controls.Add(Me.txtSalary20)
+        Me.Panel2.Controls.Add(Me.txtAmoRec1)
+        Me.Panel2.Controls.Add(Me.CheckBox18)
+        Me.Panel2.Controls.Add(Me.txtSalary5)
+        Me.Panel2.Controls.Add(Me.NOP20)
+        Me.Panel2.Controls.Add(Me.txtSalary2)
+        Me.Panel2.Controls.Add(Me.SNO15)
+        Me.Panel2.Controls.Add(Me.NOP5)
+        Me.Panel2.Controls.Add(Me.txtSalary19)
+        Me.Panel2.Controls.Add(Me.NOP2)
+        Me.Panel2.Controls.Add(Me.SNO18)
+        Me.Panel2.Controls.Add(Me.txtSalary4)
+        Me.Panel2.Controls.Add(Me.NOP19)
+        Me.Panel2.Controls.Add(Me.txtSalary1)
+        Me.Panel2.Controls.Add(Me.NOP4)
+        Me.Panel2.Controls.Add(Me.NOP1)
+        Me.Panel2.Location = New System.Drawing.Point(3, 34)
+        Me.Panel2.MaximumSize = New System.Drawing.Size(750, 350)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(750, 27)
+        Me.Panel2.TabIndex = 51
+        '
+        'ddFacilityProvided24
+        '
+        Me.ddFacilityProvided24.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem1.Text = "Select"
+        RadListDataItem1.TextWrap = True
+        RadListDataItem2.Text = "Metro"
+        RadListDataItem2.TextWrap = True
+        RadListDataItem76.Text = "Others"
+        RadListDataItem76.TextWrap = True
+        Me.ddFacilityProvided24.Items.Add(RadListDataItem1)
+        Me.ddFacilityProvided24.Items.Add(RadListDataItem2)
+        Me.ddFacilityProvided24.Items.Add(RadListDataItem76)
+        Me.ddFacilityProvided24.Location = New System.Drawing.Point(101, 621)
+        Me.ddFacilityProvided24.Name = "ddFacilityProvided24"
+        Me.ddFacilityProvided24.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided24.TabIndex = 163
+        Me.ddFacilityProvided24.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided24.Visible = False
+        '
+        'ddFacilityProvided23
+        '
+        Me.ddFacilityProvided23.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem20.Text = "Select"
+        RadListDataItem20.TextWrap = True
+        RadListDataItem21.Text = "Metro"
+        RadListDataItem21.TextWrap = True
+        RadListDataItem22.Text = "Others"
+        RadListDataItem22.TextWrap = True
+        Me.ddFacilityProvided23.Items.Add(RadListDataItem20)
+        Me.ddFacilityProvided23.Items.Add(RadListDataItem21)
+        Me.ddFacilityProvided23.Items.Add(RadListDataItem22)
+        Me.ddFacilityProvided23.Location = New System.Drawing.Point(101, 594)
+        Me.ddFacilityProvided23.Name = "ddFacilityProvided23"
+        Me.ddFacilityProvided23.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided23.TabIndex = 156
+        Me.ddFacilityProvided23.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided23.Visible = False
+        '
+        'SNO12
+        '
+        Me.SNO12.AutoSize = True
+        Me.SNO12.Location = New System.Drawing.Point(60, 302)
+        Me.SNO12.Name = "SNO12"
+        Me.SNO12.Size = New System.Drawing.Size(19, 13)
+        Me.SNO12.TabIndex = 312
+        Me.SNO12.Text = "12"
+        Me.SNO12.Visible = False
+        '
+        'SNO24
+        '
+        Me.SNO24.AutoSize = True
+        Me.SNO24.Location = New System.Drawing.Point(60, 625)
+        Me.SNO24.Name = "SNO24"
+        Me.SNO24.Size = New System.Drawing.Size(19, 13)
+        Me.SNO24.TabIndex = 324
+        Me.SNO24.Text = "24"
+        Me.SNO24.Visible = False
+        '
+        'ddFacilityProvided22
+        '
+        Me.ddFacilityProvided22.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem23.Text = "Select"
+        RadListDataItem23.TextWrap = True
+        RadListDataItem24.Text = "Metro"
+        RadListDataItem24.TextWrap = True
+        RadListDataItem25.Text = "Others"
+        RadListDataItem25.TextWrap = True
+        Me.ddFacilityProvided22.Items.Add(RadListDataItem23)
+        Me.ddFacilityProvided22.Items.Add(RadListDataItem24)
+        Me.ddFacilityProvided22.Items.Add(RadListDataItem25)
+        Me.ddFacilityProvided22.Location = New System.Drawing.Point(101, 568)
+        Me.ddFacilityProvided22.Name = "ddFacilityProvided22"
+        Me.ddFacilityProvided22.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided22.TabIndex = 149
+        Me.ddFacilityProvided22.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided22.Visible = False
+        '
+        'CheckBox10
+        '
+        Me.CheckBox10.AutoSize = True
+        Me.CheckBox10.Location = New System.Drawing.Point(9, 247)
+        Me.CheckBox10.Name = "CheckBox10"
+        Me.CheckBox10.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox10.TabIndex = 64
+        Me.CheckBox10.UseVisualStyleBackColor = True
+        Me.CheckBox10.Visible = False
+        '
+        'txtSalary13
+        '
+        Me.txtSalary13.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary13.Enabled = False
+        Me.txtSalary13.Location = New System.Drawing.Point(368, 325)
+        Me.txtSalary13.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary13.MaxLength = 15
+        Me.txtSalary13.Name = "txtSalary13"
+        Me.txtSalary13.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary13.TabIndex = 88
+        Me.txtSalary13.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary13.ThemeName = "ValrelixETDS"
+        Me.txtSalary13.Visible = False
+        '
+        'ddFacilityProvided21
+        '
+        Me.ddFacilityProvided21.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem26.Text = "Select"
+        RadListDataItem26.TextWrap = True
+        RadListDataItem27.Text = "Metro"
+        RadListDataItem27.TextWrap = True
+        RadListDataItem28.Text = "Others"
+        RadListDataItem28.TextWrap = True
+        Me.ddFacilityProvided21.Items.Add(RadListDataItem26)
+        Me.ddFacilityProvided21.Items.Add(RadListDataItem27)
+        Me.ddFacilityProvided21.Items.Add(RadListDataItem28)
+        Me.ddFacilityProvided21.Location = New System.Drawing.Point(101, 541)
+        Me.ddFacilityProvided21.Name = "ddFacilityProvided21"
+        Me.ddFacilityProvided21.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided21.TabIndex = 142
+        Me.ddFacilityProvided21.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided21.Visible = False
+        '
+        'txtTP12
+        '
+        Me.txtTP12.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP12.Enabled = False
+        Me.txtTP12.Location = New System.Drawing.Point(618, 298)
+        Me.txtTP12.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP12.MaxLength = 15
+        Me.txtTP12.Name = "txtTP12"
+        Me.txtTP12.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP12.TabIndex = 83
+        Me.txtTP12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP12.ThemeName = "ValrelixETDS"
+        Me.txtTP12.Visible = False
+        '
+        'CheckBox24
+        '
+        Me.CheckBox24.AutoSize = True
+        Me.CheckBox24.Location = New System.Drawing.Point(9, 624)
+        Me.CheckBox24.Name = "CheckBox24"
+        Me.CheckBox24.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox24.TabIndex = 162
+        Me.CheckBox24.UseVisualStyleBackColor = True
+        Me.CheckBox24.Visible = False
+        '
+        'ddFacilityProvided20
+        '
+        Me.ddFacilityProvided20.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem29.Text = "Select"
+        RadListDataItem29.TextWrap = True
+        RadListDataItem30.Text = "Metro"
+        RadListDataItem30.TextWrap = True
+        RadListDataItem31.Text = "Others"
+        RadListDataItem31.TextWrap = True
+        Me.ddFacilityProvided20.Items.Add(RadListDataItem29)
+        Me.ddFacilityProvided20.Items.Add(RadListDataItem30)
+        Me.ddFacilityProvided20.Items.Add(RadListDataItem31)
+        Me.ddFacilityProvided20.Location = New System.Drawing.Point(101, 514)
+        Me.ddFacilityProvided20.Name = "ddFacilityProvided20"
+        Me.ddFacilityProvided20.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided20.TabIndex = 135
+        Me.ddFacilityProvided20.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided20.Visible = False
+        '
+        'txtAmoRec12
+        '
+        Me.txtAmoRec12.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec12.Enabled = False
+        Me.txtAmoRec12.Location = New System.Drawing.Point(494, 298)
+        Me.txtAmoRec12.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec12.MaxLength = 15
+        Me.txtAmoRec12.Name = "txtAmoRec12"
+        Me.txtAmoRec12.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec12.TabIndex = 82
+        Me.txtAmoRec12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec12.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec12.Visible = False
+        '
+        'NOP13
+        '
+        Me.NOP13.Location = New System.Drawing.Point(238, 325)
+        Me.NOP13.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP13.MaxLength = 15
+        Me.NOP13.Name = "NOP13"
+        Me.NOP13.Size = New System.Drawing.Size(107, 20)
+        Me.NOP13.TabIndex = 87
+        Me.NOP13.ThemeName = "ValrelixETDS"
+        Me.NOP13.Visible = False
+        '
+        'ddFacilityProvided19
+        '
+        Me.ddFacilityProvided19.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem32.Text = "Select"
+        RadListDataItem32.TextWrap = True
+        RadListDataItem33.Text = "Metro"
+        RadListDataItem33.TextWrap = True
+        RadListDataItem34.Text = "Others"
+        RadListDataItem34.TextWrap = True
+        Me.ddFacilityProvided19.Items.Add(RadListDataItem32)
+        Me.ddFacilityProvided19.Items.Add(RadListDataItem33)
+        Me.ddFacilityProvided19.Items.Add(RadListDataItem34)
+        Me.ddFacilityProvided19.Location = New System.Drawing.Point(101, 487)
+        Me.ddFacilityProvided19.Name = "ddFacilityProvided19"
+        Me.ddFacilityProvided19.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided19.TabIndex = 128
+        Me.ddFacilityProvided19.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided19.Visible = False
+        '
+        'txtSalary12
+        '
+        Me.txtSalary12.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary12.Enabled = False
+        Me.txtSalary12.Location = New System.Drawing.Point(368, 298)
+        Me.txtSalary12.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary12.MaxLength = 15
+        Me.txtSalary12.Name = "txtSalary12"
+        Me.txtSalary12.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary12.TabIndex = 81
+        Me.txtSalary12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary12.ThemeName = "ValrelixETDS"
+        Me.txtSalary12.Visible = False
+        '
+        'txtTP24
+        '
+        Me.txtTP24.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP24.Enabled = False
+        Me.txtTP24.Location = New System.Drawing.Point(618, 621)
+        Me.txtTP24.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP24.MaxLength = 15
+        Me.txtTP24.Name = "txtTP24"
+        Me.txtTP24.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP24.TabIndex = 167
+        Me.txtTP24.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP24.ThemeName = "ValrelixETDS"
+        Me.txtTP24.Visible = False
+        '
+        'ddFacilityProvided18
+        '
+        Me.ddFacilityProvided18.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem35.Text = "Select"
+        RadListDataItem35.TextWrap = True
+        RadListDataItem36.Text = "Metro"
+        RadListDataItem36.TextWrap = True
+        RadListDataItem37.Text = "Others"
+        RadListDataItem37.TextWrap = True
+        Me.ddFacilityProvided18.Items.Add(RadListDataItem35)
+        Me.ddFacilityProvided18.Items.Add(RadListDataItem36)
+        Me.ddFacilityProvided18.Items.Add(RadListDataItem37)
+        Me.ddFacilityProvided18.Location = New System.Drawing.Point(101, 460)
+        Me.ddFacilityProvided18.Name = "ddFacilityProvided18"
+        Me.ddFacilityProvided18.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided18.TabIndex = 121
+        Me.ddFacilityProvided18.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided18.Visible = False
+        '
+        'NOP12
+        '
+        Me.NOP12.Location = New System.Drawing.Point(238, 301)
+        Me.NOP12.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP12.MaxLength = 15
+        Me.NOP12.Name = "NOP12"
+        Me.NOP12.Size = New System.Drawing.Size(107, 20)
+        Me.NOP12.TabIndex = 80
+        Me.NOP12.ThemeName = "ValrelixETDS"
+        Me.NOP12.Visible = False
+        '
+        'NOP16
+        '
+        Me.NOP16.Location = New System.Drawing.Point(238, 406)
+        Me.NOP16.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP16.MaxLength = 15
+        Me.NOP16.Name = "NOP16"
+        Me.NOP16.Size = New System.Drawing.Size(107, 20)
+        Me.NOP16.TabIndex = 108
+        Me.NOP16.ThemeName = "ValrelixETDS"
+        Me.NOP16.Visible = False
+        '
+        'ddFacilityProvided17
+        '
+        Me.ddFacilityProvided17.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem38.Text = "Select"
+        RadListDataItem38.TextWrap = True
+        RadListDataItem39.Text = "Metro"
+        RadListDataItem39.TextWrap = True
+        RadListDataItem40.Text = "Others"
+        RadListDataItem40.TextWrap = True
+        Me.ddFacilityProvided17.Items.Add(RadListDataItem38)
+        Me.ddFacilityProvided17.Items.Add(RadListDataItem39)
+        Me.ddFacilityProvided17.Items.Add(RadListDataItem40)
+        Me.ddFacilityProvided17.Location = New System.Drawing.Point(101, 433)
+        Me.ddFacilityProvided17.Name = "ddFacilityProvided17"
+        Me.ddFacilityProvided17.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided17.TabIndex = 114
+        Me.ddFacilityProvided17.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided17.Visible = False
+        '
+        'txtAmoRec24
+        '
+        Me.txtAmoRec24.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec24.Enabled = False
+        Me.txtAmoRec24.Location = New System.Drawing.Point(494, 621)
+        Me.txtAmoRec24.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec24.MaxLength = 15
+        Me.txtAmoRec24.Name = "txtAmoRec24"
+        Me.txtAmoRec24.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec24.TabIndex = 166
+        Me.txtAmoRec24.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec24.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec24.Visible = False
+        '
+        'ddFacilityProvided16
+        '
+        Me.ddFacilityProvided16.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem41.Text = "Select"
+        RadListDataItem41.TextWrap = True
+        RadListDataItem42.Text = "Metro"
+        RadListDataItem42.TextWrap = True
+        RadListDataItem43.Text = "Others"
+        RadListDataItem43.TextWrap = True
+        Me.ddFacilityProvided16.Items.Add(RadListDataItem41)
+        Me.ddFacilityProvided16.Items.Add(RadListDataItem42)
+        Me.ddFacilityProvided16.Items.Add(RadListDataItem43)
+        Me.ddFacilityProvided16.Location = New System.Drawing.Point(101, 406)
+        Me.ddFacilityProvided16.Name = "ddFacilityProvided16"
+        Me.ddFacilityProvided16.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided16.TabIndex = 107
+        Me.ddFacilityProvided16.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided16.Visible = False
+        '
+        'txtSalary16
+        '
+        Me.txtSalary16.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary16.Enabled = False
+        Me.txtSalary16.Location = New System.Drawing.Point(368, 406)
+        Me.txtSalary16.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary16.MaxLength = 15
+        Me.txtSalary16.Name = "txtSalary16"
+        Me.txtSalary16.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary16.TabIndex = 109
+        Me.txtSalary16.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary16.ThemeName = "ValrelixETDS"
+        Me.txtSalary16.Visible = False
+        '
+        'ddFacilityProvided15
+        '
+        Me.ddFacilityProvided15.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem44.Text = "Select"
+        RadListDataItem44.TextWrap = True
+        RadListDataItem45.Text = "Metro"
+        RadListDataItem45.TextWrap = True
+        RadListDataItem46.Text = "Others"
+        RadListDataItem46.TextWrap = True
+        Me.ddFacilityProvided15.Items.Add(RadListDataItem44)
+        Me.ddFacilityProvided15.Items.Add(RadListDataItem45)
+        Me.ddFacilityProvided15.Items.Add(RadListDataItem46)
+        Me.ddFacilityProvided15.Location = New System.Drawing.Point(101, 379)
+        Me.ddFacilityProvided15.Name = "ddFacilityProvided15"
+        Me.ddFacilityProvided15.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided15.TabIndex = 100
+        Me.ddFacilityProvided15.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided15.Visible = False
+        '
+        'SNO11
+        '
+        Me.SNO11.AutoSize = True
+        Me.SNO11.Location = New System.Drawing.Point(60, 275)
+        Me.SNO11.Name = "SNO11"
+        Me.SNO11.Size = New System.Drawing.Size(19, 13)
+        Me.SNO11.TabIndex = 311
+        Me.SNO11.Text = "11"
+        Me.SNO11.Visible = False
+        '
+        'txtSalary24
+        '
+        Me.txtSalary24.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary24.Enabled = False
+        Me.txtSalary24.Location = New System.Drawing.Point(368, 621)
+        Me.txtSalary24.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary24.MaxLength = 15
+        Me.txtSalary24.Name = "txtSalary24"
+        Me.txtSalary24.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary24.TabIndex = 165
+        Me.txtSalary24.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary24.ThemeName = "ValrelixETDS"
+        Me.txtSalary24.Visible = False
+        '
+        'ddFacilityProvided14
+        '
+        Me.ddFacilityProvided14.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem47.Text = "Select"
+        RadListDataItem47.TextWrap = True
+        RadListDataItem48.Text = "Metro"
+        RadListDataItem48.TextWrap = True
+        RadListDataItem17.Text = "Others"
+        RadListDataItem17.TextWrap = True
+        Me.ddFacilityProvided14.Items.Add(RadListDataItem47)
+        Me.ddFacilityProvided14.Items.Add(RadListDataItem48)
+        Me.ddFacilityProvided14.Items.Add(RadListDataItem17)
+        Me.ddFacilityProvided14.Location = New System.Drawing.Point(101, 352)
+        Me.ddFacilityProvided14.Name = "ddFacilityProvided14"
+        Me.ddFacilityProvided14.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided14.TabIndex = 93
+        Me.ddFacilityProvided14.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided14.Visible = False
+        '
+        'SNO10
+        '
+        Me.SNO10.AutoSize = True
+        Me.SNO10.Location = New System.Drawing.Point(60, 248)
+        Me.SNO10.Name = "SNO10"
+        Me.SNO10.Size = New System.Drawing.Size(19, 13)
+        Me.SNO10.TabIndex = 310
+        Me.SNO10.Text = "10"
+        Me.SNO10.Visible = False
+        '
+        'NOP14
+        '
+        Me.NOP14.Location = New System.Drawing.Point(238, 352)
+        Me.NOP14.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP14.MaxLength = 15
+        Me.NOP14.Name = "NOP14"
+        Me.NOP14.Size = New System.Drawing.Size(107, 20)
+        Me.NOP14.TabIndex = 94
+        Me.NOP14.ThemeName = "ValrelixETDS"
+        Me.NOP14.Visible = False
+        '
+        'ddFacilityProvided13
+        '
+        Me.ddFacilityProvided13.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem49.Text = "Select"
+        RadListDataItem49.TextWrap = True
+        RadListDataItem50.Text = "Metro"
+        RadListDataItem50.TextWrap = True
+        RadListDataItem51.Text = "Others"
+        RadListDataItem51.TextWrap = True
+        Me.ddFacilityProvided13.Items.Add(RadListDataItem49)
+        Me.ddFacilityProvided13.Items.Add(RadListDataItem50)
+        Me.ddFacilityProvided13.Items.Add(RadListDataItem51)
+        Me.ddFacilityProvided13.Location = New System.Drawing.Point(101, 325)
+        Me.ddFacilityProvided13.Name = "ddFacilityProvided13"
+        Me.ddFacilityProvided13.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided13.TabIndex = 86
+        Me.ddFacilityProvided13.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided13.Visible = False
+        '
+        'CheckBox11
+        '
+        Me.CheckBox11.AutoSize = True
+        Me.CheckBox11.Location = New System.Drawing.Point(9, 274)
+        Me.CheckBox11.Name = "CheckBox11"
+        Me.CheckBox11.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox11.TabIndex = 71
+        Me.CheckBox11.UseVisualStyleBackColor = True
+        Me.CheckBox11.Visible = False
+        '
+        'NOP24
+        '
+        Me.NOP24.Location = New System.Drawing.Point(238, 621)
+        Me.NOP24.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP24.MaxLength = 15
+        Me.NOP24.Name = "NOP24"
+        Me.NOP24.Size = New System.Drawing.Size(107, 20)
+        Me.NOP24.TabIndex = 164
+        Me.NOP24.ThemeName = "ValrelixETDS"
+        Me.NOP24.Visible = False
+        '
+        'ddFacilityProvided12
+        '
+        Me.ddFacilityProvided12.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem52.Text = "Select"
+        RadListDataItem52.TextWrap = True
+        RadListDataItem53.Text = "Metro"
+        RadListDataItem53.TextWrap = True
+        RadListDataItem54.Text = "Others"
+        RadListDataItem54.TextWrap = True
+        Me.ddFacilityProvided12.Items.Add(RadListDataItem52)
+        Me.ddFacilityProvided12.Items.Add(RadListDataItem53)
+        Me.ddFacilityProvided12.Items.Add(RadListDataItem54)
+        Me.ddFacilityProvided12.Location = New System.Drawing.Point(101, 298)
+        Me.ddFacilityProvided12.Name = "ddFacilityProvided12"
+        Me.ddFacilityProvided12.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided12.TabIndex = 79
+        Me.ddFacilityProvided12.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided12.Visible = False
+        '
+        'CheckBox12
+        '
+        Me.CheckBox12.AutoSize = True
+        Me.CheckBox12.Location = New System.Drawing.Point(9, 301)
+        Me.CheckBox12.Name = "CheckBox12"
+        Me.CheckBox12.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox12.TabIndex = 78
+        Me.CheckBox12.UseVisualStyleBackColor = True
+        Me.CheckBox12.Visible = False
+        '
+        'NOP17
+        '
+        Me.NOP17.Location = New System.Drawing.Point(238, 433)
+        Me.NOP17.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP17.MaxLength = 15
+        Me.NOP17.Name = "NOP17"
+        Me.NOP17.Size = New System.Drawing.Size(107, 20)
+        Me.NOP17.TabIndex = 115
+        Me.NOP17.ThemeName = "ValrelixETDS"
+        Me.NOP17.Visible = False
+        '
+        'ddFacilityProvided11
+        '
+        Me.ddFacilityProvided11.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem55.Text = "Select"
+        RadListDataItem55.TextWrap = True
+        RadListDataItem56.Text = "Metro"
+        RadListDataItem56.TextWrap = True
+        RadListDataItem57.Text = "Others"
+        RadListDataItem57.TextWrap = True
+        Me.ddFacilityProvided11.Items.Add(RadListDataItem55)
+        Me.ddFacilityProvided11.Items.Add(RadListDataItem56)
+        Me.ddFacilityProvided11.Items.Add(RadListDataItem57)
+        Me.ddFacilityProvided11.Location = New System.Drawing.Point(101, 271)
+        Me.ddFacilityProvided11.Name = "ddFacilityProvided11"
+        Me.ddFacilityProvided11.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided11.TabIndex = 72
+        Me.ddFacilityProvided11.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided11.Visible = False
+        '
+        'txtTP11
+        '
+        Me.txtTP11.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP11.Enabled = False
+        Me.txtTP11.Location = New System.Drawing.Point(618, 271)
+        Me.txtTP11.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP11.MaxLength = 15
+        Me.txtTP11.Name = "txtTP11"
+        Me.txtTP11.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP11.TabIndex = 76
+        Me.txtTP11.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP11.ThemeName = "ValrelixETDS"
+        Me.txtTP11.Visible = False
+        '
+        'ddFacilityProvided10
+        '
+        Me.ddFacilityProvided10.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem58.Text = "Select"
+        RadListDataItem58.TextWrap = True
+        RadListDataItem59.Text = "Metro"
+        RadListDataItem59.TextWrap = True
+        RadListDataItem60.Text = "Others"
+        RadListDataItem60.TextWrap = True
+        Me.ddFacilityProvided10.Items.Add(RadListDataItem58)
+        Me.ddFacilityProvided10.Items.Add(RadListDataItem59)
+        Me.ddFacilityProvided10.Items.Add(RadListDataItem60)
+        Me.ddFacilityProvided10.Location = New System.Drawing.Point(101, 244)
+        Me.ddFacilityProvided10.Name = "ddFacilityProvided10"
+        Me.ddFacilityProvided10.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided10.TabIndex = 65
+        Me.ddFacilityProvided10.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided10.Visible = False
+        '
+        'txtTP10
+        '
+        Me.txtTP10.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP10.Enabled = False
+        Me.txtTP10.Location = New System.Drawing.Point(618, 244)
+        Me.txtTP10.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP10.MaxLength = 15
+        Me.txtTP10.Name = "txtTP10"
+        Me.txtTP10.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP10.TabIndex = 69
+        Me.txtTP10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP10.ThemeName = "ValrelixETDS"
+        Me.txtTP10.Visible = False
+        '
+        'txtSalary14
+        '
+        Me.txtSalary14.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary14.Enabled = False
+        Me.txtSalary14.Location = New System.Drawing.Point(368, 352)
+        Me.txtSalary14.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary14.MaxLength = 15
+        Me.txtSalary14.Name = "txtSalary14"
+        Me.txtSalary14.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary14.TabIndex = 95
+        Me.txtSalary14.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary14.ThemeName = "ValrelixETDS"
+        Me.txtSalary14.Visible = False
+        '
+        'ddFacilityProvided9
+        '
+        Me.ddFacilityProvided9.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem61.Text = "Select"
+        RadListDataItem61.TextWrap = True
+        RadListDataItem62.Text = "Metro"
+        RadListDataItem62.TextWrap = True
+        RadListDataItem63.Text = "Others"
+        RadListDataItem63.TextWrap = True
+        Me.ddFacilityProvided9.Items.Add(RadListDataItem61)
+        Me.ddFacilityProvided9.Items.Add(RadListDataItem62)
+        Me.ddFacilityProvided9.Items.Add(RadListDataItem63)
+        Me.ddFacilityProvided9.Location = New System.Drawing.Point(101, 220)
+        Me.ddFacilityProvided9.Name = "ddFacilityProvided9"
+        Me.ddFacilityProvided9.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided9.TabIndex = 58
+        Me.ddFacilityProvided9.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided9.Visible = False
+        '
+        'txtAmoRec11
+        '
+        Me.txtAmoRec11.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec11.Enabled = False
+        Me.txtAmoRec11.Location = New System.Drawing.Point(494, 271)
+        Me.txtAmoRec11.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec11.MaxLength = 15
+        Me.txtAmoRec11.Name = "txtAmoRec11"
+        Me.txtAmoRec11.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec11.TabIndex = 75
+        Me.txtAmoRec11.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec11.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec11.Visible = False
+        '
+        'ddFacilityProvided8
+        '
+        Me.ddFacilityProvided8.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem64.Text = "Select"
+        RadListDataItem64.TextWrap = True
+        RadListDataItem65.Text = "Metro"
+        RadListDataItem65.TextWrap = True
+        RadListDataItem66.Text = "Others"
+        RadListDataItem66.TextWrap = True
+        Me.ddFacilityProvided8.Items.Add(RadListDataItem64)
+        Me.ddFacilityProvided8.Items.Add(RadListDataItem65)
+        Me.ddFacilityProvided8.Items.Add(RadListDataItem66)
+        Me.ddFacilityProvided8.Location = New System.Drawing.Point(101, 193)
+        Me.ddFacilityProvided8.Name = "ddFacilityProvided8"
+        Me.ddFacilityProvided8.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided8.TabIndex = 51
+        Me.ddFacilityProvided8.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided8.Visible = False
+        '
+        'txtAmoRec10
+        '
+        Me.txtAmoRec10.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec10.Enabled = False
+        Me.txtAmoRec10.Location = New System.Drawing.Point(494, 244)
+        Me.txtAmoRec10.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec10.MaxLength = 15
+        Me.txtAmoRec10.Name = "txtAmoRec10"
+        Me.txtAmoRec10.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec10.TabIndex = 68
+        Me.txtAmoRec10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec10.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec10.Visible = False
+        '
+        'txtSalary17
+        '
+        Me.txtSalary17.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary17.Enabled = False
+        Me.txtSalary17.Location = New System.Drawing.Point(368, 433)
+        Me.txtSalary17.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary17.MaxLength = 15
+        Me.txtSalary17.Name = "txtSalary17"
+        Me.txtSalary17.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary17.TabIndex = 116
+        Me.txtSalary17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary17.ThemeName = "ValrelixETDS"
+        Me.txtSalary17.Visible = False
+        '
+        'ddFacilityProvided7
+        '
+        Me.ddFacilityProvided7.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem67.Text = "Select"
+        RadListDataItem67.TextWrap = True
+        RadListDataItem68.Text = "Metro"
+        RadListDataItem68.TextWrap = True
+        RadListDataItem69.Text = "Others"
+        RadListDataItem69.TextWrap = True
+        Me.ddFacilityProvided7.Items.Add(RadListDataItem67)
+        Me.ddFacilityProvided7.Items.Add(RadListDataItem68)
+        Me.ddFacilityProvided7.Items.Add(RadListDataItem69)
+        Me.ddFacilityProvided7.Location = New System.Drawing.Point(101, 166)
+        Me.ddFacilityProvided7.Name = "ddFacilityProvided7"
+        Me.ddFacilityProvided7.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided7.TabIndex = 44
+        Me.ddFacilityProvided7.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided7.Visible = False
+        '
+        'txtSalary11
+        '
+        Me.txtSalary11.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary11.Enabled = False
+        Me.txtSalary11.Location = New System.Drawing.Point(368, 271)
+        Me.txtSalary11.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary11.MaxLength = 15
+        Me.txtSalary11.Name = "txtSalary11"
+        Me.txtSalary11.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary11.TabIndex = 74
+        Me.txtSalary11.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary11.ThemeName = "ValrelixETDS"
+        Me.txtSalary11.Visible = False
+        '
+        'ddFacilityProvided1
+        '
+        Me.ddFacilityProvided1.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem70.Text = "Select"
+        RadListDataItem70.TextWrap = True
+        RadListDataItem71.Text = "Metro"
+        RadListDataItem71.TextWrap = True
+        RadListDataItem72.Text = "Others"
+        RadListDataItem72.TextWrap = True
+        Me.ddFacilityProvided1.Items.Add(RadListDataItem70)
+        Me.ddFacilityProvided1.Items.Add(RadListDataItem71)
+        Me.ddFacilityProvided1.Items.Add(RadListDataItem72)
+        Me.ddFacilityProvided1.Location = New System.Drawing.Point(101, 4)
+        Me.ddFacilityProvided1.Name = "ddFacilityProvided1"
+        Me.ddFacilityProvided1.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided1.TabIndex = 2
+        Me.ddFacilityProvided1.ThemeName = "ValrelixETDS"
+        '
+        'ddFacilityProvided6
+        '
+        Me.ddFacilityProvided6.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem73.Text = "Select"
+        RadListDataItem73.TextWrap = True
+        RadListDataItem74.Text = "Metro"
+        RadListDataItem74.TextWrap = True
+        RadListDataItem75.Text = "Others"
+        RadListDataItem75.TextWrap = True
+        Me.ddFacilityProvided6.Items.Add(RadListDataItem73)
+        Me.ddFacilityProvided6.Items.Add(RadListDataItem74)
+        Me.ddFacilityProvided6.Items.Add(RadListDataItem75)
+        Me.ddFacilityProvided6.Location = New System.Drawing.Point(101, 139)
+        Me.ddFacilityProvided6.Name = "ddFacilityProvided6"
+        Me.ddFacilityProvided6.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided6.TabIndex = 37
+        Me.ddFacilityProvided6.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided6.Visible = False
+        '
+        'SNO23
+        '
+        Me.SNO23.AutoSize = True
+        Me.SNO23.Location = New System.Drawing.Point(60, 598)
+        Me.SNO23.Name = "SNO23"
+        Me.SNO23.Size = New System.Drawing.Size(19, 13)
+        Me.SNO23.TabIndex = 323
+        Me.SNO23.Text = "23"
+        Me.SNO23.Visible = False
+        '
+        'ddFacilityProvided2
+        '
+        Me.ddFacilityProvided2.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem3.Text = "Select"
+        RadListDataItem3.TextWrap = True
+        RadListDataItem4.Text = "Metro"
+        RadListDataItem4.TextWrap = True
+        RadListDataItem5.Text = "Others"
+        RadListDataItem5.TextWrap = True
+        Me.ddFacilityProvided2.Items.Add(RadListDataItem3)
+        Me.ddFacilityProvided2.Items.Add(RadListDataItem4)
+        Me.ddFacilityProvided2.Items.Add(RadListDataItem5)
+        Me.ddFacilityProvided2.Location = New System.Drawing.Point(101, 31)
+        Me.ddFacilityProvided2.Name = "ddFacilityProvided2"
+        Me.ddFacilityProvided2.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided2.TabIndex = 9
+        Me.ddFacilityProvided2.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided2.Visible = False
+        '
+        'NOP11
+        '
+        Me.NOP11.Location = New System.Drawing.Point(238, 274)
+        Me.NOP11.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP11.MaxLength = 15
+        Me.NOP11.Name = "NOP11"
+        Me.NOP11.Size = New System.Drawing.Size(107, 20)
+        Me.NOP11.TabIndex = 73
+        Me.NOP11.ThemeName = "ValrelixETDS"
+        Me.NOP11.Visible = False
+        '
+        'ddFacilityProvided5
+        '
+        Me.ddFacilityProvided5.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem6.Text = "Select"
+        RadListDataItem6.TextWrap = True
+        RadListDataItem7.Text = "Metro"
+        RadListDataItem7.TextWrap = True
+        RadListDataItem8.Text = "Others"
+        RadListDataItem8.TextWrap = True
+        Me.ddFacilityProvided5.Items.Add(RadListDataItem6)
+        Me.ddFacilityProvided5.Items.Add(RadListDataItem7)
+        Me.ddFacilityProvided5.Items.Add(RadListDataItem8)
+        Me.ddFacilityProvided5.Location = New System.Drawing.Point(101, 111)
+        Me.ddFacilityProvided5.Name = "ddFacilityProvided5"
+        Me.ddFacilityProvided5.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided5.TabIndex = 30
+        Me.ddFacilityProvided5.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided5.Visible = False
+        '
+        'txtAmoRec13
+        '
+        Me.txtAmoRec13.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec13.Enabled = False
+        Me.txtAmoRec13.Location = New System.Drawing.Point(494, 325)
+        Me.txtAmoRec13.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec13.MaxLength = 15
+        Me.txtAmoRec13.Name = "txtAmoRec13"
+        Me.txtAmoRec13.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec13.TabIndex = 89
+        Me.txtAmoRec13.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec13.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec13.Visible = False
+        '
+        'ddFacilityProvided3
+        '
+        Me.ddFacilityProvided3.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem9.Text = "Select"
+        RadListDataItem9.TextWrap = True
+        RadListDataItem10.Text = "Metro"
+        RadListDataItem10.TextWrap = True
+        RadListDataItem11.Text = "Others"
+        RadListDataItem11.TextWrap = True
+        Me.ddFacilityProvided3.Items.Add(RadListDataItem9)
+        Me.ddFacilityProvided3.Items.Add(RadListDataItem10)
+        Me.ddFacilityProvided3.Items.Add(RadListDataItem11)
+        Me.ddFacilityProvided3.Location = New System.Drawing.Point(101, 57)
+        Me.ddFacilityProvided3.Name = "ddFacilityProvided3"
+        Me.ddFacilityProvided3.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided3.TabIndex = 16
+        Me.ddFacilityProvided3.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided3.Visible = False
+        '
+        'SNO22
+        '
+        Me.SNO22.AutoSize = True
+        Me.SNO22.Location = New System.Drawing.Point(60, 572)
+        Me.SNO22.Name = "SNO22"
+        Me.SNO22.Size = New System.Drawing.Size(19, 13)
+        Me.SNO22.TabIndex = 322
+        Me.SNO22.Text = "22"
+        Me.SNO22.Visible = False
+        '
+        'ddFacilityProvided4
+        '
+        Me.ddFacilityProvided4.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem12.Text = "Select"
+        RadListDataItem12.TextWrap = True
+        RadListDataItem13.Text = "Metro"
+        RadListDataItem13.TextWrap = True
+        RadListDataItem14.Text = "Others"
+        RadListDataItem14.TextWrap = True
+        Me.ddFacilityProvided4.Items.Add(RadListDataItem12)
+        Me.ddFacilityProvided4.Items.Add(RadListDataItem13)
+        Me.ddFacilityProvided4.Items.Add(RadListDataItem14)
+        Me.ddFacilityProvided4.Location = New System.Drawing.Point(101, 83)
+        Me.ddFacilityProvided4.Name = "ddFacilityProvided4"
+        Me.ddFacilityProvided4.Size = New System.Drawing.Size(119, 20)
+        Me.ddFacilityProvided4.TabIndex = 23
+        Me.ddFacilityProvided4.ThemeName = "ValrelixETDS"
+        Me.ddFacilityProvided4.Visible = False
+        '
+        'txtSalary10
+        '
+        Me.txtSalary10.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary10.Enabled = False
+        Me.txtSalary10.Location = New System.Drawing.Point(368, 244)
+        Me.txtSalary10.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary10.MaxLength = 15
+        Me.txtSalary10.Name = "txtSalary10"
+        Me.txtSalary10.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary10.TabIndex = 67
+        Me.txtSalary10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary10.ThemeName = "ValrelixETDS"
+        Me.txtSalary10.Visible = False
+        '
+        'txtAmoRec16
+        '
+        Me.txtAmoRec16.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec16.Enabled = False
+        Me.txtAmoRec16.Location = New System.Drawing.Point(494, 406)
+        Me.txtAmoRec16.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec16.MaxLength = 15
+        Me.txtAmoRec16.Name = "txtAmoRec16"
+        Me.txtAmoRec16.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec16.TabIndex = 110
+        Me.txtAmoRec16.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec16.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec16.Visible = False
+        '
+        'NOP10
+        '
+        Me.NOP10.Location = New System.Drawing.Point(238, 247)
+        Me.NOP10.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP10.MaxLength = 15
+        Me.NOP10.Name = "NOP10"
+        Me.NOP10.Size = New System.Drawing.Size(107, 20)
+        Me.NOP10.TabIndex = 66
+        Me.NOP10.ThemeName = "ValrelixETDS"
+        Me.NOP10.Visible = False
+        '
+        'CheckBox23
+        '
+        Me.CheckBox23.AutoSize = True
+        Me.CheckBox23.Location = New System.Drawing.Point(9, 597)
+        Me.CheckBox23.Name = "CheckBox23"
+        Me.CheckBox23.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox23.TabIndex = 155
+        Me.CheckBox23.UseVisualStyleBackColor = True
+        Me.CheckBox23.Visible = False
+        '
+        'txtAmoRec14
+        '
+        Me.txtAmoRec14.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec14.Enabled = False
+        Me.txtAmoRec14.Location = New System.Drawing.Point(494, 352)
+        Me.txtAmoRec14.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec14.MaxLength = 15
+        Me.txtAmoRec14.Name = "txtAmoRec14"
+        Me.txtAmoRec14.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec14.TabIndex = 96
+        Me.txtAmoRec14.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec14.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec14.Visible = False
+        '
+        'SNO9
+        '
+        Me.SNO9.AutoSize = True
+        Me.SNO9.Location = New System.Drawing.Point(60, 221)
+        Me.SNO9.Name = "SNO9"
+        Me.SNO9.Size = New System.Drawing.Size(13, 13)
+        Me.SNO9.TabIndex = 309
+        Me.SNO9.Text = "9"
+        Me.SNO9.Visible = False
+        '
+        'CheckBox22
+        '
+        Me.CheckBox22.AutoSize = True
+        Me.CheckBox22.Location = New System.Drawing.Point(9, 571)
+        Me.CheckBox22.Name = "CheckBox22"
+        Me.CheckBox22.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox22.TabIndex = 148
+        Me.CheckBox22.UseVisualStyleBackColor = True
+        Me.CheckBox22.Visible = False
+        '
+        'CheckBox7
+        '
+        Me.CheckBox7.AutoSize = True
+        Me.CheckBox7.Location = New System.Drawing.Point(9, 166)
+        Me.CheckBox7.Name = "CheckBox7"
+        Me.CheckBox7.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox7.TabIndex = 43
+        Me.CheckBox7.UseVisualStyleBackColor = True
+        Me.CheckBox7.Visible = False
+        '
+        'txtAmoRec17
+        '
+        Me.txtAmoRec17.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec17.Enabled = False
+        Me.txtAmoRec17.Location = New System.Drawing.Point(494, 433)
+        Me.txtAmoRec17.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec17.MaxLength = 15
+        Me.txtAmoRec17.Name = "txtAmoRec17"
+        Me.txtAmoRec17.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec17.TabIndex = 117
+        Me.txtAmoRec17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec17.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec17.Visible = False
+        '
+        'txtTP9
+        '
+        Me.txtTP9.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP9.Enabled = False
+        Me.txtTP9.Location = New System.Drawing.Point(618, 217)
+        Me.txtTP9.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP9.MaxLength = 15
+        Me.txtTP9.Name = "txtTP9"
+        Me.txtTP9.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP9.TabIndex = 62
+        Me.txtTP9.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP9.ThemeName = "ValrelixETDS"
+        Me.txtTP9.Visible = False
+        '
+        'txtTP23
+        '
+        Me.txtTP23.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP23.Enabled = False
+        Me.txtTP23.Location = New System.Drawing.Point(618, 594)
+        Me.txtTP23.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP23.MaxLength = 15
+        Me.txtTP23.Name = "txtTP23"
+        Me.txtTP23.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP23.TabIndex = 160
+        Me.txtTP23.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP23.ThemeName = "ValrelixETDS"
+        Me.txtTP23.Visible = False
+        '
+        'txtAmoRec9
+        '
+        Me.txtAmoRec9.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec9.Enabled = False
+        Me.txtAmoRec9.Location = New System.Drawing.Point(494, 217)
+        Me.txtAmoRec9.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec9.MaxLength = 15
+        Me.txtAmoRec9.Name = "txtAmoRec9"
+        Me.txtAmoRec9.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec9.TabIndex = 61
+        Me.txtAmoRec9.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec9.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec9.Visible = False
+        '
+        'txtTP13
+        '
+        Me.txtTP13.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP13.Enabled = False
+        Me.txtTP13.Location = New System.Drawing.Point(618, 325)
+        Me.txtTP13.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP13.MaxLength = 15
+        Me.txtTP13.Name = "txtTP13"
+        Me.txtTP13.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP13.TabIndex = 90
+        Me.txtTP13.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP13.ThemeName = "ValrelixETDS"
+        Me.txtTP13.Visible = False
+        '
+        'txtSalary9
+        '
+        Me.txtSalary9.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary9.Enabled = False
+        Me.txtSalary9.Location = New System.Drawing.Point(368, 217)
+        Me.txtSalary9.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary9.MaxLength = 15
+        Me.txtSalary9.Name = "txtSalary9"
+        Me.txtSalary9.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary9.TabIndex = 60
+        Me.txtSalary9.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary9.ThemeName = "ValrelixETDS"
+        Me.txtSalary9.Visible = False
+        '
+        'txtTP22
+        '
+        Me.txtTP22.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP22.Enabled = False
+        Me.txtTP22.Location = New System.Drawing.Point(618, 568)
+        Me.txtTP22.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP22.MaxLength = 15
+        Me.txtTP22.Name = "txtTP22"
+        Me.txtTP22.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP22.TabIndex = 153
+        Me.txtTP22.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP22.ThemeName = "ValrelixETDS"
+        Me.txtTP22.Visible = False
+        '
+        'NOP9
+        '
+        Me.NOP9.Location = New System.Drawing.Point(238, 220)
+        Me.NOP9.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP9.MaxLength = 15
+        Me.NOP9.Name = "NOP9"
+        Me.NOP9.Size = New System.Drawing.Size(107, 20)
+        Me.NOP9.TabIndex = 59
+        Me.NOP9.ThemeName = "ValrelixETDS"
+        Me.NOP9.Visible = False
+        '
+        'txtTP16
+        '
+        Me.txtTP16.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP16.Enabled = False
+        Me.txtTP16.Location = New System.Drawing.Point(618, 406)
+        Me.txtTP16.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP16.MaxLength = 15
+        Me.txtTP16.Name = "txtTP16"
+        Me.txtTP16.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP16.TabIndex = 111
+        Me.txtTP16.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP16.ThemeName = "ValrelixETDS"
+        Me.txtTP16.Visible = False
+        '
+        'txtAmoRec23
+        '
+        Me.txtAmoRec23.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec23.Enabled = False
+        Me.txtAmoRec23.Location = New System.Drawing.Point(494, 594)
+        Me.txtAmoRec23.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec23.MaxLength = 15
+        Me.txtAmoRec23.Name = "txtAmoRec23"
+        Me.txtAmoRec23.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec23.TabIndex = 159
+        Me.txtAmoRec23.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec23.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec23.Visible = False
+        '
+        'txtTP14
+        '
+        Me.txtTP14.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP14.Enabled = False
+        Me.txtTP14.Location = New System.Drawing.Point(618, 352)
+        Me.txtTP14.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP14.MaxLength = 15
+        Me.txtTP14.Name = "txtTP14"
+        Me.txtTP14.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP14.TabIndex = 97
+        Me.txtTP14.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP14.ThemeName = "ValrelixETDS"
+        Me.txtTP14.Visible = False
+        '
+        'SNO8
+        '
+        Me.SNO8.AutoSize = True
+        Me.SNO8.Location = New System.Drawing.Point(60, 194)
+        Me.SNO8.Name = "SNO8"
+        Me.SNO8.Size = New System.Drawing.Size(13, 13)
+        Me.SNO8.TabIndex = 308
+        Me.SNO8.Text = "8"
+        Me.SNO8.Visible = False
+        '
+        'txtAmoRec22
+        '
+        Me.txtAmoRec22.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec22.Enabled = False
+        Me.txtAmoRec22.Location = New System.Drawing.Point(494, 568)
+        Me.txtAmoRec22.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec22.MaxLength = 15
+        Me.txtAmoRec22.Name = "txtAmoRec22"
+        Me.txtAmoRec22.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec22.TabIndex = 152
+        Me.txtAmoRec22.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec22.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec22.Visible = False
+        '
+        'SNO7
+        '
+        Me.SNO7.AutoSize = True
+        Me.SNO7.Location = New System.Drawing.Point(60, 167)
+        Me.SNO7.Name = "SNO7"
+        Me.SNO7.Size = New System.Drawing.Size(13, 13)
+        Me.SNO7.TabIndex = 307
+        Me.SNO7.Text = "7"
+        Me.SNO7.Visible = False
+        '
+        'txtTP17
+        '
+        Me.txtTP17.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP17.Enabled = False
+        Me.txtTP17.Location = New System.Drawing.Point(618, 433)
+        Me.txtTP17.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP17.MaxLength = 15
+        Me.txtTP17.Name = "txtTP17"
+        Me.txtTP17.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP17.TabIndex = 118
+        Me.txtTP17.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP17.ThemeName = "ValrelixETDS"
+        Me.txtTP17.Visible = False
+        '
+        'CheckBox8
+        '
+        Me.CheckBox8.AutoSize = True
+        Me.CheckBox8.Location = New System.Drawing.Point(9, 193)
+        Me.CheckBox8.Name = "CheckBox8"
+        Me.CheckBox8.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox8.TabIndex = 50
+        Me.CheckBox8.UseVisualStyleBackColor = True
+        Me.CheckBox8.Visible = False
+        '
+        'txtSalary23
+        '
+        Me.txtSalary23.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary23.Enabled = False
+        Me.txtSalary23.Location = New System.Drawing.Point(368, 594)
+        Me.txtSalary23.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary23.MaxLength = 15
+        Me.txtSalary23.Name = "txtSalary23"
+        Me.txtSalary23.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary23.TabIndex = 158
+        Me.txtSalary23.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary23.ThemeName = "ValrelixETDS"
+        Me.txtSalary23.Visible = False
+        '
+        'CheckBox9
+        '
+        Me.CheckBox9.AutoSize = True
+        Me.CheckBox9.Location = New System.Drawing.Point(9, 220)
+        Me.CheckBox9.Name = "CheckBox9"
+        Me.CheckBox9.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox9.TabIndex = 57
+        Me.CheckBox9.UseVisualStyleBackColor = True
+        Me.CheckBox9.Visible = False
+        '
+        'CheckBox13
+        '
+        Me.CheckBox13.AutoSize = True
+        Me.CheckBox13.Location = New System.Drawing.Point(9, 328)
+        Me.CheckBox13.Name = "CheckBox13"
+        Me.CheckBox13.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox13.TabIndex = 85
+        Me.CheckBox13.UseVisualStyleBackColor = True
+        Me.CheckBox13.Visible = False
+        '
+        'txtTP8
+        '
+        Me.txtTP8.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP8.Enabled = False
+        Me.txtTP8.Location = New System.Drawing.Point(618, 190)
+        Me.txtTP8.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP8.MaxLength = 15
+        Me.txtTP8.Name = "txtTP8"
+        Me.txtTP8.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP8.TabIndex = 55
+        Me.txtTP8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP8.ThemeName = "ValrelixETDS"
+        Me.txtTP8.Visible = False
+        '
+        'NOP23
+        '
+        Me.NOP23.Location = New System.Drawing.Point(238, 594)
+        Me.NOP23.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP23.MaxLength = 15
+        Me.NOP23.Name = "NOP23"
+        Me.NOP23.Size = New System.Drawing.Size(107, 20)
+        Me.NOP23.TabIndex = 157
+        Me.NOP23.ThemeName = "ValrelixETDS"
+        Me.NOP23.Visible = False
+        '
+        'txtTP7
+        '
+        Me.txtTP7.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP7.Enabled = False
+        Me.txtTP7.Location = New System.Drawing.Point(618, 163)
+        Me.txtTP7.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP7.MaxLength = 15
+        Me.txtTP7.Name = "txtTP7"
+        Me.txtTP7.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP7.TabIndex = 48
+        Me.txtTP7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP7.ThemeName = "ValrelixETDS"
+        Me.txtTP7.Visible = False
+        '
+        'CheckBox16
+        '
+        Me.CheckBox16.AutoSize = True
+        Me.CheckBox16.Location = New System.Drawing.Point(9, 409)
+        Me.CheckBox16.Name = "CheckBox16"
+        Me.CheckBox16.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox16.TabIndex = 106
+        Me.CheckBox16.UseVisualStyleBackColor = True
+        Me.CheckBox16.Visible = False
+        '
+        'txtAmoRec8
+        '
+        Me.txtAmoRec8.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec8.Enabled = False
+        Me.txtAmoRec8.Location = New System.Drawing.Point(494, 190)
+        Me.txtAmoRec8.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec8.MaxLength = 15
+        Me.txtAmoRec8.Name = "txtAmoRec8"
+        Me.txtAmoRec8.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec8.TabIndex = 54
+        Me.txtAmoRec8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec8.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec8.Visible = False
+        '
+        'txtSalary22
+        '
+        Me.txtSalary22.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary22.Enabled = False
+        Me.txtSalary22.Location = New System.Drawing.Point(368, 568)
+        Me.txtSalary22.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary22.MaxLength = 15
+        Me.txtSalary22.Name = "txtSalary22"
+        Me.txtSalary22.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary22.TabIndex = 151
+        Me.txtSalary22.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary22.ThemeName = "ValrelixETDS"
+        Me.txtSalary22.Visible = False
+        '
+        'txtAmoRec7
+        '
+        Me.txtAmoRec7.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec7.Enabled = False
+        Me.txtAmoRec7.Location = New System.Drawing.Point(494, 163)
+        Me.txtAmoRec7.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec7.MaxLength = 15
+        Me.txtAmoRec7.Name = "txtAmoRec7"
+        Me.txtAmoRec7.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec7.TabIndex = 47
+        Me.txtAmoRec7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec7.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec7.Visible = False
+        '
+        'CheckBox14
+        '
+        Me.CheckBox14.AutoSize = True
+        Me.CheckBox14.Location = New System.Drawing.Point(9, 355)
+        Me.CheckBox14.Name = "CheckBox14"
+        Me.CheckBox14.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox14.TabIndex = 92
+        Me.CheckBox14.UseVisualStyleBackColor = True
+        Me.CheckBox14.Visible = False
+        '
+        'txtSalary8
+        '
+        Me.txtSalary8.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary8.Enabled = False
+        Me.txtSalary8.Location = New System.Drawing.Point(368, 190)
+        Me.txtSalary8.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary8.MaxLength = 15
+        Me.txtSalary8.Name = "txtSalary8"
+        Me.txtSalary8.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary8.TabIndex = 53
+        Me.txtSalary8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary8.ThemeName = "ValrelixETDS"
+        Me.txtSalary8.Visible = False
+        '
+        'NOP22
+        '
+        Me.NOP22.Location = New System.Drawing.Point(238, 568)
+        Me.NOP22.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP22.MaxLength = 15
+        Me.NOP22.Name = "NOP22"
+        Me.NOP22.Size = New System.Drawing.Size(107, 20)
+        Me.NOP22.TabIndex = 150
+        Me.NOP22.ThemeName = "ValrelixETDS"
+        Me.NOP22.Visible = False
+        '
+        'NOP8
+        '
+        Me.NOP8.Location = New System.Drawing.Point(238, 193)
+        Me.NOP8.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP8.MaxLength = 15
+        Me.NOP8.Name = "NOP8"
+        Me.NOP8.Size = New System.Drawing.Size(107, 20)
+        Me.NOP8.TabIndex = 52
+        Me.NOP8.ThemeName = "ValrelixETDS"
+        Me.NOP8.Visible = False
+        '
+        'CheckBox17
+        '
+        Me.CheckBox17.AutoSize = True
+        Me.CheckBox17.Location = New System.Drawing.Point(9, 436)
+        Me.CheckBox17.Name = "CheckBox17"
+        Me.CheckBox17.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox17.TabIndex = 113
+        Me.CheckBox17.UseVisualStyleBackColor = True
+        Me.CheckBox17.Visible = False
+        '
+        'txtSalary7
+        '
+        Me.txtSalary7.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary7.Enabled = False
+        Me.txtSalary7.Location = New System.Drawing.Point(368, 163)
+        Me.txtSalary7.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary7.MaxLength = 15
+        Me.txtSalary7.Name = "txtSalary7"
+        Me.txtSalary7.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary7.TabIndex = 46
+        Me.txtSalary7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary7.ThemeName = "ValrelixETDS"
+        Me.txtSalary7.Visible = False
+        '
+        'NOP7
+        '
+        Me.NOP7.Location = New System.Drawing.Point(238, 166)
+        Me.NOP7.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP7.MaxLength = 15
+        Me.NOP7.Name = "NOP7"
+        Me.NOP7.Size = New System.Drawing.Size(107, 20)
+        Me.NOP7.TabIndex = 45
+        Me.NOP7.ThemeName = "ValrelixETDS"
+        Me.NOP7.Visible = False
+        '
+        'SNO13
+        '
+        Me.SNO13.AutoSize = True
+        Me.SNO13.Location = New System.Drawing.Point(60, 329)
+        Me.SNO13.Name = "SNO13"
+        Me.SNO13.Size = New System.Drawing.Size(19, 13)
+        Me.SNO13.TabIndex = 313
+        Me.SNO13.Text = "13"
+        Me.SNO13.Visible = False
+        '
+        'SNO21
+        '
+        Me.SNO21.AutoSize = True
+        Me.SNO21.Location = New System.Drawing.Point(60, 545)
+        Me.SNO21.Name = "SNO21"
+        Me.SNO21.Size = New System.Drawing.Size(19, 13)
+        Me.SNO21.TabIndex = 321
+        Me.SNO21.Text = "21"
+        Me.SNO21.Visible = False
+        '
+        'SNO16
+        '
+        Me.SNO16.AutoSize = True
+        Me.SNO16.Location = New System.Drawing.Point(60, 410)
+        Me.SNO16.Name = "SNO16"
+        Me.SNO16.Size = New System.Drawing.Size(19, 13)
+        Me.SNO16.TabIndex = 316
+        Me.SNO16.Text = "16"
+        Me.SNO16.Visible = False
+        '
+        'SNO6
+        '
+        Me.SNO6.AutoSize = True
+        Me.SNO6.Location = New System.Drawing.Point(60, 140)
+        Me.SNO6.Name = "SNO6"
+        Me.SNO6.Size = New System.Drawing.Size(13, 13)
+        Me.SNO6.TabIndex = 306
+        Me.SNO6.Text = "6"
+        Me.SNO6.Visible = False
+        '
+        'CheckBox21
+        '
+        Me.CheckBox21.AutoSize = True
+        Me.CheckBox21.Location = New System.Drawing.Point(9, 544)
+        Me.CheckBox21.Name = "CheckBox21"
+        Me.CheckBox21.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox21.TabIndex = 141
+        Me.CheckBox21.UseVisualStyleBackColor = True
+        Me.CheckBox21.Visible = False
+        '
+        'SNO3
+        '
+        Me.SNO3.AutoSize = True
+        Me.SNO3.Location = New System.Drawing.Point(60, 58)
+        Me.SNO3.Name = "SNO3"
+        Me.SNO3.Size = New System.Drawing.Size(13, 13)
+        Me.SNO3.TabIndex = 303
+        Me.SNO3.Text = "3"
+        Me.SNO3.Visible = False
+        '
+        'SNO14
+        '
+        Me.SNO14.AutoSize = True
+        Me.SNO14.Location = New System.Drawing.Point(60, 356)
+        Me.SNO14.Name = "SNO14"
+        Me.SNO14.Size = New System.Drawing.Size(19, 13)
+        Me.SNO14.TabIndex = 314
+        Me.SNO14.Text = "14"
+        Me.SNO14.Visible = False
+        '
+        'CheckBox4
+        '
+        Me.CheckBox4.AutoSize = True
+        Me.CheckBox4.Location = New System.Drawing.Point(9, 83)
+        Me.CheckBox4.Name = "CheckBox4"
+        Me.CheckBox4.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox4.TabIndex = 22
+        Me.CheckBox4.UseVisualStyleBackColor = True
+        Me.CheckBox4.Visible = False
+        '
+        'txtTP21
+        '
+        Me.txtTP21.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP21.Enabled = False
+        Me.txtTP21.Location = New System.Drawing.Point(618, 541)
+        Me.txtTP21.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP21.MaxLength = 15
+        Me.txtTP21.Name = "txtTP21"
+        Me.txtTP21.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP21.TabIndex = 146
+        Me.txtTP21.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP21.ThemeName = "ValrelixETDS"
+        Me.txtTP21.Visible = False
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.AutoSize = True
+        Me.CheckBox3.Location = New System.Drawing.Point(9, 57)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox3.TabIndex = 15
+        Me.CheckBox3.UseVisualStyleBackColor = True
+        Me.CheckBox3.Visible = False
+        '
+        'SNO17
+        '
+        Me.SNO17.AutoSize = True
+        Me.SNO17.Location = New System.Drawing.Point(60, 437)
+        Me.SNO17.Name = "SNO17"
+        Me.SNO17.Size = New System.Drawing.Size(19, 13)
+        Me.SNO17.TabIndex = 317
+        Me.SNO17.Text = "17"
+        Me.SNO17.Visible = False
+        '
+        'txtTP6
+        '
+        Me.txtTP6.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP6.Enabled = False
+        Me.txtTP6.Location = New System.Drawing.Point(618, 136)
+        Me.txtTP6.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP6.MaxLength = 15
+        Me.txtTP6.Name = "txtTP6"
+        Me.txtTP6.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP6.TabIndex = 41
+        Me.txtTP6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP6.ThemeName = "ValrelixETDS"
+        Me.txtTP6.Visible = False
+        '
+        'txtAmoRec21
+        '
+        Me.txtAmoRec21.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec21.Enabled = False
+        Me.txtAmoRec21.Location = New System.Drawing.Point(494, 541)
+        Me.txtAmoRec21.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec21.MaxLength = 15
+        Me.txtAmoRec21.Name = "txtAmoRec21"
+        Me.txtAmoRec21.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec21.TabIndex = 145
+        Me.txtAmoRec21.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec21.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec21.Visible = False
+        '
+        'txtTP3
+        '
+        Me.txtTP3.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP3.Enabled = False
+        Me.txtTP3.Location = New System.Drawing.Point(618, 54)
+        Me.txtTP3.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP3.MaxLength = 15
+        Me.txtTP3.Name = "txtTP3"
+        Me.txtTP3.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP3.TabIndex = 20
+        Me.txtTP3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP3.ThemeName = "ValrelixETDS"
+        Me.txtTP3.Visible = False
+        '
+        'txtAmoRec6
+        '
+        Me.txtAmoRec6.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec6.Enabled = False
+        Me.txtAmoRec6.Location = New System.Drawing.Point(494, 136)
+        Me.txtAmoRec6.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec6.MaxLength = 15
+        Me.txtAmoRec6.Name = "txtAmoRec6"
+        Me.txtAmoRec6.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec6.TabIndex = 40
+        Me.txtAmoRec6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec6.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec6.Visible = False
+        '
+        'txtSalary21
+        '
+        Me.txtSalary21.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary21.Enabled = False
+        Me.txtSalary21.Location = New System.Drawing.Point(368, 541)
+        Me.txtSalary21.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary21.MaxLength = 15
+        Me.txtSalary21.Name = "txtSalary21"
+        Me.txtSalary21.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary21.TabIndex = 144
+        Me.txtSalary21.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary21.ThemeName = "ValrelixETDS"
+        Me.txtSalary21.Visible = False
+        '
+        'txtAmoRec3
+        '
+        Me.txtAmoRec3.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec3.Enabled = False
+        Me.txtAmoRec3.Location = New System.Drawing.Point(494, 54)
+        Me.txtAmoRec3.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec3.MaxLength = 15
+        Me.txtAmoRec3.Name = "txtAmoRec3"
+        Me.txtAmoRec3.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec3.TabIndex = 19
+        Me.txtAmoRec3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec3.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec3.Visible = False
+        '
+        'txtSalary6
+        '
+        Me.txtSalary6.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary6.Enabled = False
+        Me.txtSalary6.Location = New System.Drawing.Point(368, 136)
+        Me.txtSalary6.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary6.MaxLength = 15
+        Me.txtSalary6.Name = "txtSalary6"
+        Me.txtSalary6.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary6.TabIndex = 39
+        Me.txtSalary6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary6.ThemeName = "ValrelixETDS"
+        Me.txtSalary6.Visible = False
+        '
+        'NOP21
+        '
+        Me.NOP21.Location = New System.Drawing.Point(238, 541)
+        Me.NOP21.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP21.MaxLength = 15
+        Me.NOP21.Name = "NOP21"
+        Me.NOP21.Size = New System.Drawing.Size(107, 20)
+        Me.NOP21.TabIndex = 143
+        Me.NOP21.ThemeName = "ValrelixETDS"
+        Me.NOP21.Visible = False
+        '
+        'txtSalary3
+        '
+        Me.txtSalary3.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary3.Enabled = False
+        Me.txtSalary3.Location = New System.Drawing.Point(368, 54)
+        Me.txtSalary3.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary3.MaxLength = 15
+        Me.txtSalary3.Name = "txtSalary3"
+        Me.txtSalary3.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary3.TabIndex = 18
+        Me.txtSalary3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary3.ThemeName = "ValrelixETDS"
+        Me.txtSalary3.Visible = False
+        '
+        'NOP6
+        '
+        Me.NOP6.Location = New System.Drawing.Point(238, 139)
+        Me.NOP6.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP6.MaxLength = 15
+        Me.NOP6.Name = "NOP6"
+        Me.NOP6.Size = New System.Drawing.Size(107, 20)
+        Me.NOP6.TabIndex = 38
+        Me.NOP6.ThemeName = "ValrelixETDS"
+        Me.NOP6.Visible = False
+        '
+        'NOP3
+        '
+        Me.NOP3.Location = New System.Drawing.Point(238, 57)
+        Me.NOP3.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP3.MaxLength = 15
+        Me.NOP3.Name = "NOP3"
+        Me.NOP3.Size = New System.Drawing.Size(107, 20)
+        Me.NOP3.TabIndex = 17
+        Me.NOP3.ThemeName = "ValrelixETDS"
+        Me.NOP3.Visible = False
+        '
+        'NOP15
+        '
+        Me.NOP15.Location = New System.Drawing.Point(238, 379)
+        Me.NOP15.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP15.MaxLength = 15
+        Me.NOP15.Name = "NOP15"
+        Me.NOP15.Size = New System.Drawing.Size(107, 20)
+        Me.NOP15.TabIndex = 101
+        Me.NOP15.ThemeName = "ValrelixETDS"
+        Me.NOP15.Visible = False
+        '
+        'SNO20
+        '
+        Me.SNO20.AutoSize = True
+        Me.SNO20.Location = New System.Drawing.Point(60, 518)
+        Me.SNO20.Name = "SNO20"
+        Me.SNO20.Size = New System.Drawing.Size(19, 13)
+        Me.SNO20.TabIndex = 320
+        Me.SNO20.Text = "20"
+        Me.SNO20.Visible = False
+        '
+        'NOP18
+        '
+        Me.NOP18.Location = New System.Drawing.Point(238, 460)
+        Me.NOP18.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP18.MaxLength = 15
+        Me.NOP18.Name = "NOP18"
+        Me.NOP18.Size = New System.Drawing.Size(107, 20)
+        Me.NOP18.TabIndex = 122
+        Me.NOP18.ThemeName = "ValrelixETDS"
+        Me.NOP18.Visible = False
+        '
+        'SNO5
+        '
+        Me.SNO5.AutoSize = True
+        Me.SNO5.Location = New System.Drawing.Point(60, 112)
+        Me.SNO5.Name = "SNO5"
+        Me.SNO5.Size = New System.Drawing.Size(13, 13)
+        Me.SNO5.TabIndex = 305
+        Me.SNO5.Text = "5"
+        Me.SNO5.Visible = False
+        '
+        'SNO19
+        '
+        Me.SNO19.AutoSize = True
+        Me.SNO19.Location = New System.Drawing.Point(60, 491)
+        Me.SNO19.Name = "SNO19"
+        Me.SNO19.Size = New System.Drawing.Size(19, 13)
+        Me.SNO19.TabIndex = 319
+        Me.SNO19.Text = "19"
+        Me.SNO19.Visible = False
+        '
+        'SNO2
+        '
+        Me.SNO2.AutoSize = True
+        Me.SNO2.Location = New System.Drawing.Point(60, 32)
+        Me.SNO2.Name = "SNO2"
+        Me.SNO2.Size = New System.Drawing.Size(13, 13)
+        Me.SNO2.TabIndex = 302
+        Me.SNO2.Text = "2"
+        Me.SNO2.Visible = False
+        '
+        'txtSalary15
+        '
+        Me.txtSalary15.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary15.Enabled = False
+        Me.txtSalary15.Location = New System.Drawing.Point(368, 379)
+        Me.txtSalary15.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary15.MaxLength = 15
+        Me.txtSalary15.Name = "txtSalary15"
+        Me.txtSalary15.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary15.TabIndex = 102
+        Me.txtSalary15.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary15.ThemeName = "ValrelixETDS"
+        Me.txtSalary15.Visible = False
+        '
+        'SNO4
+        '
+        Me.SNO4.AutoSize = True
+        Me.SNO4.Location = New System.Drawing.Point(60, 84)
+        Me.SNO4.Name = "SNO4"
+        Me.SNO4.Size = New System.Drawing.Size(13, 13)
+        Me.SNO4.TabIndex = 304
+        Me.SNO4.Text = "4"
+        Me.SNO4.Visible = False
+        '
+        'CheckBox20
+        '
+        Me.CheckBox20.AutoSize = True
+        Me.CheckBox20.Location = New System.Drawing.Point(9, 517)
+        Me.CheckBox20.Name = "CheckBox20"
+        Me.CheckBox20.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox20.TabIndex = 134
+        Me.CheckBox20.UseVisualStyleBackColor = True
+        Me.CheckBox20.Visible = False
+        '
+        'SNO1
+        '
+        Me.SNO1.AutoSize = True
+        Me.SNO1.Location = New System.Drawing.Point(60, 6)
+        Me.SNO1.Name = "SNO1"
+        Me.SNO1.Size = New System.Drawing.Size(13, 13)
+        Me.SNO1.TabIndex = 301
+        Me.SNO1.Text = "1"
+        '
+        'txtSalary18
+        '
+        Me.txtSalary18.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary18.Enabled = False
+        Me.txtSalary18.Location = New System.Drawing.Point(368, 460)
+        Me.txtSalary18.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary18.MaxLength = 15
+        Me.txtSalary18.Name = "txtSalary18"
+        Me.txtSalary18.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary18.TabIndex = 123
+        Me.txtSalary18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary18.ThemeName = "ValrelixETDS"
+        Me.txtSalary18.Visible = False
+        '
+        'CheckBox5
+        '
+        Me.CheckBox5.AutoSize = True
+        Me.CheckBox5.Location = New System.Drawing.Point(9, 111)
+        Me.CheckBox5.Name = "CheckBox5"
+        Me.CheckBox5.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox5.TabIndex = 29
+        Me.CheckBox5.UseVisualStyleBackColor = True
+        Me.CheckBox5.Visible = False
+        '
+        'CheckBox19
+        '
+        Me.CheckBox19.AutoSize = True
+        Me.CheckBox19.Location = New System.Drawing.Point(9, 490)
+        Me.CheckBox19.Name = "CheckBox19"
+        Me.CheckBox19.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox19.TabIndex = 127
+        Me.CheckBox19.UseVisualStyleBackColor = True
+        Me.CheckBox19.Visible = False
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.AutoSize = True
+        Me.CheckBox2.Location = New System.Drawing.Point(9, 31)
+        Me.CheckBox2.Name = "CheckBox2"
+        Me.CheckBox2.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox2.TabIndex = 8
+        Me.CheckBox2.UseVisualStyleBackColor = True
+        Me.CheckBox2.Visible = False
+        '
+        'txtAmoRec15
+        '
+        Me.txtAmoRec15.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec15.Enabled = False
+        Me.txtAmoRec15.Location = New System.Drawing.Point(494, 379)
+        Me.txtAmoRec15.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec15.MaxLength = 15
+        Me.txtAmoRec15.Name = "txtAmoRec15"
+        Me.txtAmoRec15.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec15.TabIndex = 103
+        Me.txtAmoRec15.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec15.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec15.Visible = False
+        '
+        'CheckBox6
+        '
+        Me.CheckBox6.AutoSize = True
+        Me.CheckBox6.Location = New System.Drawing.Point(8, 139)
+        Me.CheckBox6.Name = "CheckBox6"
+        Me.CheckBox6.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox6.TabIndex = 36
+        Me.CheckBox6.UseVisualStyleBackColor = True
+        Me.CheckBox6.Visible = False
+        '
+        'txtTP20
+        '
+        Me.txtTP20.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP20.Enabled = False
+        Me.txtTP20.Location = New System.Drawing.Point(618, 514)
+        Me.txtTP20.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP20.MaxLength = 15
+        Me.txtTP20.Name = "txtTP20"
+        Me.txtTP20.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP20.TabIndex = 139
+        Me.txtTP20.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP20.ThemeName = "ValrelixETDS"
+        Me.txtTP20.Visible = False
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.AutoSize = True
+        Me.CheckBox1.Location = New System.Drawing.Point(9, 5)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox1.TabIndex = 1
+        Me.CheckBox1.UseVisualStyleBackColor = True
+        '
+        'txtAmoRec18
+        '
+        Me.txtAmoRec18.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec18.Enabled = False
+        Me.txtAmoRec18.Location = New System.Drawing.Point(494, 460)
+        Me.txtAmoRec18.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec18.MaxLength = 15
+        Me.txtAmoRec18.Name = "txtAmoRec18"
+        Me.txtAmoRec18.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec18.TabIndex = 124
+        Me.txtAmoRec18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec18.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec18.Visible = False
+        '
+        'txtTP5
+        '
+        Me.txtTP5.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP5.Enabled = False
+        Me.txtTP5.Location = New System.Drawing.Point(618, 108)
+        Me.txtTP5.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP5.MaxLength = 15
+        Me.txtTP5.Name = "txtTP5"
+        Me.txtTP5.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP5.TabIndex = 34
+        Me.txtTP5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP5.ThemeName = "ValrelixETDS"
+        Me.txtTP5.Visible = False
+        '
+        'txtTP19
+        '
+        Me.txtTP19.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP19.Enabled = False
+        Me.txtTP19.Location = New System.Drawing.Point(618, 487)
+        Me.txtTP19.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP19.MaxLength = 15
+        Me.txtTP19.Name = "txtTP19"
+        Me.txtTP19.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP19.TabIndex = 132
+        Me.txtTP19.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP19.ThemeName = "ValrelixETDS"
+        Me.txtTP19.Visible = False
+        '
+        'txtTP2
+        '
+        Me.txtTP2.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP2.Enabled = False
+        Me.txtTP2.Location = New System.Drawing.Point(618, 28)
+        Me.txtTP2.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP2.MaxLength = 15
+        Me.txtTP2.Name = "txtTP2"
+        Me.txtTP2.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP2.TabIndex = 13
+        Me.txtTP2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP2.ThemeName = "ValrelixETDS"
+        Me.txtTP2.Visible = False
+        '
+        'txtTP15
+        '
+        Me.txtTP15.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP15.Enabled = False
+        Me.txtTP15.Location = New System.Drawing.Point(618, 379)
+        Me.txtTP15.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP15.MaxLength = 15
+        Me.txtTP15.Name = "txtTP15"
+        Me.txtTP15.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP15.TabIndex = 104
+        Me.txtTP15.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP15.ThemeName = "ValrelixETDS"
+        Me.txtTP15.Visible = False
+        '
+        'txtTP4
+        '
+        Me.txtTP4.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP4.Enabled = False
+        Me.txtTP4.Location = New System.Drawing.Point(618, 80)
+        Me.txtTP4.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP4.MaxLength = 15
+        Me.txtTP4.Name = "txtTP4"
+        Me.txtTP4.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP4.TabIndex = 27
+        Me.txtTP4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP4.ThemeName = "ValrelixETDS"
+        Me.txtTP4.Visible = False
+        '
+        'txtAmoRec20
+        '
+        Me.txtAmoRec20.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec20.Enabled = False
+        Me.txtAmoRec20.Location = New System.Drawing.Point(494, 514)
+        Me.txtAmoRec20.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec20.MaxLength = 15
+        Me.txtAmoRec20.Name = "txtAmoRec20"
+        Me.txtAmoRec20.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec20.TabIndex = 138
+        Me.txtAmoRec20.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec20.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec20.Visible = False
+        '
+        'txtTP1
+        '
+        Me.txtTP1.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP1.Enabled = False
+        Me.txtTP1.Location = New System.Drawing.Point(618, 3)
+        Me.txtTP1.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP1.MaxLength = 15
+        Me.txtTP1.Name = "txtTP1"
+        Me.txtTP1.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP1.TabIndex = 6
+        Me.txtTP1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP1.ThemeName = "ValrelixETDS"
+        '
+        'txtTP18
+        '
+        Me.txtTP18.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTP18.Enabled = False
+        Me.txtTP18.Location = New System.Drawing.Point(618, 460)
+        Me.txtTP18.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTP18.MaxLength = 15
+        Me.txtTP18.Name = "txtTP18"
+        Me.txtTP18.Size = New System.Drawing.Size(107, 20)
+        Me.txtTP18.TabIndex = 125
+        Me.txtTP18.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTP18.ThemeName = "ValrelixETDS"
+        Me.txtTP18.Visible = False
+        '
+        'txtAmoRec5
+        '
+        Me.txtAmoRec5.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec5.Enabled = False
+        Me.txtAmoRec5.Location = New System.Drawing.Point(494, 108)
+        Me.txtAmoRec5.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec5.MaxLength = 15
+        Me.txtAmoRec5.Name = "txtAmoRec5"
+        Me.txtAmoRec5.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec5.TabIndex = 33
+        Me.txtAmoRec5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec5.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec5.Visible = False
+        '
+        'txtAmoRec19
+        '
+        Me.txtAmoRec19.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec19.Enabled = False
+        Me.txtAmoRec19.Location = New System.Drawing.Point(494, 487)
+        Me.txtAmoRec19.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec19.MaxLength = 15
+        Me.txtAmoRec19.Name = "txtAmoRec19"
+        Me.txtAmoRec19.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec19.TabIndex = 131
+        Me.txtAmoRec19.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec19.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec19.Visible = False
+        '
+        'txtAmoRec2
+        '
+        Me.txtAmoRec2.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec2.Enabled = False
+        Me.txtAmoRec2.Location = New System.Drawing.Point(494, 28)
+        Me.txtAmoRec2.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec2.MaxLength = 15
+        Me.txtAmoRec2.Name = "txtAmoRec2"
+        Me.txtAmoRec2.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec2.TabIndex = 12
+        Me.txtAmoRec2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec2.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec2.Visible = False
+        '
+        'CheckBox15
+        '
+        Me.CheckBox15.AutoSize = True
+        Me.CheckBox15.Location = New System.Drawing.Point(9, 382)
+        Me.CheckBox15.Name = "CheckBox15"
+        Me.CheckBox15.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox15.TabIndex = 99
+        Me.CheckBox15.UseVisualStyleBackColor = True
+        Me.CheckBox15.Visible = False
+        '
+        'txtAmoRec4
+        '
+        Me.txtAmoRec4.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec4.Enabled = False
+        Me.txtAmoRec4.Location = New System.Drawing.Point(494, 80)
+        Me.txtAmoRec4.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec4.MaxLength = 15
+        Me.txtAmoRec4.Name = "txtAmoRec4"
+        Me.txtAmoRec4.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec4.TabIndex = 26
+        Me.txtAmoRec4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec4.ThemeName = "ValrelixETDS"
+        Me.txtAmoRec4.Visible = False
+        '
+        'txtSalary20
+        '
+        Me.txtSalary20.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary20.Enabled = False
+        Me.txtSalary20.Location = New System.Drawing.Point(368, 514)
+        Me.txtSalary20.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary20.MaxLength = 15
+        Me.txtSalary20.Name = "txtSalary20"
+        Me.txtSalary20.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary20.TabIndex = 137
+        Me.txtSalary20.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary20.ThemeName = "ValrelixETDS"
+        Me.txtSalary20.Visible = False
+        '
+        'txtAmoRec1
+        '
+        Me.txtAmoRec1.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRec1.Enabled = False
+        Me.txtAmoRec1.Location = New System.Drawing.Point(494, 3)
+        Me.txtAmoRec1.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRec1.MaxLength = 15
+        Me.txtAmoRec1.Name = "txtAmoRec1"
+        Me.txtAmoRec1.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRec1.TabIndex = 5
+        Me.txtAmoRec1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRec1.ThemeName = "ValrelixETDS"
+        '
+        'CheckBox18
+        '
+        Me.CheckBox18.AutoSize = True
+        Me.CheckBox18.Location = New System.Drawing.Point(9, 463)
+        Me.CheckBox18.Name = "CheckBox18"
+        Me.CheckBox18.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBox18.TabIndex = 120
+        Me.CheckBox18.UseVisualStyleBackColor = True
+        Me.CheckBox18.Visible = False
+        '
+        'txtSalary5
+        '
+        Me.txtSalary5.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary5.Enabled = False
+        Me.txtSalary5.Location = New System.Drawing.Point(368, 108)
+        Me.txtSalary5.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary5.MaxLength = 15
+        Me.txtSalary5.Name = "txtSalary5"
+        Me.txtSalary5.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary5.TabIndex = 32
+        Me.txtSalary5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary5.ThemeName = "ValrelixETDS"
+        Me.txtSalary5.Visible = False
+        '
+        'NOP20
+        '
+        Me.NOP20.Location = New System.Drawing.Point(238, 514)
+        Me.NOP20.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP20.MaxLength = 15
+        Me.NOP20.Name = "NOP20"
+        Me.NOP20.Size = New System.Drawing.Size(107, 20)
+        Me.NOP20.TabIndex = 136
+        Me.NOP20.ThemeName = "ValrelixETDS"
+        Me.NOP20.Visible = False
+        '
+        'txtSalary2
+        '
+        Me.txtSalary2.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary2.Enabled = False
+        Me.txtSalary2.Location = New System.Drawing.Point(368, 28)
+        Me.txtSalary2.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary2.MaxLength = 15
+        Me.txtSalary2.Name = "txtSalary2"
+        Me.txtSalary2.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary2.TabIndex = 11
+        Me.txtSalary2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary2.ThemeName = "ValrelixETDS"
+        Me.txtSalary2.Visible = False
+        '
+        'SNO15
+        '
+        Me.SNO15.AutoSize = True
+        Me.SNO15.Location = New System.Drawing.Point(60, 383)
+        Me.SNO15.Name = "SNO15"
+        Me.SNO15.Size = New System.Drawing.Size(19, 13)
+        Me.SNO15.TabIndex = 315
+        Me.SNO15.Text = "15"
+        Me.SNO15.Visible = False
+        '
+        'NOP5
+        '
+        Me.NOP5.Location = New System.Drawing.Point(238, 111)
+        Me.NOP5.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP5.MaxLength = 15
+        Me.NOP5.Name = "NOP5"
+        Me.NOP5.Size = New System.Drawing.Size(107, 20)
+        Me.NOP5.TabIndex = 31
+        Me.NOP5.ThemeName = "ValrelixETDS"
+        Me.NOP5.Visible = False
+        '
+        'txtSalary19
+        '
+        Me.txtSalary19.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary19.Enabled = False
+        Me.txtSalary19.Location = New System.Drawing.Point(368, 487)
+        Me.txtSalary19.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary19.MaxLength = 15
+        Me.txtSalary19.Name = "txtSalary19"
+        Me.txtSalary19.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary19.TabIndex = 130
+        Me.txtSalary19.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary19.ThemeName = "ValrelixETDS"
+        Me.txtSalary19.Visible = False
+        '
+        'NOP2
+        '
+        Me.NOP2.Location = New System.Drawing.Point(238, 31)
+        Me.NOP2.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP2.MaxLength = 15
+        Me.NOP2.Name = "NOP2"
+        Me.NOP2.Size = New System.Drawing.Size(107, 20)
+        Me.NOP2.TabIndex = 10
+        Me.NOP2.ThemeName = "ValrelixETDS"
+        Me.NOP2.Visible = False
+        '
+        'SNO18
+        '
+        Me.SNO18.AutoSize = True
+        Me.SNO18.Location = New System.Drawing.Point(60, 464)
+        Me.SNO18.Name = "SNO18"
+        Me.SNO18.Size = New System.Drawing.Size(19, 13)
+        Me.SNO18.TabIndex = 318
+        Me.SNO18.Text = "18"
+        Me.SNO18.Visible = False
+        '
+        'txtSalary4
+        '
+        Me.txtSalary4.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary4.Enabled = False
+        Me.txtSalary4.Location = New System.Drawing.Point(368, 80)
+        Me.txtSalary4.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary4.MaxLength = 15
+        Me.txtSalary4.Name = "txtSalary4"
+        Me.txtSalary4.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary4.TabIndex = 25
+        Me.txtSalary4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary4.ThemeName = "ValrelixETDS"
+        Me.txtSalary4.Visible = False
+        '
+        'NOP19
+        '
+        Me.NOP19.Location = New System.Drawing.Point(238, 487)
+        Me.NOP19.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP19.MaxLength = 15
+        Me.NOP19.Name = "NOP19"
+        Me.NOP19.Size = New System.Drawing.Size(107, 20)
+        Me.NOP19.TabIndex = 129
+        Me.NOP19.ThemeName = "ValrelixETDS"
+        Me.NOP19.Visible = False
+        '
+        'txtSalary1
+        '
+        Me.txtSalary1.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalary1.Enabled = False
+        Me.txtSalary1.Location = New System.Drawing.Point(368, 3)
+        Me.txtSalary1.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalary1.MaxLength = 15
+        Me.txtSalary1.Name = "txtSalary1"
+        Me.txtSalary1.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalary1.TabIndex = 4
+        Me.txtSalary1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalary1.ThemeName = "ValrelixETDS"
+        '
+        'NOP4
+        '
+        Me.NOP4.Location = New System.Drawing.Point(238, 83)
+        Me.NOP4.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP4.MaxLength = 15
+        Me.NOP4.Name = "NOP4"
+        Me.NOP4.Size = New System.Drawing.Size(107, 20)
+        Me.NOP4.TabIndex = 24
+        Me.NOP4.ThemeName = "ValrelixETDS"
+        Me.NOP4.Visible = False
+        '
+        'NOP1
+        '
+        Me.NOP1.Location = New System.Drawing.Point(238, 4)
+        Me.NOP1.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.NOP1.MaxLength = 15
+        Me.NOP1.Name = "NOP1"
+        Me.NOP1.Size = New System.Drawing.Size(107, 20)
+        Me.NOP1.TabIndex = 3
+        Me.NOP1.ThemeName = "ValrelixETDS"
+        '
+        'AddNewRowLabel
+        '
+        Me.AddNewRowLabel.AutoSize = True
+        Me.AddNewRowLabel.Location = New System.Drawing.Point(9, 68)
+        Me.AddNewRowLabel.Name = "AddNewRowLabel"
+        Me.AddNewRowLabel.Size = New System.Drawing.Size(65, 13)
+        Me.AddNewRowLabel.TabIndex = 169
+        Me.AddNewRowLabel.TabStop = True
+        Me.AddNewRowLabel.Text = "+ Add New"
+        '
+        'cancelButton
+        '
+        Me.cancelButton.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cancelButton.Location = New System.Drawing.Point(471, 396)
+        Me.cancelButton.Name = "cancelButton"
+        Me.cancelButton.Size = New System.Drawing.Size(78, 22)
+        Me.cancelButton.TabIndex = 176
+        Me.cancelButton.Text = "Cancel"
+        '
+        'resetButton
+        '
+        Me.resetButton.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.resetButton.Enabled = False
+        Me.resetButton.Location = New System.Drawing.Point(385, 396)
+        Me.resetButton.Name = "resetButton"
+        Me.resetButton.Size = New System.Drawing.Size(78, 22)
+        Me.resetButton.TabIndex = 175
+        Me.resetButton.Text = "Delete"
+        '
+        'save_grid_changes_and_exit
+        '
+        Me.save_grid_changes_and_exit.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.save_grid_changes_and_exit.Location = New System.Drawing.Point(301, 396)
+        Me.save_grid_changes_and_exit.Name = "save_grid_changes_and_exit"
+        Me.save_grid_changes_and_exit.Size = New System.Drawing.Size(78, 22)
+        Me.save_grid_changes_and_exit.TabIndex = 174
+        Me.save_grid_changes_and_exit.Text = "Save && Close"
+        '
+        'CheckBoxMain
+        '
+        Me.CheckBoxMain.AutoSize = True
+        Me.CheckBoxMain.Location = New System.Drawing.Point(12, 7)
+        Me.CheckBoxMain.Name = "CheckBoxMain"
+        Me.CheckBoxMain.Size = New System.Drawing.Size(15, 14)
+        Me.CheckBoxMain.TabIndex = 0
+        Me.CheckBoxMain.UseVisualStyleBackColor = True
+        '
+        'btnSave
+        '
+        Me.btnSave.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.btnSave.Location = New System.Drawing.Point(219, 396)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(78, 22)
+        Me.btnSave.TabIndex = 173
+        Me.btnSave.Text = "Save"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(51, 3)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(33, 15)
+        Me.Label2.TabIndex = 325
+        Me.Label2.Text = "S.No"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(260, 3)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(71, 15)
+        Me.Label1.TabIndex = 326
+        Me.Label1.Text = "Description"
+        '
+        'Label4
+        '
+        Me.Label4.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(374, 3)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(101, 31)
+        Me.Label4.TabIndex = 328
+        Me.Label4.Text = "Amount spent by employer"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'Label6
+        '
+        Me.Label6.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.Location = New System.Drawing.Point(625, 3)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(108, 31)
+        Me.Label6.TabIndex = 330
+        Me.Label6.Text = "Taxable value of Perquisite"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'Label5
+        '
+        Me.Label5.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(496, 3)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(116, 30)
+        Me.Label5.TabIndex = 329
+        Me.Label5.Text = "Amount Recovered from employee"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'txtTaxablePerquisiteTotal
+        '
+        Me.txtTaxablePerquisiteTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtTaxablePerquisiteTotal.Enabled = False
+        Me.txtTaxablePerquisiteTotal.Location = New System.Drawing.Point(621, 70)
+        Me.txtTaxablePerquisiteTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtTaxablePerquisiteTotal.MaxLength = 15
+        Me.txtTaxablePerquisiteTotal.Name = "txtTaxablePerquisiteTotal"
+        Me.txtTaxablePerquisiteTotal.Size = New System.Drawing.Size(107, 20)
+        Me.txtTaxablePerquisiteTotal.TabIndex = 172
+        Me.txtTaxablePerquisiteTotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTaxablePerquisiteTotal.ThemeName = "ValrelixETDS"
+        '
+        'totalLabel
+        '
+        Me.totalLabel.AutoSize = True
+        Me.totalLabel.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.totalLabel.Location = New System.Drawing.Point(311, 73)
+        Me.totalLabel.Name = "totalLabel"
+        Me.totalLabel.Size = New System.Drawing.Size(34, 15)
+        Me.totalLabel.TabIndex = 331
+        Me.totalLabel.Text = "Total"
+        '
+        'txtAmoRecTotal
+        '
+        Me.txtAmoRecTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtAmoRecTotal.Enabled = False
+        Me.txtAmoRecTotal.Location = New System.Drawing.Point(497, 70)
+        Me.txtAmoRecTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtAmoRecTotal.MaxLength = 15
+        Me.txtAmoRecTotal.Name = "txtAmoRecTotal"
+        Me.txtAmoRecTotal.Size = New System.Drawing.Size(107, 20)
+        Me.txtAmoRecTotal.TabIndex = 171
+        Me.txtAmoRecTotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtAmoRecTotal.ThemeName = "ValrelixETDS"
+        '
+        'txtSalaryTotal
+        '
+        Me.txtSalaryTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.txtSalaryTotal.Enabled = False
+        Me.txtSalaryTotal.Location = New System.Drawing.Point(371, 70)
+        Me.txtSalaryTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.txtSalaryTotal.MaxLength = 15
+        Me.txtSalaryTotal.Name = "txtSalaryTotal"
+        Me.txtSalaryTotal.Size = New System.Drawing.Size(107, 20)
+        Me.txtSalaryTotal.TabIndex = 170
+        Me.txtSalaryTotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtSalaryTotal.ThemeName = "ValrelixETDS"
+        '
+        'frmAnyOtherPerquisite
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.Transparent
+        Me.ClientSize = New System.Drawing.Size(765, 429)
+        Me.Controls.Add(Me.Panel1)
+        Me.KeyPreview = True
+        Me.Name = "frmAnyOtherPerquisite"
+        Me.RootElement.ApplyShapeToControl = True
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Any other perquisite"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        CType(Me.ddFacilityProvided24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided22, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided21, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided20, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided19, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided18, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP24, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided12, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ddFacilityProvided4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP13, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP22, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP9, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP16, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec22, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP17, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP23, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary22, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP22, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP7, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP21, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec21, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary21, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP21, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP18, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary18, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP20, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec18, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP19, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP15, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec20, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTP18, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec19, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary20, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRec1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP20, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary19, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP19, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalary1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NOP1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cancelButton, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.resetButton, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.save_grid_changes_and_exit, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.btnSave, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTaxablePerquisiteTotal, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtAmoRecTotal, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSalaryTotal, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmAuthorisedReportInfo
+    Inherits Telerik.WinControls.UI.RadForm
+
+End Class

@@ -1,0 +1,567 @@
+Option Compare Text
+
+Imports DataAccessLayer.ClsDLDataManager
+Imports Telerik.WinControls.UI
+Imports TaxBase
+
+Partial Public Class frmCreditCardPerquisite
+    Inherits Telerik.WinControls.UI.RadForm
+
+#Region "Addd New Finder"
+    ''' <summary>
+    ''' Shows rows 1 to Counter + 1 of the 24 rows, so Counter is the zero-based index of the last
+    ''' row to show. If Counter is below 0, nothing is shown. Row n reads
+    ''' MonthlyIsPerquisiteComputed(n - 1), so that list must hold at least Counter + 1 entries.
+    ''' Inputs of rows not yet computed are enabled. Nothing here disables a field, so computed rows
+    ''' keep whatever state they already had.
+    ''' </summary>
+    Sub AddNewLinerFunc()
+        CheckBoxMain.Checked = False
+        ' The blocks are cumulative and must stay in ascending order. Every block up to Counter +
+        ' 1 runs, and each one resizes Panel2, so the last block run sets the final height. The
+        ' height is 27 per visible row: Counter = 4 runs blocks 1 to 5 and leaves 5 * 27 = 135.
+        If Counter + 1 >= 1 Then
+            CheckBox1.Visible = True
+            SNO1.Visible = True
+            NOP1.Visible = True
+            txtSalary1.Visible = True
+            txtAmoRec1.Visible = True
+            txtTP1.Visible = True
+            MI1.Visible = True
+
+            txtAmountSpent1.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(0) = False Then
+                EnableDisableControl(txtSalary1, "Enabled")
+                EnableDisableControl(txtAmoRec1, "Enabled")
+                EnableDisableControl(txtAmountSpent1, "Enabled")
+
+            End If
+            ' TotalFieldLocation is given the new height right after each resize, so it always
+            ' sees the panel size for the rows shown so far.
+            Panel2.Size = New Point(880, 27)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 2 Then
+            CheckBox2.Visible = True
+            SNO2.Visible = True
+            NOP2.Visible = True
+            txtSalary2.Visible = True
+            txtAmoRec2.Visible = True
+            txtTP2.Visible = True
+            MI2.Visible = True
+
+            txtAmountSpent2.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(1) = False Then
+                EnableDisableControl(txtSalary2, "Enabled")
+                EnableDisableControl(txtAmoRec2, "Enabled")
+                EnableDisableControl(txtAmountSpent2, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 54)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 3 Then
+            CheckBox3.Visible = True
+            SNO3.Visible = True
+            NOP3.Visible = True
+            txtSalary3.Visible = True
+            txtAmoRec3.Visible = True
+            txtTP3.Visible = True
+            MI3.Visible = True
+
+            txtAmountSpent3.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(2) = False Then
+                EnableDisableControl(txtSalary3, "Enabled")
+                EnableDisableControl(txtAmoRec3, "Enabled")
+                EnableDisableControl(txtAmountSpent3, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 81)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 4 Then
+            CheckBox4.Visible = True
+            SNO4.Visible = True
+            NOP4.Visible = True
+            txtSalary4.Visible = True
+            txtAmoRec4.Visible = True
+            txtTP4.Visible = True
+            MI4.Visible = True
+
+            txtAmountSpent4.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(3) = False Then
+                EnableDisableControl(txtSalary4, "Enabled")
+                EnableDisableControl(txtAmoRec4, "Enabled")
+                EnableDisableControl(txtAmountSpent4, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 108)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 5 Then
+            CheckBox5.Visible = True
+            SNO5.Visible = True
+            NOP5.Visible = True
+            txtSalary5.Visible = True
+            txtAmoRec5.Visible = True
+            txtTP5.Visible = True
+            MI5.Visible = True
+
+            txtAmountSpent5.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(4) = False Then
+                EnableDisableControl(txtSalary5, "Enabled")
+                EnableDisableControl(txtAmoRec5, "Enabled")
+                EnableDisableControl(txtAmountSpent5, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 135)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 6 Then
+            CheckBox6.Visible = True
+            SNO6.Visible = True
+            NOP6.Visible = True
+            txtSalary6.Visible = True
+            txtAmoRec6.Visible = True
+            txtTP6.Visible = True
+            MI6.Visible = True
+
+            txtAmountSpent6.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(5) = False Then
+                EnableDisableControl(txtSalary6, "Enabled")
+                EnableDisableControl(txtAmoRec6, "Enabled")
+                EnableDisableControl(txtAmountSpent6, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 162)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 7 Then
+            CheckBox7.Visible = True
+            SNO7.Visible = True
+            NOP7.Visible = True
+            txtSalary7.Visible = True
+            txtAmoRec7.Visible = True
+            txtTP7.Visible = True
+            MI7.Visible = True
+
+            txtAmountSpent7.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(6) = False Then
+                EnableDisableControl(txtSalary7, "Enabled")
+                EnableDisableControl(txtAmoRec7, "Enabled")
+                EnableDisableControl(txtAmountSpent7, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 189)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 8 Then
+            CheckBox8.Visible = True
+            SNO8.Visible = True
+            NOP8.Visible = True
+            txtSalary8.Visible = True
+            txtAmoRec8.Visible = True
+            txtTP8.Visible = True
+            MI8.Visible = True
+
+            txtAmountSpent8.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(7) = False Then
+                EnableDisableControl(txtSalary8, "Enabled")
+                EnableDisableControl(txtAmoRec8, "Enabled")
+                EnableDisableControl(txtAmountSpent8, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 216)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 9 Then
+            CheckBox9.Visible = True
+            SNO9.Visible = True
+            NOP9.Visible = True
+            txtSalary9.Visible = True
+            txtAmoRec9.Visible = True
+            txtTP9.Visible = True
+            MI9.Visible = True
+
+            txtAmountSpent9.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(8) = False Then
+                EnableDisableControl(txtSalary9, "Enabled")
+                EnableDisableControl(txtAmoRec9, "Enabled")
+                EnableDisableControl(txtAmountSpent9, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 243)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 10 Then
+            CheckBox10.Visible = True
+            SNO10.Visible = True
+            NOP10.Visible = True
+            txtSalary10.Visible = True
+            txtAmoRec10.Visible = True
+            txtTP10.Visible = True
+            MI10.Visible = True
+
+            txtAmountSpent10.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(9) = False Then
+                EnableDisableControl(txtSalary10, "Enabled")
+                EnableDisableControl(txtAmoRec10, "Enabled")
+                EnableDisableControl(txtAmountSpent10, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 270)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 11 Then
+            CheckBox11.Visible = True
+            SNO11.Visible = True
+            NOP11.Visible = True
+            txtSalary11.Visible = True
+            txtAmoRec11.Visible = True
+            txtTP11.Visible = True
+            MI11.Visible = True
+
+            txtAmountSpent11.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(10) = False Then
+                EnableDisableControl(txtSalary11, "Enabled")
+                EnableDisableControl(txtAmoRec11, "Enabled")
+                EnableDisableControl(txtAmountSpent11, "Enabled")
+
+            End If
+            Panel2.Size = New Point(880, 297)
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 12 Then
+            ' Row 12 sets the panel to 324 = 12 * 27. From row 13 on the height is no longer
+            ' changed, so rows 13 to 24 all sit inside a panel of that size.
+            Panel2.Size = New Point(880, 324)
+            CheckBox12.Visible = True
+            SNO12.Visible = True
+            NOP12.Visible = True
+            txtSalary12.Visible = True
+            txtAmoRec12.Visible = True
+            txtTP12.Visible = True
+            MI12.Visible = True
+
+            txtAmountSpent12.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(11) = False Then
+                EnableDisableControl(txtSalary12, "Enabled")
+                EnableDisableControl(txtAmoRec12, "Enabled")
+                EnableDisableControl(txtAmountSpent12, "Enabled")
+
+            End If
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 13 Then
+            CheckBox13.Visible = True
+            SNO13.Visible = True
+            NOP13.Visible = True
+            txtSalary13.Visible = True
+            txtAmoRec13.Visible = True
+            txtTP13.Visible = True
+            MI13.Visible = True
+
+            txtAmountSpent13.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(12) = False Then
+                EnableDisableControl(txtSalary13, "Enabled")
+                EnableDisableControl(txtAmoRec13, "Enabled")
+                EnableDisableControl(txtAmountSpent13, "Enabled")
+
+            End If
+            TotalFieldLocation(Panel2.Height)
+        End If
+        If Counter + 1 >= 14 Then
+            CheckBox14.Visible = True
+            SNO14.Visible = True
+            NOP14.Visible = True
+            txtSalary14.Visible = True
+            txtAmoRec14.Visible = True
+            txtTP14.Visible = True
+            MI14.Visible = True
+
+            txtAmountSpent14.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(13) = False Then
+                EnableDisableControl(txtSalary14, "Enabled")
+                EnableDisableControl(txtAmoRec14, "Enabled")
+                EnableDisableControl(txtAmountSpent14, "Enabled")
+
+            End If
+
+            ' Puts the details button at the same vertical position as the row's serial-number
+            ' field. Rows 14 to 24 do this instead of resizing the panel.
+            MI14.Location = New Point(MI14.Location.X, CType(SNO14.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 15 Then
+            CheckBox15.Visible = True
+            SNO15.Visible = True
+            NOP15.Visible = True
+            txtSalary15.Visible = True
+            txtAmoRec15.Visible = True
+            txtTP15.Visible = True
+            MI15.Visible = True
+
+            txtAmountSpent15.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(14) = False Then
+                EnableDisableControl(txtSalary15, "Enabled")
+                EnableDisableControl(txtAmoRec15, "Enabled")
+                EnableDisableControl(txtAmountSpent15, "Enabled")
+
+            End If
+
+            MI15.Location = New Point(MI15.Location.X, CType(SNO15.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 16 Then
+            CheckBox16.Visible = True
+            SNO16.Visible = True
+            NOP16.Visible = True
+            txtSalary16.Visible = True
+            txtAmoRec16.Visible = True
+            txtTP16.Visible = True
+            MI16.Visible = True
+
+            txtAmountSpent16.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(15) = False Then
+                EnableDisableControl(txtSalary16, "Enabled")
+                EnableDisableControl(txtAmoRec16, "Enabled")
+                EnableDisableControl(txtAmountSpent16, "Enabled")
+
+            End If
+
+            MI16.Location = New Point(MI16.Location.X, CType(SNO16.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 17 Then
+            CheckBox17.Visible = True
+            SNO17.Visible = True
+            NOP17.Visible = True
+            txtSalary17.Visible = True
+            txtAmoRec17.Visible = True
+            txtTP17.Visible = True
+            MI17.Visible = True
+
+            txtAmountSpent17.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(16) = False Then
+                EnableDisableControl(txtSalary17, "Enabled")
+                EnableDisableControl(txtAmoRec17, "Enabled")
+                EnableDisableControl(txtAmountSpent17, "Enabled")
+
+            End If
+
+            MI17.Location = New Point(MI17.Location.X, CType(SNO17.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 18 Then
+            CheckBox18.Visible = True
+            SNO18.Visible = True
+            NOP18.Visible = True
+            txtSalary18.Visible = True
+            txtAmoRec18.Visible = True
+            txtTP18.Visible = True
+            MI18.Visible = True
+
+            txtAmountSpent18.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(17) = False Then
+                EnableDisableControl(txtSalary18, "Enabled")
+                EnableDisableControl(txtAmoRec18, "Enabled")
+                EnableDisableControl(txtAmountSpent18, "Enabled")
+
+            End If
+
+            MI18.Location = New Point(MI18.Location.X, CType(SNO18.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 19 Then
+            CheckBox19.Visible = True
+            SNO19.Visible = True
+            NOP19.Visible = True
+            txtSalary19.Visible = True
+            txtAmoRec19.Visible = True
+            txtTP19.Visible = True
+            MI19.Visible = True
+
+            txtAmountSpent19.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(18) = False Then
+                EnableDisableControl(txtSalary19, "Enabled")
+                EnableDisableControl(txtAmoRec19, "Enabled")
+                EnableDisableControl(txtAmountSpent19, "Enabled")
+
+            End If
+
+            MI19.Location = New Point(MI19.Location.X, CType(SNO19.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 20 Then
+            CheckBox20.Visible = True
+            SNO20.Visible = True
+            NOP20.Visible = True
+            txtSalary20.Visible = True
+            txtAmoRec20.Visible = True
+            txtTP20.Visible = True
+            MI20.Visible = True
+
+            txtAmountSpent20.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(19) = False Then
+                EnableDisableControl(txtSalary20, "Enabled")
+                EnableDisableControl(txtAmoRec20, "Enabled")
+                EnableDisableControl(txtAmountSpent20, "Enabled")
+
+            End If
+
+            MI20.Location = New Point(MI20.Location.X, CType(SNO20.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 21 Then
+            CheckBox21.Visible = True
+            SNO21.Visible = True
+            NOP21.Visible = True
+            txtSalary21.Visible = True
+            txtAmoRec21.Visible = True
+            txtTP21.Visible = True
+            MI21.Visible = True
+
+            txtAmountSpent21.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(20) = False Then
+                EnableDisableControl(txtSalary21, "Enabled")
+                EnableDisableControl(txtAmoRec21, "Enabled")
+                EnableDisableControl(txtAmountSpent21, "Enabled")
+
+            End If
+
+            MI21.Location = New Point(MI21.Location.X, CType(SNO21.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 22 Then
+            CheckBox22.Visible = True
+            SNO22.Visible = True
+            NOP22.Visible = True
+            txtSalary22.Visible = True
+            txtAmoRec22.Visible = True
+            txtTP22.Visible = True
+            MI22.Visible = True
+
+            txtAmountSpent22.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(21) = False Then
+                EnableDisableControl(txtSalary22, "Enabled")
+                EnableDisableControl(txtAmoRec22, "Enabled")
+                EnableDisableControl(txtAmountSpent22, "Enabled")
+
+            End If
+
+            MI22.Location = New Point(MI22.Location.X, CType(SNO22.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 23 Then
+            CheckBox23.Visible = True
+            SNO23.Visible = True
+            NOP23.Visible = True
+            txtSalary23.Visible = True
+            txtAmoRec23.Visible = True
+            txtTP23.Visible = True
+            MI23.Visible = True
+
+            txtAmountSpent23.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(22) = False Then
+                EnableDisableControl(txtSalary23, "Enabled")
+                EnableDisableControl(txtAmoRec23, "Enabled")
+                EnableDisableControl(txtAmountSpent23, "Enabled")
+
+            End If
+
+            MI23.Location = New Point(MI23.Location.X, CType(SNO23.Location.Y, Integer))
+        End If
+
+        If Counter + 1 >= 24 Then
+            CheckBox24.Visible = True
+            SNO24.Visible = True
+            NOP24.Visible = True
+            txtSalary24.Visible = True
+            txtAmoRec24.Visible = True
+            txtTP24.Visible = True
+            MI24.Visible = True
+
+            txtAmountSpent24.Visible = True
+            If CreditCardPerquisiteDetails.MonthlyIsPerquisiteComputed(23) = False Then
+                EnableDisableControl(txtSalary24, "Enabled")
+                EnableDisableControl(txtAmoRec24, "Enabled")
+                EnableDisableControl(txtAmountSpent24, "Enabled")
+
+            End If
+            MI24.Location = New Point(MI24.Location.X, CType(SNO24.Location.Y, Integer))
+        End If
+
+
+    End Sub
+#End Region
+#Region "MI Click"
+    ''' <summary>
+    ''' One handler serves all 24 details buttons. The row number comes from the sender's name, so
+    ''' MI7 leads to the name field NOP7. sender.name is late-bound, which needs Option Strict Off.
+    ''' </summary>
+    Private Sub MI1_Click(sender As Object, e As EventArgs) Handles MI1.Click, MI2.Click, MI3.Click, MI4.Click, MI5.Click, MI6.Click, MI7.Click, MI8.Click, MI9.Click, MI10.Click, MI11.Click, MI12.Click, MI13.Click, MI14.Click, MI15.Click, MI16.Click, MI17.Click, MI18.Click, MI19.Click, MI20.Click, MI21.Click, MI22.Click, MI23.Click, MI24.Click
+
+        ' Replace removes every "MI" in the name, so the buttons must be named MI followed by the
+        ' row number only.
+        Dim str As String = "NOP" & sender.name.Replace("MI", "")
+        ' False limits the search to direct children of Panel2. If no control or more than one is
+        ' found, ThisControl stays Nothing. The type test below then fails and the click does
+        ' nothing.
+        Dim CtlsSubset = Panel2.Controls.Find(str, False)
+        Dim ThisControl As Control = Nothing
+        Dim SNO As Integer = 0
+        If CtlsSubset.Length() = 1 Then ThisControl = CtlsSubset(0)
+        Dim _RadTextBox As Telerik.WinControls.UI.RadTextBox
+        If TypeOf ThisControl Is Telerik.WinControls.UI.RadTextBox Then
+            _RadTextBox = ThisControl
+
+            If _RadTextBox.Name.Contains("NOP") Then
+                ClearAllErrors()
+                ' Every visible name field is marked mandatory and passed to SetControlerror, not
+                ' only the clicked row's field. This lets ErrorFlag below see flags for all
+                ' visible rows.
+                For Each ctl As Control In Panel2.Controls
+                    If ctl.Visible = True Then
+                        If ctl.Name.Contains("NOP") Then
+                            ctl.Tag = "Mandatory"
+                            ' The part after NOP must be an integer, or CInt throws. NOP7 gives 7
+                            ' and uses ErrProv(6), so ErrProv needs one entry per row.
+                            SNO = CInt(ctl.Name.Replace("NOP", ""))
+                            SetControlerror(CType(ctl, Telerik.WinControls.UI.RadTextBox), ErrProv(SNO - 1), False)
+                            ' BlinkRate 0 shows the error icon without flashing.
+                            ErrProv(SNO - 1).BlinkRate = 0
+
+
+                        End If
+                    End If
+                Next
+            End If
+
+            If ErrorFlag(ErrProv) Then Exit Sub
+            ' CompErrProv carries errors set outside this loop. A flag in either list stops the
+            ' save and the dialog.
+            If ErrorFlag(CompErrProv) Then Exit Sub
+            ' Trim makes a name of only spaces count as empty.
+            If ThisControl.Text.Trim <> "" Then
+                ' The WHERE 1=2 query returns no rows and gives only the column layout of
+                ' PerquisiteCreditCard. Saving comes before the dialog, so entered data is stored
+                ' before frmCreditCard_Load runs again below.
+                SaveDT(CreditCardPerquisiteDetails.DSCreditCardPerquisite.Tables("PerquisiteCreditCard"), "SELECT * FROM PerquisiteCreditCard WHERE 1=2", "")
+
+                ' CStr of a missing Tag gives an empty string rather than an error.
+                Dim Options As New frmCreditCardInfoPerquisite(ThisControl.Text, CStr(sender.Tag))
+                Options.MaximizeBox = False
+                Options.PerquisiteName = ThisControl.Text
+                ' ShowDialog is modal, so the reload on the next line waits until the dialog
+                ' closes.
+                Options.ShowDialog()
+                frmCreditCard_Load(sender, e)
+            Else
+                ' An empty name gets no save and no dialog. Focus goes back to the name field so
+                ' it can be filled in.
+                ThisControl.Focus()
+            End If
+        End If
+    End Sub
+#End Region
+End Class

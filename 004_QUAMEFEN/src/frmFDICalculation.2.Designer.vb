@@ -1,0 +1,56 @@
+Partial Class frmFDICalculation
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxPANNo As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtAddress As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtROI As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents LabelRecipientType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CmbRecipientType As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents txtFDAmount As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtMaturityAmt As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtPayablePeriod As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtInterestPaid As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtStatus As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents cmbTDSApplicable As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbIsAnnexEntry As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents txtFDRNumDeductee As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents cmbGLHeadID As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents lblDeducteeCode As System.Windows.Forms.Label
+    Friend WithEvents CommandBarRowElement1 As Telerik.WinControls.UI.CommandBarRowElement
+    Friend WithEvents CommandBarStripElement1 As Telerik.WinControls.UI.CommandBarStripElement
+    Friend WithEvents TlsBtnSaveNew As Telerik.WinControls.UI.CommandBarButton
+    Friend WithEvents tlsBtnSaveClose As Telerik.WinControls.UI.CommandBarButton
+    Friend WithEvents ToolStripButton5 As Telerik.WinControls.UI.CommandBarButton
+    Friend WithEvents ToolStripButton6 As Telerik.WinControls.UI.CommandBarButton
+    Friend WithEvents CommandBarRowElement2 As Telerik.WinControls.UI.CommandBarRowElement
+    Friend WithEvents CommandBarRowElement3 As Telerik.WinControls.UI.CommandBarRowElement
+    Friend WithEvents CommandBarRowElement4 As Telerik.WinControls.UI.CommandBarRowElement
+    Friend WithEvents RadCommandBar1 As Telerik.WinControls.UI.RadCommandBar
+    Friend WithEvents TlsSave As Telerik.WinControls.UI.CommandBarButton
+    Friend WithEvents cmbFormCode As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel2 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbModOfInt As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents lblNotApplicable As System.Windows.Forms.Label
+    Friend WithEvents txtROIn As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents pnlAttachedItems As System.Windows.Forms.Panel
+    Friend WithEvents lnkLbl1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblNote As System.Windows.Forms.Label
+    Friend WithEvents chkIsSeniorCitizen As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents lblAlreadyExists As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmLeaveEntitledBenefit
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Private WithEvents btnSave As Telerik.WinControls.UI.RadButton
+    Private WithEvents cancelButton As Telerik.WinControls.UI.RadButton
+    Private WithEvents resetButton As Telerik.WinControls.UI.RadButton
+    Private WithEvents save_grid_changes_and_exit As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxMain As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTaxablePerquisiteTotal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents totalLabel As System.Windows.Forms.Label
+    Friend WithEvents EligibleentitlementofleaveTotal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents LeaveEntitledPerYearTotal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO12 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox10 As System.Windows.Forms.CheckBox
+    Friend WithEvents TotalNoofleave12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents LeaveEntitledPerYear12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents YearsOfService12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO11 As System.Windows.Forms.Label
+    Friend WithEvents SNO10 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox12 As System.Windows.Forms.CheckBox
+    Friend WithEvents TotalNoofleave11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TotalNoofleave10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents LeaveEntitledPerYear11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents YearsOfService11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents LeaveEntitledPerYear10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents YearsOfService10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO9 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents TotalNoofleave9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents LeaveEntitledPerYear9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents YearsOfService9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO8 As System.Windows.Forms.Label
+    Friend WithEvents SNO7 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox8 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox9 As System.Windows.Forms.CheckBox
+    Friend WithEvents TotalNoofleave8 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TotalNoofleave7 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave8 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave7 As Telerik.WinControls.UI.RadTextBox
+End Class

@@ -1,0 +1,78 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmLeaveEntitledBenefit
+    Inherits Telerik.WinControls.UI.RadForm
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents SNO17 As Label
+    Friend WithEvents Eligibleentitlementofleave21 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents LeaveEntitledPerYear21 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents YearsOfService21 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents YearsOfService15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO20 As Label
+    Friend WithEvents YearsOfService18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO19 As Label
+    Friend WithEvents LeaveEntitledPerYear15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox20 As CheckBox
+    Friend WithEvents LeaveEntitledPerYear18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox19 As CheckBox
+    Friend WithEvents Eligibleentitlementofleave15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TotalNoofleave20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TotalNoofleave19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TotalNoofleave15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TotalNoofleave18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Eligibleentitlementofleave19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox15 As CheckBox
+    Friend WithEvents LeaveEntitledPerYear20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox18 As CheckBox
+    Friend WithEvents YearsOfService20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO15 As Label
+    Friend WithEvents LeaveEntitledPerYear19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO18 As Label
+    Friend WithEvents YearsOfService19 As Telerik.WinControls.UI.RadTextBox
+    ''' <summary>
+    ''' This LinkLabel is a separate control from the 24 declared row sets. Its own declaration
+    ''' creates no row fields.
+    ''' </summary>
+    Friend WithEvents AddNewRowLabel As LinkLabel
+
+    ''' <summary>
+    ''' These arrays are declared without bounds, so each stays Nothing until it is allocated.
+    ''' Indexing one before that throws a NullReferenceException.
+    ''' </summary>
+    Private ErrProv() As ErrorProvider
+    Private CompErrProv() As ErrorProvider
+    ''' <summary>
+    ''' Dim at class level is Private in Visual Basic. This starts at 0 for every new form instance.
+    ''' </summary>
+    Dim Counter As Integer
+    ''' <summary>
+    ''' This starts as False and stays False until code sets it. That lets handlers that run while
+    ''' the form is being built tell that phase apart from user edits.
+    ''' </summary>
+    Dim IsFormLoaded As Boolean
+    ''' <summary>
+    ''' This starts as Nothing, not an empty string. Code that compares or concatenates it before
+    ''' assignment must allow for Nothing.
+    ''' </summary>
+    Dim empid As String
+    ''' <summary>
+    ''' This is Nothing until assigned. Calling a member on it earlier throws a
+    ''' NullReferenceException.
+    ''' </summary>
+    Dim SalaryObject As DataAccessLayer.ClsDLSalaryDetails
+    ''' <summary>
+    ''' This is a public field, so any caller can write it at any time. It is Nothing unless a
+    ''' caller sets it.
+    ''' </summary>
+    Public ParentRefID As String
+    ''' <summary>
+    ''' This is public and Nothing until a caller or the form assigns it. Reading members from it
+    ''' before then throws a NullReferenceException.
+    ''' </summary>
+    Public ClientLeaveSalaryBenefitInfo As DataAccessLayer.ClsClientBenefitLeaveSalaryEntitledDetail
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmLunchRefreshmentPerquisite
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents MI13 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtSalary21 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI16 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents NOP21 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI14 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI20 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI17 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI19 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents NOP15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO20 As System.Windows.Forms.Label
+    Friend WithEvents NOP18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO19 As System.Windows.Forms.Label
+    Friend WithEvents txtSalary15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox20 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSalary18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox19 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtAmoRec15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTP20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAmoRec18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTP19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTP15 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAmoRec20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTP18 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAmoRec19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox15 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSalary20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox18 As System.Windows.Forms.CheckBox
+    Friend WithEvents NOP20 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO15 As System.Windows.Forms.Label
+    Friend WithEvents txtSalary19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO18 As System.Windows.Forms.Label
+    Friend WithEvents NOP19 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI15 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI18 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents AddNewRowLabel As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ddFacilityProvided24 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided23 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided22 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided21 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided20 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided19 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided18 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided17 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ddFacilityProvided16 As Telerik.WinControls.UI.RadDropDownList
+End Class

@@ -1,0 +1,67 @@
+Partial Class frmOtherSectionCalculation2026Revised
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents tlslblSectionName As ToolStripLabel
+    Friend WithEvents RadioButton21 As RadioButton
+    Friend WithEvents RadioButton22 As RadioButton
+    Friend WithEvents RadioButton23 As RadioButton
+    Friend WithEvents RadioButton24 As RadioButton
+    Friend WithEvents RadioButton25 As RadioButton
+    Friend WithEvents RadioButton26 As RadioButton
+    Friend WithEvents RadioButton27 As RadioButton
+    Friend WithEvents RadioButton28 As RadioButton
+    Friend WithEvents RadioButton29 As RadioButton
+    Friend WithEvents RadioButton30 As RadioButton
+    Friend WithEvents btnDecrease As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnIncrease As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadioButton10 As RadioButton
+    Friend WithEvents RadioButton9 As RadioButton
+    Friend WithEvents RadioButton8 As RadioButton
+    Friend WithEvents RadioButton7 As RadioButton
+    Friend WithEvents RadioButton6 As RadioButton
+    Friend WithEvents Label31 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label30 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label29 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label28 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label27 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label26 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadioButton5 As RadioButton
+    Friend WithEvents RadioButton4 As RadioButton
+    Friend WithEvents Label25 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label24 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label23 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadioButton3 As RadioButton
+    Friend WithEvents RadioButton2 As RadioButton
+    Friend WithEvents RadioButton1 As RadioButton
+    Friend WithEvents Label21 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label20 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label19 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label18 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents BtnCreateEmp As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Lbl1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Button2 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents cmbOtherSectionCode As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents cmbOtherSectionCode26 As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents CboDeDeducteeName As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents btnOtherSelOption As Telerik.WinControls.UI.RadButton
+    Friend WithEvents CboDeducteePAN As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Button1 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents CboDeducteeCode As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Lbl14 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Lbl13 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Lbl15 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label11 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbChlnSerial As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents GroupBox2 As Telerik.WinControls.UI.RadGroupBox
+    Friend WithEvents txtChallan As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label36 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDateDeposit As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label34 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtBSR As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label17 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtTDSDetails As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label16 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtOthers As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtInerest As Telerik.WinControls.UI.RadTextBox
+
+End Class

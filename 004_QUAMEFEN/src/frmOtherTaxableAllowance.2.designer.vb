@@ -1,0 +1,57 @@
+Partial Class frmOtherTaxableAllowance
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Private WithEvents btnSave As Telerik.WinControls.UI.RadButton
+    Private WithEvents cancelButton As Telerik.WinControls.UI.RadButton
+    Private WithEvents resetButton As Telerik.WinControls.UI.RadButton
+    Private WithEvents save_grid_changes_and_exit As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxMain As System.Windows.Forms.CheckBox
+    Friend WithEvents MonthlyTATotal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents totalLabel As System.Windows.Forms.Label
+    Friend WithEvents MonthlyEATotal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MonthlyDATotal As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI12 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO12 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox10 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTA12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA12 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI11 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI10 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO11 As System.Windows.Forms.Label
+    Friend WithEvents SNO10 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox12 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTA11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA11 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA10 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI9 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO9 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTA9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA9 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI8 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI7 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO8 As System.Windows.Forms.Label
+    Friend WithEvents SNO7 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox8 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox9 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTA8 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA7 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA8 As Telerik.WinControls.UI.RadTextBox
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmOtherTaxableAllowance
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents txtEA7 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived8 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA8 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived7 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA7 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI6 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI3 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO6 As System.Windows.Forms.Label
+    Friend WithEvents SNO3 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTA6 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA3 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA6 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA3 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived6 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived3 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA6 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA3 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI5 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI2 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI4 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents MI1 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO5 As System.Windows.Forms.Label
+    Friend WithEvents SNO2 As System.Windows.Forms.Label
+    Friend WithEvents SNO4 As System.Windows.Forms.Label
+    Friend WithEvents SNO1 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox6 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTA5 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA2 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA4 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA1 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA5 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA2 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA4 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA1 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived5 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived2 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA5 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA2 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived4 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived1 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA4 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA1 As Telerik.WinControls.UI.RadTextBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmOtherTaxableAllowance
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents MI24 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO24 As System.Windows.Forms.Label
+    Friend WithEvents txtAllowanceReceived13 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox24 As System.Windows.Forms.CheckBox
+    Friend WithEvents NOA13 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA24 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived23 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA16 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA24 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived16 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived24 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA14 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA24 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents NOA17 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI23 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtAllowanceReceived14 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MI22 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtAllowanceReceived17 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO23 As System.Windows.Forms.Label
+    Friend WithEvents txtEA13 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO22 As System.Windows.Forms.Label
+    Friend WithEvents txtEA16 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAllowanceReceived22 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox23 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtEA14 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox22 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtEA17 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA23 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA13 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA22 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA16 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA23 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA14 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEA22 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTA17 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox13 As System.Windows.Forms.CheckBox
+    Friend WithEvents NOA23 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox16 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox14 As System.Windows.Forms.CheckBox
+    Friend WithEvents NOA22 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents CheckBox17 As System.Windows.Forms.CheckBox
+    Friend WithEvents MI21 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents SNO13 As System.Windows.Forms.Label
+    Friend WithEvents SNO21 As System.Windows.Forms.Label
+    Friend WithEvents SNO16 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox21 As System.Windows.Forms.CheckBox
+    Friend WithEvents SNO14 As System.Windows.Forms.Label
+    Friend WithEvents txtTA21 As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents SNO17 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmSalary2021
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents txtTranspAllowanceReceived As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txtEntertainmentTaxableAllowance As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEntertainmentExemptedAllowance As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEntertainAllowanceReceived As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtHRTaxableAllowance As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtHRExemptedAllowance As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtHRAllowanceReceived As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents btnHRAllowances As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnEntertAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnTransportAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnConveyance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnOtherAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnBorderAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnDailyAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnIslandAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnHighlyActiveAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnHighAltiAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnUndergAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnCounterAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnCompModiAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnCompFieldAreaAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnChldHostelAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnChldEduAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnGrantedAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnSplCompAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnHillyAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnUniformAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnHelperAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnRescAllowance As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtTotalSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAnyOtherSalarySum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtLeaveSalaryBeforeRetirementSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtArrearsOfSalarySum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAdvanceSalarySum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtBonusSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtCommissionFixedSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtCommissionTurnoverPercentageSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtDearnessAllowanceNotInTermsOfSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtDearnessAllowanceSum As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtBasicSalarySum As Telerik.WinControls.UI.RadTextBox
+End Class

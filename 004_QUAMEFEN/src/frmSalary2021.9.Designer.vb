@@ -1,0 +1,51 @@
+Partial Class frmSalary2021
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents BtnPanel As Panel
+    Friend WithEvents PerquisitePanel As System.Windows.Forms.Panel
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents Label84 As System.Windows.Forms.Label
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents txtFundTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtOtherPerTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtESOPTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTaxPerTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtClubTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtCardTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtGiftTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTraTouTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtLunchTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtFreeTransTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtConveyanceTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtMoCarTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtMedOutTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtMedIndiaTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtMovAssSoldTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtLoanTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtMovAssTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtAssuranceTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtObligationTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtTravelTP As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtEducationTP As Telerik.WinControls.UI.RadTextBox
+End Class

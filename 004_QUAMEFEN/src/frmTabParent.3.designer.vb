@@ -1,0 +1,52 @@
+Partial Class frmTabParent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Form27EQToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataBankToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NameAddressPanOfDeducteeBuyerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlExit As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents LinkLabel6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlHelp As System.Windows.Forms.Panel
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
+    Friend WithEvents pnlAdministration As System.Windows.Forms.Panel
+    Friend WithEvents btnAdministration As System.Windows.Forms.Button
+    Friend WithEvents pnlImportManagement As System.Windows.Forms.Panel
+    Friend WithEvents btnImportManagement As System.Windows.Forms.Button
+    Friend WithEvents pnlCreateOrganization As System.Windows.Forms.Panel
+    Friend WithEvents btnCreateOrganization As System.Windows.Forms.Button
+    Friend WithEvents pnlLiveUpdate As System.Windows.Forms.Panel
+    Friend WithEvents btnLiveUpdate As System.Windows.Forms.Button
+    Friend WithEvents pnlOpenOrganization As System.Windows.Forms.Panel
+    Friend WithEvents btnOpenOrganization As System.Windows.Forms.Button
+    Friend WithEvents pnlBackUpRestore As System.Windows.Forms.Panel
+    Friend WithEvents btnBackupRestore As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListOfPayeeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListOfPayeeWhoHaveNotIntimatingPANToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LetterToPayeeForIntimatingPANToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlankFormsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DetailsOfTransactionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents pnlExitSecond As System.Windows.Forms.Panel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents pnlReports As System.Windows.Forms.Panel
+    Friend WithEvents btnReports As System.Windows.Forms.Button
+    Friend WithEvents pnlDataBank As System.Windows.Forms.Panel
+    Friend WithEvents btnDataBank As System.Windows.Forms.Button
+    Friend WithEvents pnlGenerateFVU As System.Windows.Forms.Panel
+    Friend WithEvents btnGenerateFVU As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmTabParent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlForm27EQ As System.Windows.Forms.Panel
+    Friend WithEvents btnForm27EQ As System.Windows.Forms.Button
+    Friend WithEvents pnlDetails As System.Windows.Forms.Panel
+    Friend WithEvents LinkLabelE As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabelD As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabelC As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabelB As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabelA As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlOrganization As System.Windows.Forms.Panel
+    Friend WithEvents btnOrganization As System.Windows.Forms.Button
+    Friend WithEvents pnlForm27Q As System.Windows.Forms.Panel
+    Friend WithEvents btnForm27Q As System.Windows.Forms.Button
+    Friend WithEvents pnlForm24Q As System.Windows.Forms.Panel
+    Friend WithEvents btnForm24Q As System.Windows.Forms.Button
+    Friend WithEvents pnlForm26Q As System.Windows.Forms.Panel
+    Friend WithEvents btnForm26Q As System.Windows.Forms.Button
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Report16AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report16AToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report16AToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlSecondMenuHelp As System.Windows.Forms.Panel
+    Friend WithEvents btnSecondMenuHelp As System.Windows.Forms.Button
+    Friend WithEvents pnlFirstMenuDown As System.Windows.Forms.Panel
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SalaryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinkLabel9 As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlFeedBack As System.Windows.Forms.Panel
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnFeedBack As System.Windows.Forms.Button
+    Friend WithEvents MnuRegNow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PANAOCodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TANAOCodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankBranchesBSRCodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListOfTINFCsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JurisdictionOfAOCodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents STDPincodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MICRIFSCCodesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TxtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents BtnOk As System.Windows.Forms.Button
+    Friend WithEvents CmbSearch As System.Windows.Forms.ComboBox
+    Friend WithEvents DownloadChallanStatusInquiryCSIFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RequestForm16ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RequestForm16AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
