@@ -436,7 +436,7 @@ Partial Public Class Section
             Dim utf8Decode As Decoder = unicode.GetDecoder()
             Dim todecodeByte As Byte() = Convert.FromBase64String(xmlLoadString)
             Dim charCount As Integer = utf8Decode.GetCharCount(todecodeByte, 0, todecodeByte.Length)
-            Dim decodedChar As Char() = New Char(charCount) {}
+            Dim decodedChar As Char() = New Char(charCount - 1) {}
             utf8Decode.GetChars(todecodeByte, 0, todecodeByte.Length, decodedChar, 0)
             decodedString = New [String](decodedChar)
             Return decodedString

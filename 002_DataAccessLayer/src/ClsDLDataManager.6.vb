@@ -1,4 +1,3 @@
-Imports Interop.DAO
 Imports System.Windows
 Imports System.Windows.Forms
 Imports System.Security.Cryptography

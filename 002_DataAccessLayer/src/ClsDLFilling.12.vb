@@ -223,7 +223,7 @@ Partial Public Class ClsDLFilling
                                    Format(Val(DtSalaryR.Rows(i)("Income (including loss from house property) under any head other than income under the head 'Salaries' offered for TDS [Section 192(2b)]")), "0.00") & HAT &
                                    Format(Val(DtSalaryR.Rows(i)("Gross total income (total of columns 334 and 335)")), "0.00") & HAT &
                                    HAT &
-                                   Format(get_countChapVIA(Sal_Id_add), "0") & HAT &
+                                   Format(countChapVIA(Sal_Id_add), "0") & HAT &
                                     Format(Val(DtSalaryR.Rows(i)("Total amount deductible under ChapterVI-A (Total of columns 337 and 338)")), "0.00") & HAT &
                                     Format(Val(DtSalaryR.Rows(i)("Total taxable income (Column 336 minus  Column 339 )")), "0.00") & HAT &
                                     Format(Val(DtSalaryR.Rows(i)("Total tax -(i)  income tax on total income")), "0.00") & HAT &
@@ -263,14 +263,14 @@ Partial Public Class ClsDLFilling
                                   Format(Val(DtSalaryR.Rows(i)("total Deductions under section 16(iii)")), "0.00") & HAT)
 
                         End If
-                        If get_SumChapVIANonOthers(Sal_Id_add) > 0 Or get_SumChapVIAOthers(Sal_Id_add) > 0 Then
+                        If SumChapVIANonOthers(Sal_Id_add) > 0 Or SumChapVIAOthers(Sal_Id_add) > 0 Then
 
                             ' C6A numbering restarts for each employee and counts only the lines
                             ' actually written.
                             Dim snChapVI As Integer = 0
                             ' The non-others sum is capped at 100000 and reported as 80CCE. A sum
                             ' of 150000 is written as 100000.00.
-                            Dim val80 As Double = CDbl(get_SumChapVIANonOthers(Sal_Id_add))
+                            Dim val80 As Double = CDbl(SumChapVIANonOthers(Sal_Id_add))
                             If val80 > 100000 Then
                                 val80 = 100000
                             End If
@@ -289,7 +289,7 @@ Partial Public Class ClsDLFilling
                                               Format(val80, "0.00") & HAT)
                             End If
 
-                            If get_SumChapVIACCF(Sal_Id_add) > 0 Then
+                            If SumChapVIACCF(Sal_Id_add) > 0 Then
                                 SDnumberdel = SDnumberdel + 1
                                 snChapVI = snChapVI + 1
                                 F.WriteLine(SDnumberdel & HAT &
@@ -298,10 +298,10 @@ Partial Public Class ClsDLFilling
                                              SALSLNo & HAT &
                                             snChapVI & HAT &
                                              "80CCF" & HAT &
-                                              Format(get_SumChapVIACCF(Sal_Id_add), "0.00") & HAT)
+                                              Format(SumChapVIACCF(Sal_Id_add), "0.00") & HAT)
                             End If
 
-                            If get_SumChapVIAOthers(Sal_Id_add) > 0 Then
+                            If SumChapVIAOthers(Sal_Id_add) > 0 Then
                                 SDnumberdel = SDnumberdel + 1
                                 snChapVI = snChapVI + 1
                                 F.WriteLine(SDnumberdel & HAT &
@@ -310,7 +310,7 @@ Partial Public Class ClsDLFilling
                                              SALSLNo & HAT &
                                             snChapVI & HAT &
                                              "OTHERS" & HAT &
-                                              Format(get_SumChapVIAOthers(Sal_Id_add), "0.00") & HAT)
+                                              Format(SumChapVIAOthers(Sal_Id_add), "0.00") & HAT)
                             End If
 
 

@@ -35,6 +35,15 @@ Partial Public Class ClsDLImportFvuJson
     ''' This holds one import row. The matchers read index 6 as PAN, 7 as PanRefNumber and 8 as
     ''' the name.
     ''' </summary>
+    Friend NotInheritable Class v
+        Public cn As String()
+    End Class
+
+    Friend NotInheritable Class w
+        Public ct As Integer
+        Public cu As ClsDLImportFvuJson.v
+    End Class
+
     Friend NotInheritable Class y
         Public da As String()
     End Class

@@ -1,4 +1,4 @@
-Imports etdsFvuDataSet
+Imports DataAccessLayer.etdsFvuDataSet
 
 Partial Public Class ClsDLImportFvuJson
 

@@ -74,7 +74,7 @@ Partial Public Class ClsDLTransaction
             If bRetExe = True Then
                 Dim strothers As String = ""
                 If empidalrydel.Count > 0 Then
-                    For int = 0 To empidalrydel.Count - 1
+                    For int As Integer = 0 To empidalrydel.Count - 1
                         strothers = "Insert into  Employee12BAOthers(Orgid,Empid,FinYear,TaxPaidEmployer,DateofPayGov,EmployerCompany) Values"
                         strothers += " ('" & OrgID & "','" & empidalrydel.Item(int).ToString & "'," & sFinyear & ",0,'" & Format(Convert.ToDateTime("01/01/1900"), "dd/MMM/yyyy") & "',0)"
                         ClsDLDataManager.executequery(strothers, True)

@@ -18,3 +18,14 @@ Public Enum OfficeVersion
     Office2016
     OfficeNI
 End Enum
+''' <summary>
+''' Recipient type codes stored in RecptType, picked from the fourth letter of a PAN
+''' (the same codes modCommon.getReceiptTypeFromPAN returns).
+''' </summary>
+Public Enum TranReceiptType
+    Individual = 0
+    Company = 2
+    AOP = 5
+    Firm = 6
+    Government = 14
+End Enum

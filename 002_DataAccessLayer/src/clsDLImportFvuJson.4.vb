@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports GenricClass
 Imports Telerik.WinControls.UI
-Imports etdsFvuDataSet
+Imports DataAccessLayer.etdsFvuDataSet
 Imports Newtonsoft.Json
 
 
