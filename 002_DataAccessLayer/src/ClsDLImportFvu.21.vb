@@ -16,7 +16,7 @@ Partial Public Class ClsDLImportFvu
         AutoIncrement()
         ' Starts as Nothing and is handed to attachTransaction before the first save in either
         ' branch.
-        Dim transaction As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim transaction As OleDb.OleDbTransaction = Nothing
         Dim TotalCounts As Integer = 0
         Dim Pcounter As Integer = 0
         Try

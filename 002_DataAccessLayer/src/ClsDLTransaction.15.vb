@@ -66,7 +66,7 @@ Partial Public Class ClsDLTransaction
             Dim QrysrlDev As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdeposit2013 HET inner join ChallanSerial CS on HET.challanid = CS.ChallnID where  HET.Orgid = '" & Replace(currentOrg, "'", "''") & "' and HET.FinYear = " & CInt(sFinyear) & " and HET.FormCode = '" & Replace(formcode1, "'", "''") & "' and HET.CH_Qtr = " & CInt(ddquart) & ""
 
 
-            Dim dtSRLNo As Data.DataTable = New Data.DataTable
+            Dim dtSRLNo As System.Data.DataTable = New System.Data.DataTable
             dtSRLNo = ClsDLDataManager.getTable(QrysrlDev, True, False)
             Dim RRCount As Integer = Val(ClsDLDataManager.GetScalarValue("select max(Reliefreturn) from DeducteeTransactions2013"))
 

@@ -71,12 +71,6 @@ Partial Public Class TaxChallan
     Public dateDeposit As String
     Public D_OrgCode As String
     Public InWords As String
-    Public brwords() As String
-    Public brwordsval As String
-    Public brwords1() As String
-    Public brwords2() As String
-    Public brwords3() As String
-    Public brwords4() As String
     Private formcode As String
     Friend tan As String
     Friend Assyear As String

@@ -15,14 +15,7 @@ Imports Telerik.WinControls
 
 Module modCommon
 
-    Public strUser As String
-    Public strClient As String
     Public strServer As IPHostEntry
-    Public conn As OleDbConnection
-    Public sProdName As String
-    Friend gCurrentTaNNo As String
-    Public iUserClient As Integer
-    Public Log_Server As String
 
 
     ''' <summary>

@@ -12,7 +12,6 @@ Imports System.Web.Script.Serialization
 Imports System.Net.Http
 Imports System.ServiceProcess
 Imports System.Text.Encoding
-Imports Interop.Scripting
 Imports DataAccessLayer.modDatabaseFunctions
 Partial Module modCommon
 
@@ -188,7 +187,7 @@ Partial Module modCommon
                                         If x = 1 Then
                                             ' The leading apostrophe makes Excel store column 1 as
                                             ' text instead of converting it to a number.
-                                            xlBook.Cells(row, col).Value = "'" & Convert.ToString(objDT.Tables(Tab).Rows(y).ItemArray(x))
+                                            xlBook.Cells(row, col).Value = "'" & System.Convert.ToString(objDT.Tables(Tab).Rows(y).ItemArray(x))
                                         Else
                                             xlBook.Cells(row, col).Value = objDT.Tables(Tab).Rows(y).ItemArray(x)
                                         End If
@@ -221,7 +220,7 @@ Partial Module modCommon
                                 End If
                                 For y = 0 To objDT.Tables(Tab).Rows.Count - 1
                                     If x = 1 Then
-                                        xlBook.Cells(row, col).Value = "'" & Convert.ToString(objDT.Tables(Tab).Rows(y).ItemArray(x))
+                                        xlBook.Cells(row, col).Value = "'" & System.Convert.ToString(objDT.Tables(Tab).Rows(y).ItemArray(x))
                                     Else
                                         xlBook.Cells(row, col).Value = objDT.Tables(Tab).Rows(y).ItemArray(x)
                                     End If

@@ -10,8 +10,6 @@ Module modCommon
     ''' <summary>
     ''' Used by the data bank, salary and Form 15G/15H exports in place of any year argument.
     ''' </summary>
-    Public gCurrentFinyear As Integer
-    Public sProdName As String
 
     ''' <summary>
     ''' Writes table 0 of the DataSet to sheet "Form 15GH" and table 1 to "Form 15GH Detail". The

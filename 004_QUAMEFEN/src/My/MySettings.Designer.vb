@@ -41,10 +41,11 @@ Namespace My
         End Property
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property gCurrentUserID() As Integer
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property gCurrentUserID() As String
             Get
-                Return CType(Me("gCurrentUserID"),Integer)
+                Return CType(Me("gCurrentUserID"),String)
             End Get
             Set
                 Me("gCurrentUserID") = value
@@ -52,10 +53,11 @@ Namespace My
         End Property
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property gCurrentOrgID() As Integer
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property gCurrentOrgID() As String
             Get
-                Return CType(Me("gCurrentOrgID"),Integer)
+                Return CType(Me("gCurrentOrgID"),String)
             End Get
             Set
                 Me("gCurrentOrgID") = value

@@ -1,0 +1,518 @@
+' Stands in for Telerik UI for WinForms (Telerik.WinControls.UI): the simple controls, each one the
+' nearest Windows Forms control, so layout, painting, focus, keys, events and binding are WinForms' own.
+Imports System.ComponentModel
+Imports Telerik.WinControls.Enumerations
+
+Namespace Telerik.WinControls.UI
+
+    Partial Public Class RadForm
+        Inherits RadFormControlBase
+        Public Property AllowResize As Boolean = True
+        Private _element As RadFormElement
+        Public ReadOnly Property FormElement As RadFormElement
+            Get
+                If _element Is Nothing Then _element = New RadFormElement()
+                Return _element
+            End Get
+        End Property
+    End Class
+
+    Partial Public Class RadFormControlBase
+        Inherits Form
+    End Class
+
+    Partial Public Class RadFormElement
+        Inherits LightVisualElement
+        Public ReadOnly Property TitleBar As New RootRadElement()
+        Public ReadOnly Property Border As New RootRadElement()
+    End Class
+
+    Partial Public Class RadButtonBase
+        Inherits Button
+        Private ReadOnly _element As New RadButtonElement()
+        Public ReadOnly Property ButtonElement As RadButtonElement
+            Get
+                Return _element
+            End Get
+        End Property
+        Public Property TextAlignment As ContentAlignment
+            Get
+                Return TextAlign
+            End Get
+            Set(value As ContentAlignment)
+                TextAlign = value
+            End Set
+        End Property
+        Public Property DisplayStyle As DisplayStyle
+    End Class
+
+    Partial Public Class RadButton
+        Inherits RadButtonBase
+    End Class
+
+    Partial Public Class RadRepeatButton
+        Inherits RadButtonBase
+    End Class
+
+    Partial Public Class RadSplitButton
+        Inherits RadButtonBase
+        Private WithEvents _menu As New ContextMenuStrip()
+        Public Property DefaultItem As ToolStripItem
+        Public ReadOnly Property Items As ToolStripItemCollection
+            Get
+                Return _menu.Items
+            End Get
+        End Property
+        ' A click runs the default item, or else opens the list of items.
+        Protected Overrides Sub OnClick(e As EventArgs)
+            If DefaultItem IsNot Nothing Then
+                DefaultItem.PerformClick()
+            ElseIf _menu.Items.Count > 0 Then
+                _menu.Show(Me, New Point(0, Height))
+            End If
+            MyBase.OnClick(e)
+        End Sub
+    End Class
+
+    ''' Toggle button: a check box drawn as a button.
+    Partial Public Class RadToggleButton
+        Inherits CheckBox
+        Public Event ToggleStateChanged As StateChangedEventHandler
+        Public Sub New()
+            Appearance = Appearance.Button
+            TextAlign = ContentAlignment.MiddleCenter
+        End Sub
+        Private ReadOnly _element As New RadButtonElement()
+        Public ReadOnly Property ButtonElement As RadButtonElement
+            Get
+                Return _element
+            End Get
+        End Property
+        Public Property ToggleState As ToggleState
+            Get
+                Return CType(CheckState, ToggleState)
+            End Get
+            Set(value As ToggleState)
+                CheckState = CType(value, CheckState)
+            End Set
+        End Property
+        Public Property IsChecked As Boolean
+            Get
+                Return Checked
+            End Get
+            Set(value As Boolean)
+                Checked = value
+            End Set
+        End Property
+        Protected Overrides Sub OnCheckStateChanged(e As EventArgs)
+            MyBase.OnCheckStateChanged(e)
+            RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(ToggleState))
+        End Sub
+    End Class
+
+    Public Delegate Sub StateChangedEventHandler(sender As Object, args As StateChangedEventArgs)
+
+    Partial Public Class StateChangedEventArgs
+        Inherits EventArgs
+        Public ReadOnly Property ToggleState As ToggleState
+        Public Sub New(state As ToggleState)
+            ToggleState = state
+        End Sub
+    End Class
+
+    Partial Public Class RadCheckBox
+        Inherits CheckBox
+        Public Event ToggleStateChanged As StateChangedEventHandler
+        Public Event ToggleStateChanging As StateChangingEventHandler
+        Public Property TextWrap As Boolean
+        Public Property ToggleState As ToggleState
+            Get
+                Return CType(CheckState, ToggleState)
+            End Get
+            Set(value As ToggleState)
+                CheckState = CType(value, CheckState)
+            End Set
+        End Property
+        Public Property IsChecked As Boolean
+            Get
+                Return Checked
+            End Get
+            Set(value As Boolean)
+                Checked = value
+            End Set
+        End Property
+        Public ReadOnly Property ButtonElement As RadElement
+            Get
+                Return RootElement.GetChildAt(0)
+            End Get
+        End Property
+        Protected Overrides Sub OnCheckStateChanged(e As EventArgs)
+            MyBase.OnCheckStateChanged(e)
+            RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(ToggleState))
+        End Sub
+        Protected Overrides Sub OnClick(e As EventArgs)
+            Dim args As New StateChangingEventArgs(ToggleState, If(ToggleState = ToggleState.On, ToggleState.Off, ToggleState.On), False)
+            RaiseEvent ToggleStateChanging(Me, args)
+            If args.Cancel Then Return
+            MyBase.OnClick(e)
+        End Sub
+    End Class
+
+    Public Delegate Sub StateChangingEventHandler(sender As Object, args As StateChangingEventArgs)
+
+    Partial Public Class StateChangingEventArgs
+        Inherits CancelEventArgs
+        Public ReadOnly Property OldValue As ToggleState
+        Public ReadOnly Property NewValue As ToggleState
+        Public Sub New(oldValue As ToggleState, newValue As ToggleState, cancel As Boolean)
+            MyBase.New(cancel)
+            Me.OldValue = oldValue
+            Me.NewValue = newValue
+        End Sub
+    End Class
+
+    Partial Public Class RadRadioButton
+        Inherits RadioButton
+        Public Event ToggleStateChanged As StateChangedEventHandler
+        Public Property TextWrap As Boolean
+        Public Property ToggleState As ToggleState
+            Get
+                Return If(Checked, ToggleState.On, ToggleState.Off)
+            End Get
+            Set(value As ToggleState)
+                Checked = (value = ToggleState.On)
+            End Set
+        End Property
+        Public Property IsChecked As Boolean
+            Get
+                Return Checked
+            End Get
+            Set(value As Boolean)
+                Checked = value
+            End Set
+        End Property
+        Protected Overrides Sub OnCheckedChanged(e As EventArgs)
+            MyBase.OnCheckedChanged(e)
+            RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(ToggleState))
+        End Sub
+    End Class
+
+    Partial Public Class RadLabel
+        Inherits Label
+        Public Sub New()
+            AutoSize = True
+        End Sub
+        Public Property TextAlignment As ContentAlignment
+            Get
+                Return TextAlign
+            End Get
+            Set(value As ContentAlignment)
+                TextAlign = value
+            End Set
+        End Property
+        Public Property TextWrap As Boolean = True
+        Public ReadOnly Property LabelElement As RadLabelElement
+            Get
+                Static el As RadLabelElement
+                If el Is Nothing Then el = New RadLabelElement() With {.Owner = Me}
+                Return el
+            End Get
+        End Property
+        Public Property BorderVisible As Boolean
+    End Class
+
+    ''' A label shown in a status or command strip; the one of a RadLabel passes its text to it.
+    Partial Public Class RadLabelElement
+        Inherits ToolStripStatusLabel
+        Friend Owner As Label
+
+        ' The first element of a RadLabel's tree is its label element.
+        Public Shared Narrowing Operator CType(e As RadElement) As RadLabelElement
+            Dim l = TryCast(e?.Owner, RadLabel)
+            Return If(l IsNot Nothing, l.LabelElement, New RadLabelElement())
+        End Operator
+        Public Property Visibility As ElementVisibility
+            Get
+                Return If(Visible OrElse (Owner Is Nothing AndAlso Parent Is Nothing AndAlso Available), ElementVisibility.Visible, ElementVisibility.Collapsed)
+            End Get
+            Set(value As ElementVisibility)
+                Visible = (value = ElementVisibility.Visible)
+            End Set
+        End Property
+        Public Property TextAlignment As ContentAlignment
+            Get
+                Return If(Owner IsNot Nothing, Owner.TextAlign, TextAlign)
+            End Get
+            Set(value As ContentAlignment)
+                TextAlign = value
+                If Owner IsNot Nothing Then Owner.TextAlign = value
+            End Set
+        End Property
+        Public Overrides Property Text As String
+            Get
+                Return If(Owner IsNot Nothing, Owner.Text, MyBase.Text)
+            End Get
+            Set(value As String)
+                If Owner IsNot Nothing Then Owner.Text = value Else MyBase.Text = value
+            End Set
+        End Property
+        Public Overrides Property ForeColor As Color
+            Get
+                Return If(Owner IsNot Nothing, Owner.ForeColor, MyBase.ForeColor)
+            End Get
+            Set(value As Color)
+                If Owner IsNot Nothing Then Owner.ForeColor = value Else MyBase.ForeColor = value
+            End Set
+        End Property
+    End Class
+
+    Partial Public Class RadTextBoxBase
+        Inherits TextBox
+        Public Property NullText As String
+        Public ReadOnly Property TextBoxElement As RadTextBoxElement
+            Get
+                Static el As RadTextBoxElement
+                If el Is Nothing Then el = New RadTextBoxElement() With {.Owner = Me, .TextBoxItem = New RadTextBoxItem(Me)}
+                Return el
+            End Get
+        End Property
+    End Class
+
+    Partial Public Class RadTextBox
+        Inherits RadTextBoxBase
+    End Class
+
+    Partial Public Class RadTextBoxControl
+        Inherits RadTextBoxBase
+    End Class
+
+    Partial Public Class RadMaskedEditBox
+        Inherits MaskedTextBox
+        Public Property MaskType As MaskType
+        Public Property NullText As String
+        Public Property Value As Object
+            Get
+                Return Text
+            End Get
+            Set(value As Object)
+                Text = If(value Is Nothing, "", value.ToString())
+            End Set
+        End Property
+    End Class
+
+    Public Enum MaskType
+        None = 0
+        DateTime = 1
+        Numeric = 2
+        Standard = 3
+        IP = 4
+        EMail = 5
+        Regex = 6
+    End Enum
+
+    Partial Public Class RadDateTimePicker
+        Inherits DateTimePicker
+        Public Property NullText As String
+        Public Property DateTimePickerElement As RadElement
+        Public Property [ReadOnly] As Boolean
+    End Class
+
+    Partial Public Class RadPanel
+        Inherits Panel
+        Public Property AutoScrollToCurrentControl As Boolean = True
+        Public ReadOnly Property PanelElement As RadElement
+            Get
+                Return RootElement.GetChildAt(0)
+            End Get
+        End Property
+    End Class
+
+    Partial Public Class RadScrollablePanel
+        Inherits Panel
+        Public ReadOnly Property PanelContainer As Panel
+        Public Sub New()
+            PanelContainer = New Panel() With {.Dock = DockStyle.Fill, .AutoScroll = True}
+            Controls.Add(PanelContainer)
+        End Sub
+    End Class
+
+    Partial Public Class RadGroupBox
+        Inherits GroupBox
+        Public Property HeaderText As String
+            Get
+                Return Text
+            End Get
+            Set(value As String)
+                Text = value
+            End Set
+        End Property
+        Public Property GroupBoxStyle As Integer
+        Public Property HeaderAlignment As Integer
+    End Class
+
+    ''' The caption strip of a borderless form: shows the text and moves its form when dragged.
+    Partial Public Class RadTitleBar
+        Inherits Label
+        Private _down As Point
+        Public Property AllowResize As Boolean
+        Public Sub New()
+            Height = 24
+            TextAlign = ContentAlignment.MiddleLeft
+        End Sub
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            _down = e.Location
+        End Sub
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim f As Form = FindForm()
+            If e.Button = MouseButtons.Left AndAlso f IsNot Nothing AndAlso f.TopLevel Then
+                f.Location = New Point(f.Left + e.X - _down.X, f.Top + e.Y - _down.Y)
+            End If
+        End Sub
+    End Class
+
+    Partial Public Class RadProgressBar
+        Inherits ProgressBar
+        Public Property Value1 As Integer
+            Get
+                Return Value
+            End Get
+            Set(v As Integer)
+                Value = Math.Max(Minimum, Math.Min(Maximum, v))
+            End Set
+        End Property
+        Public Property Value2 As Integer
+        Public Property ShowProgressIndicators As Boolean
+    End Class
+
+    Partial Public Class RadStatusStrip
+        Inherits StatusStrip
+    End Class
+
+    Partial Public Class RadPropertyGrid
+        Inherits PropertyGrid
+    End Class
+
+    ''' One property shown by a property grid from a RadPropertyStore.
+    Partial Public Class PropertyStoreItem
+        Public ReadOnly Property PropertyType As Type
+        Public ReadOnly Property PropertyName As String
+        Public Property Value As Object
+        Public Property Description As String
+        Public Property Category As String
+        Public Property [ReadOnly] As Boolean
+        Public Property Label As String
+        Public Sub New(propertyType As Type, propertyName As String, value As Object, Optional description As String = "", Optional category As String = "", Optional isReadOnly As Boolean = False)
+            Me.PropertyType = propertyType
+            Me.PropertyName = propertyName
+            Me.Value = value
+            Me.Description = description
+            Me.Category = category
+            [ReadOnly] = isReadOnly
+        End Sub
+    End Class
+
+    ''' A bag of properties; a property grid given it as SelectedObject shows its items.
+    Partial Public Class RadPropertyStore
+        Inherits CustomTypeDescriptor
+        Private ReadOnly _items As New List(Of PropertyStoreItem)
+        Public Sub Add(item As PropertyStoreItem)
+            _items.Add(item)
+        End Sub
+        Public Sub Add(propertyType As Type, propertyName As String, value As Object)
+            _items.Add(New PropertyStoreItem(propertyType, propertyName, value))
+        End Sub
+        Default Public ReadOnly Property Item(name As String) As PropertyStoreItem
+            Get
+                Return _items.FirstOrDefault(Function(i) i.PropertyName = name)
+            End Get
+        End Property
+        Public ReadOnly Property Count As Integer
+            Get
+                Return _items.Count
+            End Get
+        End Property
+        Public Overrides Function GetProperties() As PropertyDescriptorCollection
+            Return New PropertyDescriptorCollection(_items.Select(Function(i) CType(New StoreItemDescriptor(i), PropertyDescriptor)).ToArray())
+        End Function
+        Public Overrides Function GetProperties(attributes As Attribute()) As PropertyDescriptorCollection
+            Return GetProperties()
+        End Function
+        Public Overrides Function GetPropertyOwner(pd As PropertyDescriptor) As Object
+            Return Me
+        End Function
+
+        Private Class StoreItemDescriptor
+            Inherits PropertyDescriptor
+            Private ReadOnly _item As PropertyStoreItem
+            Sub New(item As PropertyStoreItem)
+                MyBase.New(item.PropertyName, {New CategoryAttribute(item.Category), New DescriptionAttribute(item.Description)})
+                _item = item
+            End Sub
+            Public Overrides ReadOnly Property ComponentType As Type
+                Get
+                    Return GetType(RadPropertyStore)
+                End Get
+            End Property
+            Public Overrides ReadOnly Property IsReadOnly As Boolean
+                Get
+                    Return _item.ReadOnly
+                End Get
+            End Property
+            Public Overrides ReadOnly Property PropertyType As Type
+                Get
+                    Return _item.PropertyType
+                End Get
+            End Property
+            Public Overrides Function CanResetValue(component As Object) As Boolean
+                Return False
+            End Function
+            Public Overrides Function GetValue(component As Object) As Object
+                Return _item.Value
+            End Function
+            Public Overrides Sub ResetValue(component As Object)
+            End Sub
+            Public Overrides Sub SetValue(component As Object, value As Object)
+                _item.Value = value
+            End Sub
+            Public Overrides Function ShouldSerializeValue(component As Object) As Boolean
+                Return False
+            End Function
+        End Class
+    End Class
+
+    Partial Public Class RadItemsPopupControl
+        Inherits Telerik.WinControls.RadItemsPopupControl
+    End Class
+
+    Partial Public Class RadListView
+        Inherits ListView
+    End Class
+
+    ''' The open list of a drop-down.
+    Partial Public Class RadEditorPopupControlBase
+        Private ReadOnly _box As ComboBox
+        Friend Sub New(box As ComboBox)
+            _box = box
+        End Sub
+        Public Sub ClosePopup(reason As RadPopupCloseReason)
+            _box.DroppedDown = False
+        End Sub
+        Public Sub ShowPopup()
+            _box.DroppedDown = True
+        End Sub
+        Public ReadOnly Property IsVisible As Boolean
+            Get
+                Return _box.DroppedDown
+            End Get
+        End Property
+    End Class
+
+    Public Enum RadPopupCloseReason
+        Mouse = 0
+        Keyboard = 1
+        CloseCalled = 2
+    End Enum
+
+End Namespace

@@ -1,0 +1,391 @@
+' Stands in for Telerik UI for WinForms: RadDropDownList on a Windows Forms ComboBox, its list items
+' and the position events (Telerik.WinControls.UI.Data).
+Imports System.ComponentModel
+Imports Telerik.WinControls.UI.Data
+
+Namespace Telerik.WinControls.UI.Data
+    Public Delegate Sub PositionChangedEventHandler(sender As Object, e As PositionChangedEventArgs)
+    Public Delegate Sub PositionChangingEventHandler(sender As Object, e As PositionChangingCancelEventArgs)
+
+    Partial Public Class PositionChangedEventArgs
+        Inherits EventArgs
+        Public ReadOnly Property Position As Integer
+        Public Sub New(position As Integer)
+            Me.Position = position
+        End Sub
+    End Class
+
+    Partial Public Class PositionChangingCancelEventArgs
+        Inherits PositionChangedEventArgs
+        Public Property Cancel As Boolean
+        Public Sub New(position As Integer)
+            MyBase.New(position)
+        End Sub
+    End Class
+
+    Partial Public Class ValueChangedEventArgs
+        Inherits EventArgs
+        Public ReadOnly Property NewValue As Object
+        Public ReadOnly Property OldValue As Object
+        Public Sub New(oldValue As Object, newValue As Object)
+            Me.OldValue = oldValue
+            Me.NewValue = newValue
+        End Sub
+    End Class
+End Namespace
+
+Namespace Telerik.WinControls.UI
+
+    ''' One entry of a drop-down list; shown by its Text.
+    Partial Public Class RadListDataItem
+        Inherits LightVisualElement
+        Private _value As Object
+        Private _hasValue As Boolean
+        Friend Owner As ComboBox
+        Public Property DataBoundItem As Object
+        Public Property Selected As Boolean
+        Public Sub New()
+        End Sub
+        Public Sub New(text As String)
+            Me.Text = text
+        End Sub
+        Public Sub New(text As String, value As Object)
+            Me.Text = text
+            Me.Value = value
+        End Sub
+        Public Property Value As Object
+            Get
+                Return If(_hasValue, _value, Text)
+            End Get
+            Set(v As Object)
+                _value = v
+                _hasValue = True
+            End Set
+        End Property
+        Public ReadOnly Property RowIndex As Integer
+            Get
+                If Owner Is Nothing Then Return -1
+                If DataBoundItem IsNot Nothing Then Return Owner.Items.IndexOf(DataBoundItem)
+                Return Owner.Items.IndexOf(Me)
+            End Get
+        End Property
+        Public ReadOnly Property Index As Integer
+            Get
+                Return RowIndex
+            End Get
+        End Property
+        Public Overrides Function ToString() As String
+            Return Text
+        End Function
+
+        ' A field of the bound row (e.g. the 4th column of a DataRowView).
+        Default Public ReadOnly Property Item(index As Object) As Object
+            Get
+                If DataBoundItem Is Nothing Then Return Nothing
+                Return CallByName(DataBoundItem, "Item", CallType.Get, index)
+            End Get
+        End Property
+    End Class
+
+    ''' The items of a RadDropDownList: the ComboBox's own items, each seen as a RadListDataItem.
+    Partial Public Class RadListDataItemCollection
+        Implements IEnumerable(Of RadListDataItem)
+        Private ReadOnly _box As ComboBox
+
+        Friend Sub New(box As ComboBox)
+            _box = box
+        End Sub
+
+        Default Public ReadOnly Property Item(index As Integer) As RadListDataItem
+            Get
+                Return Wrap(_box.Items(index))
+            End Get
+        End Property
+
+        Friend Function Wrap(o As Object) As RadListDataItem
+            Dim it = TryCast(o, RadListDataItem)
+            If it Is Nothing Then
+                it = New RadListDataItem(_box.GetItemText(o)) With {.DataBoundItem = o}
+                If _box.DataSource IsNot Nothing AndAlso Not String.IsNullOrEmpty(_box.ValueMember) Then
+                    Dim p = TypeDescriptor.GetProperties(o).Find(_box.ValueMember, True)
+                    If p IsNot Nothing Then it.Value = p.GetValue(o)
+                ElseIf TypeOf o IsNot String Then
+                    it.Value = o
+                End If
+            End If
+            it.Owner = _box
+            Return it
+        End Function
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return _box.Items.Count
+            End Get
+        End Property
+
+        Public Sub Add(item As RadListDataItem)
+            item.Owner = _box
+            _box.Items.Add(item)
+        End Sub
+
+        Public Sub Add(text As String)
+            Add(New RadListDataItem(text))
+        End Sub
+
+        Public Sub AddRange(items As IEnumerable(Of RadListDataItem))
+            For Each i In items
+                Add(i)
+            Next
+        End Sub
+
+        Public Sub AddRange(items As IEnumerable(Of String))
+            For Each i In items
+                Add(i)
+            Next
+        End Sub
+
+        Public Sub Insert(index As Integer, item As RadListDataItem)
+            item.Owner = _box
+            _box.Items.Insert(index, item)
+        End Sub
+
+        Public Sub Remove(item As RadListDataItem)
+            Dim i = IndexOf(item)
+            If i >= 0 Then _box.Items.RemoveAt(i)
+        End Sub
+
+        Public Sub RemoveAt(index As Integer)
+            _box.Items.RemoveAt(index)
+        End Sub
+
+        Public Sub Clear()
+            If _box.DataSource IsNot Nothing Then _box.DataSource = Nothing
+            _box.Items.Clear()
+        End Sub
+
+        Public Function IndexOf(item As RadListDataItem) As Integer
+            If item Is Nothing Then Return -1
+            If item.DataBoundItem IsNot Nothing Then Return _box.Items.IndexOf(item.DataBoundItem)
+            Return _box.Items.IndexOf(item)
+        End Function
+
+        Public Function Contains(item As RadListDataItem) As Boolean
+            Return IndexOf(item) >= 0
+        End Function
+
+        ' Only an item of the list is found; another object (a text, a number) is not one of them.
+        Public Function IndexOf(item As Object) As Integer
+            Return IndexOf(TryCast(item, RadListDataItem))
+        End Function
+
+        Public Function Contains(item As Object) As Boolean
+            Return IndexOf(item) >= 0
+        End Function
+
+        Public Function GetEnumerator() As IEnumerator(Of RadListDataItem) Implements IEnumerable(Of RadListDataItem).GetEnumerator
+            Return _box.Items.Cast(Of Object)().Select(Function(o) Wrap(o)).ToList().GetEnumerator()
+        End Function
+
+        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return GetEnumerator()
+        End Function
+    End Class
+
+    ''' The list part of a RadDropDownList.
+    Partial Public Class RadDropDownListElement
+        Inherits LightVisualElement
+        Private ReadOnly _box As ComboBox
+        Friend Sub New(box As ComboBox)
+            _box = box
+        End Sub
+        Public Property DropDownWidth As Integer
+            Get
+                Return _box.DropDownWidth
+            End Get
+            Set(value As Integer)
+                If value > 0 Then _box.DropDownWidth = value
+            End Set
+        End Property
+        Public Property DropDownHeight As Integer
+            Get
+                Return _box.DropDownHeight
+            End Get
+            Set(value As Integer)
+                If value > 0 Then _box.DropDownHeight = value
+            End Set
+        End Property
+        Public Property AutoCompleteMode As AutoCompleteMode
+            Get
+                Return _box.AutoCompleteMode
+            End Get
+            Set(value As AutoCompleteMode)
+                _box.AutoCompleteMode = value
+            End Set
+        End Property
+        Public Overrides Property Text As String
+            Get
+                Return _box.Text
+            End Get
+            Set(value As String)
+                _box.Text = value
+            End Set
+        End Property
+    End Class
+
+    Partial Public Class RadDropDownList
+        Inherits ComboBox
+        Public Shadows Event SelectedIndexChanged As PositionChangedEventHandler
+        Public Event SelectedIndexChanging As PositionChangingEventHandler
+        Public Event VisualListItemFormatting As VisualListItemFormattingEventHandler
+        Private _items As RadListDataItemCollection
+        Private _element As RadDropDownListElement
+        Private _last As Integer = -1
+        Private _setting As Boolean
+
+        Public Property NullText As String
+        Public Property DropDownMinSize As Size
+        Public Property Focusable As Boolean = True
+        Public Property EnableMouseWheel As Boolean = True
+        Public Property DropDownAnimationEnabled As Boolean
+
+        Public Shadows ReadOnly Property Items As RadListDataItemCollection
+            Get
+                If _items Is Nothing Then _items = New RadListDataItemCollection(Me)
+                Return _items
+            End Get
+        End Property
+
+        Public ReadOnly Property DropDownListElement As RadDropDownListElement
+            Get
+                If _element Is Nothing Then _element = New RadDropDownListElement(Me)
+                Return _element
+            End Get
+        End Property
+
+        Public ReadOnly Property ListElement As RadDropDownListElement
+            Get
+                Return DropDownListElement
+            End Get
+        End Property
+
+        Public Shadows Property DropDownStyle As RadDropDownStyle
+            Get
+                Return If(MyBase.DropDownStyle = ComboBoxStyle.DropDownList, RadDropDownStyle.DropDownList, RadDropDownStyle.DropDown)
+            End Get
+            Set(value As RadDropDownStyle)
+                MyBase.DropDownStyle = If(value = RadDropDownStyle.DropDownList, ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
+            End Set
+        End Property
+
+        ' A programmatic change asks SelectedIndexChanging first; a cancel keeps the old item.
+        Public Shadows Property SelectedIndex As Integer
+            Get
+                Return MyBase.SelectedIndex
+            End Get
+            Set(value As Integer)
+                If value = MyBase.SelectedIndex Then Return
+                Dim args As New PositionChangingCancelEventArgs(value)
+                RaiseEvent SelectedIndexChanging(Me, args)
+                If args.Cancel Then Return
+                _setting = True
+                Try
+                    MyBase.SelectedIndex = value
+                Finally
+                    _setting = False
+                End Try
+            End Set
+        End Property
+
+        Public Shadows Property SelectedItem As RadListDataItem
+            Get
+                Dim i = MyBase.SelectedIndex
+                Return If(i < 0, Nothing, Items(i))
+            End Get
+            Set(value As RadListDataItem)
+                SelectedIndex = Items.IndexOf(value)
+            End Set
+        End Property
+
+        Public Shadows Property SelectedValue As Object
+            Get
+                If DataSource IsNot Nothing Then Return MyBase.SelectedValue
+                Dim it = SelectedItem
+                Return If(it Is Nothing, Nothing, it.Value)
+            End Get
+            Set(value As Object)
+                If DataSource IsNot Nothing Then
+                    MyBase.SelectedValue = value
+                    Return
+                End If
+                For i = 0 To Items.Count - 1
+                    If Equals(Items(i).Value, value) Then
+                        SelectedIndex = i
+                        Return
+                    End If
+                Next
+                SelectedIndex = -1
+            End Set
+        End Property
+
+        ' A change made by the user or by binding is offered to SelectedIndexChanging afterwards;
+        ' a cancel puts the old item back.
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            Dim now = MyBase.SelectedIndex
+            If Not _setting AndAlso now <> _last AndAlso _last >= 0 AndAlso _last < MyBase.Items.Count AndAlso Focused Then
+                Dim args As New PositionChangingCancelEventArgs(now)
+                RaiseEvent SelectedIndexChanging(Me, args)
+                If args.Cancel Then
+                    _setting = True
+                    MyBase.SelectedIndex = _last
+                    _setting = False
+                    Return
+                End If
+            End If
+            _last = now
+            MyBase.OnSelectedIndexChanged(e)
+            RaiseEvent SelectedIndexChanged(Me, New PositionChangedEventArgs(now))
+        End Sub
+
+        Public Function FindItemExact(text As String, caseSensitive As Boolean) As RadListDataItem
+            For i = 0 To Items.Count - 1
+                Dim it = Items(i)
+                If String.Compare(it.Text, text, Not caseSensitive) = 0 Then Return it
+            Next
+            Return Nothing
+        End Function
+
+        Public Sub CloseDropDown()
+            DroppedDown = False
+        End Sub
+
+        Public ReadOnly Property Popup As RadEditorPopupControlBase
+            Get
+                Return New RadEditorPopupControlBase(Me)
+            End Get
+        End Property
+
+        Public ReadOnly Property IsPopupOpen As Boolean
+            Get
+                Return DroppedDown
+            End Get
+        End Property
+
+        Public Sub ShowDropDown()
+            DroppedDown = True
+        End Sub
+    End Class
+
+    Public Delegate Sub VisualListItemFormattingEventHandler(sender As Object, args As VisualItemFormattingEventArgs)
+
+    Partial Public Class VisualItemFormattingEventArgs
+        Inherits EventArgs
+        Public ReadOnly Property VisualItem As RadListDataItem
+        Public Sub New(item As RadListDataItem)
+            VisualItem = item
+        End Sub
+    End Class
+
+    Partial Public Class RadListControl
+        Inherits ListBox
+    End Class
+End Namespace

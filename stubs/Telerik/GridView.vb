@@ -1,0 +1,914 @@
+' Stands in for Telerik UI for WinForms: RadGridView on a Windows Forms DataGridView, with Telerik's
+' rows/columns/current-row API and events (raised from the DataGridView's own), and its master template.
+Imports System.ComponentModel
+
+Namespace Telerik.WinControls.UI
+
+    Partial Public Class RadGridView
+        Inherits DataGridView
+
+        Public Shadows Event CellBeginEdit As GridViewCellCancelEventHandler
+        Public Shadows Event CellEndEdit As GridViewCellEventHandler
+        Public Shadows Event CellClick As GridViewCellEventHandler
+        Public Shadows Event CellDoubleClick As GridViewCellEventHandler
+        Public Shadows Event CellFormatting As CellFormattingEventHandler
+        Public Shadows Event CellMouseMove As MouseEventHandler
+        Public Shadows Event CellValidating As CellValidatingEventHandler
+        Public Shadows Event CellValidated As CellValidatedEventHandler
+        Public Shadows Event CellValueChanged As GridViewCellEventHandler
+        Public Shadows Event DataBindingComplete As GridViewBindingCompleteEventHandler
+        Public Shadows Event DataError As GridViewDataErrorEventHandler
+        Public Shadows Event UserAddedRow As GridViewRowEventHandler
+        Public Shadows Event UserDeletingRow As GridViewRowCancelEventHandler
+        Public Shadows Event UserDeletedRow As GridViewRowEventHandler
+        Public Event UserAddingRow As GridViewRowCancelEventHandler
+        Public Event BindingComplete As GridViewBindingCompleteEventHandler
+        Public Event CellEditorInitialized As GridViewCellEventHandler
+        Public Event ViewCellFormatting As CellFormattingEventHandler
+        Public Event CurrentRowChanged As CurrentRowChangedEventHandler
+        Public Event CurrentRowChanging As CurrentRowChangingEventHandler
+        Public Event ContextMenuOpening As ContextMenuOpeningEventHandler
+        Public Event SortChanged As GridViewCollectionChangedEventHandler
+        Public Event ValueChanged As EventHandler
+
+        Private _rows As GridViewRowCollection
+        Private _columns As GridViewColumnCollection
+        Private _template As GridViewTemplate
+        Private _view As GridViewInfo
+        Private _table As GridTableElement
+        Private _summaries As GridViewSummaryRowItemCollection
+        Private ReadOnly _editors As New Dictionary(Of Control, BaseInputEditor)
+        Private ReadOnly _autoColumns As New List(Of DataGridViewColumn)
+        Private _lastRow As GridViewRowInfo
+        Private _adding As DataGridViewRow
+        Private _autoGenerate As Boolean = True
+        Private _readOnly As Boolean
+        Private _allowAdd As Boolean = True
+        Private _allowDelete As Boolean = True
+        Private _editor As BaseInputEditor
+        Private _footer As Panel
+
+        Public Sub New()
+            MyBase.AutoGenerateColumns = False
+            RowTemplate = New GridViewDataRowInfo()
+            SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            MultiSelect = False
+            BackgroundColor = SystemColors.Window
+            AllowUserToResizeRows = False
+            RowHeadersWidth = 24
+        End Sub
+
+        '------------------------------------------------------------ rows, columns, current row
+
+        Friend ReadOnly Property BaseRows As DataGridViewRowCollection
+            Get
+                Return MyBase.Rows
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property Rows As GridViewRowCollection
+            Get
+                If _rows Is Nothing Then _rows = New GridViewRowCollection(Me)
+                Return _rows
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property Columns As GridViewColumnCollection
+            Get
+                If _columns Is Nothing Then _columns = New GridViewColumnCollection(Me)
+                Return _columns
+            End Get
+        End Property
+
+        Public ReadOnly Property MasterTemplate As GridViewTemplate
+            Get
+                If _template Is Nothing Then _template = New GridViewTemplate(Me)
+                Return _template
+            End Get
+        End Property
+
+        Public ReadOnly Property MasterView As GridViewInfo
+            Get
+                If _view Is Nothing Then _view = New GridViewInfo(Me)
+                Return _view
+            End Get
+        End Property
+
+        Public ReadOnly Property TableElement As GridTableElement
+            Get
+                If _table Is Nothing Then _table = New GridTableElement(Me)
+                Return _table
+            End Get
+        End Property
+
+        ' The rows as shown: in view order, without hidden rows and the new-row line.
+        Public ReadOnly Property ChildRows As IList(Of GridViewRowInfo)
+            Get
+                Return Rows.Where(Function(r) r.Visible).ToList().AsReadOnly()
+            End Get
+        End Property
+
+        Public Shadows Property CurrentRow As GridViewRowInfo
+            Get
+                Return TryCast(MyBase.CurrentRow, GridViewRowInfo)
+            End Get
+            Set(value As GridViewRowInfo)
+                If value Is Nothing Then
+                    MyBase.CurrentCell = Nothing
+                Else
+                    value.IsCurrent = True
+                End If
+            End Set
+        End Property
+
+        Public Property CurrentColumn As GridViewColumn
+            Get
+                Return If(MyBase.CurrentCell Is Nothing, Nothing, TryCast(MyBase.Columns(MyBase.CurrentCell.ColumnIndex), GridViewColumn))
+            End Get
+            Set(value As GridViewColumn)
+                If value IsNot Nothing AndAlso MyBase.CurrentRow IsNot Nothing AndAlso value.Visible Then MyBase.CurrentCell = MyBase.CurrentRow.Cells(value.Index)
+            End Set
+        End Property
+
+        ' The current cell as Telerik gives it (row, column, value).
+        Public Shadows ReadOnly Property CurrentCell As GridDataCellElement
+            Get
+                Dim c = MyBase.CurrentCell
+                If c Is Nothing Then Return Nothing
+                Return New GridDataCellElement(RowAt(c.RowIndex), ColumnAt(c.ColumnIndex), c.RowIndex, c.ColumnIndex, c.Value, Nothing)
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property SelectedRows As IList(Of GridViewRowInfo)
+            Get
+                Return MyBase.SelectedRows.OfType(Of GridViewRowInfo)().Where(Function(r) Not r.IsNewRow).OrderBy(Function(r) r.Index).ToList().AsReadOnly()
+            End Get
+        End Property
+
+        Public Shadows Property RowCount As Integer
+            Get
+                Return Rows.Count
+            End Get
+            Set(value As Integer)
+                While Rows.Count > value
+                    Rows.RemoveAt(Rows.Count - 1)
+                End While
+                While Rows.Count < value
+                    Rows.Add()
+                End While
+            End Set
+        End Property
+
+        Public Shadows Property ColumnCount As Integer
+            Get
+                Return MyBase.Columns.Count
+            End Get
+            Set(value As Integer)
+                While MyBase.Columns.Count > value
+                    MyBase.Columns.RemoveAt(MyBase.Columns.Count - 1)
+                End While
+                While MyBase.Columns.Count < value
+                    MyBase.Columns.Add(New GridViewTextBoxColumn("Column" & (MyBase.Columns.Count + 1)))
+                End While
+            End Set
+        End Property
+
+        Friend ReadOnly Property AddingRowIndex As Integer
+            Get
+                If _adding Is Nothing OrElse _adding.DataGridView IsNot Me OrElse _adding.Index < 0 OrElse _adding.IsNewRow Then Return -1
+                Return _adding.Index
+            End Get
+        End Property
+
+        Friend Sub NotifyNewRowEdit()
+        End Sub
+
+        Friend Function BoundList() As IBindingList
+            Dim cm = TryCast(BindingContext(DataSource, DataMember), CurrencyManager)
+            Dim l = TryCast(cm?.List, IBindingList)
+            If l Is Nothing Then Throw New NotSupportedException("The grid's data source is not a binding list.")
+            Return l
+        End Function
+
+        '------------------------------------------------------------ Telerik settings
+
+        Public Shadows Property AutoGenerateColumns As Boolean
+            Get
+                Return _autoGenerate
+            End Get
+            Set(value As Boolean)
+                _autoGenerate = value
+            End Set
+        End Property
+
+        Public Shadows Property [ReadOnly] As Boolean
+            Get
+                Return _readOnly
+            End Get
+            Set(value As Boolean)
+                _readOnly = value
+                MyBase.ReadOnly = value
+                ApplyAllow()
+            End Set
+        End Property
+
+        Public Property AllowAddNewRow As Boolean
+            Get
+                Return _allowAdd
+            End Get
+            Set(value As Boolean)
+                _allowAdd = value
+                ApplyAllow()
+            End Set
+        End Property
+
+        Public Property AllowDeleteRow As Boolean
+            Get
+                Return _allowDelete
+            End Get
+            Set(value As Boolean)
+                _allowDelete = value
+                ApplyAllow()
+            End Set
+        End Property
+
+        Private Sub ApplyAllow()
+            AllowUserToAddRows = _allowAdd AndAlso Not _readOnly
+            AllowUserToDeleteRows = _allowDelete AndAlso Not _readOnly
+        End Sub
+
+        Public Property AllowEditRow As Boolean
+            Get
+                Return Not _readOnly
+            End Get
+            Set(value As Boolean)
+                _readOnly = Not value
+                MyBase.ReadOnly = Not value
+            End Set
+        End Property
+
+        Public Shadows Property SelectionMode As GridViewSelectionMode
+            Get
+                Return If(MyBase.SelectionMode = DataGridViewSelectionMode.FullRowSelect, GridViewSelectionMode.FullRowSelect, GridViewSelectionMode.CellSelect)
+            End Get
+            Set(value As GridViewSelectionMode)
+                MyBase.SelectionMode = If(value = GridViewSelectionMode.FullRowSelect, DataGridViewSelectionMode.FullRowSelect, DataGridViewSelectionMode.CellSelect)
+            End Set
+        End Property
+
+        Public Shadows Property AutoSizeColumnsMode As GridViewAutoSizeColumnsMode
+            Get
+                Return If(MyBase.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill, GridViewAutoSizeColumnsMode.Fill, GridViewAutoSizeColumnsMode.None)
+            End Get
+            Set(value As GridViewAutoSizeColumnsMode)
+                MyBase.AutoSizeColumnsMode = If(value = GridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+            End Set
+        End Property
+
+        Public Property AutoSizeRows As Boolean
+            Get
+                Return AutoSizeRowsMode <> DataGridViewAutoSizeRowsMode.None
+            End Get
+            Set(value As Boolean)
+                AutoSizeRowsMode = If(value, DataGridViewAutoSizeRowsMode.AllCells, DataGridViewAutoSizeRowsMode.None)
+            End Set
+        End Property
+
+        Public Property BeginEditMode As RadGridViewBeginEditMode
+            Get
+                Select Case EditMode
+                    Case DataGridViewEditMode.EditOnEnter : Return RadGridViewBeginEditMode.BeginEditOnClick
+                    Case DataGridViewEditMode.EditOnF2 : Return RadGridViewBeginEditMode.BeginEditOnF2
+                    Case DataGridViewEditMode.EditProgrammatically : Return RadGridViewBeginEditMode.BeginEditProgrammatically
+                    Case DataGridViewEditMode.EditOnKeystroke : Return RadGridViewBeginEditMode.BeginEditOnKeystroke
+                End Select
+                Return RadGridViewBeginEditMode.BeginEditOnKeystrokeOrF2
+            End Get
+            Set(value As RadGridViewBeginEditMode)
+                Select Case value
+                    Case RadGridViewBeginEditMode.BeginEditOnClick : EditMode = DataGridViewEditMode.EditOnEnter
+                    Case RadGridViewBeginEditMode.BeginEditOnF2 : EditMode = DataGridViewEditMode.EditOnF2
+                    Case RadGridViewBeginEditMode.BeginEditProgrammatically : EditMode = DataGridViewEditMode.EditProgrammatically
+                    Case RadGridViewBeginEditMode.BeginEditOnKeystroke : EditMode = DataGridViewEditMode.EditOnKeystroke
+                    Case Else : EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
+                End Select
+            End Set
+        End Property
+
+        Public Property EnableSorting As Boolean
+            Get
+                Return MasterTemplate.EnableSorting
+            End Get
+            Set(value As Boolean)
+                MasterTemplate.EnableSorting = value
+            End Set
+        End Property
+
+        Public Property AllowAutoSizeColumns As Boolean
+        Public Property AllowDragToGroup As Boolean
+        Public Property AllowMultiColumnSorting As Boolean
+        Public Property ShowGroupPanel As Boolean = True
+        Public Property EnableGrouping As Boolean = True
+        Public Property EnableFiltering As Boolean
+        Public Property HideSelection As Boolean
+        Public Property EnableHotTracking As Boolean = True
+        Public Property AllowColumnReorder As Boolean
+            Get
+                Return AllowUserToOrderColumns
+            End Get
+            Set(value As Boolean)
+                AllowUserToOrderColumns = value
+            End Set
+        End Property
+        Public Property ShowRowHeaderColumn As Boolean
+            Get
+                Return RowHeadersVisible
+            End Get
+            Set(value As Boolean)
+                RowHeadersVisible = value
+            End Set
+        End Property
+        Public Property ShowColumnHeaders As Boolean
+            Get
+                Return ColumnHeadersVisible
+            End Get
+            Set(value As Boolean)
+                ColumnHeadersVisible = value
+            End Set
+        End Property
+        Public Property ShowNoDataText As Boolean
+
+        Public ReadOnly Property SummaryRowsBottom As GridViewSummaryRowItemCollection
+            Get
+                If _summaries Is Nothing Then _summaries = New GridViewSummaryRowItemCollection(Me)
+                Return _summaries
+            End Get
+        End Property
+
+        Public ReadOnly Property SummaryRowsTop As GridViewSummaryRowItemCollection
+            Get
+                Return SummaryRowsBottom
+            End Get
+        End Property
+
+        Public Sub BestFitColumns()
+            AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+        End Sub
+
+        Public Sub BestFitColumns(mode As BestFitColumnMode)
+            Select Case mode
+                Case BestFitColumnMode.DisplayedCells, BestFitColumnMode.DisplayedDataCells
+                    AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells)
+                Case BestFitColumnMode.HeaderCells
+                    AutoResizeColumns(DataGridViewAutoSizeColumnsMode.ColumnHeader)
+                Case Else
+                    AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+            End Select
+        End Sub
+
+        Public Overloads Function BeginEdit() As Boolean
+            Return MyBase.BeginEdit(True)
+        End Function
+
+        Public Sub BeginUpdate()
+            SuspendLayout()
+        End Sub
+
+        Public Sub EndUpdate()
+            ResumeLayout()
+            Invalidate()
+        End Sub
+
+        Public Sub EndUpdate(performUpdate As Boolean)
+            EndUpdate()
+        End Sub
+
+        Public ReadOnly Property ActiveEditor As BaseInputEditor
+            Get
+                Return If(IsCurrentCellInEditMode, _editor, Nothing)
+            End Get
+        End Property
+
+        Public Sub CloseEditor()
+            EndEdit()
+        End Sub
+
+        '------------------------------------------------------------ columns made from the data source
+
+        ' Telerik makes a column for each field of the source that no column shows yet.
+        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+            GenerateColumns()
+            MyBase.OnDataSourceChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnDataMemberChanged(e As EventArgs)
+            GenerateColumns()
+            MyBase.OnDataMemberChanged(e)
+        End Sub
+
+        Private Sub GenerateColumns()
+            For Each c In _autoColumns
+                If MyBase.Columns.Contains(c) Then MyBase.Columns.Remove(c)
+            Next
+            _autoColumns.Clear()
+            If Not _autoGenerate OrElse DataSource Is Nothing Then Return
+            Dim props = ListBindingHelper.GetListItemProperties(DataSource, DataMember, Nothing)
+            For Each p As PropertyDescriptor In props
+                If GetType(IList).IsAssignableFrom(p.PropertyType) OrElse GetType(IListSource).IsAssignableFrom(p.PropertyType) Then Continue For
+                If MyBase.Columns.Cast(Of DataGridViewColumn)().Any(Function(c) String.Equals(c.DataPropertyName, p.Name, StringComparison.OrdinalIgnoreCase)) Then Continue For
+                Dim t = If(Nullable.GetUnderlyingType(p.PropertyType), p.PropertyType)
+                Dim col As GridViewDataColumn
+                If t Is GetType(Boolean) Then
+                    col = New GridViewCheckBoxColumn()
+                ElseIf t Is GetType(DateTime) Then
+                    col = New GridViewDateTimeColumn()
+                ElseIf t Is GetType(Decimal) OrElse t Is GetType(Double) OrElse t Is GetType(Single) Then
+                    col = New GridViewDecimalColumn()
+                Else
+                    col = New GridViewTextBoxColumn()
+                End If
+                col.ValueType = t
+                col.Name = p.Name
+                col.FieldName = p.Name
+                col.HeaderText = p.DisplayName
+                col.ReadOnly = p.IsReadOnly
+                If MyBase.Columns.Contains(p.Name) Then col.Name = ""
+                MyBase.Columns.Add(col)
+                _autoColumns.Add(col)
+            Next
+        End Sub
+
+        '------------------------------------------------------------ events, from the DataGridView's own
+
+        Private Function RowAt(index As Integer) As GridViewRowInfo
+            If index < 0 OrElse index >= MyBase.Rows.Count Then Return Nothing
+            Return TryCast(MyBase.Rows(index), GridViewRowInfo)
+        End Function
+
+        Private Function ColumnAt(index As Integer) As GridViewColumn
+            If index < 0 OrElse index >= MyBase.Columns.Count Then Return Nothing
+            Return TryCast(MyBase.Columns(index), GridViewColumn)
+        End Function
+
+        Private Function CellArgs(row As Integer, col As Integer) As GridViewCellEventArgs
+            Return New GridViewCellEventArgs(RowAt(row), ColumnAt(col), ActiveEditor)
+        End Function
+
+        Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
+            MyBase.OnCellBeginEdit(e)
+            Dim a As New GridViewCellCancelEventArgs(RowAt(e.RowIndex), ColumnAt(e.ColumnIndex), Nothing)
+            RaiseEvent CellBeginEdit(Me, a)
+            If a.Cancel Then e.Cancel = True
+        End Sub
+
+        ' The editing control gets the column's limits, then CellEditorInitialized sees its editor.
+        Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
+            MyBase.OnEditingControlShowing(e)
+            Dim ed As BaseInputEditor = Nothing
+            If Not _editors.TryGetValue(e.Control, ed) Then
+                If TypeOf e.Control Is TextBox Then
+                    ed = New RadTextBoxEditor(CType(e.Control, TextBox))
+                    AddHandler e.Control.TextChanged, Sub(s, a) If IsCurrentCellInEditMode Then RaiseEvent ValueChanged(Me, EventArgs.Empty)
+                ElseIf TypeOf e.Control Is ComboBox Then
+                    ed = New RadDropDownListEditor(CType(e.Control, ComboBox))
+                    AddHandler CType(e.Control, ComboBox).SelectedIndexChanged, Sub(s, a) If IsCurrentCellInEditMode Then RaiseEvent ValueChanged(Me, EventArgs.Empty)
+                End If
+                If ed IsNot Nothing Then _editors(e.Control) = ed
+            End If
+            _editor = ed
+            Dim col = CurrentColumn
+            Dim tb = TryCast(e.Control, TextBox)
+            If tb IsNot Nothing AndAlso col IsNot Nothing Then tb.MaxLength = If(col.MaxLength > 0, col.MaxLength, 32767)
+            If ed IsNot Nothing Then RaiseEvent CellEditorInitialized(Me, New GridViewCellEventArgs(CurrentRow, col, ed))
+        End Sub
+
+        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
+            MyBase.OnCellEndEdit(e)
+            RaiseEvent CellEndEdit(Me, CellArgs(e.RowIndex, e.ColumnIndex))
+            _editor = Nothing
+        End Sub
+
+        Protected Overrides Sub OnCellClick(e As DataGridViewCellEventArgs)
+            MyBase.OnCellClick(e)
+            RaiseEvent CellClick(Me, CellArgs(e.RowIndex, e.ColumnIndex))
+        End Sub
+
+        Protected Overrides Sub OnCellDoubleClick(e As DataGridViewCellEventArgs)
+            MyBase.OnCellDoubleClick(e)
+            RaiseEvent CellDoubleClick(Me, CellArgs(e.RowIndex, e.ColumnIndex))
+        End Sub
+
+        Protected Overrides Sub OnCellMouseMove(e As DataGridViewCellMouseEventArgs)
+            MyBase.OnCellMouseMove(e)
+            RaiseEvent CellMouseMove(Me, New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
+        End Sub
+
+        ' The column's FormatString shapes the text; CellFormatting then styles data cells and
+        ' ViewCellFormatting every cell.
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            Dim col = ColumnAt(e.ColumnIndex)
+            If col IsNot Nothing AndAlso col.FormatString.Length > 0 AndAlso e.Value IsNot Nothing AndAlso Not IsDBNull(e.Value) Then
+                Try
+                    e.Value = String.Format(col.FormatString, e.Value)
+                    e.FormattingApplied = True
+                Catch ex As FormatException
+                End Try
+            End If
+            Dim row = RowAt(e.RowIndex)
+            Dim el As New GridDataCellElement(row, col, e.RowIndex, e.ColumnIndex, If(row Is Nothing, Nothing, CType(row, DataGridViewRow).Cells(e.ColumnIndex).Value), e.CellStyle)
+            Dim a As New CellFormattingEventArgs(el)
+            RaiseEvent CellFormatting(Me, a)
+            RaiseEvent ViewCellFormatting(Me, a)
+        End Sub
+
+        Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
+            MyBase.OnCellValidating(e)
+            Dim row = RowAt(e.RowIndex)
+            Dim old = If(row Is Nothing, Nothing, CType(row, DataGridViewRow).Cells(e.ColumnIndex).Value)
+            Dim nv As Object = If(IsCurrentCellInEditMode, e.FormattedValue, old)
+            Dim a As New CellValidatingEventArgs(row, ColumnAt(e.ColumnIndex), nv, old, ActiveEditor)
+            RaiseEvent CellValidating(Me, a)
+            If a.Cancel Then e.Cancel = True
+        End Sub
+
+        Protected Overrides Sub OnCellValidated(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValidated(e)
+            RaiseEvent CellValidated(Me, New CellValidatedEventArgs(RowAt(e.RowIndex), ColumnAt(e.ColumnIndex), ActiveEditor))
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then RaiseEvent CellValueChanged(Me, CellArgs(e.RowIndex, e.ColumnIndex))
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' A check box takes its new value at once, as Telerik's does.
+        Protected Overrides Sub OnCurrentCellDirtyStateChanged(e As EventArgs)
+            MyBase.OnCurrentCellDirtyStateChanged(e)
+            If IsCurrentCellDirty AndAlso TypeOf MyBase.CurrentCell Is DataGridViewCheckBoxCell Then
+                CommitEdit(DataGridViewDataErrorContexts.Commit)
+                RaiseEvent ValueChanged(Me, EventArgs.Empty)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
+            MyBase.OnDataBindingComplete(e)
+            Dim a As New GridViewBindingCompleteEventArgs(e.ListChangedType)
+            RaiseEvent DataBindingComplete(Me, a)
+            RaiseEvent BindingComplete(Me, a)
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' An error nobody handles is dropped (the cell keeps its old value).
+        Protected Overrides Sub OnDataError(displayErrorDialogIfNoHandler As Boolean, e As DataGridViewDataErrorEventArgs)
+            Dim a As New GridViewDataErrorEventArgs(e.Exception, RowAt(e.RowIndex), ColumnAt(e.ColumnIndex), e.Context)
+            RaiseEvent DataError(Me, a)
+            e.ThrowException = a.ThrowException
+            e.Cancel = a.Cancel OrElse (e.Context And DataGridViewDataErrorContexts.Commit) <> 0
+        End Sub
+
+        Protected Overrides Sub OnUserDeletingRow(e As DataGridViewRowCancelEventArgs)
+            MyBase.OnUserDeletingRow(e)
+            Dim a As New GridViewRowCancelEventArgs(TryCast(e.Row, GridViewRowInfo))
+            RaiseEvent UserDeletingRow(Me, a)
+            If a.Cancel Then e.Cancel = True
+        End Sub
+
+        Protected Overrides Sub OnUserDeletedRow(e As DataGridViewRowEventArgs)
+            MyBase.OnUserDeletedRow(e)
+            RaiseEvent UserDeletedRow(Me, New GridViewRowEventArgs(TryCast(e.Row, GridViewRowInfo)))
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' Typing into the new-row line makes a row that stays "being added" until it is left:
+        ' then UserAddingRow may refuse it (it is taken out again), else UserAddedRow follows.
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            MyBase.OnUserAddedRow(e)
+            If e.Row.Index > 0 Then _adding = MyBase.Rows(e.Row.Index - 1)
+        End Sub
+
+        Protected Overrides Sub OnRowValidating(e As DataGridViewCellCancelEventArgs)
+            MyBase.OnRowValidating(e)
+            If e.Cancel OrElse _adding Is Nothing OrElse AddingRowIndex <> e.RowIndex Then Return
+            Dim a As New GridViewRowCancelEventArgs(TryCast(_adding, GridViewRowInfo))
+            RaiseEvent UserAddingRow(Me, a)
+            Dim r = _adding
+            If a.Cancel Then
+                _adding = Nothing
+                BeginInvoke(New MethodInvoker(Sub() If r.DataGridView Is Me AndAlso Not r.IsNewRow Then Rows.Remove(CType(r, GridViewRowInfo))))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowValidated(e As DataGridViewCellEventArgs)
+            MyBase.OnRowValidated(e)
+            If _adding Is Nothing OrElse AddingRowIndex <> e.RowIndex Then Return
+            Dim r = CType(_adding, GridViewRowInfo)
+            _adding = Nothing
+            RaiseEvent UserAddedRow(Me, New GridViewRowEventArgs(r))
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnSorted(e As EventArgs)
+            MyBase.OnSorted(e)
+            RaiseEvent SortChanged(Me, New GridViewCollectionChangedEventArgs())
+        End Sub
+
+        Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
+            MyBase.OnCurrentCellChanged(e)
+            Dim now = CurrentRow
+            If now IsNot _lastRow Then
+                Dim old = _lastRow
+                _lastRow = now
+                RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
+            End If
+        End Sub
+
+        ' A right click asks ContextMenuOpening; the menu it fills (if any) is shown.
+        Protected Overrides Sub OnCellMouseClick(e As DataGridViewCellMouseEventArgs)
+            MyBase.OnCellMouseClick(e)
+            If e.Button <> MouseButtons.Right Then Return
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex < 0 AndAlso Not MasterTemplate.AllowCellContextMenu Then Return
+            If e.RowIndex < 0 AndAlso Not MasterTemplate.AllowColumnHeaderContextMenu Then Return
+            Dim provider As GridCellElement
+            If e.RowIndex < 0 Then
+                provider = New GridHeaderCellElement(ColumnAt(e.ColumnIndex), e.ColumnIndex, Nothing)
+            ElseIf e.ColumnIndex < 0 Then
+                provider = New GridRowHeaderCellElement(RowAt(e.RowIndex), e.RowIndex, Nothing)
+            Else
+                provider = New GridDataCellElement(RowAt(e.RowIndex), ColumnAt(e.ColumnIndex), e.RowIndex, e.ColumnIndex, Nothing, Nothing)
+            End If
+            Dim a As New ContextMenuOpeningEventArgs(provider, New RadDropDownMenu())
+            RaiseEvent ContextMenuOpening(Me, a)
+            If Not a.Cancel AndAlso a.ContextMenu IsNot Nothing AndAlso a.ContextMenu.Items.Count > 0 Then a.ContextMenu.Show(Cursor.Position)
+        End Sub
+
+        '------------------------------------------------------------ summary footer
+
+        Friend Sub SummariesChanged()
+            If _summaries IsNot Nothing AndAlso _summaries.Count > 0 Then
+                If _footer Is Nothing Then
+                    _footer = New Panel() With {.Dock = DockStyle.Bottom, .BackColor = SystemColors.Control}
+                    AddHandler _footer.Paint, AddressOf PaintFooter
+                    Controls.Add(_footer)
+                End If
+                _footer.Height = (Font.Height + 6) * _summaries.Count
+                _footer.Visible = True
+                _footer.Invalidate()
+            ElseIf _footer IsNot Nothing Then
+                _footer.Visible = False
+            End If
+        End Sub
+
+        ' Each total is drawn under its column.
+        Private Sub PaintFooter(sender As Object, e As PaintEventArgs)
+            Dim y = 0
+            Dim h = Font.Height + 6
+            For Each srow In _summaries
+                For Each si In srow
+                    If Not Columns.Contains(si.Name) Then Continue For
+                    Dim col = MyBase.Columns(si.Name)
+                    If Not col.Visible Then Continue For
+                    Dim rc = GetColumnDisplayRectangle(col.Index, False)
+                    If rc.Width <= 0 Then Continue For
+                    TextRenderer.DrawText(e.Graphics, si.Text(Me), Font, New Rectangle(rc.X, y, rc.Width, h), ForeColor,
+                                          TextFormatFlags.Right Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
+                Next
+                y += h
+            Next
+        End Sub
+
+        Protected Overrides Sub OnScroll(e As ScrollEventArgs)
+            MyBase.OnScroll(e)
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnWidthChanged(e)
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+    End Class
+
+    ''' The grid's master template: Telerik's settings of the grid, kept on (or passed to) the grid.
+    Partial Public Class GridViewTemplate
+        Private ReadOnly _grid As RadGridView
+        Private _sorting As Boolean = True
+        Private _alternating As Boolean
+        Friend Sub New(grid As RadGridView)
+            _grid = grid
+        End Sub
+
+        Public ReadOnly Property Columns As GridViewColumnCollection
+            Get
+                Return _grid.Columns
+            End Get
+        End Property
+        Public ReadOnly Property Rows As GridViewRowCollection
+            Get
+                Return _grid.Rows
+            End Get
+        End Property
+        Public ReadOnly Property ChildRows As IList(Of GridViewRowInfo)
+            Get
+                Return _grid.ChildRows
+            End Get
+        End Property
+        Public ReadOnly Property SummaryRowsBottom As GridViewSummaryRowItemCollection
+            Get
+                Return _grid.SummaryRowsBottom
+            End Get
+        End Property
+        Public Property CurrentRow As GridViewRowInfo
+            Get
+                Return _grid.CurrentRow
+            End Get
+            Set(value As GridViewRowInfo)
+                _grid.CurrentRow = value
+            End Set
+        End Property
+        Public Property AllowAddNewRow As Boolean
+            Get
+                Return _grid.AllowAddNewRow
+            End Get
+            Set(value As Boolean)
+                _grid.AllowAddNewRow = value
+            End Set
+        End Property
+        Public Property AllowDeleteRow As Boolean
+            Get
+                Return _grid.AllowDeleteRow
+            End Get
+            Set(value As Boolean)
+                _grid.AllowDeleteRow = value
+            End Set
+        End Property
+        Public Property AllowEditRow As Boolean
+            Get
+                Return _grid.AllowEditRow
+            End Get
+            Set(value As Boolean)
+                _grid.AllowEditRow = value
+            End Set
+        End Property
+        Public Property [ReadOnly] As Boolean
+            Get
+                Return _grid.ReadOnly
+            End Get
+            Set(value As Boolean)
+                _grid.ReadOnly = value
+            End Set
+        End Property
+        Public Property AllowColumnReorder As Boolean
+            Get
+                Return _grid.AllowUserToOrderColumns
+            End Get
+            Set(value As Boolean)
+                _grid.AllowUserToOrderColumns = value
+            End Set
+        End Property
+        Public Property AllowColumnResize As Boolean
+            Get
+                Return _grid.AllowUserToResizeColumns
+            End Get
+            Set(value As Boolean)
+                _grid.AllowUserToResizeColumns = value
+            End Set
+        End Property
+        Public Property AllowRowResize As Boolean
+            Get
+                Return _grid.AllowUserToResizeRows
+            End Get
+            Set(value As Boolean)
+                _grid.AllowUserToResizeRows = value
+            End Set
+        End Property
+        Public Property AutoSizeColumnsMode As GridViewAutoSizeColumnsMode
+            Get
+                Return _grid.AutoSizeColumnsMode
+            End Get
+            Set(value As GridViewAutoSizeColumnsMode)
+                _grid.AutoSizeColumnsMode = value
+            End Set
+        End Property
+        Public Property AutoGenerateColumns As Boolean
+            Get
+                Return _grid.AutoGenerateColumns
+            End Get
+            Set(value As Boolean)
+                _grid.AutoGenerateColumns = value
+            End Set
+        End Property
+        Public Property SelectionMode As GridViewSelectionMode
+            Get
+                Return _grid.SelectionMode
+            End Get
+            Set(value As GridViewSelectionMode)
+                _grid.SelectionMode = value
+            End Set
+        End Property
+        Public Property MultiSelect As Boolean
+            Get
+                Return _grid.MultiSelect
+            End Get
+            Set(value As Boolean)
+                _grid.MultiSelect = value
+            End Set
+        End Property
+        Public Property ShowRowHeaderColumn As Boolean
+            Get
+                Return _grid.RowHeadersVisible
+            End Get
+            Set(value As Boolean)
+                _grid.RowHeadersVisible = value
+            End Set
+        End Property
+        Public Property ShowColumnHeaders As Boolean
+            Get
+                Return _grid.ColumnHeadersVisible
+            End Get
+            Set(value As Boolean)
+                _grid.ColumnHeadersVisible = value
+            End Set
+        End Property
+
+        ' Sorting by header click, for every column.
+        Public Property EnableSorting As Boolean
+            Get
+                Return _sorting
+            End Get
+            Set(value As Boolean)
+                _sorting = value
+                For Each c As DataGridViewColumn In CType(_grid, DataGridView).Columns
+                    c.SortMode = If(value, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
+                Next
+            End Set
+        End Property
+
+        Public Property EnableAlternatingRowColor As Boolean
+            Get
+                Return _alternating
+            End Get
+            Set(value As Boolean)
+                _alternating = value
+                _grid.AlternatingRowsDefaultCellStyle.BackColor = If(value, Color.FromArgb(240, 240, 240), Color.Empty)
+            End Set
+        End Property
+
+        Public Property AllowAutoSizeColumns As Boolean
+            Get
+                Return _grid.AllowAutoSizeColumns
+            End Get
+            Set(value As Boolean)
+                _grid.AllowAutoSizeColumns = value
+            End Set
+        End Property
+
+        Public Property AllowDragToGroup As Boolean
+            Get
+                Return _grid.AllowDragToGroup
+            End Get
+            Set(value As Boolean)
+                _grid.AllowDragToGroup = value
+            End Set
+        End Property
+
+        Public Property EnableGrouping As Boolean
+            Get
+                Return _grid.EnableGrouping
+            End Get
+            Set(value As Boolean)
+                _grid.EnableGrouping = value
+            End Set
+        End Property
+
+        Public Property EnableFiltering As Boolean
+            Get
+                Return _grid.EnableFiltering
+            End Get
+            Set(value As Boolean)
+                _grid.EnableFiltering = value
+            End Set
+        End Property
+
+        Public Property AllowCellContextMenu As Boolean = True
+        Public Property AllowColumnHeaderContextMenu As Boolean = True
+        Public Property AllowColumnChooser As Boolean = True
+        Public Property ShowFilteringRow As Boolean
+        Public Property ShowGroupedColumns As Boolean
+        Public Property AddNewRowPosition As SystemRowPosition = SystemRowPosition.Bottom
+        Public Property ShowTotals As Boolean
+
+        Public Sub BestFitColumns()
+            _grid.BestFitColumns()
+        End Sub
+
+        Public Sub BestFitColumns(mode As BestFitColumnMode)
+            _grid.BestFitColumns(mode)
+        End Sub
+
+        Public Sub Refresh()
+            _grid.Refresh()
+        End Sub
+    End Class
+
+End Namespace
