@@ -888,7 +888,7 @@ Public Class clsForm16A
 
         End Try
     End Sub
-    Function totalPaid(ByVal deducteeID As String, ByVal finyear As String, ByVal section As String, ByVal month As Integer, Optional ByVal Chmnt As String = "") As Double
+    Function totalPaid(ByVal deducteeID As String, ByVal finyear As String, ByVal section As String, Optional ByVal month As Integer = 0, Optional ByVal Chmnt As String = "") As Double
         Try
             If CInt(finyear) > 2009 Then
                 qs = "select sum(TDSAmtUser + TDSAmtUserLessPres + SurchargeAmtUser + SurAmtUserLessPres + ECAmtUser + SHECAmtUser + SHECAmtUserLessPres + EcessAmtUserLessPres) as total from DeducteeTransactions where DeducteeId='" & deducteeID & "' and sectioncode ='" & section & "' and finyear=" & finyear & " and datepart(""m"", DateAmountPaid) in (" & month & ")"

@@ -2310,6 +2310,7 @@ CREATE TABLE [Main16A] (
 GO
 
 CREATE TABLE [AllowanceEntertainment] (
+    [ID] VARCHAR(50) NOT NULL,
     [AllowanceEntertainmentSummaryId] VARCHAR(50),
     [PeriodTypeId] INT,
     [ExemptedAllowance] DECIMAL(18,2),
@@ -2319,7 +2320,8 @@ CREATE TABLE [AllowanceEntertainment] (
     [CreatedBy] NVARCHAR(100),
     [CreatedDate] DATETIME,
     [UpdatedBy] NVARCHAR(100),
-    [UpdatedDate] DATETIME
+    [UpdatedDate] DATETIME,
+    PRIMARY KEY ([ID])
 )
 GO
 

@@ -1,0 +1,78 @@
+Imports NUnit.Framework
+Imports DataAccessLayer
+
+' The DataAccessLayer's own calls against the program's database (the SQL Server stand-in):
+' the data manager's helpers, a stored procedure, and a deductor, a challan and a deduction
+' saved and read back through the classes that the forms use.
+<TestFixture>
+Public Class DataAccessLayerTests
+
+    <Test>
+    Public Sub DataManagerWritesAndReadsRows()
+        Assert.That(ClsDLDataManager.executequery("insert into GroupMaster (ID, Name, Category) values ('G1', 'North', 'Branch')", False), [Is].True)
+        Assert.That(ClsDLDataManager.executeTransaction(New String() {
+            "insert into GroupMaster (ID, Name, Category) values ('G2', 'South', 'Branch')",
+            "update GroupMaster set Remarks = 'moved' where ID = 'G1'"}), [Is].True)
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from GroupMaster where Category = 'branch'"), [Is].EqualTo("2"))
+        Dim dt As DataTable = ClsDLDataManager.getTable("select ID, Name, Remarks from GroupMaster where ID in ('G1','G2') order by Name desc", False)
+        Assert.That(dt.Rows.Cast(Of DataRow)().Select(Function(r) r("Name").ToString()), [Is].EqualTo({"South", "North"}))
+        Assert.That(ClsDLDataManager.ReturnDT("select Remarks from GroupMaster where ID = 'G1'").Rows(0)(0), [Is].EqualTo("moved"))
+        Using rd = ClsDLDataManager.getDataReader("select Name from GroupMaster where ID = 'G2'")
+            Assert.That(rd.Read(), [Is].True)
+            Assert.That(rd("Name"), [Is].EqualTo("South"))
+        End Using
+        ' A statement the database rejects is reported as False, and a transaction with one is undone whole.
+        Assert.That(ClsDLDataManager.executequery("insert into NoSuchTable values (1)", False), [Is].False)
+        Dim ok As Boolean = True
+        Dim told = Dialogs.Answer(Sub() ok = ClsDLDataManager.executeTransaction(New String() {
+            "insert into GroupMaster (ID, Name) values ('G3', 'East')", "insert into NoSuchTable values (1)"}))
+        Assert.That(ok, [Is].False)
+        Assert.That(told.Count, [Is].EqualTo(1))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from GroupMaster where ID = 'G3'"), [Is].EqualTo("0"))
+    End Sub
+
+    <Test>
+    Public Sub SaveDTAndUpdateDTGoThroughTheCommandBuilder()
+        Dim dt As DataTable = ClsDLDataManager.getTable("select * from GroupMaster where ID = ''", False)
+        dt.Rows.Add("U1", "Unit one", "Unit", "")
+        ClsDLDataManager.SaveDT(dt, "select * from GroupMaster where ID = ''")
+        Dim saved As DataTable = ClsDLDataManager.getTable("select * from GroupMaster where ID = 'U1'", False)
+        saved.PrimaryKey = {saved.Columns("ID")}
+        saved.Rows(0)("Name") = "Unit 1"
+        Assert.That(ClsDLDataManager.UpdateDT(saved, "select * from GroupMaster where ID = 'U1'", ""), [Is].True)
+        Assert.That(ClsDLDataManager.GetScalarValue("select Name from GroupMaster where ID = 'U1'"), [Is].EqualTo("Unit 1"))
+    End Sub
+
+    <Test>
+    Public Sub DeductorChallanAndDeductionAreSavedAndReadBack()
+        ' A new deductor, saved the way frmOrganizationInfo saves it.
+        Dim org As New ClsDLOrganization("")
+        org.Oname = "Shree Traders"
+        org.OCity = "Pune"
+        Assert.That(org.save1(), [Is].True)
+        Dim orgId As String = ClsDLOrganization.NeworgID
+        Assert.That(New ClsDLOrganization(orgId).Oname, [Is].EqualTo("Shree Traders"))
+
+        ' A challan of that deductor for June 2024 ...
+        Dim challan As New ClsDLChallan(orgId, 2024, 6)
+        challan.FormCode = "26Q"
+        challan.ChallanNo = "00042"
+        challan.BSRCode = "0510002"
+        challan.DateDeposit = New Date(2024, 7, 5)
+        challan.IncomeTax = 1500
+        challan.TotalAmount = 1500
+        Assert.That(challan.saveChallan("admin", ""), [Is].True)
+        Dim stored As New ClsDLChallan(challan.ChallanID, False, 2024)
+        Assert.That(stored.ChallanNo, [Is].EqualTo("00042"))
+        Assert.That(stored.DateDeposit, [Is].EqualTo(New Date(2024, 7, 5)))
+
+        ' ... and a deduction paid through it.
+        Dim tran As New ClsDLTransaction(orgId, Guid.NewGuid().ToString(), False, 2024)
+        tran.Challanid = challan.ChallanID
+        tran.Finyear = 2024
+        tran.FormCode = "26Q"
+        tran.PaymentAmount = 15000
+        Assert.That(tran.saveTransaction("admin"), [Is].True)
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Challanid = '" & challan.ChallanID & "'"), [Is].EqualTo("1"))
+    End Sub
+End Class

@@ -1,0 +1,34 @@
+' Test helper: runs a piece of the program and answers each modal dialog (message boxes
+' included) that it opens, keeping the dialog's texts so that a test can check what the user
+' was told.
+Public Class Dialogs
+    Public Shared Function Answer(ByVal action As Action, Optional ByVal reply As DialogResult = DialogResult.OK) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Modal AndAlso f.Visible Then
+                        seen.Add(TextsOf(f))
+                        f.DialogResult = reply
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        Try
+            action()
+        Finally
+            watcher.Stop()
+            watcher.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Shared Function TextsOf(ByVal c As Control) As String
+        Dim parts As New List(Of String) From {c.Text}
+        For Each child As Control In c.Controls
+            parts.Add(TextsOf(child))
+        Next
+        Return String.Join(" ", parts.Where(Function(p) p <> ""))
+    End Function
+End Class
