@@ -66,6 +66,12 @@ Public Class DataAccessLayerTests
         Assert.That(stored.ChallanNo, [Is].EqualTo("00042"))
         Assert.That(stored.DateDeposit, [Is].EqualTo(New Date(2024, 7, 5)))
 
+        ' The challan grid's totals come from the stored procedure usp_GetChallanData.
+        ClsDLDataManager.executequery("update HeadEntryTaxDeposit2013 set CH_Qtr = 2 where Challanid = '" & challan.ChallanID & "'", False)
+        Dim totals As DataTable = ClsDLDataManager.GetChallanData(orgId, 2, 2024, "26Q", 0, 1).Tables(0)
+        Assert.That(totals.Rows(0)("counts"), [Is].EqualTo(1))
+        Assert.That(CDbl(totals.Rows(0)("SummaryTotalAmount")), [Is].EqualTo(1500))
+
         ' ... and a deduction paid through it.
         Dim tran As New ClsDLTransaction(orgId, Guid.NewGuid().ToString(), False, 2024)
         tran.Challanid = challan.ChallanID

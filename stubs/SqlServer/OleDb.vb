@@ -2,7 +2,7 @@
 ' The classes sit in the global namespace, so the projects' "Imports System.Data.OleDb" binds to them, and again
 ' in the global namespace OleDb (as subclasses) for the qualified forms OleDb.OleDbConnection etc.; objects the
 ' stand-in creates itself (readers, transactions, commands, parameters) are the OleDb.* subclasses, so they fit both.
-' Jet/ACE connection strings (Excel, .mdb) are refused with NotSupportedException.
+' Jet/ACE connection strings for Excel workbooks open an in-memory copy of the workbook (StandInExcel.vb); other Jet/ACE files (.mdb) are refused.
 Imports System.Data.Common
 Imports SqlStandIn
 

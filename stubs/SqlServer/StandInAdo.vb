@@ -78,16 +78,16 @@ Namespace SqlStandIn
 
         Public Overrides Sub Open()
             If _state = ConnectionState.Open Then Throw New InvalidOperationException("The connection was not closed. The connection's current state is open.")
-            Dim prov = Part("Provider")
+            Dim prov = Part("Provider"), wb As Engine = Nothing
             If OleDbStyle Then
                 If prov = "" Then Throw New ArgumentException("An OLE DB Provider was not specified in the ConnectionString.  An example would be, 'Provider=SQLOLEDB;'.")
                 Dim p = prov.ToUpperInvariant()
-                If p.StartsWith("MICROSOFT.JET") OrElse p.StartsWith("MICROSOFT.ACE") Then Throw New NotSupportedException("The SQL Server stand-in does not open Excel/Access files through the '" & prov & "' (Jet/ACE) OLE DB provider.")
-                If Not (p.StartsWith("SQLOLEDB") OrElse p.StartsWith("SQLNCLI") OrElse p.StartsWith("MSOLEDBSQL")) Then Throw New InvalidOperationException("The '" & prov & "' provider is not registered on the local machine.")
+                If p.StartsWith("MICROSOFT.JET") OrElse p.StartsWith("MICROSOFT.ACE") Then wb = Engine.ForWorkbook(Part("Data Source"), Part("Extended Properties"))
+                If wb Is Nothing AndAlso Not (p.StartsWith("SQLOLEDB") OrElse p.StartsWith("SQLNCLI") OrElse p.StartsWith("MSOLEDBSQL")) Then Throw New InvalidOperationException("The '" & prov & "' provider is not registered on the local machine.")
             ElseIf prov <> "" Then
                 Throw New ArgumentException("Keyword not supported: 'provider'.")
             End If
-            Eng = Engine.Get(Part("Initial Catalog", "Database"))
+            Eng = If(wb, Engine.Get(Part("Initial Catalog", "Database")))
             _state = ConnectionState.Open
             OnStateChange(New StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open))
         End Sub

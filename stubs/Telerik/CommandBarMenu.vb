@@ -27,7 +27,7 @@ Namespace Telerik.WinControls.UI
     Partial Public Class RadCommandBar
         Inherits Panel
         Public ReadOnly Property Rows As New CommandBarRowCollection(Me)
-        Public ReadOnly Property CustomizeContextMenu As New UI.RadItemsPopupControl()
+        Public ReadOnly Property CustomizeContextMenu As New RadItemsPopupControl()
         Public Sub New()
             Dock = DockStyle.Top
             AutoSize = True

@@ -483,7 +483,7 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadItemsPopupControl
-        Inherits Telerik.WinControls.RadItemsPopupControl
+        Inherits Telerik.WinControls.ModuleTypes.RadItemsPopupControl
     End Class
 
     Partial Public Class RadListView

@@ -78,6 +78,11 @@ Namespace Telerik.WinControls.UI
             Return Text
         End Function
 
+        ' A text given where an item is wanted stands for the item showing that text.
+        Public Shared Narrowing Operator CType(text As String) As RadListDataItem
+            Return New RadListDataItem(text)
+        End Operator
+
         ' A field of the bound row (e.g. the 4th column of a DataRowView).
         Default Public ReadOnly Property Item(index As Object) As Object
             Get
@@ -302,7 +307,9 @@ Namespace Telerik.WinControls.UI
                 Return If(i < 0, Nothing, Items(i))
             End Get
             Set(value As RadListDataItem)
-                SelectedIndex = Items.IndexOf(value)
+                Dim i = Items.IndexOf(value)
+                If i < 0 AndAlso value IsNot Nothing AndAlso value.Owner Is Nothing Then i = FindStringExact(value.Text)
+                SelectedIndex = i
             End Set
         End Property
 

@@ -119,7 +119,15 @@ Namespace Telerik.WinControls
         Inherits VisualElement
         Public Event KeyPress As KeyPressEventHandler
         Public Event Click As EventHandler
-        Public Overridable Property Text As String = ""
+        Private _text As String = ""
+        Public Overridable Property Text As String
+            Get
+                Return _text
+            End Get
+            Set(value As String)
+                _text = value
+            End Set
+        End Property
         Public Property ToolTipText As String
 
         Public Sub PerformClick()
@@ -247,6 +255,19 @@ Namespace Telerik.WinControls
         Inherits Form
     End Class
 
+    ''' Also reachable as Telerik.WinControls.RadItemsPopupControl; being a module member, the name
+    ''' alone still means Telerik.WinControls.UI.RadItemsPopupControl where both are imported.
+    Public Module ModuleTypes
+        Partial Public Class RadItemsPopupControl
+            Inherits ContextMenuStrip
+            Public Event DropDownOpening As CancelEventHandler
+            Protected Overrides Sub OnOpening(e As CancelEventArgs)
+                RaiseEvent DropDownOpening(Me, e)
+                If Not e.Cancel Then MyBase.OnOpening(e)
+            End Sub
+        End Class
+    End Module
+
     Partial Public Class RadThemeManager
         Inherits Component
     End Class
@@ -266,15 +287,6 @@ Namespace Telerik.WinControls
         End Sub
         Public Sub New(radius As Integer)
             Me.Radius = radius
-        End Sub
-    End Class
-
-    Partial Public Class RadItemsPopupControl
-        Inherits ContextMenuStrip
-        Public Event DropDownOpening As CancelEventHandler
-        Protected Overrides Sub OnOpening(e As CancelEventArgs)
-            RaiseEvent DropDownOpening(Me, e)
-            If Not e.Cancel Then MyBase.OnOpening(e)
         End Sub
     End Class
 

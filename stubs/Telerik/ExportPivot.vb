@@ -274,8 +274,8 @@ Namespace Telerik.WinControls.UI
                 MyBase.DataSource = Nothing
                 Return
             End If
-            Dim list = ListBindingHelper.GetList(_source)
-            Dim props = ListBindingHelper.GetListItemProperties(_source)
+            Dim list = BindingLists.ListOf(_source)
+            Dim props = BindingLists.ItemProperties(_source)
             Dim groups = RowGroupDescriptions.ToList()
             Dim aggs = AggregateDescriptions.ToList()
             Dim result As New Global.System.Data.DataTable()
@@ -286,7 +286,7 @@ Namespace Telerik.WinControls.UI
                 result.Columns.Add(a.DisplayName, GetType(Decimal))
             Next
             Dim buckets As New Dictionary(Of String, Tuple(Of Object(), List(Of Object)))
-            For Each it As Object In CType(list, IEnumerable)
+            For Each it As Object In If(CType(list, IEnumerable), New Object() {})
                 Dim keys = groups.Select(Function(g) g.GroupOf(props.Find(g.PropertyName, True)?.GetValue(it))).ToArray()
                 Dim k = String.Join(ChrW(1), keys.Select(Function(x) If(x Is Nothing, "", x.ToString())))
                 If Not buckets.ContainsKey(k) Then buckets(k) = Tuple.Create(keys, New List(Of Object))

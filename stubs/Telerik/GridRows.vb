@@ -48,9 +48,9 @@ Namespace Telerik.WinControls.UI
             End Get
             Set(value As Boolean)
                 If DataGridView Is Nothing OrElse Index < 0 Then Return
+                If value Then IsCurrent = True
                 If value AndAlso Not DataGridView.MultiSelect Then DataGridView.ClearSelection()
                 Selected = value
-                If value Then IsCurrent = True
             End Set
         End Property
 
@@ -135,8 +135,9 @@ Namespace Telerik.WinControls.UI
             Get
                 Dim c = Cell
                 If c Is Nothing Then Return Nothing
-                If TypeOf _row Is GridViewNewRowInfo AndAlso IsDBNull(c.Value) Then Return Nothing
-                Return c.Value
+                Dim v = CellValue(c)
+                If TypeOf _row Is GridViewNewRowInfo AndAlso IsDBNull(v) Then Return Nothing
+                Return v
             End Get
             Set(value As Object)
                 Dim c = Cell
@@ -217,6 +218,20 @@ Namespace Telerik.WinControls.UI
             Return If(v Is Nothing, "", v.ToString())
         End Function
     End Class
+
+    Friend Module CellValues
+        Private ReadOnly _stored As Reflection.FieldInfo = GetType(DataGridViewCell).GetField("valuex", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        ' A cell's value. A cell of the new-row line being typed into reads as typed: Mono hides
+        ' what is stored there until the line becomes a row.
+        Function CellValue(c As DataGridViewCell) As Object
+            Dim g = c.DataGridView
+            If _stored IsNot Nothing AndAlso g IsNot Nothing AndAlso g.DataSource Is Nothing AndAlso c.RowIndex >= 0 AndAlso c.RowIndex = g.NewRowIndex Then
+                Return _stored.GetValue(c)
+            End If
+            Return c.Value
+        End Function
+    End Module
 
     ''' A cell's look: colours and font go to the DataGridView cell's style.
     Partial Public Class GridViewCellStyle
@@ -381,7 +396,7 @@ Namespace Telerik.WinControls.UI
             Get
                 Dim n = _grid.BaseRows.Count
                 If _grid.NewRowIndex >= 0 Then n -= 1
-                If _grid.AddingRowIndex >= 0 Then n -= 1
+                If _grid.AddingRowIndex >= 0 AndAlso _grid.AddingRowIndex <> _grid.NewRowIndex Then n -= 1
                 Return Math.Max(0, n)
             End Get
         End Property
@@ -390,18 +405,36 @@ Namespace Telerik.WinControls.UI
         Public Function Add(ParamArray values As Object()) As GridViewRowInfo
             If _grid.DataSource IsNot Nothing Then
                 Dim list = _grid.BoundList()
-                Dim item = list.AddNew()
-                Dim props = ListBindingHelper.GetListItemProperties(list)
+                Dim dv = TryCast(list, DataView)
+                If dv IsNot Nothing Then
+                    Dim dr = dv.Table.NewRow()
+                    For i = 0 To Math.Min(values.Length, _grid.ColumnCount) - 1
+                        Dim f = _grid.Columns(i).FieldName
+                        If Not String.IsNullOrEmpty(f) AndAlso dv.Table.Columns.Contains(f) Then dr(f) = If(values(i), DBNull.Value)
+                    Next
+                    dv.Table.Rows.Add(dr)
+                    Return Rows_Find(dr)
+                End If
+                Dim added = list.AddNew()
+                Dim props = BindingLists.ItemProperties(list)
                 For i = 0 To Math.Min(values.Length, _grid.ColumnCount) - 1
                     Dim p = props.Find(_grid.Columns(i).FieldName, True)
-                    If p IsNot Nothing Then p.SetValue(item, If(values(i), DBNull.Value))
+                    If p IsNot Nothing Then p.SetValue(added, If(values(i), DBNull.Value))
                 Next
-                Dim ie = TryCast(item, IEditableObject)
+                Dim ie = TryCast(added, IEditableObject)
                 If ie IsNot Nothing Then ie.EndEdit()
                 Return Item(Count - 1)
             End If
             Dim idx = _grid.BaseRows.Add(values)
             Return CType(_grid.BaseRows(idx), GridViewRowInfo)
+        End Function
+
+        Private Function Rows_Find(dr As DataRow) As GridViewRowInfo
+            For i = 0 To Count - 1
+                Dim drv = TryCast(_grid.BaseRows(i).DataBoundItem, DataRowView)
+                If drv IsNot Nothing AndAlso drv.Row Is dr Then Return Item(i)
+            Next
+            Return If(Count > 0, Item(Count - 1), Nothing)
         End Function
 
         Public Sub Add(row As GridViewRowInfo)
@@ -989,7 +1022,7 @@ Namespace Telerik.WinControls.UI
         Public ReadOnly Property Value As Object
             Get
                 If Row Is Nothing OrElse Column Is Nothing OrElse Row.DataGridView Is Nothing Then Return Nothing
-                Return CType(Row, DataGridViewRow).Cells(Column.Index).Value
+                Return CellValue(CType(Row, DataGridViewRow).Cells(Column.Index))
             End Get
         End Property
     End Class

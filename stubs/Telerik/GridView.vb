@@ -41,6 +41,7 @@ Namespace Telerik.WinControls.UI
         Private ReadOnly _autoColumns As New List(Of DataGridViewColumn)
         Private _lastRow As GridViewRowInfo
         Private _adding As DataGridViewRow
+        Private _endingNewLine As Boolean
         Private _autoGenerate As Boolean = True
         Private _readOnly As Boolean
         Private _allowAdd As Boolean = True
@@ -51,7 +52,7 @@ Namespace Telerik.WinControls.UI
         Public Sub New()
             MyBase.AutoGenerateColumns = False
             RowTemplate = New GridViewDataRowInfo()
-            SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            MyBase.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             MultiSelect = False
             BackgroundColor = SystemColors.Window
             AllowUserToResizeRows = False
@@ -175,7 +176,7 @@ Namespace Telerik.WinControls.UI
 
         Friend ReadOnly Property AddingRowIndex As Integer
             Get
-                If _adding Is Nothing OrElse _adding.DataGridView IsNot Me OrElse _adding.Index < 0 OrElse _adding.IsNewRow Then Return -1
+                If _adding Is Nothing OrElse _adding.DataGridView IsNot Me OrElse _adding.Index < 0 Then Return -1
                 Return _adding.Index
             End Get
         End Property
@@ -412,7 +413,7 @@ Namespace Telerik.WinControls.UI
             Next
             _autoColumns.Clear()
             If Not _autoGenerate OrElse DataSource Is Nothing Then Return
-            Dim props = ListBindingHelper.GetListItemProperties(DataSource, DataMember, Nothing)
+            Dim props = BindingLists.ItemProperties(DataSource, DataMember)
             For Each p As PropertyDescriptor In props
                 If GetType(IList).IsAssignableFrom(p.PropertyType) OrElse GetType(IListSource).IsAssignableFrom(p.PropertyType) Then Continue For
                 If MyBase.Columns.Cast(Of DataGridViewColumn)().Any(Function(c) String.Equals(c.DataPropertyName, p.Name, StringComparison.OrdinalIgnoreCase)) Then Continue For
@@ -456,6 +457,14 @@ Namespace Telerik.WinControls.UI
 
         Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
             MyBase.OnCellBeginEdit(e)
+            If IsAddingStart(e.RowIndex) AndAlso AddingRowIndex <> e.RowIndex Then
+                If Not CommitAdding() Then
+                    e.Cancel = True
+                    BackToAdding()
+                    Return
+                End If
+                _adding = MyBase.Rows(e.RowIndex)
+            End If
             Dim a As New GridViewCellCancelEventArgs(RowAt(e.RowIndex), ColumnAt(e.ColumnIndex), Nothing)
             RaiseEvent CellBeginEdit(Me, a)
             If a.Cancel Then e.Cancel = True
@@ -484,6 +493,9 @@ Namespace Telerik.WinControls.UI
 
         Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
             MyBase.OnCellEndEdit(e)
+            ' Mono moves on to a fresh new-row line once a cell of the new line is ended; that move
+            ' does not leave the row being added.
+            _endingNewLine = e.RowIndex = AddingRowIndex AndAlso e.RowIndex = NewRowIndex
             RaiseEvent CellEndEdit(Me, CellArgs(e.RowIndex, e.ColumnIndex))
             _editor = Nothing
         End Sub
@@ -575,38 +587,55 @@ Namespace Telerik.WinControls.UI
             If a.Cancel Then e.Cancel = True
         End Sub
 
+        ' The new-row line itself is not a user row (Mono reports it when a new line is left empty).
         Protected Overrides Sub OnUserDeletedRow(e As DataGridViewRowEventArgs)
             MyBase.OnUserDeletedRow(e)
+            If e.Row Is Nothing OrElse e.Row.IsNewRow OrElse e.Row.Index < 0 OrElse e.Row.Index = NewRowIndex Then Return
             RaiseEvent UserDeletedRow(Me, New GridViewRowEventArgs(TryCast(e.Row, GridViewRowInfo)))
             If _footer IsNot Nothing Then _footer.Invalidate()
         End Sub
 
-        ' Typing into the new-row line makes a row that stays "being added" until it is left:
-        ' then UserAddingRow may refuse it (it is taken out again), else UserAddedRow follows.
-        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            MyBase.OnUserAddedRow(e)
-            If e.Row.Index > 0 Then _adding = MyBase.Rows(e.Row.Index - 1)
-        End Sub
+        ' A row typed into the new-row line stays "being added" (outside Rows, seen through
+        ' TableAddNewRow) until the current row leaves it or the grid loses focus. Then
+        ' UserAddingRow may refuse it (it stays being added and current), else UserAddedRow follows.
+        Private Function IsAddingStart(rowIndex As Integer) As Boolean
+            If rowIndex < 0 Then Return False
+            If rowIndex = NewRowIndex Then Return True
+            Dim drv = TryCast(MyBase.Rows(rowIndex).DataBoundItem, DataRowView)
+            Return drv IsNot Nothing AndAlso drv.IsNew
+        End Function
 
-        Protected Overrides Sub OnRowValidating(e As DataGridViewCellCancelEventArgs)
-            MyBase.OnRowValidating(e)
-            If e.Cancel OrElse _adding Is Nothing OrElse AddingRowIndex <> e.RowIndex Then Return
-            Dim a As New GridViewRowCancelEventArgs(TryCast(_adding, GridViewRowInfo))
-            RaiseEvent UserAddingRow(Me, a)
-            Dim r = _adding
-            If a.Cancel Then
+        Friend Function CommitAdding() As Boolean
+            If AddingRowIndex < 0 Then
                 _adding = Nothing
-                BeginInvoke(New MethodInvoker(Sub() If r.DataGridView Is Me AndAlso Not r.IsNewRow Then Rows.Remove(CType(r, GridViewRowInfo))))
+                Return True
             End If
-        End Sub
-
-        Protected Overrides Sub OnRowValidated(e As DataGridViewCellEventArgs)
-            MyBase.OnRowValidated(e)
-            If _adding Is Nothing OrElse AddingRowIndex <> e.RowIndex Then Return
+            If _adding.IsNewRow Then Return True
             Dim r = CType(_adding, GridViewRowInfo)
+            Dim a As New GridViewRowCancelEventArgs(r)
+            RaiseEvent UserAddingRow(Me, a)
+            If a.Cancel Then Return False
             _adding = Nothing
             RaiseEvent UserAddedRow(Me, New GridViewRowEventArgs(r))
             If _footer IsNot Nothing Then _footer.Invalidate()
+            Return True
+        End Function
+
+        Private Sub BackToAdding()
+            Dim r = _adding
+            If r Is Nothing Then Return
+            BeginInvoke(New MethodInvoker(Sub()
+                                              If r.DataGridView Is Me AndAlso r.Index >= 0 Then
+                                                  Dim c = If(MyBase.CurrentCell Is Nothing, 0, MyBase.CurrentCell.ColumnIndex)
+                                                  If Not MyBase.Columns(c).Visible Then c = MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index
+                                                  MyBase.CurrentCell = r.Cells(c)
+                                              End If
+                                          End Sub))
+        End Sub
+
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            If Not IsCurrentCellInEditMode OrElse EndEdit() Then CommitAdding()
+            MyBase.OnLeave(e)
         End Sub
 
         Protected Overrides Sub OnSorted(e As EventArgs)
@@ -616,6 +645,12 @@ Namespace Telerik.WinControls.UI
 
         Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
+            Dim ai = AddingRowIndex
+            If _endingNewLine Then
+                _endingNewLine = False
+            ElseIf ai >= 0 AndAlso (MyBase.CurrentCell Is Nothing OrElse MyBase.CurrentCell.RowIndex <> ai) Then
+                If Not CommitAdding() Then BackToAdding()
+            End If
             Dim now = CurrentRow
             If now IsNot _lastRow Then
                 Dim old = _lastRow
@@ -911,4 +946,33 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
+End Namespace
+
+Namespace Telerik.WinControls.UI
+    ''' The list behind a data source and the properties of its items.
+    Friend Module BindingLists
+        Function ListOf(source As Object, Optional member As String = "") As IList
+            Dim ls = TryCast(source, IListSource)
+            Dim o As Object = If(ls IsNot Nothing, ls.GetList(), source)
+            If Not String.IsNullOrEmpty(member) Then
+                Dim ds = TryCast(source, Global.System.Data.DataSet)
+                If ds IsNot Nothing AndAlso ds.Tables.Contains(member) Then o = ds.Tables(member).DefaultView
+            End If
+            Dim dvm = TryCast(o, Global.System.Data.DataViewManager)
+            If dvm IsNot Nothing AndAlso dvm.DataSet.Tables.Count > 0 Then o = dvm.DataSet.Tables(0).DefaultView
+            Return TryCast(o, IList)
+        End Function
+
+        Function ItemProperties(source As Object, Optional member As String = "") As PropertyDescriptorCollection
+            Dim l = ListOf(source, member)
+            Dim tl = TryCast(l, ITypedList)
+            If tl IsNot Nothing Then Return tl.GetItemProperties(Nothing)
+            If l IsNot Nothing AndAlso l.Count > 0 AndAlso l(0) IsNot Nothing Then Return TypeDescriptor.GetProperties(l(0))
+            If l IsNot Nothing Then
+                Dim ip = l.GetType().GetProperty("Item", {GetType(Integer)})
+                If ip IsNot Nothing AndAlso ip.PropertyType IsNot GetType(Object) Then Return TypeDescriptor.GetProperties(ip.PropertyType)
+            End If
+            Return New PropertyDescriptorCollection(Nothing)
+        End Function
+    End Module
 End Namespace

@@ -1,5 +1,5 @@
-' Stands in for the vendor's FldRight library (FldRight.ClsFldRight, FldRight.ClsSystemInfo.SysInfoCls):
-' the members the program calls, over System.IO access control and System.Environment.
+' The program's FldRight library (FldRight.ClsFldRight, FldRight.ClsSystemInfo.SysInfoCls), written from its
+' callers: folder rights over System.IO access control, and system information from System.Environment.
 Imports System.IO
 Imports System.Security.AccessControl
 Imports System.Security.Principal
