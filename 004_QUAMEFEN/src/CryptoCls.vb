@@ -7,6 +7,11 @@ Imports System.Windows
 Public Class CryptoCls
     Public cancelproc As Boolean = False
     Public Shared cancelflag As Boolean = False
+    ''' <summary>Return values of the licence library's checks: 0 invalid, 1 licensed (see modCommon.crypto).</summary>
+    Public Enum Status As Short
+        LICENSE_INVALID = 0
+        LICENSED = 1
+    End Enum
     Private Sub crypto()
         Call CheckUserInfoTable()
 

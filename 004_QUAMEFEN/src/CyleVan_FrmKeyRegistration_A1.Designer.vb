@@ -32,6 +32,219 @@ Partial Class CyleVan_FrmKeyRegistration_A1
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
+    'Plain layout (the designer file holds only the declarations): every declared control is created
+    'and named; tool items go on the form's strip, pages on its page view, the other controls in rows.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.btnPrint = New Telerik.WinControls.UI.RadButton()
+        Me.btnWebsite = New Telerik.WinControls.UI.RadButton()
+        Me.btnOnline = New Telerik.WinControls.UI.RadButton()
+        Me.btnEmail = New Telerik.WinControls.UI.RadButton()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.MAPISession1 = New AxMSMAPI.AxMAPISession()
+        Me.MAPIMessages1 = New AxMSMAPI.AxMAPIMessages()
+        Me.btnGetSerialCode = New Telerik.WinControls.UI.RadButton()
+        Me.btnBack = New Telerik.WinControls.UI.RadButton()
+        Me.btnExit = New Telerik.WinControls.UI.RadButton()
+        Me.LabelHead = New Telerik.WinControls.UI.RadLabel()
+        Me.txtKey1 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtKey2 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtKey3 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSerialCode = New Telerik.WinControls.UI.RadTextBox()
+        Me.Label5 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label4 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label3 = New Telerik.WinControls.UI.RadLabel()
+        Me.FrameCMD = New Telerik.WinControls.UI.RadGroupBox()
+        Me.Label23 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label22 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label21 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label20 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label19 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label18 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label17 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label16 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label15 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label14 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label13 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label12 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label11 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label10 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label9 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label8 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label7 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label6 = New Telerik.WinControls.UI.RadLabel()
+        Me.Line2 = New Telerik.WinControls.UI.RadLabel()
+        Me.Line1 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label2 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label1 = New Telerik.WinControls.UI.RadLabel()
+        Me.AxMAPISession1 = New AxMSMAPI.AxMAPISession()
+        Me.Label24 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label25 = New Telerik.WinControls.UI.RadLabel()
+        Me.txtActCode = New Telerik.WinControls.UI.RadTextBox()
+        Me.btnOK = New Telerik.WinControls.UI.RadButton()
+        Me.btnActCode = New Telerik.WinControls.UI.RadButton()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.RadTitleBar1 = New Telerik.WinControls.UI.RadTitleBar()
+        Me.RadPanel1 = New Telerik.WinControls.UI.RadPanel()
+        Me.RadPanel2 = New Telerik.WinControls.UI.RadPanel()
+        Me.SuspendLayout()
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnWebsite.Name = "btnWebsite"
+        Me.btnOnline.Name = "btnOnline"
+        Me.btnEmail.Name = "btnEmail"
+        Me.MAPISession1.Name = "MAPISession1"
+        Me.MAPIMessages1.Name = "MAPIMessages1"
+        Me.btnGetSerialCode.Name = "btnGetSerialCode"
+        Me.btnBack.Name = "btnBack"
+        Me.btnExit.Name = "btnExit"
+        Me.LabelHead.Name = "LabelHead"
+        Me.txtKey1.Name = "txtKey1"
+        Me.txtKey2.Name = "txtKey2"
+        Me.txtKey3.Name = "txtKey3"
+        Me.txtSerialCode.Name = "txtSerialCode"
+        Me.Label5.Name = "Label5"
+        Me.Label4.Name = "Label4"
+        Me.Label3.Name = "Label3"
+        Me.FrameCMD.Name = "FrameCMD"
+        Me.Label23.Name = "Label23"
+        Me.Label22.Name = "Label22"
+        Me.Label21.Name = "Label21"
+        Me.Label20.Name = "Label20"
+        Me.Label19.Name = "Label19"
+        Me.Label18.Name = "Label18"
+        Me.Label17.Name = "Label17"
+        Me.Label16.Name = "Label16"
+        Me.Label15.Name = "Label15"
+        Me.Label14.Name = "Label14"
+        Me.Label13.Name = "Label13"
+        Me.Label12.Name = "Label12"
+        Me.Label11.Name = "Label11"
+        Me.Label10.Name = "Label10"
+        Me.Label9.Name = "Label9"
+        Me.Label8.Name = "Label8"
+        Me.Label7.Name = "Label7"
+        Me.Label6.Name = "Label6"
+        Me.Line2.Name = "Line2"
+        Me.Line1.Name = "Line1"
+        Me.Label2.Name = "Label2"
+        Me.Label1.Name = "Label1"
+        Me.AxMAPISession1.Name = "AxMAPISession1"
+        Me.Label24.Name = "Label24"
+        Me.Label25.Name = "Label25"
+        Me.txtActCode.Name = "txtActCode"
+        Me.btnOK.Name = "btnOK"
+        Me.btnActCode.Name = "btnActCode"
+        Me.Panel1.Name = "Panel1"
+        Me.RadTitleBar1.Name = "RadTitleBar1"
+        Me.RadPanel1.Name = "RadPanel1"
+        Me.RadPanel2.Name = "RadPanel2"
+        Dim pnlBody As New System.Windows.Forms.Panel() With {.Dock = System.Windows.Forms.DockStyle.Fill, .AutoScroll = True}
+        Me.btnPrint.SetBounds(10, 10, 240, 24)
+        Me.btnPrint.Text = "Print"
+        Me.btnWebsite.SetBounds(260, 10, 240, 24)
+        Me.btnWebsite.Text = "Website"
+        Me.btnOnline.SetBounds(510, 10, 240, 24)
+        Me.btnOnline.Text = "Online"
+        Me.btnEmail.SetBounds(760, 10, 240, 24)
+        Me.btnEmail.Text = "Email"
+        Me.MAPISession1.SetBounds(10, 40, 240, 24)
+        Me.MAPIMessages1.SetBounds(260, 40, 240, 24)
+        Me.btnGetSerialCode.SetBounds(510, 40, 240, 24)
+        Me.btnGetSerialCode.Text = "Get Serial Code"
+        Me.btnBack.SetBounds(760, 40, 240, 24)
+        Me.btnBack.Text = "Back"
+        Me.btnExit.SetBounds(10, 70, 240, 24)
+        Me.btnExit.Text = "Exit"
+        Me.LabelHead.SetBounds(260, 70, 240, 24)
+        Me.LabelHead.Text = "Label Head"
+        Me.txtKey1.SetBounds(510, 70, 240, 24)
+        Me.txtKey2.SetBounds(760, 70, 240, 24)
+        Me.txtKey3.SetBounds(10, 100, 240, 24)
+        Me.txtSerialCode.SetBounds(260, 100, 240, 24)
+        Me.Label5.SetBounds(510, 100, 240, 24)
+        Me.Label5.Text = "Label5"
+        Me.Label4.SetBounds(760, 100, 240, 24)
+        Me.Label4.Text = "Label4"
+        Me.Label3.SetBounds(10, 130, 240, 24)
+        Me.Label3.Text = "Label3"
+        Me.Label23.SetBounds(260, 130, 240, 24)
+        Me.Label23.Text = "Label23"
+        Me.Label22.SetBounds(510, 130, 240, 24)
+        Me.Label22.Text = "Label22"
+        Me.Label21.SetBounds(760, 130, 240, 24)
+        Me.Label21.Text = "Label21"
+        Me.Label20.SetBounds(10, 160, 240, 24)
+        Me.Label20.Text = "Label20"
+        Me.Label19.SetBounds(260, 160, 240, 24)
+        Me.Label19.Text = "Label19"
+        Me.Label18.SetBounds(510, 160, 240, 24)
+        Me.Label18.Text = "Label18"
+        Me.Label17.SetBounds(760, 160, 240, 24)
+        Me.Label17.Text = "Label17"
+        Me.Label16.SetBounds(10, 190, 240, 24)
+        Me.Label16.Text = "Label16"
+        Me.Label15.SetBounds(260, 190, 240, 24)
+        Me.Label15.Text = "Label15"
+        Me.Label14.SetBounds(510, 190, 240, 24)
+        Me.Label14.Text = "Label14"
+        Me.Label13.SetBounds(760, 190, 240, 24)
+        Me.Label13.Text = "Label13"
+        Me.Label12.SetBounds(10, 220, 240, 24)
+        Me.Label12.Text = "Label12"
+        Me.Label11.SetBounds(260, 220, 240, 24)
+        Me.Label11.Text = "Label11"
+        Me.Label10.SetBounds(510, 220, 240, 24)
+        Me.Label10.Text = "Label10"
+        Me.Label9.SetBounds(760, 220, 240, 24)
+        Me.Label9.Text = "Label9"
+        Me.Label8.SetBounds(10, 250, 240, 24)
+        Me.Label8.Text = "Label8"
+        Me.Label7.SetBounds(260, 250, 240, 24)
+        Me.Label7.Text = "Label7"
+        Me.Label6.SetBounds(510, 250, 240, 24)
+        Me.Label6.Text = "Label6"
+        Me.Line2.SetBounds(760, 250, 240, 24)
+        Me.Line2.Text = "Line2"
+        Me.Line1.SetBounds(10, 280, 240, 24)
+        Me.Line1.Text = "Line1"
+        Me.Label2.SetBounds(260, 280, 240, 24)
+        Me.Label2.Text = "Label2"
+        Me.Label1.SetBounds(510, 280, 240, 24)
+        Me.Label1.Text = "Label1"
+        Me.AxMAPISession1.SetBounds(760, 280, 240, 24)
+        Me.Label24.SetBounds(10, 310, 240, 24)
+        Me.Label24.Text = "Label24"
+        Me.Label25.SetBounds(260, 310, 240, 24)
+        Me.Label25.Text = "Label25"
+        Me.txtActCode.SetBounds(510, 310, 240, 24)
+        Me.btnOK.SetBounds(760, 310, 240, 24)
+        Me.btnOK.Text = "OK"
+        Me.btnActCode.SetBounds(10, 340, 240, 24)
+        Me.btnActCode.Text = "Act Code"
+        pnlBody.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnPrint, Me.btnWebsite, Me.btnOnline, Me.btnEmail, Me.MAPISession1, Me.MAPIMessages1, Me.btnGetSerialCode, Me.btnBack, Me.btnExit, Me.LabelHead, Me.txtKey1, Me.txtKey2, Me.txtKey3, Me.txtSerialCode, Me.Label5, Me.Label4, Me.Label3, Me.Label23, Me.Label22, Me.Label21, Me.Label20, Me.Label19, Me.Label18, Me.Label17, Me.Label16, Me.Label15, Me.Label14, Me.Label13, Me.Label12, Me.Label11, Me.Label10, Me.Label9, Me.Label8, Me.Label7, Me.Label6, Me.Line2, Me.Line1, Me.Label2, Me.Label1, Me.AxMAPISession1, Me.Label24, Me.Label25, Me.txtActCode, Me.btnOK, Me.btnActCode})
+        Me.FrameCMD.SetBounds(10, 370, 0, 0)
+        Me.FrameCMD.Visible = False
+        pnlBody.Controls.Add(Me.FrameCMD)
+        Me.Panel1.SetBounds(10, 370, 0, 0)
+        Me.Panel1.Visible = False
+        pnlBody.Controls.Add(Me.Panel1)
+        Me.RadPanel1.SetBounds(10, 370, 0, 0)
+        Me.RadPanel1.Visible = False
+        pnlBody.Controls.Add(Me.RadPanel1)
+        Me.RadPanel2.SetBounds(10, 370, 0, 0)
+        Me.RadPanel2.Visible = False
+        pnlBody.Controls.Add(Me.RadPanel2)
+        Me.Controls.Add(pnlBody)
+        Me.RadTitleBar1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.RadTitleBar1.Text = "Cyle Van Frm Key Registration A1"
+        Me.Controls.Add(Me.RadTitleBar1)
+        Me.ClientSize = New System.Drawing.Size(1030, 430)
+        Me.Name = "CyleVan_FrmKeyRegistration_A1"
+        Me.Text = "Cyle Van Frm Key Registration A1"
+        Me.ResumeLayout(False)
+    End Sub
+
     Public WithEvents btnPrint As Telerik.WinControls.UI.RadButton
     Public WithEvents btnWebsite As Telerik.WinControls.UI.RadButton
     Public WithEvents btnOnline As Telerik.WinControls.UI.RadButton

@@ -166,7 +166,7 @@ Partial Class CyleVan_FrmUserRegistration
 			ElseIf Len(Replace(Trim("" & ds.Tables(0).Rows(0)("CDKey")), "-", "")) > 0 And Trim(("" & ds.Tables(0).Rows(0)("CDKey"))) = Trim(txtKey1.Text & "-" & txtKey2.Text & "-" & txtKey3.Text) Then
 				' The state is checked again because close_connect ran after the read.
 				If conn.State = ConnectionState.Closed Then conn.Open()
-				Dim cmd As New System.Data.OleDb.OleDbCommand
+				Dim cmd As New OleDbCommand
 				cmd.Connection = conn
 				' OLE DB binds ? placeholders by position, not by name, so the AddWithValue calls
 				' below must follow this exact order. The anniversary and birth placeholders are

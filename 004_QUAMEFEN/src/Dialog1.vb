@@ -109,7 +109,7 @@ Public Class Dialog1
                             FrmRegular.PnlMain.Controls.Add(VarOtherSection2026)
                             VarOtherSection2026.Dock = DockStyle.Fill
                             If Len(gCurrentTransaction) > 0 Then
-                                Call SetSectionCode(gCurrentTransaction, gCurrentFinyear)
+                                Call FrmTransactionParameter.SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                             End If
                             VarOtherSection2026.ChallanSerial = urlsp(urlsp.Length - 1).ToString.Trim().Split(";"c)(3).ToString()
                             VarOtherSection2026.tlsBtnSaveNext.Enabled = False
@@ -124,7 +124,7 @@ Public Class Dialog1
                             FrmRegular.PnlMain.Controls.Add(VarOtherSection2013)
                             VarOtherSection2013.Dock = DockStyle.Fill
                             If Len(gCurrentTransaction) > 0 Then
-                                Call SetSectionCode(gCurrentTransaction, gCurrentFinyear)
+                                Call FrmTransactionParameter.SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                             End If
                             VarOtherSection2013.ChallanSerial = urlsp(urlsp.Length - 1).ToString.Trim().Split(";"c)(3).ToString()
                             VarOtherSection2013.tlsBtnSaveNext.Enabled = False

@@ -290,14 +290,14 @@ Public Class Frm15GHXMLZIPImport
                 Me.Close()
                 Me.Dispose()
             Else
-                My.Forms.ProgressBar.Close()
+                My.Forms.FrmProgress.Close()
                 ShowMessage("Error in Import", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             End If
             Clslogger.LogInfo("saving completed fvu file data --> " & Now)
             Me.BtnClose.Enabled = True
         Catch ex As Exception
             Me.BtnClose.Enabled = True
-            My.Forms.ProgressBar.Close()
+            My.Forms.FrmProgress.Close()
             getErrorMsg()
             Clslogger.LogInfo(ex)
         End Try

@@ -54,4 +54,196 @@ Partial Class frmAnnualQuarterReturns
     Friend WithEvents ToolStripButton2 As Telerik.WinControls.UI.CommandBarButton
     Friend WithEvents tlsBtnAnnualClose As Telerik.WinControls.UI.CommandBarButton
     Friend WithEvents dgGridViewOrgEmp As Telerik.WinControls.UI.RadGridView
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.pnlFind = New System.Windows.Forms.Panel()
+        Me.pnlAcknowledgement = New Telerik.WinControls.UI.RadPanel()
+        Me.gbAcknowledgement = New Telerik.WinControls.UI.RadGroupBox()
+        Me.butCancel = New Telerik.WinControls.UI.RadButton()
+        Me.butOk = New Telerik.WinControls.UI.RadButton()
+        Me.txtFourthQ = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtThirdQ = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtSecondQ = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtFirstQ = New Telerik.WinControls.UI.RadTextBox()
+        Me.Label4 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label3 = New Telerik.WinControls.UI.RadLabel()
+        Me.lblSecond = New Telerik.WinControls.UI.RadLabel()
+        Me.lblFirst = New Telerik.WinControls.UI.RadLabel()
+        Me.GroupBox1 = New Telerik.WinControls.UI.RadGroupBox()
+        Me.cmbAndOr = New Telerik.WinControls.UI.RadDropDownList()
+        Me.btnFind = New Telerik.WinControls.UI.RadButton()
+        Me.cmbfinddata2 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.cmbfinddata1 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtfinddata2 = New Telerik.WinControls.UI.RadTextBox()
+        Me.txtfinddata1 = New Telerik.WinControls.UI.RadTextBox()
+        Me.cmbwhere2 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.cmbwhere1 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.cmbField2 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.cmbField1 = New Telerik.WinControls.UI.RadDropDownList()
+        Me.RadCommandBar1 = New Telerik.WinControls.UI.RadCommandBar()
+        Me.CommandBarRowElement1 = New Telerik.WinControls.UI.CommandBarRowElement()
+        Me.CommandBarStripElement1 = New Telerik.WinControls.UI.CommandBarStripElement()
+        Me.TlsCmbQuarter = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.ToolStripLabel3 = New Telerik.WinControls.UI.CommandBarLabel()
+        Me.tlscmbAnnualOtherSection = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.tlsBtnAnnualPrint = New Telerik.WinControls.UI.CommandBarButton()
+        Me.tlsBtnAnnualPrint2 = New Telerik.WinControls.UI.CommandBarDropDownButton()
+        Me.PrintForSelectedEmployeesToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem()
+        Me.PrintForAllEmployeesToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem()
+        Me.tlsBtnAcknowledgment = New Telerik.WinControls.UI.CommandBarButton()
+        Me.ToolStripButton1 = New Telerik.WinControls.UI.CommandBarButton()
+        Me.ToolStripButton3 = New Telerik.WinControls.UI.CommandBarButton()
+        Me.ToolStripButton2 = New Telerik.WinControls.UI.CommandBarButton()
+        Me.tlsBtnAnnualClose = New Telerik.WinControls.UI.CommandBarButton()
+        Me.dgGridViewOrgEmp = New Telerik.WinControls.UI.RadGridView()
+        Me.SuspendLayout()
+        Me.pnlFind.Name = "pnlFind"
+        Me.pnlAcknowledgement.Name = "pnlAcknowledgement"
+        Me.gbAcknowledgement.Text = "gb Acknowledgement"
+        Me.gbAcknowledgement.Name = "gbAcknowledgement"
+        Me.butCancel.Text = "Cancel"
+        Me.butCancel.Name = "butCancel"
+        Me.butCancel.Size = New System.Drawing.Size(90, 26)
+        Me.butOk.Text = "Ok"
+        Me.butOk.Name = "butOk"
+        Me.butOk.Size = New System.Drawing.Size(90, 26)
+        Me.txtFourthQ.Name = "txtFourthQ"
+        Me.txtFourthQ.Size = New System.Drawing.Size(160, 22)
+        Me.txtThirdQ.Name = "txtThirdQ"
+        Me.txtThirdQ.Size = New System.Drawing.Size(160, 22)
+        Me.txtSecondQ.Name = "txtSecondQ"
+        Me.txtSecondQ.Size = New System.Drawing.Size(160, 22)
+        Me.txtFirstQ.Name = "txtFirstQ"
+        Me.txtFirstQ.Size = New System.Drawing.Size(160, 22)
+        Me.Label4.Text = "Label4"
+        Me.Label4.Name = "Label4"
+        Me.Label4.AutoSize = True
+        Me.Label3.Text = "Label3"
+        Me.Label3.Name = "Label3"
+        Me.Label3.AutoSize = True
+        Me.lblSecond.Text = "Second"
+        Me.lblSecond.Name = "lblSecond"
+        Me.lblSecond.AutoSize = True
+        Me.lblFirst.Text = "First"
+        Me.lblFirst.Name = "lblFirst"
+        Me.lblFirst.AutoSize = True
+        Me.GroupBox1.Text = "Group Box1"
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.cmbAndOr.Name = "cmbAndOr"
+        Me.cmbAndOr.Size = New System.Drawing.Size(160, 22)
+        Me.btnFind.Text = "Find"
+        Me.btnFind.Name = "btnFind"
+        Me.btnFind.Size = New System.Drawing.Size(90, 26)
+        Me.cmbfinddata2.Name = "cmbfinddata2"
+        Me.cmbfinddata2.Size = New System.Drawing.Size(160, 22)
+        Me.cmbfinddata1.Name = "cmbfinddata1"
+        Me.cmbfinddata1.Size = New System.Drawing.Size(160, 22)
+        Me.txtfinddata2.Name = "txtfinddata2"
+        Me.txtfinddata2.Size = New System.Drawing.Size(160, 22)
+        Me.txtfinddata1.Name = "txtfinddata1"
+        Me.txtfinddata1.Size = New System.Drawing.Size(160, 22)
+        Me.cmbwhere2.Name = "cmbwhere2"
+        Me.cmbwhere2.Size = New System.Drawing.Size(160, 22)
+        Me.cmbwhere1.Name = "cmbwhere1"
+        Me.cmbwhere1.Size = New System.Drawing.Size(160, 22)
+        Me.cmbField2.Name = "cmbField2"
+        Me.cmbField2.Size = New System.Drawing.Size(160, 22)
+        Me.cmbField1.Name = "cmbField1"
+        Me.cmbField1.Size = New System.Drawing.Size(160, 22)
+        Me.RadCommandBar1.Name = "RadCommandBar1"
+        Me.TlsCmbQuarter.Name = "TlsCmbQuarter"
+        Me.ToolStripLabel3.Text = "Tool Strip Label3"
+        Me.ToolStripLabel3.Name = "ToolStripLabel3"
+        Me.tlscmbAnnualOtherSection.Name = "tlscmbAnnualOtherSection"
+        Me.tlsBtnAnnualPrint.Text = "Btn Annual Print"
+        Me.tlsBtnAnnualPrint.Name = "tlsBtnAnnualPrint"
+        Me.tlsBtnAnnualPrint2.Text = "Btn Annual Print2"
+        Me.tlsBtnAnnualPrint2.Name = "tlsBtnAnnualPrint2"
+        Me.PrintForSelectedEmployeesToolStripMenuItem.Text = "Print For Selected Employees"
+        Me.PrintForSelectedEmployeesToolStripMenuItem.Name = "PrintForSelectedEmployeesToolStripMenuItem"
+        Me.PrintForAllEmployeesToolStripMenuItem.Text = "Print For All Employees"
+        Me.PrintForAllEmployeesToolStripMenuItem.Name = "PrintForAllEmployeesToolStripMenuItem"
+        Me.tlsBtnAcknowledgment.Text = "Btn Acknowledgment"
+        Me.tlsBtnAcknowledgment.Name = "tlsBtnAcknowledgment"
+        Me.ToolStripButton1.Text = "Tool Strip Button1"
+        Me.ToolStripButton1.Name = "ToolStripButton1"
+        Me.ToolStripButton3.Text = "Tool Strip Button3"
+        Me.ToolStripButton3.Name = "ToolStripButton3"
+        Me.ToolStripButton2.Text = "Tool Strip Button2"
+        Me.ToolStripButton2.Name = "ToolStripButton2"
+        Me.tlsBtnAnnualClose.Text = "Btn Annual Close"
+        Me.tlsBtnAnnualClose.Name = "tlsBtnAnnualClose"
+        Me.dgGridViewOrgEmp.Name = "dgGridViewOrgEmp"
+        Me.dgGridViewOrgEmp.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Controls.Add(Me.dgGridViewOrgEmp)
+        Dim flow1 As New System.Windows.Forms.FlowLayoutPanel()
+        flow1.AutoSize = True
+        flow1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        flow1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlFind.AutoSize = True
+        Me.pnlFind.MinimumSize = New System.Drawing.Size(200, 40)
+        flow1.Controls.Add(Me.pnlFind)
+        Me.pnlAcknowledgement.AutoSize = True
+        Me.pnlAcknowledgement.MinimumSize = New System.Drawing.Size(200, 40)
+        flow1.Controls.Add(Me.pnlAcknowledgement)
+        Me.Controls.Add(flow1)
+        Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Controls.Add(Me.RadCommandBar1)
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlFind.Controls.Add(Me.GroupBox1)
+        Me.gbAcknowledgement.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlAcknowledgement.Controls.Add(Me.gbAcknowledgement)
+        Dim flow2 As New System.Windows.Forms.FlowLayoutPanel()
+        flow2.AutoSize = True
+        flow2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        flow2.Dock = System.Windows.Forms.DockStyle.Fill
+        flow2.Controls.Add(Me.butCancel)
+        flow2.Controls.Add(Me.butOk)
+        flow2.Controls.Add(Me.txtFourthQ)
+        flow2.Controls.Add(Me.txtThirdQ)
+        flow2.Controls.Add(Me.txtSecondQ)
+        flow2.Controls.Add(Me.txtFirstQ)
+        flow2.Controls.Add(Me.Label4)
+        flow2.Controls.Add(Me.Label3)
+        flow2.Controls.Add(Me.lblSecond)
+        flow2.Controls.Add(Me.lblFirst)
+        Me.gbAcknowledgement.Controls.Add(flow2)
+        Dim flow3 As New System.Windows.Forms.FlowLayoutPanel()
+        flow3.AutoSize = True
+        flow3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        flow3.Dock = System.Windows.Forms.DockStyle.Fill
+        flow3.Controls.Add(Me.cmbAndOr)
+        flow3.Controls.Add(Me.btnFind)
+        flow3.Controls.Add(Me.cmbfinddata2)
+        flow3.Controls.Add(Me.cmbfinddata1)
+        flow3.Controls.Add(Me.txtfinddata2)
+        flow3.Controls.Add(Me.txtfinddata1)
+        flow3.Controls.Add(Me.cmbwhere2)
+        flow3.Controls.Add(Me.cmbwhere1)
+        flow3.Controls.Add(Me.cmbField2)
+        flow3.Controls.Add(Me.cmbField1)
+        Me.GroupBox1.Controls.Add(flow3)
+        Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
+        Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
+        Me.CommandBarStripElement1.Items.Add(Me.TlsCmbQuarter)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripLabel3)
+        Me.CommandBarStripElement1.Items.Add(Me.tlscmbAnnualOtherSection)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsBtnAnnualPrint)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsBtnAnnualPrint2)
+        Me.tlsBtnAnnualPrint2.Items.Add(Me.PrintForSelectedEmployeesToolStripMenuItem)
+        Me.tlsBtnAnnualPrint2.Items.Add(Me.PrintForAllEmployeesToolStripMenuItem)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsBtnAcknowledgment)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton3)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsBtnAnnualClose)
+        For Each c As Object In {Me.cmbField1, Me.cmbField2} : c.Items.AddRange(New String() {"--Select Field--", "Deductee's Name", "PAN Number", "Deductee's Code", "Deductee's Type"}) : Next
+        Me.cmbAndOr.Items.AddRange(New String() {"", "And", "Or"})
+        Me.ClientSize = New System.Drawing.Size(900, 600)
+        Me.Name = "frmAnnualQuarterReturns"
+        Me.Text = "Form 16A / 27D"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

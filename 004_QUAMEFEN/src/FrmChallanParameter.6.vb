@@ -38,7 +38,7 @@ Partial Public Class FrmChallanParameter
         Dim Style As Int32 = NativeWinAPI.GetWindowLong(Me.Handle, NativeWinAPI.GWL_EXSTYLE)
         Style = Style Or NativeWinAPI.WS_EX_COMPOSITED
         NativeWinAPI.SetWindowLong(Me.Handle, NativeWinAPI.GWL_EXSTYLE, Style)
-        AddHandler DirectCast(RadCommandBar1.CustomizeContextMenu, Telerik.WinControls.RadItemsPopupControl).DropDownOpening, AddressOf Me.CustomizeContextMenu_DropDownOpening
+        AddHandler DirectCast(RadCommandBar1.CustomizeContextMenu, Telerik.WinControls.UI.RadItemsPopupControl).DropDownOpening, AddressOf Me.CustomizeContextMenu_DropDownOpening
 
     End Sub
     Private Sub CustomizeContextMenu_DropDownOpening(sender As Object, e As CancelEventArgs)

@@ -23,7 +23,7 @@ Partial Public Class FrmChallanParameter
     ''' A table without one gets columns "column 1".."column N" and one row per &lt;tr&gt; after the
     ''' first.
     ''' </summary>
-    Private Function ConvertHTMLToDataList(HTML As String, Optional IsResult As Boolean = False) As DataSet
+    Friend Shared Function ConvertHTMLToDataList(HTML As String, Optional IsResult As Boolean = False) As DataSet
         Dim ds = New DataSet()
         Dim dt As DataTable = New DataTable()
         Dim row As DataRow

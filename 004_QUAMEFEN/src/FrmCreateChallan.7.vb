@@ -86,7 +86,6 @@ Partial Public Class FrmCreateChallan
     End Sub
 
     ''Converts the form to image.
-    Private Declare Unicode Function BitBlt Lib "gdi32.DLL" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
     ''' <summary>
     ''' Copies the form's client area into a new bitmap with a GDI BitBlt; &amp;HCC0020 is the

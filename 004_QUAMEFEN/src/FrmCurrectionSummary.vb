@@ -503,7 +503,7 @@ Public Class FrmCurrectionSummary
 
             Catch ex As Exception
                 Dim st As String
-                st = getErrorMsg()
+                getErrorMsg()
                 releaseObject(objsheet)
                 releaseObject(objBk)
                 releaseObject(objApp)

@@ -348,7 +348,7 @@ Partial Public Class FrmDeducteeMaster
     ''' Stacks the employee group under GroupBox2, or pulls GroupBox2 up under the contact row when
     ''' the group is hidden. It then sizes the form to end 30 pixels below the buttons panel.
     ''' </summary>
-    Private Sub GroupBoxEmployeeInfo_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBoxEmployeeInfo_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBoxEmployeeInfo.VisibleChanged
         If GroupBoxEmployeeInfo.Visible Then
             GroupBoxEmployeeInfo.Top = GroupBox2.Top + GroupBox2.Height
             PanelSaveCancel.Top = GroupBoxEmployeeInfo.Top + GroupBoxEmployeeInfo.Height + 20

@@ -130,20 +130,20 @@ Partial Public Class FrmDeducteeMaster
         End Try
     End Sub
 
-    Private Sub txtDesigOfEmp_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtDesigOfEmp_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDesigOfEmp.KeyPress
         ' Enter (13) moves focus on to the joining date.
         If Asc(e.KeyChar) = 13 Then
             DTP_WithCurrentEmplr.Focus()
         End If
     End Sub
 
-    Private Sub TextBoxPIN_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBoxPIN_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBoxPIN.KeyPress
         ' Only digits and Backspace (8) are accepted from the keyboard.
         If (Char.IsNumber(e.KeyChar) = True Or Asc(e.KeyChar) = 8) = False Then
             e.Handled = True
         End If
     End Sub
-    Private Sub TextBoxPANNo_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBoxPANNo_TextChanged(sender As Object, e As EventArgs) Handles TextBoxPANNo.TextChanged
         If TextBoxPANNo.Text = "" Then
             Panhelp.Text = "F"
         Else
@@ -240,7 +240,7 @@ Partial Public Class FrmDeducteeMaster
 
     End Sub
 
-    Private Sub TextBoxPANNo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub TextBoxPANNo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDetucteeCode.Validating, txtName.Validating, TextBoxPANNo.Validating, txtEmailOfDeductee.Validating, txtDesigOfEmp.Validating, TextBoxPIN.Validating
         Try
             Dim txt As RadTextBox = CType(sender, RadTextBox)
 
@@ -323,13 +323,13 @@ Partial Public Class FrmDeducteeMaster
 
     End Sub
 
-    Private Sub DTP_DOB_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub DTP_DOB_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DTP_DOB.KeyPress
         If Asc(e.KeyChar) = 13 Then
             cmbGenderOfDeductee.Focus()
         End If
     End Sub
 
-    Private Sub DTP_DOB_Validated(sender As Object, e As EventArgs)
+    Private Sub DTP_DOB_Validated(sender As Object, e As EventArgs) Handles DTP_DOB.Validated
         ' The birth date must be before now and before the joining date. Recipient-only deductees
         ' skip this rule.
         If DTP_DOB.Value >= Now Or DTP_DOB.Value >= DTP_WithCurrentEmplr.Value Then
@@ -345,7 +345,7 @@ Partial Public Class FrmDeducteeMaster
         End If
     End Sub
 
-    Private Sub DTP_DOB_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DTP_DOB_ValueChanged(sender As Object, e As EventArgs) Handles DTP_DOB.ValueChanged
         Try
 
             ' While the form first loads, date changes are not copied back into objDeductee.
@@ -360,7 +360,7 @@ Partial Public Class FrmDeducteeMaster
         End Try
     End Sub
 
-    Private Sub DTP_WithCurrentEmplr_Validated(sender As Object, e As EventArgs)
+    Private Sub DTP_WithCurrentEmplr_Validated(sender As Object, e As EventArgs) Handles DTP_WithCurrentEmplr.Validated
         If TextBox1.Text <> "" Then
             ' Non-empty TextBox1 text replaces the birth date before the comparison.
             DTP_DOB.Value = CDate(TextBox1.Text)
@@ -381,7 +381,7 @@ Partial Public Class FrmDeducteeMaster
         End If
     End Sub
 
-    Private Sub DTP_WithCurrentEmplr_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DTP_WithCurrentEmplr_ValueChanged(sender As Object, e As EventArgs) Handles DTP_WithCurrentEmplr.ValueChanged
         Try
             If FirstTimeLoad = False Then
                 If RdbRecipient.Checked = True Then
@@ -492,7 +492,7 @@ Partial Public Class FrmDeducteeMaster
 
     End Function
 
-    Private Sub cmbGenderOfDeductee_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub cmbGenderOfDeductee_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cmbGenderOfDeductee.KeyPress
 
         If Asc(e.KeyChar) = 13 Then
             txtDesigOfEmp.Focus()
@@ -501,7 +501,7 @@ Partial Public Class FrmDeducteeMaster
         End If
     End Sub
 
-    Private Sub cmbGenderOfDeductee_Leave(sender As Object, e As EventArgs)
+    Private Sub cmbGenderOfDeductee_Leave(sender As Object, e As EventArgs) Handles cmbGenderOfDeductee.Leave
         ' Leaving the gender box always moves focus to RadioButton1, whatever the way it was left.
         RadioButton1.Focus()
 

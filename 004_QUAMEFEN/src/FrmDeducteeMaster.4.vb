@@ -566,7 +566,7 @@ Partial Public Class FrmDeducteeMaster
         Dim exStyle As Integer = NativeWinAPI.GetWindowLong(Me.Handle, NativeWinAPI.GWL_EXSTYLE)
         exStyle = exStyle Or NativeWinAPI.WS_EX_COMPOSITED
         NativeWinAPI.SetWindowLong(Me.Handle, NativeWinAPI.GWL_EXSTYLE, exStyle)
-        Telerik.WinControls.ThemeResolutionService.LoadPackageFile(Application.StartupPath & "\ValrelixETDS.tssp")
+        Telerik.WinControls.ThemeResolutionService.LoadPackageFile(System.Windows.Forms.Application.StartupPath & "\ValrelixETDS.tssp")
         ' The theme is set for the whole application, not just this form.
         Telerik.WinControls.ThemeResolutionService.ApplicationThemeName = "ValrelixETDS"
     End Sub

@@ -3,7 +3,7 @@ Imports Telerik.WinControls.UI
 Partial Public Class FrmDeducteeMaster
     Inherits Telerik.WinControls.UI.RadForm
 
-    Private Sub CmbRecipientType_SelectedIndexChanged(sender As Object, e As Data.PositionChangedEventArgs)
+    Private Sub CmbRecipientType_SelectedIndexChanged(sender As Object, e As Data.PositionChangedEventArgs) Handles CmbRecipientType.SelectedIndexChanged
         ' Extra address, contact and tax-ID fields are toggled only when the PAN is blank or one
         ' of the placeholders. With a real PAN their visibility stays as it was. Option Compare
         ' Text makes these comparisons case-insensitive.

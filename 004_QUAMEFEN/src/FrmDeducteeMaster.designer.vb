@@ -1553,4 +1553,35 @@ Partial Class FrmDeducteeMaster
 
     End Sub
 
+    Friend WithEvents Label45 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label9 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label13 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Panhelp As Telerik.WinControls.UI.RadButton
+    Friend WithEvents PanelDeducteeType As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label16 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label17 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label18 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label19 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label11 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label20 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LabelDeducteeType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label23 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label7 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label2 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label6 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label3 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label4 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label5 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label8 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label21 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label15 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label14 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label12 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label10 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents BtnSave As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Label22 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents BtnCancel As Telerik.WinControls.UI.RadButton
+    Private components As System.ComponentModel.IContainer
 End Class

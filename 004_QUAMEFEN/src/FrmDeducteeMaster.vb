@@ -50,14 +50,13 @@ Friend WithEvents LstError As Telerik.WinControls.UI.RadGridView
     Friend WithEvents lblEmpRef As Telerik.WinControls.UI.RadLabel
     Friend WithEvents txtEmpRefPPO As Telerik.WinControls.UI.RadTextBox
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancel.Click
         ' The list screen is re-enabled before this form closes.
         FrmEditDeductee.Enabled = True
         Me.Close()
     End Sub
     Private Sub FrmDeducteeMaster_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Clslogger.LogInfo("Leaving FrmDeducteeMaster ")
-        Me.Dispose()
     End Sub
     Private Sub FrmDeducteeMaster_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Close()

@@ -18,108 +18,108 @@ Partial Public Class FrmDeducteeMaster15GH
                 Case 2020
                     ' DateDiff(Day, a, b) > 0 means b is later than a. This first band is a birth
                     ' date before the earlier cutoff.
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1941") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1941")) > 0) Then
                         dtflag = False
                     End If
                     ' This is the middle band: on or after the earlier cutoff and before the later
                     ' one. For example, in 2020 a birth date in mid-1950 is after 1941 and before
                     ' 1961, so only this test matches.
-                    If (DateDiff(DateInterval.Day, "02/04/1941", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1961") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("02/04/1941"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1961")) > 0) Then
                         dtflag = False
                     End If
                     ' This is the last band: on or after the later cutoff, because "not less than
                     ' zero" includes the cutoff day itself.
-                    If Not (DateDiff(DateInterval.Day, "01/04/1961", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1961"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2019
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1940") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1940")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "02/04/1940", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1960") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("02/04/1940"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1960")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1960", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1960"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2018
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1939") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1939")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "02/04/1939", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1959") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("02/04/1939"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1959")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1959", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1959"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2017
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1938") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1938")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "02/04/1938", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1958") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("02/04/1938"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1958")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1958", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1958"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2016
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1937") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1937")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "02/04/1937", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1957") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("02/04/1937"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1957")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1957", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1957"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2015
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1936") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1936")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "01/04/1936", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1956") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("01/04/1936"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1956")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1956", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1956"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2014
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1935") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1935")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "01/04/1935", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1955") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("01/04/1935"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1955")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1955", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1955"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2013
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1934") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1934")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "01/04/1934", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1954") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("01/04/1934"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1954")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1954", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1954"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2012
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1933") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1933")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "01/04/1933", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1953") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("01/04/1933"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1953")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1953", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1953"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
                 Case 2011
-                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1932") > 0) Then
+                    If (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1932")) > 0) Then
                         dtflag = False
                     End If
-                    If (DateDiff(DateInterval.Day, "01/04/1932", DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1952") > 0) Then
+                    If (DateDiff(DateInterval.Day, CDate("01/04/1932"), DTP_DOB.Value) >= 0) And (DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1952")) > 0) Then
                         dtflag = False
                     End If
-                    If Not (DateDiff(DateInterval.Day, "01/04/1952", DTP_DOB.Value) < 0) Then
+                    If Not (DateDiff(DateInterval.Day, CDate("01/04/1952"), DTP_DOB.Value) < 0) Then
                         dtflag = False
                     End If
             End Select

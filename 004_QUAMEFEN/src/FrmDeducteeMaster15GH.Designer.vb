@@ -1263,4 +1263,44 @@ Partial Class FrmDeducteeMaster15GH
 
     End Sub
 
+    Friend WithEvents Panhelp As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Label23 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPageViewPage1 As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadPageView2 As Telerik.WinControls.UI.RadPageView
+    Friend WithEvents RadPageViewPage2 As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents CM1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents Label20 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label19 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label18 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label17 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label16 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadTitleBar1 As Telerik.WinControls.UI.RadTitleBar
+    Friend WithEvents Label1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CmbState As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadPanel1 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents Label7 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label6 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label2 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label21 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LabelDeducteeType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label11 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CmbRecipientType As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LabelRecipientType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents PanelDeducteeType As System.Windows.Forms.Panel
+    Friend WithEvents PanelSaveCancel As System.Windows.Forms.Panel
+    Friend WithEvents BtnSave As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadButton1 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Label22 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents BtnCancel As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Label9 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label13 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblDedStdCodeWithPhoneNo As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblDedResidentialStatus As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents RdbForm15G As System.Windows.Forms.RadioButton
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
 End Class

@@ -39,7 +39,6 @@ Partial Public Class FrmDeducteeMaster15GH
     End Sub
     Private Sub FrmDeducteeMaster15GH_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Clslogger.LogInfo("Leaving FrmDeducteeMaster15GH ")
-        Me.Dispose()
     End Sub
     Private Sub FrmDeducteeMaster15GH_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Close()

@@ -67,117 +67,117 @@ Partial Public Class FrmDeducteeMasterRevised
                 ' RadioButton2.
                 Case 2018
                     '1/4/1939 to 1/4/1959
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1939") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1939")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "02/04/1939", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1959") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("02/04/1939"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1959")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
                     ' This matches birth dates on or after the upper boundary, which are the
                     ' latest births.
-                    If DateDiff(DateInterval.Day, "01/04/1959", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1959"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
 
                 Case 2017
                     '1/4/1938 to 1/4/1958
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1938") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1938")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "02/04/1938", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1958") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("02/04/1938"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1958")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1958", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1958"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
                 Case 2016
                     '1/4/1937 to 1/4/1957
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "02/04/1937") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("02/04/1937")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "02/04/1937", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1957") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("02/04/1937"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1957")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1957", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1957"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
                 Case 2015
                     '1/4/1936 to 1/4/1956
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1936") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1936")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1936", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1956") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1936"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1956")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1956", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1956"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
                 Case 2014
                     '1/4/1935 to 1/4/1955
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1935") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1935")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1935", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1955") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1935"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1955")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1955", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1955"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
                 Case 2013
                     '1/4/1934 to 1/4/1954
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1934") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1934")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1934", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1954") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1934"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1954")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1954", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1954"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
 
                 Case 2012
                     '1/4/1933 to 1/4/1953
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1933") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1933")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1933", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1953") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1933"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1953")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1953", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1953"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If
                 Case 2011
                     '1/4/1932 to 1/4/1952
-                    If DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1932") > 0 Then
+                    If DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1932")) > 0 Then
                         dtflagRevised = False
                         RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1932", DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, "01/04/1952") > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1932"), DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, DTP_DOB.Value, CDate("01/04/1952")) > 0 Then
                         dtflagRevised = False
                         RadioButton2.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, "01/04/1952", DTP_DOB.Value) >= 0 Then
+                    If DateDiff(DateInterval.Day, CDate("01/04/1952"), DTP_DOB.Value) >= 0 Then
                         dtflagRevised = False
                         RadioButton1.Checked = True
                     End If

@@ -1350,4 +1350,51 @@ Partial Class FrmDeducteeMasterRevised
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents components As System.ComponentModel.Container
+    Friend WithEvents Label23 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label20 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label19 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label18 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label17 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label16 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDetucteeCode As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label7 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label6 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label2 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label3 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label4 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbGenderOfDeductee As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents txtDesigOfEmp As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label5 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents DTP_WithCurrentEmplr As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label8 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LabelDeducteeType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents GroupBoxEmployeeInfo As Telerik.WinControls.UI.RadGroupBox
+    Friend WithEvents Label15 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label14 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label12 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtFatherName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label10 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtEmailOfDeductee As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Label11 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LabelRecipientType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents PanelDeducteeType As System.Windows.Forms.Panel
+    Friend WithEvents RdbEmployee As System.Windows.Forms.RadioButton
+    Friend WithEvents RdbRecipient As System.Windows.Forms.RadioButton
+    Friend WithEvents RdbRecipientandemp As System.Windows.Forms.RadioButton
+    Friend WithEvents PanelSaveCancel As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label21 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents BtnCancel As Telerik.WinControls.UI.RadButton
+    Friend WithEvents BtnSave As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Label45 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label9 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label13 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Panhelp As Telerik.WinControls.UI.RadButton
 End Class

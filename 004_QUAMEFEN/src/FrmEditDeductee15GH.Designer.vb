@@ -14,6 +14,137 @@ Partial Class FrmEditDeductee15GH
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    'Written from the field list and the handlers (the designer code was not in the repository).
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.RadCommandBar1 = New Telerik.WinControls.UI.RadCommandBar()
+        Me.CommandBarRowElement1 = New Telerik.WinControls.UI.CommandBarRowElement()
+        Me.CommandBarStripElement1 = New Telerik.WinControls.UI.CommandBarStripElement()
+        Me.TlsNewDed = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "TlsNewDed", .Text = "New"}
+        Me.TlsEditDed = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "TlsEditDed", .Text = "Edit"}
+        Me.TlsDeleteDed = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "TlsDeleteDed", .Text = "Delete"}
+        Me.TlsBtnFind = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "TlsBtnFind", .Text = "Find"}
+        Me.ToolStripButtonRefresh = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "ToolStripButtonRefresh", .Text = "Refresh"}
+        Me.TlsBtnPrint = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "TlsBtnPrint", .Text = "Print"}
+        Me.ToolStripButton2 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "ToolStripButton2", .Text = "Change Type"}
+        Me.TlsDrpDownImport = New Telerik.WinControls.UI.CommandBarDropDownButton() With {.Name = "TlsDrpDownImport", .Text = "Import"}
+        Me.Deductee15GToolStripMenuItem1 = New Telerik.WinControls.UI.RadMenuItem("Form 15G") With {.Name = "Deductee15GToolStripMenuItem1"}
+        Me.Deductee15HToolStripMenuItem1 = New Telerik.WinControls.UI.RadMenuItem("Form 15H") With {.Name = "Deductee15HToolStripMenuItem1"}
+        Me.TlsDrpDownExport = New Telerik.WinControls.UI.CommandBarDropDownButton() With {.Name = "TlsDrpDownExport", .Text = "Export"}
+        Me.Exp15GToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem("Form 15G") With {.Name = "Exp15GToolStripMenuItem"}
+        Me.Exp15GWithDataToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem("With Data") With {.Name = "Exp15GWithDataToolStripMenuItem"}
+        Me.Exp15GStructureToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem("Structure") With {.Name = "Exp15GStructureToolStripMenuItem"}
+        Me.Exp15HToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem("Form 15H") With {.Name = "Exp15HToolStripMenuItem"}
+        Me.Exp15HWithDataToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem("With Data") With {.Name = "Exp15HWithDataToolStripMenuItem"}
+        Me.Exp15HStructureToolStripMenuItem = New Telerik.WinControls.UI.RadMenuItem("Structure") With {.Name = "Exp15HStructureToolStripMenuItem"}
+        Me.CommandBarButton1 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton1", .Text = "Active Deductees"}
+        Me.CommandBarButton3 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton3", .Text = "Attach Files"}
+        Me.ToolStripButton1 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "ToolStripButton1", .Text = "Close"}
+        Me.CommandBarButton2 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton2", .Text = "Exit"}
+        Me.CommandBarButtonCopyMaster = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButtonCopyMaster", .Text = "Copy From Deductee Master"}
+        Me.CommandBarRowElement2 = New Telerik.WinControls.UI.CommandBarRowElement()
+        Me.CommandBarRowElement3 = New Telerik.WinControls.UI.CommandBarRowElement()
+        Me.btnCopyMaster = New Telerik.WinControls.UI.RadButton() With {.Name = "btnCopyMaster", .Text = "Copy"}
+        Me.PanelFind = New System.Windows.Forms.Panel()
+        Me.GenerateSelectionQuery1 = New WindowsControlLibrary1.GenerateSelectionQuery()
+        Me.Button1 = New Telerik.WinControls.UI.RadButton()
+        Me.Label1 = New Telerik.WinControls.UI.RadLabel()
+        Me.Dgv_Deductee = New Telerik.WinControls.UI.RadGridView()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.Label2 = New Telerik.WinControls.UI.RadLabel()
+        Me.CmbDeducteeType = New Telerik.WinControls.UI.RadDropDownList()
+        Me.CbxAll = New Telerik.WinControls.UI.RadCheckBox()
+        Me.btnClose = New Telerik.WinControls.UI.RadButton()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label3 = New Telerik.WinControls.UI.RadLabel()
+        Me.CmbSearch = New Telerik.WinControls.UI.RadDropDownList()
+        Me.txtSearch = New Telerik.WinControls.UI.RadTextBox()
+        Me.BtnGo = New Telerik.WinControls.UI.RadButton()
+        Me.LstDedType = New Telerik.WinControls.UI.RadGridView()
+        Me.SuspendLayout()
+        '
+        'RadCommandBar1
+        '
+        Me.RadCommandBar1.Name = "RadCommandBar1"
+        Me.CommandBarStripElement1.Name = "CommandBarStripElement1"
+        Me.TlsDrpDownImport.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Deductee15GToolStripMenuItem1, Me.Deductee15HToolStripMenuItem1})
+        Me.Exp15GToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Exp15GWithDataToolStripMenuItem, Me.Exp15GStructureToolStripMenuItem})
+        Me.Exp15HToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Exp15HWithDataToolStripMenuItem, Me.Exp15HStructureToolStripMenuItem})
+        Me.TlsDrpDownExport.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Exp15GToolStripMenuItem, Me.Exp15HToolStripMenuItem})
+        Me.CommandBarStripElement1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TlsNewDed, Me.TlsEditDed, Me.TlsDeleteDed, Me.TlsBtnFind, Me.ToolStripButtonRefresh, Me.TlsBtnPrint, Me.ToolStripButton2, Me.TlsDrpDownImport, Me.TlsDrpDownExport, Me.CommandBarButtonCopyMaster, Me.CommandBarButton1, Me.CommandBarButton3, Me.ToolStripButton1, Me.CommandBarButton2})
+        Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
+        Me.RadCommandBar1.Rows.AddRange(Me.CommandBarRowElement1, Me.CommandBarRowElement2, Me.CommandBarRowElement3)
+        '
+        'PanelFind: the search strip (GenerateSelectionQuery1 and its Find button)
+        '
+        Me.GenerateSelectionQuery1.Name = "GenerateSelectionQuery1"
+        Me.GenerateSelectionQuery1.Location = New System.Drawing.Point(3, 3)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Text = "Find"
+        Me.Button1.SetBounds(610, 5, 80, 24)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "X"
+        Me.Label1.SetBounds(700, 8, 20, 18)
+        Me.PanelFind.Name = "PanelFind"
+        Me.PanelFind.SetBounds(0, 40, 900, 36)
+        Me.PanelFind.Visible = False
+        Me.PanelFind.Controls.AddRange(New System.Windows.Forms.Control() {Me.GenerateSelectionQuery1, Me.Button1, Me.Label1})
+        '
+        'Dgv_Deductee
+        '
+        Me.Dgv_Deductee.Name = "Dgv_Deductee"
+        Me.Dgv_Deductee.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Dgv_Deductee.ReadOnly = True
+        '
+        'Panel1: change of deductee type for the ticked rows of LstDedType
+        '
+        Me.Label3.Name = "Label3" : Me.Label3.Text = "Search by" : Me.Label3.SetBounds(4, 8, 60, 18)
+        Me.CmbSearch.Name = "CmbSearch" : Me.CmbSearch.SetBounds(70, 5, 120, 22)
+        Me.CmbSearch.Items.AddRange(New String() {"All", "Name", "PAN", "Type"})
+        Me.txtSearch.Name = "txtSearch" : Me.txtSearch.SetBounds(196, 5, 160, 22)
+        Me.BtnGo.Name = "BtnGo" : Me.BtnGo.Text = "Go" : Me.BtnGo.SetBounds(362, 5, 50, 24)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel2.Height = 34
+        Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label3, Me.CmbSearch, Me.txtSearch, Me.BtnGo})
+        Me.LstDedType.Name = "LstDedType"
+        Me.LstDedType.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LstDedType.AllowAddNewRow = False
+        Me.LstDedType.Columns.Add(New Telerik.WinControls.UI.GridViewCheckBoxColumn() With {.Name = "Select", .HeaderText = ""})
+        Me.LstDedType.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "DeducteeName", .HeaderText = "Name", .Width = 180})
+        Me.LstDedType.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "PAN", .HeaderText = "PAN", .Width = 100})
+        Me.LstDedType.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "DeducteeType", .HeaderText = "Type", .Width = 90})
+        Me.LstDedType.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "DeducteeID", .HeaderText = "ID", .IsVisible = False})
+        Me.Label2.Name = "Label2" : Me.Label2.Text = "Change to" : Me.Label2.SetBounds(4, 8, 60, 18)
+        Me.CmbDeducteeType.Name = "CmbDeducteeType" : Me.CmbDeducteeType.SetBounds(70, 5, 110, 22)
+        Me.CmbDeducteeType.Items.AddRange(New String() {"Form 15G", "Form 15H"})
+        Me.CbxAll.Name = "CbxAll" : Me.CbxAll.Text = "Select all" : Me.CbxAll.SetBounds(190, 7, 80, 18)
+        Me.btnClose.Name = "btnClose" : Me.btnClose.Text = "Close" : Me.btnClose.SetBounds(356, 5, 70, 24)
+        Me.btnCopyMaster.SetBounds(432, 5, 70, 24)
+        Dim PnlTypeButtons As New System.Windows.Forms.Panel() With {.Dock = System.Windows.Forms.DockStyle.Bottom, .Height = 34}
+        PnlTypeButtons.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label2, Me.CmbDeducteeType, Me.CbxAll, Me.btnCopyMaster, Me.btnClose})
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel1.SetBounds(223, 80, 520, 380)
+        Me.Panel1.Visible = False
+        Me.Panel1.Controls.Add(Me.LstDedType)
+        Me.Panel1.Controls.Add(Me.Panel2)
+        Me.Panel1.Controls.Add(PnlTypeButtons)
+        '
+        'FrmEditDeductee
+        '
+        Me.ClientSize = New System.Drawing.Size(1000, 560)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Dgv_Deductee)
+        Me.Controls.Add(Me.PanelFind)
+        Me.Controls.Add(Me.RadCommandBar1)
+        Me.KeyPreview = True
+        Me.Name = "FrmEditDeductee15GH"
+        Me.Text = "Form 15G/15H Deductees"
+        Me.ResumeLayout(False)
+    End Sub
+
     Friend WithEvents Button1 As Telerik.WinControls.UI.RadButton
     Friend WithEvents GenerateSelectionQuery1 As WindowsControlLibrary1.GenerateSelectionQuery
     Friend WithEvents PanelFind As System.Windows.Forms.Panel

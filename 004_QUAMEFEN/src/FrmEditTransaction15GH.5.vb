@@ -216,7 +216,7 @@ Partial Public Class FrmEditTransaction15GH
             dtAllDedDetails.TableName = "TableAllDed"
 
         Catch ex As Exception
-            Dim errType As String = getErrorMsg()
+            getErrorMsg()
             Clslogger.LogInfo(ex)
 
         Finally

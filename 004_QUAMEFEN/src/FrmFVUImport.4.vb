@@ -100,7 +100,7 @@ Partial Public Class FrmFVUImport
                 Dim obj1 As New OrgDetailsWithDeducteeToInsertInDB
                 obj1.InsertIntoDatabase(Me.TextBox1.Text)
                 Me.BtnClose.Enabled = True
-                ProgressBar.Close()
+                FrmProgress.Close()
                 ShowMessage("File has been imported Successfully", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                 ShowMessage("Some Data may not correct or missing in Authorised person / Deductee details, Kindly make correction", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                 Me.Close()
@@ -178,7 +178,7 @@ Partial Public Class FrmFVUImport
                     End Try
                 Else
 
-                    ProgressBar.Close() '---28/04/2021
+                    FrmProgress.Close() '---28/04/2021
                     ShowMessage("Error in Import", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
 
                 End If
@@ -197,7 +197,7 @@ Partial Public Class FrmFVUImport
             End If
         Catch ex As Exception
             Me.BtnClose.Enabled = True
-            ProgressBar.Close()
+            FrmProgress.Close()
             Clslogger.LogInfo(ex)
         End Try
     End Sub
@@ -277,7 +277,7 @@ Partial Public Class FrmFVUImport
         str4 = str4 & " where Orgid='" & Replace(qr, "'", "''") & "' and FinYear =" & CInt(gCurrentFinyear) & " and Quarter = 'Q" & Replace(CStr(QuarterARR), "'", "''") & "' "
         str4 = str4 & " and FormCode='" & Replace(SFormCode, "'", "''") & "' and TanNo='" & Replace(OrgTanrrr.ToString, "'", "''") & "' and orgdate=CONVERT(datetime, '" & Format(CDate(sOFilingDate), "MM/dd/yyyy") & "', 120) "
 
-        Dim dr As Data.OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader
         dr = ClsDLDataManager.getDataReader(str4)
         Try
             ' Only the first matching row is examined.

@@ -22,7 +22,7 @@ Partial Public Class FrmImportExcel
         ' Edit mode and the export button are reset on every load.
         eMode = False
         btnExportexcel.Visible = False
-        modCommon.UpdateStateName()
+        frmGuruji.UpdateStatesList()
         templateType = sImpType.ToUpper()
         Try
 
@@ -257,8 +257,8 @@ Partial Public Class FrmImportExcel
     End Function
 
     Private Function CreateDateColumn(ByVal HeaderText As String, ByVal DataPropertyName As String, ByVal MaxInputLength As Integer, _
-                                   ByVal ValueType As System.Type, ByVal isReadOnly As Boolean, ByVal Width As Integer, _
-                                  ByVal pattern As String, Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewDateTimeColumn
+                                   Optional ByVal ValueType As System.Type = Nothing, Optional ByVal isReadOnly As Boolean = False, Optional ByVal Width As Integer = -1, _
+                                  Optional ByVal pattern As String = "", Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewDateTimeColumn
         Dim otxtColumn As New Telerik.WinControls.UI.GridViewDateTimeColumn()
         ' This test relies on Option Compare Text, which makes = ignore case, so "float", "FLOAT"
         ' and "Float" all match even after ToUpper. Under binary comparison this branch would
@@ -281,8 +281,8 @@ Partial Public Class FrmImportExcel
     End Function
 
     Private Function CreateCheckColumn(ByVal HeaderText As String, ByVal DataPropertyName As String, ByVal MaxInputLength As Integer, _
-                                ByVal ValueType As System.Type, ByVal isReadOnly As Boolean, ByVal Width As Integer, _
-                                 ByVal pattern As String, Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewCheckBoxColumn
+                                Optional ByVal ValueType As System.Type = Nothing, Optional ByVal isReadOnly As Boolean = False, Optional ByVal Width As Integer = -1, _
+                                 Optional ByVal pattern As String = "", Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewCheckBoxColumn
         Dim otxtColumn As New Telerik.WinControls.UI.GridViewCheckBoxColumn
         If pattern.ToUpper = "float" Then
             pattern = "^([0-9]|[,])*$"
@@ -295,8 +295,8 @@ Partial Public Class FrmImportExcel
     End Function
 
     Private Function CreateNumColumn(ByVal HeaderText As String, ByVal DataPropertyName As String, ByVal MaxInputLength As Integer, _
-                           ByVal ValueType As System.Type, ByVal isReadOnly As Boolean, ByVal Width As Integer, _
-                            ByVal pattern As String, Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewDecimalColumn
+                           Optional ByVal ValueType As System.Type = Nothing, Optional ByVal isReadOnly As Boolean = False, Optional ByVal Width As Integer = -1, _
+                            Optional ByVal pattern As String = "", Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewDecimalColumn
         Dim otxtColumn As New Telerik.WinControls.UI.GridViewDecimalColumn
         If pattern.ToUpper = "float" Then
             pattern = "^([0-9]|[,])*$"
@@ -312,8 +312,8 @@ Partial Public Class FrmImportExcel
     End Function
 
     Private Function createTextColumn(ByVal HeaderText As String, ByVal DataPropertyName As String, ByVal MaxInputLength As Integer, _
-                                      ByVal ValueType As System.Type, ByVal isReadOnly As Boolean, ByVal Width As Integer, _
-                                       ByVal pattern As String, Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewTextBoxColumn
+                                      Optional ByVal ValueType As System.Type = Nothing, Optional ByVal isReadOnly As Boolean = False, Optional ByVal Width As Integer = -1, _
+                                       Optional ByVal pattern As String = "", Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As Telerik.WinControls.UI.GridViewTextBoxColumn
         Dim otxtColumn As New Telerik.WinControls.UI.GridViewTextBoxColumn
         If pattern.ToUpper = "float" Then
             pattern = "^([0-9]|[,])*$"

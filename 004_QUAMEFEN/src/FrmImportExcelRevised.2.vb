@@ -67,7 +67,7 @@ Partial Public Class FrmImportExcelRevised
     Private Function createComboBoxColumn(ByVal HeaderText As String,
                   ByVal DataPropertyName As String,
                   ByVal DropDownWidth As Integer,
-                  ByVal ValueType As Type,
+                  Optional ByVal ValueType As Type = Nothing,
                   Optional ByVal isNumber As Boolean = False) As GridViewComboBoxColumn
         Dim columnDropdown As New Telerik.WinControls.UI.GridViewComboBoxColumn
         columnDropdown.HeaderText = HeaderText
@@ -190,10 +190,10 @@ Partial Public Class FrmImportExcelRevised
     Private Function CreateDateColumn(ByVal HeaderText As String,
                   ByVal DataPropertyName As String,
                   ByVal MaxInputLength As Integer,
-                  ByVal ValueType As Type,
-                  ByVal isReadOnly As Boolean,
-                  ByVal Width As Integer,
-                  ByVal pattern As String,
+                  Optional ByVal ValueType As Type = Nothing,
+                  Optional ByVal isReadOnly As Boolean = False,
+                  Optional ByVal Width As Integer = -1,
+                  Optional ByVal pattern As String = "",
                     Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As GridViewDateTimeColumn
         Dim column As New Telerik.WinControls.UI.GridViewDateTimeColumn
 
@@ -224,10 +224,10 @@ Partial Public Class FrmImportExcelRevised
     Private Function CreateCheckColumn(ByVal HeaderText As String,
                   ByVal DataPropertyName As String,
                   ByVal MaxInputLength As Integer,
-                  ByVal ValueType As Type,
-                  ByVal isReadOnly As Boolean,
-                  ByVal Width As Integer,
-                  ByVal pattern As String,
+                  Optional ByVal ValueType As Type = Nothing,
+                  Optional ByVal isReadOnly As Boolean = False,
+                  Optional ByVal Width As Integer = -1,
+                  Optional ByVal pattern As String = "",
                    Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As GridViewCheckBoxColumn
         Dim column As New Telerik.WinControls.UI.GridViewCheckBoxColumn
 
@@ -248,10 +248,10 @@ Partial Public Class FrmImportExcelRevised
     Private Function CreateNumColumn(ByVal HeaderText As String,
                   ByVal DataPropertyName As String,
                   ByVal MaxInputLength As Integer,
-                  ByVal ValueType As Type,
-                  ByVal isReadOnly As Boolean,
-                  ByVal Width As Integer,
-                  ByVal pattern As String,
+                  Optional ByVal ValueType As Type = Nothing,
+                  Optional ByVal isReadOnly As Boolean = False,
+                  Optional ByVal Width As Integer = -1,
+                  Optional ByVal pattern As String = "",
                     Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As GridViewDecimalColumn
         Dim column As New Telerik.WinControls.UI.GridViewDecimalColumn
 
@@ -276,10 +276,10 @@ Partial Public Class FrmImportExcelRevised
     Private Function createTextColumn(ByVal HeaderText As String,
                  ByVal DataPropertyName As String,
                  ByVal MaxInputLength As Integer,
-                 ByVal ValueType As Type,
-                 ByVal isReadOnly As Boolean,
-                 ByVal Width As Integer,
-                 ByVal pattern As String,
+                 Optional ByVal ValueType As Type = Nothing,
+                 Optional ByVal isReadOnly As Boolean = False,
+                 Optional ByVal Width As Integer = -1,
+                 Optional ByVal pattern As String = "",
                    Optional ByVal isNumber As Boolean = False, Optional ByVal isvisible As Boolean = True) As GridViewTextBoxColumn
         Dim column As New Telerik.WinControls.UI.GridViewTextBoxColumn
         If pattern.ToUpper = "float" Then

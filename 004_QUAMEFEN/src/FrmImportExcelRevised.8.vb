@@ -315,9 +315,9 @@ Partial Public Class FrmImportExcelRevised
                         qtr = "(10,11,12)"
                     End If
 
-                    Dim tbl As New Data.DataTable
-                    Dim tbl1 As New Data.DataTable
-                    Dim tblqt As New Data.DataTable
+                    Dim tbl As New System.Data.DataTable
+                    Dim tbl1 As New System.Data.DataTable
+                    Dim tblqt As New System.Data.DataTable
                     Dim sqlQuery As String
 
                     ' tbl holds the section codes of the challans already saved for this org,

@@ -18,7 +18,7 @@ Partial Public Class FrmImportExcelRevised
     ''' DeducteeID and other columns are filled in. Whatever imports the data afterwards must
     ''' therefore read this same DataSet, not a fresh copy of the sheet.
     ''' </summary>
-    Public Sub ValidateExcelData2013(ByVal DSOrg As Data.DataSet, ByRef dgvError As RadGridView)
+    Public Sub ValidateExcelData2013(ByVal DSOrg As System.Data.DataSet, ByRef dgvError As RadGridView)
         Dim TotalTaxDeposit As Double
         Dim usergroup As Integer = 0
         Dim flaggroup As Boolean = False

@@ -20,7 +20,7 @@ Partial Public Class FrmPensionDetails2021Revised
     Private pauseUpdate As Boolean = False
     Private ConMenu As New ContextMenu()
     Private CmbLoadType As Boolean = False
-    Private bAddNewRevised As Boolean = False
+    Public bAddNewRevised As Boolean = False
     Private strNum As String = ""
     Dim Dt80C As New DataTable
     Dim DtOtherSalary As New DataTable
@@ -47,7 +47,7 @@ Partial Public Class FrmPensionDetails2021Revised
             struser = "where " & "Orgid='" & My.Settings.gCurrentOrgID & "' and FirstName LIKE " & "'" & Sname + "%'" & " ORDER BY FirstName"
         End If
         strNum = "Select DISTINCT Deducteeid,DeducteeCode,FirstName,Pan from  DeducteeMasterRevised " & struser
-        Dim objReader As System.Data.OleDb.OleDbDataReader
+        Dim objReader As OleDb.OleDbDataReader
         objReader = DataAccessLayer.ClsDLDataManager.getDataReader(strNum)
         If lstviewDeductee.Items.Count > 0 Then
             lstviewDeductee.Items.Clear()

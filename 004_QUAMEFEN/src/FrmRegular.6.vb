@@ -253,7 +253,7 @@ Partial Public Class FrmRegular
     Private Sub show_reportListOfPayeeNotIntimatingPAN()
         Dim ObjReportDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Dim frmrptorganisation1 As New frmrptorganisation
-        Dim Path As String = Application.StartupPath & "\Reports\frmpannumber.rpt"
+        Dim Path As String = System.Windows.Forms.Application.StartupPath & "\Reports\frmpannumber.rpt"
         If Not System.IO.File.Exists(Path) Then
             ShowMessage("Report File Not Found", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub

@@ -78,4 +78,42 @@ Partial Public Class FrmRegular
 
 
 
+    ''' <summary>
+    ''' Shows the FD-interest page only for a group whose name holds "ZALTAREL BANK" from 2020 on
+    ''' (the rule of FrmMDI.UpdateFDInterestMenu, applied to this open workspace).
+    ''' </summary>
+    Public Sub UpdateFDInterestMenu()
+        IsZaltarelBankUser = ("" & My.Settings.GroupName).ToUpper.Contains("ZALTAREL BANK") And gCurrentFinyear >= 2020
+        If Not IsZaltarelBankUser Then
+            RadPageView1.Controls.Remove(PageFDCal)
+        ElseIf Not RadPageView1.Controls.Contains(PageFDCal) Then
+            RadPageView1.Controls.Add(PageFDCal)
+            RadPageView1.Pages.ChangeIndex(PageFDCal, 6)
+        End If
+    End Sub
+
+    ''' <summary>Shows or hides the "Please wait" notice over the hosted screen.</summary>
+    Public Sub SetLoading(ByVal bLoading As Boolean)
+        lblWait.Visible = bLoading
+        If bLoading Then lblWait.BringToFront()
+        lblWait.Refresh()
+    End Sub
+
+    ''' <summary>Blinks the "New Update ... Available." notice set in FrmRegular_Load.</summary>
+    Private Sub Timer_Tick(sender As Object, e As EventArgs)
+        DemoLabel.ForeColor = If(DemoLabel.ForeColor = Color.Red, Color.Blue, Color.Red)
+    End Sub
+
+    ''' <summary>Hosts the exempt / deduction report of Form 24Q in PnlMain, like the other 24Q screens.</summary>
+    Private Sub OpenReportExemptDeduction()
+        ClosePrvForms("")
+        gCurrentFormCode = "24Q"
+        FrmExemptDeductionReport.TopLevel = False
+        FrmExemptDeductionReport.FormBorderStyle = FormBorderStyle.None
+        PnlMain.Controls.Add(FrmExemptDeductionReport)
+        FrmExemptDeductionReport.Dock = DockStyle.Fill
+        FrmExemptDeductionReport.BringToFront()
+        FrmExemptDeductionReport.Show()
+        Me.Text = sProdName & "-" & gCurrentOrgName & " - Exempt / Deduction Report"
+    End Sub
 End Class

@@ -59,7 +59,7 @@ Partial Public Class FrmSalaryDetails
     Sub GetDeducteeData(ByVal DeducteeId As String)
         Try
             Dim genderidx As Integer
-            Dim dr As Data.OleDb.OleDbDataReader = SalaryObject.getDeducteeDR("", False)
+            Dim dr As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR("", False)
             If dr IsNot Nothing AndAlso dr.HasRows = True Then
                 dr.Read()
                 genderidx = Val(Convert.ToString(dr("gender")))
@@ -234,7 +234,7 @@ Partial Public Class FrmSalaryDetails
             ' Leave the form unchanged when no deductee was picked.
             If My.Settings.G_DeducteeID = "" Then Exit Sub
 
-            Dim dr As Data.OleDb.OleDbDataReader = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
+            Dim dr As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
             If dr IsNot Nothing AndAlso dr.HasRows = True Then
                 dr.Read()
                 empid = My.Settings.G_DeducteeID

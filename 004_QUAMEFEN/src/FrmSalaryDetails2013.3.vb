@@ -58,7 +58,7 @@ Partial Public Class FrmSalaryDetails2013
         End If
         ' The grid is bound early only so its row count can set the check box. Saved rows override
         ' the year-based reset above. Columns are hidden when it is rebound further down.
-        DgvLandLord.DataSource = DSSalary.Tables("EmployeeHRAWithLandLordPAN")
+        DgvLandLord.DataSource = SalaryObject.DSSalary.Tables("EmployeeHRAWithLandLordPAN")
         If DgvLandLord.Rows.Count > 0 Then
             chkHRACheck.Checked = True
             btnHRADetails.Visible = True
@@ -67,7 +67,7 @@ Partial Public Class FrmSalaryDetails2013
             btnHRADetails.Visible = False
         End If
 
-        DgvLender.DataSource = DSSalary.Tables("EmployeeHousePropertyLenderPAN")
+        DgvLender.DataSource = SalaryObject.DSSalary.Tables("EmployeeHousePropertyLenderPAN")
         If DgvLender.Rows.Count > 0 Then
             chkHousingLoanCheck.Checked = True
             btnHousingLoan.Visible = True
@@ -76,7 +76,7 @@ Partial Public Class FrmSalaryDetails2013
             btnHousingLoan.Visible = False
         End If
 
-        DgvSuperannuation.DataSource = DSSalary.Tables("EmployeeSuperAnnuationAdditional")
+        DgvSuperannuation.DataSource = SalaryObject.DSSalary.Tables("EmployeeSuperAnnuationAdditional")
         If DgvSuperannuation.Rows.Count > 0 Then
             chkSuperAnnuationCheck.Checked = True
             btnSuperAnnuation.Visible = True
@@ -259,7 +259,7 @@ Partial Public Class FrmSalaryDetails2013
                 Label4.Enabled = False
                 TxtFld4b.Enabled = False
                 TxtFld4b.Text = "0"
-                fld4b = "0"
+                SalaryObject.fld4b = "0"
             End If
 
             GetDeducteeData(My.Settings.G_DeducteeID)
@@ -276,46 +276,46 @@ Partial Public Class FrmSalaryDetails2013
             CmbYesNo.SelectedIndex = 1
             ' Only a Salaryid longer than one character counts as saved data. An empty or
             ' one-character id goes to CalcTaxDeposit instead.
-            If Salaryid.Length > 1 Then
+            If SalaryObject.Salaryid.Length > 1 Then
                 fetchingdata = True
 
-                If PanFur = True Then
+                If SalaryObject.PanFur = True Then
                     CmbYesNo.SelectedIndex = 0
                 Else
                     CmbYesNo.SelectedIndex = 1
                 End If
 
 
-                txtTaxDed.Text = PrvTaxDed
-                txtTaxSal.Text = PrvEmpAmt
+                txtTaxDed.Text = SalaryObject.PrvTaxDed
+                txtTaxSal.Text = SalaryObject.PrvEmpAmt
 
-                TxtFld1a.Text = fld1a
-                TxtFld1b.Text = fld1b
-                TxtFld1c.Text = fld1c
-                TxtFld2.Text = fld2
-                TxtFld4b.Text = fld4b
+                TxtFld1a.Text = SalaryObject.fld1a
+                TxtFld1b.Text = SalaryObject.fld1b
+                TxtFld1c.Text = SalaryObject.fld1c
+                TxtFld2.Text = SalaryObject.fld2
+                TxtFld4b.Text = SalaryObject.fld4b
 
-                TxtFld4c.Text = fld4c
-                TxtFld6.Text = fld6
-                TxtFld7.Text = fld7
-                TxtFld8.Text = fld8
-                TxtFld337A.Text = fld337A
+                TxtFld4c.Text = SalaryObject.fld4c
+                TxtFld6.Text = SalaryObject.fld6
+                TxtFld7.Text = SalaryObject.fld7
+                TxtFld8.Text = SalaryObject.fld8
+                TxtFld337A.Text = SalaryObject.fld337A
                 ' A deductee without an id gets standard deduction ticked by default.
                 If My.Settings.G_DeducteeID = "" Then
                     ChkStandarddeduction.Checked = True
                 Else
-                    ChkStandarddeduction.Checked = IsStandardDeduction
+                    ChkStandarddeduction.Checked = SalaryObject.IsStandardDeduction
                 End If
 
-                TxtFld10.Text = fld10
-                TxtFld11.Text = fld11
+                TxtFld10.Text = SalaryObject.fld10
+                TxtFld11.Text = SalaryObject.fld11
                 Dim strtext As String = "0"
                 ' strtext is the saved tax minus the saved rebate. Both branches below leave field
                 ' 12 at the saved fld12, rewritten as a number. For example, fld12 30000 and
                 ' rebate 2000 give strtext 28000, and 28000 + 2000 = 30000.
-                strtext = fld12 - Rebate87A
-                TxtFld12.Text = fld12
-                TxtRebate.Text = Rebate87A
+                strtext = SalaryObject.fld12 - SalaryObject.Rebate87A
+                TxtFld12.Text = SalaryObject.fld12
+                TxtRebate.Text = SalaryObject.Rebate87A
                 If Val(TxtRebate.Text) > 0 Then
                     Select Case gCurrentFinyear
                         Case Is >= 2019
@@ -436,12 +436,12 @@ Partial Public Class FrmSalaryDetails2013
                         txtAftRebate.Text = TxtFld12.Text
                 End Select
 
-                TxtFld15.Text = fld15
+                TxtFld15.Text = SalaryObject.fld15
 
                 ' This receives the saved fld12, not the rebate-adjusted amount in txtAftRebate.
-                CalTax20PANNOTAVBL(fld12)
+                CalTax20PANNOTAVBL(SalaryObject.fld12)
 
-                TxtSurcharge.Text = surcharge
+                TxtSurcharge.Text = SalaryObject.surcharge
                 If Val(txtAftRebate.Text) > 0 Then
 
                     Dim ecessPer As Double = 0
@@ -462,26 +462,26 @@ Partial Public Class FrmSalaryDetails2013
                     ' Cess is computed here only when PanFur is False. When PanFur is True, Ecess
                     ' and SHEC take the textbox values only for income above 10000000; otherwise
                     ' they keep whatever they already held.
-                    If PanFur = False Then
+                    If SalaryObject.PanFur = False Then
                         ' roundoffsalflag rounds cess to whole rupees with halves away from zero,
                         ' so 1234.5 becomes 1235. Without it the fraction is kept.
                         If roundoffsalflag = True Then
-                            TxtEcess.Text = Math.Round((Val(txtAftRebate.Text) + Val(surcharge)) * ecessPer, 0, MidpointRounding.AwayFromZero)
-                            Ecess = Math.Round(Val(TxtEcess.Text), 0, MidpointRounding.AwayFromZero)
-                            TxtSHEC.Text = Math.Round((Val(txtAftRebate.Text) + Val(surcharge)) * shecPer, 0, MidpointRounding.AwayFromZero)
-                            SHEC = Val(TxtSHEC.Text)
+                            TxtEcess.Text = Math.Round((Val(txtAftRebate.Text) + Val(SalaryObject.surcharge)) * ecessPer, 0, MidpointRounding.AwayFromZero)
+                            SalaryObject.Ecess = Math.Round(Val(TxtEcess.Text), 0, MidpointRounding.AwayFromZero)
+                            TxtSHEC.Text = Math.Round((Val(txtAftRebate.Text) + Val(SalaryObject.surcharge)) * shecPer, 0, MidpointRounding.AwayFromZero)
+                            SalaryObject.SHEC = Val(TxtSHEC.Text)
                         Else
-                            TxtEcess.Text = (Val(txtAftRebate.Text) + Val(surcharge)) * ecessPer
-                            Ecess = Val(TxtEcess.Text)
-                            TxtSHEC.Text = (Val(txtAftRebate.Text) + Val(surcharge)) * shecPer
-                            SHEC = Val(TxtSHEC.Text)
+                            TxtEcess.Text = (Val(txtAftRebate.Text) + Val(SalaryObject.surcharge)) * ecessPer
+                            SalaryObject.Ecess = Val(TxtEcess.Text)
+                            TxtSHEC.Text = (Val(txtAftRebate.Text) + Val(SalaryObject.surcharge)) * shecPer
+                            SalaryObject.SHEC = Val(TxtSHEC.Text)
                         End If
                     Else
 
                         If Val(TxtFld11.Text) > 10000000 Then
 
-                            Ecess = Val(TxtEcess.Text)
-                            SHEC = Val(TxtSHEC.Text)
+                            SalaryObject.Ecess = Val(TxtEcess.Text)
+                            SalaryObject.SHEC = Val(TxtSHEC.Text)
                         Else
 
                         End If
@@ -491,31 +491,31 @@ Partial Public Class FrmSalaryDetails2013
 
                 ' Module values are written back even when no cess was computed above. With tax
                 ' after rebate at 0 or below, the boxes show the Ecess and SHEC held before.
-                TxtEcess.Text = Ecess
-                TxtSHEC.Text = SHEC
+                TxtEcess.Text = SalaryObject.Ecess
+                TxtSHEC.Text = SalaryObject.SHEC
 
-                TxtFld13III.Text = fld13III
+                TxtFld13III.Text = SalaryObject.fld13III
 
                 ' Field 15 adds tax after rebate, surcharge, cess and SHEC, each rounded to a
                 ' rupee first, then subtracts 13III unrounded. For example, 100.4 + 0 + 4.5 + 0 -
                 ' 10 gives 100 + 0 + 5 + 0 - 10 = 95.
                 TxtFld15.Text = Math.Round(Val(txtAftRebate.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtSurcharge.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtEcess.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtSHEC.Text), 0, MidpointRounding.AwayFromZero) - Val(TxtFld13III.Text)
 
-                fld15 = Val(TxtFld15.Text)
+                SalaryObject.fld15 = Val(TxtFld15.Text)
 
-                TxtFld16.Text = fld16
+                TxtFld16.Text = SalaryObject.fld16
 
-                TxtFld16.Text = getTaxDeposit(False)
+                TxtFld16.Text = SalaryObject.getTaxDeposit(False)
 
 
-                TxtFld17.Text = fld17
+                TxtFld17.Text = SalaryObject.fld17
 
 
                 ' A saved fld16Edit of 0 counts as no override and the computed deposit is used.
                 ' Any non-zero value replaces the computed deposit in field 16.
-                txtFld16Edit.Text = IIf(Val(fld16Edit) = 0, "", fld16Edit)
+                txtFld16Edit.Text = IIf(Val(SalaryObject.fld16Edit) = 0, "", SalaryObject.fld16Edit)
                 If txtFld16Edit.Text.Trim = "" Then
-                    TxtFld16.Text = getTaxDeposit(False)
+                    TxtFld16.Text = SalaryObject.getTaxDeposit(False)
                 Else
                     TxtFld16.Text = txtFld16Edit.Text
                 End If
@@ -536,7 +536,7 @@ Partial Public Class FrmSalaryDetails2013
                 txtTotalSal.Text = Format(Val(txt337Total.Text) + Val(txtTaxSal.Text), "0.00")
                 TxtFld17.Text = Format(Val(TxtFld15.Text) - Val(txtWholeTax.Text), "0.00")
 
-                fld17 = Val(TxtFld17.Text)
+                SalaryObject.fld17 = Val(TxtFld17.Text)
 
 
             Else
@@ -549,7 +549,7 @@ Partial Public Class FrmSalaryDetails2013
             ' FieldName lines then tie each one to its table field.
             DgvChapterVIA80C.AutoGenerateColumns = False
 
-            DgvChapterVIA80C.DataSource = DSSalary.Tables("SalaryDeduction80C")
+            DgvChapterVIA80C.DataSource = SalaryObject.DSSalary.Tables("SalaryDeduction80C")
 
             DgvChapterVIA80C.Columns("ColumnOrgid80C").IsVisible = False
             DgvChapterVIA80C.Columns("ColumnSalaryid80C").IsVisible = False
@@ -566,7 +566,7 @@ Partial Public Class FrmSalaryDetails2013
 
             DgvChapterVIAOthers.AutoGenerateColumns = False
 
-            DgvChapterVIAOthers.DataSource = DSSalary.Tables("SalaryDeductionOthers")
+            DgvChapterVIAOthers.DataSource = SalaryObject.DSSalary.Tables("SalaryDeductionOthers")
 
             DgvChapterVIAOthers.Columns("ColumnOrgidOther").IsVisible = False
             DgvChapterVIAOthers.Columns("ColumnSalaryidOther").IsVisible = False
@@ -582,7 +582,7 @@ Partial Public Class FrmSalaryDetails2013
             DgvChapterVIAOthers.Columns("ColumnSectionOther").FieldName = "Section"
             DgvChapterVIAOthers.Columns("ColumnDescriptionOther").FieldName = "Description"
 
-            DGVAllowances.DataSource = DSSalary.Tables("EmployeeAllowances")
+            DGVAllowances.DataSource = SalaryObject.DSSalary.Tables("EmployeeAllowances")
 
             DGVAllowances.Columns("Orgid").IsVisible = False
             DGVAllowances.Columns("Salaryid").IsVisible = False
@@ -591,19 +591,19 @@ Partial Public Class FrmSalaryDetails2013
             DGVAllowances.Columns("AllDesc").HeaderText = "Description"
             DGVAllowances.Columns("AllAmt").HeaderText = "Amount"
 
-            DgvLandLord.DataSource = DSSalary.Tables("EmployeeHRAWithLandLordPAN")
+            DgvLandLord.DataSource = SalaryObject.DSSalary.Tables("EmployeeHRAWithLandLordPAN")
 
             DgvLandLord.Columns("Orgid").IsVisible = False
             DgvLandLord.Columns("Salaryid").IsVisible = False
             DgvLandLord.Columns("Rowid").IsVisible = False
 
-            DgvLender.DataSource = DSSalary.Tables("EmployeeHousePropertyLenderPAN")
+            DgvLender.DataSource = SalaryObject.DSSalary.Tables("EmployeeHousePropertyLenderPAN")
 
             DgvLender.Columns("Orgid").IsVisible = False
             DgvLender.Columns("Salaryid").IsVisible = False
             DgvLender.Columns("Rowid").IsVisible = False
 
-            DgvSuperannuation.DataSource = DSSalary.Tables("EmployeeSuperAnnuationAdditional")
+            DgvSuperannuation.DataSource = SalaryObject.DSSalary.Tables("EmployeeSuperAnnuationAdditional")
 
             DgvSuperannuation.Columns("Orgid").IsVisible = False
             DgvSuperannuation.Columns("Salaryid").IsVisible = False

@@ -106,7 +106,7 @@ Partial Public Class FrmSalaryDetails2013Revised
     Dim pauseUpdate As Boolean = False
     Dim ConMenu As New ContextMenu()
     Dim CmbLoadType As Boolean = False
-    Dim bAddNewRevised As Boolean = False
+    Public bAddNewRevised As Boolean = False
     Dim strNum As String = ""
     Dim Dt80C As New DataTable
     Dim DtOtherSalary As New DataTable

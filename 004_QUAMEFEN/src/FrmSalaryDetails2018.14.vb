@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports System.Data.OleDb
-Imports System.Data.OleDb.OleDbConnection
+Imports OleDb.OleDbConnection
 Imports Telerik.WinControls.Themes
 Imports Telerik.WinControls
 Imports Telerik.WinControls.UI

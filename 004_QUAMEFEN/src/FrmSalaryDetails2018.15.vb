@@ -175,7 +175,7 @@ Partial Public Class FrmSalaryDetails2018
             Exit Sub
         End If
         Dim AttachFile As New FrmAttachFiles
-        AttachFile.TranType = TaxmanModules.TranTypes.SalaryAnnA
+        AttachFile.TranType = DataAccessLayer.ClsDLAttachFiles.enTranType.AnnexureII
         AttachFile.OrgID = SalaryObject.Orgid
         AttachFile.TranID = SalaryObject.Salaryid
         AttachFile.ShowDialog(Me)

@@ -24,11 +24,11 @@ Imports System.ComponentModel
 Partial Public Class FrmSalaryDetails2021
     Inherits Telerik.WinControls.UI.RadForm
 
-    Dim empid As Integer = My.Settings.G_DeducteeID
-    Dim Orgid As Integer = My.Settings.gCurrentOrgID
+    Dim empid As String = My.Settings.G_DeducteeID
+    Dim Orgid As String = My.Settings.gCurrentOrgID
     Dim finy As Integer = gCurrentFinyear
     Dim SalaryObject As New ClsDLSalaryDetails(empid, finy, False)
-    Dim fetchingdata As Boolean = True
+    Friend fetchingdata As Boolean = True
     Dim pauseUpdate As Boolean = False
     Dim ConMenu As New ContextMenu
     Dim CmbLoadType As Boolean = False

@@ -242,7 +242,7 @@ Partial Public Class FrmSalaryDetails2024
             End If
 
             ' This reset runs whether or not Savesalary succeeded.
-            frmOtherSectionCalculation.NewEditCheck = Mode.NewRecord
+            frmOtherSectionCalculation.NewEditCheck = 1
         Catch ex As Exception
             ' Any exception is only shown in a message box and is not rethrown.
             ShowMessage(ex.Message, System.Windows.Forms.MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)

@@ -26,7 +26,7 @@ Partial Public Class FrmSalaryDetails2024
     ''' Starts True, so the Changed handler does nothing to the salary object until loading sets
     ''' this to False.
     ''' </summary>
-    Dim fetchingdata As Boolean = True
+    Friend fetchingdata As Boolean = True
     Dim pauseUpdate As Boolean = False
     Dim ConMenu As New ContextMenu
 
@@ -239,7 +239,7 @@ Partial Public Class FrmSalaryDetails2024
             ShowMessage("Please save the Annexure-II first.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         Else
             Dim frm As New FrmAttachFiles
-            frm.TranType = DigitalSignature.FileType.Salary
+            frm.TranType = DataAccessLayer.ClsDLAttachFiles.enTranType.AnnexureII
             frm.OrgID = SalaryObject.Orgid
             frm.TranID = SalaryObject.Salaryid
             frm.ShowDialog(Me)

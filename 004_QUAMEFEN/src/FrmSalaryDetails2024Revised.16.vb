@@ -341,7 +341,7 @@ Partial Public Class FrmSalaryDetails2024Revised
         End If
         strNum = "Select DISTINCT Deducteeid,DeducteeCode,FirstName,Pan from DeducteeMasterRevised " & mastCriteria
 
-        Dim RsAdd As System.Data.OleDb.OleDbDataReader = ClsDLDataManager.getDataReader(strNum)
+        Dim RsAdd As OleDb.OleDbDataReader = ClsDLDataManager.getDataReader(strNum)
         If lstviewDeductee.Items.Count > 0 Then
             lstviewDeductee.Items.Clear()
             lstviewDeductee.Refresh()

@@ -23,7 +23,7 @@ Partial Public Class FrmSalaryDetails2024Revised
     Private pauseUpdate As Boolean = False
     Private ConMenu As New ContextMenu
     Private CmbLoadType As Boolean = False
-    Dim bAddNewRevised As Boolean = False
+    Public bAddNewRevised As Boolean = False
     Dim strNum As String = ""
     Dim Dt80C As New DataTable
     Dim DtOtherSalary As New DataTable

@@ -5,7 +5,6 @@ Imports DataAccessLayer
 Imports FldRight
 Imports GenerateSelectionQuary
 Imports GenricClass
-Imports Microsoft.VisualBasic.CallType
 Imports Microsoft.VisualBasic.Strings
 Imports Telerik.WinControls.UI
 

@@ -37,7 +37,7 @@ Partial Public Class FrmSalaryDetails2026Revised
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
 
         Try
-            Dim reader As System.Data.OleDb.OleDbDataReader
+            Dim reader As OleDb.OleDbDataReader
 
             ' If reading RecState throws, RecState is set to 1 for the configured deductee and the
             ' row is fetched again. With no configured deductee the loop exits and the row already

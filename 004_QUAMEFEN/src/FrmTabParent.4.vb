@@ -102,7 +102,7 @@ Partial Public Class frmTabParent
                 ' Settings are saved before the return-type dialog opens.
                 My.Settings.Save()
                 gCurrentTaNNo = ""
-                gCurrentTaNNo = ClsDLDataManager.GetScalarValue("Select tan from OrgTDSDetail where orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' ")
+                gCurrentTaNNo = ClsDLDataManager.GetScalarValue("Select tan from OrgTDSDetail where orgid='" & Strings.Replace(My.Settings.gCurrentOrgID, "'", "''") & "' ")
                 Dim objclsdlorg As ClsDLOrganization
                 objclsdlorg = New ClsDLOrganization(My.Settings.gCurrentOrgID, False)
 
@@ -630,8 +630,8 @@ Partial Public Class frmTabParent
             ' hyphens so the stamp can be used in folder and file names, e.g. a time of 14:30:00
             ' becomes 14-30-00.
             backupdate = Date.Now.ToString
-            backupdate = Replace(backupdate, "/", "-")
-            backupdate = Replace(backupdate, ":", "-")
+            backupdate = Strings.Replace(backupdate, "/", "-")
+            backupdate = Strings.Replace(backupdate, ":", "-")
             strBackupdate = backupdate
 
             Dim sPath As String = Application.StartupPath & "\ValrelixeData\Backup\Etds" & strBackupdate
@@ -680,7 +680,7 @@ Partial Public Class frmTabParent
                 BackUp(True)
             Catch ex2 As Exception
                 Clslogger.LogInfo(ex)
-                Dim errorMSG = getErrorMsg()
+                getErrorMsg()
                 glbackupfile = ""
             End Try
 

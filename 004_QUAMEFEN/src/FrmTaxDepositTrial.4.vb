@@ -279,7 +279,7 @@ Partial Public Class FrmTaxDepositTrial
         ' nothing is loaded.
         If Convert.ToString(CboSection.SelectedValue) = "System.Data.DataRowView" Then Exit Sub
         Dim sQuery As String
-        Dim reader As Data.OleDb.OleDbDataReader
+        Dim reader As OleDb.OleDbDataReader
         Dim intValue As Integer
 
         ' This maps the list index to a calendar month with index 0 as month 4. Index 8 gives 12,
@@ -358,7 +358,7 @@ Partial Public Class FrmTaxDepositTrial
     Public Sub LoadDetailForRevised()
         If Convert.ToString(CboSection.SelectedValue) = "System.Data.DataRowView" Then Exit Sub
         Dim sQuery As String
-        Dim reader As Data.OleDb.OleDbDataReader
+        Dim reader As OleDb.OleDbDataReader
         Dim intValue As Integer
 
         If cmbTaxDepositMonthValue.SelectedIndex > 8 Then

@@ -6,12 +6,6 @@ Imports Telerik.WinControls.UI
 Partial Public Class FrmTaxDepositTrial
     Inherits Telerik.WinControls.UI.RadForm
 
-    Private Declare Unicode Function BitBlt Lib "gdi32.DLL" _
-    (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, _
-       ByVal nYDest As Integer, ByVal nWidth As Integer, _
-       ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, _
-       ByVal nXSrc As Integer, ByVal nYSrc As Integer, _
-       ByVal dwRop As Integer) As Boolean
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.ToggleStateChanged
         ' FlagRevised is stored as 1 or 0, not as a Boolean.

@@ -1030,9 +1030,9 @@ Public Class FrmTaxDepositTrial2013Revised
     ''' Refreshes the error marks on the deposit date and challan number before a save.
     ''' </summary>
     Private Sub Geterror()
-        For Each RGb In Panel2.Controls
+        For Each RGb As Object In Panel2.Controls
             If RGb.Name.Contains("PnlChallanDetal2") Then
-                For Each RGtxt In RGb.Controls
+                For Each RGtxt As Object In RGb.Controls
                     If RGtxt.Tag <> "" Then txtDtDateDeposit_Validating(RGtxt, Nothing)
                 Next
             End If

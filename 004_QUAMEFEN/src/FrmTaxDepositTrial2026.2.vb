@@ -36,7 +36,7 @@ Partial Public Class FrmTaxDepositTrial2026
             ToolTip1.SetToolTip(cboMinorHead, "Please select the Minor Head of challan")
             ' Single quotes in the organisation id are doubled so the value stays inside the SQL
             ' string literal.
-            sOrgName = DataAccessLayer.ClsDLDataManager.GetScalarValue("select Orgname From OrganizationMaster where Orgid='" & Replace(CStr(My.Settings.gCurrentOrgID), "'", "''") & "'")
+            sOrgName = DataAccessLayer.ClsDLDataManager.GetScalarValue("select Orgname From OrganizationMaster where Orgid='" & Strings.Replace(CStr(My.Settings.gCurrentOrgID), "'", "''") & "'")
 
             ObjChallan.FormCode = gCurrentFormCode
             ObjChallan.Ch_Qtr = gCurrentQuarter

@@ -55,9 +55,9 @@ Partial Public Class FrmTaxDepositTrial2026
                         ' Day and year are sliced from the text and the month comes from CDate
                         ' padded to two digits, e.g. "05/03/2025" gives "05", "03", "2025". This
                         ' assumes a two-digit day first and a four-digit year last.
-                        iverifynsdl.ChallanDateDd = Convert.ToString(Left(txtDtDateDeposit.Text, 2))
+                        iverifynsdl.ChallanDateDd = Convert.ToString(Strings.Left(txtDtDateDeposit.Text, 2))
                         iverifynsdl.ChallanDateMm = IIf(Convert.ToString(DateAndTime.Month(CDate(txtDtDateDeposit.Text))).Length < 2, "0" & Convert.ToString(DateAndTime.Month(CDate(txtDtDateDeposit.Text))), Convert.ToString(DateAndTime.Month(CDate(txtDtDateDeposit.Text))))
-                        iverifynsdl.ChallanDateYy = Convert.ToString(Right(txtDtDateDeposit.Text, 4))
+                        iverifynsdl.ChallanDateYy = Convert.ToString(Strings.Right(txtDtDateDeposit.Text, 4))
                         iverifynsdl.TanNo = gCurrentTaNNo
                         iverifynsdl.BsrCode = Trim(txtDtBankCode.Text)
                         iverifynsdl.ChallanAmount = Convert.ToString(Val(txtDtTotalAmount.Text))

@@ -11,7 +11,6 @@ Imports System.Data.SqlClient
 Partial Public Class FrmTaxDepositTrial2026
     Inherits Telerik.WinControls.UI.RadForm
 
-    Private formcode As String
     'Change 14
 
 

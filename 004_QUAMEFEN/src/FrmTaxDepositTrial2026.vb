@@ -66,17 +66,11 @@ Partial Public Class FrmTaxDepositTrial2026
     Friend WithEvents RadLabel4 As Telerik.WinControls.UI.RadLabel
 
     Dim orgtypevalue As String
-    Dim formcode As String
     ''' <summary>
     ''' Boolean fields start as False until set.
     ''' </summary>
     Dim clearflag As Boolean
 
-    Public duedtOfDedu As String
-    Public duedtOfDepo As String
-    Public actdtOfDepo As String
-    Public duedtOfFilReturn As String
-    Public actdtOfFilReturn As String
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

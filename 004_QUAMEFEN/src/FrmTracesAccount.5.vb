@@ -189,13 +189,4 @@ Partial Public Class FrmTracesAccount
         Me.Activate()
     End Sub
 
-    ''' <summary>
-    ''' Doubling single quotes keeps a value such as O'Neil inside a quoted SQL literal as O''Neil.
-    ''' Nothing is returned unchanged. Numeric filters go through Val and do not use this.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        Return value.Replace("'", "''")
-    End Function
-
 End Class

@@ -571,6 +571,24 @@ Partial Public Class Frmfiling
         Return dt
     End Function
 
+    ''' <summary>
+    ''' State of GENERATEAUTONUMBER: wr is the next Serial No, wt the challan the last row belonged to.
+    ''' Serial numbers restart at 1 under each challan; rows without a challan (the blank top row) are left alone.
+    ''' </summary>
+    Friend NotInheritable Class bc
+        Public wr As Integer
+        Public wt As Integer
+        Friend Sub wu(row As DataRow)
+            If IsDBNull(row("ChallanNo")) Then Exit Sub
+            If CInt(row("ChallanNo")) <> wt Then
+                wt = CInt(row("ChallanNo"))
+                wr = 1
+            End If
+            row("Serial No") = wr
+            wr += 1
+        End Sub
+    End Class
+
 #Region "GenerateAutoNumber"
     Private Sub GENERATEAUTONUMBER()
         Dim autNum As Integer = 0

@@ -626,7 +626,7 @@ Partial Module GlobalRevisedFunction
                     Dim OldPan As String = ""
                     Dim CorrPan As String = ""
 
-                    Dim odtreader As System.Data.OleDb.OleDbDataReader = DataAccessLayer.ClsDLDataManager.getDataReader(strPanupdated)
+                    Dim odtreader As OleDb.OleDbDataReader = DataAccessLayer.ClsDLDataManager.getDataReader(strPanupdated)
                     ' Only the first returned row is used. When the query returns nothing, the
                     ' row's cells are left as bound.
                     odtreader.Read()

@@ -6,7 +6,16 @@ Friend NotInheritable Class NativeWinAPI
     End Function
 
     <DllImport("user32", EntryPoint:="SetWindowLong")>
+    Private Shared Function SetWindowLongNative(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+    End Function
+
+    ''' <summary>Where user32 lacks SetWindowLong (Mono on X11) the window style stays as it is.</summary>
     Friend Shared Function SetWindowLong(ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+        Try
+            Return SetWindowLongNative(hWnd, nIndex, dwNewLong)
+        Catch ex As EntryPointNotFoundException
+            Return 0
+        End Try
     End Function
 
     ''' <summary>

@@ -96,16 +96,16 @@ Public Class frm16AAllEmp
             RecpLV.Rows.Clear()
             If chkPrintCerti.Checked Then
                 If cmbmonth.Text <> "For all months" Then
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText, ""))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText, ""))
                 Else
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, True, findText))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True, findText))
                 End If
             Else
                 If cmbmonth.Text <> "For all months" Then
 
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText, ""))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText, ""))
                 Else
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, False, findText))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False, findText))
                 End If
             End If
 
@@ -182,15 +182,15 @@ Public Class frm16AAllEmp
 
             If chkPrintCerti.Checked Then
                 If cmbmonth.Text <> "For all months" Then
-                    dt = rp16.getRecipient_dt(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText)
+                    dt = rp16.getRecipient_dt(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText)
                 Else
-                    dt = rp16.getRecipient_dt(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, True, findText)
+                    dt = rp16.getRecipient_dt(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True, findText)
                 End If
             Else
                 If cmbmonth.Text <> "For all months" Then
-                    dt = rp16.getRecipient_dt(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText)
+                    dt = rp16.getRecipient_dt(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText)
                 Else
-                    dt = rp16.getRecipient_dt(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, False, findText)
+                    dt = rp16.getRecipient_dt(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False, findText)
                 End If
 
 
@@ -269,23 +269,23 @@ Public Class frm16AAllEmp
                 cmbqtr = "January"
             End If
             If chkPrintCerti.Checked Then
-                Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, True, findText, SectionSelectedONForm16A))
+                Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, True, findText, SectionSelectedONForm16A))
             Else
-                Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, False, findText, SectionSelectedONForm16A))
+                Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, False, findText, SectionSelectedONForm16A))
             End If
 
         Else
             If chkPrintCerti.Checked Then
                 If cmbmonth.Text <> "For all months" Then
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText, SectionSelectedONForm16A))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText, SectionSelectedONForm16A))
                 Else
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, True, findText, SectionSelectedONForm16A, ""))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True, findText, SectionSelectedONForm16A, ""))
                 End If
             Else
                 If cmbmonth.Text <> "For all months" Then
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText, SectionSelectedONForm16A))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText, SectionSelectedONForm16A))
                 Else
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, False, findText, SectionSelectedONForm16A, ""))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False, findText, SectionSelectedONForm16A, ""))
                 End If
             End If
         End If
@@ -309,23 +309,23 @@ Public Class frm16AAllEmp
 
         If chkPrintCerti.Checked Then
             If gCurrentFinyear > 2009 Then
-                Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, True, findText, ""))
+                Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, True, findText, ""))
             Else
                 If cmbmonth.Text <> "For all months" Then
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText, ""))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True, findText, ""))
                 Else
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, True, findText))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True, findText))
                 End If
             End If
 
         Else
             If gCurrentFinyear > 2009 Then
-                Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, False, findText, ""))
+                Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbqtr, False, findText, ""))
             Else
                 If cmbmonth.Text <> "For all months" Then
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText, ""))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False, findText, ""))
                 Else
-                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Left(gCurrentFinyear, 4), cmbsection.Text, False, findText))
+                    Call FillListRecp(rp16.getRecipient(D_OrgCode, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False, findText))
                 End If
             End If
 
@@ -370,15 +370,15 @@ Public Class frm16AAllEmp
 
                 If chkPrintCerti.Checked Then
                     If cmbmonth.Text <> "For all months" Then
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True)
                     Else
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, True)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True)
                     End If
                 Else
                     If cmbmonth.Text <> "For all months" Then
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False)
                     Else
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, False)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False)
                     End If
 
                 End If
@@ -387,16 +387,16 @@ Public Class frm16AAllEmp
                     dr.Read()
                     If chkPrintCerti.Checked Then
                         If cmbmonth.Text <> "For all months" Then
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True))
                         Else
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, True))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True))
                         End If
 
                     Else
                         If cmbmonth.Text <> "For all months" Then
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False))
                         Else
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, False))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False))
                         End If
 
                     End If
@@ -473,7 +473,7 @@ Public Class frm16AAllEmp
             If frmAuthorisedReportInfo.chknewformat.Checked Then
                 Dim Rpath As String
 
-                Dim finyear As String = Left(gCurrentFinyear, 4)
+                Dim finyear As String = Strings.Left(gCurrentFinyear, 4)
                 Dim serial As String = ""
                 Dim rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 Dim report_form As New frmrptorganisation
@@ -555,7 +555,7 @@ Public Class frm16AAllEmp
                 End If
             Else
                 Dim Rpath As String
-                Dim finyear As String = Left(gCurrentFinyear, 4)
+                Dim finyear As String = Strings.Left(gCurrentFinyear, 4)
                 Dim serial As String = ""
                 Dim i As Integer
                 Dim rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -618,7 +618,7 @@ Public Class frm16AAllEmp
     Private Sub EmailReport()
         Try
             Dim objsection As New Section
-            Dim giv_FinYear As Integer = Left(gCurrentFinyear, 4)
+            Dim giv_FinYear As Integer = Strings.Left(gCurrentFinyear, 4)
             Dim i As Integer
             Dim er As String = ""
             Dim paidamt As Double
@@ -673,7 +673,7 @@ Public Class frm16AAllEmp
     Private Sub Email_PrintReport()
         Try
             Dim objsection As New Section
-            Dim giv_FinYear As Integer = Left(gCurrentFinyear, 4)
+            Dim giv_FinYear As Integer = Strings.Left(gCurrentFinyear, 4)
             Dim bolsent As Boolean = False
             Dim i As Integer
             Dim er As String = ""
@@ -828,7 +828,7 @@ Public Class frm16AAllEmp
         Try
 
             Dim objsection As New Section
-            Dim giv_FinYear As Integer = Left(gCurrentFinyear, 4)
+            Dim giv_FinYear As Integer = Strings.Left(gCurrentFinyear, 4)
             D_OrgCode = My.Settings.gCurrentOrgID
             Dim i As Integer
             Dim er As String = ""
@@ -1284,7 +1284,7 @@ Public Class frm16AAllEmp
         Try
             Dim sectionvalue As String = Replace(SectionSelectedONForm16A, "'", "")
             Dim dr As OleDb.OleDbDataReader
-            dr = rp16.getSections(D_OrgCode, Left(gCurrentFinyear, 4), sectionvalue)
+            dr = rp16.getSections(D_OrgCode, Strings.Left(gCurrentFinyear, 4), sectionvalue)
             cmbsection.Items.Clear()
             While dr.Read
                 cmbsection.Items.Add(dr("sectioncode"))
@@ -1305,7 +1305,7 @@ Public Class frm16AAllEmp
     End Sub
     Private Sub FillMonth()
         Try
-            dr = rp16.getMonthDetail(D_OrgCode, Left(gCurrentFinyear, 4), gCurrentFormCode)
+            dr = rp16.getMonthDetail(D_OrgCode, Strings.Left(gCurrentFinyear, 4), gCurrentFormCode)
             cmbmonth.Items.Clear()
             cmbmonth.Items.Add("For all months")
             While dr.Read
@@ -1417,15 +1417,15 @@ Public Class frm16AAllEmp
 
                 If chkPrintCerti.Checked Then
                     If cmbmonth.Text <> "For all months" Then
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True)
                     Else
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, True)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True)
                     End If
                 Else
                     If cmbmonth.Text <> "For all months" Then
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False)
                     Else
-                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Left(gCurrentFinyear, 4), cmbsection.Text, False)
+                        dr = rp16.get_Pan_Recepient(D_OrgCode, mypan(a).ToString, Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False)
                     End If
                 End If
 
@@ -1433,16 +1433,16 @@ Public Class frm16AAllEmp
                     dr.Read()
                     If chkPrintCerti.Checked Then
                         If cmbmonth.Text <> "For all months" Then
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, True))
                         Else
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, True))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, True))
                         End If
 
                     Else
                         If cmbmonth.Text <> "For all months" Then
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, cmbmonth.Text, False))
                         Else
-                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Left(gCurrentFinyear, 4), cmbsection.Text, False))
+                            Call FillListRecp(rp16.getRecipient_deductee(D_OrgCode, dr("DeducteeId"), Strings.Left(gCurrentFinyear, 4), cmbsection.Text, False))
                         End If
 
                     End If

@@ -165,7 +165,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
             ElseIf EmployerType = "NonGovt" Then
                 ' The current perquisite text is passed in as an input before it is overwritten
                 ' with the result.
-                objAccomodationOtherThanHotel = ObjClsSalaryCalculation.NonGovEmpCalculationY(CheckNumericValue(txtSalary1.Text), CheckNumericValue(txtRent1.Text), CheckNumericValue(ddCityPopulation1.SelectedIndex), CheckNumericValue(txtFurniture1.Text), CheckNumericValue(txtHireCharge1.Text), CheckNumericValue(txtAmoRec1.Text), CheckNumericValue(txtPerquisiteValue1.Text), IsYearly, CBool(chkIsEmployer1.Checked),  , 1)
+                objAccomodationOtherThanHotel = ObjClsSalaryCalculation.NonGovEmpCalculationY(CheckNumericValue(txtSalary1.Text), CheckNumericValue(txtRent1.Text), CheckNumericValue(ddCityPopulation1.SelectedIndex), CheckNumericValue(txtFurniture1.Text), CheckNumericValue(txtHireCharge1.Text), CheckNumericValue(txtAmoRec1.Text), CheckNumericValue(txtPerquisiteValue1.Text), IsYearly, CBool(chkIsEmployer1.Checked), gCurrentFinyear, 1)
                 txtPerquisiteValue1.Text = objAccomodationOtherThanHotel.Perquisite
             End If
             ' This is stored after the calculation, so the details hold the computed value rather
@@ -196,7 +196,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
                 objAccomodationOtherThanHotel = ObjClsSalaryCalculation.GovEmpCalculationY(CheckNumericValue(txtSalary2.Text), CheckNumericValue(txtFurniture2.Text), CheckNumericValue(txtHireCharge2.Text), CheckNumericValue(txtAmoRec2.Text), IsYearly)
                 txtPerquisiteValue2.Text = objAccomodationOtherThanHotel.Perquisite
             ElseIf EmployerType = "NonGovt" Then
-                objAccomodationOtherThanHotel = ObjClsSalaryCalculation.NonGovEmpCalculationY(CheckNumericValue(txtSalary2.Text), CheckNumericValue(txtRent2.Text), CheckNumericValue(ddCityPopulation2.SelectedIndex), CheckNumericValue(txtFurniture2.Text), CheckNumericValue(txtHireCharge2.Text), CheckNumericValue(txtAmoRec2.Text), CheckNumericValue(txtPerquisiteValue2.Text), IsYearly, CBool(chkIsEmployer2.Checked),  , 2)
+                objAccomodationOtherThanHotel = ObjClsSalaryCalculation.NonGovEmpCalculationY(CheckNumericValue(txtSalary2.Text), CheckNumericValue(txtRent2.Text), CheckNumericValue(ddCityPopulation2.SelectedIndex), CheckNumericValue(txtFurniture2.Text), CheckNumericValue(txtHireCharge2.Text), CheckNumericValue(txtAmoRec2.Text), CheckNumericValue(txtPerquisiteValue2.Text), IsYearly, CBool(chkIsEmployer2.Checked), gCurrentFinyear, 2)
                 txtPerquisiteValue2.Text = objAccomodationOtherThanHotel.Perquisite
             End If
             AccomoOtherThanHotelPerquisiteDetails.PerquisiteValueMonthly(1) = CheckNumericValue(txtPerquisiteValue2.Text)

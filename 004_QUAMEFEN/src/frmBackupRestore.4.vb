@@ -36,7 +36,7 @@ Partial Public Class frmBackupRestore
 
             ' The application's connection is closed before the database is put into single-user
             ' mode.
-            DataAccessLayer.ClsDLDataManager.close_connect(close:=True)
+            DataAccessLayer.ClsDLDataManager.close_connect(True)
             Dim blnNewerVersion As Object
             Dim obj As New Scripting.FileSystemObjectClass()
             Dim sFilePath = Glpath & "\ValrelixeData\BackUp"

@@ -1082,4 +1082,11 @@ Public Class frmCSIDownload
         txtPwd.PasswordChar = "X"
     End Sub
 
+    ''' <summary>Shows the captcha picture of the TAN search page for the user to type.</summary>
+    Private Sub LoadImgWBControl(ByVal doc As HtmlDocument)
+        PictureBox1.Image = GetCaptchaImage(doc)
+        PnlCaptcha.Visible = True
+        StopProgress()
+    End Sub
+
 End Class

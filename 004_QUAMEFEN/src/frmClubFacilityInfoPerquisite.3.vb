@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Partial Public Class frmClubFacilityInfoPerquisite
     Inherits Telerik.WinControls.UI.RadForm
 
-    Dim PerquisiteName As String = ""
+    Friend PerquisiteName As String = ""
     ''' <summary>
     ''' Gates the TextChanged handlers so that loading values does not trigger recalculation.
     ''' </summary>

@@ -36,7 +36,7 @@ Partial Public Class frmCreditCardPerquisite
             ' Arguments go in the order spent by employer, official use, recovered, which differs
             ' from the store order above. txtSalary1 carries the official-use amount. All three
             ' are re-read from the boxes, so the sender's cleaned text is what gets used.
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent1.Text), CheckNumericValue(txtSalary1.Text), CheckNumericValue(txtAmoRec1.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent1.Text), CheckNumericValue(txtSalary1.Text), CheckNumericValue(txtAmoRec1.Text))
             ' txtTP1 is in this handler's Handles list, so this assignment re-enters the handler
             ' when the value changes and repeats every store for entry 1.
             txtTP1.Text = result.TaxableAmount
@@ -69,7 +69,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(1) = CheckNumericValue(txtAmoRec2.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent2.Text), CheckNumericValue(txtSalary2.Text), CheckNumericValue(txtAmoRec2.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent2.Text), CheckNumericValue(txtSalary2.Text), CheckNumericValue(txtAmoRec2.Text))
             ' Writing txtTP2 re-enters this handler when the value changes.
             txtTP2.Text = result.TaxableAmount
 
@@ -94,7 +94,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(2) = CheckNumericValue(txtAmoRec3.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent3.Text), CheckNumericValue(txtSalary3.Text), CheckNumericValue(txtAmoRec3.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent3.Text), CheckNumericValue(txtSalary3.Text), CheckNumericValue(txtAmoRec3.Text))
             ' Writing txtTP3 re-enters this handler when the value changes.
             txtTP3.Text = result.TaxableAmount
 
@@ -120,7 +120,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(3) = CheckNumericValue(txtAmoRec4.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent4.Text), CheckNumericValue(txtSalary4.Text), CheckNumericValue(txtAmoRec4.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent4.Text), CheckNumericValue(txtSalary4.Text), CheckNumericValue(txtAmoRec4.Text))
             ' Writing txtTP4 re-enters this handler when the value changes.
             txtTP4.Text = result.TaxableAmount
 
@@ -145,7 +145,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(4) = CheckNumericValue(txtAmoRec5.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent5.Text), CheckNumericValue(txtSalary5.Text), CheckNumericValue(txtAmoRec5.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent5.Text), CheckNumericValue(txtSalary5.Text), CheckNumericValue(txtAmoRec5.Text))
             ' Writing txtTP5 re-enters this handler when the value changes.
             txtTP5.Text = result.TaxableAmount
 
@@ -171,7 +171,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(5) = CheckNumericValue(txtAmoRec6.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent6.Text), CheckNumericValue(txtSalary6.Text), CheckNumericValue(txtAmoRec6.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent6.Text), CheckNumericValue(txtSalary6.Text), CheckNumericValue(txtAmoRec6.Text))
             ' Writing txtTP6 re-enters this handler when the value changes.
             txtTP6.Text = result.TaxableAmount
 
@@ -195,7 +195,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(6) = CheckNumericValue(txtAmoRec7.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent7.Text), CheckNumericValue(txtSalary7.Text), CheckNumericValue(txtAmoRec7.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent7.Text), CheckNumericValue(txtSalary7.Text), CheckNumericValue(txtAmoRec7.Text))
             ' Writing txtTP7 re-enters this handler when the value changes.
             txtTP7.Text = result.TaxableAmount
 
@@ -220,7 +220,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(7) = CheckNumericValue(txtAmoRec8.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent8.Text), CheckNumericValue(txtSalary8.Text), CheckNumericValue(txtAmoRec8.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent8.Text), CheckNumericValue(txtSalary8.Text), CheckNumericValue(txtAmoRec8.Text))
             ' Writing txtTP8 re-enters this handler when the value changes.
             txtTP8.Text = result.TaxableAmount
 
@@ -244,7 +244,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(8) = CheckNumericValue(txtAmoRec9.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent9.Text), CheckNumericValue(txtSalary9.Text), CheckNumericValue(txtAmoRec9.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent9.Text), CheckNumericValue(txtSalary9.Text), CheckNumericValue(txtAmoRec9.Text))
             ' Writing txtTP9 re-enters this handler when the value changes.
             txtTP9.Text = result.TaxableAmount
 
@@ -268,7 +268,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(9) = CheckNumericValue(txtAmoRec10.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent10.Text), CheckNumericValue(txtSalary10.Text), CheckNumericValue(txtAmoRec10.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent10.Text), CheckNumericValue(txtSalary10.Text), CheckNumericValue(txtAmoRec10.Text))
             ' Writing txtTP10 re-enters this handler when the value changes.
             txtTP10.Text = result.TaxableAmount
 
@@ -293,7 +293,7 @@ Partial Public Class frmCreditCardPerquisite
             CreditCardPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(10) = CheckNumericValue(txtAmoRec11.Text)
             '--(Calculation)--
             Dim result = New PerquisiteResults
-            result = QUAMEFEN.PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent11.Text), CheckNumericValue(txtSalary11.Text), CheckNumericValue(txtAmoRec11.Text))
+            result = PerquisiteCalculation.CalculateCreditCardPerquisite(CheckNumericValue(txtAmountSpent11.Text), CheckNumericValue(txtSalary11.Text), CheckNumericValue(txtAmoRec11.Text))
             ' Writing txtTP11 re-enters this handler when the value changes.
             txtTP11.Text = result.TaxableAmount
 

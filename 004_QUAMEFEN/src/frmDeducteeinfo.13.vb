@@ -30,7 +30,7 @@ Partial Public Class frmDeducteeinfo
     ''' </summary>
     Private Function CheckAmountChange(ByVal sTranid As String) As Boolean
 
-        Dim DSDataSet As System.Data.OleDb.OleDbDataReader
+        Dim DSDataSet As OleDb.OleDbDataReader
         Dim isChanged As Boolean
         isChanged = False
 
@@ -203,7 +203,7 @@ Partial Public Class frmDeducteeinfo
     ''' </summary>
     Private Function CheckDeducteeName(ByVal sTranid As String) As Boolean
 
-        Dim DSDataSet As System.Data.OleDb.OleDbDataReader
+        Dim DSDataSet As OleDb.OleDbDataReader
         Dim isChanged As Boolean
         isChanged = False
 

@@ -53,11 +53,5 @@ Partial Public Class frmDeducteeinfo
     Friend WithEvents Panel14 As System.Windows.Forms.Panel
 
     Dim mnth As String
-    Private DTAmtFlg As String
-    Private sDDID As String
-    Private sdtype As String
-    Private strNum As String
-    Private sAddFagCH As String
-    Private sPan As String
     Private cCheck As Boolean
 End Class

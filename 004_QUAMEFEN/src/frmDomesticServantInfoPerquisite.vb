@@ -200,7 +200,7 @@ ByVal e As System.EventArgs) Handles _
     Public Sub DomesticServantInfoFill()
 
         If PerquisiteName.Trim = "" Then Exit Sub
-        DomesticServantInfoPerquisiteDetails = New DataAccessLayer.ClsClientDomesticServantInfoPerquisiteDetails2021(ParentRefID, My.Settings.gCurrentUserID, PerquisiteName)
+        DomesticServantInfoPerquisiteDetails = New DataAccessLayer.ClsClientDomesticServantInfoPerquisiteDetails2021(ParentRefID, My.Settings.gCurrentUserID, PerquisiteName, False)
 
         txtSalary1.Text = DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(0)
         txtAmoRec1.Text = DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(0)

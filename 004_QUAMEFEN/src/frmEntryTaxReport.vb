@@ -118,7 +118,7 @@ Public Class frmEntryTaxReport
 
         Catch ex As Exception
             Call getErrorMsg()
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         Finally
             ' Runs even when loading fails, so the form is still shown.
             Me.Visible = True
@@ -193,7 +193,7 @@ Public Class frmEntryTaxReport
             Call ConfigureODBC()
             If loadFlag = True And reportflag = True Then
                 If Len(My.Settings.gCurrentOrgID.ToString) > 0 Then
-                    LogInfo(i1)
+                    Clslogger.LogInfo(i1)
                     reportflag = False
                     orgid = My.Settings.gCurrentOrgID.ToString
                     deduID = tlscmbEmployeeWiseName.SelectedValue.ToString
@@ -391,7 +391,7 @@ Public Class frmEntryTaxReport
 
         Catch ex As Exception
             Call getErrorMsg()
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
 
@@ -461,7 +461,7 @@ Public Class frmEntryTaxReport
             End If
         Catch ex As Exception
             Call getErrorMsg()
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
     Private Sub fillDeductee()
@@ -499,7 +499,7 @@ Public Class frmEntryTaxReport
             My.Settings.Save()
         Catch ex As Exception
             Call getErrorMsg()
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
 
@@ -535,7 +535,7 @@ Public Class frmEntryTaxReport
             End If
         Catch ex As Exception
             Call getErrorMsg()
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
 

@@ -109,7 +109,7 @@ Partial Public Class frmFDICalculation
             ' Values are positional and must line up one-for-one with the column list above. Text
             ' values go through SqlText so embedded quotes are doubled.
             str(0) += "'" + SqlText(My.Settings.gCurrentOrgID) + "', '" + cTransactionID + "', '" & SqlText(cmbChlnSerial.SelectedValue) & "', '" & SqlText(CboDeducteeCode.SelectedValue) & "', '" & SqlText(SectionCodeApplicable) & "', " & gCurrentFinyear & ", 0, 0, '" & SqlText(DatePosted) & "', " &
-            "" & RecState & ", " & SurCheck & ", '" & SqlText(modCommon.ConvertDateForSQL(DateTaxDeducted)) & "', '" & SqlText(modCommon.ConvertDateForSQL(DateAmountPaid)) & "', " & SurchargeCheck & ", " & SurchargeRateUser & ", " & TDSRateOriginal & ", " &
+            "" & RecState & ", " & SurCheck & ", '" & SqlText(DataAccessLayer.ModCommon.ConvertDateForSQL(DateTaxDeducted)) & "', '" & SqlText(DataAccessLayer.ModCommon.ConvertDateForSQL(DateAmountPaid)) & "', " & SurchargeCheck & ", " & SurchargeRateUser & ", " & TDSRateOriginal & ", " &
             "" & SurchargeRateOriginal & ", " & ECRateOriginal & ", " & SHECRateOriginal & ", " & TDSRateUser & "," & SurchargeRateUser & ", " & ECRateUser & ", " & SHECRAteUser & ", " & TDSAmtOriginal & ", " & SurchargeAmtOriginal & ", " &
             "" & ECAmtOriginal & ", " & SHECAmtOriginal & ", " & TotalAmtOriginal & ", " & TDSAmtUser & ", " & SurchargeAmtUser & ", " & ECAmtUser & ", " &
             "" & SHECAmtUser & ", " & TotalAmtUser & ", " & Interest & ", '" & SqlText(formcode) & "', " & TotalTaxDeductedorCollected & ", " & TotalTaxdeposited & ", '" & SqlText(CreatedBy) & "', '" & CreatedOn & "', " &
@@ -157,7 +157,7 @@ Partial Public Class frmFDICalculation
         If strSectionCode = "94A" Then
             strSectionCode = "194A"
         End If
-        Dim dr As System.Data.OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader
         dr = getDataReader(ReturnQueryStr("MasterOtherTaxRate", strSectionCode, SelectOption2, FinY))
         ' Only the first matching master row is used. With no row, every rate field is zeroed.
         dr.Read()

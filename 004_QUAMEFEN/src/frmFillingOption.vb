@@ -73,8 +73,8 @@ Public Class frmFillingOption
             ' Flags must be set before the revision screen is shown so that it reads this screen's
             ' choices.
             setFalgValue()
-            FrmRevisedFilling.MdiParent = FrmTabMaster
-            FrmRevisedFilling.Show()
+            frmRevisedMaster.MdiParent = FrmTabMaster
+            frmRevisedMaster.Show()
             Me.Close()
         Catch ex As Exception
 

@@ -74,7 +74,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
 
     End Sub
 
-    Dim PerquisiteName As String = ""
+    Friend PerquisiteName As String = ""
     Dim PerquisiteID As String
     Dim IsFormLoaded As Boolean = False
     ''' <summary>

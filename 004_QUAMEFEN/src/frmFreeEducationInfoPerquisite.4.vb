@@ -212,7 +212,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
             If modCommon.ErrorFlag(Me.ErrProv) Then
                 Exit Function
             End If
-            If Me.IsFormLoaded() Then
+            If Me.IsFormLoaded Then
                 ' "WHERE 1=2" returns no rows and only supplies the table schema, so the pending
                 ' changes in the monthly detail table can be written.
                 DataAccessLayer.ClsDLDataManager.SaveDT(FreeEducationInfoPerquisiteDetails.DSFreeEducationInfoPerquisite.Tables("PerquisiteEducationInfo"), "SELECT * FROM PerquisiteEducationInfo WHERE 1=2", "")

@@ -6,7 +6,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     Inherits Telerik.WinControls.UI.RadForm
 
 #Region "Global Variable Decleration"
-    Dim PerquisiteName As String = ""
+    Friend PerquisiteName As String = ""
     Dim IsFormLoaded As Boolean = False
     Dim empid As String = My.Settings.G_DeducteeID
     Dim SalaryObject As New ClsDLSalaryDetails(empid, gCurrentFinyear, False)

@@ -2,7 +2,7 @@ Option Compare Text
 Partial Public Class frmGasWaterElectricityInfoPerquisite
     Inherits Telerik.WinControls.UI.RadForm
 
-    Dim PerquisiteName As String = ""
+    Friend PerquisiteName As String = ""
     Dim IsFormLoaded As Boolean = False
     ''' <summary>
     ''' Read once when the form is created. Later changes to the setting do not reach this form or

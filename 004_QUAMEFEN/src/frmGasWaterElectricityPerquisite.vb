@@ -35,8 +35,5 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Friend WithEvents ddFacilityProvided2 As Telerik.WinControls.UI.RadDropDownList
     Friend WithEvents ddFacilityProvided1 As Telerik.WinControls.UI.RadDropDownList
 
-    Dim panelsizer As Integer
-    Dim btnloc As Integer
-    Dim labelloc As Integer
 
 End Class

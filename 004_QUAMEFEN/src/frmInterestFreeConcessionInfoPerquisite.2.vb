@@ -2,8 +2,8 @@ Option Compare Text
 Partial Public Class frmInterestFreeConcessionInfoPerquisite
     Inherits Telerik.WinControls.UI.RadForm
 
-    Dim PerquisiteName As String = ""
-    Dim ParentRefID As String = ""
+    Friend PerquisiteName As String = ""
+    Friend ParentRefID As String = ""
     Private IsFormLoaded As Boolean = False
     Dim empid As String = My.Settings.G_DeducteeID
     Dim SalaryObject As New DataAccessLayer.ClsDLSalaryDetails(empid, gCurrentFinyear, False)

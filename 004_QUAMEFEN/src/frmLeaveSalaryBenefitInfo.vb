@@ -283,7 +283,7 @@ Public Class frmLeaveSalaryBenefitInfo
                 If DataAccessLayer.ClsDLDataManager.ReturnDT("SELECT * FROM RetirementBenefitLeaveSalary WHERE ID='" & Replace(ParentRefID, "'", "''") & "'").Rows.Count > 0 Then
                     ' Single quotes are doubled so the user ID and ParentRefID stay inside their
                     ' SQL string literals.
-                    DataAccessLayer.ClsDLDataManager.executequery("UPDATE RetirementBenefitLeaveSalary SET Last10MonthTotalSalary='" & CheckNumericValue(Me.txtTotSalTotal10M.Text) & "', IsLast10MonthTotalSalaryComputed=1, IsLast10MonthTotalSalaryAutoEntry=1, UpdatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', UpdatedDate='" & modCommon.ConvertDateForSQL(System.DateTime.Now.ToShortDateString()) & "' WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
+                    DataAccessLayer.ClsDLDataManager.executequery("UPDATE RetirementBenefitLeaveSalary SET Last10MonthTotalSalary='" & CheckNumericValue(Me.txtTotSalTotal10M.Text) & "', IsLast10MonthTotalSalaryComputed=1, IsLast10MonthTotalSalaryAutoEntry=1, UpdatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', UpdatedDate='" & DataAccessLayer.ModCommon.ConvertDateForSQL(System.DateTime.Now.ToShortDateString()) & "' WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
                 End If
             End If
             ' Reloads the object after the save, so it matches what was just written.

@@ -467,7 +467,7 @@ Partial Public Class frmOrganizationInfo
                 If objOrg.Update1(My.Settings.gCurrentOrgID, DBank, DAuth, False) = True Then
                     My.Settings.GroupName = cmbGroup.Text
                     My.Settings.Save()
-                    UpdateFDInterestMenu()
+                    If FromReg Then fReg.UpdateFDInterestMenu()
                     ' Deletes all but one row for each BSR code of this organisation, so the bank
                     ' grid does not show duplicate codes after an update.
                     ClsDLDataManager.executequery(";WITH CTE AS (SELECT *, ROW_NUMBER() OVER (PARTITION BY OrgId, BSRCode ORDER BY BSRCode DESC) AS RN FROM OrgBankDetails WHERE Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "') DELETE FROM CTE WHERE RN > 1;", True)

@@ -359,7 +359,7 @@ Partial Public Class frmOtherSectionCalculation
 
 
             If DateCheckBool = False Then
-                Me.DateTimePicker1.Value = modCommon.ConvertDateForSQL(transactionObject.DateAmountPaid)
+                Me.DateTimePicker1.Value = DataAccessLayer.ModCommon.ConvertDateForSQL(transactionObject.DateAmountPaid)
             End If
             Me.txtOtherRateTDSOth.Text = transactionObject.TDSRateUser
             Me.txtOtherRateSurchargeOth.Text = transactionObject.SurchargeRateUser

@@ -33,13 +33,13 @@ Partial Public Class frmOtherSectionCalculation
     Dim EcessFlag As Boolean = True
     Dim ConMenu As New System.Windows.Forms.ContextMenu()
     Dim fetchingdata As Boolean = False
-    Dim FromTransaction As Boolean = False
-    Dim SaveandClose As Boolean = True
+    Friend FromTransaction As Boolean = False
+    Friend SaveandClose As Boolean = True
     Dim ChallanFormCheck As Boolean = False
     Public FirstTimeLoad As Boolean = True
     Public CheckSectionLoad As Boolean = False
     Public SectionFromEdit As Boolean = False
-    Dim newtransation As Boolean = True
+    Friend newtransation As Boolean = True
     Dim LoadType As Boolean = False
 
 

@@ -7,14 +7,11 @@ Partial Public Class frmOtherSectionCalculation
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Dim OtherEC As Double                  '''Education cess percent
-    Dim OtherSHEC As Double                '' SHEC percent
     ''' <summary>
     ''' Until it is set, this Date holds #1/1/0001#, which is earlier than any real date. A
     ''' comparison against it passes or fails quietly instead of raising an error.
     ''' </summary>
     Dim datecheck As Date                  ''''Challaan at deduction , if user selct date greter than last day, msgbox is displayed
-    Dim bool_for_SelectOption As Boolean
     ''' <summary>
     ''' Friend fields can be read and written by other forms in the same assembly, which can set
     ''' them before showing this one. A caller that skips them leaves the Strings as Nothing and the

@@ -64,9 +64,9 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             Dim OthSHECCopy As String = txtOtherRateSHECOth.Text
             Dim OthTotalCopy As String = txtOtherRateTotalOth.Text
             Try
-                If cboDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
-                    If Not Convert.ToString(cboDeducteeName.SelectedValue.ToString) = "" Then
-                        RecptType1 = RepientType.GetRecptType(Val(cboDeducteeName.SelectedValue.ToString))
+                If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+                    If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "" Then
+                        RecptType1 = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
                     Else
                         RecptType1 = ""
                     End If
@@ -100,10 +100,10 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             txtOtherRateTotalOth.Text = OthTotalCopy
         ElseIf gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ" Or gCurrentFormCode = "26Q" Then
             Try
-                If Convert.ToString(cboDeducteeName.SelectedValue.ToString) = "System.Data.DataRowView" Then
+                If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "System.Data.DataRowView" Then
                 Else
-                    If Not Convert.ToString(cboDeducteeName.SelectedValue.ToString) = "" Then
-                        RecptType1 = RepientType.GetRecptType(Val(cboDeducteeName.SelectedValue.ToString))
+                    If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "" Then
+                        RecptType1 = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
                     Else
                         RecptType1 = ""
                     End If

@@ -31,7 +31,7 @@ Partial Public Class frmOtherSectionCalculation2026
 			GroupBox1.BringToFront()
 		Catch ex As Exception
 			getErrorMsg()
-			LogInfo(ex)
+			Clslogger.LogInfo(ex)
 		End Try
 	End Sub
 	Public Sub CheckApplicableSectionCode()
@@ -154,7 +154,7 @@ Partial Public Class frmOtherSectionCalculation2026
 
 					End If
 				Catch ex As Exception
-					LogInfo(" CboDeDeducteeName loading data frmOtherSectionCalculation2026")
+					Clslogger.LogInfo(" CboDeDeducteeName loading data frmOtherSectionCalculation2026")
 				End Try
 
 				SetSHecEcessFlag()
@@ -233,7 +233,7 @@ Partial Public Class frmOtherSectionCalculation2026
 						End If
 
 					Catch ex As Exception
-						LogInfo(ex.Message)
+						Clslogger.LogInfo(ex.Message)
 					End Try
 
 					CheckPannot_Sur_2013()
@@ -413,7 +413,7 @@ Partial Public Class frmOtherSectionCalculation2026
 			I195Var = 1
 		Catch ex As Exception
 			getErrorMsg()
-			LogInfo(ex)
+			Clslogger.LogInfo(ex)
 		End Try
 	End Sub
 
@@ -426,7 +426,7 @@ Partial Public Class frmOtherSectionCalculation2026
 			I195Var = 2
 		Catch ex As Exception
 			getErrorMsg()
-			LogInfo(ex)
+			Clslogger.LogInfo(ex)
 
 		End Try
 	End Sub

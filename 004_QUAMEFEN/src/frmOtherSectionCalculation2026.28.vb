@@ -60,7 +60,7 @@ Partial Public Class frmOtherSectionCalculation2026
         ' "> 2017" makes 2018 the first year that shows this notice, which matches the "FY 2018-19
         ' onwards" wording.
         If (gCurrentFinyear > 2017 And gCurrentFormCode = "26Q" And CmbRemarks.Text = "R" And cmbOtherSectionCode.Text = "393(1)-5(ii).D(a)") Then
-            ShowMessage("In case of deduction upto Rs. 50000/- in respect of interest income from deposits held by Senior Citizens u/s 80TTB of Income Tax Act. Applicable from FY 2018-19 onwards and for Section 194A.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("In case of deduction upto Rs. 50000/- in respect of interest income from deposits held by Senior Citizens u/s 80TTB of Income Tax Act. Applicable from FY 2018-19 onwards and for Section 194A.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
         End If
         ' The remark is recorded before NewRemarkMessage checks it. If that check clears the list,
         ' this field keeps the earlier text until a new selection runs this handler again.
@@ -81,87 +81,87 @@ Partial Public Class frmOtherSectionCalculation2026
         ' 1089, 1086 or R. F is accepted only with 1088, 1089 or 1086. G and H are accepted only
         ' with R.
         If (gCurrentFinyear >= 2020 And gCurrentFormCode = "27EQ" And (CmbRemarks.Text = "D" Or CmbRemarks.Text = "E" Or CmbRemarks.Text = "F" Or CmbRemarks.Text = "G" Or CmbRemarks.Text = "H") And (cmbOtherSectionCode.Text <> "1088" And cmbOtherSectionCode.Text <> "1089" And cmbOtherSectionCode.Text <> "1086" And cmbOtherSectionCode.Text <> "R")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2020 And gCurrentFormCode = "27EQ" And (CmbRemarks.Text = "G" Or CmbRemarks.Text = "H") And (cmbOtherSectionCode.Text = "1088" Or cmbOtherSectionCode.Text = "1089" Or cmbOtherSectionCode.Text = "1086")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2020 And gCurrentFormCode = "27EQ" And CmbRemarks.Text = "F" And cmbOtherSectionCode.Text = "R") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2020 And (gCurrentFormCode = "27Q" Or gCurrentFormCode = "26Q") And CmbRemarks.Text = "Q" And (cmbOtherSectionCode.Text <> "393(1)-4(ii)" And cmbOtherSectionCode.Text <> "393(1)-4(ii)" And cmbOtherSectionCode.Text <> "194LBA(c)")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2020 And (gCurrentFormCode = "27Q" Or gCurrentFormCode = "26Q") And CmbRemarks.Text = "M" And (cmbOtherSectionCode.Text <> "393(3)-5.D(b)" And cmbOtherSectionCode.Text <> "194NFT")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2020 And gCurrentFormCode = "26Q" And CmbRemarks.Text = "D" And cmbOtherSectionCode.Text <> "393(1)-5(ii).D(a)") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2021 And gCurrentFormCode = "26Q" And CmbRemarks.Text = "P" And cmbOtherSectionCode.Text <> "1029") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2021 And gCurrentFormCode = "26Q" And CmbRemarks.Text = "Q" And cmbOtherSectionCode.Text <> "393(1)-5(ii).D(a)") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (DateTimePicker1.Value.Date <= CDate("01/Oct/2020") And gCurrentFormCode = "27Q" And CmbRemarks.Text = "H" And cmbOtherSectionCode.Text <> "196D(1A)") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (DateTimePicker1.Value.Date <= CDate("01/Oct/2020") And gCurrentFormCode = "27Q" And CmbRemarks.Text = "I" And cmbOtherSectionCode.Text <> "196D(1A)") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (gCurrentFinyear >= 2021 And gCurrentFormCode = "27Q" And (CmbRemarks.Text = "I" Or CmbRemarks.Text = "J") And (cmbOtherSectionCode.Text <> "393(2)-14" And cmbOtherSectionCode.Text <> "196D(1A)")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
         ElseIf (DateTimePicker1.Value.Date <= CDate("01/Jul/2021") And gCurrentFormCode = "26Q" And CmbRemarks.Text = "U" And (cmbOtherSectionCode.Text = "392(7)--" Or cmbOtherSectionCode.Text = "393(3)-1" Or cmbOtherSectionCode.Text = "393(3)-3" Or cmbOtherSectionCode.Text = "393(3)-1-Note 2" Or cmbOtherSectionCode.Text = "393(3)-2-Note 2" Or cmbOtherSectionCode.Text = "393(2)-9" Or cmbOtherSectionCode.Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
 
         ElseIf (DateTimePicker1.Value.Date <= CDate("01/Jul/2021") And gCurrentFormCode = "27Q" And CmbRemarks.Text = "J" And (cmbOtherSectionCode.Text = "392(7)--" Or cmbOtherSectionCode.Text = "393(2)-9" Or cmbOtherSectionCode.Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT")) Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
 
         ElseIf (DateTimePicker1.Value.Date <= CDate("01/Jul/2024") And gCurrentFormCode = "27Q" And CmbRemarks.Text = "P" And cmbOtherSectionCode.Text <> "393(2)-17") Then
-            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, DataAccessLayer.ModCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""

@@ -151,9 +151,6 @@ Partial Public Class frmOtherSectionCalculation2026
     ''' </summary>
     Dim ApplicableActualRate As Double
     Dim validtranscheck As Boolean
-    Dim SelectOption1 As String
-    Dim SelectOption2 As String
-    Dim SelectOption3 As String
     Dim TdsAmount As Double
     Dim BalAmount As Double
     Dim TotTDSAmount As Double

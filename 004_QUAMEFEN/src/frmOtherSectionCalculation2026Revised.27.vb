@@ -228,7 +228,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             Exit Sub
         End If
         Dim New_Frm_Attachment As New FrmAttachFiles
-        New_Frm_Attachment.TranType = enumTranType.IndividualTransaction
+        New_Frm_Attachment.TranType = DataAccessLayer.ClsDLAttachFiles.enTranType.AnnexureI
         New_Frm_Attachment.OrgID = ObjTransactionRevised.Orgid
         New_Frm_Attachment.TranID = ObjTransactionRevised.transactionid
         New_Frm_Attachment.iFrmCode = ObjTransactionRevised.FormCode

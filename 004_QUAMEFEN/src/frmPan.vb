@@ -389,4 +389,11 @@ Partial Public Class frmPan
 
     End Sub
 
+    ''' <summary>Shows the search page's captcha picture for the user to type.</summary>
+    Private Sub LoadImgData()
+        PictureBox1.Image = GetCaptchaImage(WB.Document)
+        PnlCaptcha.Visible = True
+        StopProgress()
+    End Sub
+
 End Class

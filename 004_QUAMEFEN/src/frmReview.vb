@@ -1351,7 +1351,7 @@ Public Class frmReview
 
         Dim RateRtn As Double = 0
         Dim TwentyPer As Double = 20 ' Normal Rate and Non PAN
-        Dim objreader1 As System.Data.OleDb.OleDbDataReader
+        Dim objreader1 As OleDbDataReader
         objreader1 = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRateDPN", SectionCode, SelectOption, gCurrentFinyear, "", "", False, ""))
         ' Only the first matching master row is used. When there is none, RateRtn stays 0, and a
         ' filer gets 0 back.

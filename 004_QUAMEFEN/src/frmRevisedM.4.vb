@@ -182,7 +182,7 @@ Partial Public Class frmRevisedM
         Catch ex As Exception
             ' An empty DTC1 or a missing column also ends up here. The line is not written, and
             ' the exception does not reach the caller.
-            getErrorMsg(ex)
+            clsloggerDAL.getErrorMsg(ex)
         End Try
     End Sub
 End Class

@@ -275,7 +275,7 @@ Partial Public Class frmRevisedM
 
                 ' The return value is discarded. The call is made before amtDedSuperFund is read
                 ' in the relief calculation below.
-                get_GetSuperAnnuationData(Salaryid).ToString()
+                GetSuperAnnuationData(Salaryid).ToString()
                 If gCurrentFinyear > 2017 Then TotalDedSalary = Val(Convert.ToString(DTC4P.Rows(iIndex)("fld1a"))) + Val(Convert.ToString(DTC4P.Rows(iIndex)("fld1b"))) + Val(Convert.ToString(DTC4P.Rows(iIndex)("fld1c"))) Else TotalDedSalary = Val(Convert.ToString(DTC4P.Rows(iIndex)("fld1a"))) + Val(Convert.ToString(DTC4P.Rows(iIndex)("fld1b"))) + Val(Convert.ToString(DTC4P.Rows(iIndex)("fld1c"))) - Val(Convert.ToString(DTC4P.Rows(iIndex)("fld2")))
 
                 Dim PrexistAarerisPAN As String = ""
@@ -542,10 +542,10 @@ Partial Public Class frmRevisedM
                     End If
 
                 Else        'Financial Year 2016-2017
-                    If (get_SumChapVIANonOthersRevised(Salaryid) > 0 Or get_SumChapVIAOthersRevised(Salaryid) > 0) Then
+                    If (SumChapVIANonOthersRevised(Salaryid) > 0 Or SumChapVIAOthersRevised(Salaryid) > 0) Then
                         ' For these years the serial restarts at 1 for each deductee.
                         totchapvi1 = 0
-                        EaTotalVIANonOthers = get_SumChapVIANonOthersRevised(Salaryid)
+                        EaTotalVIANonOthers = SumChapVIANonOthersRevised(Salaryid)
                         If gCurrentFinyear >= 2014 Then
                             ' Before 2018 the combined non-Others deductions are capped: 150000
                             ' from 2014 and 100000 before that. A total of 180000 is written as
@@ -566,18 +566,18 @@ Partial Public Class frmRevisedM
                             sr.WriteLine(ilno & "^" & "P6A" & "^" & iBHno & "^" & sChalanNo & "^" & totchapvi1 & "^" & "80CCE" & "^" & Format(EaTotalVIANonOthers, "0.00") & "^" & "" & "^" & "" & "^")
                         End If
 
-                        EaTotalVIACCF = get_SumChapVIACCFRevised(Salaryid)
+                        EaTotalVIACCF = SumChapVIACCFRevised(Salaryid)
                         If EaTotalVIACCF > 0 Then
                             ilno += 1
                             totchapvi1 += 1
-                            sr.WriteLine(ilno & "^" & "P6A" & "^" & iBHno & "^" & sChalanNo & "^" & totchapvi1 & "^" & "80CCF" & "^" & Format(get_SumChapVIACCFRevised(Salaryid), "0.00") & "^" & "" & "^" & "" & "^")
+                            sr.WriteLine(ilno & "^" & "P6A" & "^" & iBHno & "^" & sChalanNo & "^" & totchapvi1 & "^" & "80CCF" & "^" & Format(SumChapVIACCFRevised(Salaryid), "0.00") & "^" & "" & "^" & "" & "^")
                         End If
 
-                        EaTotalVIAOthers = get_SumChapVIAOthersRevised(Salaryid)
+                        EaTotalVIAOthers = SumChapVIAOthersRevised(Salaryid)
                         If EaTotalVIAOthers > 0 Then
                             ilno += 1
                             totchapvi1 += 1
-                            sr.WriteLine(ilno & "^" & "P6A" & "^" & iBHno & "^" & sChalanNo & "^" & totchapvi1 & "^" & "OTHERS" & "^" & Format(get_SumChapVIAOthersRevised(Salaryid), "0.00") & "^" & "" & "^" & "" & "^")
+                            sr.WriteLine(ilno & "^" & "P6A" & "^" & iBHno & "^" & sChalanNo & "^" & totchapvi1 & "^" & "OTHERS" & "^" & Format(SumChapVIAOthersRevised(Salaryid), "0.00") & "^" & "" & "^" & "" & "^")
                         End If
                     End If  ' Others Exist
                 End If

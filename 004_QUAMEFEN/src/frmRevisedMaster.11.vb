@@ -135,7 +135,7 @@ Partial Public Class frmRevisedMaster
 
         If (Isauto = False) Then
 
-            If (ShowMessage("Do you wish to choose CSI file", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes) Then
+            If (ShowMessage("Do you wish to choose CSI file", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = System.Windows.Forms.DialogResult.Yes) Then
 
                 Dim ofd As New OpenFileDialog()
 
@@ -147,7 +147,7 @@ Partial Public Class frmRevisedMaster
 
                 ' Cancelling this dialog leaves ofile as "" and generation carries on without a
                 ' CSI file, the same as answering No above.
-                If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                If ofd.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     ' Any name without ".csi" after its first character is rejected and the method
                     ' exits. IndexOf here is case-sensitive, unlike the Option Compare Text
                     ' comparisons.
@@ -178,7 +178,7 @@ Partial Public Class frmRevisedMaster
             ' A name that lacks "csi" counts as a failed download. Yes continues with ofile = "",
             ' and No aborts. Both answers turn off Isauto.
             If (csfileName.IndexOf("csi") < 0) Then
-                If (ShowMessage("Csi file not get retrived successfully as internet is not connected or some Other problem in CSI file(You may have selected future date)" & vbCrLf & "Do you wish to Generate filing Manually", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes) Then
+                If (ShowMessage("Csi file not get retrived successfully as internet is not connected or some Other problem in CSI file(You may have selected future date)" & vbCrLf & "Do you wish to Generate filing Manually", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = System.Windows.Forms.DialogResult.Yes) Then
                     Isauto = False
                 Else
                     Isauto = False

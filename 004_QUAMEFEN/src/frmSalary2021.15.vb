@@ -57,7 +57,7 @@ Partial Public Class frmSalary2021
     ''' dataset first.
     ''' </summary>
     Public Sub UpdatePerquisiteData()
-        ClsClientSalaryDetails.UpdateSalaryData(My.Settings.gCurrentOrgID.ToString, SalaryObject.Salaryid, gCurrentFinyear, gCurrentQuarter, gCurrentFormCode, 1)
+        ClsDLDataManager.UpdateSalaryData(My.Settings.gCurrentOrgID.ToString, SalaryObject.Salaryid, gCurrentFinyear, gCurrentQuarter, gCurrentFormCode, 1)
     End Sub
 
     Public Sub SavePerquisiteData(Optional ByVal IsShowMessage As Boolean = True)
@@ -69,11 +69,11 @@ Partial Public Class frmSalary2021
             IsFormDirty = False
             ' The dataset is written first, so the salary record update below works from the saved
             ' perquisites.
-            ClsClientSalaryPerquisitesDetails.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
+            ClsDLDataManager.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
 
             ' The success message appears only when UpdateSalaryData returns True. The reload
             ' below runs whether it returned True or False.
-            If ClsClientSalaryDetails.UpdateSalaryData(My.Settings.gCurrentOrgID.ToString, SalaryObject.Salaryid, gCurrentFinyear, gCurrentQuarter, gCurrentFormCode, 1) Then
+            If ClsDLDataManager.UpdateSalaryData(My.Settings.gCurrentOrgID.ToString, SalaryObject.Salaryid, gCurrentFinyear, gCurrentQuarter, gCurrentFormCode, 1) Then
                 If (IsShowMessage) Then
                     ShowMessage("Records saved/updated successfully.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                 End If
@@ -108,7 +108,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub btnPerquisiteFurnishedHotel_Click(sender As Object, e As EventArgs) Handles btnPerquisiteAccomodationHotel.Click, Label63.Click
         'Furnished Accomodation in Hotel
-        ClsClientSalaryPerquisitesDetails.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
+        ClsDLDataManager.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
         Dim f As New frmAccomodationHotelPerquisite
         f.MaximizeBox = False
         f.ShowDialog()
@@ -183,7 +183,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub btnPerquisiteFurnishedOtherHotel_Click(sender As Object, e As EventArgs) Handles btnPerquisiteAccomodationOtherThanHotel.Click, Label91.Click
         'Furnished Accomodation Other Than Hotel
-        ClsClientSalaryPerquisitesDetails.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
+        ClsDLDataManager.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
         Dim f As New frmAccomodationOtherThanHotelPerquisite
         f.MaximizeBox = False
         f.ShowDialog()
@@ -310,9 +310,9 @@ Partial Public Class frmSalary2021
 
             IsFormDirty = False
             ' The retirement dataset goes through the same SaveDS used for perquisites.
-            ClsClientSalaryPerquisitesDetails.SaveDS(ClientRetirementDetails.DSSalaryRetirement)
+            ClsDLDataManager.SaveDS(ClientRetirementDetails.DSSalaryRetirement)
 
-            If ClsClientSalaryDetails.UpdateSalaryData(My.Settings.gCurrentOrgID.ToString, SalaryObject.Salaryid, gCurrentFinyear, gCurrentQuarter, gCurrentFormCode, 1) Then
+            If ClsDLDataManager.UpdateSalaryData(My.Settings.gCurrentOrgID.ToString, SalaryObject.Salaryid, gCurrentFinyear, gCurrentQuarter, gCurrentFormCode, 1) Then
                 If (IsShowMessage) Then
                     ShowMessage("Records saved/updated successfully.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                 End If
@@ -332,7 +332,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub btnPerquisiteDomesticServant_Click(sender As Object, e As EventArgs) Handles btnPerquisiteDomesticServant.Click, Label64.Click
         'Services of Sweeper, Gardener, WatchMan, Personal Attendant
-        ClsClientSalaryPerquisitesDetails.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
+        ClsDLDataManager.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
         Dim f As New frmDomesticServantPerquisite
         f.MaximizeBox = False
         f.ShowDialog()
@@ -344,7 +344,7 @@ Partial Public Class frmSalary2021
     Private Sub btnPerquisiteGasWaterElectricity_Click(sender As Object, e As EventArgs) Handles btnPerquisiteGasWaterElectricity.Click, Label65.Click
 
         'Gas Water Electricity Perquisite
-        ClsClientSalaryPerquisitesDetails.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
+        ClsDLDataManager.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
         Dim f As New frmGasWaterElectricityPerquisite
         f.MaximizeBox = False
         f.ShowDialog()
@@ -356,7 +356,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub btnPerquisiteEducation_Click(sender As Object, e As EventArgs) Handles btnPerquisiteEducation.Click, Label66.Click
         'Free Education for Children
-        ClsClientSalaryPerquisitesDetails.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
+        ClsDLDataManager.SaveDS(ClientPerquisiteDetails.DSSalaryPerquisite)
         Dim f As New frmFreeEducationPerquisite
         f.MaximizeBox = False
         f.ShowDialog()

@@ -4,8 +4,6 @@ Partial Public Class frmSalary2021
     Inherits Telerik.WinControls.UI.RadForm
 
 #Region "Client form move without title bar"
-    Declare Function SendMessage Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    Declare Function ReleaseCapture Lib "user32.dll" Alias "ReleaseCapture" () As Boolean
 #End Region
 #Region "Commands"
 #Region "Perquisites"

@@ -5,14 +5,14 @@ Imports Telerik.WinControls
 Partial Public Class frmSalary2021
     Inherits Telerik.WinControls.UI.RadForm
 
-    Dim tabSelected As String = ""
+    Friend tabSelected As String = ""
     Dim IsSalaryFormShown As Boolean = False
     Dim IsFormLoaded As Boolean = False
     ''' <summary>
     ''' The deductee and the current user are read from settings once, when the form is constructed.
     ''' Changing those settings afterwards does not affect a form that is already open.
     ''' </summary>
-    Dim empid As Integer = My.Settings.G_DeducteeID
+    Dim empid As String = My.Settings.G_DeducteeID
     Dim PeriodTypeID As Integer = 0
     ''' <summary>
     ''' SalaryObject, IsYearly, ClientSalaryObject and the three detail objects below are built in

@@ -13,7 +13,7 @@ Partial Public Class frmSalary2021
         Try
             ' A box whose text is not numeric counts as 0, so a blank or mistyped box does not
             ' stop the month total from being built.
-            txtTotal10.Text = IIf(IsNumeric(txtBasicSalary10.Text), txtBasicSalary10.Text, 0) + IIf(IsNumeric(txtDearnessAllowance10.Text), txtDearnessAllowance10.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOf10.Text), txtDearnessAllowanceNotInTermsOf10.Text, 0) +
+            txtTotal10.Text = CDbl(IIf(IsNumeric(txtBasicSalary10.Text), txtBasicSalary10.Text, 0)) + IIf(IsNumeric(txtDearnessAllowance10.Text), txtDearnessAllowance10.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOf10.Text), txtDearnessAllowanceNotInTermsOf10.Text, 0) +
              IIf(IsNumeric(txtCommissionTurnoverPercentage10.Text), txtCommissionTurnoverPercentage10.Text, 0) + IIf(IsNumeric(txtCommissionFixed10.Text), txtCommissionFixed10.Text, 0) + IIf(IsNumeric(txtBonus10.Text), txtBonus10.Text, 0) +
              IIf(IsNumeric(txtAdvanceSalary10.Text), txtAdvanceSalary10.Text, 0) + IIf(IsNumeric(txtArrearsOfSalary10.Text), txtArrearsOfSalary10.Text, 0) + IIf(IsNumeric(txtLeaveSalaryBeforeRetirement10.Text), txtLeaveSalaryBeforeRetirement10.Text, 0) + IIf(IsNumeric(txtAnyOtherSalary10.Text), txtAnyOtherSalary10.Text, 0)
             ' Totals are stored by position in the April-to-March year, so the box suffix minus
@@ -28,7 +28,7 @@ Partial Public Class frmSalary2021
     End Sub
     Sub SumFieldsMonthFebruary()
         Try
-            txtTotal11.Text = IIf(IsNumeric(txtBasicSalary11.Text), txtBasicSalary11.Text, 0) + IIf(IsNumeric(txtDearnessAllowance11.Text), txtDearnessAllowance11.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOf11.Text), txtDearnessAllowanceNotInTermsOf11.Text, 0) +
+            txtTotal11.Text = CDbl(IIf(IsNumeric(txtBasicSalary11.Text), txtBasicSalary11.Text, 0)) + IIf(IsNumeric(txtDearnessAllowance11.Text), txtDearnessAllowance11.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOf11.Text), txtDearnessAllowanceNotInTermsOf11.Text, 0) +
              IIf(IsNumeric(txtCommissionTurnoverPercentage11.Text), txtCommissionTurnoverPercentage11.Text, 0) + IIf(IsNumeric(txtCommissionFixed11.Text), txtCommissionFixed11.Text, 0) + IIf(IsNumeric(txtBonus11.Text), txtBonus11.Text, 0) +
              IIf(IsNumeric(txtAdvanceSalary11.Text), txtAdvanceSalary11.Text, 0) + IIf(IsNumeric(txtArrearsOfSalary11.Text), txtArrearsOfSalary11.Text, 0) + IIf(IsNumeric(txtLeaveSalaryBeforeRetirement11.Text), txtLeaveSalaryBeforeRetirement11.Text, 0) + IIf(IsNumeric(txtAnyOtherSalary11.Text), txtAnyOtherSalary11.Text, 0)
             ClientSalaryObject.txtTotal(10) = CheckNumericValue(txtTotal11.Text)
@@ -39,7 +39,7 @@ Partial Public Class frmSalary2021
     End Sub
     Sub SumFieldsMonthMarch()
         Try
-            txtTotal12.Text = IIf(IsNumeric(txtBasicSalary12.Text), txtBasicSalary12.Text, 0) + IIf(IsNumeric(txtDearnessAllowance12.Text), txtDearnessAllowance12.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOf12.Text), txtDearnessAllowanceNotInTermsOf12.Text, 0) +
+            txtTotal12.Text = CDbl(IIf(IsNumeric(txtBasicSalary12.Text), txtBasicSalary12.Text, 0)) + IIf(IsNumeric(txtDearnessAllowance12.Text), txtDearnessAllowance12.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOf12.Text), txtDearnessAllowanceNotInTermsOf12.Text, 0) +
              IIf(IsNumeric(txtCommissionTurnoverPercentage12.Text), txtCommissionTurnoverPercentage12.Text, 0) + IIf(IsNumeric(txtCommissionFixed12.Text), txtCommissionFixed12.Text, 0) + IIf(IsNumeric(txtBonus12.Text), txtBonus12.Text, 0) +
              IIf(IsNumeric(txtAdvanceSalary12.Text), txtAdvanceSalary12.Text, 0) + IIf(IsNumeric(txtArrearsOfSalary12.Text), txtArrearsOfSalary12.Text, 0) + IIf(IsNumeric(txtLeaveSalaryBeforeRetirement12.Text), txtLeaveSalaryBeforeRetirement12.Text, 0) + IIf(IsNumeric(txtAnyOtherSalary12.Text), txtAnyOtherSalary12.Text, 0)
             ClientSalaryObject.txtTotal(11) = CheckNumericValue(txtTotal12.Text)
@@ -50,7 +50,7 @@ Partial Public Class frmSalary2021
     End Sub
     Sub SumFieldsAnnually()
         Try
-            txtTotal0.Text = IIf(IsNumeric(txtBasicSalaryAnnually0.Text), txtBasicSalaryAnnually0.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceAnnually0.Text), txtDearnessAllowanceAnnually0.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOfAnnually0.Text), txtDearnessAllowanceNotInTermsOfAnnually0.Text, 0) +
+            txtTotal0.Text = CDbl(IIf(IsNumeric(txtBasicSalaryAnnually0.Text), txtBasicSalaryAnnually0.Text, 0)) + IIf(IsNumeric(txtDearnessAllowanceAnnually0.Text), txtDearnessAllowanceAnnually0.Text, 0) + IIf(IsNumeric(txtDearnessAllowanceNotInTermsOfAnnually0.Text), txtDearnessAllowanceNotInTermsOfAnnually0.Text, 0) +
              IIf(IsNumeric(txtCommissionTurnoverPercentageAnnually0.Text), txtCommissionTurnoverPercentageAnnually0.Text, 0) + IIf(IsNumeric(txtCommissionFixedAnnually0.Text), txtCommissionFixedAnnually0.Text, 0) + IIf(IsNumeric(txtBonusAnnually0.Text), txtBonusAnnually0.Text, 0) +
              IIf(IsNumeric(txtAdvanceSalaryAnnually0.Text), txtAdvanceSalaryAnnually0.Text, 0) + IIf(IsNumeric(txtArrearsOfSalaryAnnually0.Text), txtArrearsOfSalaryAnnually0.Text, 0) + IIf(IsNumeric(txtLeaveSalaryBeforeRetirementAnnually0.Text), txtLeaveSalaryBeforeRetirementAnnually0.Text, 0) + IIf(IsNumeric(txtAnyOtherSalaryAnnually0.Text), txtAnyOtherSalaryAnnually0.Text, 0)
             ' The annual figures have a single total, kept apart from the twelve monthly slots.

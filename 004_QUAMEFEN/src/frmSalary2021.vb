@@ -123,13 +123,29 @@ Partial Public Class frmSalary2021
     ''' would. wParam and lParam are declared as 32-bit Integer, so every value passed through them
     ''' has to fit in 32 bits.
     ''' </summary>
-    Public Declare Function SendMessage Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    Private Declare Function SendMessageNative Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    ''' <summary>Where user32 is not to be had (Mono on X11) nothing is sent and the panel stays where it is.</summary>
+    Public Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+        Try
+            Return SendMessageNative(hWnd, Msg, wParam, lParam)
+        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
+            Return 0
+        End Try
+    End Function
     ''' <summary>
     ''' ReleaseCapture takes mouse capture away from the control that got the button press. It has
     ''' to run before the WM_NCLBUTTONDOWN message is sent. While a control still holds capture, the
     ''' press stays with that control and Windows never starts its move loop.
     ''' </summary>
-    Public Declare Function ReleaseCapture Lib "user32.dll" Alias "ReleaseCapture" () As Boolean
+    Private Declare Function ReleaseCaptureNative Lib "user32.dll" Alias "ReleaseCapture" () As Boolean
+    Public Function ReleaseCapture() As Boolean
+        Try
+            Return ReleaseCaptureNative()
+        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
+            Me.Capture = False
+            Return False
+        End Try
+    End Function
 
     ''' <summary>
     ''' WM_NCLBUTTONDOWN (0xA1) is the message for a left-button press in a window's non-client

@@ -13,7 +13,7 @@ Partial Public Class FrmSalaryDetails2026
 
 #Region "Variables & Address Assignments "
     Private empid As String = My.MySettings.Default.G_DeducteeID  ' Employee ID 
-    Private Orgid As Integer = My.MySettings.Default.gCurrentOrgID ' Organisation ID 
+    Private Orgid As String = My.MySettings.Default.gCurrentOrgID ' Organisation ID 
     Dim finy As Integer = gCurrentFinyear
     ''' <summary>
     ''' The employee id and year are read once when the form is created. Later changes to the
@@ -23,7 +23,7 @@ Partial Public Class FrmSalaryDetails2026
     ''' <summary>
     ''' Starts True so the regime Changed handler stays idle until loading clears it.
     ''' </summary>
-    Dim fetchingdata As Boolean = True
+    Friend fetchingdata As Boolean = True
     Dim pauseUpdate As Boolean = False
     Dim ConMenu As New ContextMenu
     Dim CmbLoadType As Boolean = False

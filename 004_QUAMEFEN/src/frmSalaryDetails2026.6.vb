@@ -379,10 +379,10 @@ Partial Public Class FrmSalaryDetails2026
         If roundoffsalflag = True Then
             ' Math.Round without a mode rounds halves to even, so 12.5 becomes 12. The total below
             ' uses AwayFromZero, where 12.5 becomes 13.
-            TxtFld12.Text = Math.Round(TxtFld12.Text, 0)
-            TxtRebate.Text = Math.Round(TxtRebate.Text, 0)
-            txtAftRebate.Text = Math.Round(txtAftRebate.Text, 0)
-            TxtSurcharge.Text = Math.Round(TxtSurcharge.Text, 0)
+            TxtFld12.Text = Math.Round(Val(TxtFld12.Text), 0)
+            TxtRebate.Text = Math.Round(Val(TxtRebate.Text), 0)
+            txtAftRebate.Text = Math.Round(Val(txtAftRebate.Text), 0)
+            TxtSurcharge.Text = Math.Round(Val(TxtSurcharge.Text), 0)
             TmpStr = Math.Round(Val(txtAftRebate.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtSurcharge.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtEcess.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtSHEC.Text), 0, MidpointRounding.AwayFromZero) - (Val(TxtFld13III.Text))
         Else
             ' Tax payable is tax after rebate plus surcharge and both cesses, less the amount in

@@ -40,7 +40,7 @@ Public Class FrmSearchDeductee
 
         Catch ex As Exception
             getErrorMsg()
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
 
@@ -194,7 +194,7 @@ Public Class FrmSearchDeductee
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
         Catch ex As Exception
-            LogInfo(ex.Message)
+            Clslogger.LogInfo(ex.Message)
 
 
             frmOtherSectionCalculation.FromSearchDeductee = False

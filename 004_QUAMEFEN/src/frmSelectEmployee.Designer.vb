@@ -21,4 +21,38 @@ Partial Class frmSelectEmployee
     Friend WithEvents tlsbutPrint As Telerik.WinControls.UI.CommandBarButton
     Friend WithEvents tlsButClose As Telerik.WinControls.UI.CommandBarButton
     Friend WithEvents lstview As Telerik.WinControls.UI.RadGridView
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.RadCommandBar1 = New Telerik.WinControls.UI.RadCommandBar()
+        Me.CommandBarRowElement1 = New Telerik.WinControls.UI.CommandBarRowElement()
+        Me.CommandBarStripElement1 = New Telerik.WinControls.UI.CommandBarStripElement()
+        Me.tlsButSelectAll = New Telerik.WinControls.UI.CommandBarButton()
+        Me.tlsbutPrint = New Telerik.WinControls.UI.CommandBarButton()
+        Me.tlsButClose = New Telerik.WinControls.UI.CommandBarButton()
+        Me.lstview = New Telerik.WinControls.UI.RadGridView()
+        Me.SuspendLayout()
+        Me.RadCommandBar1.Name = "RadCommandBar1"
+        Me.tlsButSelectAll.Text = "But Select All"
+        Me.tlsButSelectAll.Name = "tlsButSelectAll"
+        Me.tlsbutPrint.Text = "Print"
+        Me.tlsbutPrint.Name = "tlsbutPrint"
+        Me.tlsButClose.Text = "But Close"
+        Me.tlsButClose.Name = "tlsButClose"
+        Me.lstview.Name = "lstview"
+        Me.lstview.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Controls.Add(Me.lstview)
+        Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Controls.Add(Me.RadCommandBar1)
+        Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
+        Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsButSelectAll)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsbutPrint)
+        Me.CommandBarStripElement1.Items.Add(Me.tlsButClose)
+        Me.ClientSize = New System.Drawing.Size(900, 600)
+        Me.Name = "frmSelectEmployee"
+        Me.Text = "frm Select Employee"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

@@ -282,7 +282,7 @@ Partial Public Class frmTabParent
 
 
     Private Sub MnuRegNow_Click(sender As Object, e As EventArgs) Handles MnuRegNow.Click
-        Dim frmRegister As New frmRegister()
+        Dim frmRegister As New frmUserRegistration()
         frmRegister.ShowDialog()
     End Sub
     Private Sub ManualToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ManualToolStripMenuItem.Click

@@ -11,7 +11,6 @@ Imports DataAccessLayer.ClsDLOrganization
 Imports DataAccessLayer.ClsDLHostel
 Imports System.Drawing.Printing
 Imports CrystalDecisions.CrystalReports.Engine
-Imports Interop.Word
 Partial Public Class frmTabParent
     Inherits System.Windows.Forms.Form
 

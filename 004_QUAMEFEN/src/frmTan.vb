@@ -386,4 +386,10 @@ Public Class frmTan
             cmbstate.SelectedIndex = i
         End If
     End Sub
+    ''' <summary>Shows the search page's captcha picture for the user to type.</summary>
+    Private Sub LoadImgData()
+        PictureBox1.Image = GetCaptchaImage(WB.Document)
+        StopProgress()
+    End Sub
+
 End Class

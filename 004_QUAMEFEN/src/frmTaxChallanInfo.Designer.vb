@@ -32,4 +32,61 @@ Partial Class frmTaxChallanInfo
     Friend WithEvents tlscmbChallanOrganisation As Telerik.WinControls.UI.CommandBarDropDownList
     Friend WithEvents RadTitleBar1 As Telerik.WinControls.UI.RadTitleBar
     Friend WithEvents RadPanel1 As Telerik.WinControls.UI.RadPanel
+
+    'The designer's layout is not in the repository: every declared control is created here and placed
+    'in the plainest way, where the code uses it (command bar on top, challan grid below).
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.RadCommandBar1 = New Telerik.WinControls.UI.RadCommandBar()
+        Me.CommandBarRowElement1 = New Telerik.WinControls.UI.CommandBarRowElement()
+        Me.CommandBarStripElement1 = New Telerik.WinControls.UI.CommandBarStripElement()
+        Me.tlslblChallanOrganisation = New Telerik.WinControls.UI.CommandBarButton()
+        Me.ToolStripLabel1 = New Telerik.WinControls.UI.CommandBarLabel()
+        Me.TSAssyr = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.tlslblChallanChallan = New Telerik.WinControls.UI.CommandBarLabel()
+        Me.tlscmbChallanChallan = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.ToolStripLabel2 = New Telerik.WinControls.UI.CommandBarLabel()
+        Me.tlscmbsection = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.tlslblmonth = New Telerik.WinControls.UI.CommandBarLabel()
+        Me.tlscmbmonth = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.tlsbtnPrintChallan = New Telerik.WinControls.UI.CommandBarButton()
+        Me.ToolStripButton1 = New Telerik.WinControls.UI.CommandBarButton()
+        Me.DataGridViewChallan = New Telerik.WinControls.UI.RadGridView()
+        Me.tlscmbChallanOrganisation = New Telerik.WinControls.UI.CommandBarDropDownList()
+        Me.RadTitleBar1 = New Telerik.WinControls.UI.RadTitleBar()
+        Me.RadPanel1 = New Telerik.WinControls.UI.RadPanel()
+        Me.SuspendLayout()
+        Me.RadCommandBar1.Name = "RadCommandBar1"
+        Me.CommandBarRowElement1.Name = "CommandBarRowElement1"
+        Me.CommandBarStripElement1.Name = "CommandBarStripElement1"
+        Me.tlslblChallanOrganisation.Name = "tlslblChallanOrganisation" : Me.tlslblChallanOrganisation.Text = "Organisation"
+        Me.ToolStripLabel1.Name = "ToolStripLabel1" : Me.ToolStripLabel1.Text = "Assessment Year"
+        Me.TSAssyr.Name = "TSAssyr"
+        Me.tlslblChallanChallan.Name = "tlslblChallanChallan" : Me.tlslblChallanChallan.Text = "Challan"
+        Me.tlscmbChallanChallan.Name = "tlscmbChallanChallan"
+        Me.ToolStripLabel2.Name = "ToolStripLabel2" : Me.ToolStripLabel2.Text = "Section"
+        Me.tlscmbsection.Name = "tlscmbsection"
+        Me.tlslblmonth.Name = "tlslblmonth" : Me.tlslblmonth.Text = "Month"
+        Me.tlscmbmonth.Name = "tlscmbmonth"
+        Me.tlsbtnPrintChallan.Name = "tlsbtnPrintChallan" : Me.tlsbtnPrintChallan.Text = "Print Challan"
+        Me.ToolStripButton1.Name = "ToolStripButton1" : Me.ToolStripButton1.Text = "Close"
+        Me.DataGridViewChallan.Name = "DataGridViewChallan"
+        Me.tlscmbChallanOrganisation.Name = "tlscmbChallanOrganisation"
+        Me.RadTitleBar1.Name = "RadTitleBar1" : Me.RadTitleBar1.Text = "Challan Report"
+        Me.RadPanel1.Name = "RadPanel1"
+        Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
+        Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
+        Me.CommandBarStripElement1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tlslblChallanOrganisation, Me.tlscmbChallanOrganisation, Me.ToolStripLabel1, Me.TSAssyr, Me.tlslblChallanChallan, Me.tlscmbChallanChallan, Me.ToolStripLabel2, Me.tlscmbsection, Me.tlslblmonth, Me.tlscmbmonth, Me.tlsbtnPrintChallan, Me.ToolStripButton1})
+        Me.Controls.Add(Me.RadTitleBar1) : Me.RadTitleBar1.Dock = System.Windows.Forms.DockStyle.Top : Me.RadTitleBar1.BringToFront()
+        Me.Controls.Add(Me.RadCommandBar1) : Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top : Me.RadCommandBar1.BringToFront()
+        Me.Controls.Add(Me.RadPanel1) : Me.RadPanel1.Dock = System.Windows.Forms.DockStyle.Fill : Me.RadPanel1.BringToFront()
+        Me.RadPanel1.Controls.Add(Me.DataGridViewChallan) : Me.DataGridViewChallan.Dock = System.Windows.Forms.DockStyle.Fill : Me.DataGridViewChallan.BringToFront()
+        Me.DataGridViewChallan.ReadOnly = True : Me.DataGridViewChallan.AllowAddNewRow = False
+        Me.ClientSize = New System.Drawing.Size(1000, 560)
+        Me.Name = "frmTaxChallanInfo"
+        Me.Text = "Challan Report"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

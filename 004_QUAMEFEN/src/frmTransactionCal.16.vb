@@ -175,7 +175,7 @@ Partial Public Class frmTransactionCal
         ' While the list is still binding, SelectedValue is the bound row rather than a deductee
         ' key. Nothing is created until a real key is selected.
         If CboDeducteeCode.SelectedValue.ToString() = "System.Data.DataRowView" Then Exit Sub
-        transactionObject = New ClsDLTransaction(My.Settings.gCurrentOrgID, CboDeducteeCode.SelectedValue)
+        transactionObject = New ClsDLTransaction(My.Settings.gCurrentOrgID, CStr(CboDeducteeCode.SelectedValue))
         ' 1 marks a new entry. Delete refuses to act in this mode.
         NewEditCheck = 1
         TextBox1.Text = 0
@@ -287,7 +287,7 @@ Partial Public Class frmTransactionCal
 
     Private Sub tlsBtnOtherCalcCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If CboDeducteeCode.SelectedValue.ToString() = "System.Data.DataRowView" Then Exit Sub
-        transactionObject = New ClsDLTransaction(My.Settings.gCurrentOrgID, CboDeducteeCode.SelectedValue)
+        transactionObject = New ClsDLTransaction(My.Settings.gCurrentOrgID, CStr(CboDeducteeCode.SelectedValue))
         BlankControl()
         assingnobject()
         cmbOtherSectionCode_SelectedIndexChanged(cmbOtherSectionCode, New System.EventArgs)

@@ -113,7 +113,7 @@ Partial Public Class frmTransactionCal
                 ShowMessage("No Employee/Recipient Selected, Kindly Select Employee/Recipient to save the transaction", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             End If
         Catch ex As Exception
-            LogInfo(ex)
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
 

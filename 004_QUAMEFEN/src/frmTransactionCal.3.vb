@@ -34,7 +34,7 @@ Partial Public Class frmTransactionCal
         RecptType1 = txtRecptType.Text
 
 
-        Dim dr As Data.OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader
         ' Under Option Compare Text, section codes also match regardless of case, so "194a"
         ' selects the 194A branch.
         Select Case cmbOtherSectionCode.Text

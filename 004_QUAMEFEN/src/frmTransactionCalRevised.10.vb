@@ -230,10 +230,10 @@ Partial Public Class frmTransactionCalRevised
 
     Private Sub CalculateLessThenPres()
         ' Same formula on TextBox3, rounded to a whole number: 20000 at 2 gives 400.
-        TextBox17.Text = Format(IIf((Val(TextBox3.Text) * Val(TextBox21.Text) > 0), Val(TextBox3.Text) * Val(TextBox21.Text) / 100, 0), "0")
-        TextBox18.Text = Format(IIf((Val(TextBox3.Text) * Val(TextBox22.Text) > 0), Val(TextBox3.Text) * Val(TextBox22.Text) / 100, 0), "0")
-        TextBox19.Text = Format(IIf((Val(TextBox3.Text) * Val(TextBox23.Text) > 0), Val(TextBox3.Text) * Val(TextBox23.Text) / 100, 0), "0")
-        TextBox16.Text = Format(IIf((Val(TextBox3.Text) * Val(TextBox20.Text) > 0), Val(TextBox3.Text) * Val(TextBox20.Text) / 100, 0), "0")
+        TextBox17.Text = Microsoft.VisualBasic.Format(IIf((Val(TextBox3.Text) * Val(TextBox21.Text) > 0), Val(TextBox3.Text) * Val(TextBox21.Text) / 100, 0), "0")
+        TextBox18.Text = Microsoft.VisualBasic.Format(IIf((Val(TextBox3.Text) * Val(TextBox22.Text) > 0), Val(TextBox3.Text) * Val(TextBox22.Text) / 100, 0), "0")
+        TextBox19.Text = Microsoft.VisualBasic.Format(IIf((Val(TextBox3.Text) * Val(TextBox23.Text) > 0), Val(TextBox3.Text) * Val(TextBox23.Text) / 100, 0), "0")
+        TextBox16.Text = Microsoft.VisualBasic.Format(IIf((Val(TextBox3.Text) * Val(TextBox20.Text) > 0), Val(TextBox3.Text) * Val(TextBox20.Text) / 100, 0), "0")
     End Sub
 
     Private Sub txtOtherRateTDSAct_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtOtherRateTDSAct.TextChanged
@@ -303,7 +303,7 @@ Partial Public Class frmTransactionCalRevised
         If Val(currentTextBox.Text) < 0 Then
             currentTextBox.Text = 0
         End If
-        currentTextBox.Text = Format(Val(currentTextBox.Text), "0")
+        currentTextBox.Text = Microsoft.VisualBasic.Format(Val(currentTextBox.Text), "0")
         TxtPresChanged()
     End Sub
 
@@ -340,7 +340,7 @@ Partial Public Class frmTransactionCalRevised
         If fetchingdata Then Exit Sub
         ' Setting the payment amount here runs its TextChanged handler, which applies the cap and
         ' the recalculation.
-        TextBox1.Text = Format(Val(TextBox1.Text), "0")
+        TextBox1.Text = Microsoft.VisualBasic.Format(Val(TextBox1.Text), "0")
         transactionObject.ExpenseCapitalOutgo = Val(TextBox1.Text)
         TxtPaymentAmt.Text = Val(TextBox1.Text)
     End Sub
@@ -350,7 +350,7 @@ Partial Public Class frmTransactionCalRevised
         ' rather than skipping.
         AmountChangeFromPayment = True
 
-        TxtPaymentAmt.Text = Format(Val(TxtPaymentAmt.Text), "0")
+        TxtPaymentAmt.Text = Microsoft.VisualBasic.Format(Val(TxtPaymentAmt.Text), "0")
         If NewTransaction = True Then
             ' A new transaction's payment cannot exceed the TextBox1 amount. This cap runs even
             ' while data is being fetched.

@@ -181,7 +181,7 @@ Public Class frmTravellingTouringInfoPerquisite
         If PerquisiteName.Trim = "" Then Exit Sub
         ' This reloads the details for ParentRefID. Array indexes 0 to 11 map to rows 1 to 12,
         ' which are April through March per the labels.
-        TravellingTouringInfoPerquisiteDetails = New ClsClientTravellingTouringInfoPerquisiteDetails2021(ParentRefID, My.Settings.gCurrentUserID, PerquisiteName)
+        TravellingTouringInfoPerquisiteDetails = New ClsClientTravellingTouringInfoPerquisiteDetails2021(ParentRefID, My.Settings.gCurrentUserID, PerquisiteName, False)
         Me.txtSalary1.Text = CStr(TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(0))
         Me.txtAmoRec1.Text = CStr(TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(0))
         Me.txtTP1.Text = CStr(TravellingTouringInfoPerquisiteDetails.MonthlyPerquisiteValue(0))

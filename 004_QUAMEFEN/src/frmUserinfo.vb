@@ -56,7 +56,7 @@ Public Class frmUserinfo
     Public Sub load1()
         Dim getAllUser As String
         getAllUser = ReturnQueryStr("GetUserName", "", "", "", "", "", False, "")
-        Dim tbl As Data.DataTable
+        Dim tbl As System.Data.DataTable
         tbl = getTable(getAllUser, True, False)
 
         If IsNothing(tbl) = False Then

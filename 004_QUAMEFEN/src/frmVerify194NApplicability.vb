@@ -14,6 +14,8 @@ Public Class frmVerify194NApplicability
     Public ClientPAN As String = ""
     Public ClientPh As String = ""
     Dim resultJsonString As String = String.Empty
+    ' The e-filing portal's address: appSetting EportalUrl, by default the real portal.
+    Private ReadOnly EportalUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("EportalUrl"), "https://eportal.incometax.gov.in/iec/")
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Me.Close()
@@ -50,7 +52,7 @@ Public Class frmVerify194NApplicability
             Net.ServicePointManager.Expect100Continue = True
             Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Net.ServicePointManager.ServerCertificateValidationCallback = New System.Net.Security.RemoteCertificateValidationCallback(AddressOf AcceptAllCertifications)
-            requestBin = WebRequest.Create("https://eportal.incometax.gov.in/iec/foservices/")
+            requestBin = WebRequest.Create(EportalUrl & "foservices/")
             requestBin.Method = "GET"
             requestBin.CookieContainer = New CookieContainer
             responseBin = requestBin.GetResponse
@@ -69,7 +71,7 @@ Public Class frmVerify194NApplicability
             ' The JSON is built by plain formatting with no escaping. Callers run
             ' CheckFormRequirements first, which limits PAN and mobile to their checked formats.
             postReqData.Append(String.Format("{{""panNumber"": ""{0}"", ""mobNo"": ""{1}"", ""serviceName"": ""{2}""}}", txtPAN.Text, txtMobile.Text, "tdsRateCashWithdrawalService"))
-            requestBin = CType(WebRequest.Create("https://eportal.incometax.gov.in/iec/guestservicesapi/saveEntity/"), HttpWebRequest)
+            requestBin = CType(WebRequest.Create(EportalUrl & "guestservicesapi/saveEntity/"), HttpWebRequest)
             requestBin.Method = "POST"
             requestBin.Accept = "application/json, text/plain, */*"
             requestBin.ContentType = "application/json"
@@ -252,7 +254,7 @@ Public Class frmVerify194NApplicability
                 postReqData.Append(String.Format("{{""mobTxn"": ""{0}"", ""otp"": ""{1}"", ""panNumber"": ""{2}"", ""serviceName"": ""{3}""}}", strMob, txtOTP.Text, txtPAN.Text, "tdsRateCashWithdrawalService"))
 
 
-                requestBin = CType(WebRequest.Create("https://eportal.incometax.gov.in/iec/guestservicesapi/validateOTP/"), HttpWebRequest)
+                requestBin = CType(WebRequest.Create(EportalUrl & "guestservicesapi/validateOTP/"), HttpWebRequest)
 
                 requestBin.Method = "POST"
                 requestBin.Accept = "application/json, text/plain, */*"

@@ -286,7 +286,7 @@ Partial Public Class Frmfiling
                                     FrmRegular.PnlMain.Controls.Add(OtherSectionDeduction)
                                     OtherSectionDeduction.Dock = DockStyle.Fill
                                     If Len(gCurrentTransaction) > 0 Then
-                                        SetSectionCode(gCurrentTransaction, gCurrentFinyear)
+                                        FrmTransactionParameter.SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                                     End If
                                     OtherSectionDeduction.ChallanSerial = "1"
                                     OtherSectionDeduction.tlsBtnSaveNext.Enabled = False
@@ -301,7 +301,7 @@ Partial Public Class Frmfiling
                                     FrmRegular.PnlMain.Controls.Add(OtherSectionDeduction)
                                     OtherSectionDeduction.Dock = DockStyle.Fill
                                     If Len(gCurrentTransaction) > 0 Then
-                                        SetSectionCode(gCurrentTransaction, gCurrentFinyear)
+                                        FrmTransactionParameter.SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                                     End If
                                     OtherSectionDeduction.ChallanSerial = arr(arr.Length - 1).ToString().Trim().Split(";")(3).ToString()
                                     OtherSectionDeduction.tlsBtnSaveNext.Enabled = False

@@ -125,7 +125,7 @@ Public Class import_Dialog
                             H.UpdateDatasetOfOrg(CmbOldOrg.SelectedValue, My.Settings.gCurrentUserID, New String() {PaoCode, DDoCode, MinistryName, MinistryNameOther, CStr(PaoregisNum), DDoRegisNum, OrgType1})
 
                             Me.Cursor = Cursors.Default
-                            Dim EObj As ClsDLDeductee = New ClsDLDeductee()
+                            Dim EObj As ClsDLDeductee = New ClsDLDeductee("", "")
                             Dim ec As DataTable = New DataTable
 
                             ' Columns are read by position: 0 is the ID, 1 the PAN, 2 the name,

@@ -62,7 +62,7 @@ adonlylable:
     End Function
 
     Public Sub ProgreeBarFlow(ByVal Value As Int32)
-        ProgressBar.ShowDialog()
+        FrmProgress.ShowDialog()
     End Sub
 
     Public Function IsContainSpecialChar(ByVal str As String) As Boolean

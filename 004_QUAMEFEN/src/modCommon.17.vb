@@ -284,4 +284,21 @@ Partial Module modCommon
         dt1.Dispose()
     End Sub
 
+    ''' <summary>Non-numeric input or Nothing gives 0 (as DataAccessLayer's ModCommon).</summary>
+    Public Function CheckNumericValue(ByVal strValue As Object) As Double
+        Return CDbl(IIf(IsNumeric(strValue), strValue, 0))
+    End Function
+
+    ''' <summary>Floors a negative value at zero and returns other values unchanged.</summary>
+    Public Function NonNegativeValue(ByVal strValue As Object) As Double
+        Return CDbl(IIf(strValue < 0, 0, strValue))
+    End Function
+
+    ''' <summary>For callers holding the box as a Control: runs the RadTextBox or TextBox check it is.</summary>
+    Public Function SetControlerror(ByRef xObj As Control, ByRef ErrProv As ErrorProvider, Optional OptionFlag As Boolean = False) As Boolean
+        If TypeOf xObj Is Telerik.WinControls.UI.RadTextBox Then Return SetControlerror(CType(xObj, Telerik.WinControls.UI.RadTextBox), ErrProv, OptionFlag)
+        If TypeOf xObj Is TextBox Then Return SetControlerror(CType(xObj, TextBox), ErrProv, OptionFlag)
+        Return False
+    End Function
+
 End Module

@@ -285,7 +285,7 @@ Partial Module modCommon
                 ' Quit and ReleaseComObject together let the Excel process end; without the
                 ' release the COM reference can keep it running.
                 vMyExcel.Quit()
-                Marshal.ReleaseComObject(vMyExcel)
+                If Marshal.IsComObject(vMyExcel) Then Marshal.ReleaseComObject(vMyExcel)
                 vMyExcel = Nothing
                 ShowMessage("Data exported to Excel Succesfully in '" + foldername + "'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             Catch e As Exception

@@ -207,4 +207,163 @@ Partial Module modCommon
         Loop
         Return "A" & iFirstRow & ":" & sCol & iLastRow
     End Function
+    ''' <summary>
+    ''' Database upgrade steps the splash (frmGuruji), restore (frmBackupRestore) and return
+    ''' generation call. The schema the program creates (002_DataAccessLayer Database\Schema.sql)
+    ''' is the upgraded one, so each step adds only what an older database lacks.
+    ''' </summary>
+    Private Sub AddColumnIfMissing(ByVal sTable As String, ByVal sColumn As String, ByVal sType As String)
+        Try
+            If Val(ClsDLDataManager.GetScalarValue("SELECT COUNT(*) FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME='" & sTable & "' AND COLUMN_NAME='" & sColumn & "'")) = 0 Then
+                ClsDLDataManager.executequery("ALTER TABLE [" & sTable & "] ADD [" & sColumn & "] " & sType, True)
+            End If
+        Catch ex As Exception
+            Clslogger.LogInfo(ex)
+        End Try
+    End Sub
+
+    ''' <summary>Text of an upgrade script shipped in the program folder ("" when it is not there).</summary>
+    Public Function getScriptText(ByVal sFileName As String) As String
+        Dim sPath As String = Path.Combine(Application.StartupPath, sFileName)
+        Return If(File.Exists(sPath), File.ReadAllText(sPath), "")
+    End Function
+
+    ''' <summary>Query whose value is blank until this base version has been recorded in etdsLiveUpdate.</summary>
+    Public Function GetLastQuery() As String
+        Return "SELECT CAST(MAX(LiveUpdateNo) AS VARCHAR(20)) FROM etdsLiveUpdate WHERE LiveUpdateNo=" & CurrentBaseVersion
+    End Function
+
+    ''' <summary>Runs the bundled script TextFileScript.txt once per base version.</summary>
+    Public Sub UpdateDatabaseSQL()
+        Try
+            If ClsDLDataManager.GetScalarValue(GetLastQuery()).Trim = "" Then ClsDLDataManager.executequery(getScriptText("TextFileScript.txt"), True)
+        Catch ex As Exception
+            Clslogger.LogInfo(ex)
+        End Try
+    End Sub
+
+    Public Sub Add_IsStandardDeductionField()
+        For Each t As String In {"EmployeeSalaryDetails", "EmployeePensionDetails", "EmployeeSalaryDetailsRevised", "EmployeePensionDetailsRevised"}
+            AddColumnIfMissing(t, "IsStandardDeduction", "BIT")
+        Next
+    End Sub
+
+    Public Sub UpdatePanRefNo()
+        For Each t As String In {"DeducteeMaster", "DeducteeMasterRevised", "EmployeeMaster"}
+            AddColumnIfMissing(t, "PanRefNumber", "NVARCHAR(255)")
+        Next
+    End Sub
+
+    ''' <summary>Columns added for the 2026 forms (138/140/143/144): the tax-year download link of a transaction.</summary>
+    Public Sub AlterTablesAfter2026()
+        AddColumnIfMissing("DeducteeTransactions2013", "DownloadUrl", "NVARCHAR(500)")
+    End Sub
+
+    ''' <summary>The other-tax rate master must exist before any rate is read.</summary>
+    Public Sub insertrate()
+        If Val(ClsDLDataManager.GetScalarValue("SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME='MasterOtherTaxRate'")) = 0 Then
+            Clslogger.LogInfo("Table MasterOtherTaxRate is missing: the database predates this version.")
+        End If
+    End Sub
+
+    Public Sub CreatequeryLandLordAndLenderViewruntime()
+        AddColumnIfMissing("EmployeeHRAWithLandLordPAN", "LandLordPAN", "VARCHAR(15)")
+        AddColumnIfMissing("EmployeeHRAWithLandLordPANRevised", "LandLordPAN", "VARCHAR(15)")
+    End Sub
+
+    Public Sub UpdateDatabaseForPrimaryKey()
+        UpdateDatabaseSQL()
+    End Sub
+
+    Public Sub CreateIndexOnTables()
+        Try
+            ClsDLDataManager.executequery("IF NOT EXISTS(SELECT * FROM sys.indexes WHERE name='IX_DeducteeTransactions2013_Org') CREATE INDEX IX_DeducteeTransactions2013_Org ON DeducteeTransactions2013 (OrgId, Finyear)", True)
+        Catch ex As Exception
+            Clslogger.LogInfo(ex)
+        End Try
+    End Sub
+
+    Public Sub Insert15GHStatus()
+        AddColumnIfMissing("DeducteeMaster15GH", "PanRefNumber", "VARCHAR(100)")
+    End Sub
+
+    ''' <summary>
+    ''' Restore of the old Access (.mdb) data: it needs the Jet engine, which this system does not
+    ''' have, so the user is told and nothing is changed.
+    ''' </summary>
+    Public Sub MoveMdbToSqlDatabase(ByVal sDataSource As String, ByVal sMdbPath As String)
+        Clslogger.LogInfo("Restore from " & sMdbPath & " needs the Access (Jet) engine, which is not available.")
+        ShowMessage("Restoring an old Access (.mdb) backup needs the Microsoft Access engine, which is not installed.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+    End Sub
+
+    ''' <summary>Zips the working folder of a backup (sZipFile without its extension) into sZipFile.</summary>
+    Public Sub CreatePasswordZip(ByVal sZipFile As String)
+        Dim sFolder As String = Replace(sZipFile, Path.GetExtension(Path.GetFileName(sZipFile)), "")
+        If File.Exists(sZipFile) Then File.Delete(sZipFile)
+        ZipFile.CreateFromDirectory(sFolder, sZipFile)
+    End Sub
+
+    ''' <summary>Extracts a backup zip into the folder of the same name beside it.</summary>
+    Public Sub ExtractPasswordZip(ByVal sZipFile As String)
+        Dim sFolder As String = Replace(sZipFile, Path.GetExtension(Path.GetFileName(sZipFile)), "")
+        Using z As ZipArchive = ZipFile.OpenRead(sZipFile)
+            For Each en As ZipArchiveEntry In z.Entries
+                Dim sOut As String = Path.Combine(sFolder, en.FullName)
+                If en.Name = "" Then Directory.CreateDirectory(sOut) : Continue For
+                Directory.CreateDirectory(Path.GetDirectoryName(sOut))
+                en.ExtractToFile(sOut, True)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Reads the JSON a web service returns at sUrl (an object of tables, or one table as an array)
+    ''' into a DataSet; Nothing when it cannot be read.
+    ''' </summary>
+    Public Function CheckData(ByVal sUrl As String) As DataSet
+        Try
+            Using wc As New Net.WebClient()
+                Dim sJson As String = wc.DownloadString(sUrl).Trim
+                If sJson.StartsWith("[") Then
+                    Dim ds As New DataSet
+                    ds.Tables.Add(Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataTable)(sJson))
+                    Return ds
+                End If
+                Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of DataSet)(sJson)
+            End Using
+        Catch ex As Exception
+            Clslogger.LogInfo(ex)
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>UserMaster.AccessLevel, held in UserAuthLevel: 1 loses import and admin, 2 is read only.</summary>
+    Public Enum enumUserLegel
+        Admin = 0
+        DataEntryUser = 1
+        ReadOnlyUser = 2
+    End Enum
+
+    ''' <summary>My.Settings.GsFormCode: the form chosen in ReturnType (0 24Q ... 4 15G/H).</summary>
+    Public Enum enumChallanFormCode
+        CF24Q = 0
+        CF26Q = 1
+        CF27Q = 2
+        CF27EQ = 3
+        CF15GH = 4
+    End Enum
+    ''' <summary>The tools GetOtherTools starts (its iToolName).</summary>
+    Public Enum OtherTools
+        Calc = 0
+        notepad = 1
+    End Enum
 End Module
+
+''' <summary>Access levels of UserMaster as the legacy shell frmTabParent names them.</summary>
+Public Class clsDataProviders
+    Public Enum AccessLevel
+        Admin = 0
+        AdvancedUsers = 1
+        simpleuser = 2
+    End Enum
+End Class

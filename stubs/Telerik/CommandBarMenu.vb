@@ -3,27 +3,15 @@
 Imports System.ComponentModel
 Imports Telerik.WinControls.UI.Data
 
-Namespace Telerik.WinControls
-    Public Enum DisplayStyle
-        None = 0
-        Text = 1
-        Image = 2
-        ImageAndText = 3
-    End Enum
-End Namespace
-
 Namespace Telerik.WinControls.UI
 
     Friend Module ItemVisibility
         Function [Get](it As ToolStripItem) As ElementVisibility
             Return If(it.Available, ElementVisibility.Visible, ElementVisibility.Collapsed)
         End Function
-        Function ToStyle(d As DisplayStyle) As ToolStripItemDisplayStyle
-            Return CType(d, ToolStripItemDisplayStyle)
-        End Function
     End Module
 
-    ''' A command bar: a panel holding its rows' strips, one under the other.
+    ' A command bar: a panel holding its rows' strips, one under the other.
     Partial Public Class RadCommandBar
         Inherits Panel
         Public ReadOnly Property Rows As New CommandBarRowCollection(Me)
@@ -40,11 +28,6 @@ Namespace Telerik.WinControls.UI
                 strip.BringToFront()
             End If
         End Sub
-        Public ReadOnly Property CommandBarElement As RadElement
-            Get
-                Return RootElement.GetChildAt(0)
-            End Get
-        End Property
     End Class
 
     Partial Public Class CommandBarRowCollection
@@ -90,7 +73,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' One strip of a command bar: a tool strip.
+    ' One strip of a command bar: a tool strip.
     Partial Public Class CommandBarStripElement
         Inherits ToolStrip
         Public Sub New()
@@ -127,21 +110,6 @@ Namespace Telerik.WinControls.UI
                 Available = value
             End Set
         End Property
-        Public Shadows Property DisplayStyle As DisplayStyle
-            Get
-                Return CType(MyBase.DisplayStyle, DisplayStyle)
-            End Get
-            Set(value As DisplayStyle)
-                MyBase.DisplayStyle = ItemVisibility.ToStyle(value)
-            End Set
-        End Property
-    End Class
-
-    Partial Public Class CommandBarToggleButton
-        Inherits ToolStripButton
-        Public Sub New()
-            CheckOnClick = True
-        End Sub
     End Class
 
     Partial Public Class CommandBarLabel
@@ -202,7 +170,6 @@ Namespace Telerik.WinControls.UI
                 Available = value
             End Set
         End Property
-        Public Property NullText As String
     End Class
 
     Partial Public Class CommandBarDropDownButton
@@ -230,7 +197,7 @@ Namespace Telerik.WinControls.UI
         End Property
     End Class
 
-    ''' A drop-down list in a command strip: a RadDropDownList hosted in the strip.
+    ' A drop-down list in a command strip: a RadDropDownList hosted in the strip.
     Partial Public Class CommandBarDropDownList
         Inherits ToolStripControlHost
         Public Event SelectedIndexChanged As PositionChangedEventHandler
@@ -374,15 +341,6 @@ Namespace Telerik.WinControls.UI
         Inherits MenuStrip
     End Class
 
-    Partial Public Class RadContextMenu
-        Inherits ContextMenuStrip
-        Public Sub New()
-        End Sub
-        Public Sub New(container As IContainer)
-            MyBase.New(container)
-        End Sub
-    End Class
-
     Partial Public Class RadDropDownMenu
         Inherits ContextMenuStrip
     End Class
@@ -450,7 +408,7 @@ Namespace Telerik.WinControls.UI.Docking
 
     Public Delegate Sub ContextMenuDisplayingEventHandler(sender As Object, e As ContextMenuDisplayingEventArgs)
 
-    ''' The dock's menu service; the stand-in dock shows no menu of its own, so nothing raises it.
+    ' The dock's menu service; the stand-in dock shows no menu of its own, so nothing raises it.
     Partial Public Class ContextMenuService
         Public Event ContextMenuDisplaying As ContextMenuDisplayingEventHandler
         Protected Friend Function OnDisplaying() As Boolean
@@ -460,7 +418,7 @@ Namespace Telerik.WinControls.UI.Docking
         End Function
     End Class
 
-    ''' The docking area: a panel holding its tool and document windows.
+    ' The docking area: a panel holding its tool and document windows.
     Partial Public Class RadDock
         Inherits Panel
         Private ReadOnly _services As New Dictionary(Of Type, Object)
@@ -478,7 +436,6 @@ Namespace Telerik.WinControls.UI.Docking
     Partial Public Class DockWindow
         Inherits Panel
         Public Property AllowedDockState As AllowedDockState = AllowedDockState.All
-        Public Property DockState As Integer
     End Class
 
     Partial Public Class ToolWindow

@@ -8,6 +8,15 @@ Namespace Telerik.WinControls.UI
     Partial Public Class RadForm
         Inherits RadFormControlBase
         Public Property AllowResize As Boolean = True
+        ' A see-through colour (allowed on Telerik's form) leaves the usual form colour.
+        Public Overrides Property BackColor As Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Color)
+                MyBase.BackColor = If(value.A < 255, SystemColors.Control, value)
+            End Set
+        End Property
         Private _element As RadFormElement
         Public ReadOnly Property FormElement As RadFormElement
             Get
@@ -24,7 +33,6 @@ Namespace Telerik.WinControls.UI
     Partial Public Class RadFormElement
         Inherits LightVisualElement
         Public ReadOnly Property TitleBar As New RootRadElement()
-        Public ReadOnly Property Border As New RootRadElement()
     End Class
 
     Partial Public Class RadButtonBase
@@ -43,20 +51,15 @@ Namespace Telerik.WinControls.UI
                 TextAlign = value
             End Set
         End Property
-        Public Property DisplayStyle As DisplayStyle
     End Class
 
     Partial Public Class RadButton
         Inherits RadButtonBase
     End Class
 
-    Partial Public Class RadRepeatButton
-        Inherits RadButtonBase
-    End Class
-
     Partial Public Class RadSplitButton
         Inherits RadButtonBase
-        Private WithEvents _menu As New ContextMenuStrip()
+        Private ReadOnly _menu As New ContextMenuStrip()
         Public Property DefaultItem As ToolStripItem
         Public ReadOnly Property Items As ToolStripItemCollection
             Get
@@ -74,7 +77,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' Toggle button: a check box drawn as a button.
+    ' Toggle button: a check box drawn as a button.
     Partial Public Class RadToggleButton
         Inherits CheckBox
         Public Event ToggleStateChanged As StateChangedEventHandler
@@ -123,7 +126,6 @@ Namespace Telerik.WinControls.UI
     Partial Public Class RadCheckBox
         Inherits CheckBox
         Public Event ToggleStateChanged As StateChangedEventHandler
-        Public Event ToggleStateChanging As StateChangingEventHandler
         Public Property TextWrap As Boolean
         Public Property ToggleState As ToggleState
             Get
@@ -150,26 +152,8 @@ Namespace Telerik.WinControls.UI
             MyBase.OnCheckStateChanged(e)
             RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(ToggleState))
         End Sub
-        Protected Overrides Sub OnClick(e As EventArgs)
-            Dim args As New StateChangingEventArgs(ToggleState, If(ToggleState = ToggleState.On, ToggleState.Off, ToggleState.On), False)
-            RaiseEvent ToggleStateChanging(Me, args)
-            If args.Cancel Then Return
-            MyBase.OnClick(e)
-        End Sub
     End Class
 
-    Public Delegate Sub StateChangingEventHandler(sender As Object, args As StateChangingEventArgs)
-
-    Partial Public Class StateChangingEventArgs
-        Inherits CancelEventArgs
-        Public ReadOnly Property OldValue As ToggleState
-        Public ReadOnly Property NewValue As ToggleState
-        Public Sub New(oldValue As ToggleState, newValue As ToggleState, cancel As Boolean)
-            MyBase.New(cancel)
-            Me.OldValue = oldValue
-            Me.NewValue = newValue
-        End Sub
-    End Class
 
     Partial Public Class RadRadioButton
         Inherits RadioButton
@@ -218,10 +202,9 @@ Namespace Telerik.WinControls.UI
                 Return el
             End Get
         End Property
-        Public Property BorderVisible As Boolean
     End Class
 
-    ''' A label shown in a status or command strip; the one of a RadLabel passes its text to it.
+    ' A label shown in a status or command strip; the one of a RadLabel passes its text to it.
     Partial Public Class RadLabelElement
         Inherits ToolStripStatusLabel
         Friend Owner As Label
@@ -268,7 +251,6 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadTextBoxBase
         Inherits TextBox
-        Public Property NullText As String
         Public ReadOnly Property TextBoxElement As RadTextBoxElement
             Get
                 Static el As RadTextBoxElement
@@ -282,14 +264,8 @@ Namespace Telerik.WinControls.UI
         Inherits RadTextBoxBase
     End Class
 
-    Partial Public Class RadTextBoxControl
-        Inherits RadTextBoxBase
-    End Class
-
     Partial Public Class RadMaskedEditBox
         Inherits MaskedTextBox
-        Public Property MaskType As MaskType
-        Public Property NullText As String
         Public Property Value As Object
             Get
                 Return Text
@@ -300,31 +276,14 @@ Namespace Telerik.WinControls.UI
         End Property
     End Class
 
-    Public Enum MaskType
-        None = 0
-        DateTime = 1
-        Numeric = 2
-        Standard = 3
-        IP = 4
-        EMail = 5
-        Regex = 6
-    End Enum
-
     Partial Public Class RadDateTimePicker
         Inherits DateTimePicker
-        Public Property NullText As String
-        Public Property DateTimePickerElement As RadElement
         Public Property [ReadOnly] As Boolean
     End Class
 
     Partial Public Class RadPanel
         Inherits Panel
         Public Property AutoScrollToCurrentControl As Boolean = True
-        Public ReadOnly Property PanelElement As RadElement
-            Get
-                Return RootElement.GetChildAt(0)
-            End Get
-        End Property
     End Class
 
     Partial Public Class RadScrollablePanel
@@ -346,11 +305,9 @@ Namespace Telerik.WinControls.UI
                 Text = value
             End Set
         End Property
-        Public Property GroupBoxStyle As Integer
-        Public Property HeaderAlignment As Integer
     End Class
 
-    ''' The caption strip of a borderless form: shows the text and moves its form when dragged.
+    ' The caption strip of a borderless form: shows the text and moves its form when dragged.
     Partial Public Class RadTitleBar
         Inherits Label
         Private _down As Point
@@ -382,8 +339,6 @@ Namespace Telerik.WinControls.UI
                 Value = Math.Max(Minimum, Math.Min(Maximum, v))
             End Set
         End Property
-        Public Property Value2 As Integer
-        Public Property ShowProgressIndicators As Boolean
     End Class
 
     Partial Public Class RadStatusStrip
@@ -394,7 +349,7 @@ Namespace Telerik.WinControls.UI
         Inherits PropertyGrid
     End Class
 
-    ''' One property shown by a property grid from a RadPropertyStore.
+    ' One property shown by a property grid from a RadPropertyStore.
     Partial Public Class PropertyStoreItem
         Public ReadOnly Property PropertyType As Type
         Public ReadOnly Property PropertyName As String
@@ -413,7 +368,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' A bag of properties; a property grid given it as SelectedObject shows its items.
+    ' A bag of properties; a property grid given it as SelectedObject shows its items.
     Partial Public Class RadPropertyStore
         Inherits CustomTypeDescriptor
         Private ReadOnly _items As New List(Of PropertyStoreItem)
@@ -443,7 +398,7 @@ Namespace Telerik.WinControls.UI
             Return Me
         End Function
 
-        Private Class StoreItemDescriptor
+        Private Partial Class StoreItemDescriptor
             Inherits PropertyDescriptor
             Private ReadOnly _item As PropertyStoreItem
             Sub New(item As PropertyStoreItem)
@@ -490,7 +445,7 @@ Namespace Telerik.WinControls.UI
         Inherits ListView
     End Class
 
-    ''' The open list of a drop-down.
+    ' The open list of a drop-down.
     Partial Public Class RadEditorPopupControlBase
         Private ReadOnly _box As ComboBox
         Friend Sub New(box As ComboBox)
@@ -498,9 +453,6 @@ Namespace Telerik.WinControls.UI
         End Sub
         Public Sub ClosePopup(reason As RadPopupCloseReason)
             _box.DroppedDown = False
-        End Sub
-        Public Sub ShowPopup()
-            _box.DroppedDown = True
         End Sub
         Public ReadOnly Property IsVisible As Boolean
             Get

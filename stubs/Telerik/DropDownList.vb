@@ -36,7 +36,7 @@ End Namespace
 
 Namespace Telerik.WinControls.UI
 
-    ''' One entry of a drop-down list; shown by its Text.
+    ' One entry of a drop-down list; shown by its Text.
     Partial Public Class RadListDataItem
         Inherits LightVisualElement
         Private _value As Object
@@ -92,7 +92,7 @@ Namespace Telerik.WinControls.UI
         End Property
     End Class
 
-    ''' The items of a RadDropDownList: the ComboBox's own items, each seen as a RadListDataItem.
+    ' The items of a RadDropDownList: the ComboBox's own items, each seen as a RadListDataItem.
     Partial Public Class RadListDataItemCollection
         Implements IEnumerable(Of RadListDataItem)
         Private ReadOnly _box As ComboBox
@@ -196,7 +196,7 @@ Namespace Telerik.WinControls.UI
         End Function
     End Class
 
-    ''' The list part of a RadDropDownList.
+    ' The list part of a RadDropDownList.
     Partial Public Class RadDropDownListElement
         Inherits LightVisualElement
         Private ReadOnly _box As ComboBox
@@ -209,14 +209,6 @@ Namespace Telerik.WinControls.UI
             End Get
             Set(value As Integer)
                 If value > 0 Then _box.DropDownWidth = value
-            End Set
-        End Property
-        Public Property DropDownHeight As Integer
-            Get
-                Return _box.DropDownHeight
-            End Get
-            Set(value As Integer)
-                If value > 0 Then _box.DropDownHeight = value
             End Set
         End Property
         Public Property AutoCompleteMode As AutoCompleteMode
@@ -247,11 +239,8 @@ Namespace Telerik.WinControls.UI
         Private _last As Integer = -1
         Private _setting As Boolean
 
-        Public Property NullText As String
         Public Property DropDownMinSize As Size
         Public Property Focusable As Boolean = True
-        Public Property EnableMouseWheel As Boolean = True
-        Public Property DropDownAnimationEnabled As Boolean
 
         Public Shadows ReadOnly Property Items As RadListDataItemCollection
             Get
@@ -264,12 +253,6 @@ Namespace Telerik.WinControls.UI
             Get
                 If _element Is Nothing Then _element = New RadDropDownListElement(Me)
                 Return _element
-            End Get
-        End Property
-
-        Public ReadOnly Property ListElement As RadDropDownListElement
-            Get
-                Return DropDownListElement
             End Get
         End Property
 
@@ -371,15 +354,6 @@ Namespace Telerik.WinControls.UI
             End Get
         End Property
 
-        Public ReadOnly Property IsPopupOpen As Boolean
-            Get
-                Return DroppedDown
-            End Get
-        End Property
-
-        Public Sub ShowDropDown()
-            DroppedDown = True
-        End Sub
     End Class
 
     Public Delegate Sub VisualListItemFormattingEventHandler(sender As Object, args As VisualItemFormattingEventArgs)
@@ -392,7 +366,4 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    Partial Public Class RadListControl
-        Inherits ListBox
-    End Class
 End Namespace

@@ -30,6 +30,7 @@ Namespace Telerik.WinControls
     Public Enum BorderDrawModes
         RightOverTop = 0
         TopOverRight = 1
+        HorizontalOverVertical = 2
     End Enum
 
     Public Enum RadDropDownStyle
@@ -53,7 +54,7 @@ Namespace Telerik.WinControls
         [Error] = 4
     End Enum
 
-    ''' Identifies a styling property of an element (SetValue/GetValue keep it by this key).
+    ' Identifies a styling property of an element (SetValue/GetValue keep it by this key).
     Partial Public Class RadProperty
         Public ReadOnly Property Name As String
         Public Sub New(name As String)
@@ -61,7 +62,7 @@ Namespace Telerik.WinControls
         End Sub
     End Class
 
-    ''' Every element of a control's element tree. It keeps the values set on it and draws nothing.
+    ' Every element of a control's element tree. It keeps the values set on it and draws nothing.
     Partial Public Class RadElement
         Public Shared ReadOnly ZIndexProperty As New RadProperty("ZIndex")
         Private ReadOnly _children As New Dictionary(Of Integer, RadElement)
@@ -91,7 +92,6 @@ Namespace Telerik.WinControls
         Public Property Alignment As ContentAlignment
         Public Property AutoSize As Boolean = True
         Public Property MinSize As Size
-        Public Property MaxSize As Size
         Public Property Padding As Padding
         Public Property Margin As Padding
         Public Property Enabled As Boolean = True
@@ -148,7 +148,7 @@ Namespace Telerik.WinControls
         End Operator
     End Class
 
-    Friend Class ToolStripItemElement
+    Partial Friend Class ToolStripItemElement
         Inherits RadItem
         Private ReadOnly _item As ToolStripItem
         Sub New(item As ToolStripItem)
@@ -167,12 +167,12 @@ Namespace Telerik.WinControls
         End Sub
     End Class
 
-    ''' The root of a control's element tree; children come from GetChildAt.
+    ' The root of a control's element tree; children come from GetChildAt.
     Partial Public Class RootRadElement
         Inherits Primitives.StyleChain
     End Class
 
-    ''' What every Telerik control offers: the element tree and the theme name.
+    ' What every Telerik control offers: the element tree and the theme name.
     Public Interface RadControl
         Property ThemeName As String
         ReadOnly Property RootElement As RootRadElement
@@ -183,7 +183,7 @@ Namespace Telerik.WinControls
         Property MinimumSize As Size
     End Interface
 
-    ''' Element trees and theme names of the controls, kept beside each control.
+    ' Element trees and theme names of the controls, kept beside each control.
     Public Module RadControlState
         Private ReadOnly _roots As New ConditionalWeakTable(Of Object, RootRadElement)
 
@@ -215,7 +215,7 @@ Namespace Telerik.WinControls
         Public Property ResolveTypesInCurrentAssembly As Boolean
     End Class
 
-    ''' RadMessageBox shows a Windows Forms message box and returns its answer.
+    ' RadMessageBox shows a Windows Forms message box and returns its answer.
     Partial Public Class RadMessageBox
         Private Shared _instance As RadMessageBoxForm
 
@@ -250,13 +250,13 @@ Namespace Telerik.WinControls
         End Function
     End Class
 
-    ''' The message box window settings (size, theme); the box itself is Windows Forms'.
+    ' The message box window settings (size, theme); the box itself is Windows Forms'.
     Partial Public Class RadMessageBoxForm
         Inherits Form
     End Class
 
-    ''' Also reachable as Telerik.WinControls.RadItemsPopupControl; being a module member, the name
-    ''' alone still means Telerik.WinControls.UI.RadItemsPopupControl where both are imported.
+    ' Also reachable as Telerik.WinControls.RadItemsPopupControl; being a module member, the name
+    ' alone still means Telerik.WinControls.UI.RadItemsPopupControl where both are imported.
     Public Module ModuleTypes
         Partial Public Class RadItemsPopupControl
             Inherits ContextMenuStrip

@@ -25,7 +25,7 @@ Namespace Telerik.WinControls.UI.Export
         DoNotExport = 3
     End Enum
 
-    ''' Writes a table to an Excel XML workbook, starting a new sheet when one is full.
+    ' Writes a table to an Excel XML workbook, starting a new sheet when one is full.
     Friend Module SpreadsheetMLWriter
         Sub Write(path As String, sheetName As String, header As IList(Of String), rows As IEnumerable(Of Object()), maxRows As Integer)
             Dim settings As New XmlWriterSettings() With {.Indent = True, .Encoding = New Text.UTF8Encoding(False)}
@@ -106,16 +106,14 @@ Namespace Telerik.WinControls.UI.Export
         End Function
     End Module
 
-    ''' Exports the grid's rows as shown (filtered, sorted) to an Excel XML file.
+    ' Exports the grid's rows as shown (filtered, sorted) to an Excel XML file.
     Partial Public Class ExportToExcelML
         Private ReadOnly _grid As RadGridView
         Public Property SheetName As String = "Sheet1"
         Public Property SheetMaxRows As ExcelMaxRows = ExcelMaxRows._1048576
         Public Property SummariesExportOption As SummariesOption = SummariesOption.ExportAll
         Public Property HiddenColumnOption As HiddenOption = HiddenOption.DoNotExport
-        Public Property HiddenRowOption As HiddenOption = HiddenOption.DoNotExport
         Public Property ExportVisualSettings As Boolean
-        Public Property FileExtension As String = "xls"
 
         Public Sub New(grid As RadGridView)
             _grid = grid
@@ -123,8 +121,7 @@ Namespace Telerik.WinControls.UI.Export
 
         Public Sub RunExport(fileName As String)
             Dim cols = ColumnsOf(_grid, HiddenColumnOption <> HiddenOption.DoNotExport)
-            Dim src = If(HiddenRowOption = HiddenOption.DoNotExport, _grid.ChildRows, _grid.Rows.ToList())
-            Dim rows = src.Select(Function(r) cols.Select(Function(c) r.Cells(c.Index).Value).ToArray()).ToList()
+            Dim rows = _grid.ChildRows.Select(Function(r) cols.Select(Function(c) r.Cells(c.Index).Value).ToArray()).ToList()
             If SummariesExportOption <> SummariesOption.DoNotExport Then
                 For Each s In _grid.SummaryRowsBottom
                     rows.Add(cols.Select(Function(c) CObj(String.Join(" ", s.Where(Function(i) i.Name = c.Name).Select(Function(i) i.Text(_grid))))).ToArray())
@@ -134,7 +131,7 @@ Namespace Telerik.WinControls.UI.Export
         End Sub
     End Class
 
-    ''' Exports the pivot grid's table to an Excel XML file.
+    ' Exports the pivot grid's table to an Excel XML file.
     Partial Public Class PivotExportToExcelML
         Private ReadOnly _pivot As RadPivotGrid
         Public Property SheetName As String = "Sheet1"
@@ -204,7 +201,7 @@ Namespace Telerik.Pivot.Core
         End Function
     End Class
 
-    ''' Groups dates by the Step (e.g. by month).
+    ' Groups dates by the Step (e.g. by month).
     Partial Public Class DateTimeGroupDescription
         Inherits PropertyGroupDescription
         Public Property [Step] As DateTimeStep = DateTimeStep.Month
@@ -240,13 +237,12 @@ End Namespace
 
 Namespace Telerik.WinControls.UI
 
-    ''' Pivot grid: one row per combination of the row groups (in order), with each aggregate over the
-    ''' group's source rows, and a grand total row.
+    ' Pivot grid: one row per combination of the row groups (in order), with each aggregate over the
+    ' group's source rows, and a grand total row.
     Partial Public Class RadPivotGrid
         Inherits DataGridView
         Private _source As Object
         Public ReadOnly Property RowGroupDescriptions As New ObservableCollection(Of Pivot.Core.PropertyGroupDescription)
-        Public ReadOnly Property ColumnGroupDescriptions As New ObservableCollection(Of Pivot.Core.PropertyGroupDescription)
         Public ReadOnly Property AggregateDescriptions As New ObservableCollection(Of Pivot.Core.PropertyAggregateDescription)
 
         Public Sub New()

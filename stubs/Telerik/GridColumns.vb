@@ -31,7 +31,7 @@ Namespace Telerik.WinControls.UI
         Right = 2
     End Enum
 
-    ''' Any grid column. Name, HeaderText, Width, ReadOnly, Index and Tag are the DataGridView column's.
+    ' Any grid column. Name, HeaderText, Width, ReadOnly, Index and Tag are the DataGridView column's.
     Partial Public Class GridViewColumn
         Inherits DataGridViewColumn
         Private _format As String = ""
@@ -101,30 +101,12 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
-        Public Property HeaderTextAlignment As ContentAlignment
-            Get
-                Return CType(HeaderCell.Style.Alignment, ContentAlignment)
-            End Get
-            Set(value As ContentAlignment)
-                HeaderCell.Style.Alignment = CType(value, DataGridViewContentAlignment)
-            End Set
-        End Property
-
         Public Property WrapText As Boolean
             Get
                 Return DefaultCellStyle.WrapMode = DataGridViewTriState.True
             End Get
             Set(value As Boolean)
                 DefaultCellStyle.WrapMode = If(value, DataGridViewTriState.True, DataGridViewTriState.NotSet)
-            End Set
-        End Property
-
-        Public Property MinWidth As Integer
-            Get
-                Return MinimumWidth
-            End Get
-            Set(value As Integer)
-                MinimumWidth = Math.Max(2, value)
             End Set
         End Property
 
@@ -151,10 +133,8 @@ Namespace Telerik.WinControls.UI
         Public Property AllowFiltering As Boolean = True
         Public Property AllowGroup As Boolean = True
         Public Property AllowReorder As Boolean = True
-        Public Property AllowHide As Boolean = True
         Public Property VisibleInColumnChooser As Boolean = True
         Public Property DisableHTMLRendering As Boolean = True
-        Public Property AutoSizeMode2 As BestFitColumnMode
         Public Property DataType As Type
             Get
                 Return ValueType
@@ -163,10 +143,6 @@ Namespace Telerik.WinControls.UI
                 ValueType = value
             End Set
         End Property
-
-        Public Sub BestFit()
-            If DataGridView IsNot Nothing Then DataGridView.AutoResizeColumn(Index, DataGridViewAutoSizeColumnMode.AllCells)
-        End Sub
 
         Public Overrides Function Clone() As Object
             Dim c = CType(MyBase.Clone(), GridViewColumn)
@@ -244,13 +220,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    Partial Public Class GridViewMaskBoxColumn
-        Inherits GridViewTextBoxColumn
-        Public Property Mask As String
-        Public Property MaskType As MaskType
-    End Class
-
-    ''' Decimal column: the cell value is a Decimal; Minimum, Maximum and DecimalPlaces bound what is typed.
+    ' Decimal column: the cell value is a Decimal; Minimum, Maximum and DecimalPlaces bound what is typed.
     Partial Public Class GridViewDecimalColumn
         Inherits GridViewDataColumn
         Public Sub New()
@@ -269,7 +239,6 @@ Namespace Telerik.WinControls.UI
         Public Property Maximum As Decimal = Decimal.MaxValue
         Public Property [Step] As Decimal = 1D
         Public Property ShowUpDownButtons As Boolean = True
-        Public Property ThousandsSeparator As Boolean
     End Class
 
     Partial Public Class GridViewCheckBoxColumn
@@ -284,10 +253,9 @@ Namespace Telerik.WinControls.UI
             Me.FieldName = fieldName
             HeaderText = fieldName
         End Sub
-        Public Property EnableHeaderCheckBox As Boolean
     End Class
 
-    ''' Combo box column: the cells pick their value from DataSource through DisplayMember/ValueMember.
+    ' Combo box column: the cells pick their value from DataSource through DisplayMember/ValueMember.
     Partial Public Class GridViewComboBoxColumn
         Inherits GridViewDataColumn
         Public Sub New()
@@ -301,7 +269,6 @@ Namespace Telerik.WinControls.UI
         End Sub
         Public Property DropDownStyle As RadDropDownStyle
         Public Property AutoCompleteMode As AutoCompleteMode
-        Public Property DisplayMemberSort As Boolean
     End Class
 
     Partial Public Class GridViewDateTimeColumn
@@ -353,38 +320,7 @@ Namespace Telerik.WinControls.UI
         Public Property Text As String
     End Class
 
-    Partial Public Class GridViewImageColumn
-        Inherits GridViewDataColumn
-        Public Sub New()
-            MyBase.New(New DataGridViewImageCell())
-        End Sub
-    End Class
-
-    Partial Public Class GridViewCommandColumn
-        Inherits GridViewDataColumn
-        Public Sub New()
-            MyBase.New(New DataGridViewButtonCell())
-        End Sub
-        Public Property DefaultText As String
-            Get
-                Return Text
-            End Get
-            Set(value As String)
-                Text = value
-            End Set
-        End Property
-        Public Property Text As String
-            Get
-                Return CType(CellTemplate, DataGridViewButtonCell).Value?.ToString()
-            End Get
-            Set(value As String)
-                CType(CellTemplate, DataGridViewButtonCell).Value = value
-            End Set
-        End Property
-        Public Property UseDefaultText As Boolean
-    End Class
-
-    ''' The grid's columns, reached by index or by name.
+    ' The grid's columns, reached by index or by name.
     Partial Public Class GridViewColumnCollection
         Implements IEnumerable(Of GridViewDataColumn)
         Private ReadOnly _grid As DataGridView

@@ -19,7 +19,7 @@ Namespace Telerik.WinControls.UI
         CellSelect = 1
     End Enum
 
-    ''' A grid row: the DataGridView row itself (the grid makes all its rows of this type).
+    ' A grid row: the DataGridView row itself (the grid makes all its rows of this type).
     Partial Public Class GridViewRowInfo
         Inherits DataGridViewRow
 
@@ -82,7 +82,6 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
-        Public Property IsExpanded As Boolean
 
         Public Property MinHeight As Integer
             Get
@@ -117,7 +116,7 @@ Namespace Telerik.WinControls.UI
         Inherits GridViewRowInfo
     End Class
 
-    ''' A cell of a grid row (over the DataGridView cell). On the new-row line an empty cell reads as Nothing.
+    ' A cell of a grid row (over the DataGridView cell). On the new-row line an empty cell reads as Nothing.
     Partial Public Class GridViewCellInfo
         Private ReadOnly _row As GridViewRowInfo
         Private ReadOnly _index As Integer
@@ -233,7 +232,7 @@ Namespace Telerik.WinControls.UI
         End Function
     End Module
 
-    ''' A cell's look: colours and font go to the DataGridView cell's style.
+    ' A cell's look: colours and font go to the DataGridView cell's style.
     Partial Public Class GridViewCellStyle
         Private ReadOnly _style As DataGridViewCellStyle
         Friend Sub New(style As DataGridViewCellStyle)
@@ -264,7 +263,6 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
         Public Property CustomizeFill As Boolean
-        Public Property CustomizeBorder As Boolean
         Public Property DrawFill As Boolean
         Public Property DrawBorder As Boolean
         Public Property GradientStyle As GradientStyles
@@ -304,7 +302,7 @@ Namespace Telerik.WinControls.UI
         End Function
     End Class
 
-    ''' The new-row line: the row being typed in (until it is added) or else the empty last line.
+    ' The new-row line: the row being typed in (until it is added) or else the empty last line.
     Partial Public Class GridViewNewRowInfo
         Inherits GridViewRowInfo
         Private ReadOnly _grid As RadGridView
@@ -377,7 +375,7 @@ Namespace Telerik.WinControls.UI
 
     '---------------------------------------------------------------- rows collection
 
-    ''' The grid's data rows in view order (without the new-row line).
+    ' The grid's data rows in view order (without the new-row line).
     Partial Public Class GridViewRowCollection
         Implements IEnumerable(Of GridViewRowInfo)
         Private ReadOnly _grid As RadGridView
@@ -521,7 +519,7 @@ Namespace Telerik.WinControls.UI
 
     '---------------------------------------------------------------- cell elements
 
-    ''' A cell as it is being drawn: the colours and font set here go to that cell's style.
+    ' A cell as it is being drawn: the colours and font set here go to that cell's style.
     Partial Public Class GridCellElement
         Inherits LightVisualElement
         Private ReadOnly _style As DataGridViewCellStyle
@@ -618,33 +616,6 @@ Namespace Telerik.WinControls.UI
             Dim cell = CType(row, DataGridViewRow).Cells(column.Index)
             Return New GridDataCellElement(row, column, row.Index, column.Index, cell.Value, cell.Style)
         End Function
-        Public Property RowHeight As Integer
-            Get
-                Return _grid.RowTemplate.Height
-            End Get
-            Set(value As Integer)
-                _grid.RowTemplate.Height = value
-                For Each r As DataGridViewRow In _grid.BaseRows
-                    r.Height = value
-                Next
-            End Set
-        End Property
-        Public Property TableHeaderHeight As Integer
-            Get
-                Return _grid.MasterView.TableHeaderRow.Height
-            End Get
-            Set(value As Integer)
-                _grid.MasterView.TableHeaderRow.Height = value
-            End Set
-        End Property
-        Public Property AlternatingRowColor As Color
-            Get
-                Return _grid.AlternatingRowsDefaultCellStyle.BackColor
-            End Get
-            Set(value As Color)
-                _grid.AlternatingRowsDefaultCellStyle.BackColor = value
-            End Set
-        End Property
     End Class
 
     '---------------------------------------------------------------- summaries
@@ -660,12 +631,11 @@ Namespace Telerik.WinControls.UI
         Last = 7
     End Enum
 
-    ''' One total of a summary row: Aggregate of the column named Name, shown through FormatString.
+    ' One total of a summary row: Aggregate of the column named Name, shown through FormatString.
     Partial Public Class GridViewSummaryItem
         Public Property Name As String
         Public Property FormatString As String = "{0}"
         Public Property Aggregate As GridAggregateFunction
-        Public Property AggregateExpression As String
         Public Sub New()
         End Sub
         Public Sub New(name As String, formatString As String, aggregate As GridAggregateFunction)
@@ -716,7 +686,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' The summary rows shown under the grid; the grid repaints its footer when they change.
+    ' The summary rows shown under the grid; the grid repaints its footer when they change.
     Partial Public Class GridViewSummaryRowItemCollection
         Inherits Collections.ObjectModel.Collection(Of GridViewSummaryRowItem)
         Private ReadOnly _grid As RadGridView
@@ -737,7 +707,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' A summary row as the view shows it.
+    ' A summary row as the view shows it.
     Partial Public Class GridViewSummaryRowInfo
         Inherits GridViewRowInfo
         Public ReadOnly Property SummaryRowItem As GridViewSummaryRowItem
@@ -753,7 +723,7 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' The view of the master template: new-row line, header row, summary rows.
+    ' The view of the master template: new-row line, header row, summary rows.
     Partial Public Class GridViewInfo
         Private ReadOnly _grid As RadGridView
         Private ReadOnly _summaryRows As New Dictionary(Of GridViewSummaryRowItem, GridViewSummaryRowInfo)
@@ -802,7 +772,7 @@ Namespace Telerik.WinControls.UI
 
     '---------------------------------------------------------------- editors
 
-    ''' The editor of the cell being edited, over the DataGridView's editing control.
+    ' The editor of the cell being edited, over the DataGridView's editing control.
     Partial Public MustInherit Class BaseInputEditor
         Public ReadOnly Property Control As Control
         Protected Sub New(c As Control)
@@ -817,12 +787,6 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
         Public MustOverride ReadOnly Property EditorElement As RadItem
-        Public ReadOnly Property IsModified As Boolean
-            Get
-                Dim ec = TryCast(Control, IDataGridViewEditingControl)
-                Return ec IsNot Nothing AndAlso ec.EditingControlValueChanged
-            End Get
-        End Property
         Public Sub EndEdit()
             Dim g = TryCast(Control.Parent?.Parent, DataGridView)
             If g IsNot Nothing Then g.EndEdit()
@@ -1000,7 +964,6 @@ Namespace Telerik.WinControls.UI
     Public Delegate Sub GridViewRowEventHandler(sender As Object, e As GridViewRowEventArgs)
     Public Delegate Sub GridViewRowCancelEventHandler(sender As Object, e As GridViewRowCancelEventArgs)
     Public Delegate Sub CurrentRowChangedEventHandler(sender As Object, e As CurrentRowChangedEventArgs)
-    Public Delegate Sub CurrentRowChangingEventHandler(sender As Object, e As CurrentRowChangingEventArgs)
     Public Delegate Sub ContextMenuOpeningEventHandler(sender As Object, e As ContextMenuOpeningEventArgs)
     Public Delegate Sub GridViewBindingCompleteEventHandler(sender As Object, e As GridViewBindingCompleteEventArgs)
     Public Delegate Sub GridViewCollectionChangedEventHandler(sender As Object, e As GridViewCollectionChangedEventArgs)
@@ -1126,16 +1089,6 @@ Namespace Telerik.WinControls.UI
         Public Sub New(oldRow As GridViewRowInfo, currentRow As GridViewRowInfo)
             Me.OldRow = oldRow
             Me.CurrentRow = currentRow
-        End Sub
-    End Class
-
-    Partial Public Class CurrentRowChangingEventArgs
-        Inherits CancelEventArgs
-        Public ReadOnly Property CurrentRow As GridViewRowInfo
-        Public ReadOnly Property NewRow As GridViewRowInfo
-        Public Sub New(currentRow As GridViewRowInfo, newRow As GridViewRowInfo)
-            Me.CurrentRow = currentRow
-            Me.NewRow = newRow
         End Sub
     End Class
 

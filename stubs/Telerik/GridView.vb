@@ -26,7 +26,6 @@ Namespace Telerik.WinControls.UI
         Public Event CellEditorInitialized As GridViewCellEventHandler
         Public Event ViewCellFormatting As CellFormattingEventHandler
         Public Event CurrentRowChanged As CurrentRowChangedEventHandler
-        Public Event CurrentRowChanging As CurrentRowChangingEventHandler
         Public Event ContextMenuOpening As ContextMenuOpeningEventHandler
         Public Event SortChanged As GridViewCollectionChangedEventHandler
         Public Event ValueChanged As EventHandler
@@ -103,11 +102,34 @@ Namespace Telerik.WinControls.UI
         End Property
 
         ' The rows as shown: in view order, without hidden rows and the new-row line.
+        ' Kept until the rows change (added, removed, sorted, shown or hidden).
+        Private _childRows As IList(Of GridViewRowInfo)
+        Private _childBase As Integer
+
         Public ReadOnly Property ChildRows As IList(Of GridViewRowInfo)
             Get
-                Return Rows.Where(Function(r) r.Visible).ToList().AsReadOnly()
+                If _childRows Is Nothing OrElse _childBase <> MyBase.Rows.Count + 1000 * Rows.Count Then
+                    _childRows = Rows.Where(Function(r) r.Visible).ToList().AsReadOnly()
+                    _childBase = MyBase.Rows.Count + 1000 * Rows.Count
+                End If
+                Return _childRows
             End Get
         End Property
+
+        Protected Overrides Sub OnRowsAdded(e As DataGridViewRowsAddedEventArgs)
+            _childRows = Nothing
+            MyBase.OnRowsAdded(e)
+        End Sub
+
+        Protected Overrides Sub OnRowsRemoved(e As DataGridViewRowsRemovedEventArgs)
+            _childRows = Nothing
+            MyBase.OnRowsRemoved(e)
+        End Sub
+
+        Protected Overrides Sub OnRowStateChanged(rowIndex As Integer, e As DataGridViewRowStateChangedEventArgs)
+            If e.StateChanged = DataGridViewElementStates.Visible Then _childRows = Nothing
+            MyBase.OnRowStateChanged(rowIndex, e)
+        End Sub
 
         Public Shadows Property CurrentRow As GridViewRowInfo
             Get
@@ -180,9 +202,6 @@ Namespace Telerik.WinControls.UI
                 Return _adding.Index
             End Get
         End Property
-
-        Friend Sub NotifyNewRowEdit()
-        End Sub
 
         Friend Function BoundList() As IBindingList
             Dim cm = TryCast(BindingContext(DataSource, DataMember), CurrencyManager)
@@ -310,9 +329,7 @@ Namespace Telerik.WinControls.UI
         Public Property AllowMultiColumnSorting As Boolean
         Public Property ShowGroupPanel As Boolean = True
         Public Property EnableGrouping As Boolean = True
-        Public Property EnableFiltering As Boolean
         Public Property HideSelection As Boolean
-        Public Property EnableHotTracking As Boolean = True
         Public Property AllowColumnReorder As Boolean
             Get
                 Return AllowUserToOrderColumns
@@ -329,26 +346,11 @@ Namespace Telerik.WinControls.UI
                 RowHeadersVisible = value
             End Set
         End Property
-        Public Property ShowColumnHeaders As Boolean
-            Get
-                Return ColumnHeadersVisible
-            End Get
-            Set(value As Boolean)
-                ColumnHeadersVisible = value
-            End Set
-        End Property
-        Public Property ShowNoDataText As Boolean
 
         Public ReadOnly Property SummaryRowsBottom As GridViewSummaryRowItemCollection
             Get
                 If _summaries Is Nothing Then _summaries = New GridViewSummaryRowItemCollection(Me)
                 Return _summaries
-            End Get
-        End Property
-
-        Public ReadOnly Property SummaryRowsTop As GridViewSummaryRowItemCollection
-            Get
-                Return SummaryRowsBottom
             End Get
         End Property
 
@@ -389,10 +391,6 @@ Namespace Telerik.WinControls.UI
                 Return If(IsCurrentCellInEditMode, _editor, Nothing)
             End Get
         End Property
-
-        Public Sub CloseEditor()
-            EndEdit()
-        End Sub
 
         '------------------------------------------------------------ columns made from the data source
 
@@ -565,6 +563,7 @@ Namespace Telerik.WinControls.UI
         End Sub
 
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
+            _childRows = Nothing
             MyBase.OnDataBindingComplete(e)
             Dim a As New GridViewBindingCompleteEventArgs(e.ListChangedType)
             RaiseEvent DataBindingComplete(Me, a)
@@ -639,6 +638,7 @@ Namespace Telerik.WinControls.UI
         End Sub
 
         Protected Overrides Sub OnSorted(e As EventArgs)
+            _childRows = Nothing
             MyBase.OnSorted(e)
             RaiseEvent SortChanged(Me, New GridViewCollectionChangedEventArgs())
         End Sub
@@ -724,9 +724,14 @@ Namespace Telerik.WinControls.UI
         End Sub
     End Class
 
-    ''' The grid's master template: Telerik's settings of the grid, kept on (or passed to) the grid.
+    ' The grid's master template: Telerik's settings of the grid, kept on (or passed to) the grid.
     Partial Public Class GridViewTemplate
+        Implements ISupportInitialize
         Private ReadOnly _grid As RadGridView
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
         Private _sorting As Boolean = True
         Private _alternating As Boolean
         Friend Sub New(grid As RadGridView)
@@ -857,14 +862,6 @@ Namespace Telerik.WinControls.UI
                 _grid.RowHeadersVisible = value
             End Set
         End Property
-        Public Property ShowColumnHeaders As Boolean
-            Get
-                Return _grid.ColumnHeadersVisible
-            End Get
-            Set(value As Boolean)
-                _grid.ColumnHeadersVisible = value
-            End Set
-        End Property
 
         ' Sorting by header click, for every column.
         Public Property EnableSorting As Boolean
@@ -916,18 +913,8 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
-        Public Property EnableFiltering As Boolean
-            Get
-                Return _grid.EnableFiltering
-            End Get
-            Set(value As Boolean)
-                _grid.EnableFiltering = value
-            End Set
-        End Property
-
         Public Property AllowCellContextMenu As Boolean = True
         Public Property AllowColumnHeaderContextMenu As Boolean = True
-        Public Property AllowColumnChooser As Boolean = True
         Public Property ShowFilteringRow As Boolean
         Public Property ShowGroupedColumns As Boolean
         Public Property AddNewRowPosition As SystemRowPosition = SystemRowPosition.Bottom
@@ -949,7 +936,7 @@ Namespace Telerik.WinControls.UI
 End Namespace
 
 Namespace Telerik.WinControls.UI
-    ''' The list behind a data source and the properties of its items.
+    ' The list behind a data source and the properties of its items.
     Friend Module BindingLists
         Function ListOf(source As Object, Optional member As String = "") As IList
             Dim ls = TryCast(source, IListSource)

@@ -5,15 +5,6 @@ Imports System.ComponentModel
 Namespace Telerik.WinControls.UI
 
     Public Delegate Sub RadPageViewCancelEventHandler(sender As Object, e As RadPageViewCancelEventArgs)
-    Public Delegate Sub RadPageViewEventHandler(sender As Object, e As RadPageViewEventArgs)
-
-    Partial Public Class RadPageViewEventArgs
-        Inherits EventArgs
-        Public ReadOnly Property Page As RadPageViewPage
-        Public Sub New(page As RadPageViewPage)
-            Me.Page = page
-        End Sub
-    End Class
 
     Partial Public Class RadPageViewCancelEventArgs
         Inherits CancelEventArgs
@@ -31,7 +22,7 @@ Namespace Telerik.WinControls.UI
         Public Sub New(text As String)
             MyBase.New(text)
         End Sub
-        ''' The page's tab; only styled, nothing drawn from it.
+        ' The page's tab; only styled, nothing drawn from it.
         Public ReadOnly Property Item As RadPageViewItem
             Get
                 If _item Is Nothing Then _item = New RadPageViewItem()
@@ -105,15 +96,7 @@ Namespace Telerik.WinControls.UI
         End Function
     End Class
 
-    Public Enum PageViewMode
-        Strip = 0
-        Stack = 1
-        Outlook = 2
-        ExplorerBar = 3
-        Backstage = 4
-    End Enum
-
-    ''' Page view: SelectedPageChanging may cancel a change (user or code); a disabled page is not entered.
+    ' Page view: SelectedPageChanging may cancel a change (user or code); a disabled page is not entered.
     Partial Public Class RadPageView
         Inherits TabControl
         Public Event SelectedPageChanging As RadPageViewCancelEventHandler
@@ -122,7 +105,6 @@ Namespace Telerik.WinControls.UI
         Private _element As RadPageViewStripElement
         Private _asked As TabPage
 
-        Public Property ViewMode As PageViewMode
 
         Public ReadOnly Property Pages As RadPageViewPageCollection
             Get
@@ -178,7 +160,6 @@ Namespace Telerik.WinControls.UI
     '---------------------------------------------------------------- tree view
 
     Public Delegate Sub RadTreeViewEventHandler(sender As Object, e As RadTreeViewEventArgs)
-    Public Delegate Sub RadTreeViewCancelEventHandler(sender As Object, e As RadTreeViewCancelEventArgs)
 
     Partial Public Class RadTreeViewEventArgs
         Inherits EventArgs
@@ -187,19 +168,6 @@ Namespace Telerik.WinControls.UI
         Public Sub New(node As RadTreeNode, Optional action As TreeViewAction = TreeViewAction.Unknown)
             Me.Node = node
             Me.Action = action
-        End Sub
-        Public ReadOnly Property TreeView As RadTreeView
-            Get
-                Return If(Node Is Nothing, Nothing, TryCast(Node.TreeView, RadTreeView))
-            End Get
-        End Property
-    End Class
-
-    Partial Public Class RadTreeViewCancelEventArgs
-        Inherits CancelEventArgs
-        Public ReadOnly Property Node As RadTreeNode
-        Public Sub New(node As RadTreeNode)
-            Me.Node = node
         End Sub
         Public ReadOnly Property TreeView As RadTreeView
             Get
@@ -226,14 +194,6 @@ Namespace Telerik.WinControls.UI
             Get
                 Return TryCast(MyBase.Parent, RadTreeNode)
             End Get
-        End Property
-        Public Property Expanded As Boolean
-            Get
-                Return IsExpanded
-            End Get
-            Set(value As Boolean)
-                If value Then Expand() Else Collapse()
-            End Set
         End Property
         Public Property Selected As Boolean
             Get
@@ -369,9 +329,7 @@ Namespace Telerik.WinControls.UI
     Partial Public Class RadTreeView
         Inherits TreeView
         Public Event SelectedNodeChanged As RadTreeViewEventHandler
-        Public Event SelectedNodeChanging As RadTreeViewCancelEventHandler
         Public Shadows Event NodeMouseClick As RadTreeViewEventHandler
-        Public Shadows Event NodeMouseDoubleClick As RadTreeViewEventHandler
         Private _element As RadTreeViewElement
 
         Public Sub New()
@@ -400,15 +358,6 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
-        Public Property AllowEdit As Boolean
-            Get
-                Return LabelEdit
-            End Get
-            Set(value As Boolean)
-                LabelEdit = value
-            End Set
-        End Property
-
         ' The first node (at any depth) whose text is the given one.
         Public Function Find(text As String) As RadTreeNode
             Return FindIn(MyBase.Nodes, text)
@@ -427,10 +376,6 @@ Namespace Telerik.WinControls.UI
             MyBase.OnBeforeSelect(e)
             Dim n = TryCast(e.Node, RadTreeNode)
             If n IsNot Nothing AndAlso Not n.Enabled Then e.Cancel = True
-            If e.Cancel Then Return
-            Dim args As New RadTreeViewCancelEventArgs(n)
-            RaiseEvent SelectedNodeChanging(Me, args)
-            e.Cancel = args.Cancel
         End Sub
 
         Protected Overrides Sub OnAfterSelect(e As TreeViewEventArgs)
@@ -444,11 +389,6 @@ Namespace Telerik.WinControls.UI
             If n IsNot Nothing AndAlso n.Enabled Then RaiseEvent NodeMouseClick(Me, New RadTreeViewEventArgs(n, TreeViewAction.ByMouse))
         End Sub
 
-        Protected Overrides Sub OnNodeMouseDoubleClick(e As TreeNodeMouseClickEventArgs)
-            MyBase.OnNodeMouseDoubleClick(e)
-            Dim n = TryCast(e.Node, RadTreeNode)
-            If n IsNot Nothing AndAlso n.Enabled Then RaiseEvent NodeMouseDoubleClick(Me, New RadTreeViewEventArgs(n, TreeViewAction.ByMouse))
-        End Sub
     End Class
 
 End Namespace

@@ -1,9 +1,14 @@
 ' Stands in for Telerik UI for WinForms: what every Telerik control offers: the theme name and the element
-' tree (kept, not drawn); the controls the code takes as RadControl implement it with their look settings.
+' tree (kept, not drawn), BeginInit/EndInit; the controls the code takes as RadControl implement it with their look settings.
 Namespace Telerik.WinControls.UI
 
     Partial Public Class RadTextBoxBase
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -49,6 +54,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadButtonBase
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -94,6 +104,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadPanel
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -139,6 +154,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadTreeView
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -184,6 +204,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadLabel
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -229,6 +254,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadDropDownList
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -274,6 +304,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadCheckBox
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -319,6 +354,11 @@ Namespace Telerik.WinControls.UI
 
     Partial Public Class RadGroupBox
         Implements RadControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String Implements RadControl.ThemeName
         Public ReadOnly Property RootElement As RootRadElement Implements RadControl.RootElement
             Get
@@ -363,6 +403,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadForm
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -375,6 +420,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadToggleButton
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -387,6 +437,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadRadioButton
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -399,6 +454,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadMaskedEditBox
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -411,6 +471,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadDateTimePicker
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -423,6 +488,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadScrollablePanel
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -435,6 +505,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadTitleBar
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -447,6 +522,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadProgressBar
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -459,6 +539,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadStatusStrip
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -471,6 +556,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadPropertyGrid
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -483,6 +573,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadListView
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -494,19 +589,13 @@ Namespace Telerik.WinControls.UI
         End Function
     End Class
 
-    Partial Public Class RadListControl
-        Public Property ThemeName As String
-        Public ReadOnly Property RootElement As RootRadElement
-            Get
-                Return RootOf(Me)
-            End Get
-        End Property
-        Public Function GetChildAt(index As Integer) As RadElement
-            Return RootOf(Me).GetChildAt(index)
-        End Function
-    End Class
 
     Partial Public Class RadPageView
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -531,6 +620,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadCommandBar
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -543,6 +637,11 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadMenu
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get
@@ -554,17 +653,6 @@ Namespace Telerik.WinControls.UI
         End Function
     End Class
 
-    Partial Public Class RadContextMenu
-        Public Property ThemeName As String
-        Public ReadOnly Property RootElement As RootRadElement
-            Get
-                Return RootOf(Me)
-            End Get
-        End Property
-        Public Function GetChildAt(index As Integer) As RadElement
-            Return RootOf(Me).GetChildAt(index)
-        End Function
-    End Class
 
     Partial Public Class RadPivotGrid
         Public Property ThemeName As String
@@ -582,6 +670,11 @@ End Namespace
 
 Namespace Telerik.WinControls.UI.Docking
     Partial Public Class RadDock
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property ThemeName As String
         Public ReadOnly Property RootElement As RootRadElement
             Get

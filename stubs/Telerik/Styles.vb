@@ -13,15 +13,12 @@ Namespace Telerik.WinControls.UI
         Public Property BackColor4 As Color
         Public Property BorderColor As Color
         Public Property GradientStyle As GradientStyles
-        Public Property GradientAngle As Single
         Public Property NumberOfColors As Integer
         Public Property DrawFill As Boolean
         Public Property DrawBorder As Boolean
-        Public Property DrawText As Boolean = True
         Public Property TextWrap As Boolean
         Public Property TextAlignment As ContentAlignment
         Public Property Image As Image
-        Public Property ImageAlignment As ContentAlignment
         Public Property TextImageRelation As TextImageRelation
         Public Property BorderBoxStyle As BorderBoxStyle
         Public Property BorderDrawMode As BorderDrawModes
@@ -37,7 +34,6 @@ Namespace Telerik.WinControls.UI
         Public Property BorderTopWidth As Single
         Public Property BorderRightWidth As Single
         Public Property BorderBottomWidth As Single
-        Public Property BorderWidth As Single
         Public Property ZIndex As Integer
     End Class
 End Namespace
@@ -51,14 +47,9 @@ Namespace Telerik.WinControls.Primitives
         Public Property LeftWidth As Single
         Public Property TopWidth As Single
         Public Property RightWidth As Single
-        Public Property BottomWidth As Single
         Public Property LeftColor As Color
-        Public Property TopColor As Color
         Public Property RightColor As Color
         Public Property BottomColor As Color
-        Public Property ForeColor2 As Color
-        Public Property ForeColor3 As Color
-        Public Property ForeColor4 As Color
     End Class
 
     Partial Public Class FillPrimitive
@@ -143,7 +134,7 @@ Namespace Telerik.WinControls.UI
 End Namespace
 
 Namespace Telerik.WinControls.Primitives
-    ''' The last link of the element chain: an element usable as any of the element types above.
+    ' The last link of the element chain: an element usable as any of the element types above.
     Partial Public Class StyleChain
         Inherits UI.RadPageViewItem
     End Class

@@ -142,7 +142,7 @@ Partial Friend Class MyApplication
 
                         doc.Save(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile.ToString().Replace(".vshost", ""))
                         ClsDLDataManager.filepath = DecryptString(dbName)
-                        ClsDLDataManager.conn = New Data.OleDb.OleDbConnection(DecryptString(dbName))
+                        ClsDLDataManager.conn = New OleDb.OleDbConnection(DecryptString(dbName))
                     Else
                         IO.File.WriteAllText(My.Application.Info.DirectoryPath & "\config.txt", dbName)
                     End If
@@ -194,7 +194,11 @@ Partial Friend Class MyApplication
         Loop
         If iUserClient = 1 Then
             GetVersionDetails()
-            CreateRegistryNRun(getConnAttributes("Data Source"))
+            Try ' opens TCP 1433 of the local SQL Server instance; where there is none (no Windows shell folders / registry) nothing is configured
+                CreateRegistryNRun(getConnAttributes("Data Source"))
+            Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is IO.DirectoryNotFoundException
+                Clslogger.LogInfo("No local SQL Server installation to configure: " & ex.Message)
+            End Try
             CreateBatchNRun()
         End If
 
@@ -441,7 +445,12 @@ Partial Friend Class MyApplication
         strServerInstance = strServerInstance.Substring(strServerInstance.IndexOf("\") + 1)
 
         Dim SQLServiceList As New List(Of Object)
-        Dim ServicesList As ServiceProcess.ServiceController() = ServiceProcess.ServiceController.GetServices()
+        Dim ServicesList As ServiceProcess.ServiceController()
+        Try
+            ServicesList = ServiceProcess.ServiceController.GetServices()
+        Catch ex As NotImplementedException ' no Windows service manager here (Mono): nothing to start
+            Return SQLServiceList
+        End Try
         For Each Services As ServiceProcess.ServiceController In ServicesList
 
             If Services.DisplayName.Contains("SQL") And Services.ServiceName.Contains("$") And Services.ServiceName.Contains(strServerInstance) Then

@@ -3,6 +3,13 @@ Namespace My
     ' The user settings the program reads and writes that MySettings.Designer.vb does not hold
     ' (kept per user in user.config, like the designer's own settings).
     Partial Public NotInheritable Class MySettings
+        ' Address of the ITR-V status web service (itrvstatusService, TaxChallan.6.vb); set in the .config file.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public ReadOnly Property eTDS2012_ingovincometaxindiaefiling_itrvstatusService() As String
+            Get
+                Return CType(Me("eTDS2012_ingovincometaxindiaefiling_itrvstatusService"), String)
+            End Get
+        End Property
         <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("False")>
         Public Property App_Single_User() As Boolean
             Get
