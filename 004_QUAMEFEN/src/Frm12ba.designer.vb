@@ -40,6 +40,7 @@ Partial Class Frm12ba
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.DgvPerquisites = New Telerik.WinControls.UI.RadGridView()
         Me.DgvPerquisites.Name = "DgvPerquisites"
         Me.PnlTop = New Telerik.WinControls.UI.RadPanel()
@@ -78,7 +79,6 @@ Partial Class Frm12ba
         Me.RadTitleBar1.Name = "RadTitleBar1"
         Me.RadPanel1 = New Telerik.WinControls.UI.RadPanel()
         Me.RadPanel1.Name = "RadPanel1"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.RadPanel1)
         Me.Controls.Add(Me.RadTitleBar1)

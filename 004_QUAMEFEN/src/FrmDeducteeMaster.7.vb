@@ -67,11 +67,11 @@ Partial Public Class FrmDeducteeMaster
         End Try
     End Sub
 
-    ''' <summary>True when the typed Sr. No. is malformed or already used by another deductee.</summary>
+    ''' <summary>True when the Sr. No. of a new deductee is malformed, or the typed Sr. No. is already used by another deductee.</summary>
     Private Function __check_Dupli_DeducteeCode() As Boolean
         If txtDetucteeCode.Text = "" Then Return False
         Dim dedcode As Long = Val(txtDetucteeCode.Text)
-        If dedcode = 0 Then
+        If dedcode = 0 AndAlso My.Settings.G_DeducteeID = "" Then
             ErrorProvider1.SetError(txtDetucteeCode, "Sr. number of Deductee is not in correct format")
             setError("Sr. number of Deductee is not in correct format", "txtDetucteeCode", "")
             Return True

@@ -43,6 +43,7 @@ Partial Class FrmEdit12BADetails
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.PnlTop = New Telerik.WinControls.UI.RadPanel()
         Me.PnlTop.Name = "PnlTop"
         Me.PanDgv = New Telerik.WinControls.UI.RadPanel()
@@ -85,7 +86,6 @@ Partial Class FrmEdit12BADetails
         Me.TlSClose.Name = "TlSClose"
         Me.DgvDetails = New Telerik.WinControls.UI.RadGridView()
         Me.DgvDetails.Name = "DgvDetails"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.PanDgv)
         Me.Controls.Add(Me.PnlTop)

@@ -88,6 +88,7 @@ Partial Class FrmEditPension
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Panel1.Name = "Panel1"
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -225,7 +226,6 @@ Partial Class FrmEditPension
         Me.RadMenuSeparatorItem3.Name = "RadMenuSeparatorItem3"
         Me.RadMenuItem4 = New Telerik.WinControls.UI.RadMenuItem()
         Me.RadMenuItem4.Name = "RadMenuItem4"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.pnlAcknowledgement)

@@ -91,6 +91,7 @@ Partial Class FrmEditSalary
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Panel1.Name = "Panel1"
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -234,7 +235,6 @@ Partial Class FrmEditSalary
         Me.PerformCalc.Name = "PerformCalc"
         Me.CommandBarRowElement2 = New Telerik.WinControls.UI.CommandBarRowElement()
         Me.CommandBarRowElement2.Name = "CommandBarRowElement2"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.pnlAcknowledgement)

@@ -40,6 +40,7 @@ Partial Class FrmExemptDeductionReport
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Panel1.Name = "Panel1"
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -84,7 +85,6 @@ Partial Class FrmExemptDeductionReport
         Me.btnMergePdf.Name = "btnMergePdf"
         Me.CommandBarRowElement2 = New Telerik.WinControls.UI.CommandBarRowElement()
         Me.CommandBarRowElement2.Name = "CommandBarRowElement2"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.RadCommandBar1)

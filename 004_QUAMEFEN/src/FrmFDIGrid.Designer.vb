@@ -44,6 +44,7 @@ Partial Class FrmFDIGrid
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.RadCommandBar1 = New Telerik.WinControls.UI.RadCommandBar()
         Me.RadCommandBar1.Name = "RadCommandBar1"
         Me.CommandBarRowElement1 = New Telerik.WinControls.UI.CommandBarRowElement()
@@ -94,7 +95,6 @@ Partial Class FrmFDIGrid
         Me.CommandBarStripElement2.Name = "CommandBarStripElement2"
         Me.CommandBarStripElement3 = New Telerik.WinControls.UI.CommandBarStripElement()
         Me.CommandBarStripElement3.Name = "CommandBarStripElement3"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.RadPanel1)
         Me.Controls.Add(Me.RadCommandBar1)

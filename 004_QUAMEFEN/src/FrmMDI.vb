@@ -146,7 +146,7 @@ Partial Public Class FrmMDI
 		NewForm.FromReg = False
 		NewForm.fTab = Me
 		' Setting index 0 can raise cmbgroup_SelectedIndexChanged, which reloads the grid.
-		cmbgroup.SelectedIndex = 0
+		If cmbgroup.Items.Count > 0 Then cmbgroup.SelectedIndex = 0 ' empty until an organisation exists
 		Me.PnlMain.Controls.Add(NewForm)
 		NewForm.Dock = DockStyle.Fill
 		NewForm.BringToFront()

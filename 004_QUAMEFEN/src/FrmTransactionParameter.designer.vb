@@ -58,6 +58,7 @@ Partial Class FrmTransactionParameter
     'where the code uses it (command bar on top, list grid below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.ToolStripMenuItem1 = New Telerik.WinControls.UI.RadMenuItem()
         Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
         Me.ToolStripMenuItem2 = New Telerik.WinControls.UI.RadMenuItem()
@@ -135,7 +136,6 @@ Partial Class FrmTransactionParameter
         Me.ToolStripButton1.Name = "ToolStripButton1"
         Me.RadCommandBar1 = New Telerik.WinControls.UI.RadCommandBar()
         Me.RadCommandBar1.Name = "RadCommandBar1"
-        Me.components = New System.ComponentModel.Container()
         Me.SuspendLayout()
         Me.Controls.Add(Me.Dgv_Deductee)
         Me.Controls.Add(Me.BindingNavigator1)

@@ -243,6 +243,7 @@ Partial Class frmOrganizationInfo
         Me.GroupBox1.Controls.Add(Me.Label7)
         Me.cmbState.Name = "cmbState"
         Me.cmbState.SetBounds(560, 22, 220, 22)
+        Me.cmbState.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.GroupBox1.Controls.Add(Me.cmbState)
         Me.Label48.Name = "Label48"
         Me.Label48.Text = "*"
@@ -304,6 +305,7 @@ Partial Class frmOrganizationInfo
         Me.GroupBox2.Controls.Add(Me.Label9)
         Me.cmbOrgType.Name = "cmbOrgType"
         Me.cmbOrgType.SetBounds(160, 22, 220, 22)
+        Me.cmbOrgType.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.GroupBox2.Controls.Add(Me.cmbOrgType)
         Me.Label15.Name = "Label15"
         Me.Label15.Text = "TAN"
@@ -390,6 +392,8 @@ Partial Class frmOrganizationInfo
         Me.GroupBox2.Controls.Add(Me.Label25)
         Me.cmbStatus.Name = "cmbStatus"
         Me.cmbStatus.SetBounds(560, 106, 220, 22)
+        Me.cmbStatus.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.cmbStatus.Items.AddRange(New String() {"Resident", "Non-Resident"})
         Me.GroupBox2.Controls.Add(Me.cmbStatus)
         Me.RadLabel2.Name = "RadLabel2"
         Me.RadLabel2.Text = "Group"
@@ -397,6 +401,7 @@ Partial Class frmOrganizationInfo
         Me.GroupBox2.Controls.Add(Me.RadLabel2)
         Me.cmbGroup.Name = "cmbGroup"
         Me.cmbGroup.SetBounds(560, 134, 180, 22)
+        Me.cmbGroup.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.GroupBox2.Controls.Add(Me.cmbGroup)
         Me.btnAddGroup.Name = "btnAddGroup"
         Me.btnAddGroup.SetBounds(744, 134, 36, 22)
@@ -438,6 +443,7 @@ Partial Class frmOrganizationInfo
         Me.RadGroupBox2.Controls.Add(Me.Label21)
         Me.CmbMinistry.Name = "CmbMinistry"
         Me.CmbMinistry.SetBounds(160, 78, 220, 22)
+        Me.CmbMinistry.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.RadGroupBox2.Controls.Add(Me.CmbMinistry)
         Me.Label22.Name = "Label22"
         Me.Label22.Text = "Ministry Name (Other)"
@@ -595,9 +601,7 @@ Partial Class frmOrganizationInfo
         Me.RadPanel3.Controls.Add(Me.cmdCancel)
         Me.RadPanel4.Name = "RadPanel4"
         Me.RadPanel4.Dock = System.Windows.Forms.DockStyle.Right
-        Me.RadPanel4.Width = 320
-        Me.RadPanel4.AutoSize = True
-        Me.RadPanel4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.RadPanel4.Width = 22
         Me.RadPanel5.Name = "RadPanel5"
         Me.RadPanel5.Dock = System.Windows.Forms.DockStyle.Right
         Me.RadPanel5.Width = 22
@@ -606,8 +610,8 @@ Partial Class frmOrganizationInfo
         Me.PnlValidation.Dock = System.Windows.Forms.DockStyle.Right
         Me.PnlValidation.Width = 300
         Me.PnlValidation.Visible = False
-        Me.RadPanel4.Controls.Add(Me.PnlValidation)
         Me.RadPanel4.Controls.Add(Me.RadPanel5)
+        Me.RadPanel1.Controls.Add(Me.PnlValidation)
         Me.RadPanel1.Controls.Add(Me.RadPanel4)
         Me.Label33.Name = "Label33"
         Me.Label33.Text = "Validation"

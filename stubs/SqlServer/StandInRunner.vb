@@ -381,7 +381,11 @@ Namespace SqlStandIn
         End Function
 
         Private Function Test(b As BooleanExpression) As Boolean
-            Return Num(Eng.Scalar("SELECT CASE WHEN " & Translate(b) & " THEN 1 ELSE 0 END")) = 1
+            Dim cond = Translate(b)
+            ' ScriptDom starts the condition of IF/WHILE EXISTS (...) after the EXISTS keyword.
+            Dim p = PrevToken(b.ScriptTokenStream, b.FirstTokenIndex)
+            If p >= 0 AndAlso b.ScriptTokenStream(p).TokenType = TSqlTokenType.Exists Then cond = "EXISTS " & cond
+            Return Num(Eng.Scalar("SELECT CASE WHEN " & cond & " THEN 1 ELSE 0 END")) = 1
         End Function
 
         ' ---------- SELECT ----------

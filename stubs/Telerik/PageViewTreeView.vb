@@ -122,10 +122,11 @@ Namespace Telerik.WinControls.UI
 
         Public Property SelectedPage As RadPageViewPage
             Get
-                Return TryCast(SelectedTab, RadPageViewPage)
+                ' While SelectedPageChanging runs, the page being left is still the selected one.
+                Return TryCast(If(_changing AndAlso _shown IsNot Nothing, _shown, SelectedTab), RadPageViewPage)
             End Get
             Set(value As RadPageViewPage)
-                If value Is Nothing OrElse value Is SelectedTab Then Return
+                If value Is Nothing OrElse value Is SelectedTab OrElse (_changing AndAlso value Is _shown) Then Return
                 If Not Ask(value) Then Return
                 _asked = value
                 Try
@@ -141,7 +142,12 @@ Namespace Telerik.WinControls.UI
             Dim p = TryCast(page, RadPageViewPage)
             If p Is Nothing Then Return True
             Dim args As New RadPageViewCancelEventArgs(p)
-            RaiseEvent SelectedPageChanging(Me, args)
+            _changing = True
+            Try
+                RaiseEvent SelectedPageChanging(Me, args)
+            Finally
+                _changing = False
+            End Try
             Return Not args.Cancel
         End Function
 
@@ -151,8 +157,11 @@ Namespace Telerik.WinControls.UI
             If e.Action = TabControlAction.Selecting AndAlso Not Ask(e.TabPage) Then e.Cancel = True
         End Sub
 
+        Private _changing As Boolean, _shown As TabPage
+
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
+            _shown = SelectedTab
             RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
     End Class
