@@ -6,9 +6,10 @@ cd "$(dirname "$0")"
 dotnet build Tests.vbproj -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 runner="$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/nunit.consolerunner/3.16.3/tools/nunit3-console.exe)"
 export MONO_IOMAP=all
-xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee /tmp/nunit-out.txt
+out="$(mktemp)"
+xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
 rc=${PIPESTATUS[0]}
-line="$(grep -m1 'Test Count:' /tmp/nunit-out.txt)"
+line="$(grep -m1 "Test Count:" "$out")"
 passed="$(sed -E 's/.*Passed: ([0-9]+).*/\1/' <<<"$line")"
 failed="$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line")"
 echo "${passed:-0} passed, ${failed:-1} failed"

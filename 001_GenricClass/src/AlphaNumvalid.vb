@@ -1,10 +1,12 @@
 ''' <summary>
-''' Checks text the return screens tag "AlphaNumeric" (e.g. qw87a9a): letters and digits only.
-''' A length above zero also requires exactly that many characters; -1 accepts any length.
+''' Checks text the screens tag "AlphaNumeric": it must hold at least one letter or digit (not
+''' only special characters, e.g. "qw87a9a" or "MG Road" pass, "--" and "" fail). A length above
+''' zero also limits the text to that many characters; -1 accepts any length.
 ''' </summary>
 Public Class AlphaNumvalid
     Public Function AlphaNumericeformatcheck(ByVal sText As String, ByVal iLength As Integer) As Boolean
-        Spatternname = "^[A-Za-z0-9]" & If(iLength > 0, "{" & iLength & "}", "+") & "$"
-        Return System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(sText), Spatternname)
+        Spatternname = "[A-Za-z0-9]"
+        sText = Convert.ToString(sText)
+        Return System.Text.RegularExpressions.Regex.IsMatch(sText, Spatternname) AndAlso (iLength <= 0 OrElse sText.Length <= iLength)
     End Function
 End Class

@@ -1501,10 +1501,10 @@ Partial Class FrmPensionDetails2021
         Me.Panel8.Controls.Add(Me.RadLabel14)
         Me.RadLabel14.Text = "Rad Label 14"
         Me.RadLabel14.SetBounds(10, 517, 160, 22)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
         Me.Panel8.Controls.Add(Me.Label1)
         Me.Label1.SetBounds(195, 517, 160, 22)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
-        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld4c, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld6, System.ComponentModel.ISupportInitialize).EndInit()

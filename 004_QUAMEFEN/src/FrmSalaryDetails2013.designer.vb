@@ -1704,8 +1704,8 @@ Partial Class FrmSalaryDetails2013
         Me.RadScrollablePanel1.PanelContainer.Controls.Add(Me.RadLabel337A)
         Me.RadLabel337A.Text = "Rad Label 337A"
         Me.RadLabel337A.SetBounds(195, 12897, 160, 22)
-        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         CType(Me.Label1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld1b, System.ComponentModel.ISupportInitialize).EndInit()

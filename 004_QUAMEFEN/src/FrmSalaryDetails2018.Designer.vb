@@ -1869,8 +1869,8 @@ Partial Class FrmSalaryDetails2018
         Me.Panel8.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
         Me.Button3.SetBounds(10, 857, 100, 22)
-        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld1b, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -1918,8 +1918,8 @@ Partial Public Class FrmSalaryDetails2021
         Me.Panel8.Controls.Add(Me.btnPerquisite)
         Me.btnPerquisite.Text = "Perquisite"
         Me.btnPerquisite.SetBounds(565, 929, 100, 22)
-        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld1b, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -1951,8 +1951,10 @@ Partial Class FrmSalaryDetails2024
         Me.Panel8.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
         Me.Button3.SetBounds(195, 957, 100, 22)
-        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
+        Me.cmbSpeciNonSpeci.Items.AddRange(New String() {"Specified", "Non-Specified"})
+        Me.cmbSpeciNonSpeci.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld1b, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld2, System.ComponentModel.ISupportInitialize).EndInit()

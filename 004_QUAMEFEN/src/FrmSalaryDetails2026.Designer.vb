@@ -2104,8 +2104,10 @@ Partial Class FrmSalaryDetails2026
         Me.Panel8.Controls.Add(Me.RadLabel337A)
         Me.RadLabel337A.Text = "Rad Label 337A"
         Me.RadLabel337A.SetBounds(380, 985, 160, 22)
-        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
+        Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
+        Me.cmbSpeciNonSpeci.Items.AddRange(New String() {"Specified", "Non-Specified"})
+        Me.cmbSpeciNonSpeci.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld1b, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TxtFld2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -377,6 +377,8 @@ Partial Class FrmTaxDepositTrial
         Me.lstTaxDepositDetail.FullRowSelect = True
         Me.RadTitleBar1.Visible = False
         Me.CheckBox1.Visible = False
+        'Tag: the check SetControlerror makes when the box is validated.
+        Me.txtDtDateDeposit.Tag = "DateFor" : Me.txtDtChequeDate.Tag = "DateFor" : Me.txtDtChallanNo.Tag = "Challan No." : Me.txtDtChequeNo.Tag = "Cheque"
         Me.ClientSize = New System.Drawing.Size(1000, 760)
         Me.Name = "FrmTaxDepositTrial"
         Me.Text = "Challan Details"

@@ -15,7 +15,7 @@ Partial Class ReturnType
     Private components As System.ComponentModel.IContainer
     'Required by the Windows Form Designer
     'Layout: title bar; return type (regular / correction); form; correction options (C1..C9, Y);
-    'quarter and CSI period; organisation password; OK / Cancel.
+    'quarter and CSI period; organisation password; OK / Cancel (221 high: ReturnType sets that height).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.RadTitleBar1 = New Telerik.WinControls.UI.RadTitleBar()
@@ -80,7 +80,7 @@ Partial Class ReturnType
         'Panel2: regular or correction return
         '
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.SetBounds(10, 8, 500, 34)
+        Me.Panel2.SetBounds(10, 2, 500, 30)
         Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label2, Me.rdbRegular, Me.rdbRevised, Me.llRevisedReturnHelp})
         Me.Label2.Name = "Label2" : Me.Label2.Text = "Return Type" : Me.Label2.SetBounds(6, 8, 90, 20)
         Me.rdbRegular.Name = "rdbRegular" : Me.rdbRegular.Text = "Regular" : Me.rdbRegular.SetBounds(110, 6, 90, 22)
@@ -90,7 +90,7 @@ Partial Class ReturnType
         'PanelForm: the form of the return
         '
         Me.PanelForm.Name = "PanelForm"
-        Me.PanelForm.SetBounds(10, 46, 500, 34)
+        Me.PanelForm.SetBounds(10, 32, 500, 30)
         Me.PanelForm.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadioButtonForm24Q, Me.RadioButtonForm26Q, Me.RadioButtonForm27Q, Me.RadioButtonForm27EQ, Me.RadioButtonForm15GH})
         Me.RadioButtonForm24Q.Name = "RadioButtonForm24Q" : Me.RadioButtonForm24Q.Text = "24Q" : Me.RadioButtonForm24Q.SetBounds(6, 6, 80, 22)
         Me.RadioButtonForm24Q.Checked = True
@@ -102,7 +102,7 @@ Partial Class ReturnType
         'PanelOption: type of correction, each with its help link; FVU version of old years
         '
         Me.PanelOption.Name = "PanelOption"
-        Me.PanelOption.SetBounds(10, 84, 500, 120)
+        Me.PanelOption.SetBounds(10, 62, 500, 114)
         Me.PanelOption.Visible = False
         Dim opts As Object()() = {({Me.CheckBoxOptionDeductor, "C1 Deductor", Me.C1help}), ({Me.CheckBoxOptionChallan, "C2 Challan", Me.C2HELP}),
             ({Me.CheckBoxOptionDedutee, "C3 Deductee", Me.C3help}), ({Me.CheckBoxOptionSalary, "C4 Salary", Me.C4help}),
@@ -128,40 +128,40 @@ Partial Class ReturnType
         'PanelCSI: quarter and the period of the challan status (CSI) file
         '
         Me.PanelCSI.Name = "PanelCSI"
-        Me.PanelCSI.SetBounds(10, 208, 500, 96)
+        Me.PanelCSI.SetBounds(10, 62, 500, 80)
         Me.PanelCSI.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.CmbQuarter, Me.ChkAutoCsi, Me.Label6, Me.Label3, Me.DateTimePickerFrom, Me.Label4, Me.DateTimePickerTo, chkReImportConso})
         Me.Label1.Name = "Label1" : Me.Label1.Text = "Quarter" : Me.Label1.SetBounds(6, 8, 90, 20)
         Me.CmbQuarter.Name = "CmbQuarter" : Me.CmbQuarter.SetBounds(110, 6, 160, 22)
         Me.CmbQuarter.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.ChkAutoCsi.Name = "ChkAutoCsi" : Me.ChkAutoCsi.Text = "Download CSI automatically" : Me.ChkAutoCsi.SetBounds(290, 6, 200, 22)
-        Me.Label6.Name = "Label6" : Me.Label6.Text = "CSI period" : Me.Label6.SetBounds(6, 38, 90, 20)
-        Me.Label3.Name = "Label3" : Me.Label3.Text = "From" : Me.Label3.SetBounds(110, 38, 40, 20)
-        Me.DateTimePickerFrom.Name = "DateTimePickerFrom" : Me.DateTimePickerFrom.SetBounds(150, 36, 120, 22)
+        Me.Label6.Name = "Label6" : Me.Label6.Text = "CSI period" : Me.Label6.SetBounds(6, 32, 90, 20)
+        Me.Label3.Name = "Label3" : Me.Label3.Text = "From" : Me.Label3.SetBounds(110, 32, 40, 20)
+        Me.DateTimePickerFrom.Name = "DateTimePickerFrom" : Me.DateTimePickerFrom.SetBounds(150, 30, 120, 22)
         Me.DateTimePickerFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom : Me.DateTimePickerFrom.CustomFormat = "dd/MM/yyyy"
-        Me.Label4.Name = "Label4" : Me.Label4.Text = "To" : Me.Label4.SetBounds(290, 38, 30, 20)
-        Me.DateTimePickerTo.Name = "DateTimePickerTo" : Me.DateTimePickerTo.SetBounds(320, 36, 120, 22)
+        Me.Label4.Name = "Label4" : Me.Label4.Text = "To" : Me.Label4.SetBounds(290, 32, 30, 20)
+        Me.DateTimePickerTo.Name = "DateTimePickerTo" : Me.DateTimePickerTo.SetBounds(320, 30, 120, 22)
         Me.DateTimePickerTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom : Me.DateTimePickerTo.CustomFormat = "dd/MM/yyyy"
-        chkReImportConso.Name = "chkReImportConso" : chkReImportConso.Text = "Import the consolidated file again" : chkReImportConso.SetBounds(6, 66, 300, 22)
+        chkReImportConso.Name = "chkReImportConso" : chkReImportConso.Text = "Import the consolidated file again" : chkReImportConso.SetBounds(6, 56, 300, 22)
         chkReImportConso.Visible = False
         '
         'lblPwd / txtPwd: the organisation's password (hidden when it has none)
         '
-        Me.lblPwd.Name = "lblPwd" : Me.lblPwd.Text = "Password" : Me.lblPwd.SetBounds(16, 314, 90, 20)
-        Me.txtPwd.Name = "txtPwd" : Me.txtPwd.SetBounds(120, 312, 160, 22) : Me.txtPwd.PasswordChar = "*"c
+        Me.lblPwd.Name = "lblPwd" : Me.lblPwd.Text = "Password" : Me.lblPwd.SetBounds(16, 150, 90, 20)
+        Me.txtPwd.Name = "txtPwd" : Me.txtPwd.SetBounds(120, 148, 160, 22) : Me.txtPwd.PasswordChar = "*"c
         '
         'btnOK / BtnCancel
         '
-        Me.btnOK.Name = "btnOK" : Me.btnOK.Text = "&OK" : Me.btnOK.SetBounds(320, 310, 90, 26)
-        Me.BtnCancel.Name = "BtnCancel" : Me.BtnCancel.Text = "&Cancel" : Me.BtnCancel.SetBounds(420, 310, 90, 26)
+        Me.btnOK.Name = "btnOK" : Me.btnOK.Text = "&OK" : Me.btnOK.SetBounds(320, 146, 90, 26)
+        Me.BtnCancel.Name = "BtnCancel" : Me.BtnCancel.Text = "&Cancel" : Me.BtnCancel.SetBounds(420, 146, 90, 26)
         '
         'ReturnType
         '
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.BtnCancel
-        Me.ClientSize = New System.Drawing.Size(522, 378)
+        Me.ClientSize = New System.Drawing.Size(522, 221)
         Me.Controls.Add(Me.RadPanel1)
         Me.Controls.Add(Me.RadTitleBar1)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "ReturnType"

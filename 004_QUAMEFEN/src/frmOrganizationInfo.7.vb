@@ -57,7 +57,7 @@ Partial Public Class frmOrganizationInfo
             ' Only these columns get the TextChanged handler. Every column gets the KeyPress
             ' handler below.
             Select Case e.ColumnIndex
-                Case 11, 13, 14, 15, 18, 19
+                Case 12, 14, 15, 16, 19, 20 ' PIN, STD code, phone, mobile, alternate STD code and phone (the columns GetRecords fills)
                     AddHandler textBoxElement.TextChanged, AddressOf txtTAN_TextChanged
             End Select
             AddHandler textBoxElement.KeyPress, AddressOf txtBox_KeyPress

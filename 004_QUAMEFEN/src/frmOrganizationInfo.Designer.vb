@@ -315,6 +315,7 @@ Partial Class frmOrganizationInfo
         Me.txtTAN.SetBounds(160, 50, 140, 22)
         Me.GroupBox2.Controls.Add(Me.txtTAN)
         Me.Button1.Name = "Button1"
+        Me.Button1.Text = "Verify"
         Me.Button1.SetBounds(304, 50, 76, 22)
         Me.GroupBox2.Controls.Add(Me.Button1)
         Me.Label50.Name = "Label50"
@@ -330,6 +331,7 @@ Partial Class frmOrganizationInfo
         Me.txtPAN.SetBounds(160, 78, 180, 22)
         Me.GroupBox2.Controls.Add(Me.txtPAN)
         Me.Panhelp.Name = "Panhelp"
+        Me.Panhelp.Text = "?"
         Me.Panhelp.SetBounds(344, 78, 36, 22)
         Me.GroupBox2.Controls.Add(Me.Panhelp)
         Me.Label42.Name = "Label42"
@@ -404,6 +406,7 @@ Partial Class frmOrganizationInfo
         Me.cmbGroup.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.GroupBox2.Controls.Add(Me.cmbGroup)
         Me.btnAddGroup.Name = "btnAddGroup"
+        Me.btnAddGroup.Text = "+"
         Me.btnAddGroup.SetBounds(744, 134, 36, 22)
         Me.GroupBox2.Controls.Add(Me.btnAddGroup)
         Me.Label27.Name = "Label27"
@@ -628,6 +631,8 @@ Partial Class frmOrganizationInfo
         Me.DgvError.Name = "DgvError"
         Me.DgvError.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DgvError.ReadOnly = True
+        Me.DgvError.AllowAddNewRow = False
+        Me.DgvError.Columns.AddRange(New Telerik.WinControls.UI.GridViewDataColumn() {New Telerik.WinControls.UI.GridViewTextBoxColumn("Description") With {.HeaderText = "Description", .Width = 270}, New Telerik.WinControls.UI.GridViewTextBoxColumn("Field") With {.HeaderText = "Field", .IsVisible = False}})
         Me.RadPageViewPage1.Controls.Add(Me.DgvError)
         Me.RadPageView2.Controls.Add(Me.RadPageViewPage1)
         Me.RadPageViewPage2.Name = "RadPageViewPage2"
@@ -635,6 +640,8 @@ Partial Class frmOrganizationInfo
         Me.DgvWarning.Name = "DgvWarning"
         Me.DgvWarning.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DgvWarning.ReadOnly = True
+        Me.DgvWarning.AllowAddNewRow = False
+        Me.DgvWarning.Columns.AddRange(New Telerik.WinControls.UI.GridViewDataColumn() {New Telerik.WinControls.UI.GridViewTextBoxColumn("Description") With {.HeaderText = "Description", .Width = 270}, New Telerik.WinControls.UI.GridViewTextBoxColumn("Field") With {.HeaderText = "Field", .IsVisible = False}})
         Me.RadPageViewPage2.Controls.Add(Me.DgvWarning)
         Me.RadPageView2.Controls.Add(Me.RadPageViewPage2)
         Me.RadPanel7.Controls.Add(Me.RadPageView2)
@@ -653,6 +660,19 @@ Partial Class frmOrganizationInfo
         Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
         Me.ToolStripMenuItem2.Text = "Paste"
         Me.CM2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem2})
+        ' Tags name the check SetControlerror (modCommon) applies to each field.
+        Me.txtOrgName.Tag = "Mandatory"
+        Me.txtFlatNo.Tag = "Mandatory"
+        Me.txtCity.Tag = "AlphaNumeric"
+        Me.txtPremises.Tag = ""
+        Me.txtPostOffice.Tag = ""
+        Me.txtArea.Tag = ""
+        Me.txtPinCode.Tag = "PIN"
+        Me.txtEmailID.Tag = "mailid1"
+        Me.txtAltEmailid.Tag = "mailid1"
+        Me.txtPAN.Tag = "PAN"
+        Me.txtTAN.Tag = "TAN"
+        Me.txtCountryName.Tag = "countryname"
         Me.ErrorProvider1.ContainerControl = Me
         Me.ClientSize = New System.Drawing.Size(1000, 640)
         Me.Controls.Add(Me.RadPanel1)

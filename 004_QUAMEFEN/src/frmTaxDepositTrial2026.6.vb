@@ -10,7 +10,7 @@ Partial Public Class FrmTaxDepositTrial2026
     Inherits Telerik.WinControls.UI.RadForm
 
     Dim Errprov(1) As ErrorProvider
-    Dim a_orgcode As Integer = My.Settings.gCurrentOrgID
+    Dim a_orgcode As String = My.Settings.gCurrentOrgID
     Dim finyear As Integer = gCurrentFinyear
     Dim formcode = gCurrentFormCode
     Dim ConMenu As New ContextMenu

@@ -339,9 +339,13 @@ Namespace Telerik.WinControls.UI
         End Property
         Default Public ReadOnly Property Item(name As String) As GridViewDataColumn
             Get
-                Return CType(_grid.Columns(name), GridViewDataColumn)
+                Return CType(Find(name), GridViewDataColumn)
             End Get
         End Property
+        ' Column names match without regard to case (Mono's DataGridView compares them exactly).
+        Private Function Find(name As String) As DataGridViewColumn
+            Return _grid.Columns.Cast(Of DataGridViewColumn)().FirstOrDefault(Function(c) String.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase))
+        End Function
         Public ReadOnly Property Count As Integer
             Get
                 Return _grid.Columns.Count
@@ -375,7 +379,7 @@ Namespace Telerik.WinControls.UI
             _grid.Columns.Remove(column)
         End Sub
         Public Sub Remove(name As String)
-            If _grid.Columns.Contains(name) Then _grid.Columns.Remove(name)
+            If Find(name) IsNot Nothing Then _grid.Columns.Remove(Find(name))
         End Sub
         Public Sub RemoveAt(index As Integer)
             _grid.Columns.RemoveAt(index)
@@ -384,13 +388,13 @@ Namespace Telerik.WinControls.UI
             _grid.Columns.Clear()
         End Sub
         Public Function Contains(name As String) As Boolean
-            Return _grid.Columns.Contains(name)
+            Return Find(name) IsNot Nothing
         End Function
         Public Function Contains(column As GridViewColumn) As Boolean
             Return _grid.Columns.Contains(column)
         End Function
         Public Function IndexOf(name As String) As Integer
-            Return If(_grid.Columns.Contains(name), _grid.Columns(name).Index, -1)
+            Return If(Find(name) Is Nothing, -1, Find(name).Index)
         End Function
         Public Function IndexOf(column As GridViewColumn) As Integer
             Return _grid.Columns.IndexOf(column)

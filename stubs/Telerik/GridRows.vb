@@ -284,8 +284,10 @@ Namespace Telerik.WinControls.UI
         Default Public ReadOnly Property Item(name As String) As GridViewCellInfo
             Get
                 Dim g = _row.Target?.DataGridView
-                If g Is Nothing OrElse Not g.Columns.Contains(name) Then Throw New ArgumentException("No column is named " & name & ".")
-                Return New GridViewCellInfo(_row, g.Columns(name).Index)
+                ' Column names match without regard to case (Mono's DataGridView compares them exactly).
+                Dim col = If(g Is Nothing, Nothing, g.Columns.Cast(Of DataGridViewColumn)().FirstOrDefault(Function(c) String.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase)))
+                If col Is Nothing Then Throw New ArgumentException("No column is named " & name & ".")
+                Return New GridViewCellInfo(_row, col.Index)
             End Get
         End Property
         Public ReadOnly Property Count As Integer

@@ -1,0 +1,81 @@
+Imports NUnit.Framework
+Imports DataAccessLayer
+
+' Deductees (jobs 16, 18, 21) and the import of a return file (job 67), through the classes the
+' deductee and import screens use.
+<TestFixture>
+Public Class BTests
+
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
+        ' MyApplication_Startup: en-US with day-first short dates.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
+    <Test>
+    Public Sub Job16_NewDeducteeIsSavedAndListed()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'LIST TEST', 0)", False)
+        Dim ded As New ClsDLDeductee("", org, False)
+        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
+        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+        Assert.That(ded.save1("", True, False, "", 2024), [Is].True)
+        Dim list As DataTable = ClsDLDeductee.ReturnDeductee(org, "", "2024")
+        Assert.That(list.Rows.Cast(Of DataRow)().Any(Function(r) r.ItemArray.Contains("ABCPR1234A")), [Is].True)
+    End Sub
+
+    <Test>
+    Public Sub Job18_DeducteesAreImportedFromAnExcelWorkbook()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Deductee.xls")
+        Dim head As String = "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,DateofBirth,DateofJoining,Gender,FatherName,EmailID,Designation,RecptType"
+        Dim row As String() = {"RAVI VERMA", "1", "A BLOCK", "RING ROAD", "LAJPAT NAGAR", "NEW DELHI", "DELHI", "110024", "ABCPV1234R", "10/02/1985", "01/06/2015", "Male", "S VERMA", "ravi@x.in", "ACCOUNTANT", "Individual"}
+        Dim cells = Function(v As IEnumerable(Of String)) String.Concat(v.Select(Function(x) "<Cell><Data ss:Type=""String"">" & x & "</Data></Cell>"))
+        IO.File.WriteAllText(file, "<?xml version=""1.0""?><Workbook xmlns=""urn:schemas-microsoft-com:office:spreadsheet"" xmlns:ss=""urn:schemas-microsoft-com:office:spreadsheet"">" &
+            "<Worksheet ss:Name=""DeducteeMaster""><Table><Row>" & cells(head.Split(","c)) & "</Row><Row>" & cells(row) & "</Row></Table></Worksheet></Workbook>")
+        Dim ds As DataSet = New ClsDLDataManager().FetchExcelData(file, "DeducteeMaster", 1, 0)
+        Assert.That(ds.Tables(0).Rows.Count, [Is].EqualTo(1))
+        ds.Tables(0).TableName = "DeducteeMaster"
+        ds.Tables(0).Columns.Remove("RecptType")
+        Dim org As String = Guid.NewGuid.ToString
+        Assert.That(ClsDLDeductee.saveDedDataToDB("admin", org, ds, New ProgressBar), [Is].True)
+        Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPV1234R'"), [Is].EqualTo("RAVI VERMA"))
+    End Sub
+
+    <Test>
+    Public Sub Job21_MergeMovesTheTransactionsToTheMasterDeductee()
+        Dim org As String = Guid.NewGuid.ToString, src As String = Guid.NewGuid.ToString, dst As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & src & "', 1, 'A KUMAR', 'ABCPK1111K')", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & dst & "', 2, 'A KUMAR', 'ABCPK1111K')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & src & "', 2024)", False)
+        Assert.That(ClsDLDataManager.MergeDeductees(org, 2024, src, dst), [Is].True)
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where DeducteeId = '" & dst & "'"), [Is].EqualTo("1"))
+    End Sub
+
+    <Test>
+    Public Sub Job67_AReturnFileCreatesTheOrganisationWithItsData()
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q.txt")
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01072024"}, {5, "1"}, {6, "D"}, {7, "DELT54321B"}, {8, "1"}, {9, "VALRELIX"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "26Q"}, {12, "DELT54321B"}, {14, "AAACT4321B"}, {16, "202425"}, {17, "Q1"}, {18, "IMPORTED TRADERS"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {58, "ABCPS1234A"}}),
+            rec(41, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "N"}, {11, "00001"}, {13, "0510001"}, {17, "07052024"}, {21, "1000"}, {26, "1000"}, {40, "01"}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {7, "1"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "1000"}, {16, "1000"}, {18, "1000"}, {20, "10000"}, {22, "30042024"}, {23, "30042024"}, {33, "94C"}})})
+        Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
+        Dim imp As New ClsDLImportFvu
+        ClsDLImportFvu.IsOrgExistRevised = False
+        Dim ds As DataSet = Nothing, saved As Boolean
+        Dialogs.Answer(Sub()
+                                      ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                                      saved = imp.SaveData(user, New ProgressBar, 6)
+                                  End Sub)
+        Assert.That(ds, [Is].Not.Null)
+        Assert.That(saved, [Is].True)
+        Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54321B'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("IMPORTED TRADERS"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "'"), [Is].EqualTo("RAMESH KUMAR"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+    End Sub
+
+End Class
