@@ -55,6 +55,16 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
+        ' A width below the DataGridView minimum is taken as the minimum, as Telerik takes any width.
+        Public Shadows Property Width As Integer
+            Get
+                Return MyBase.Width
+            End Get
+            Set(value As Integer)
+                MyBase.Width = Math.Max(value, MinimumWidth)
+            End Set
+        End Property
+
         Public Property IsVisible As Boolean
             Get
                 Return Visible
