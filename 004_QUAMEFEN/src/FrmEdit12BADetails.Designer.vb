@@ -130,6 +130,7 @@ Partial Class FrmEdit12BADetails
         Me.TlsSearchType.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.DgvDetails.ReadOnly = True
         Me.Text = "Form 12BA"
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -386,6 +386,7 @@ Partial Class FrmEditPension
         Me.LenderToolStripMenuItem.Text = "Lender"
         Me.SuperannuationToolStripMenuItem.Text = "Superannuation"
         Me.Text = "Annexure III - Pension Details"
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -398,6 +398,7 @@ Partial Class FrmEditSalary
         Me.SuperannuationToolStripMenuItem.Text = "Superannuation"
         Me.PerformCalc.Text = "Recalculate Imported Salary"
         Me.Text = "Annexure II - Salary Details"
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton6)
         Me.ToolStripButton6.Text = "Merge Form 16"
         Me.ResumeLayout(False)

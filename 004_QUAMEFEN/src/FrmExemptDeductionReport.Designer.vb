@@ -109,6 +109,7 @@ Partial Class FrmExemptDeductionReport
         Me.ForSelectedEmployeesToolStripMenuItem.Text = "For Selected Employees"
         Me.ForAllEmployeesToolStripMenuItem.Text = "For All Employees"
         Me.Text = "Exempt / Deduction Report"
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

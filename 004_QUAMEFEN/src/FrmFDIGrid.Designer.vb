@@ -141,6 +141,7 @@ Partial Class FrmFDIGrid
         Me.Text = "FD Interest Users"
         Me.TlsCmbQuarter.Items.AddRange(New String() {"Q1", "Q2", "Q3", "Q4"})
         Me.TlsCmbQuarter.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

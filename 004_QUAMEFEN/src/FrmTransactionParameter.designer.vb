@@ -220,6 +220,7 @@ Partial Class FrmTransactionParameter
         Me.BindingNavigator1.DeleteItem = Nothing
         Me.BindingNavigator1.Visible = False
         Me.ToolStripComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
