@@ -110,6 +110,8 @@ CREATE TABLE [EmployeesalaryDetails] (
     [LastUpdatedby] NVARCHAR(100),
     [LastUpdatedon] DATETIME,
     [section] NVARCHAR(255),
+    [ArrearsAdvancePaid157] FLOAT DEFAULT 0,
+    [AcknowledgmentForm39] NVARCHAR(255),
     PRIMARY KEY ([Salaryid])
 )
 GO
@@ -3956,6 +3958,8 @@ CREATE TABLE [EmployeeSalaryDetailsRevised] (
     [LastUpdatedby] NVARCHAR(100),
     [LastUpdatedon] DATETIME,
     [section] NVARCHAR(255),
+    [ArrearsAdvancePaid157] FLOAT DEFAULT 0,
+    [AcknowledgmentForm39] NVARCHAR(255),
     [PanNoRv] VARCHAR(10),
     PRIMARY KEY ([Salaryid])
 )
