@@ -39,7 +39,7 @@ Partial Public Class frmOrganizationInfo
         Try
             For i = 0 To dgvBankDetails.RowCount - 1 Step 1
 
-                If Not dgvBankDetails.Rows(i).Tag.ToString = "IsNew" Then
+                If Not CStr(dgvBankDetails.Rows(i).Tag) = "IsNew" Then
                     Try
                         ' Rows tagged "IsNew" are kept here even when their BSR code is empty.
                         If dgvBankDetails.Rows(i).Cells(3).Value Is Nothing Then

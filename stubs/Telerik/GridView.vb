@@ -39,6 +39,7 @@ Namespace Telerik.WinControls.UI
         Private ReadOnly _editors As New Dictionary(Of Control, BaseInputEditor)
         Private ReadOnly _autoColumns As New List(Of DataGridViewColumn)
         Private _lastRow As GridViewRowInfo
+        Private _rebinding As Boolean
         Private _adding As DataGridViewRow
         Private _endingNewLine As Boolean
         Private _autoGenerate As Boolean = True
@@ -400,6 +401,21 @@ Namespace Telerik.WinControls.UI
             MyBase.OnDataSourceChanged(e)
         End Sub
 
+        ' While a new source is bound, Telerik raises CurrentRowChanged for the new current row only, not for none.
+        Public Shadows Property DataSource As Object
+            Get
+                Return MyBase.DataSource
+            End Get
+            Set(value As Object)
+                _rebinding = True
+                Try
+                    MyBase.DataSource = value
+                Finally
+                    _rebinding = False
+                End Try
+            End Set
+        End Property
+
         Protected Overrides Sub OnDataMemberChanged(e As EventArgs)
             GenerateColumns()
             MyBase.OnDataMemberChanged(e)
@@ -652,7 +668,7 @@ Namespace Telerik.WinControls.UI
                 If Not CommitAdding() Then BackToAdding()
             End If
             Dim now = CurrentRow
-            If now IsNot _lastRow Then
+            If now IsNot _lastRow AndAlso Not (_rebinding AndAlso now Is Nothing) Then
                 Dim old = _lastRow
                 _lastRow = now
                 RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
