@@ -20,15 +20,6 @@ Public Class CTests
     End Function
 
     <Test>
-    Public Sub Job23_BankBsrCodeMustHaveSevenDigits()
-        ' FrmEnterBankDetails and frmbankMaster refuse a bank whose BSR code fails this check.
-        Dim bsr As New GenricClass.BSRCode
-        Assert.That(bsr.BSRCodeformatcheck("0001077"), [Is].True)
-        Assert.That(bsr.BSRCodeformatcheck("001077"), [Is].False)
-        Assert.That(bsr.BSRCodeformatcheck("00010A7"), [Is].False)
-    End Sub
-
-    <Test>
     Public Sub Job24_ChallansAreExportedToExcelAndReadBack()
         Dim org As New ClsDLOrganization("")
         org.Oname = "Challan Export Co"

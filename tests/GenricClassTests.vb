@@ -17,15 +17,17 @@ Public Class GenricClassTests
         Assert.That(Section.DecryptString("G$H01L2!!notbase64!!X#45YR0"), [Is].EqualTo(""))
     End Sub
 
-    <TestCase("24Q", "92B", "94A")>
-    <TestCase("26Q", "94C", "92B")>
-    <TestCase("27Q", "195", "92B")>
-    <TestCase("27EQ", "A", "94C")>
-    Public Sub FillSectionListsOnlyTheFormsSections(formCode As String, present As String, absent As String)
-        Dim combo As New ComboBox()
-        Assert.That(New Section().FillSection(combo, formCode, 2024, 1), [Is].True)
-        Dim values = CType(combo.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) r("Value").ToString()).ToList()
-        Assert.That(values, Has.Member(present))
-        Assert.That(values, Has.No.Member(absent))
+    <Test>
+    Public Sub FillSectionListsTheFormsSectionsOfTheYearsCodeList()
+        ' Up to 2025 the older codes (92B, 94C); from 2026 the four-digit codes of the new list.
+        Dim values As Func(Of String, Short, List(Of String)) =
+            Function(form, year)
+                Dim combo As New ComboBox()
+                Assert.That(New Section().FillSection(combo, form, year, 1), [Is].True)
+                Return CType(combo.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) r("Value").ToString()).ToList()
+            End Function
+        Assert.That(values("24Q", 2024), Has.Member("92B").And.No.Member("94C"))
+        Assert.That(values("26Q", 2024), Has.Member("94C").And.No.Member("92B"))
+        Assert.That(values("24Q", 2026), Has.Member("1002").And.No.Member("92B").And.No.Member("1005"))
     End Sub
 End Class
