@@ -1,8 +1,9 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Deductors (jobs 12 and 13), through the code the return workspace runs: the group master screen
-' and the deletion FrmRegular.RemoveOrg calls.
+' Deductors (jobs 9, 12, 13 and 15), through the code the main window and the return workspace
+' run: the organisation form, the group master screen, the deletion FrmRegular.RemoveOrg calls and
+' the workspace's Home.
 <TestFixture>
 Public Class ATests
 
@@ -30,6 +31,79 @@ Public Class ATests
         Dialogs.Answer(Sub() strip.Items("cmdsave").PerformClick())
         f.Close()
         Assert.That(ClsDLDataManager.GetScalarValue("select Category from GroupMaster where Name = 'WEST REGION'"), [Is].EqualTo("BRANCHES"))
+    End Sub
+
+    <Test>
+    Public Sub Job9_NewDeductorIsRefusedWithABadTanThenSavedAndEdited()
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        pages.SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim f As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        Dim fill = Sub(name As String, text As String) f.Controls.Find(name, True)(0).Text = text
+        For Each v In {({"txtOrgName", "NARMADA TEXTILES LTD"}), ({"txtFlatNo", "7"}), ({"txtCity", "PUNE"}), ({"txtPinCode", "411001"}),
+                       ({"txtCountryName", "INDIA"}), ({"txtTAN", "PNEG1234"}), ({"txtPAN", "AABCG1234F"}), ({"txtEmailID", "tax@narmada.in"})}
+            fill(v(0), v(1))
+        Next
+        Dim orgType = CType(f.Controls.Find("cmbOrgType", True)(0), Telerik.WinControls.UI.RadDropDownList)
+        orgType.SelectedIndex = orgType.Items.Count - 1
+        CType(f.Controls.Find("dgvAuthorised", True)(0), Telerik.WinControls.UI.RadGridView).Rows.Add(Nothing, Nothing, "ANIL SHARMA", "ANIL SHARMA",
+            "ABCPS1234A", "DIRECTOR", "12", "A WING", "MG ROAD", "CAMP", "PUNE", "MAHARASHTRA", "411001", "R SHARMA", "020", "24567890", "9876543210",
+            "anil@narmada.in", "", "", "", "", "INDIA")
+        Dim save = CType(f.Controls.Find("cmdOk1", True)(0), Button)
+        Dialogs.Answer(Sub() save.PerformClick(), DialogResult.No)
+        Dim count = Function() ClsDLDataManager.GetScalarValue("select count(*) from OrganizationMaster where OrgName = 'NARMADA TEXTILES LTD'")
+        Assert.That(count(), [Is].EqualTo("0"))
+        fill("txtTAN", "PNEG12345E")
+        Dialogs.Answer(Sub() save.PerformClick(), DialogResult.No)
+        Assert.That(count(), [Is].EqualTo("1"))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from OrganizationMaster where OrgName = 'NARMADA TEXTILES LTD'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select NameSignatory from OrgAuthorisedPersons where OrgId = '" & org & "'"), [Is].EqualTo("ANIL SHARMA"))
+        fill("txtCity", "MUMBAI")
+        Dialogs.Answer(Sub() save.PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select City from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("MUMBAI"))
+        Assert.That(count(), [Is].EqualTo("1"))
+        mdi.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job15_HomeClosesTheWorkspaceAndListsTheDeductorsAgain()
+        Dim add = Sub(name As String, tan As String)
+                      Dim id As String = Guid.NewGuid.ToString
+                      ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & id & "', '" & name & "', 0)", False)
+                      ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & id & "', 'AAAPA1234A', '" & tan & "')", False)
+                  End Sub
+        add("HOME TEST ONE", "PNEH11111A")
+        ' As the start sets them: a single-user licence, en-US with day-first dates.
+        QUAMEFEN.My.MySettings.Default.App_Single_User = True
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False) With {.DateTimeFormat = New Globalization.DateTimeFormatInfo With {.ShortDatePattern = "dd/MM/yyyy"}}
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim grid = CType(mdi.Controls.Find("DgvOrg", True)(0), Telerik.WinControls.UI.RadGridView)
+        grid.CurrentRow = grid.Rows.First(Function(r) r.Cells(0).Value.ToString = "HOME TEST ONE")
+        ' The return-type dialog opens modally: form 140/26Q, then its OK button.
+        Dim pick As New Timer With {.Interval = 200}
+        AddHandler pick.Tick, Sub()
+                                  Dim rt = Application.OpenForms.OfType(Of QUAMEFEN.ReturnType)().FirstOrDefault(Function(x) x.Visible)
+                                  If rt Is Nothing Then Return
+                                  pick.Stop()
+                                  CType(rt.Controls.Find("RadioButtonForm26Q", True)(0), RadioButton).Checked = True
+                                  Dialogs.Answer(Sub() CType(rt.Controls.Find("btnOK", True)(0), Button).PerformClick())
+                              End Sub
+        pick.Start()
+        Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        pages.SelectedPage = CType(mdi.Controls.Find("PageOpn", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        pick.Dispose()
+        Dim ws = Application.OpenForms.OfType(Of QUAMEFEN.FrmRegular)().Single()
+        Assert.That(mdi.Visible, [Is].False)
+        add("HOME TEST TWO", "PNEH22222B")
+        Dim tree = CType(ws.Controls.Find("RadTreeView4", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim home = tree.Find("Home (Switch Organisation)")
+        Dialogs.Answer(Sub() ws.RadTreeView4_NodeMouseClick(tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(home, TreeViewAction.ByMouse)))
+        Assert.That(Application.OpenForms.OfType(Of QUAMEFEN.FrmRegular)().Any(), [Is].False)
+        Assert.That(mdi.Visible, [Is].True)
+        Assert.That(grid.Rows.Select(Function(r) r.Cells(0).Value.ToString), Has.Member("HOME TEST TWO"))
+        mdi.Dispose()
     End Sub
 
 End Class
