@@ -19,8 +19,12 @@ Public Class FrmNewRegular
         Me.Controls.Add(LblUpdate)
     End Sub
 
+    ''' <summary>An accepted sign-in (also Switch User) applies the user's access level to the main window's pages.</summary>
     Private Sub FrmNewRegular_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        If Me.DialogResult = DialogResult.OK Then isApplicationRunning = True
+        If Me.DialogResult = DialogResult.OK Then
+            isApplicationRunning = True
+            FrmMDI.UserAuthLevelSwitchUser()
+        End If
     End Sub
 
     Public Sub AddLabelToFlow(ByVal FeedDesc As String, ByVal IsHyper As Boolean)

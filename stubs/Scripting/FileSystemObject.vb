@@ -5,8 +5,9 @@ Namespace Scripting
     <System.Runtime.InteropServices.ProgId("Scripting.FileSystemObject")>
     Partial Public Class FileSystemObject
 
+        ' Under Mono, a file that File.Copy wrote at a Windows path (C:\Temp\x.bak) lies at its "/" form.
         Public Function FileExists(ByVal FileSpec As String) As Boolean
-            Return System.IO.File.Exists(FileSpec)
+            Return System.IO.File.Exists(FileSpec) OrElse System.IO.File.Exists(FileSpec.Replace("\"c, "/"c))
         End Function
 
         ''' <summary>The extension of the last part of the path, without the dot; "" when there is none.</summary>

@@ -359,8 +359,13 @@ Namespace SqlStandIn
             SyncLock Me
                 Dim tmp = Path.Combine(Path.GetTempPath(), "standin-" & Guid.NewGuid().ToString("N") & ".db")
                 Exec("VACUUM INTO " & Lit(tmp))
-                File.Copy(tmp, target, True)
-                File.Delete(tmp)
+                ' Moved, not copied: under Mono, File.Copy writes a Windows path (C:\Temp\x.bak) through "/"
+                ' while File.Exists and File.Move, which the program then calls on it, take it as it is.
+                ' The folder is also made in the "/" form, into which the program later copies a file to restore.
+                Dim folder As String = Path.GetDirectoryName(target.Replace("\"c, "/"c))
+                If folder <> "" Then Directory.CreateDirectory(folder)
+                If File.Exists(target) Then File.Delete(target)
+                File.Move(tmp, target)
             End SyncLock
         End Sub
 
