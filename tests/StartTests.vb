@@ -1,8 +1,9 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' The start (jobs 2 and 14): signing in on the sign-in form with the first user that a new
-' database holds, and finding deductors on the main window by name and by TAN.
+' The start, administration and utilities (jobs 1-4, 8, 14, 75-79): signing in, switching user,
+' the connection check, registration, finding deductors, closing, backup, restore, cleaning the
+' database, users and settings, through the program's own forms and calls.
 <TestFixture>
 Public Class StartTests
 
@@ -44,5 +45,133 @@ Public Class StartTests
         Assert.That(find(2, "PNES"), [Is].EqualTo({"Shree Traders"}))
         Assert.That(find(2, "XXXX"), [Is].Empty)
         mdi.Dispose()
+    End Sub
+    Private Shared Sub Click(c As Control)
+        c.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function ShownMainWindow() As QUAMEFEN.FrmMDI
+        QUAMEFEN.My.MySettings.Default.App_Single_User = True ' as the start sets it for a single-user licence
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Return mdi
+    End Function
+
+    <Test>
+    Public Sub Job1_TheStartGateRefusesAProviderThatIsNotSqlServersAndTakesTheFormsString()
+        Assert.That(QUAMEFEN.ServerCredentials.OleDbConnectionCheck("Provider=MSDASQL;Data Source=.\ETDS2021;Initial Catalog=eTDS2021;User ID=sa;Password=x;"), [Is].False)
+        Assert.That(QUAMEFEN.ServerCredentials.OleDbConnectionCheck("Provider=SQLOLEDB;Data Source=.\ETDS2021;Initial Catalog=eTDS2021;User ID=sa;Password=x;"), [Is].True)
+    End Sub
+
+    <Test>
+    Public Sub Job2_SwitchUserAppliesTheReadOnlyLevelAndAdminRestoresIt()
+        ClsDLDataManager.executequery("insert into UserMaster (UserID, LoginID, LGPassword, AccessLevel) values ('" & Guid.NewGuid.ToString & "', 'viewer', 'view1', 2)", False)
+        Dim mdi = ShownMainWindow()
+        Dim admin = CType(mdi.Controls.Find("PageAdmin", True)(0), Control)
+        Dim signIn = Sub(user As String, pwd As String)
+                         Dim f As New QUAMEFEN.FrmNewRegular
+                         f.Show()
+                         f.Controls.Find("txtUser", True)(0).Text = user
+                         f.Controls.Find("txtPassword", True)(0).Text = pwd
+                         Dialogs.Answer(Sub() CType(f.Controls.Find("cmdSign", True)(0), Button).PerformClick())
+                         f.Close()
+                     End Sub
+        signIn("viewer", "view1")
+        Assert.That(admin.Enabled, [Is].False)
+        signIn("admin", "admin")
+        Assert.That(admin.Enabled, [Is].True)
+        mdi.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job3_RegistrationRefusesAKeyThatIsNotTheProductsAndTheLicenceStaysDemo()
+        Dim program = GetType(QUAMEFEN.FrmMDI).Assembly, common = program.GetType("QUAMEFEN.modCommon")
+        Dim f = CType(Activator.CreateInstance(program.GetType("QUAMEFEN.CyleVan_FrmUserRegistration"), True), Form)
+        f.Show()
+        For Each v In {({"txtKey1", "AB123"}), ({"txtKey2", "CD345"}), ({"txtKey3", "EF567"}), ({"txtFName", "ASHA"}), ({"txtLName", "RAO"}), ({"txtDesignation", "CA"}),
+                       ({"txtCompName", "RAO AND CO"}), ({"txtFlat", "4"}), ({"txtStreet", "FC ROAD"}), ({"txtAddress2", "SHIVAJINAGAR"}), ({"txtCity", "PUNE"}),
+                       ({"txtPinCode", "411004"}), ({"txtState", "MAHARASHTRA"}), ({"txtCountry", "INDIA"}), ({"txtBusPh", "02025550000"}), ({"txtmobph", "9822000000"}), ({"txtEMail", "asha@rao.in"})}
+            f.Controls.Find(v(0), True)(0).Text = v(1)
+        Next
+        Dialogs.Answer(Sub() Click(f.Controls.Find("lnkSubmit", True)(0)))
+        Assert.That(f.DialogResult, [Is].Not.EqualTo(DialogResult.OK))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from UserRegistrationInfo where FName = 'ASHA'"), [Is].EqualTo("0"))
+        f.Dispose()
+        common.GetMethod("DoActivation").Invoke(Nothing, {True})
+        Assert.That(common.GetField("bRegisteredUser").GetValue(Nothing), [Is].False)
+    End Sub
+
+    <Test>
+    Public Sub Job4_UserInformationShowsTheSavedRegistration()
+        ClsDLDataManager.executequery("delete from UserRegistrationInfo", False)
+        ClsDLDataManager.executequery("insert into UserRegistrationInfo (CDKey, FName, mobphone) values ('--', 'MEERA', '9840000000')", False)
+        ' The details the licence's registration leaves in XML\UserInformation.xml.
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "XML"))
+        IO.File.WriteAllText(IO.Path.Combine(Application.StartupPath, "XML", "UserInformation.xml"),
+            "<UserInformation><UserRegistrationInfo FName=""MEERA"" LName=""IYER"" City=""CHENNAI"" /></UserInformation>")
+        Dim f As New QUAMEFEN.FrmUserInfoDetails
+        f.Show()
+        Assert.That(f.Controls.Find("txtFName", True)(0).Text, [Is].EqualTo("MEERA"))
+        Assert.That(f.Controls.Find("txtCity", True)(0).Text, [Is].EqualTo("CHENNAI"))
+        Assert.That(f.Controls.Find("txtmobph", True)(0).Text, [Is].EqualTo("9840000000"))
+        f.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job8_ClosingAsksForABackupAndToCloseAndStaysOpenOnNo()
+        QUAMEFEN.My.MySettings.Default.GsBackupRem = True
+        Dim mdi = ShownMainWindow()
+        Dim told = Dialogs.Answer(Sub() mdi.Close(), DialogResult.No)
+        Assert.That(told.Count, [Is].EqualTo(2))
+        Assert.That(mdi.Visible, [Is].True)
+        QUAMEFEN.My.MySettings.Default.GsBackupRem = False
+        mdi.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job75_76_ABackupIsWrittenWhereAskedAndRestoringItBringsBackADeletedDeductor()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'BACKUP TEST', 0)", False)
+        Dim bak As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".bak")
+        Dim mdi = ShownMainWindow()
+        Assert.That(mdi.BackupSqlDB(bak), [Is].EqualTo(bak))
+        Assert.That(IO.File.Exists(bak), [Is].True)
+        ClsDLDataManager.executequery("delete from OrganizationMaster where OrgId = '" & org & "'", False)
+        Assert.That(Dialogs.Answer(Sub() Assert.That(New QUAMEFEN.frmBackupRestore().CreateRestoreProcedure(bak), [Is].True)), [Is].Empty)
+        Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("BACKUP TEST"))
+        IO.File.Delete(bak)
+        mdi.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job78_UserManagementRefusesUnequalPasswordsThenCreatesAReadOnlyUser()
+        Dim f As New QUAMEFEN.frmUserinfo
+        f.Show()
+        CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("ttipCreateuser").PerformClick()
+        f.Controls.Find("txtUsername", True)(0).Text = "clerk"
+        f.Controls.Find("txtpassword", True)(0).Text = "pass1"
+        f.Controls.Find("txtRePassword", True)(0).Text = "pass2"
+        CType(f.Controls.Find("RadioButton3", True)(0), RadioButton).Checked = True
+        Dim ok = CType(f.Controls.Find("CommandBarStripElement3", True)(0), ToolStrip).Items("ttipOk")
+        Assert.That(Dialogs.Answer(Sub() ok.PerformClick()).Count, [Is].EqualTo(1))
+        Dim level = Function() ClsDLDataManager.GetScalarValue("select AccessLevel from UserMaster where LoginID = 'clerk'")
+        Assert.That(level(), [Is].EqualTo(""))
+        f.Controls.Find("txtRePassword", True)(0).Text = "pass1"
+        Dialogs.Answer(Sub() ok.PerformClick())
+        Assert.That(level(), [Is].EqualTo("2"))
+        f.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job79_GeneralSettingsAreSaved()
+        Dim f As New QUAMEFEN.FrmGenSetting
+        f.Show()
+        Dim remind = CType(f.Controls.Find("ChkBackupRem", True)(0), Object)
+        remind.Checked = Not QUAMEFEN.My.MySettings.Default.GsBackupRem
+        Dim wanted As Boolean = remind.Checked
+        Dialogs.Answer(Sub() CType(f.Controls.Find("RadButton1", True)(0), Button).PerformClick())
+        Assert.That(QUAMEFEN.My.MySettings.Default.GsBackupRem, [Is].EqualTo(wanted))
+        QUAMEFEN.My.MySettings.Default.GsBackupRem = False
+        f.Dispose()
     End Sub
 End Class

@@ -351,6 +351,10 @@ Partial Public Class FrmRegular
         GetOtherTools(1)
     End Sub
 #End Region
+    ''' <summary>Help > Register (shown in demo mode): the product registration, user details then key.</summary>
+    Private Sub MnuRegister_Click(sender As Object, e As EventArgs) Handles MnuRegister.Click
+        CryptoCls.DoRegistration()
+    End Sub
     Private Sub RadMenuItem49_Click(sender As Object, e As EventArgs) Handles RadMenuItem49.Click
         Helpfile()
     End Sub
