@@ -174,4 +174,22 @@ Public Class StartTests
         QUAMEFEN.My.MySettings.Default.GsBackupRem = False
         f.Dispose()
     End Sub
+    <Test>
+    Public Sub Job5_TheSplashRecordsThisVersionInADatabaseOfAnOlderOne()
+        ClsDLDataManager.executequery("update etdsLiveUpdate set LiveUpdateNo = 2600", False)
+        GetType(QUAMEFEN.FrmMDI).Assembly.GetType("QUAMEFEN.modCommon").GetField("connstr").SetValue(Nothing, ClsDLDataManager.filepath) ' as the start sets it
+        Dim f As New QUAMEFEN.frmGuruji
+        f.ShowDialog() ' it closes itself once its work is done
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from etdsLiveUpdate where LiveUpdateNo = 2700"), [Is].EqualTo("1"))
+    End Sub
+
+    <Test>
+    Public Sub Job81_TheRateChartIsADemoLimitAndShowsTheDemoNotice()
+        Dim mdi = ShownMainWindow()
+        Dim tree = CType(mdi.Controls.Find("RadTreeView3", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeTdsRate", True)(0), Telerik.WinControls.UI.RadTreeNode)
+        Dim told = Dialogs.Answer(Sub() mdi.RadTreeView3_NodeMouseClick(tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)))
+        Assert.That(told.Single(), Does.Contain("demo version"))
+        mdi.Dispose()
+    End Sub
 End Class

@@ -224,7 +224,7 @@ Partial Module modCommon
 
     ''' <summary>Text of an upgrade script shipped in the program folder ("" when it is not there).</summary>
     Public Function getScriptText(ByVal sFileName As String) As String
-        Dim sPath As String = Path.Combine(Application.StartupPath, sFileName)
+        Dim sPath As String = Path.Combine(My.Application.Info.DirectoryPath, sFileName)
         Return If(File.Exists(sPath), File.ReadAllText(sPath), "")
     End Function
 
