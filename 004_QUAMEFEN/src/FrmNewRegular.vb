@@ -19,10 +19,15 @@ Public Class FrmNewRegular
         Me.Controls.Add(LblUpdate)
     End Sub
 
-    ''' <summary>An accepted sign-in (also Switch User) applies the user's access level to the main window's pages.</summary>
+    ''' <summary>
+    ''' An accepted sign-in (also Switch User) makes the user the one the session is kept for
+    ''' (strUser: UserLoginChk, log off on exit) and applies the user's access level to the main
+    ''' window's pages.
+    ''' </summary>
     Private Sub FrmNewRegular_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         If Me.DialogResult = DialogResult.OK Then
             isApplicationRunning = True
+            strUser = My.Settings.gCurrentUserID
             FrmMDI.UserAuthLevelSwitchUser()
         End If
     End Sub
