@@ -192,4 +192,20 @@ Public Class StartTests
         Assert.That(told.Single(), Does.Contain("demo version"))
         mdi.Dispose()
     End Sub
+    <Test>
+    Public Sub Job77_CleaningTheDatabaseTakesABackupAndEmptiesTheDeductors()
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & Guid.NewGuid.ToString & "', 'CLEAN TEST', 0)", False)
+        Dim mdi = ShownMainWindow()
+        Dim tree = CType(mdi.Controls.Find("RadTreeView2", True)(0), TreeView)
+        Dim click = New TreeNodeMouseClickEventArgs(tree.Nodes.Find("NodeCleanDB", True)(0), MouseButtons.Left, 1, 0, 0)
+        Dim told = Dialogs.Answer(Sub() tree.GetType().GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {click}), DialogResult.Yes)
+        Assert.That(told.Count, [Is].EqualTo(2)) ' are you sure, then where the backup is
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from OrganizationMaster"), [Is].EqualTo("0"))
+        ' The backup goes to <drive>\eTDS2021Backup, here the first two characters of the runner's folder.
+        Dim drive As String = Application.StartupPath.Substring(0, 2)
+        Assert.That(IO.Directory.Exists(drive & "/eTDS2021Backup"), [Is].True)
+        IO.Directory.Delete(drive & "/eTDS2021Backup", True)
+        If Not IO.Directory.EnumerateFileSystemEntries(drive).Any() Then IO.Directory.Delete(drive)
+        mdi.Dispose()
+    End Sub
 End Class
