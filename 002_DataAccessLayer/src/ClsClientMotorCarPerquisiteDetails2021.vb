@@ -117,6 +117,16 @@ Public Class ClsClientMotorCarPerquisiteDetails2021
             dtMotorCarPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue") = value
         End Set
     End Property
+    ''' <summary>Amount recovered from the employee for the row; DBNull reads as 0.</summary>
+    Public ReadOnly Property EmpRecoveredPerquisiteValue(ByVal PeriodTypeID As Integer) As Double
+        Get
+            If dtMotorCarPerquisiteMView.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtMotorCarPerquisiteMView.Rows(PeriodTypeID).Item("EmpRecoveredPerquisiteValue")), 0, dtMotorCarPerquisiteMView.Rows(PeriodTypeID).Item("EmpRecoveredPerquisiteValue")))
+            Else
+                Return 0
+            End If
+        End Get
+    End Property
     Public ReadOnly Property PerquisiteMotorCarUniqID(ByVal PeriodTypeID As Integer) As String
         Get
             If dtMotorCarPerquisiteMView.Rows.Count > 0 Then

@@ -1,6 +1,3 @@
-Imports DataAccessLayer
-Imports DataAccessLayer.ClsSalaryCalculation
-
 ''' <summary>
 ''' One entry form for the salary items whose screens differ only in their ClsClient*Details2021
 ''' class, their input columns, their labels and their rule in ClsSalaryCalculation: the allowances
@@ -241,13 +238,13 @@ Public Class frmAllowanceDetail2021
 
     ''' <summary>The rule of the kind, for one row: the values of the Output columns, in order.</summary>
     Private Function Calculate(ByVal r As Integer) As Double()
-        Dim c As New AllowancesCalculation
+        Dim c As New ClsSalaryCalculation.AllowancesCalculation
         Dim fy As Integer = gCurrentFinyear
         Dim nr As Boolean = SalaryObject.regime115BAC
         Dim yearly As Boolean = (r = 0)
         Dim rec As Double = InputValue(r, 0)
         Dim x As Double = If(Columns(1).Type = "Output", 0, InputValue(r, 1))
-        Dim v As AllowancesCalculation.HRAValues = Nothing
+        Dim v As ClsSalaryCalculation.AllowancesCalculation.HRAValues = Nothing
         Select Case Kind
             Case ItemKind.Transport : v = c.CalTransportAllowanceOther(rec, Not yearly, x <> 0, fy)
             Case ItemKind.Conveyance : v = c.CalConveyanceAllowance(rec, x, fy)

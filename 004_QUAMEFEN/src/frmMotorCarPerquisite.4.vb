@@ -23,6 +23,18 @@ Partial Public Class frmMotorCarPerquisite
 
 #Region "Procedures"
 
+    ''' <summary>Time stamp that starts a line of the error log.</summary>
+    Private ReadOnly Property CurDateTime As String
+        Get
+            Return DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
+        End Get
+    End Property
+
+    ''' <summary>Writes an error line to the program's text log (Errorlog\Importerrorlog.txt).</summary>
+    Private Sub WriteToTextFile(ByVal stamp As String, ByVal message As String)
+        clsloggerDAL.Clslogger.LogInfo(stamp & message)
+    End Sub
+
     ''' <summary>
     ''' Adds the 24 taxable-perquisite boxes into the total box. A blank or non-numeric box counts
     ''' as 0, so "100", "", "abc" and "50.5" give 150.5. The Double result is turned back into text

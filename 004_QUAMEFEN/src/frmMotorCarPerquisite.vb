@@ -28,6 +28,16 @@ Partial Public Class frmMotorCarPerquisite
     Friend WithEvents MI15 As Telerik.WinControls.UI.RadButton
     Friend WithEvents MI18 As Telerik.WinControls.UI.RadButton
     Friend WithEvents AddNewRowLabel As LinkLabel
+    ' Recovered amounts of rows 16 to 24, loaded and locked with their row; the form has no column that shows them.
+    Friend WithEvents TERP16 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP17 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP18 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP19 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP20 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP21 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP22 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP23 As New Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents TERP24 As New Telerik.WinControls.UI.RadTextBox
 #End Region
 
 End Class

@@ -112,4 +112,49 @@ Partial Module modCommon
         Next
     End Sub
 
+    ''' <summary>Rows of a transaction form's option panel are 18 pixels apart from y 35, as in frmFDICalculation.</summary>
+    Public Function GetNewLocationForControl(ByVal ControlSeqence As Int16) As Int16
+        Return CShort(35 + 18 * (ControlSeqence - 1))
+    End Function
+
+    ''' <summary>
+    ''' Section 195, first page of the option panel pnl193OptionSelect, laid out as
+    ''' frmOtherSectionCalculation.Sec195First does it, for the other transaction forms with the same
+    ''' controls: texts 1 to 7 of 195 in Label18 to Label25 (no Label22) and texts 1 to 6 of 195A in
+    ''' Label26 to Label31, RadioButton1 to 10 at x 560 beside them; only Increase (to page 2) is enabled.
+    ''' </summary>
+    Public Sub ShowSec195FirstPage(ByVal frm As Form, ByVal sectionNo As ToolStripItem, ByVal sectionName As ToolStripItem)
+        Dim c = Function(name As String) frm.Controls.Find(name, True)(0)
+        SetOptionControlsVisible(frm, True)
+        ShowRadioPage(frm, 1)
+        c("btnDecrease").Enabled = False
+        c("btnIncrease").Enabled = True
+        sectionNo.Text = "Section 195"
+        sectionName.Text = "(Payment of other sum to a non-resident)"
+        c("pnl193OptionSelect").Size = New Size(600, 335)
+        c("pnl193OptionSelect").Enabled = True
+        ' Label number, x, y, width, height.
+        Dim labels(,) As Integer = {{18, 20, 35, 450, 40}, {19, 20, 55, 450, 20}, {20, 20, 75, 450, 20}, {21, 20, 95, 550, 50}, {23, 20, 115, 550, 60}, {24, 20, 145, 450, 70}, {25, 40, 165, 450, 70}, {26, 40, 185, 450, 70}, {27, 40, 205, 450, 70}, {28, 20, 225, 450, 70}, {29, 40, 245, 450, 70}, {30, 60, 265, 450, 70}, {31, 60, 285, 450, 70}}
+        Dim radioY() As Integer = {35, 55, 75, 95, 115, 165, 185, 205, 265, 285}
+        For i As Integer = 0 To 9
+            c("RadioButton" & (i + 1)).Location = New Point(560, radioY(i))
+        Next
+        c("btnDecrease").Location = New Point(515, 305)
+        c("btnIncrease").Location = New Point(550, 305)
+        Dim texts As New List(Of String)
+        For Each code As String In {"195", "195A"}
+            Dim dr = getDataReader(ReturnQueryStr("MasterOtherSectionHead", code, "", "", "", "", False, ""))
+            dr.Read()
+            For n As Integer = 1 To If(code = "195", 7, 6)
+                texts.Add(Convert.ToString(dr("SectionText" & n)))
+            Next
+        Next
+        For i As Integer = 0 To labels.GetUpperBound(0)
+            With c("Label" & labels(i, 0))
+                .Bounds = New Rectangle(labels(i, 1), labels(i, 2), labels(i, 3), labels(i, 4))
+                .Text = texts(i)
+            End With
+        Next
+    End Sub
+
 End Module

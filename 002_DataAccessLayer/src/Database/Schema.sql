@@ -760,6 +760,7 @@ CREATE TABLE [PerquisiteCar] (
     [PerquisiteName] NVARCHAR(255),
     [PerquisiteValue] DECIMAL(18,2),
     [PerquisiteCarInfoId] VARCHAR(50),
+    [EmpRecoveredPerquisiteValue] DECIMAL(18,2),
     [CreatedBy] NVARCHAR(100),
     [CreatedDate] DATETIME,
     [UpdatedBy] NVARCHAR(100),
