@@ -17,6 +17,14 @@ Imports Newtonsoft.Json
 Partial Public Class frmRevisedMaster
     Inherits RadForm
 #Region "Form C3"
+    ' frmRevisedM writes its C3 part through this routine, handing over its own writer and counters.
+    Friend Sub WriteC3(ByVal writer As StreamWriter, ByVal org As DataTable, ByVal orgUpdated As String, ByRef lineNo As Integer, ByRef batchNo As Integer, ByRef challanLineNo As Integer, ByRef challans As Integer, ByRef total As Long)
+        sr = writer : dtOrg = org : orgupdate = orgUpdated
+        ilno = lineNo : iBHno = batchNo
+        GenrateFile_C3()
+        lineNo = ilno : batchNo = iBHno : challanLineNo = iChallanLineNo : challans = ChallanCount : total = totamount
+    End Sub
+
     Private Sub GenrateFile_C3()
         Try
 
