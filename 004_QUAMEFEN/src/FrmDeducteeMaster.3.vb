@@ -277,7 +277,7 @@ Partial Public Class FrmDeducteeMaster
             Clslogger.LogInfo(ex)
         End Try
     End Sub
-    Private Sub Panhelp_Click(sender As Object, e As EventArgs)
+    Private Sub Panhelp_Click(sender As Object, e As EventArgs) Handles Panhelp.Click
         Dim strarr() As String = txtName.Text.Split(" ")
         Dim strdate As String = CStr(Me.DTP_DOB.Value).Replace("-", "/")
         ' Verification is offered only for a non-blank PAN that is neither PANNOTAVBL nor

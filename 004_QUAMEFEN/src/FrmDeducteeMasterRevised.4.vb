@@ -35,7 +35,7 @@ Partial Public Class FrmDeducteeMasterRevised
         NativeWinAPI.SetWindowLong(Me.Handle, NativeWinAPI.GWL_EXSTYLE, style)
     End Sub
 
-    Private Sub Panhelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Panhelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panhelp.Click
         ' Empty PANs and the placeholder values "PANNOTAVBL" and "PANAPPLIED" are not sent for
         ' verification.
         If TextBoxPANNo.Text.Trim.Length > 0 And TextBoxPANNo.Text.Trim.ToUpper <> "PANNOTAVBL" And TextBoxPANNo.Text.Trim.ToUpper <> "PANAPPLIED" Then

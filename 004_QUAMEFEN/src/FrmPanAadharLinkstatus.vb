@@ -103,7 +103,7 @@ Public Class frmPanAadharLinkStatus
                     getCsiParam.pan = Replace(PanNo, """", "")
                     getCsiParam.pwd = Replace(AadharNumber, """", "")
                     Dim str As String = """" & My.Settings.RequestType & """ """
-                    str = str & getCsiParam.pan & """ """ & getCsiParam.pwd & """ ""AadharLinkStatus"
+                    str = str & getCsiParam.pan & """ """ & getCsiParam.pwd & """ ""AadharLinkStatus"""
                     setting.Arguments = str
                     Dim procF As Process = Process.Start(setting)
                     Timer2.Enabled = True

@@ -464,7 +464,7 @@ Public Class FrmTracesNewSelenium
         Dim procInfo As New ProcessStartInfo()
         procInfo.FileName = Application.StartupPath + "\GetCsiApp.exe"
 
-        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""dashboard"
+        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""dashboard"""
         Dim myProcess As Process = System.Diagnostics.Process.Start(procInfo)
         ' Wait until the process ends.
         Dim ProcName As String = "GetCsiApp"
@@ -499,7 +499,7 @@ Public Class FrmTracesNewSelenium
         Dim procInfo As New ProcessStartInfo()
         procInfo.FileName = Application.StartupPath + "\GetCsiApp.exe"
 
-        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""justificationreport"
+        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""justificationreport"""
         Dim myProcess As Process = System.Diagnostics.Process.Start(procInfo)
         ' Wait until the process ends.
         Dim ProcName As String = "GetCsiApp"
@@ -530,7 +530,7 @@ Public Class FrmTracesNewSelenium
         Dim procInfo As New ProcessStartInfo()
         procInfo.FileName = Application.StartupPath + "\GetCsiApp.exe"
 
-        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""bulkform16_16a_27d"
+        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""bulkform16_16a_27d"""
         Dim myProcess As Process = System.Diagnostics.Process.Start(procInfo)
         ' Wait until the process ends.
         Dim ProcName As String = "GetCsiApp"
@@ -562,7 +562,7 @@ Public Class FrmTracesNewSelenium
         Dim procInfo As New ProcessStartInfo()
         procInfo.FileName = Application.StartupPath + "\GetCsiApp.exe"
 
-        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""tracesconsofilerequest"
+        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""tracesconsofilerequest"""
         Dim myProcess As Process = System.Diagnostics.Process.Start(procInfo)
         ' Wait until the process ends.
         Dim ProcName As String = "GetCsiApp"
@@ -641,7 +641,7 @@ Public Class FrmTracesNewSelenium
         ' year, form, quarter, details, TAN and mode. Here year, form and quarter are empty and
         ' the PAN list takes the details slot. Each value is wrapped in quotes without escaping,
         ' so a value containing a double quote would split its argument.
-        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ & "" & """ """ & "" & """ """ & "" & """ """ + sQuery + """ """ + TanNo + """ ""bulkpanvarification"
+        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ & "" & """ """ & "" & """ """ & "" & """ """ + sQuery + """ """ + TanNo + """ ""bulkpanvarification"""
         Dim myProcess As Process = System.Diagnostics.Process.Start(procInfo)
         ' Wait until the process ends.
         Dim ProcName As String = "GetCsiApp"
@@ -899,7 +899,7 @@ Public Class FrmTracesNewSelenium
         Dim procInfo As New ProcessStartInfo()
         procInfo.FileName = Application.StartupPath + "\GetCsiApp.exe"
 
-        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""tracesdownload"
+        procInfo.Arguments = """" + My.Settings.RequestType + """ """ + UserID + """ """ + Pwd + """ """ + FinYear + """ """ + FormType + """ """ + Qtr + """ """ + ChallanDetails + """ """ + TanNo + """ ""tracesdownload"""
         Dim myProcess As Process = System.Diagnostics.Process.Start(procInfo)
         ' Wait until the process ends.
         Dim ProcName As String = "GetCsiApp"

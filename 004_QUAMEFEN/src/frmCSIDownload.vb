@@ -248,7 +248,7 @@ Public Class frmCSIDownload
             Dim utf8decode As System.Text.Decoder = encoder.GetDecoder()
             Dim todecodebyte As Byte() = Convert.FromBase64String(str)
             Dim charCount As Integer = utf8decode.GetCharCount(todecodebyte, 0, todecodebyte.Length)
-            Dim decodechar As Char() = New Char(charCount) {}
+            Dim decodechar As Char() = New Char(charCount - 1) {}
             utf8decode.GetChars(todecodebyte, 0, todecodebyte.Length, decodechar, 0)
             Dim result As String = New String(decodechar)
             Return result
@@ -696,13 +696,13 @@ Public Class frmCSIDownload
                             csiParam.pwd = txtMobileNo.Text.Trim
                             csiParam.fromdate = dtpFromCsi.Text.Trim
                             csiParam.todate = dtpTocsi.Text.Trim
-                            info.Arguments = """" & My.Settings.RequestType & """ """ & EscapeArgument(csiParam.pan) & """ """ & EscapeArgument(csiParam.pwd) & """ """ & csiParam.fromdate & """ """ & csiParam.todate & """ 0 """ & Convert.ToString(gCurrentFinyear)
+                            info.Arguments = """" & My.Settings.RequestType & """ """ & EscapeArgument(csiParam.pan) & """ """ & EscapeArgument(csiParam.pwd) & """ """ & csiParam.fromdate & """ """ & csiParam.todate & """ 0 """ & Convert.ToString(gCurrentFinyear) & """"
                         Else
                             csiParam.pan = txtUserId.Text.Trim
                             csiParam.pwd = txtPwd.Text.Trim
                             csiParam.fromdate = dtpFromCsi.Text.Trim
                             csiParam.todate = dtpTocsi.Text.Trim
-                            info.Arguments = """" & My.Settings.RequestType & """ """ & EscapeArgument(csiParam.pan) & """ """ & EscapeArgument(csiParam.pwd) & """ """ & csiParam.fromdate & """ """ & csiParam.todate & """ true """ & Convert.ToString(gCurrentFinyear)
+                            info.Arguments = """" & My.Settings.RequestType & """ """ & EscapeArgument(csiParam.pan) & """ """ & EscapeArgument(csiParam.pwd) & """ """ & csiParam.fromdate & """ """ & csiParam.todate & """ true """ & Convert.ToString(gCurrentFinyear) & """"
                         End If
                         Dim MyProcess1 As Process = Process.Start(info)
                         pg1.Value = 0
@@ -1048,7 +1048,7 @@ Public Class frmCSIDownload
                                               _uploadparam.ReturnType & """ """ &
                                              _uploadparam.fileUrl & """ """ &
                                              _uploadparam.OriginalRRR & """ """ &
-                                               _uploadparam.PreviousRRR & """ """ & _uploadparam.UploadArgument
+                                               _uploadparam.PreviousRRR & """ """ & _uploadparam.UploadArgument & """"
                         info.Arguments = UploadArgument.ToString().Trim
 
                         Dim MyProcess1 As Process = Process.Start(info)

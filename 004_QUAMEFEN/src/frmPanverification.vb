@@ -193,7 +193,7 @@ Public Class frmPanverification
 
                     ' Each value is passed in quotes, and quotes are stripped from the PAN so it
                     ' stays a single argument.
-                    psi.Arguments = Chr(34) & My.Settings.RequestType & Chr(34) & " " & Chr(34) & Replace(oParam.UserId, Chr(34), "") & Chr(34) & " " & Chr(34) & oParam.Pwd & Chr(34) & " " & Chr(34) & oParam.FormCode & Chr(34) & " " & Chr(34) & oParam.FinancialYear & Chr(34) & " " & Chr(34) & oParam.Quarter & Chr(34) & " " & Chr(34) & oParam.ReturnType & Chr(34) & " " & Chr(34) & oParam.fileUrl & Chr(34) & " " & Chr(34) & oParam.UploadArgument
+                    psi.Arguments = Chr(34) & My.Settings.RequestType & Chr(34) & " " & Chr(34) & Replace(oParam.UserId, Chr(34), "") & Chr(34) & " " & Chr(34) & oParam.Pwd & Chr(34) & " " & Chr(34) & oParam.FormCode & Chr(34) & " " & Chr(34) & oParam.FinancialYear & Chr(34) & " " & Chr(34) & oParam.Quarter & Chr(34) & " " & Chr(34) & oParam.ReturnType & Chr(34) & " " & Chr(34) & oParam.fileUrl & Chr(34) & " " & Chr(34) & oParam.UploadArgument & Chr(34)
 
                     Dim google As Process = Process.Start(psi)
                     Timer2.Enabled = True

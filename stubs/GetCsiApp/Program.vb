@@ -4,7 +4,7 @@
 '   gettoken:      Type UserId Pwd Form FinYear Quarter ReturnType Url OrigRRR PrevRRR gettoken -> RRRNumber.txt
 '   uploadfvu:     Type UserId Pwd Form FinYear Quarter ReturnType FvuFile OrigRRR PrevRRR uploadfvu -> UploadResult.txt
 '   VerifyPAN:     Type PAN - - - - - - VerifyPAN                                 -> PANVerify.txt
-'   knowTAN:       Type TAN Category State Mobile - - - knowTAN                   -> TANVerify.txt (OTP: read from <TAN>.csi)
+'   knowTAN:       Type TAN Category State Mobile - - - knowTAN                   -> TANVerify.txt (OTP: read from <TAN>.csi), the mobile's last 6 digits
 '   AadharLinkStatus: Type PAN Aadhaar AadharLinkStatus                          -> AadharLinkStatus.txt
 ' and writes its answers into the folder it was started from, as the real one; failures go to Error.txt.
 ' The portal's records (users, challans, statements, PANs, TANs) are the file GetCsiApp.portal.xml beside it:
@@ -19,7 +19,9 @@ Imports System.Xml.Linq
 
 Module Program
 
-    Private ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+    ' (the program names it with Windows separators, "<folder>\GetCsiApp.exe", which Mono keeps in the location)
+    Private ReadOnly Self As String = Path.GetFullPath(Reflection.Assembly.GetExecutingAssembly().Location.Replace("\"c, Path.DirectorySeparatorChar))
+    Private ReadOnly Folder As String = Path.GetDirectoryName(Self)
     Private Portal As XElement
 
     <Runtime.InteropServices.DllImport("libc", EntryPoint:="link")>
@@ -41,7 +43,7 @@ Module Program
             Directory.CreateDirectory(hostDir)
             If link(runtime, host) <> 0 Then File.Copy(runtime, host)
         End If
-        Dim psi As New ProcessStartInfo(host, """" & Reflection.Assembly.GetExecutingAssembly().Location & """ " & String.Join(" ", args.Select(Function(a) """" & a.Replace("""", "\""") & """")))
+        Dim psi As New ProcessStartInfo(host, """" & Self & """ " & String.Join(" ", args.Select(Function(a) """" & a.Replace("""", "\""") & """")))
         psi.UseShellExecute = False
         psi.EnvironmentVariables("GETCSIAPP_CHILD") = "1"
         Using child As Process = Process.Start(psi)
@@ -96,15 +98,18 @@ Module Program
     End Function
 
     ''' The program writes the OTP the user typed into <id>.csi beside it; it is waited for up to two minutes.
-    Private Function WaitForOtp(id As String) As String
+    ''' What the program wrote there before the OTP (the mobile number, "ResendOTP") is not an OTP.
+    Private Function WaitForOtp(id As String, Optional notOtp As String = "") As String
         Dim f As String = Path.Combine(Folder, id & ".csi")
         Dim stopAt As Date = Now.AddMinutes(2)
         Do While Now < stopAt
             If File.Exists(f) Then
                 Threading.Thread.Sleep(200)
                 Dim otp As String = File.ReadAllText(f).Trim()
-                File.Delete(f)
-                Return otp
+                If otp <> notOtp AndAlso Not otp.Equals("ResendOTP", StringComparison.OrdinalIgnoreCase) Then
+                    File.Delete(f)
+                    Return otp
+                End If
             End If
             Threading.Thread.Sleep(500)
         Loop
@@ -189,13 +194,17 @@ Module Program
     End Sub
 
     Private Sub KnowTan(args As String())
-        Dim tan As String = args(1).Trim().ToUpperInvariant()
-        If WaitForOtp(tan) = "" Then Fail("Error: no OTP was given.") : Exit Sub
+        ' the OTP goes to the mobile given (args(4)); as for the CSI download it is the mobile's last 6 digits
+        Dim tan As String = args(1).Trim().ToUpperInvariant(), mobile As String = args(4).Trim()
+        If mobile.Length < 10 Then Fail("Error: please enter a valid mobile number.") : Exit Sub
+        Dim otp As String = WaitForOtp(tan, mobile)
+        If otp = "" OrElse Not mobile.EndsWith(otp) Then Fail("Error: invalid OTP.") : Exit Sub
         Dim t As XElement = Portal.Elements("tan").FirstOrDefault(Function(x) Attr(x, "no").ToUpperInvariant() = tan)
         If t Is Nothing Then
             File.WriteAllText(Path.Combine(Folder, "TANVerify.txt"), "No record found")
         Else
-            File.WriteAllText(Path.Combine(Folder, "TANVerify.txt"), String.Join(vbTab, tan, Attr(t, "name"), Attr(t, "category"), Attr(t, "state")))
+            File.WriteAllText(Path.Combine(Folder, "TANVerify.txt"), "TAN : " & tan & vbLf & "Name : " & Attr(t, "name") & vbLf &
+                              "Category : " & Attr(t, "category") & vbLf & "State : " & Attr(t, "state") & vbLf)
         End If
     End Sub
 

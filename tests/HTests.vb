@@ -1,0 +1,83 @@
+Imports NUnit.Framework
+Imports DataAccessLayer
+Imports System.IO
+
+' Online services (jobs 10, 19, 20, 26, 31, 57, 58, 70-74): the program's own dialogs, which start the helper
+' GetCsiApp.exe from the program folder (Application.StartupPath, here the test runner's folder) and read the
+' files it writes there. The helper is the stand-in of stubs/GetCsiApp; its portal records are written here.
+<TestFixture>
+Public Class HTests
+    Private ReadOnly Folder As String = Application.StartupPath
+    Private ReadOnly Placed As New List(Of String)
+
+    <OneTimeSetUp>
+    Public Sub HelperBesideTheProgram()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        Place("GetCsiApp.exe", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetCsiApp.exe")))
+        Place("GetCsiApp.portal.xml", Text.Encoding.UTF8.GetBytes(
+            "<portal><user id='PNEA12345B' password='Tr@ces1' mobile='9876543210'/>" &
+            "<tan no='PNEA12345B' name='ASHA TRADERS PRIVATE LIMITED' category='Company' state='MAHARASHTRA'/>" &
+            "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
+            "<statement tan='PNEA12345B' form='26Q' fy='2024' quarter='1' type='R' rrr='123456789012345'/></portal>"))
+    End Sub
+
+    Private Sub Place(name As String, data As Byte())
+        File.WriteAllBytes(Path.Combine(Folder, name), data)
+        Placed.Add(Path.Combine(Folder, name))
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub RemoveWhatWasPlaced()
+        For Each f As String In Placed.Concat({"Error.txt", "TANVerify.txt", "PANVerify.txt", "AadharLinkStatus.txt", "RRRNumber.txt", "UploadResult.txt"}.Select(Function(n) Path.Combine(Folder, n)))
+            If File.Exists(f) Then File.Delete(f)
+        Next
+    End Sub
+
+    ''' Lets the program's timers run until the condition holds (at most a minute).
+    Private Shared Function WaitFor(condition As Func(Of Boolean)) As Boolean
+        Dim stopAt As Date = Now.AddMinutes(1)
+        Do Until condition() OrElse Now > stopAt
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Return condition()
+    End Function
+
+    Private Shared Function Find(f As Control, name As String) As Control
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    <Test>
+    Public Sub Job10_TanIsVerifiedWithTheMobileOtpAndGivesTheName()
+        Dim f As New QUAMEFEN.frmTanverification("PNEA12345B", "K-Company", "MAHARASHTRA", "Asha Traders")
+        f.Show()
+        Find(f, "txtMobileNo").Text = "9876543210"
+        CType(Find(f, "btnSubmitOTP"), Object).PerformClick()
+        Assert.That(WaitFor(Function() Find(f, "btnSubmitOTP").Visible AndAlso Find(f, "btnSubmitOTP").Text = "Submit OTP"), [Is].True)
+        Find(f, "txtMobileNo").Text = "543210"
+        CType(Find(f, "btnSubmitOTP"), Object).PerformClick()
+        Dim asked As List(Of String) = Dialogs.Answer(Sub() WaitFor(Function() Find(f, "lblMessage").Text.Contains("Name :")), DialogResult.Yes)
+        Assert.That(asked.Count, [Is].EqualTo(1), "the portal's name differs from the typed one")
+        Assert.That(QUAMEFEN.frmTanverification.OrganizationName, [Is].EqualTo("ASHA TRADERS PRIVATE LIMITED"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job19_PanIsVerifiedOnThePortal()
+        Dim f As New QUAMEFEN.frmPanverification("AAKPL7777Q", "LATA", "", "KULKARNI", Nothing, False)
+        f.Show()
+        Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("Valid PAN")), [Is].True)
+        Assert.That(Find(f, "lblMessage").Text, [Is].EqualTo("Active - LATA KULKARNI Valid PAN"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job20_PanAadhaarLinkStatusIsShown()
+        Dim f As New QUAMEFEN.frmPanAadharLinkStatus("ABCPD1234E", "123412341234", False)
+        f.Show()
+        Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("linked")), [Is].True)
+        Assert.That(Find(f, "lblMessage").Text.Trim, [Is].EqualTo("Your PAN ABCPD1234E is already linked to given Aadhaar 123412341234."))
+        f.Close()
+    End Sub
+End Class
