@@ -14,15 +14,20 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job16_NewDeducteeIsSavedAndListed()
+    Public Sub Job16_TheDeducteeMasterFormSavesANewDeductee()
+        ' A new deductee (no G_DeducteeID): loading presets the sample dates through DateTimePicker.Text.
         Dim org As String = Guid.NewGuid.ToString
-        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'LIST TEST', 0)", False)
-        Dim ded As New ClsDLDeductee("", org, False)
-        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
-        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
-        Assert.That(ded.save1("", True, False, "", 2024), [Is].True)
-        Dim list As DataTable = ClsDLDeductee.ReturnDeductee(org, "", "2024")
-        Assert.That(list.Rows.Cast(Of DataRow)().Any(Function(r) r.ItemArray.Contains("ABCPR1234A")), [Is].True)
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'MASTER TEST', 0)", False)
+        Dim settings As Object = GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        CallByName(settings, "gCurrentOrgID", CallType.Let, org)
+        CallByName(settings, "G_DeducteeID", CallType.Let, "")
+        Dim f As New QUAMEFEN.FrmDeducteeMaster
+        f.Show()
+        For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
+            f.Controls.Find(field.Key, True)(0).Text = field.Value
+        Next
+        Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
+        Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'"), [Is].EqualTo("MEENA IYER"))
     End Sub
 
     <Test>
