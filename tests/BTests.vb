@@ -58,6 +58,18 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job22_TheAttachScreenListsTheFilesOfTheChosenDeductee()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ATTACH TEST', 0)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType) values ('" & org & "', '" & ded & "', 1, 'R RAO', 'ABCPR5555R', 1, 0)", False)
+        ClsDLDataManager.executequery("insert into LinkedFiles (FileID, OrgId, MasterType, MasterID, FileName, FilePath, LocalPath, IsLocal, Remarks, Ext) values ('" & Guid.NewGuid.ToString & "', '" & org & "', 1, '" & ded & "', 'rent.pdf', '/tmp/rent.pdf', '/tmp/rent.pdf', 0, '', '.pdf')", False)
+        Dim f As New QUAMEFEN.FrmAttachFiles With {.TranType = 1, .OrgID = org, .TranID = ded}
+        f.Show()
+        Assert.That(CType(f.Controls.Find("Dgv", True)(0), DataGridView).RowCount, [Is].EqualTo(1))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job67_AReturnFileCreatesTheOrganisationWithItsData()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q.txt")

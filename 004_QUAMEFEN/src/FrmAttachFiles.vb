@@ -483,8 +483,8 @@ Public Class FrmAttachFiles
                 End If
 
 
-                ' Columns are set by position, not by name. Column 4 is the id that GetTranID
-                ' reads, and column 3 is hidden. Columns 1, 2 and 5 each take a third of the grid
+                ' Columns are set by position, not by name. Columns 3 and 4 (PAN and type) are
+                ' hidden; GetTranID reads the deducteeID column. Columns 1, 2 and 5 each take a third of the grid
                 ' width, so a 900-pixel grid gives 300 each.
                 DgvMain.Columns(0).Width = 100
                 DgvMain.Columns(1).Width = (DgvMain.Width / 3)
@@ -573,8 +573,8 @@ Public Class FrmAttachFiles
                 iTranID = DgvMain.Rows(DgvMain.CurrentRow.Index).Cells(DgvMain.Columns("Salaryid").Index).Value.ToString
 
             Case AttachType.Deductee_Master
-                ' Column 4 holds the deductee id here; LoadTran hides it but keeps its position.
-                iTranID = DgvMain.Rows(DgvMain.CurrentRow.Index).Cells(DgvMain.Columns(4).Index).Value.ToString
+                ' The deductee list holds the id in its deducteeID column (column 4 is the deductee type).
+                iTranID = DgvMain.Rows(DgvMain.CurrentRow.Index).Cells(DgvMain.Columns("deducteeID").Index).Value.ToString
 
             Case AttachType.FDUserData
                 iTranID = DgvMain.Rows(DgvMain.CurrentRow.Index).Cells(DgvMain.Columns("ItemID").Index).Value.ToString
