@@ -13,14 +13,20 @@ Public Class BTests
         Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
     End Sub
 
+    ' The program's own settings (My.Settings of QUAMEFEN), as the list screens set them before they open a form.
+    Private Shared WriteOnly Property ProgramSetting(ByVal name As String) As String
+        Set(value As String)
+            CallByName(GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.My.MySettings").GetProperty("Default").GetValue(Nothing), name, CallType.Let, value)
+        End Set
+    End Property
+
     <Test>
     Public Sub Job16_TheDeducteeMasterFormSavesANewDeductee()
         ' A new deductee (no G_DeducteeID): loading presets the sample dates through DateTimePicker.Text.
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'MASTER TEST', 0)", False)
-        Dim settings As Object = GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.My.MySettings").GetProperty("Default").GetValue(Nothing)
-        CallByName(settings, "gCurrentOrgID", CallType.Let, org)
-        CallByName(settings, "G_DeducteeID", CallType.Let, "")
+        ProgramSetting("gCurrentOrgID") = org
+        ProgramSetting("G_DeducteeID") = ""
         Dim f As New QUAMEFEN.FrmDeducteeMaster
         f.Show()
         For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
@@ -55,6 +61,23 @@ Public Class BTests
         ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & src & "', 2024)", False)
         Assert.That(ClsDLDataManager.MergeDeductees(org, 2024, src, dst), [Is].True)
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where DeducteeId = '" & dst & "'"), [Is].EqualTo("1"))
+    End Sub
+
+    <Test>
+    Public Sub Job21_DeactivatingATickedDeducteeWhileItsBoxIsBeingEdited()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, 'N SEN', 'ABCPS7777S')", False)
+        ProgramSetting("gCurrentOrgID") = org
+        Dim f As New QUAMEFEN.FrmActiveDeductee
+        f.Show()
+        Dim grid = CType(f.Controls.Find("DgActDeductee", True)(0), DataGridView)
+        grid.CurrentCell = grid.Rows(0).Cells(5)
+        grid.BeginEdit(True)
+        grid.Rows(0).Cells(5).Value = True
+        Dim strip As ToolStrip = CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip)
+        Dialogs.Answer(Sub() strip.Items("CommandBarButton3").PerformClick())
+        f.Close()
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeActive where OrgId = '" & org & "' and DeduteeId = '" & ded & "'"), [Is].EqualTo("1"))
     End Sub
 
     <Test>

@@ -28,8 +28,8 @@ Partial Class FrmActiveDeductee
         Me.CommandBarRowElement4 = New Telerik.WinControls.UI.CommandBarRowElement()
         Me.CommandBarStripElement1 = New Telerik.WinControls.UI.CommandBarStripElement() With {.Name = "CommandBarStripElement1"}
         Me.CommandBarStripElement2 = New Telerik.WinControls.UI.CommandBarStripElement() With {.Name = "CommandBarStripElement2"}
-        Me.CommandBarButton1 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton1", .Text = "Deactivate"}
-        Me.CommandBarButton3 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton3", .Text = "Activate"}
+        Me.CommandBarButton1 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton1", .Text = "Activate"}
+        Me.CommandBarButton3 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton3", .Text = "Deactivate"}
         Me.CommandBarButton4 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton4", .Text = "Merge Deductees"}
         Me.CommandBarButton5 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton5", .Text = "Change PAN"}
         Me.CommandBarButton2 = New Telerik.WinControls.UI.CommandBarButton() With {.Name = "CommandBarButton2", .Text = "Back"}

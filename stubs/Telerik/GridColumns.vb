@@ -394,7 +394,10 @@ Namespace Telerik.WinControls.UI
         Public Sub RemoveAt(index As Integer)
             _grid.Columns.RemoveAt(index)
         End Sub
+        ' Mono moves the current cell across the columns being removed and fails on a cell that is
+        ' being edited, so the edit ends first.
         Public Sub Clear()
+            If _grid.IsCurrentCellInEditMode Then _grid.EndEdit()
             _grid.Columns.Clear()
         End Sub
         Public Function Contains(name As String) As Boolean
