@@ -412,9 +412,17 @@ Namespace Telerik.WinControls.UI
                     MyBase.DataSource = value
                 Finally
                     _rebinding = False
+                    If _selectionChangedWhileBinding Then _selectionChangedWhileBinding = False : OnSelectionChanged(EventArgs.Empty)
                 End Try
             End Set
         End Property
+
+        ' Telerik raises SelectionChanged once the new source is bound, not while its columns are being made.
+        Private _selectionChangedWhileBinding As Boolean
+        Protected Overrides Sub OnSelectionChanged(e As EventArgs)
+            If _rebinding Then _selectionChangedWhileBinding = True : Return
+            MyBase.OnSelectionChanged(e)
+        End Sub
 
         Protected Overrides Sub OnDataMemberChanged(e As EventArgs)
             GenerateColumns()
