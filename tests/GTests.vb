@@ -1,0 +1,215 @@
+Imports NUnit.Framework
+Imports DataAccessLayer
+Imports System.Reflection
+
+' Reports and certificates (jobs 40-53), through the report screens the return workspace opens.
+' The program's module, settings and default form instances are Friend, so they are reached by
+' reflection.
+<TestFixture>
+Public Class GTests
+    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+    Private ReadOnly Program As Assembly = GetType(QUAMEFEN.FrmPivot).Assembly
+
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
+    Private Function DefaultForm(name As String) As Form
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+    End Function
+
+    Private Function Member(o As Object, name As String) As Object
+        Return o.GetType().GetField("_" & name, BF).GetValue(o)
+    End Function
+
+    Private Sub SetGlobal(name As String, value As Object)
+        Program.GetType("QUAMEFEN.modCommon").GetField(name, BF).SetValue(Nothing, value)
+    End Sub
+
+    ''' <summary>An organisation with a signatory, one 26Q challan of the first quarter and two deductions under it, made current as the workspace does.</summary>
+    Private Function OpenOrganisation(name As String) As String
+        Dim org As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', '" & name & "', 0)", False)
+        ClsDLDataManager.executequery("insert into OrgAuthorisedPersons (PRID, OrgId, NameSignatory, ResponPerson, PRFatherName, PRCity) values ('" & Guid.NewGuid.ToString & "', '" & org & "', 'ANIL SHARMA', 'ANIL SHARMA', 'R SHARMA', 'PUNE')", False)
+        ClsDLDataManager.executequery("insert into HeadentryTaxdeposit2013 (OrgId, ChallanId, FinYear, FormCode, CH_Qtr, ChallanNo, ChallanMonth) values ('" & org & "', '" & challan & "', 2026, '26Q', 1, '00077', 5)", False)
+        For Each d In {({"RAVI VERMA", "1500"}), ({"ASHA RAO", "2500"})}
+            Dim ded As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, '" & d(0) & "', 'PANNOTAVBL')", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, ChallanId, Finyear, FormCode, SectionCode, DateAmountPaid, TdsAmtUser, TotalTaxdeposited) values ('" &
+                                          org & "', '" & Guid.NewGuid.ToString & "', '" & ded & "', '" & challan & "', 2026, '26Q', '94C', '2026-05-10', " & d(1) & ", " & d(1) & ")", False)
+        Next
+        Dim settings As Object = Program.GetType("QUAMEFEN.My.MySettings").GetProperty("Default", BF).GetValue(Nothing)
+        settings.GetType().GetProperty("gCurrentOrgID").SetValue(settings, org)
+        ClsDLDataManager.gCurrentFinyear = 2026
+        SetGlobal("gCurrentFinyear", 2026)
+        SetGlobal("gCurrentQuarter", 1)
+        SetGlobal("gCurrentOrgName", name)
+        Return org
+    End Function
+
+    <Test>
+    Public Sub Jobs40To44And49And53_ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
+        ' Quarterly statement, Form 16, monthly schedule, 16A/27D and PAN letters all end in
+        ' frmAuthorisedReportInfo's OK; the 10B audit report in frm10BReportInfo's OK.
+        Dim org As String = OpenOrganisation("Demo Reports Co")
+        SetGlobal("gCurrentFormCode", "26Q")
+        For Each name In {"frmAuthorisedReportInfo", "frm10BReportInfo"}
+            Dim f As Form = DefaultForm(name)
+            Assert.That(Dialogs.Answer(Sub() f.Show()), [Is].Empty, name)
+            Dim signatories = CType(Member(f, "dgvAuthorised"), Telerik.WinControls.UI.RadGridView)
+            Assert.That(signatories.RowCount, [Is].EqualTo(1), name)
+            Dim told = Dialogs.Answer(Sub() CType(Member(f, "btnAuthorisedReportInfoOk"), Button).PerformClick())
+            Assert.That(told.Count, [Is].EqualTo(1), name)
+            Assert.That(told(0), Does.Contain("demo version"), name)
+            f.Close()
+        Next
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DDTransactionTempReport2013 where Orgid = '" & org & "'"), [Is].EqualTo("0"))
+    End Sub
+
+    <Test>
+    Public Sub Job42_AcknowledgementNumbersAreSavedForTheReturn()
+        Dim org As String = OpenOrganisation("Token Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        ' Report -> Form 16A of the 26Q tree.
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("OpenForthLink", BF).Invoke(workspace, {"26Q"}))
+        Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
+        Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
+        Dim boxes = {"txtFirstQ", "txtSecondQ", "txtThirdQ", "txtFourthQ"}.Select(Function(n) CType(Member(f, n), Control)).ToArray
+        ' No fourth statement yet: the box says so until a number is given.
+        Assert.That(boxes(3).Text, Does.StartWith("Not available"))
+        boxes(0).Text = "QRSTUV12" : boxes(1).Text = "QRSTUV34" : boxes(3).Text = ""
+        Dialogs.Answer(Sub() CType(Member(f, "butOk"), Button).PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select Acknowledgement2 from AcknowledgementMaster where OrgId = '" & org & "' and FormCode = '26Q' and Finyear = 2026"), [Is].EqualTo("QRSTUV34"))
+        ' Shown again from the table when the panel is reopened.
+        boxes(0).Text = ""
+        Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
+        Assert.That(boxes(0).Text, [Is].EqualTo("QRSTUV12"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job48_PayeesWithoutPanAreCopiedForTheirReport()
+        Dim org As String = OpenOrganisation("No PAN Co")
+        ' The report tree refreshes EmployeeMaster, the table frmpannumber.rpt lists, before any node.
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        workspace.GetType().GetMethod("UpdateEmployeeMaster").Invoke(workspace, Nothing)
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from EmployeeMaster where OrgId = '" & org & "' and PAN = 'PANNOTAVBL'"), [Is].EqualTo("2"))
+    End Sub
+
+    <Test>
+    Public Sub Job50_EveryBlankFormListedShipsWithTheProgram()
+        Dim f As Form = DefaultForm("FrmBlankForms")
+        Dialogs.Answer(Sub() f.Show())
+        Dim grid = CType(Member(f, "Dgv"), Telerik.WinControls.UI.RadGridView)
+        Assert.That(grid.Rows.Count, [Is].EqualTo(16))
+        For Each r As Telerik.WinControls.UI.GridViewRowInfo In grid.Rows
+            Dim file As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BlankForms", r.Cells("Headings").Value.ToString & ".pdf")
+            Assert.That(IO.File.ReadAllText(file), Does.StartWith("%PDF"), file)
+        Next
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job51_DepositsReportOffersTheOrganisationsPayees()
+        OpenOrganisation("Deposits Co")
+        Dim f As Form = DefaultForm("frmEntryTaxReport")
+        Dialogs.Answer(Sub() f.Show())
+        Dim payees = CType(Member(f, "tlscmbEmployeeWiseName"), Telerik.WinControls.UI.CommandBarDropDownList)
+        Dim names = CType(payees.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r(payees.DisplayMember).ToString)
+        Assert.That(names, [Is].EquivalentTo({"All", "RAVI VERMA", "ASHA RAO"}))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job52_PivotReportIsExportedToExcel()
+        OpenOrganisation("Pivot Co")
+        Dim f As New QUAMEFEN.FrmPivot
+        f.Show()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Pivot52.xls")
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        SaveAs(Sub() CType(Member(f, "TlsExport"), ToolStripItem).PerformClick(), file)
+        Assert.That(IO.File.ReadAllText(file), Does.Contain("RAVI VERMA").And.Contain("ASHA RAO").And.Contain("4000"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job45_TracesCertificatesAreMatchedToPayeesAndMailed()
+        Dim org As String = OpenOrganisation("Traces Mail Co")
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN, EmailID) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 7, 1, 'MEERA NAIR', 'ABCPN1234M', 'meera@example.in')", False)
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Traces45")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        ' The TRACES download: one PDF per PAN and the text file that lists them.
+        For Each pan In {"ABCPN1234M"}
+            IO.File.WriteAllText(IO.Path.Combine(folder, pan & "_Q1_2026-27.pdf"), "%PDF-1.4 " & pan)
+        Next
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim textFile As String = IO.Path.Combine(folder, "TRACES16A.txt")
+        IO.File.WriteAllLines(textFile, {
+            rec(30, New Dictionary(Of Integer, String) From {{0, "FH"}, {2, "16A"}, {15, "2026"}, {26, "20260531"}}),
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPN1234M"}, {2, "MEERA NAIR"}, {3, "12 MG ROAD"}, {30, "REF001"}}),
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPZ9999Z"}, {2, "ZUBIN ZAVERI"}, {3, "4 LINK ROAD"}, {30, "REF002"}})})
+        Dim f As New QUAMEFEN.FrmNsdlPdfFiles
+        Dialogs.Answer(Sub() f.Show())
+        CType(Member(f, "txtFolder"), Control).Text = folder
+        CType(Member(f, "txtTextFile"), Control).Text = textFile
+        Dialogs.Answer(Sub() CType(Member(f, "Button1"), Button).PerformClick())
+        Dim grid = CType(Member(f, "DGV"), DataGridView)
+        ' A PAN with no certificate in the folder is not listed.
+        Assert.That(grid.RowCount, [Is].EqualTo(1))
+        Assert.That(grid.Item(4, 0).Value.ToString.Trim, [Is].EqualTo("MEERA NAIR"))
+        grid.Item(0, 0).Value = True
+        Dim outbox As String = If(Configuration.ConfigurationManager.AppSettings("MailOutFolder"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox"))
+        Dim before As Integer = If(IO.Directory.Exists(outbox), IO.Directory.GetDirectories(outbox).Length, 0)
+        ' Mail (Button6 -> MailFiles), with the window hidden: Mono's DataGridView fails to repaint
+        ' while a message box disables the window.
+        f.Hide()
+        Dialogs.Answer(Sub() f.GetType().GetMethod("MailFiles", BF).Invoke(f, {grid}), DialogResult.Yes)
+        ' Only the payee found in the deductee master, with an e-mail address, is mailed.
+        Dim sent = IO.Directory.GetDirectories(outbox).OrderBy(Function(d) IO.Directory.GetCreationTime(d)).Skip(before).ToList
+        Assert.That(sent.Count, [Is].EqualTo(1))
+        Assert.That(IO.File.ReadAllText(IO.Path.Combine(sent(0), "message.txt")), Does.Contain("To: meera@example.in"))
+        Assert.That(IO.File.Exists(IO.Path.Combine(sent(0), "ABCPN1234M_Q1_2026-27.pdf")), [Is].True)
+        f.Close()
+    End Sub
+
+    ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs get OK.</summary>
+    Private Function SaveAs(action As Action, fileName As String) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible Then Continue For
+                    Dim all = Descendants(d)
+                    Dim box = all.OfType(Of ComboBox)().FirstOrDefault(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown)
+                    Dim accept = all.OfType(Of Button)().FirstOrDefault(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", "")))
+                    If box IsNot Nothing AndAlso accept IsNot Nothing Then
+                        seen.Add(d.Text) : box.Text = fileName : accept.PerformClick()
+                    ElseIf d.Modal Then
+                        seen.Add(d.Text) : d.DialogResult = DialogResult.OK
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        Try
+            action()
+        Finally
+            watcher.Stop() : watcher.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Function Descendants(c As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each child As Control In c.Controls
+            all.Add(child) : all.AddRange(Descendants(child))
+        Next
+        Return all
+    End Function
+
+End Class
