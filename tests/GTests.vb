@@ -177,6 +177,37 @@ Public Class GTests
         f.Close()
     End Sub
 
+    <Test>
+    Public Sub Job47_PartsAAndBOfEachEmployeeAreMerged()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Merge47")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        ' Certificates as the report export writes them: one page each.
+        Dim files As New List(Of String)
+        For Each pan In {"ABCPN1234M", "ABCPR5678K"}
+            For Each part In {"PartA", "PartB"}
+                Dim t As New DataTable(part) : t.Columns.Add("PAN") : t.Rows.Add(pan)
+                Dim r As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                r.Load("Form16" & part & ".rpt") : r.SetDataSource(t)
+                files.Add(IO.Path.Combine(folder, pan & "_" & part & ".pdf"))
+                r.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, files.Last)
+            Next
+        Next
+        ' Part B of the second employee is missing: only the first is merged.
+        IO.File.Delete(files.Last)
+        Dim f As New QUAMEFEN.frmMergeForm16
+        Dialogs.Answer(Sub() f.Show())
+        SaveAs(Sub() CType(Member(f, "btnLocation"), Button).PerformClick(), String.Join(" ", files.Take(3).Select(Function(x) """" & x & """")))
+        Dim list = CType(Member(f, "DgvPanList"), Telerik.WinControls.UI.RadGridView)
+        Assert.That(list.Rows.Count, [Is].EqualTo(2))
+        CType(Member(f, "btnMerge"), Button).PerformClick()
+        Dim merged As New iTextSharp.text.pdf.PdfReader(IO.Path.Combine(folder, "ABCPN1234M_Merged.pdf"))
+        Assert.That(merged.NumberOfPages, [Is].EqualTo(2))
+        merged.Close()
+        Assert.That(IO.File.Exists(IO.Path.Combine(folder, "ABCPR5678K_Merged.pdf")), [Is].False)
+        f.Close()
+    End Sub
+
     ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs get OK.</summary>
     Private Function SaveAs(action As Action, fileName As String) As List(Of String)
         Dim seen As New List(Of String)
