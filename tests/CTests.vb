@@ -19,6 +19,48 @@ Public Class CTests
         Return o.GetType().GetField(name, BF)?.GetValue(o)
     End Function
 
+    ' The return the user opened (ReturnType sets these) and the program's own form instances.
+    Private Function OpenReturn(orgName As String, year As Integer, quarter As Integer, form As String) As String
+        Dim org As New ClsDLOrganization("")
+        org.Oname = orgName
+        Assert.That(org.save1(), [Is].True)
+        Dim common As Type = Program.GetType("QUAMEFEN.modCommon")
+        common.GetField("gCurrentFinyear").SetValue(Nothing, year)
+        common.GetField("gCurrentQuarter").SetValue(Nothing, quarter)
+        common.GetField("gCurrentFormCode").SetValue(Nothing, form)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = ClsDLOrganization.NeworgID.ToString()
+        Return QUAMEFEN.My.MySettings.Default.gCurrentOrgID
+    End Function
+
+    Private Function ProgramForm(name As String) As Form
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+    End Function
+
+    <Test>
+    Public Sub Job23_NewChallanFromTheChallanListIsSavedWithItsSerial()
+        ' Demo mode: the challan list starts on the first quarter.
+        Dim org As String = OpenReturn("Challan Entry Co", 2024, 1, "26Q")
+        ' FrmRegular's tree node: OpenChallan -> FrmChallanParameter; its New button picks the 2013 form for 2024.
+        Dim regular As Form = ProgramForm("FrmRegular")
+        regular.Show()
+        Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+        Dim list As Form = ProgramForm("FrmChallanParameter")
+        Dialogs.Answer(Sub() CType(Member(list, "_TlsNewChln"), ToolStripItem).PerformClick())
+        Dim entry As Form = ProgramForm("FrmTaxDepositTrial2013")
+        Assert.That(entry.Visible, [Is].True)
+        CType(Member(entry, "_cmbTaxDepositMonthValue"), ComboBox).SelectedIndex = 1
+        CType(Member(entry, "_txtDtIncomeTax"), Control).Text = "1500"
+        CType(Member(entry, "_txtDtInterest"), Control).Text = "45"
+        CType(Member(entry, "_txtDtChallanNo"), Control).Text = "00081"
+        CType(Member(entry, "_txtDtBankCode"), Control).Text = "0510002"
+        CType(Member(entry, "_txtDtDateDeposit"), Control).Text = "07/06/2024"
+        Dim told = Dialogs.Answer(Sub() CType(Member(entry, "_tlsBtnTaxDtOk"), ToolStripItem).PerformClick(), DialogResult.No)
+        Assert.That(ClsDLDataManager.GetScalarValue("select TotalAmount from HeadEntryTaxDeposit2013 where OrgId = '" & org & "' and ChallanNo = '00081'"), [Is].EqualTo("1545"), String.Join(" | ", told))
+        Assert.That(ClsDLDataManager.GetScalarValue("select s.SerialNumber from ChallanSerial s join HeadEntryTaxDeposit2013 h on h.ChallanID = s.ChallnID where h.OrgId = '" & org & "'"), [Is].EqualTo("1"))
+        regular.Dispose()
+    End Sub
+
     <Test>
     Public Sub Job24_ChallansAreExportedToExcelAndReadBack()
         Dim org As New ClsDLOrganization("")

@@ -1,13 +1,3 @@
-Option Compare Text
-Imports DataAccessLayer.ClsDLDataManager
-Imports System.Data.OleDb
-Imports System.Exception
-Imports CrystalDecisions.Shared
-Imports CrystalDecisions.CrystalReports.Engine
-Imports QUAMEFEN.modCommon
-Imports System.Convert
-Imports DataAccessLayer
-Imports System.Data.SqlClient
 ''' <summary>
 ''' The field helpers of the 2013 challan form (hint text, blanking, date checks, section list, the pending
 ''' deductions of the month and the saved challan), as its 2026 sibling has them.
@@ -39,37 +29,11 @@ Partial Public Class FrmTaxDepositTrial2013
 
     End Sub
     Public Sub TextChangeFormWise()
-        If gCurrentFormCode = "24Q" Then
-        ElseIf gCurrentFormCode = "26Q" Then
-        ElseIf gCurrentFormCode = "27Q" Then
-        ElseIf gCurrentFormCode = "27EQ" Then
-        End If
-
     End Sub
-    Public Sub Rightclickdisable()
-        ConMenu.MenuItems.Clear()
-        txtDtIncomeTax.ContextMenu = ConMenu
-        txtDtSurcharge.ContextMenu = ConMenu
-        txtDtEducationCess.ContextMenu = ConMenu
-        txtDtInterest.ContextMenu = ConMenu
-        txtDTfees.ContextMenu = ConMenu
-        txtDtOthers.ContextMenu = ConMenu
-        txtDtTotalAmount.ContextMenu = ConMenu
-        txtInterestR.ContextMenu = ConMenu
-        txtOthersR.ContextMenu = ConMenu
-        txtDtChallanNo.ContextMenu = ConMenu
-        txtDtDateDeposit.ContextMenu = ConMenu
-        txtDtBankCode.ContextMenu = ConMenu
-        txt24G.ContextMenu = ConMenu
-        txtDDOSeq.ContextMenu = ConMenu
-    End Sub
-
-
 
     Private Sub FillSection()
-        Dim QueryString As String
         ObjSec.FillSectionWithText(CType(CboSection, Object), formcode)
-        QueryString = ObjSec.getTextFormCode("194I")
+        ObjSec.getTextFormCode("194I")
         CboSection.SelectedIndex = 0
         CboSection.SelectedIndex = 1
         CboSection.SelectedIndex = 0
@@ -100,48 +64,6 @@ Partial Public Class FrmTaxDepositTrial2013
         End Try
     End Sub
 
-    Public Function SetRoundvalue(ByVal nvalue As Double, ByVal ndigits As Integer) As Double
-        Return (Int(nvalue * (10 ^ ndigits) + 0.5) / 10 ^ ndigits)
-    End Function
-
-    Public Function CheckDatecalc() As String
-
-
-        Dim strDate As String
-        strDate = ""
-        Select Case cmbTaxDepositMonthValue.Text
-            Case "april " & finyear
-                strDate = "30/04/" & finyear
-            Case "may " & finyear
-                strDate = "31/05/" & finyear
-            Case "june " & finyear
-                strDate = "30/06/" & finyear
-            Case "july " & finyear
-                strDate = "31/07/" & finyear
-            Case "aug " & finyear
-                strDate = "31/08/" & finyear
-            Case "sep " & finyear
-                strDate = "30/09/" & finyear
-            Case "oct " & finyear
-                strDate = "31/10/" & finyear
-            Case "nov " & finyear
-                strDate = "30/11/" & finyear
-            Case "dec " & finyear
-                strDate = "31/12/" & finyear
-            Case "jan " & (finyear + 1)
-                strDate = "31/01/" & (finyear + 1)
-            Case "feb " & (finyear + 1)
-                If Convert.ToInt32(finyear + 1) Mod 4 = 0 Then
-                    strDate = "29/02/" & (finyear + 1)
-                Else
-                    strDate = "28/02/" & (finyear + 1)
-                End If
-            Case "march " & (finyear + 1)
-                strDate = "31/03/" & (finyear + 1)
-        End Select
-        Return strDate
-    End Function
-
     Private Sub Geterror()
         Dim ctrl As Object
         For Each ctrl In Panel2.Controls
@@ -154,7 +76,6 @@ Partial Public Class FrmTaxDepositTrial2013
             End If
         Next
     End Sub
-
 
     Public Sub Loaddetail()
         If Convert.ToString(CboSection.SelectedValue) = "System.Data.DataRowView" Then

@@ -513,7 +513,7 @@ CREATE TABLE [ChallanSerial] (
 GO
 
 CREATE TABLE [OrgBankDetails] (
-    [OrgId] VARCHAR(50),
+    [Orgid] VARCHAR(50),
     [Rowid] VARCHAR(50) NOT NULL,
     [AccountNo] NVARCHAR(255),
     [BSRCode] NVARCHAR(255),
