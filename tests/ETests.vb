@@ -1,10 +1,60 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Job 35 (detailed salary computation): an allowance worked out by ClsSalaryCalculation and kept
-' through the ClsClient*Details2021 classes and SaveDT, as the allowance screens do.
+' Salary (Annexure II) and its detailed computation (jobs 34, 35), through the program's own screens
+' and the ClsSalaryCalculation / ClsClient*Details2021 classes they run.
 <TestFixture>
 Public Class ETests
+    Private Const BF As Reflection.BindingFlags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+    Private Shared ReadOnly Program As Reflection.Assembly = GetType(QUAMEFEN.FrmSalaryDetails2026).Assembly
+    ''' <summary>The program's My.Settings.</summary>
+    Private Shared ReadOnly Settings As Configuration.ApplicationSettingsBase = CType(Program.GetType("QUAMEFEN.My.MySettings").GetProperty("Default", BF).GetValue(Nothing), Configuration.ApplicationSettingsBase)
+
+
+    ''' <summary>A new organisation with one employee of the year 2026; the program's settings point at both.</summary>
+    Private Function NewEmployee(ByVal name As String, ByVal pan As String) As String
+        Dim org As String = Guid.NewGuid.ToString, emp As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', '" & name & " LTD', 0)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (DeducteeID, OrgID, DeducteeCode, FirstName, PAN, DeducteeType, Gender, RecState, IsDeducteeResident, DateofBirth, DateOfJoining) values ('" & emp & "', '" & org & "', 1, '" & name & "', '" & pan & "', 2, 0, 1, 1, '1985-06-01', '2020-04-01')", False)
+        Settings("gCurrentOrgID") = org
+        Settings("G_DeducteeID") = ""
+        Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2026)
+        Return emp
+    End Function
+
+    ''' <summary>Picks the first employee that the salary screen's search (FrmSearchDeductee) lists.</summary>
+    Private Shared Sub PickFirstEmployee(ByVal openSearch As Action)
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                For Each s As QUAMEFEN.FrmSearchDeductee In Application.OpenForms.OfType(Of QUAMEFEN.FrmSearchDeductee)().ToList()
+                    Dim grid = CType(s.Controls.Find("Dgv_Deductee", True)(0), Telerik.WinControls.UI.RadGridView)
+                    If grid.Rows.Count > 0 Then
+                        watcher.Stop()
+                        grid.Rows(0).IsCurrent = True : grid.Rows(0).IsSelected = True
+                        CType(s.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("ToolStripButton2").PerformClick()
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        openSearch()
+        watcher.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job34_NewRegimeSalaryIsTaxedOnTheSlabsOf2026()
+        Dim emp As String = NewEmployee("ANITA SHARMA", "ABMPS1234K")
+        Dim f As New QUAMEFEN.FrmSalaryDetails2026
+        f.Show()
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        Assert.That(Settings("G_DeducteeID"), [Is].EqualTo(emp))
+        ' 15,00,000 less the standard deduction of 75,000: 60,000 + 15% of 2,25,000 = 93,750, and 4% cess.
+        f.Controls.Find("TxtFld1a", True)(0).Text = "1500000"
+        Dim said = Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        f.Close()
+        Dim row As DataRow = ClsDLDataManager.ReturnDT("select * from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").Rows(0)
+        Assert.That({CDbl(row("fld11")), CDbl(row("fld12")), CDbl(row("fld15"))}, [Is].EqualTo({1425000.0, 93750.0, 97500.0}), String.Join(" | ", said))
+    End Sub
 
     <Test>
     Public Sub EntertainmentAllowanceIsSplitAndSavedForItsSummary()
