@@ -1079,7 +1079,7 @@ Partial Class FrmSalaryDetails
         Me.LblName.SetBounds(10, 941, 160, 22)
         Me.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
-        Me.Button3.SetBounds(195, 941, 100, 22)
+        Me.Button3.SetBounds(548, 7, 30, 20)
         Me.Controls.Add(Me.TxtRebate)
         Me.TxtRebate.SetBounds(380, 941, 160, 22)
         Me.Controls.Add(Me.txtAftRebate)

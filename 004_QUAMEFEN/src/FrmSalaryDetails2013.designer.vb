@@ -1694,7 +1694,7 @@ Partial Class FrmSalaryDetails2013
         Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
         Me.RadScrollablePanel1.PanelContainer.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
-        Me.Button3.SetBounds(10, 12897, 100, 22)
+        Me.Button3.SetBounds(452, 9, 30, 20)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton3)
         Me.ToolStripButton3.Text = "Save"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton4)

@@ -1866,9 +1866,9 @@ Partial Class FrmSalaryDetails2018
         Me.ToolStripButton4.Text = "Close"
         Me.CommandBarStripElement1.Items.Add(Me.CommandBarButton1)
         Me.CommandBarButton1.Text = "Attach Files"
-        Me.Panel8.Controls.Add(Me.Button3)
+        Me.Panel3.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
-        Me.Button3.SetBounds(10, 857, 100, 22)
+        Me.Button3.SetBounds(445, 2, 30, 20)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()

@@ -1893,9 +1893,9 @@ Partial Public Class FrmSalaryDetails2021
         Me.ToolStripButton4.Text = "Close"
         Me.CommandBarStripElement1.Items.Add(Me.CommandBarButton1)
         Me.CommandBarButton1.Text = "Attach Files"
-        Me.Panel8.Controls.Add(Me.Button3)
+        Me.Panel3.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
-        Me.Button3.SetBounds(10, 901, 100, 22)
+        Me.Button3.SetBounds(445, 2, 30, 20)
         Me.Panel8.Controls.Add(Me.RadLabel337A)
         Me.RadLabel337A.Text = "Rad Label 337A"
         Me.RadLabel337A.SetBounds(195, 901, 160, 22)

@@ -2092,9 +2092,9 @@ Partial Class FrmSalaryDetails2026
         Me.Panel8.Controls.Add(Me.RadLabel20)
         Me.RadLabel20.Text = "Rad Label 20"
         Me.RadLabel20.SetBounds(10, 985, 160, 22)
-        Me.Panel8.Controls.Add(Me.Button3)
+        Me.Panel3.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
-        Me.Button3.SetBounds(195, 985, 100, 22)
+        Me.Button3.SetBounds(445, 2, 30, 20)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton3)
         Me.ToolStripButton3.Text = "Save"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton4)
