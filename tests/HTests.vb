@@ -10,16 +10,22 @@ Public Class HTests
     Private ReadOnly Folder As String = Application.StartupPath
     Private ReadOnly Placed As New List(Of String)
 
-    <OneTimeSetUp>
-    Public Sub HelperBesideTheProgram()
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
         Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
+    <OneTimeSetUp>
+    Public Sub HelperBesideTheProgram()
         Place("GetCsiApp.exe", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetCsiApp.exe")))
         Place("GetCsiApp.portal.xml", Text.Encoding.UTF8.GetBytes(
             "<portal><user id='PNEA12345B' password='Tr@ces1' mobile='9876543210'/>" &
             "<tan no='PNEA12345B' name='ASHA TRADERS PRIVATE LIMITED' category='Company' state='MAHARASHTRA'/>" &
             "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
-            "<statement tan='PNEA12345B' form='26Q' fy='2024' quarter='1' type='R' rrr='123456789012345'/></portal>"))
+            "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='1' type='R' rrr='123456789012345'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/></portal>"))
     End Sub
 
     Private Sub Place(name As String, data As Byte())
@@ -46,6 +52,19 @@ Public Class HTests
 
     Private Shared Function Find(f As Control, name As String) As Control
         Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' A deductor with its TAN made the current one, with the form, year and quarter open, as ReturnType sets them.
+    Private Shared Function OpenReturn(tan As String, form As String, year As Integer, quarter As Integer) As String
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ASHA TRADERS', 0)", False)
+        ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & org & "', 'AABCA1234E', '" & tan & "')", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        Dim program As Type = GetType(QUAMEFEN.frmCSIDownload).Assembly.GetType("QUAMEFEN.modCommon")
+        For Each pair In {New Object() {"gCurrentFormCode", form}, New Object() {"gCurrentFinyear", year}, New Object() {"gCurrentQuarter", quarter}}
+            program.GetField(CStr(pair(0))).SetValue(Nothing, pair(1))
+        Next
+        Return org
     End Function
 
     <Test>
@@ -79,5 +98,43 @@ Public Class HTests
         Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("linked")), [Is].True)
         Assert.That(Find(f, "lblMessage").Text.Trim, [Is].EqualTo("Your PAN ABCPD1234E is already linked to given Aadhaar 123412341234."))
         f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job57_CsiFileIsDownloadedWithTheRememberedLogin()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        QUAMEFEN.My.MySettings.Default.CsiToDate = New Date(2024, 4, 1)
+        Dim f As New QUAMEFEN.frmCSIDownload("Frmfiling", "CSI", "Q1", 0)
+        ' the login is kept (encrypted) when "remember" is ticked, and read back the next time
+        ClsDLDataManager.CSIDetails(org, "CSIRemember", "SET", "1")
+        ClsDLDataManager.CSIDetails(org, "CSIUserName", "SET", f.EncryptStringCSI("PNEA12345B"))
+        ClsDLDataManager.CSIDetails(org, "CSIPassword", "SET", f.EncryptStringCSI("Tr@ces1"))
+        f = New QUAMEFEN.frmCSIDownload("Frmfiling", "CSI", "Q1", 0)
+        Assert.That(Find(f, "txtPwd").Text, [Is].EqualTo("Tr@ces1"))
+        f.Show()
+        Dim told As List(Of String) = Dialogs.Answer(Sub()
+                                                         CType(Find(f, "btnok"), Object).PerformClick()
+                                                         WaitFor(Function() f.IsDisposed OrElse Not f.Visible)
+                                                     End Sub)
+        Assert.That(told, [Is].Empty)
+        Assert.That(QUAMEFEN.frmCSIDownload.CSIFileName, [Is].EqualTo(Path.Combine(Folder, "PNEA12345B.csi")))
+        Dim csi As String() = File.ReadAllLines(QUAMEFEN.frmCSIDownload.CSIFileName)
+        Assert.That(csi, Has.Some.StartsWith("0510002^05062025^00011^15000.00"))
+        Assert.That(csi, Has.None.StartsWith("0510002^05062024"))
+        File.Delete(QUAMEFEN.frmCSIDownload.CSIFileName)
+    End Sub
+
+    <Test>
+    Public Sub Job73_PreviousTokenNumberIsFetched()
+        OpenReturn("PNEA12345B", "26Q", 2025, 2)
+        Dim f As New QUAMEFEN.frmCSIDownload("SelectPersonResponsible", "gettoken", "Q2", 0)
+        f.Show()
+        Find(f, "txtUserId").Text = "PNEA12345B"
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        Dialogs.Answer(Sub()
+                           CType(Find(f, "btnok"), Object).PerformClick()
+                           WaitFor(Function() f.RRRNumber <> "")
+                       End Sub)
+        Assert.That(f.RRRNumber, [Is].EqualTo("123456789012345"), "the statement of Q1, the quarter before")
     End Sub
 End Class

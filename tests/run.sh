@@ -5,6 +5,9 @@ set -uo pipefail
 cd "$(dirname "$0")"
 dotnet build Tests.vbproj -nologo -v q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 runner="$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/nunit.consolerunner/3.16.3/tools/nunit3-console.exe)"
+# A copy of the runner of this checkout's own: the program's folder (Application.StartupPath) is the agent's,
+# where the program finds its helper GetCsiApp.exe and the files it writes, so checkouts do not share it.
+mkdir -p bin/runner && cp -ru "$(dirname "$runner")"/. bin/runner/ && runner="bin/runner/nunit3-console.exe"
 export MONO_IOMAP=all
 out="$(mktemp)"
 xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"

@@ -661,14 +661,14 @@ Public Class frmCSIDownload
         Dim MyProcesses() As System.Diagnostics.Process
         Dim MyProcess As System.Diagnostics.Process
 
-        MyProcesses = System.Diagnostics.Process.GetProcesses
+        MyProcesses = System.Diagnostics.Process.GetProcessesByName("GetCsiApp")
         For Each MyProcess In MyProcesses
             If UCase(MyProcess.ProcessName) = UCase("GetCsiApp") Then
                 MyProcess.Kill()
             End If
         Next
 
-        MyProcesses = System.Diagnostics.Process.GetProcesses
+        MyProcesses = System.Diagnostics.Process.GetProcessesByName("chromedriver")
         For Each MyProcess In MyProcesses
             If UCase(MyProcess.ProcessName) = UCase("chromedriver") Then
                 MyProcess.Kill()
@@ -984,14 +984,14 @@ Public Class frmCSIDownload
     Private Sub DefaultRRRNumberFromAPI(Optional ByVal IsSameTokenYear As Boolean = False)
         Dim MyProcesses() As System.Diagnostics.Process
         Dim MyProcess As System.Diagnostics.Process
-        MyProcesses = System.Diagnostics.Process.GetProcesses
+        MyProcesses = System.Diagnostics.Process.GetProcessesByName("GetCsiApp")
         For Each MyProcess In MyProcesses
             If UCase(MyProcess.ProcessName) = UCase("GetCsiApp") Then
                 MyProcess.Kill()
             End If
         Next
 
-        MyProcesses = System.Diagnostics.Process.GetProcesses
+        MyProcesses = System.Diagnostics.Process.GetProcessesByName("chromedriver")
         For Each MyProcess In MyProcesses
             If UCase(MyProcess.ProcessName) = UCase("chromedriver") Then
                 MyProcess.Kill()

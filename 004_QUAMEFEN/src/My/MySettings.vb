@@ -37,7 +37,7 @@ Namespace My
                 Me("CSiFromDate") = value
             End Set
         End Property
-        <Global.System.Configuration.UserScopedSettingAttribute()>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("2007-04-01")>
         Public Property CsiToDate() As Date
             Get
                 Return CType(Me("CsiToDate"), Date)
