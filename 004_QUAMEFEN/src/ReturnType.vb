@@ -298,6 +298,8 @@ Partial Public Class ReturnType
 
                     'Changes For revised 15gh form
                     If rdbRevised.Checked = True Then
+                        ' The correction types ticked here are read by the correction workspace.
+                        setFalgValue()
                         StrCmbFormCode = SelectFormCode(Me)
                         RevisedQtr = GlobalRevisedFunction.Selectquarter()
                         If StrCmbFormCode = "15GH" Then

@@ -59,6 +59,8 @@ Partial Public Class frmRevisedM
             End If
         End If
 
+        ' "Y Cancel Return" ticked on ReturnType: the cancellation is confirmed before generation.
+        If CancelFlag = "Y" Then Cancelationfile()
         strArr = GetBatchSequence()
         Dim iTotbatch As String
         iTotbatch = strArr.Count.ToString

@@ -1,0 +1,184 @@
+Imports NUnit.Framework
+Imports DataAccessLayer
+Imports System.Reflection
+
+' Return generation and filing (jobs 54-57) and correction statements (jobs 59-66), through the
+' program's own screens. The program's module, default forms and controls are Friend, so they are
+' reached by reflection.
+<TestFixture>
+Public Class FTests
+    Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+    Private ReadOnly Program As Assembly = GetType(QUAMEFEN.frmRevisedM).Assembly
+
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
+    Private Sub SetGlobal(name As String, value As Object)
+        Program.GetType("QUAMEFEN.modCommon").GetField(name, BF).SetValue(Nothing, value)
+    End Sub
+
+    ' The form's default instance, as the program's own code names it (My.Forms).
+    Private Function DefaultForm(name As String) As Form
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+    End Function
+
+    Private Function Member(o As Object, name As String) As Object
+        Dim f As FieldInfo = o.GetType().GetField(name, BF)
+        If f IsNot Nothing Then Return f.GetValue(o)
+        Return o.GetType().GetProperty(name, BF).GetValue(o)
+    End Function
+
+    ' An organisation of the year 2026 opened on its 26Q (form 140) return for quarter 1, as
+    ' ReturnType leaves the settings.
+    Private Function OpenOrganisation(name As String, tan As String) As String
+        Dim org As New ClsDLOrganization("")
+        org.Oname = name
+        Assert.That(org.save1(), [Is].True)
+        Dim id As String = ClsDLOrganization.NeworgID.ToString
+        ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & id & "', 'AAACS1234B', '" & tan & "')", False)
+        Dim settings As Object = Program.GetType("QUAMEFEN.My.MySettings").GetProperty("Default", BF).GetValue(Nothing)
+        settings.GetType().GetProperty("gCurrentOrgID").SetValue(settings, id)
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "140")
+        Return id
+    End Function
+
+    <Test>
+    Public Sub Job54_DemoModeRefusesTheReturnBeforeAnyFileIsWritten()
+        Dim org As String = OpenOrganisation("Filing Demo Co", "PNEF11111A")
+        Dim filing As Form = DefaultForm("Frmfiling")
+        filing.Show()
+        Dim seen = Dialogs.Answer(Sub() filing.GetType().GetMethod("ToolStripButton2_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        filing.Close()
+        Assert.That(seen.Count, [Is].EqualTo(1))
+        Assert.That(seen(0), [Does].Contain("demo version"))
+    End Sub
+
+    <Test>
+    Public Sub Job57_CsiDownloadNeedsTheInternet()
+        OpenOrganisation("Csi Co", "PNEF57575A")
+        Dim filing As Form = DefaultForm("Frmfiling")
+        filing.Show()
+        Dim seen = Dialogs.Answer(Sub() filing.GetType().GetMethod("TlsBtnGetLink_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        filing.Close()
+        ' No connection here: the program says so and keeps no .csi file.
+        Assert.That(seen.Count, [Is].EqualTo(1))
+        Assert.That(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "PNEF57575A.csi")), [Is].False)
+    End Sub
+
+    ' A consolidated statement of tax year 2026, quarter 1, form 140 (26Q), as TRACES gives it.
+    Private Function ConsoFile(tan As String, name As String) As String
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), tan & ".tds")
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "15072026"}, {5, "1"}, {6, "D"}, {7, tan}, {8, "1"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "140"}, {7, "123456789012345"}, {8, "123456789012345"}, {12, tan}, {14, "AAACT4321B"}, {15, "202728"}, {16, "202627"}, {17, "Q1"}, {18, name}, {19, "INDIA"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "11"}, {29, "23456789"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "INDIA"}, {43, "91"}, {44, "9876543210"}, {58, "ABCPS1234A"}}),
+            rec(45, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "2"}, {11, "00001"}, {15, "0510001"}, {17, "07052026"}, {21, "1500"}, {26, "1500"}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {7, "1"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "1000"}, {16, "1000"}, {18, "1000"}, {21, "10000"}, {22, "30042026"}, {23, "30042026"}, {33, "1024"}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "5"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "2"}, {5, "O"}, {7, "1"}, {9, "ABCPL5678G"}, {12, "LATA SINGH"}, {13, "500"}, {16, "500"}, {18, "500"}, {21, "5000"}, {22, "30042026"}, {23, "30042026"}, {33, "1024"}})})
+        Return file
+    End Function
+
+    ' Jobs 67 and 59 as the user runs them: the consolidated file is imported (import manager), then
+    ' ReturnType's correction branch has Dialog2 check the chosen file against it and opens frmRevisedM.
+    Private Function OpenCorrection(tan As String, name As String) As Form
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
+        Dim file As String = ConsoFile(tan, name)
+        Dim import As Form = DefaultForm("FrmFVUImport")
+        Dialogs.Answer(Sub()
+                           CType(Member(import, "TextBox1"), Control).Text = file
+                           import.GetType().GetMethod("BtnFileBrowseImportProcess").Invoke(import, New Object() {file})
+                           import.GetType().GetMethod("Button1_Click").Invoke(import, New Object() {Nothing, EventArgs.Empty})
+                       End Sub, DialogResult.Yes)
+        DefaultForm("ReturnType")
+        Dim dialog As Form = DefaultForm("Dialog2")
+        Dim mismatch As Boolean = True
+        Dialogs.Answer(Sub()
+                           Program.GetType("QUAMEFEN.modCommon").GetMethod("RETURNACKNOWLEDGEMENTNO", BF).Invoke(Nothing, New Object() {file, True})
+                           mismatch = CBool(dialog.GetType().GetMethod("CheckCompareImportsFileExits", BF).Invoke(dialog, New Object() {file}))
+                       End Sub, DialogResult.Yes)
+        Assert.That(mismatch, [Is].False)
+        Dim revised As Form = DefaultForm("frmRevisedM")
+        revised.GetType().GetField("fTab").SetValue(revised, DefaultForm("FrmMDI"))
+        revised.Show()
+        Return revised
+    End Function
+
+    <Test>
+    Public Sub Job59_CorrectionOpensOnTheImportedConsolidatedFile()
+        Dim revised As Form = OpenCorrection("PNEC59591A", "CONSO TRADERS")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC59591A'")
+        Assert.That(org, [Is].Not.Empty)
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactionsRevised where OrgId = '" & org & "'"), [Is].EqualTo("2"))
+        ' The workspace opens on the conso's organisation, year and quarter.
+        Assert.That(revised.Visible, [Is].True)
+        Assert.That(CType(Member(revised, "ToolStripStatusLabel4"), Object).Text, [Does].Contain("CONSO TRADERS"))
+        Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
+    End Sub
+
+    ' Like Dialogs.Answer, but a modal form named in press has that button clicked instead.
+    Private Function Answer(action As Action, press As Dictionary(Of String, String), Optional reply As DialogResult = DialogResult.OK) As List(Of String)
+        Dim handled As New HashSet(Of Form)
+        Dim seen As New List(Of String)
+        Dim watcher As New Timer With {.Interval = 150}
+        AddHandler watcher.Tick, Sub()
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                         If Not (f.Modal AndAlso f.Visible) OrElse handled.Contains(f) Then Continue For
+                                         handled.Add(f) : seen.Add(f.Name & ":" & f.Text)
+                                         If press.ContainsKey(f.Name) Then
+                                             CType(Member(f, press(f.Name)), Object).PerformClick()
+                                         Else
+                                             f.DialogResult = reply
+                                         End If
+                                     Next
+                                 End Sub
+        watcher.Start()
+        Try
+            action()
+        Finally
+            watcher.Stop()
+        End Try
+        Return seen
+    End Function
+
+    ' C1 (job 60): the deductor's e-mail is corrected in frmOrgInfo and saved as the 'U' copy.
+    Private Sub CorrectDeductorEmail(revised As Form, email As String)
+        CType(Member(revised, "RadToggleButton1"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
+        Dim org As Form = DefaultForm("frmOrgInfo")
+        CType(Member(org, "btnModify"), Object).PerformClick()
+        Dim view As DataTable = CType(CType(Member(org, "DGOrgInfo"), Object).DataSource, DataTable)
+        view.Select("Field = 'EmailId'")(0)("Value") = email
+        Dialogs.Answer(Sub() CType(Member(org, "btnSave"), Object).PerformClick())
+    End Sub
+
+    <Test>
+    Public Sub Job60_DeductorCorrectionIsSavedBesideTheOriginal()
+        Dim revised As Form = OpenCorrection("PNEC60601A", "DEDUCTOR CO")
+        CorrectDeductorEmail(revised, "tds@deductor.in")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC60601A'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select EmailId from OrganizationMasterRevised where OrgId = '" & org & "' and RecordFlag = 'U'"), [Is].EqualTo("tds@deductor.in"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select EmailId from OrganizationMasterRevised where OrgId = '" & org & "' and RecordFlag = 'O'"), [Is].EqualTo("a@b.com"))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    <Test>
+    Public Sub Job66_GenerationSummarisesTheCorrections()
+        Dim revised As Form = OpenCorrection("PNEC66661A", "CORRECTION CO")
+        Dim generate = Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
+        ' Nothing corrected yet: the program says there is no correction data.
+        Assert.That(Dialogs.Answer(generate).Count, [Is].EqualTo(1))
+        CorrectDeductorEmail(revised, "tds@correction.in")
+        Assert.That(Dialogs.Answer(generate), [Is].Empty)
+        Dim summary As Form = DefaultForm("FrmCurrectionSummary")
+        Assert.That(summary.Visible, [Is].True)
+        Assert.That(Convert.ToString(CType(Member(summary, "DGV"), DataGridView).Item(3, 6).Value), [Is].EqualTo("Yes"))
+        ' The file is then written and validated by Java's FVU, which this host does not have: the
+        ' program offers to install Java (declined) and stops.
+        Assert.That(Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No).Count, [Is].EqualTo(2))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+End Class
