@@ -208,6 +208,34 @@ Public Class GTests
         f.Close()
     End Sub
 
+    <Test>
+    Public Sub Job46_TracesConverterIsUnpackedAndStarted()
+        OpenOrganisation("Converter Co")
+        ' The program is started from its own folder, where java.exe is found.
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TRACESPDFUtility-Releasev22")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("OpenForthLink", BF).Invoke(workspace, {"26Q"}))
+        Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
+        Dim told = Dialogs.Answer(Sub() CType(Member(f, "ToolStripButton3"), ToolStripItem).PerformClick())
+        Assert.That(told, [Is].Empty)
+        Assert.That(IO.File.Exists(IO.Path.Combine(folder, "pdf_generation_utility.exe")), [Is].True)
+        ' The utility runs in its own process: end it.
+        Dim started As New List(Of Integer)
+        For Each d In IO.Directory.GetDirectories("/proc").Where(Function(x) IO.Path.GetFileName(x).All(AddressOf Char.IsDigit))
+            Try
+                If IO.File.ReadAllText(d & "/cmdline").Replace("\"c, "/"c).Contains(folder & "/pdf_generation_utility.exe") Then started.Add(CInt(IO.Path.GetFileName(d)))
+            Catch ex As IO.IOException
+            End Try
+        Next
+        Assert.That(started, [Is].Not.Empty)
+        For Each id In started
+            Process.GetProcessById(id).Kill()
+        Next
+    End Sub
+
     ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs get OK.</summary>
     Private Function SaveAs(action As Action, fileName As String) As List(Of String)
         Dim seen As New List(Of String)
