@@ -236,8 +236,48 @@ Public Class GTests
         Next
     End Sub
 
+    <Test>
+    Public Sub Job41_CertificatesAreSignedWithTheChosenCertificateFile()
+        ' Signing from the merge screen (the Form 16 print dialog is stopped by demo mode first):
+        ' frmDigitalSignature takes a certificate file, which stands for the signing token.
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Sign41")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        Dim files As New List(Of String)
+        For Each pan In {"ABCPN1234M", "ABCPR5678K"}
+            Dim t As New DataTable("Form16") : t.Columns.Add("PAN") : t.Rows.Add(pan)
+            Dim r As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            r.Load("NewForm16All2023.rpt") : r.SetDataSource(t)
+            files.Add(IO.Path.Combine(folder, pan & ".pdf"))
+            r.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, files.Last)
+        Next
+        Dim f As New QUAMEFEN.frmMergeForm16
+        Dialogs.Answer(Sub() f.Show())
+        Dim password As String = "wrong"
+        Dim signWith = Sub(d As Form)
+                           If d.GetType().Name = "frmDigitalSignature" Then
+                               CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
+                               CType(Member(d, "passwordBox"), Control).Text = password
+                           End If
+                       End Sub
+        Dim pick As String = String.Join(" ", files.Select(Function(x) """" & x & """"))
+        ' A wrong password is refused and nothing is signed.
+        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), pick, signWith)
+        Assert.That(IO.Directory.GetFiles(folder, "*_Signed.pdf"), [Is].Empty)
+        password = "signer123"
+        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), pick, signWith)
+        For Each pan In {"ABCPN1234M", "ABCPR5678K"}
+            Dim signed As New iTextSharp.text.pdf.PdfReader(IO.Path.Combine(folder, pan & "_Signed.pdf"))
+            Dim fields = signed.AcroFields
+            Assert.That(fields.GetSignatureNames().Count, [Is].EqualTo(1), pan)
+            Assert.That(fields.VerifySignature(fields.GetSignatureNames()(0)).Verify(), [Is].True, pan)
+            signed.Close()
+        Next
+        f.Close()
+    End Sub
+
     ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs get OK.</summary>
-    Private Function SaveAs(action As Action, fileName As String) As List(Of String)
+    Private Function SaveAs(action As Action, fileName As String, Optional other As Action(Of Form) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
@@ -250,7 +290,9 @@ Public Class GTests
                     If box IsNot Nothing AndAlso accept IsNot Nothing Then
                         seen.Add(d.Text) : box.Text = fileName : accept.PerformClick()
                     ElseIf d.Modal Then
-                        seen.Add(d.Text) : d.DialogResult = DialogResult.OK
+                        seen.Add(d.Text)
+                        If other IsNot Nothing Then other(d)
+                        d.DialogResult = DialogResult.OK
                     End If
                 Next
             End Sub
