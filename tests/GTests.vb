@@ -254,12 +254,13 @@ Public Class GTests
         Dim f As New QUAMEFEN.frmMergeForm16
         Dialogs.Answer(Sub() f.Show())
         Dim password As String = "wrong"
-        Dim signWith = Sub(d As Form)
+        Dim signWith = Function(d As Form)
                            If d.GetType().Name = "frmDigitalSignature" Then
                                CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
                                CType(Member(d, "passwordBox"), Control).Text = password
                            End If
-                       End Sub
+                           Return False
+                       End Function
         Dim pick As String = String.Join(" ", files.Select(Function(x) """" & x & """"))
         ' A wrong password is refused and nothing is signed.
         SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), pick, signWith)
@@ -276,8 +277,41 @@ Public Class GTests
         f.Close()
     End Sub
 
-    ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs get OK.</summary>
-    Private Function SaveAs(action As Action, fileName As String, Optional other As Action(Of Form) = Nothing) As List(Of String)
+    <Test>
+    Public Sub Job41_Form16IsAskedForTheTickedEmployees()
+        Dim org As String = OpenOrganisation("Salary Report Co")
+        For Each emp In {({"KAVITA IYER", "900000"}), ({"SURESH PATIL", "650000"})}
+            Dim id As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & id & "', 3, 2, '" & emp(0) & "', 'ABCPI4321K')", False)
+            ClsDLDataManager.executequery("insert into EmployeesalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & id & "', 2026, " & emp(1) & ")", False)
+        Next
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        ' Report Form 16 node: the salary list in report mode (the monthly schedule, job 43, takes the same path).
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
+        Dim salary As Form = DefaultForm("FrmEditSalary")
+        Dim listed As Integer = -1, asked As String = Nothing
+        Dim answer = Function(d As Form)
+                         If d.GetType().Name = "frmSelectEmployee" Then
+                             If listed >= 0 Then Return True
+                             Dim list = CType(Member(d, "lstview"), Telerik.WinControls.UI.RadGridView)
+                             listed = list.RowCount
+                             list.ChildRows(1).Cells(0).Value = True
+                             ' Print opens the report dialog modally: clicked once this tick is over.
+                             d.BeginInvoke(Sub() CType(Member(d, "tlsbutPrint"), ToolStripItem).PerformClick())
+                             Return True
+                         ElseIf d.GetType().Name = "frmAuthorisedReportInfo" Then
+                             asked = CStr(d.GetType().GetField("empid").GetValue(d))
+                         End If
+                         Return False
+                     End Function
+        SaveAs(Sub() CType(Member(salary, "ForSelectedEmployeesToolStripMenuItem"), ToolStripItem).PerformClick(), "", answer)
+        Assert.That(listed, [Is].EqualTo(2))
+        Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where DeducteeID = '" & asked & "'"), [Is].EqualTo("SURESH PATIL"))
+    End Sub
+
+    ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs go to other, then get OK unless other answered them.</summary>
+    Private Function SaveAs(action As Action, fileName As String, Optional other As Func(Of Form, Boolean) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
@@ -291,8 +325,7 @@ Public Class GTests
                         seen.Add(d.Text) : box.Text = fileName : accept.PerformClick()
                     ElseIf d.Modal Then
                         seen.Add(d.Text)
-                        If other IsNot Nothing Then other(d)
-                        d.DialogResult = DialogResult.OK
+                        If other Is Nothing OrElse Not other(d) Then d.DialogResult = DialogResult.OK
                     End If
                 Next
             End Sub

@@ -40,6 +40,12 @@ Partial Class frmSelectEmployee
         Me.tlsButClose.Text = "But Close"
         Me.tlsButClose.Name = "tlsButClose"
         Me.lstview.Name = "lstview"
+        Me.lstview.AllowAddNewRow = False
+        Me.lstview.Columns.Add(New Telerik.WinControls.UI.GridViewCheckBoxColumn() With {.Name = "Select", .HeaderText = ""})
+        Me.lstview.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "DeducteeID", .HeaderText = "ID", .IsVisible = False})
+        Me.lstview.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "Code", .HeaderText = "Code", .Width = 80})
+        Me.lstview.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "EmpName", .HeaderText = "Name", .Width = 250})
+        Me.lstview.Columns.Add(New Telerik.WinControls.UI.GridViewTextBoxColumn() With {.Name = "PAN", .HeaderText = "PAN", .Width = 110})
         Me.lstview.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Controls.Add(Me.lstview)
         Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
