@@ -35,9 +35,9 @@ Public Class GTests
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', '" & name & "', 0)", False)
         ClsDLDataManager.executequery("insert into OrgAuthorisedPersons (PRID, OrgId, NameSignatory, ResponPerson, PRFatherName, PRCity) values ('" & Guid.NewGuid.ToString & "', '" & org & "', 'ANIL SHARMA', 'ANIL SHARMA', 'R SHARMA', 'PUNE')", False)
         ClsDLDataManager.executequery("insert into HeadentryTaxdeposit2013 (OrgId, ChallanId, FinYear, FormCode, CH_Qtr, ChallanNo, ChallanMonth) values ('" & org & "', '" & challan & "', 2026, '26Q', 1, '00077', 5)", False)
-        For Each d In {({"RAVI VERMA", "1500"}), ({"ASHA RAO", "2500"})}
+        For Each d In {({"RAVI VERMA", "1500", "1"}), ({"ASHA RAO", "2500", "2"})}
             Dim ded As String = Guid.NewGuid.ToString
-            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, '" & d(0) & "', 'PANNOTAVBL')", False)
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', " & d(2) & ", 1, '" & d(0) & "', 'PANNOTAVBL')", False)
             ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, ChallanId, Finyear, FormCode, SectionCode, DateAmountPaid, TdsAmtUser, TotalTaxdeposited) values ('" &
                                           org & "', '" & Guid.NewGuid.ToString & "', '" & ded & "', '" & challan & "', 2026, '26Q', '94C', '2026-05-10', " & d(1) & ", " & d(1) & ")", False)
         Next
@@ -51,8 +51,8 @@ Public Class GTests
     End Function
 
     <Test>
-    Public Sub Jobs40To44And49And53_ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
-        ' Quarterly statement, Form 16, monthly schedule, 16A/27D and PAN letters all end in
+    Public Sub Jobs40And43And44And53_ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
+        ' Quarterly statement, Form 16, monthly schedule and 16A/27D all end in
         ' frmAuthorisedReportInfo's OK; the 10B audit report in frm10BReportInfo's OK.
         Dim org As String = OpenOrganisation("Demo Reports Co")
         SetGlobal("gCurrentFormCode", "26Q")
@@ -308,6 +308,34 @@ Public Class GTests
         SaveAs(Sub() CType(Member(salary, "ForSelectedEmployeesToolStripMenuItem"), ToolStripItem).PerformClick(), "", answer)
         Assert.That(listed, [Is].EqualTo(2))
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where DeducteeID = '" & asked & "'"), [Is].EqualTo("SURESH PATIL"))
+    End Sub
+
+    <Test>
+    Public Sub Job49_PanLetterIsAskedForTheTickedPayeesAndStopsAtTheDemoNotice()
+        Dim org As String = OpenOrganisation("PAN Letter Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("LetterToPayeePan", BF).Invoke(workspace, Nothing))
+        Dim f As Form = DefaultForm("frmLetterToPayeePan")
+        Assert.That(CType(Member(f, "DataGridView1"), Telerik.WinControls.UI.RadGridView).RowCount, [Is].EqualTo(2))
+        Dialogs.Answer(Sub() CType(Member(f, "PrintForSelectedEmployeeToolStripMenuItem"), ToolStripItem).PerformClick())
+        Dim payees = CType(Member(f, "lstview"), ListView)
+        Assert.That(payees.Items.Count, [Is].EqualTo(2))
+        payees.Items(0).Checked = True
+        Dim asked As String = Nothing, shown As New List(Of String)
+        Dim answer = Function(d As Form)
+                         shown.Add(d.GetType().Name)
+                         If d.GetType().Name = "frmAuthorisedReportInfo" AndAlso asked Is Nothing Then
+                             asked = CStr(d.GetType().GetField("empid").GetValue(d))
+                             d.BeginInvoke(Sub() CType(Member(d, "btnAuthorisedReportInfoOk"), Button).PerformClick())
+                             Return True
+                         End If
+                         Return False
+                     End Function
+        SaveAs(Sub() CType(Member(f, "tstipPrint"), ToolStripItem).PerformClick(), "", answer)
+        Assert.That(asked, [Is].EqualTo("'" & payees.Items(0).SubItems(1).Text & "'"))
+        Assert.That(shown, Does.Contain("frmDemo"))
+        f.Close()
     End Sub
 
     ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs go to other, then get OK unless other answered them.</summary>
