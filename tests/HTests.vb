@@ -137,4 +137,58 @@ Public Class HTests
                        End Sub)
         Assert.That(f.RRRNumber, [Is].EqualTo("123456789012345"), "the statement of Q1, the quarter before")
     End Sub
+
+    <Test>
+    Public Sub Job58_ValidatedReturnIsUploadedAndGetsTheNextToken()
+        OpenReturn("PNEA12345B", "26Q", 2025, 2)
+        Dim fvu As String = Path.Combine(Path.GetTempPath(), "26Q_Q2.fvu")
+        File.WriteAllText(fvu, "FH^NS1^R^14122026^1^D^PNEA12345B^1^^^^^^^^^^^^")
+        Dim f As New QUAMEFEN.frmFvuFileUpload
+        f.Show()
+        Assert.That(Find(f, "txtUserId").Text, [Is].EqualTo("PNEA12345B"))
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        Find(f, "txtFile").Text = fvu
+        Dialogs.Answer(Sub() CType(Find(f, "btnUpload"), Button).PerformClick())
+        Assert.That(Find(f, "lblStatus").Text, [Is].EqualTo("Return uploaded successfully. Token number: 123456789012346"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job31_Section194NRateComesFromThePortalAfterTheOtp()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/iec/"
+        free.Stop()
+        Dim records As String = Path.Combine(Path.GetTempPath(), "eportal194n")
+        Directory.CreateDirectory(records)
+        File.WriteAllText(Path.Combine(records, "records.xml"), "<portal><pan no='ABCPD1234E' mobile='9876543210' itrFiled='false'/></portal>")
+        File.Delete(Path.Combine(records, "sms.txt"))
+        Dim portal As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EPortal.exe") & """ " & url & " """ & Path.Combine(records, "records.xml") & """") With {.UseShellExecute = False})
+        Try
+            Assert.That(WaitFor(Function()
+                                    Try
+                                        Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
+                                            Return True
+                                        End Using
+                                    Catch ex As Net.Sockets.SocketException
+                                        Return False
+                                    End Try
+                                End Function), [Is].True, "the stand-in portal listens")
+            ' the form's address, from the setting EportalUrl, points at the stand-in portal (settings are read-only once read)
+            Dim f As New QUAMEFEN.frmVerify194NApplicability
+            f.GetType().GetField("EportalUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, url)
+            f.Show()
+            Find(f, "txtPAN").Text = "ABCPD1234E"
+            Find(f, "txtMobile").Text = "9876543210"
+            CType(Find(f, "chkAgree"), Object).Checked = True
+            Assert.That(Dialogs.Answer(Sub() CType(Find(f, "btnContinue"), Object).PerformClick()), [Is].Empty)
+            Dim otp As String = File.ReadAllText(Path.Combine(records, "sms.txt")).Trim.Split(" "c).Last
+            Find(f, "txtOTP").Text = otp
+            CType(Find(f, "btnSubmit"), Object).PerformClick()
+            Assert.That(Find(f, "lblStatus").Text, Does.StartWith("Returns of income not filed for the three preceding years: TDS is deductible at 2%"))
+            f.Close()
+        Finally
+            portal.Kill()
+        End Try
+    End Sub
 End Class
