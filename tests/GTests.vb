@@ -35,9 +35,9 @@ Public Class GTests
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', '" & name & "', 0)", False)
         ClsDLDataManager.executequery("insert into OrgAuthorisedPersons (PRID, OrgId, NameSignatory, ResponPerson, PRFatherName, PRCity) values ('" & Guid.NewGuid.ToString & "', '" & org & "', 'ANIL SHARMA', 'ANIL SHARMA', 'R SHARMA', 'PUNE')", False)
         ClsDLDataManager.executequery("insert into HeadentryTaxdeposit2013 (OrgId, ChallanId, FinYear, FormCode, CH_Qtr, ChallanNo, ChallanMonth) values ('" & org & "', '" & challan & "', 2026, '26Q', 1, '00077', 5)", False)
-        For Each d In {({"RAVI VERMA", "1500"}), ({"ASHA RAO", "2500"})}
+        For Each d In {({"RAVI VERMA", "1500", "1"}), ({"ASHA RAO", "2500", "2"})}
             Dim ded As String = Guid.NewGuid.ToString
-            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, '" & d(0) & "', 'PANNOTAVBL')", False)
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', " & d(2) & ", 1, '" & d(0) & "', 'PANNOTAVBL')", False)
             ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, ChallanId, Finyear, FormCode, SectionCode, DateAmountPaid, TdsAmtUser, TotalTaxdeposited) values ('" &
                                           org & "', '" & Guid.NewGuid.ToString & "', '" & ded & "', '" & challan & "', 2026, '26Q', '94C', '2026-05-10', " & d(1) & ", " & d(1) & ")", False)
         Next
@@ -51,8 +51,8 @@ Public Class GTests
     End Function
 
     <Test>
-    Public Sub Jobs40To44And49And53_ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
-        ' Quarterly statement, Form 16, monthly schedule, 16A/27D and PAN letters all end in
+    Public Sub Jobs40And43And44And53_ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
+        ' Quarterly statement, Form 16, monthly schedule and 16A/27D all end in
         ' frmAuthorisedReportInfo's OK; the 10B audit report in frm10BReportInfo's OK.
         Dim org As String = OpenOrganisation("Demo Reports Co")
         SetGlobal("gCurrentFormCode", "26Q")
@@ -208,8 +208,138 @@ Public Class GTests
         f.Close()
     End Sub
 
-    ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs get OK.</summary>
-    Private Function SaveAs(action As Action, fileName As String) As List(Of String)
+    <Test>
+    Public Sub Job46_TracesConverterIsUnpackedAndStarted()
+        OpenOrganisation("Converter Co")
+        ' The program is started from its own folder, where java.exe is found.
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TRACESPDFUtility-Releasev22")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("OpenForthLink", BF).Invoke(workspace, {"26Q"}))
+        Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
+        Dim told = Dialogs.Answer(Sub() CType(Member(f, "ToolStripButton3"), ToolStripItem).PerformClick())
+        Assert.That(told, [Is].Empty)
+        Assert.That(IO.File.Exists(IO.Path.Combine(folder, "pdf_generation_utility.exe")), [Is].True)
+        ' The utility runs in its own process: end it.
+        Dim started As New List(Of Integer)
+        For Each d In IO.Directory.GetDirectories("/proc").Where(Function(x) IO.Path.GetFileName(x).All(AddressOf Char.IsDigit))
+            Try
+                If IO.File.ReadAllText(d & "/cmdline").Replace("\"c, "/"c).Contains(folder & "/pdf_generation_utility.exe") Then started.Add(CInt(IO.Path.GetFileName(d)))
+            Catch ex As IO.IOException
+            End Try
+        Next
+        Assert.That(started, [Is].Not.Empty)
+        For Each id In started
+            Process.GetProcessById(id).Kill()
+        Next
+    End Sub
+
+    <Test>
+    Public Sub Job41_CertificatesAreSignedWithTheChosenCertificateFile()
+        ' Signing from the merge screen (the Form 16 print dialog is stopped by demo mode first):
+        ' frmDigitalSignature takes a certificate file, which stands for the signing token.
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Sign41")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        Dim files As New List(Of String)
+        For Each pan In {"ABCPN1234M", "ABCPR5678K"}
+            Dim t As New DataTable("Form16") : t.Columns.Add("PAN") : t.Rows.Add(pan)
+            Dim r As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            r.Load("NewForm16All2023.rpt") : r.SetDataSource(t)
+            files.Add(IO.Path.Combine(folder, pan & ".pdf"))
+            r.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, files.Last)
+        Next
+        Dim f As New QUAMEFEN.frmMergeForm16
+        Dialogs.Answer(Sub() f.Show())
+        Dim password As String = "wrong"
+        Dim signWith = Function(d As Form)
+                           If d.GetType().Name = "frmDigitalSignature" Then
+                               CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
+                               CType(Member(d, "passwordBox"), Control).Text = password
+                           End If
+                           Return False
+                       End Function
+        Dim pick As String = String.Join(" ", files.Select(Function(x) """" & x & """"))
+        ' A wrong password is refused and nothing is signed.
+        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), pick, signWith)
+        Assert.That(IO.Directory.GetFiles(folder, "*_Signed.pdf"), [Is].Empty)
+        password = "signer123"
+        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), pick, signWith)
+        For Each pan In {"ABCPN1234M", "ABCPR5678K"}
+            Dim signed As New iTextSharp.text.pdf.PdfReader(IO.Path.Combine(folder, pan & "_Signed.pdf"))
+            Dim fields = signed.AcroFields
+            Assert.That(fields.GetSignatureNames().Count, [Is].EqualTo(1), pan)
+            Assert.That(fields.VerifySignature(fields.GetSignatureNames()(0)).Verify(), [Is].True, pan)
+            signed.Close()
+        Next
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job41_Form16IsAskedForTheTickedEmployees()
+        Dim org As String = OpenOrganisation("Salary Report Co")
+        For Each emp In {({"KAVITA IYER", "900000"}), ({"SURESH PATIL", "650000"})}
+            Dim id As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & id & "', 3, 2, '" & emp(0) & "', 'ABCPI4321K')", False)
+            ClsDLDataManager.executequery("insert into EmployeesalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & id & "', 2026, " & emp(1) & ")", False)
+        Next
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        ' Report Form 16 node: the salary list in report mode (the monthly schedule, job 43, takes the same path).
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
+        Dim salary As Form = DefaultForm("FrmEditSalary")
+        Dim listed As Integer = -1, asked As String = Nothing
+        Dim answer = Function(d As Form)
+                         If d.GetType().Name = "frmSelectEmployee" Then
+                             If listed >= 0 Then Return True
+                             Dim list = CType(Member(d, "lstview"), Telerik.WinControls.UI.RadGridView)
+                             listed = list.RowCount
+                             list.ChildRows(1).Cells(0).Value = True
+                             ' Print opens the report dialog modally: clicked once this tick is over.
+                             d.BeginInvoke(Sub() CType(Member(d, "tlsbutPrint"), ToolStripItem).PerformClick())
+                             Return True
+                         ElseIf d.GetType().Name = "frmAuthorisedReportInfo" Then
+                             asked = CStr(d.GetType().GetField("empid").GetValue(d))
+                         End If
+                         Return False
+                     End Function
+        SaveAs(Sub() CType(Member(salary, "ForSelectedEmployeesToolStripMenuItem"), ToolStripItem).PerformClick(), "", answer)
+        Assert.That(listed, [Is].EqualTo(2))
+        Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where DeducteeID = '" & asked & "'"), [Is].EqualTo("SURESH PATIL"))
+    End Sub
+
+    <Test>
+    Public Sub Job49_PanLetterIsAskedForTheTickedPayeesAndStopsAtTheDemoNotice()
+        Dim org As String = OpenOrganisation("PAN Letter Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("LetterToPayeePan", BF).Invoke(workspace, Nothing))
+        Dim f As Form = DefaultForm("frmLetterToPayeePan")
+        Assert.That(CType(Member(f, "DataGridView1"), Telerik.WinControls.UI.RadGridView).RowCount, [Is].EqualTo(2))
+        Dialogs.Answer(Sub() CType(Member(f, "PrintForSelectedEmployeeToolStripMenuItem"), ToolStripItem).PerformClick())
+        Dim payees = CType(Member(f, "lstview"), ListView)
+        Assert.That(payees.Items.Count, [Is].EqualTo(2))
+        payees.Items(0).Checked = True
+        Dim asked As String = Nothing, shown As New List(Of String)
+        Dim answer = Function(d As Form)
+                         shown.Add(d.GetType().Name)
+                         If d.GetType().Name = "frmAuthorisedReportInfo" AndAlso asked Is Nothing Then
+                             asked = CStr(d.GetType().GetField("empid").GetValue(d))
+                             d.BeginInvoke(Sub() CType(Member(d, "btnAuthorisedReportInfoOk"), Button).PerformClick())
+                             Return True
+                         End If
+                         Return False
+                     End Function
+        SaveAs(Sub() CType(Member(f, "tstipPrint"), ToolStripItem).PerformClick(), "", answer)
+        Assert.That(asked, [Is].EqualTo("'" & payees.Items(0).SubItems(1).Text & "'"))
+        Assert.That(shown, Does.Contain("frmDemo"))
+        f.Close()
+    End Sub
+
+    ''' <summary>Runs action, typing fileName into the file dialog it opens and pressing its Save/Open button; other dialogs go to other, then get OK unless other answered them.</summary>
+    Private Function SaveAs(action As Action, fileName As String, Optional other As Func(Of Form, Boolean) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
@@ -222,7 +352,8 @@ Public Class GTests
                     If box IsNot Nothing AndAlso accept IsNot Nothing Then
                         seen.Add(d.Text) : box.Text = fileName : accept.PerformClick()
                     ElseIf d.Modal Then
-                        seen.Add(d.Text) : d.DialogResult = DialogResult.OK
+                        seen.Add(d.Text)
+                        If other Is Nothing OrElse Not other(d) Then d.DialogResult = DialogResult.OK
                     End If
                 Next
             End Sub
