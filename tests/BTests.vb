@@ -13,16 +13,27 @@ Public Class BTests
         Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
     End Sub
 
+    ' The program's own settings (My.Settings of QUAMEFEN), as the list screens set them before they open a form.
+    Private Shared WriteOnly Property ProgramSetting(ByVal name As String) As String
+        Set(value As String)
+            CallByName(GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.My.MySettings").GetProperty("Default").GetValue(Nothing), name, CallType.Let, value)
+        End Set
+    End Property
+
     <Test>
-    Public Sub Job16_NewDeducteeIsSavedAndListed()
+    Public Sub Job16_TheDeducteeMasterFormSavesANewDeductee()
+        ' A new deductee (no G_DeducteeID): loading presets the sample dates through DateTimePicker.Text.
         Dim org As String = Guid.NewGuid.ToString
-        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'LIST TEST', 0)", False)
-        Dim ded As New ClsDLDeductee("", org, False)
-        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
-        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
-        Assert.That(ded.save1("", True, False, "", 2024), [Is].True)
-        Dim list As DataTable = ClsDLDeductee.ReturnDeductee(org, "", "2024")
-        Assert.That(list.Rows.Cast(Of DataRow)().Any(Function(r) r.ItemArray.Contains("ABCPR1234A")), [Is].True)
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'MASTER TEST', 0)", False)
+        ProgramSetting("gCurrentOrgID") = org
+        ProgramSetting("G_DeducteeID") = ""
+        Dim f As New QUAMEFEN.FrmDeducteeMaster
+        f.Show()
+        For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
+            f.Controls.Find(field.Key, True)(0).Text = field.Value
+        Next
+        Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
+        Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'"), [Is].EqualTo("MEENA IYER"))
     End Sub
 
     <Test>
@@ -50,6 +61,35 @@ Public Class BTests
         ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & src & "', 2024)", False)
         Assert.That(ClsDLDataManager.MergeDeductees(org, 2024, src, dst), [Is].True)
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where DeducteeId = '" & dst & "'"), [Is].EqualTo("1"))
+    End Sub
+
+    <Test>
+    Public Sub Job21_DeactivatingATickedDeducteeWhileItsBoxIsBeingEdited()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, 'N SEN', 'ABCPS7777S')", False)
+        ProgramSetting("gCurrentOrgID") = org
+        Dim f As New QUAMEFEN.FrmActiveDeductee
+        f.Show()
+        Dim grid = CType(f.Controls.Find("DgActDeductee", True)(0), DataGridView)
+        grid.CurrentCell = grid.Rows(0).Cells(5)
+        grid.BeginEdit(True)
+        grid.Rows(0).Cells(5).Value = True
+        Dim strip As ToolStrip = CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip)
+        Dialogs.Answer(Sub() strip.Items("CommandBarButton3").PerformClick())
+        f.Close()
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeActive where OrgId = '" & org & "' and DeduteeId = '" & ded & "'"), [Is].EqualTo("1"))
+    End Sub
+
+    <Test>
+    Public Sub Job22_TheAttachScreenListsTheFilesOfTheChosenDeductee()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ATTACH TEST', 0)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType) values ('" & org & "', '" & ded & "', 1, 'R RAO', 'ABCPR5555R', 1, 0)", False)
+        ClsDLDataManager.executequery("insert into LinkedFiles (FileID, OrgId, MasterType, MasterID, FileName, FilePath, LocalPath, IsLocal, Remarks, Ext) values ('" & Guid.NewGuid.ToString & "', '" & org & "', 1, '" & ded & "', 'rent.pdf', '/tmp/rent.pdf', '/tmp/rent.pdf', 0, '', '.pdf')", False)
+        Dim f As New QUAMEFEN.FrmAttachFiles With {.TranType = 1, .OrgID = org, .TranID = ded}
+        f.Show()
+        Assert.That(CType(f.Controls.Find("Dgv", True)(0), DataGridView).RowCount, [Is].EqualTo(1))
+        f.Close()
     End Sub
 
     <Test>

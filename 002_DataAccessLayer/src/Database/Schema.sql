@@ -513,7 +513,7 @@ CREATE TABLE [ChallanSerial] (
 GO
 
 CREATE TABLE [OrgBankDetails] (
-    [OrgId] VARCHAR(50),
+    [Orgid] VARCHAR(50),
     [Rowid] VARCHAR(50) NOT NULL,
     [AccountNo] NVARCHAR(255),
     [BSRCode] NVARCHAR(255),
@@ -760,6 +760,7 @@ CREATE TABLE [PerquisiteCar] (
     [PerquisiteName] NVARCHAR(255),
     [PerquisiteValue] DECIMAL(18,2),
     [PerquisiteCarInfoId] VARCHAR(50),
+    [EmpRecoveredPerquisiteValue] DECIMAL(18,2),
     [CreatedBy] NVARCHAR(100),
     [CreatedDate] DATETIME,
     [UpdatedBy] NVARCHAR(100),

@@ -1,0 +1,194 @@
+Imports NUnit.Framework
+Imports DataAccessLayer
+Imports System.IO
+
+' Online services (jobs 10, 19, 20, 26, 31, 57, 58, 70-74): the program's own dialogs, which start the helper
+' GetCsiApp.exe from the program folder (Application.StartupPath, here the test runner's folder) and read the
+' files it writes there. The helper is the stand-in of stubs/GetCsiApp; its portal records are written here.
+<TestFixture>
+Public Class HTests
+    Private ReadOnly Folder As String = Application.StartupPath
+    Private ReadOnly Placed As New List(Of String)
+
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
+    <OneTimeSetUp>
+    Public Sub HelperBesideTheProgram()
+        Place("GetCsiApp.exe", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetCsiApp.exe")))
+        Place("GetCsiApp.portal.xml", Text.Encoding.UTF8.GetBytes(
+            "<portal><user id='PNEA12345B' password='Tr@ces1' mobile='9876543210'/>" &
+            "<tan no='PNEA12345B' name='ASHA TRADERS PRIVATE LIMITED' category='Company' state='MAHARASHTRA'/>" &
+            "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
+            "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='1' type='R' rrr='123456789012345'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/></portal>"))
+    End Sub
+
+    Private Sub Place(name As String, data As Byte())
+        File.WriteAllBytes(Path.Combine(Folder, name), data)
+        Placed.Add(Path.Combine(Folder, name))
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub RemoveWhatWasPlaced()
+        For Each f As String In Placed.Concat({"Error.txt", "TANVerify.txt", "PANVerify.txt", "AadharLinkStatus.txt", "RRRNumber.txt", "UploadResult.txt"}.Select(Function(n) Path.Combine(Folder, n)))
+            If File.Exists(f) Then File.Delete(f)
+        Next
+    End Sub
+
+    ''' Lets the program's timers run until the condition holds (at most a minute).
+    Private Shared Function WaitFor(condition As Func(Of Boolean)) As Boolean
+        Dim stopAt As Date = Now.AddMinutes(1)
+        Do Until condition() OrElse Now > stopAt
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Return condition()
+    End Function
+
+    Private Shared Function Find(f As Control, name As String) As Control
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' A deductor with its TAN made the current one, with the form, year and quarter open, as ReturnType sets them.
+    Private Shared Function OpenReturn(tan As String, form As String, year As Integer, quarter As Integer) As String
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ASHA TRADERS', 0)", False)
+        ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & org & "', 'AABCA1234E', '" & tan & "')", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        Dim program As Type = GetType(QUAMEFEN.frmCSIDownload).Assembly.GetType("QUAMEFEN.modCommon")
+        For Each pair In {New Object() {"gCurrentFormCode", form}, New Object() {"gCurrentFinyear", year}, New Object() {"gCurrentQuarter", quarter}}
+            program.GetField(CStr(pair(0))).SetValue(Nothing, pair(1))
+        Next
+        Return org
+    End Function
+
+    <Test>
+    Public Sub Job10_TanIsVerifiedWithTheMobileOtpAndGivesTheName()
+        Dim f As New QUAMEFEN.frmTanverification("PNEA12345B", "K-Company", "MAHARASHTRA", "Asha Traders")
+        f.Show()
+        Find(f, "txtMobileNo").Text = "9876543210"
+        CType(Find(f, "btnSubmitOTP"), Object).PerformClick()
+        Assert.That(WaitFor(Function() Find(f, "btnSubmitOTP").Visible AndAlso Find(f, "btnSubmitOTP").Text = "Submit OTP"), [Is].True)
+        Find(f, "txtMobileNo").Text = "543210"
+        CType(Find(f, "btnSubmitOTP"), Object).PerformClick()
+        Dim asked As List(Of String) = Dialogs.Answer(Sub() WaitFor(Function() Find(f, "lblMessage").Text.Contains("Name :")), DialogResult.Yes)
+        Assert.That(asked.Count, [Is].EqualTo(1), "the portal's name differs from the typed one")
+        Assert.That(QUAMEFEN.frmTanverification.OrganizationName, [Is].EqualTo("ASHA TRADERS PRIVATE LIMITED"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job19_PanIsVerifiedOnThePortal()
+        Dim f As New QUAMEFEN.frmPanverification("AAKPL7777Q", "LATA", "", "KULKARNI", Nothing, False)
+        f.Show()
+        Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("Valid PAN")), [Is].True)
+        Assert.That(Find(f, "lblMessage").Text, [Is].EqualTo("Active - LATA KULKARNI Valid PAN"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job20_PanAadhaarLinkStatusIsShown()
+        Dim f As New QUAMEFEN.frmPanAadharLinkStatus("ABCPD1234E", "123412341234", False)
+        f.Show()
+        Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("linked")), [Is].True)
+        Assert.That(Find(f, "lblMessage").Text.Trim, [Is].EqualTo("Your PAN ABCPD1234E is already linked to given Aadhaar 123412341234."))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job57_CsiFileIsDownloadedWithTheRememberedLogin()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        QUAMEFEN.My.MySettings.Default.CsiToDate = New Date(2024, 4, 1)
+        Dim f As New QUAMEFEN.frmCSIDownload("Frmfiling", "CSI", "Q1", 0)
+        ' the login is kept (encrypted) when "remember" is ticked, and read back the next time
+        ClsDLDataManager.CSIDetails(org, "CSIRemember", "SET", "1")
+        ClsDLDataManager.CSIDetails(org, "CSIUserName", "SET", f.EncryptStringCSI("PNEA12345B"))
+        ClsDLDataManager.CSIDetails(org, "CSIPassword", "SET", f.EncryptStringCSI("Tr@ces1"))
+        f = New QUAMEFEN.frmCSIDownload("Frmfiling", "CSI", "Q1", 0)
+        Assert.That(Find(f, "txtPwd").Text, [Is].EqualTo("Tr@ces1"))
+        f.Show()
+        Dim told As List(Of String) = Dialogs.Answer(Sub()
+                                                         CType(Find(f, "btnok"), Object).PerformClick()
+                                                         WaitFor(Function() f.IsDisposed OrElse Not f.Visible)
+                                                     End Sub)
+        Assert.That(told, [Is].Empty)
+        Assert.That(QUAMEFEN.frmCSIDownload.CSIFileName, [Is].EqualTo(Path.Combine(Folder, "PNEA12345B.csi")))
+        Dim csi As String() = File.ReadAllLines(QUAMEFEN.frmCSIDownload.CSIFileName)
+        Assert.That(csi, Has.Some.StartsWith("0510002^05062025^00011^15000.00"))
+        Assert.That(csi, Has.None.StartsWith("0510002^05062024"))
+        File.Delete(QUAMEFEN.frmCSIDownload.CSIFileName)
+    End Sub
+
+    <Test>
+    Public Sub Job73_PreviousTokenNumberIsFetched()
+        OpenReturn("PNEA12345B", "26Q", 2025, 2)
+        Dim f As New QUAMEFEN.frmCSIDownload("SelectPersonResponsible", "gettoken", "Q2", 0)
+        f.Show()
+        Find(f, "txtUserId").Text = "PNEA12345B"
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        Dialogs.Answer(Sub()
+                           CType(Find(f, "btnok"), Object).PerformClick()
+                           WaitFor(Function() f.RRRNumber <> "")
+                       End Sub)
+        Assert.That(f.RRRNumber, [Is].EqualTo("123456789012345"), "the statement of Q1, the quarter before")
+    End Sub
+
+    <Test>
+    Public Sub Job58_ValidatedReturnIsUploadedAndGetsTheNextToken()
+        OpenReturn("PNEA12345B", "26Q", 2025, 2)
+        Dim fvu As String = Path.Combine(Path.GetTempPath(), "26Q_Q2.fvu")
+        File.WriteAllText(fvu, "FH^NS1^R^14122026^1^D^PNEA12345B^1^^^^^^^^^^^^")
+        Dim f As New QUAMEFEN.frmFvuFileUpload
+        f.Show()
+        Assert.That(Find(f, "txtUserId").Text, [Is].EqualTo("PNEA12345B"))
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        Find(f, "txtFile").Text = fvu
+        Dialogs.Answer(Sub() CType(Find(f, "btnUpload"), Button).PerformClick())
+        Assert.That(Find(f, "lblStatus").Text, [Is].EqualTo("Return uploaded successfully. Token number: 123456789012346"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job31_Section194NRateComesFromThePortalAfterTheOtp()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/iec/"
+        free.Stop()
+        Dim records As String = Path.Combine(Path.GetTempPath(), "eportal194n")
+        Directory.CreateDirectory(records)
+        File.WriteAllText(Path.Combine(records, "records.xml"), "<portal><pan no='ABCPD1234E' mobile='9876543210' itrFiled='false'/></portal>")
+        File.Delete(Path.Combine(records, "sms.txt"))
+        Dim portal As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EPortal.exe") & """ " & url & " """ & Path.Combine(records, "records.xml") & """") With {.UseShellExecute = False})
+        Try
+            Assert.That(WaitFor(Function()
+                                    Try
+                                        Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
+                                            Return True
+                                        End Using
+                                    Catch ex As Net.Sockets.SocketException
+                                        Return False
+                                    End Try
+                                End Function), [Is].True, "the stand-in portal listens")
+            ' the form's address, from the setting EportalUrl, points at the stand-in portal (settings are read-only once read)
+            Dim f As New QUAMEFEN.frmVerify194NApplicability
+            f.GetType().GetField("EportalUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, url)
+            f.Show()
+            Find(f, "txtPAN").Text = "ABCPD1234E"
+            Find(f, "txtMobile").Text = "9876543210"
+            CType(Find(f, "chkAgree"), Object).Checked = True
+            Assert.That(Dialogs.Answer(Sub() CType(Find(f, "btnContinue"), Object).PerformClick()), [Is].Empty)
+            Dim otp As String = File.ReadAllText(Path.Combine(records, "sms.txt")).Trim.Split(" "c).Last
+            Find(f, "txtOTP").Text = otp
+            CType(Find(f, "btnSubmit"), Object).PerformClick()
+            Assert.That(Find(f, "lblStatus").Text, Does.StartWith("Returns of income not filed for the three preceding years: TDS is deductible at 2%"))
+            f.Close()
+        Finally
+            portal.Kill()
+        End Try
+    End Sub
+End Class
