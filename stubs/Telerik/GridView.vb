@@ -122,6 +122,30 @@ Namespace Telerik.WinControls.UI
             MyBase.OnRowsAdded(e)
         End Sub
 
+        ' Mono's DataView announces a row added through AddNew twice (at AddNew and again when it is
+        ' committed), and the grid makes a row for each: once the list has told of an added item, the
+        ' rows past its end, but for the new-row line, are dropped.
+        Private _boundManager As CurrencyManager
+
+        Private Sub WatchBoundList()
+            Dim cm = If(MyBase.DataSource Is Nothing OrElse BindingContext Is Nothing, Nothing, TryCast(BindingContext(MyBase.DataSource, DataMember), CurrencyManager))
+            If cm Is _boundManager Then Return
+            If _boundManager IsNot Nothing Then RemoveHandler _boundManager.ListChanged, AddressOf BoundListChanged
+            _boundManager = cm
+            If cm IsNot Nothing Then AddHandler cm.ListChanged, AddressOf BoundListChanged
+        End Sub
+
+        Private Sub BoundListChanged(sender As Object, e As System.ComponentModel.ListChangedEventArgs)
+            If e.ListChangedType = System.ComponentModel.ListChangedType.ItemAdded AndAlso IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf DropSurplusRows))
+        End Sub
+
+        Private Sub DropSurplusRows()
+            If _boundManager Is Nothing OrElse MyBase.DataSource Is Nothing Then Return
+            For i = MyBase.Rows.Count - 1 To _boundManager.Count Step -1
+                If Not MyBase.Rows.SharedRow(i).IsNewRow AndAlso MyBase.Rows.SharedRow(i).DataBoundItem Is Nothing Then MyBase.Rows.RemoveAt(i)
+            Next
+        End Sub
+
         Protected Overrides Sub OnRowsRemoved(e As DataGridViewRowsRemovedEventArgs)
             _childRows = Nothing
             MyBase.OnRowsRemoved(e)
@@ -588,6 +612,7 @@ Namespace Telerik.WinControls.UI
 
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
             _childRows = Nothing
+            WatchBoundList()
             MyBase.OnDataBindingComplete(e)
             Dim a As New GridViewBindingCompleteEventArgs(e.ListChangedType)
             RaiseEvent DataBindingComplete(Me, a)
@@ -616,6 +641,32 @@ Namespace Telerik.WinControls.UI
             If e.Row Is Nothing OrElse e.Row.IsNewRow OrElse e.Row.Index < 0 OrElse e.Row.Index = NewRowIndex Then Return
             RaiseEvent UserDeletedRow(Me, New GridViewRowEventArgs(TryCast(e.Row, GridViewRowInfo)))
             If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' Mono's DataGridView adds the list's new item (CurrencyManager.AddNew) whenever the current
+        ' cell lands on the new-row line, and two of its own moves land there again: the position
+        ' change of that AddNew (its current cell is still the removed line, so it cancels and adds
+        ' anew) and the end of a cell edit in the new row (it commits the row and steps onto the next
+        ' line). Either gave a second, empty row per typed row. An item is added only when the move
+        ' that the user made targets the new-row line, from no current cell.
+        Private _moveTarget As Integer = -2
+
+        Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
+            Dim outer As Boolean = _moveTarget = -2
+            If outer Then _moveTarget = rowIndex
+            Try
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            Finally
+                If outer Then _moveTarget = -2
+            End Try
+        End Function
+
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            If MyBase.DataSource IsNot Nothing Then
+                If _moveTarget <> -2 AndAlso e.Row IsNot Nothing AndAlso e.Row.Index <> _moveTarget Then Return
+                If MyBase.CurrentCell IsNot Nothing Then MyBase.CurrentCell = Nothing
+            End If
+            MyBase.OnUserAddedRow(e)
         End Sub
 
         ' A row typed into the new-row line stays "being added" (outside Rows, seen through
