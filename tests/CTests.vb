@@ -20,9 +20,11 @@ Public Class CTests
     End Function
 
     ' The return the user opened (ReturnType sets these) and the program's own form instances.
-    Private Function OpenReturn(orgName As String, year As Integer, quarter As Integer, form As String) As String
+    Private Function OpenReturn(orgName As String, year As Integer, quarter As Integer, form As String, Optional tan As String = "") As String
         Dim org As New ClsDLOrganization("")
         org.Oname = orgName
+        org.OArchive = 0
+        org.OTan = tan
         Assert.That(org.save1(), [Is].True)
         Dim common As Type = Program.GetType("QUAMEFEN.modCommon")
         common.GetField("gCurrentFinyear").SetValue(Nothing, year)
@@ -59,6 +61,37 @@ Public Class CTests
         Assert.That(ClsDLDataManager.GetScalarValue("select TotalAmount from HeadEntryTaxDeposit2013 where OrgId = '" & org & "' and ChallanNo = '00081'"), [Is].EqualTo("1545"), String.Join(" | ", told))
         Assert.That(ClsDLDataManager.GetScalarValue("select s.SerialNumber from ChallanSerial s join HeadEntryTaxDeposit2013 h on h.ChallanID = s.ChallnID where h.OrgId = '" & org & "'"), [Is].EqualTo("1"))
         regular.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job27_ChallanReportListsTheChallansAndFillsTheITNS281Form()
+        Dim org As String = OpenReturn("Challan Report Co", 2024, 1, "26Q", "PNER12345E")
+        Dim challan As New ClsDLChallan(org, 2024, 1)
+        challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = "00091" : challan.BSRCode = "0510002"
+        challan.DateDeposit = New Date(2024, 5, 7) : challan.IncomeTax = 2600 : challan.TotalAmount = 2600
+        Assert.That(challan.saveChallan("admin", ""), [Is].True)
+        ' FrmChallanParameter.TlsReport_Click: the report for the current organisation, no section from 2013.
+        Dim info As Form = ProgramForm("frmTaxChallanInfo")
+        info.GetType().GetField("orgname").SetValue(info, org)
+        info.GetType().GetField("sectioncode").SetValue(info, "")
+        info.Show()
+        ' Picking a year in the list fetches the quarter's challans.
+        CType(Member(info, "_TSAssyr"), Object).SelectedIndex = 1
+        Dim grid = CType(Member(info, "_DataGridViewChallan"), Telerik.WinControls.UI.RadGridView)
+        Assert.That(grid.Rows.Count, [Is].EqualTo(1))
+        Assert.That(Convert.ToString(grid.Rows(0).Cells("Challan No").Value), [Is].EqualTo("00091"))
+        CType(grid, DataGridView).CurrentCell = CType(grid, DataGridView).Rows(0).Cells(1)
+        ' Print on the selected row opens the ITNS 281 form filled from the organisation and the challan.
+        Dim itns As Form = ProgramForm("TaxChallan")
+        Dim tan As String = "", companies As String = ""
+        AddHandler itns.Load, Sub()
+                                  tan = String.Concat(Enumerable.Range(1, 10).Select(Function(i) CType(Member(itns, "_t" & i), Control).Text))
+                                  companies = CType(Member(itns, "_txtcompanies"), Control).Text
+                              End Sub
+        Dialogs.Answer(Sub() CType(Member(info, "_tlsbtnPrintChallan"), ToolStripItem).PerformClick())
+        Assert.That(tan, [Is].EqualTo("PNER12345E"))
+        Assert.That(companies, [Is].EqualTo("NON-COMPANIES"))
+        info.Dispose()
     End Sub
 
     <Test>

@@ -684,6 +684,8 @@ Partial Class TaxChallan
         Me.TextBox289.Name = "TextBox289"
         Me.TextBox290.Name = "TextBox290"
         Me.txtcompanies.Name = "txtcompanies"
+        Me.txtcompanies.Items.Add("COMPANIES")
+        Me.txtcompanies.Items.Add("NON-COMPANIES")
         Me.RadCommandBar1.Name = "RadCommandBar1"
         Me.CommandBarRowElement1.Name = "CommandBarRowElement1"
         Me.CommandBarStripElement1.Name = "CommandBarStripElement1"
@@ -774,9 +776,9 @@ Partial Class TaxChallan
         Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
         Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
         Me.ToolStripButton1.Text = "Tool Strip Button1"
-        Me.ToolStripButton2.Text = "Tool Strip Button2"
-        Me.TlsBtnEFiling.Text = "Btn EFiling"
-        Me.ToolStripButton3.Text = "Tool Strip Button3"
+        Me.ToolStripButton2.Text = "Print"
+        Me.TlsBtnEFiling.Text = "e-Pay Tax"
+        Me.ToolStripButton3.Text = "Close"
         Me.CommandBarStripElement1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2, Me.TlsBtnEFiling, Me.ToolStripButton3})
         Dim pnlBody As New System.Windows.Forms.Panel() With {.Dock = System.Windows.Forms.DockStyle.Fill, .AutoScroll = True}
         Me.TextBox77.SetBounds(10, 10, 240, 24)

@@ -165,7 +165,10 @@ Namespace Telerik.WinControls.UI
 
         Public Shadows ReadOnly Property SelectedRows As IList(Of GridViewRowInfo)
             Get
-                Return MyBase.SelectedRows.OfType(Of GridViewRowInfo)().Where(Function(r) Not r.IsNewRow).OrderBy(Function(r) r.Index).ToList().AsReadOnly()
+                Dim rows As IEnumerable = MyBase.SelectedRows
+                ' In cell selection the row of a selected cell (the current row) counts as selected.
+                If MyBase.SelectionMode = DataGridViewSelectionMode.CellSelect Then rows = MyBase.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) c.OwningRow).Distinct()
+                Return rows.OfType(Of GridViewRowInfo)().Where(Function(r) Not r.IsNewRow).OrderBy(Function(r) r.Index).ToList().AsReadOnly()
             End Get
         End Property
 
