@@ -14,12 +14,67 @@ Public Class DTests
         Return ClsDLOrganization.NeworgID.ToString()
     End Function
 
+    Private ReadOnly Program As Assembly = GetType(QUAMEFEN.FrmRegular).Assembly
+
+    Private Sub SetGlobal(name As String, value As Object)
+        Program.GetType("QUAMEFEN.modCommon").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Nothing, value)
+    End Sub
+
+    ' The program's default instance of a form (My.Forms), as its own code reaches it.
+    Private Function DefaultForm(name As String) As Object
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Return forms.GetType().GetProperty(name).GetValue(forms)
+    End Function
+
     <Test>
-    Public Sub Job30_AnnexureIListOfANewOrganisationIsEmpty()
-        ' FrmTransactionParameter.FillDGV reads the quarter's deductee rows page by page.
-        Dim ds As DataSet = ClsDLDataManager.GetAnnexureData(NewOrganisation("Annexure I Co"), 1, 2026, "26Q", 0, 1, 24)
-        Assert.That(ds.Tables.Count, [Is].GreaterThan(0))
-        Assert.That(ds.Tables(ds.Tables.Count - 1).Rows.Count, [Is].LessThanOrEqualTo(1))
+    Public Sub Job30_NewDeductionIsSavedAgainstItsChallanAndListed()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        Dim org As String = NewOrganisation("Deduction Co")
+        Dim ded As New ClsDLDeductee("", org, False)
+        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
+        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, 5000, 5000, '00011', '0510002', '2026-06-06')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        ' Node "NodeAnnI" of the 26Q tree, then New on the list.
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction("26Q")
+                       End Sub)
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dim newBtn As Object = list.GetType().GetField("_TlsNewTrns", BF).GetValue(list)
+        Dialogs.Answer(Sub() newBtn.PerformClick())
+        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().First()
+        Application.DoEvents()
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim saveBtn As Object = editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor)
+        Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").DroppedDown = True
+                           c("CboDeDeducteeName").SelectedIndex = 1
+                           c("CboDeDeducteeName").DroppedDown = False
+                           c("cmbChlnSerial").SelectedIndex = 1
+                           ' 10% of 60000 is more than the 5000 challan holds: refused.
+                           c("TxtPaymentAmt").Text = "60000"
+                       End Sub)
+        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        Assert.That(saved(), [Is].EqualTo("0"))
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
+        Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("2000"))
+        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        Assert.That(saved(), [Is].EqualTo("1"))
+        Dim row As DataRow = ClsDLDataManager.getTable("select * from DeducteeTransactions2013 where Orgid = '" & org & "'", True, False).Rows(0)
+        Assert.That({row("DeducteeId"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "'"), 20000.0, 2000.0, challan}))
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where TransactionID = '" & row("Transactionid").ToString & "'"), [Is].EqualTo("1"))
+        ' The list opens again with the new row.
+        list = DefaultForm("FrmTransactionParameter")
+        Assert.That(CObj(list.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(1))
     End Sub
 
     <Test>

@@ -348,6 +348,14 @@ Namespace Telerik.WinControls.UI
             DroppedDown = False
         End Sub
 
+        ' The list's items are formatted as it opens.
+        Protected Overrides Sub OnDropDown(e As EventArgs)
+            MyBase.OnDropDown(e)
+            For i = 0 To Items.Count - 1
+                RaiseEvent VisualListItemFormatting(Me, New VisualItemFormattingEventArgs(Items(i)))
+            Next
+        End Sub
+
         Public ReadOnly Property Popup As RadEditorPopupControlBase
             Get
                 Return New RadEditorPopupControlBase(Me)
