@@ -7,6 +7,12 @@ Imports System.Reflection
 Public Class DTests
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
     Private Function NewOrganisation(name As String) As String
         Dim org As New ClsDLOrganization("")
         org.Oname = name
@@ -28,8 +34,6 @@ Public Class DTests
 
     <Test>
     Public Sub Job30_NewDeductionIsSavedAgainstItsChallanAndListed()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
-        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
         Dim org As String = NewOrganisation("Deduction Co")
         Dim ded As New ClsDLDeductee("", org, False)
         ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
@@ -75,6 +79,36 @@ Public Class DTests
         ' The list opens again with the new row.
         list = DefaultForm("FrmTransactionParameter")
         Assert.That(CObj(list.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(1))
+    End Sub
+
+    <Test>
+    Public Sub Job33_FDInterestPageOpensTheUsersListAndSavesAnFD()
+        Dim org As String = NewOrganisation("Zaltarel Bank Pune")
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.GroupName = "ZALTAREL BANK"
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.UpdateFDInterestMenu()
+                       End Sub)
+        Dim tree As TreeView = regular.RadTreeView9
+        Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes(0), MouseButtons.Left, 1, 0, 0)}))
+        Dim list As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
+        Dim newBtn As Object = list.GetType().GetField("_TlsNewChln", BF).GetValue(list)
+        Dialogs.Answer(Sub() newBtn.PerformClick())
+        Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+        Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                                      c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
+                                      c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"
+                                      c("cmbTDSApplicable").SelectedIndex = 1
+                                      c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31)
+                                      c("txtFDAmount").Text = "100000" : c("txtMaturityAmt").Text = "107000"
+                                      c("txtPayablePeriod").Text = "1" : c("txtInterestPaid").Text = "7000"
+                                      fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick()
+                                  End Sub)
+        Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778"))
     End Sub
 
     <Test>

@@ -450,6 +450,11 @@ Partial Public Class FrmRegular
         Me.Text = sProdName & "-" & gCurrentOrgName & " -" & " Payee / Deductee Details"
     End Sub
 
+    ' The trees of the FD-interest page open the FD-interest users' list (new entries start there).
+    Private Sub RadTreeView9_NodeMouseClick(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.RadTreeViewEventArgs) Handles RadTreeView9.NodeMouseClick, RadTreeView10.NodeMouseClick
+        OpenDeducteeTransactionFDIUsers()
+    End Sub
+
     Sub OpenDeducteeTransactionFDIUsers(Optional ByVal FormName As String = "")
         If Me.PnlMain.Controls.Count > 0 Then
             Dim IsDeducteeMasterExist As Boolean
