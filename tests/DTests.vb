@@ -7,6 +7,12 @@ Imports System.Reflection
 Public Class DTests
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
+    <SetUp>
+    Public Sub DatesAsTheProgramSetsThem()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+    End Sub
+
     Private Function NewOrganisation(name As String) As String
         Dim org As New ClsDLOrganization("")
         org.Oname = name
@@ -14,12 +20,130 @@ Public Class DTests
         Return ClsDLOrganization.NeworgID.ToString()
     End Function
 
+    Private ReadOnly Program As Assembly = GetType(QUAMEFEN.FrmRegular).Assembly
+
+    Private Sub SetGlobal(name As String, value As Object)
+        Program.GetType("QUAMEFEN.modCommon").GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(Nothing, value)
+    End Sub
+
+    ' The program's default instance of a form (My.Forms), as its own code reaches it.
+    Private Function DefaultForm(name As String) As Object
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Return forms.GetType().GetProperty(name).GetValue(forms)
+    End Function
+
     <Test>
-    Public Sub Job30_AnnexureIListOfANewOrganisationIsEmpty()
-        ' FrmTransactionParameter.FillDGV reads the quarter's deductee rows page by page.
-        Dim ds As DataSet = ClsDLDataManager.GetAnnexureData(NewOrganisation("Annexure I Co"), 1, 2026, "26Q", 0, 1, 24)
-        Assert.That(ds.Tables.Count, [Is].GreaterThan(0))
-        Assert.That(ds.Tables(ds.Tables.Count - 1).Rows.Count, [Is].LessThanOrEqualTo(1))
+    Public Sub Job30_NewDeductionIsSavedAgainstItsChallanAndListed()
+        Dim org As String = NewOrganisation("Deduction Co")
+        Dim ded As New ClsDLDeductee("", org, False)
+        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
+        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, 5000, 5000, '00011', '0510002', '2026-06-06')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        ' Node "NodeAnnI" of the 26Q tree, then New on the list.
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction("26Q")
+                       End Sub)
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dim newBtn As Object = list.GetType().GetField("_TlsNewTrns", BF).GetValue(list)
+        Dialogs.Answer(Sub() newBtn.PerformClick())
+        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().First()
+        Application.DoEvents()
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim saveBtn As Object = editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor)
+        Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").DroppedDown = True
+                           c("CboDeDeducteeName").SelectedIndex = 1
+                           c("CboDeDeducteeName").DroppedDown = False
+                           c("cmbChlnSerial").SelectedIndex = 1
+                           ' 10% of 60000 is more than the 5000 challan holds: refused.
+                           c("TxtPaymentAmt").Text = "60000"
+                       End Sub)
+        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        Assert.That(saved(), [Is].EqualTo("0"))
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
+        Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("2000"))
+        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        Assert.That(saved(), [Is].EqualTo("1"))
+        Dim row As DataRow = ClsDLDataManager.getTable("select * from DeducteeTransactions2013 where Orgid = '" & org & "'", True, False).Rows(0)
+        Assert.That({row("DeducteeId"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "'"), 20000.0, 2000.0, challan}))
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where TransactionID = '" & row("Transactionid").ToString & "'"), [Is].EqualTo("1"))
+        ' The list opens again with the new row.
+        list = DefaultForm("FrmTransactionParameter")
+        Assert.That(CObj(list.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(1))
+    End Sub
+
+    <Test>
+    Public Sub Job32_DeductionsAreExportedToTheSheetTheImportReads()
+        Dim org As String = NewOrganisation("Export Deductions Co")
+        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 3000, 3000)", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
+        ' The list keeps the quarter's rows for "export with data".
+        Dim list As New QUAMEFEN.FrmTransactionParameter
+        Dialogs.Answer(Sub() list.Show())
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DeductionExport")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        ' ExportWithDataToolStripMenuItem_Click -> ExportEmpFile -> FillEmpinExcel (the folder dialog left out).
+        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "26Q"}))
+        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET26Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
+        Assert.That(sheet.Rows.Count, [Is].EqualTo(1))
+        Assert.That(Convert.ToString(sheet.Rows(0)("Deductee Name")), [Is].EqualTo("RAVI SHARMA"))
+        ' The sheet goes back in as TstrBtnImport_Click hands it to the import screen.
+        ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
+        Dim ds As DataSet = sheet.DataSet
+        sheet.TableName = "DeducteeTransactions2013"
+        ds.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '26Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
+        Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = ds, .sImpType = "TRANSACTION"}
+        Dialogs.Answer(Sub()
+                           import.Show()
+                           CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick()
+                       End Sub)
+        Assert.That(ClsDLDataManager.GetScalarValue("select PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "' and DeducteeId = '" & dedId & "'"), [Is].EqualTo("30000"))
+    End Sub
+
+    <Test>
+    Public Sub Job33_FDInterestPageOpensTheUsersListAndSavesAnFD()
+        Dim org As String = NewOrganisation("Zaltarel Bank Pune")
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.GroupName = "ZALTAREL BANK"
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.UpdateFDInterestMenu()
+                       End Sub)
+        Dim tree As TreeView = regular.RadTreeView9
+        Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes(0), MouseButtons.Left, 1, 0, 0)}))
+        Dim list As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
+        Dim newBtn As Object = list.GetType().GetField("_TlsNewChln", BF).GetValue(list)
+        Dialogs.Answer(Sub() newBtn.PerformClick())
+        Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+        Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                                      c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
+                                      c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"
+                                      c("cmbTDSApplicable").SelectedIndex = 1
+                                      c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31)
+                                      c("txtFDAmount").Text = "100000" : c("txtMaturityAmt").Text = "107000"
+                                      c("txtPayablePeriod").Text = "1" : c("txtInterestPaid").Text = "7000"
+                                      fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick()
+                                  End Sub)
+        Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778"))
     End Sub
 
     <Test>
