@@ -13,6 +13,7 @@
 '   <tan no="" name="" category="" state=""/><certificate tan="" pan="" section="" fy="" number=""/></portal>
 '   challanstatus: Type User Pwd FinYear Form Qtr <xml><Row>BSRCode DateOfDeposit ChallanAmount ChallanNo</Row></xml> TAN challanstatus -> ChallanStatus.txt
 '   certificate197validation: Type User Pwd FinYear Form Qtr <xml><Row>DeducteePAN SectionCode</Row></xml> TAN ... -> Certificate197Validation.txt
+'   viewBin:       Type TAN Form AIN FromMonth FromYear ToMonth ToYear <xml><ChallanNo ID="" Value=""/></xml> viewBin -> ViewBin.txt (<bin> records)
 Imports System.Globalization
 Imports System.IO
 Imports System.Xml.Linq
@@ -70,6 +71,7 @@ Module Program
                 Case "aadharlinkstatus" : AadhaarLink(args)
                 Case "challanstatus" : ChallanStatus(args)
                 Case "certificate197validation" : Certificate197(args)
+                Case "viewbin" : ViewBin(args)
                 Case Else
                     If args.Length = 7 Then
                         DownloadCsi(args)
@@ -234,6 +236,24 @@ Module Program
             result.Add(New XElement("row", New XElement("ChallanNo", r.Element("ChallanNo").Value.Trim()), New XElement("Status", status)))
         Next
         File.WriteAllText(Path.Combine(Folder, "ChallanStatus.txt"), result.ToString())
+    End Sub
+
+    ''' Book-entry (BIN) view: each challan sent (<ChallanNo ID="" Value=""/>) against the BIN records of the TAN and AIN
+    ''' (<bin tan="" ain="" month="Jul" year="2025" challan="" amount=""/>) of the months asked, by number and amount.
+    Private Sub ViewBin(args As String())
+        Dim tan As String = args(1).Trim(), ain As String = args(3).Trim()
+        Dim month As Func(Of String, String, Date) = Function(m, y) Date.ParseExact("01 " & m.Trim() & " " & y.Trim(), "dd MMM yyyy", CultureInfo.InvariantCulture)
+        Dim fromDate As Date = month(args(4), args(5)), toDate As Date = month(args(6), args(7))
+        Dim bins = Portal.Elements("bin").Where(Function(b) String.Equals(Attr(b, "tan"), tan, StringComparison.OrdinalIgnoreCase) AndAlso Attr(b, "ain") = ain AndAlso
+                                                   month(Attr(b, "month"), Attr(b, "year")) >= fromDate AndAlso month(Attr(b, "month"), Attr(b, "year")) <= toDate).ToList()
+        Dim result As New XElement("xml")
+        For Each c In XElement.Parse(args(8)).Elements("ChallanNo")
+            Dim no As String = Attr(c, "ID"), amt As Decimal = Decimal.Parse(If(Attr(c, "Value") = "", "0", Attr(c, "Value")), CultureInfo.InvariantCulture)
+            Dim bin = bins.FirstOrDefault(Function(b) Attr(b, "challan") = no AndAlso Decimal.Parse(Attr(b, "amount"), CultureInfo.InvariantCulture) = amt)
+            Dim quarter As String = If(bin Is Nothing, "", "Q" & ((month(Attr(bin, "month"), Attr(bin, "year")).Month + 8) Mod 12 \ 3 + 1))
+            result.Add(New XElement("ChallanDetail", New XElement("ChallanNo", no), New XElement("Quarter", quarter), New XElement("Status", If(bin Is Nothing, "Not Matched", "Matched"))))
+        Next
+        File.WriteAllText(Path.Combine(Folder, "ViewBin.txt"), result.ToString())
     End Sub
 
     ''' Lower-deduction certificates (section 197) on record for each PAN and section sent.
