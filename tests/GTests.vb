@@ -164,13 +164,13 @@ Public Class GTests
         Assert.That(grid.Item(4, 0).Value.ToString.Trim, [Is].EqualTo("MEERA NAIR"))
         grid.Item(0, 0).Value = True
         Dim outbox As String = If(Configuration.ConfigurationManager.AppSettings("MailOutFolder"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox"))
-        Dim before As Integer = If(IO.Directory.Exists(outbox), IO.Directory.GetDirectories(outbox).Length, 0)
+        Dim before As String() = If(IO.Directory.Exists(outbox), IO.Directory.GetDirectories(outbox), New String() {})
         ' Mail (Button6 -> MailFiles), with the window hidden: Mono's DataGridView fails to repaint
         ' while a message box disables the window.
         f.Hide()
         Dialogs.Answer(Sub() f.GetType().GetMethod("MailFiles", BF).Invoke(f, {grid}), DialogResult.Yes)
         ' Only the payee found in the deductee master, with an e-mail address, is mailed.
-        Dim sent = IO.Directory.GetDirectories(outbox).OrderBy(Function(d) IO.Directory.GetCreationTime(d)).Skip(before).ToList
+        Dim sent = IO.Directory.GetDirectories(outbox).Except(before).ToList
         Assert.That(sent.Count, [Is].EqualTo(1))
         Assert.That(IO.File.ReadAllText(IO.Path.Combine(sent(0), "message.txt")), Does.Contain("To: meera@example.in"))
         Assert.That(IO.File.Exists(IO.Path.Combine(sent(0), "ABCPN1234M_Q1_2026-27.pdf")), [Is].True)
@@ -212,6 +212,7 @@ Public Class GTests
     Public Sub Job46_TracesConverterIsUnpackedAndStarted()
         OpenOrganisation("Converter Co")
         ' The program is started from its own folder, where java.exe is found.
+        Dim cwd As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         Dim folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TRACESPDFUtility-Releasev22")
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
@@ -220,15 +221,20 @@ Public Class GTests
         Dialogs.Answer(Sub() workspace.GetType().GetMethod("OpenForthLink", BF).Invoke(workspace, {"26Q"}))
         Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
         Dim told = Dialogs.Answer(Sub() CType(Member(f, "ToolStripButton3"), ToolStripItem).PerformClick())
+        Environment.CurrentDirectory = cwd
         Assert.That(told, [Is].Empty)
         Assert.That(IO.File.Exists(IO.Path.Combine(folder, "pdf_generation_utility.exe")), [Is].True)
         ' The utility runs in its own process: end it.
         Dim started As New List(Of Integer)
-        For Each d In IO.Directory.GetDirectories("/proc").Where(Function(x) IO.Path.GetFileName(x).All(AddressOf Char.IsDigit))
-            Try
-                If IO.File.ReadAllText(d & "/cmdline").Replace("\"c, "/"c).Contains(folder & "/pdf_generation_utility.exe") Then started.Add(CInt(IO.Path.GetFileName(d)))
-            Catch ex As IO.IOException
-            End Try
+        For wait As Integer = 1 To 50
+            For Each d In IO.Directory.GetDirectories("/proc").Where(Function(x) IO.Path.GetFileName(x).All(AddressOf Char.IsDigit))
+                Try
+                    If IO.File.ReadAllText(d & "/cmdline").Replace("\"c, "/"c).Contains(folder & "/pdf_generation_utility.exe") Then started.Add(CInt(IO.Path.GetFileName(d)))
+                Catch ex As IO.IOException
+                End Try
+            Next
+            If started.Count > 0 Then Exit For
+            Threading.Thread.Sleep(100)
         Next
         Assert.That(started, [Is].Not.Empty)
         For Each id In started
