@@ -2,7 +2,7 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.IO
 
-' Online services (jobs 10, 19, 20, 26, 31, 57, 58, 70-74): the program's own dialogs, which start the helper
+' Online services (jobs 10, 19, 20, 31, 57, 58, 72, 73): the program's own dialogs, which start the helper
 ' GetCsiApp.exe from the program folder (Application.StartupPath, here the test runner's folder) and read the
 ' files it writes there. The helper is the stand-in of stubs/GetCsiApp; its portal records are written here.
 <TestFixture>
@@ -25,8 +25,7 @@ Public Class HTests
             "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
             "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='1' type='R' rrr='123456789012345'/>" &
             "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/>" &
-            "<bin tan='PNEA12345B' ain='1234567' month='Aug' year='2026' challan='00021' amount='5000'/><bin tan='PNEA12345B' ain='1234567' month='Aug' year='2026' challan='00022' amount='700'/></portal>"))
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/></portal>"))
     End Sub
 
     Private Sub Place(name As String, data As Byte())
@@ -194,41 +193,23 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
-        Dim org As String = OpenReturn("PNEA12345B", "24Q", 2025, 2)
-        ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
-        GetType(QUAMEFEN.frmCSIDownload).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentTaNNo", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Nothing, "PNEA12345B")
+    Public Sub Job72_TracesChallanStatusIsWrittenToTheChallans()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
         Dim ids As New List(Of String)
-        For Each c In {New Object() {"00021", 5000D}, New Object() {"00022", 7000D}}
-            Dim challan As New ClsDLChallan(org, 2025, 8)
-            challan.FormCode = "24Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
-            challan.DateDeposit = New Date(2025, 8, 7) : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1))
+        For Each c In {New Object() {"00011", 15000D}, New Object() {"00012", 4000D}}
+            Dim challan As New ClsDLChallan(org, 2025, 6)
+            challan.FormCode = "26Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
+            challan.DateDeposit = New Date(2025, 6, 5) : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
             Assert.That(challan.saveChallan("admin", ""), [Is].True)
-            ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', " & (ids.Count + 1) & ")", False)
             ids.Add(challan.ChallanID)
         Next
-        Dim f As New QUAMEFEN.FrmChallanParameter
+        ' as FrmTracesAccount (request "Challan Status") hands them on
+        Dim f As New QUAMEFEN.FrmChallan With {.tOrgidP = org, .FinYear = "2025-26", .FormType = "26Q", .TanNo = "PNEA12345B", .UserID = "PNEA12345B", .Pwd = "Tr@ces1", .Qtr = "Q1"}
         f.Show()
-        ' the BIN view dialog opens with the year the code gives every quarter (FY + 1); it is submitted as it comes
-        Dim answer As New Timer With {.Interval = 200}
-        AddHandler answer.Tick, Sub()
-                                    For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If d.Text = "BIN View" AndAlso d.Visible Then
-                                            Dim submit = d.Controls.OfType(Of Control)().First(Function(b) b.Text = "Submit")
-                                            If submit.Enabled Then CType(submit, Object).PerformClick()
-                                        ElseIf d.Modal AndAlso d.Visible Then
-                                            d.DialogResult = DialogResult.OK
-                                        End If
-                                    Next
-                                End Sub
-        answer.Start()
-        Try
-            CType(f.GetType().GetProperty("BtnBinView", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), Object).PerformClick()
-        Finally
-            answer.Stop()
-        End Try
+        Assert.That(WaitFor(Function() CType(Find(f, "DgvPanList"), Object).RowCount = 2), [Is].True)
+        Dialogs.Answer(Sub() CType(Find(f, "btnPanvarify"), Object).PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(0) & "'"), [Is].EqualTo("Matched"))
-        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(1) & "'"), [Is].EqualTo("Unmatched"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(1) & "'"), [Is].EqualTo("Amount Mismatch"), "same bank and day, other amount")
         f.Close()
     End Sub
 End Class

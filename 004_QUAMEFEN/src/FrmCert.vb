@@ -202,7 +202,7 @@ Public Class FrmCert
 
         Dim ps As ProcessStartInfo = New ProcessStartInfo()
         ps.FileName = Application.StartupPath & "\GetCsiApp.exe"
-        ps.Arguments = QuoteArgument(My.Settings.RequestType) & " " & QuoteArgument(UserID) & " " & QuoteArgument(Pwd) & " " & QuoteArgument(FinYear) & " " & QuoteArgument(FormType) & " " & QuoteArgument(Qtr) & " " & QuoteArgument(Xml) & " " & QuoteArgument(TanNo) & " ""certificate197validation"
+        ps.Arguments = QuoteArgument(My.Settings.RequestType) & " " & QuoteArgument(UserID) & " " & QuoteArgument(Pwd) & " " & QuoteArgument(FinYear) & " " & QuoteArgument(FormType) & " " & QuoteArgument(Qtr) & " " & QuoteArgument(Xml) & " " & QuoteArgument(TanNo) & " ""certificate197validation"""
         Dim p = Process.Start(ps)
         ' This pause gives the helper time to appear in the process list before the wait loop
         ' checks for it.
@@ -330,7 +330,7 @@ Public Class FrmCert
 
                 Dim ps As ProcessStartInfo = New ProcessStartInfo()
                 ps.FileName = Application.StartupPath & "\GetCsiApp.exe"
-                ps.Arguments = QuoteArgument(My.Settings.RequestType) & " " & QuoteArgument(UserID) & " " & QuoteArgument(Pwd) & " " & QuoteArgument(FinYear) & " " & QuoteArgument(FormType) & " " & QuoteArgument(Qtr) & " " & QuoteArgument(postingLoadUrl) & " " & QuoteArgument(TanNo) & " ""certificate197download"
+                ps.Arguments = QuoteArgument(My.Settings.RequestType) & " " & QuoteArgument(UserID) & " " & QuoteArgument(Pwd) & " " & QuoteArgument(FinYear) & " " & QuoteArgument(FormType) & " " & QuoteArgument(Qtr) & " " & QuoteArgument(postingLoadUrl) & " " & QuoteArgument(TanNo) & " ""certificate197download"""
                 ' The download helper is not waited on.
                 Dim p = Process.Start(ps)
             End If

@@ -174,7 +174,7 @@ Public Class FrmChallan
         psi.FileName = Application.StartupPath & "\" & "GetCsiApp.exe"
         ' Order passed: request type, user, password, year, form, quarter, XML payload, TAN, then
         ' challanstatus.
-        psi.Arguments = QuoteArgument(My.Settings.RequestType) & " " & QuoteArgument(UserID) & " " & QuoteArgument(Pwd) & " " & QuoteArgument(FinYear) & " " & QuoteArgument(FormType) & " " & QuoteArgument(Qtr) & " " & QuoteArgument(p) & " " & QuoteArgument(TanNo) & " ""challanstatus"
+        psi.Arguments = QuoteArgument(My.Settings.RequestType) & " " & QuoteArgument(UserID) & " " & QuoteArgument(Pwd) & " " & QuoteArgument(FinYear) & " " & QuoteArgument(FormType) & " " & QuoteArgument(Qtr) & " " & QuoteArgument(p) & " " & QuoteArgument(TanNo) & " ""challanstatus"""
         Dim pro As Process = Process.Start(psi)
         ' Gives the new process time to show up by name before polling starts.
         Threading.Thread.Sleep(600)

@@ -348,7 +348,11 @@ Partial Public Class FrmChallanParameter
 
         Dim timer1 As New System.Windows.Forms.Timer() With {.Interval = 50}
         Dim _downloadedFile As String = ""
+        Dim state As New ChallanViewBinState With {.progressBar = rProgessbar, .viewButton = btnSubmit, .progressTimer = timer1, .txtTan = txtTan,
+            .formTypeControl = cmbFormType, .txtAin = txtAinText, .ddlFromMonth = cmbFromMonth, .ddlFromYear = cmbFromYear, .ddlToMonth = cmbToMonth,
+            .ddlToYear = cmbToYear, .parentForm = binView, .ownerForm = Me}
         AddHandler btnSubmit.Click, Sub(sender, e)
+                                        state.RunViewBin()
                                     End Sub
         ' These handlers are attached after the initial Checked values are set, so opening the
         ' dialog does not trigger a save.
@@ -356,6 +360,7 @@ Partial Public Class FrmChallanParameter
         AddHandler rbChrome.CheckedChanged, AddressOf BrowserChanged
 
         AddHandler timer1.Tick, Sub(sender, e)
+                                    state.ProgressTimer_Tick(sender, e)
                                 End Sub
 
         binView.Controls.AddRange({cmbFromMonth, cmbFromYear, cmbToMonth, cmbToYear, grpBrowser, btnSubmit, rProgessbar})

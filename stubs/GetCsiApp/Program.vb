@@ -247,10 +247,12 @@ Module Program
         Dim bins = Portal.Elements("bin").Where(Function(b) String.Equals(Attr(b, "tan"), tan, StringComparison.OrdinalIgnoreCase) AndAlso Attr(b, "ain") = ain AndAlso
                                                    month(Attr(b, "month"), Attr(b, "year")) >= fromDate AndAlso month(Attr(b, "month"), Attr(b, "year")) <= toDate).ToList()
         Dim result As New XElement("xml")
-        For Each c In XElement.Parse(args(8)).Elements("ChallanNo")
-            Dim no As String = Attr(c, "ID"), amt As Decimal = Decimal.Parse(If(Attr(c, "Value") = "", "0", Attr(c, "Value")), CultureInfo.InvariantCulture)
+        ' the program puts the list in quotes without escaping its own quotes, so they are gone and it may be split
+        Dim list As String = String.Join(" ", args.Skip(8).Take(args.Length - 9))
+        For Each c As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(list, "ID=""?([^""\s/>]*)""?\s*Value=""?([0-9.]*)")
+            Dim no As String = c.Groups(1).Value, amt As Decimal = Decimal.Parse(If(c.Groups(2).Value = "", "0", c.Groups(2).Value), CultureInfo.InvariantCulture)
             Dim bin = bins.FirstOrDefault(Function(b) Attr(b, "challan") = no AndAlso Decimal.Parse(Attr(b, "amount"), CultureInfo.InvariantCulture) = amt)
-            Dim quarter As String = If(bin Is Nothing, "", "Q" & ((month(Attr(bin, "month"), Attr(bin, "year")).Month + 8) Mod 12 \ 3 + 1))
+            Dim quarter As String = If(bin Is Nothing, "", "Q" & (((month(Attr(bin, "month"), Attr(bin, "year")).Month + 8) Mod 12) \ 3 + 1))
             result.Add(New XElement("ChallanDetail", New XElement("ChallanNo", no), New XElement("Quarter", quarter), New XElement("Status", If(bin Is Nothing, "Not Matched", "Matched"))))
         Next
         File.WriteAllText(Path.Combine(Folder, "ViewBin.txt"), result.ToString())

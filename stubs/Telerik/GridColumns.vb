@@ -50,8 +50,16 @@ Namespace Telerik.WinControls.UI
                 Return DataPropertyName
             End Get
             Set(value As String)
+                Dim changed As Boolean = DataPropertyName <> value
                 DataPropertyName = value
                 If String.IsNullOrEmpty(Name) Then Name = value
+                ' A column given its field after the grid is bound shows that field, as Telerik rebinds it (Mono's grid does not).
+                Dim g = TryCast(DataGridView, RadGridView)
+                If changed AndAlso g IsNot Nothing AndAlso g.DataSource IsNot Nothing Then
+                    Dim source = g.DataSource
+                    g.DataSource = Nothing
+                    g.DataSource = source
+                End If
             End Set
         End Property
 
