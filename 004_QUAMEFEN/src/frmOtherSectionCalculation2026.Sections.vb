@@ -1,6 +1,6 @@
 Option Compare Text
 
-' First page of the section 195 options and the option panel helpers, shared with the other transaction forms (modCommon).
+' First page of the section 195 options and the option panel helpers, as frmOtherSectionCalculation has them.
 Partial Public Class frmOtherSectionCalculation2026
     Inherits Telerik.WinControls.UI.RadForm
 
@@ -18,9 +18,17 @@ Partial Public Class frmOtherSectionCalculation2026
         ShowRadioPage(Me, 2)
     End Sub
 
+    ' First page of the section 195 options, laid out as on frmOtherSectionCalculationRevised.
     Sub Sec195First()
-        ShowSec195FirstPage(Me, tlslblSectionNo, tlslblSectionName)
+        ShowSec195Page(Me, 1)
+        tlslblSectionNo.Text = "Section 195"
+        tlslblSectionName.Text = "(Payment of other sum to a non-resident)"
     End Sub
+
+    ' Rows of the option panel are 18 pixels apart from y 35, as in frmFDICalculation.
+    Function GetNewLocationForControl(ByVal ControlSeqence As Int16) As Int16
+        Return CShort(35 + 18 * (ControlSeqence - 1))
+    End Function
 
     Private SaveDataBeforeClosingCydaRaUsers As Boolean = False
 
