@@ -17,6 +17,16 @@ Namespace Telerik.WinControls.UI
                 MyBase.BackColor = If(value.A < 255, SystemColors.Control, value)
             End Set
         End Property
+        ' Under Mono a dialog disposed inside its own ShowDialog breaks the modal loop and leaves its
+        ' owner disabled; the dialog is ended first and disposed once ShowDialog has returned.
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso Modal AndAlso Visible Then
+                DialogResult = DialogResult.Cancel
+                BeginInvoke(New Action(Sub() Dispose()))
+                Return
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
         Private _element As RadFormElement
         Public ReadOnly Property FormElement As RadFormElement
             Get
