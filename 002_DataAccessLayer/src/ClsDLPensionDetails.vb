@@ -39,13 +39,12 @@ Public Class ClsDLPensionDetails
 	End Function
 
 	''' <summary>
-	''' Loads one employee's record for a year into DSSalary. An empty Empid loads nothing and
-	''' leaves DSSalary with no tables. When no stored row matches, an unsaved row is added with
-	''' a new GUID Salaryid and RecordFlag "O".
+	''' Loads one employee's record for a year into DSSalary (an empty Empid, a new entry, finds
+	''' none). When no stored row matches, an unsaved row is added with a new GUID Salaryid and
+	''' RecordFlag "O".
 	''' </summary>
 	Public Sub New(ByVal Empid As String, ByVal finyear As Integer, Optional Revised As Boolean = False)
 
-		If Empid <> "" Then
 			If Not Revised Then
 				' Only rows with fld1a above 0 are taken from the unrevised table; the revised
 				' query has no such filter.
@@ -79,7 +78,6 @@ Public Class ClsDLPensionDetails
 				newSalaryPart(Revised)
 			End If
 
-		End If
 	End Sub
 
 	''' <summary>

@@ -221,7 +221,7 @@ Partial Public Class ClsSalaryCalculation
                                     End If
                                 End If
                             Else
-                                Dim dtMonthlySalaryElement As DataTable = ClsDLDataManager.ReturnDT("SELECT BasicSalary, DearnessAllowanceInTerms, CommissionTurnoverPercentage, PeriodTypeId FROM ScheduleSSalaryDetail WHERE ScheduleSId='" & ParentRefId & "'")
+                                Dim dtMonthlySalaryElement As DataTable = ClsDLDataManager.ReturnDT("SELECT BasicSalary, DearnessAllowanceInTerms, CommissionTurnoverPercentage, PeriodTypeId FROM ScheduleSSalaryDetail WHERE ScheduleSId='" & ParentRefId & "' AND PeriodTypeId > 0 ORDER BY PeriodTypeId")
                                 Dim SumOfAllSalaryElement As Double = 0
                                 HouseRentAllowance = ClsDLDataManager.ReturnDT("SELECT ahr.* FROM AllowanceHouseRent ahr INNER JOIN PeriodType pt on ahr.PeriodTypeId=pt.ID WHERE AllowanceHouseRentSummaryId=" &
                                                                                 "(SELECT ID FROM AllowanceHouseRentSummary WHERE ParentRefId='" & ParentRefId & "') AND PeriodTypeID>0 " &

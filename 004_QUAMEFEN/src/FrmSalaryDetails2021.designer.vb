@@ -1911,13 +1911,14 @@ Partial Public Class FrmSalaryDetails2021
         Me.Label5.SetBounds(10, 929, 160, 22)
         Me.Panel8.Controls.Add(Me.btnSalaryDetails)
         Me.btnSalaryDetails.Text = "Salary Details"
-        Me.btnSalaryDetails.SetBounds(195, 929, 100, 22)
+        Me.btnSalaryDetails.SetBounds(577, 11, 88, 22)
         Me.Panel8.Controls.Add(Me.btnAllowances)
         Me.btnAllowances.Text = "Allowances"
-        Me.btnAllowances.SetBounds(380, 929, 100, 22)
+        Me.btnAllowances.SetBounds(484, 78, 88, 22)
+        Me.btnAllowances.BringToFront()
         Me.Panel8.Controls.Add(Me.btnPerquisite)
         Me.btnPerquisite.Text = "Perquisite"
-        Me.btnPerquisite.SetBounds(565, 929, 100, 22)
+        Me.btnPerquisite.SetBounds(577, 33, 88, 22)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         CType(Me.TxtFld1a, System.ComponentModel.ISupportInitialize).EndInit()

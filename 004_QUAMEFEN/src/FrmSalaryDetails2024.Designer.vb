@@ -1930,13 +1930,14 @@ Partial Class FrmSalaryDetails2024
         Me.Label5.SetBounds(565, 901, 160, 22)
         Me.Panel8.Controls.Add(Me.btnSalaryDetails)
         Me.btnSalaryDetails.Text = "Salary Details"
-        Me.btnSalaryDetails.SetBounds(10, 929, 100, 22)
+        Me.btnSalaryDetails.SetBounds(577, 11, 88, 22)
         Me.Panel8.Controls.Add(Me.btnAllowances)
         Me.btnAllowances.Text = "Allowances"
-        Me.btnAllowances.SetBounds(195, 929, 100, 22)
+        Me.btnAllowances.SetBounds(484, 78, 88, 22)
+        Me.btnAllowances.BringToFront()
         Me.Panel8.Controls.Add(Me.btnPerquisite)
         Me.btnPerquisite.Text = "Perquisite"
-        Me.btnPerquisite.SetBounds(380, 929, 100, 22)
+        Me.btnPerquisite.SetBounds(577, 33, 88, 22)
         Me.Panel8.Controls.Add(Me.RadLabel15)
         Me.RadLabel15.Text = "Rad Label 15"
         Me.RadLabel15.SetBounds(565, 929, 160, 22)

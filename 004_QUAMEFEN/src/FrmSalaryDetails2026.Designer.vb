@@ -2064,13 +2064,14 @@ Partial Class FrmSalaryDetails2026
         Me.Label5.SetBounds(195, 901, 160, 22)
         Me.Panel8.Controls.Add(Me.btnSalaryDetails)
         Me.btnSalaryDetails.Text = "Salary Details"
-        Me.btnSalaryDetails.SetBounds(380, 901, 100, 22)
+        Me.btnSalaryDetails.SetBounds(577, 11, 88, 22)
         Me.Panel8.Controls.Add(Me.btnAllowances)
         Me.btnAllowances.Text = "Allowances"
-        Me.btnAllowances.SetBounds(565, 901, 100, 22)
+        Me.btnAllowances.SetBounds(484, 78, 88, 22)
+        Me.btnAllowances.BringToFront()
         Me.Panel8.Controls.Add(Me.btnPerquisite)
         Me.btnPerquisite.Text = "Perquisite"
-        Me.btnPerquisite.SetBounds(10, 929, 100, 22)
+        Me.btnPerquisite.SetBounds(577, 33, 88, 22)
         Me.Panel8.Controls.Add(Me.cmbSpeciNonSpeci)
         Me.cmbSpeciNonSpeci.SetBounds(195, 929, 160, 22)
         Me.Panel8.Controls.Add(Me.RadLabel16)

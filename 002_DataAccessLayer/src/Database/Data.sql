@@ -510,11 +510,11 @@ INSERT INTO [PeriodType] ([ID], [Name]) VALUES
     (12, N'March')
 GO
 -- Drop-down look-ups of the salary-detail screens: ID = list position, 0 = not chosen; meanings from the computations.
--- CityType (HRA exemption: 1 = 50% city, 2 = 40% city, 0 = none).
+-- CityType (HRA exemption: 1 = 50% city, 2 = 40% city, 0 = none); the HRA screen enables a month by these names.
 INSERT INTO [CityType] ([ID], [Name]) VALUES
-    (0, N'--Select--'),
-    (1, N'Metro city (Delhi, Mumbai, Kolkata, Chennai)'),
-    (2, N'Other city')
+    (0, N'Select'),
+    (1, N'Metro'),
+    (2, N'Others')
 GO
 -- CityPopulation (rent-free accommodation value, NonGovEmpCalculationY cases 1-6), listed by [Order].
 INSERT INTO [CityPopulation] ([ID], [Name], [Order]) VALUES
