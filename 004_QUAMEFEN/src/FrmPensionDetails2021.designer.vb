@@ -1490,8 +1490,7 @@ Partial Class FrmPensionDetails2021
         Me.CommandBarButton1.Text = "Attach Files"
         Me.Panel3.Controls.Add(Me.Button3)
         Me.Button3.Text = "..."
-        Me.Button3.SetBounds(665, 2, 30, 20)
-        Me.Button3.BringToFront()
+        Me.Button3.SetBounds(10, 3, 90, 22)
         Me.Panel8.Controls.Add(Me.RadLabel337A)
         Me.RadLabel337A.Text = "Rad Label 337A"
         Me.RadLabel337A.SetBounds(380, 489, 160, 22)
