@@ -366,7 +366,7 @@ Partial Public Class FrmDeducteeMaster
     ''' Shows the groups for the chosen deductee type. For anything but employee, residency is set
     ''' again from cmbresStatus further down.
     ''' </summary>
-    Private Sub RadioButtonRecipientandemp_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RadioButtonRecipientandemp_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RdbEmployee.CheckedChanged, RdbRecipient.CheckedChanged, RdbRecipientandemp.CheckedChanged, Rdb15GH.CheckedChanged
         If RdbRecipient.Checked = True Then
             CheckValidationFor_Desig = True
             GroupBoxEmployeeInfo.Visible = False
