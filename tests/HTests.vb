@@ -25,7 +25,8 @@ Public Class HTests
             "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
             "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='1' type='R' rrr='123456789012345'/>" &
             "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/></portal>"))
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/>" &
+            "<bin tan='PNEA12345B' ain='1234567' month='Aug' year='2026' challan='00021' amount='5000'/><bin tan='PNEA12345B' ain='1234567' month='Aug' year='2026' challan='00022' amount='700'/></portal>"))
     End Sub
 
     Private Sub Place(name As String, data As Byte())
@@ -136,5 +137,98 @@ Public Class HTests
                            WaitFor(Function() f.RRRNumber <> "")
                        End Sub)
         Assert.That(f.RRRNumber, [Is].EqualTo("123456789012345"), "the statement of Q1, the quarter before")
+    End Sub
+
+    <Test>
+    Public Sub Job58_ValidatedReturnIsUploadedAndGetsTheNextToken()
+        OpenReturn("PNEA12345B", "26Q", 2025, 2)
+        Dim fvu As String = Path.Combine(Path.GetTempPath(), "26Q_Q2.fvu")
+        File.WriteAllText(fvu, "FH^NS1^R^14122026^1^D^PNEA12345B^1^^^^^^^^^^^^")
+        Dim f As New QUAMEFEN.frmFvuFileUpload
+        f.Show()
+        Assert.That(Find(f, "txtUserId").Text, [Is].EqualTo("PNEA12345B"))
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        Find(f, "txtFile").Text = fvu
+        Dialogs.Answer(Sub() CType(Find(f, "btnUpload"), Button).PerformClick())
+        Assert.That(Find(f, "lblStatus").Text, [Is].EqualTo("Return uploaded successfully. Token number: 123456789012346"))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job31_Section194NRateComesFromThePortalAfterTheOtp()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/iec/"
+        free.Stop()
+        Dim records As String = Path.Combine(Path.GetTempPath(), "eportal194n")
+        Directory.CreateDirectory(records)
+        File.WriteAllText(Path.Combine(records, "records.xml"), "<portal><pan no='ABCPD1234E' mobile='9876543210' itrFiled='false'/></portal>")
+        File.Delete(Path.Combine(records, "sms.txt"))
+        Dim portal As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EPortal.exe") & """ " & url & " """ & Path.Combine(records, "records.xml") & """") With {.UseShellExecute = False})
+        Try
+            Assert.That(WaitFor(Function()
+                                    Try
+                                        Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
+                                            Return True
+                                        End Using
+                                    Catch ex As Net.Sockets.SocketException
+                                        Return False
+                                    End Try
+                                End Function), [Is].True, "the stand-in portal listens")
+            ' the form's address, from the setting EportalUrl, points at the stand-in portal (settings are read-only once read)
+            Dim f As New QUAMEFEN.frmVerify194NApplicability
+            f.GetType().GetField("EportalUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, url)
+            f.Show()
+            Find(f, "txtPAN").Text = "ABCPD1234E"
+            Find(f, "txtMobile").Text = "9876543210"
+            CType(Find(f, "chkAgree"), Object).Checked = True
+            Assert.That(Dialogs.Answer(Sub() CType(Find(f, "btnContinue"), Object).PerformClick()), [Is].Empty)
+            Dim otp As String = File.ReadAllText(Path.Combine(records, "sms.txt")).Trim.Split(" "c).Last
+            Find(f, "txtOTP").Text = otp
+            CType(Find(f, "btnSubmit"), Object).PerformClick()
+            Assert.That(Find(f, "lblStatus").Text, Does.StartWith("Returns of income not filed for the three preceding years: TDS is deductible at 2%"))
+            f.Close()
+        Finally
+            portal.Kill()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
+        Dim org As String = OpenReturn("PNEA12345B", "24Q", 2025, 2)
+        ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
+        GetType(QUAMEFEN.frmCSIDownload).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentTaNNo", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Nothing, "PNEA12345B")
+        Dim ids As New List(Of String)
+        For Each c In {New Object() {"00021", 5000D}, New Object() {"00022", 7000D}}
+            Dim challan As New ClsDLChallan(org, 2025, 8)
+            challan.FormCode = "24Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
+            challan.DateDeposit = New Date(2025, 8, 7) : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1))
+            Assert.That(challan.saveChallan("admin", ""), [Is].True)
+            ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', " & (ids.Count + 1) & ")", False)
+            ids.Add(challan.ChallanID)
+        Next
+        Dim f As New QUAMEFEN.FrmChallanParameter
+        f.Show()
+        ' the BIN view dialog opens with the year the code gives every quarter (FY + 1); it is submitted as it comes
+        Dim answer As New Timer With {.Interval = 200}
+        AddHandler answer.Tick, Sub()
+                                    For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        If d.Text = "BIN View" AndAlso d.Visible Then
+                                            Dim submit = d.Controls.OfType(Of Control)().First(Function(b) b.Text = "Submit")
+                                            If submit.Enabled Then CType(submit, Object).PerformClick()
+                                        ElseIf d.Modal AndAlso d.Visible Then
+                                            d.DialogResult = DialogResult.OK
+                                        End If
+                                    Next
+                                End Sub
+        answer.Start()
+        Try
+            CType(f.GetType().GetProperty("BtnBinView", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), Object).PerformClick()
+        Finally
+            answer.Stop()
+        End Try
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(0) & "'"), [Is].EqualTo("Matched"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(1) & "'"), [Is].EqualTo("Unmatched"))
+        f.Close()
     End Sub
 End Class
