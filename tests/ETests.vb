@@ -19,20 +19,25 @@ Public Class ETests
         Settings("gCurrentOrgID") = org
         Settings("G_DeducteeID") = ""
         Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2026)
+        ' Salary is entered in the 24Q workspace, where the search lists employees (deductee type 2).
+        Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFormCode", BF).SetValue(Nothing, "24Q")
         Return emp
     End Function
 
     ''' <summary>Picks the first employee that the salary screen's search (FrmSearchDeductee) lists.</summary>
     Private Shared Sub PickFirstEmployee(ByVal openSearch As Action)
-        Dim watcher As New Timer With {.Interval = 100}
+        Dim watcher As New Timer With {.Interval = 100}, ticks As Integer = 0
         AddHandler watcher.Tick,
             Sub()
+                ticks += 1
                 For Each s As QUAMEFEN.FrmSearchDeductee In Application.OpenForms.OfType(Of QUAMEFEN.FrmSearchDeductee)().ToList()
                     Dim grid = CType(s.Controls.Find("Dgv_Deductee", True)(0), Telerik.WinControls.UI.RadGridView)
                     If grid.Rows.Count > 0 Then
                         watcher.Stop()
                         grid.Rows(0).IsCurrent = True : grid.Rows(0).IsSelected = True
                         CType(s.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("ToolStripButton2").PerformClick()
+                    ElseIf ticks > 100 Then
+                        s.Close()
                     End If
                 Next
             End Sub

@@ -113,10 +113,6 @@ Partial Public Class frmOtherSectionCalculation2013Revised
         Label31.Text = dt1("SectionText6")
 
     End Sub
-    ''' <summary>Top of the option row with the given 1-based sequence: rows 18 pixels apart from 35 (as frmFDICalculation).</summary>
-    Function GetNewLocationForControl(ByVal ControlSeqence As Int16) As Int16
-        Return 35 + 18 * (ControlSeqence - 1)
-    End Function
     ''' <summary>Section code of a row of the new-section pop-up grid (column "2025", else the first data column).</summary>
     Private Function PopupSectionOf(ByVal row As Telerik.WinControls.UI.GridViewRowInfo) As String
         If row.Cells.Count < 2 Then Return ""

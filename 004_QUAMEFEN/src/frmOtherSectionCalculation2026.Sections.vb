@@ -25,11 +25,6 @@ Partial Public Class frmOtherSectionCalculation2026
         tlslblSectionName.Text = "(Payment of other sum to a non-resident)"
     End Sub
 
-    ' Rows of the option panel are 18 pixels apart from y 35, as in frmFDICalculation.
-    Function GetNewLocationForControl(ByVal ControlSeqence As Int16) As Int16
-        Return CShort(35 + 18 * (ControlSeqence - 1))
-    End Function
-
     Private SaveDataBeforeClosingCydaRaUsers As Boolean = False
 
     Sub RearrangeSerialNumbers(ByVal firstIndex As Integer, ByRef serials As String)

@@ -19,10 +19,15 @@ Namespace Telerik.WinControls.UI
         End Property
         ' Under Mono a dialog disposed inside its own ShowDialog breaks the modal loop and leaves its
         ' owner disabled; the dialog is ended first and disposed once ShowDialog has returned.
+        ' A result already given (a dialog disposed while it closes) is kept.
+        Private _disposeWhenHidden As Boolean
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing AndAlso Modal AndAlso Visible Then
-                DialogResult = DialogResult.Cancel
-                BeginInvoke(New Action(Sub() Dispose()))
+                If DialogResult = DialogResult.None Then DialogResult = DialogResult.Cancel
+                If Not _disposeWhenHidden Then
+                    _disposeWhenHidden = True
+                    AddHandler VisibleChanged, Sub() If Not Visible Then BeginInvoke(New Action(Sub() Dispose()))
+                End If
                 Return
             End If
             MyBase.Dispose(disposing)
