@@ -115,6 +115,7 @@ Public Class StartTests
         Assert.That(f.Controls.Find("txtCity", True)(0).Text, [Is].EqualTo("CHENNAI"))
         Assert.That(f.Controls.Find("txtmobph", True)(0).Text, [Is].EqualTo("9840000000"))
         f.Dispose()
+        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "XML", "UserInformation.xml"))
     End Sub
 
     <Test>
