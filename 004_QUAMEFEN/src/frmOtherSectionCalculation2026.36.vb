@@ -458,6 +458,7 @@ Partial Public Class frmOtherSectionCalculation2026
                    ' Enter sets the combo's Text, while a checkbox click sets SelectedItem. Both
                    ' read SecCode from the chosen row.
                    Dim modifiedSection = gv.CurrentRow.Cells("SecCode").Value.ToString
+                   SecCode2026 = modifiedSection
                    cmbOtherSectionCode.Text = modifiedSection
                    ' OK—commit it and close the popup
                    f.Close()
@@ -473,6 +474,7 @@ Partial Public Class frmOtherSectionCalculation2026
             ' 1) make sure I know exactly which row got clicked
             Dim clicked = gv.Rows(e.RowIndex)
             Dim modifiedSection = clicked.Cells("SecCode").Value.ToString
+            SecCode2026 = modifiedSection
             ' commit the chosen value right away:
             cmbOtherSectionCode.SelectedItem = modifiedSection
             ' close the popup immediately

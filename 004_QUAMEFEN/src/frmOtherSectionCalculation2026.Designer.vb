@@ -1506,6 +1506,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.CommandBarRowElement2.Strips.Add(Me.CommandBarStripElement1)
         Me.Panel3.Controls.Add(Me.TxtPaymentAmtA)
         Me.TxtPaymentAmtA.SetBounds(216, 31, 160, 22)
+        Me.TxtPaymentAmtA.Visible = False
         Me.GroupBox1.Controls.Add(Me.chkBox194N3Preceeding)
         Me.chkBox194N3Preceeding.Text = "Box 194N3Preceeding"
         Me.chkBox194N3Preceeding.SetBounds(13, 125, 160, 22)
@@ -1547,6 +1548,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.LblAmtPaymentA)
         Me.LblAmtPaymentA.Text = "Amt Payment A"
         Me.LblAmtPaymentA.SetBounds(380, 748, 160, 22)
+        Me.LblAmtPaymentA.Visible = False
         Me.Controls.Add(Me.chkLRSRemittance)
         Me.chkLRSRemittance.Text = "LRSRemittance"
         Me.chkLRSRemittance.SetBounds(565, 748, 160, 22)

@@ -186,6 +186,26 @@ Namespace Telerik.WinControls.UI
         Public Sub New()
             AutoSize = True
         End Sub
+        ' A text in Telerik's "<html>" markup is shown, and sized, as its words without the tags.
+        Private ReadOnly Property IsHtml As Boolean
+            Get
+                Return Text.StartsWith("<html>", StringComparison.OrdinalIgnoreCase)
+            End Get
+        End Property
+        Private ReadOnly Property Shown As String
+            Get
+                Dim t = System.Text.RegularExpressions.Regex.Replace(Text, "<br\s*/?>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                Return System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(t, "<[^>]*>", ""))
+            End Get
+        End Property
+        Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
+            If Not IsHtml Then Return MyBase.GetPreferredSize(proposedSize)
+            Return TextRenderer.MeasureText(Shown, Font) + Padding.Size
+        End Function
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            If Not IsHtml Then MyBase.OnPaint(e) : Return
+            TextRenderer.DrawText(e.Graphics, Shown, Font, ClientRectangle, ForeColor, TextFormatFlags.Left)
+        End Sub
         Public Property TextAlignment As ContentAlignment
             Get
                 Return TextAlign

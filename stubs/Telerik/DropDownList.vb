@@ -292,6 +292,10 @@ Namespace Telerik.WinControls.UI
             Set(value As RadListDataItem)
                 Dim i = Items.IndexOf(value)
                 If i < 0 AndAlso value IsNot Nothing AndAlso value.Owner Is Nothing Then i = FindStringExact(value.Text)
+                ' A text that no item shows may be an item's value (a section code for its name).
+                For k = 0 To If(i < 0 AndAlso value IsNot Nothing AndAlso value.Owner Is Nothing, Items.Count - 1, -1)
+                    If Convert.ToString(Items(k).Value) = value.Text Then i = k : Exit For
+                Next
                 SelectedIndex = i
             End Set
         End Property
