@@ -134,6 +134,8 @@ Public Class DTests
         Dialogs.Answer(Sub() newBtn.PerformClick())
         Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
+        ' The blank form sets both dates from text, then the rest of its fields.
+        Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex}, [Is].EqualTo(New Object() {Date.Today, 0}))
         Dialogs.Answer(Sub()
                                       c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
                                       c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"

@@ -99,7 +99,7 @@ Partial Class frmFDICalculation
         Me.txtFees.Name = "txtFees"
         Me.Label2 = New Label()
         Me.Label2.Name = "Label2"
-        Me.dtOpening = New DateTimePicker()
+        Me.dtOpening = New WinFormsStandIn.DateTimePicker()
         Me.dtOpening.Name = "dtOpening"
         Me.Panel8 = New Panel()
         Me.Panel8.Name = "Panel8"
@@ -115,7 +115,7 @@ Partial Class frmFDICalculation
         Me.txtFDPeriod.Name = "txtFDPeriod"
         Me.Label5 = New Label()
         Me.Label5.Name = "Label5"
-        Me.dtMaturity = New DateTimePicker()
+        Me.dtMaturity = New WinFormsStandIn.DateTimePicker()
         Me.dtMaturity.Name = "dtMaturity"
         Me.Label6 = New Label()
         Me.Label6.Name = "Label6"
