@@ -57,6 +57,10 @@ Public Class DTests
         Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().First()
         Application.DoEvents()
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        ' The amount box the user types in is the one that is read: not under its label, and not
+        ' beside a shown cash-withdrawal box.
+        Dim amount As Control = c("TxtPaymentAmt")
+        Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5)) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
         Dim saveBtn As Object = editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor)
         Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
         Dialogs.Answer(Sub()
