@@ -25,7 +25,9 @@ Public Class HTests
             "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
             "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='1' type='R' rrr='123456789012345'/>" &
             "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/></portal>"))
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/>" &
+            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00021' amount='700'/>" &
+            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00022' amount='999'/></portal>"))
     End Sub
 
     Private Sub Place(name As String, data As Byte())
@@ -35,7 +37,7 @@ Public Class HTests
 
     <OneTimeTearDown>
     Public Sub RemoveWhatWasPlaced()
-        For Each f As String In Placed.Concat({"Error.txt", "TANVerify.txt", "PANVerify.txt", "AadharLinkStatus.txt", "RRRNumber.txt", "UploadResult.txt"}.Select(Function(n) Path.Combine(Folder, n)))
+        For Each f As String In Placed.Concat({"Error.txt", "ViewBin.txt", "TANVerify.txt", "PANVerify.txt", "AadharLinkStatus.txt", "RRRNumber.txt", "UploadResult.txt"}.Select(Function(n) Path.Combine(Folder, n)))
             If File.Exists(f) Then File.Delete(f)
         Next
     End Sub
@@ -54,15 +56,15 @@ Public Class HTests
         Return f.Controls.Find(name, True)(0)
     End Function
 
-    ''' A deductor with its TAN made the current one, with the form, year and quarter open, as ReturnType sets them.
+    ''' A deductor with its TAN made the current one (as FrmMDI opens it), with the form, year and quarter open, as ReturnType sets them.
     Private Shared Function OpenReturn(tan As String, form As String, year As Integer, quarter As Integer) As String
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ASHA TRADERS', 0)", False)
         ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & org & "', 'AABCA1234E', '" & tan & "')", False)
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         Dim program As Type = GetType(QUAMEFEN.frmCSIDownload).Assembly.GetType("QUAMEFEN.modCommon")
-        For Each pair In {New Object() {"gCurrentFormCode", form}, New Object() {"gCurrentFinyear", year}, New Object() {"gCurrentQuarter", quarter}}
-            program.GetField(CStr(pair(0))).SetValue(Nothing, pair(1))
+        For Each pair In {New Object() {"gCurrentTaNNo", tan}, New Object() {"gCurrentFormCode", form}, New Object() {"gCurrentFinyear", year}, New Object() {"gCurrentQuarter", quarter}}
+            program.GetField(CStr(pair(0)), Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, pair(1))
         Next
         Return org
     End Function
@@ -210,6 +212,45 @@ Public Class HTests
         Dialogs.Answer(Sub() CType(Find(f, "btnPanvarify"), Object).PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(0) & "'"), [Is].EqualTo("Matched"))
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(1) & "'"), [Is].EqualTo("Amount Mismatch"), "same bank and day, other amount")
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
+        Dim ids As New List(Of String)
+        For Each c In {New Object() {"00021", 700D}, New Object() {"00022", 800D}}
+            Dim challan As New ClsDLChallan(org, 2025, 6)
+            challan.FormCode = "26Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
+            challan.DateDeposit = New Date(2025, 5, 7) : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
+            Assert.That(challan.saveChallan("admin", ""), [Is].True)
+            ids.Add(challan.ChallanID)
+        Next
+        Dim f As New QUAMEFEN.FrmChallanParameter
+        f.Show()
+        Assert.That(CType(Find(f, "DgvOrgList"), Object).RowCount, [Is].EqualTo(2))
+        ' the user picks the year of the quarter's months in the dialog and submits; a dialog left open is closed after a minute
+        Dim shownAt As Date = Now
+        Dim user As New Timer With {.Interval = 200}
+        AddHandler user.Tick, Sub()
+                                  Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Text = "BIN View" AndAlso d.Visible)
+                                  If dialog Is Nothing Then Return
+                                  If Now > shownAt.AddMinutes(1) Then user.Stop() : dialog.Close() : Return
+                                  If Not dialog.Controls.OfType(Of Telerik.WinControls.UI.RadButton)().First().Enabled Then Return
+                                  For Each pick In dialog.Controls.OfType(Of Telerik.WinControls.UI.RadDropDownList)().Where(Function(d) d.Text = "2026")
+                                      pick.Text = "2025"
+                                  Next
+                                  dialog.Controls.OfType(Of Telerik.WinControls.UI.RadButton)().First().PerformClick()
+                              End Sub
+        user.Start()
+        Try
+            CType(f.GetType().GetField("_BtnBinView", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Object).PerformClick()
+        Finally
+            user.Stop()
+        End Try
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(0) & "'"), [Is].EqualTo("Matched"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(1) & "'"), [Is].EqualTo("Unmatched"), "booked with another amount")
         f.Close()
     End Sub
 End Class
