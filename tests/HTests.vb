@@ -69,6 +69,19 @@ Public Class HTests
         Return org
     End Function
 
+    ''' First-quarter 26Q challans of the bank 0510002 deposited on the day, each {number, amount}; their ids.
+    Private Shared Function SaveChallans(org As String, day As Date, ParamArray challans As Object()()) As List(Of String)
+        Dim ids As New List(Of String)
+        For Each c In challans
+            Dim challan As New ClsDLChallan(org, 2025, 6)
+            challan.FormCode = "26Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
+            challan.DateDeposit = day : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
+            Assert.That(challan.saveChallan("admin", ""), [Is].True)
+            ids.Add(challan.ChallanID)
+        Next
+        Return ids
+    End Function
+
     <Test>
     Public Sub Job10_TanIsVerifiedWithTheMobileOtpAndGivesTheName()
         Dim f As New QUAMEFEN.frmTanverification("PNEA12345B", "K-Company", "MAHARASHTRA", "Asha Traders")
@@ -197,14 +210,7 @@ Public Class HTests
     <Test>
     Public Sub Job72_TracesChallanStatusIsWrittenToTheChallans()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
-        Dim ids As New List(Of String)
-        For Each c In {New Object() {"00011", 15000D}, New Object() {"00012", 4000D}}
-            Dim challan As New ClsDLChallan(org, 2025, 6)
-            challan.FormCode = "26Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
-            challan.DateDeposit = New Date(2025, 6, 5) : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
-            Assert.That(challan.saveChallan("admin", ""), [Is].True)
-            ids.Add(challan.ChallanID)
-        Next
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2025, 6, 5), {"00011", 15000D}, {"00012", 4000D})
         ' as FrmTracesAccount (request "Challan Status") hands them on
         Dim f As New QUAMEFEN.FrmChallan With {.tOrgidP = org, .FinYear = "2025-26", .FormType = "26Q", .TanNo = "PNEA12345B", .UserID = "PNEA12345B", .Pwd = "Tr@ces1", .Qtr = "Q1"}
         f.Show()
@@ -219,14 +225,7 @@ Public Class HTests
     Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
         ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
-        Dim ids As New List(Of String)
-        For Each c In {New Object() {"00021", 700D}, New Object() {"00022", 800D}}
-            Dim challan As New ClsDLChallan(org, 2025, 6)
-            challan.FormCode = "26Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
-            challan.DateDeposit = New Date(2025, 5, 7) : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
-            Assert.That(challan.saveChallan("admin", ""), [Is].True)
-            ids.Add(challan.ChallanID)
-        Next
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2025, 5, 7), {"00021", 700D}, {"00022", 800D})
         Dim f As New QUAMEFEN.FrmChallanParameter
         f.Show()
         Assert.That(CType(Find(f, "DgvOrgList"), Object).RowCount, [Is].EqualTo(2))

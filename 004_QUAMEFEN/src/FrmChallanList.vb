@@ -117,11 +117,11 @@ Public Class FrmChallanList
         Dim post As String = String.Format("TAN_NO={0}&TAN_FROM_DT_DD={1:dd}&TAN_FROM_DT_MM={1:MM}&TAN_FROM_DT_YY={1:yyyy}&TAN_TO_DT_DD={2:dd}&TAN_TO_DT_MM={2:MM}&TAN_TO_DT_YY={2:yyyy}&HID_IMG_TXT={3}&HIDDEN_TAN_FROM_DT_DD=01&HIDDEN_TAN_FROM_DT_MM=04&HIDDEN_TAN_TO_DT_DD=31&HIDDEN_TAN_TO_DT_MM=03&HIDDEN_TAN_TO_DT_YY=&submit=View+Challan+details&appUser=T&appUser=T", Trim(TanNo), DtFrom.Value, DtTo.Value, captcha)
         Dim ck(,) As String = FrmVerifyNsdl.strPCookies
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-        Dim req As HttpWebRequest = WebRequest.Create("https://tin.tin.nsdl.com/oltas/servlet/TanSearch")
+        Dim req As HttpWebRequest = WebRequest.Create(FrmVerifyNsdl.OltasUrl & "TanSearch")
         req.Method = "POST"
         req.ContentType = "application/x-www-form-urlencoded"
         req.Headers.Add(String.Format("Cookie: captch = {0}; JSESSIONID = {1}; TRACKIT = {2}; tin.tin_cookie = {3}", ck(0, 1), ck(1, 1), ck(2, 1), ck(3, 1)))
-        req.Referer = "https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
+        req.Referer = FrmVerifyNsdl.OltasUrl & "TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
         Using stream = req.GetRequestStream()
             Dim bytes = System.Text.Encoding.UTF8.GetBytes(post)
             stream.Write(bytes, 0, bytes.Length)

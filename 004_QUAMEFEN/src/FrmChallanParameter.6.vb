@@ -271,14 +271,14 @@ Partial Public Class FrmChallanParameter
         System.Net.ServicePointManager.SecurityProtocol = tSSecurityProtocolType
         ServicePointManager.ServerCertificateValidationCallback = Nothing
 
-        req = WebRequest.Create("https://tin.tin.nsdl.com/oltas/servlet/TanSearch")
+        req = WebRequest.Create(FrmVerifyNsdl.OltasUrl & "TanSearch")
 
         req.Method = "POST"
 
         req.ContentType = "application/x-www-form-urlencoded"
         ' The order of rows in strPCookies decides which value goes to which cookie name.
         req.Headers.Add(String.Format("Cookie: captch = {0}; JSESSIONID = {1}; TRACKIT = {2}; tin.tin_cookie = {3}", strPCookies(0, 1), strPCookies(1, 1), strPCookies(2, 1), strPCookies(3, 1)))
-        req.Referer = "https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
+        req.Referer = FrmVerifyNsdl.OltasUrl & "TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
 
         ' The body is written outside the Try below, so errors while connecting or writing reach
         ' the caller.
@@ -430,14 +430,14 @@ Partial Public Class FrmChallanParameter
                         ServicePointManager.ServerCertificateValidationCallback = Nothing
 
                         'Create an instance of the request object
-                        Dim ConfirmAmountreq = DirectCast(WebRequest.Create("https://tin.tin.nsdl.com/oltas/servlet/TanSearch"), HttpWebRequest)
+                        Dim ConfirmAmountreq = DirectCast(WebRequest.Create(FrmVerifyNsdl.OltasUrl & "TanSearch"), HttpWebRequest)
                         'Set the request to POST
                         ConfirmAmountreq.Method = "POST"
                         'Set the content type
                         ConfirmAmountreq.ContentType = "application/x-www-form-urlencoded"
                         ConfirmAmountreq.Headers.Add(String.Format("Cookie: captch = {0}; JSESSIONID = {1}; TRACKIT = {2}; tin.tin_cookie = {3}", strPCookies(0, 1), strPCookies(1, 1), strPCookies(2, 1), strPCookies(3, 1)))
 
-                        ConfirmAmountreq.Referer = "https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
+                        ConfirmAmountreq.Referer = FrmVerifyNsdl.OltasUrl & "TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
 
                         Using strm = ConfirmAmountreq.GetRequestStream()
                             Dim bt = System.Text.Encoding.UTF8.GetBytes(sb.ToString().TrimEnd("&"c))

@@ -35,6 +35,8 @@ Public Class FrmVerifyNsdl
     ''' </summary>
     Public Shared strPCookies(,) As String = {{"captch", ""}, {"JSESSIONID", ""}, {"TRACKIT", ""}, {"tin.tin_cookie", ""}}
     Public RetryCheckCounter As Int16 = 0
+    ' NSDL's OLTAS address: appSetting NsdlOltasUrl, by default the real one.
+    Friend Shared OltasUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NsdlOltasUrl"), "https://tin.tin.nsdl.com/oltas/servlet/")
 #End Region
 
 #Region "Form Control"
@@ -117,7 +119,7 @@ Retry:
             ' in the application.
             System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             pCookies = New CookieContainer()
-            request = WebRequest.Create("https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++")
+            request = WebRequest.Create(OltasUrl & "TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++")
             request.Method = "POST"
             request.Referer = "https://eportal.incometax.gov.in/iec/foservices/#/download-csi-file/tan-user-details"
             request.CookieContainer = New CookieContainer
@@ -138,7 +140,7 @@ Retry:
 
             ' The captcha is requested with the cookies from the first POST, so the image belongs
             ' to that session.
-            request = WebRequest.Create("https://tin.tin.nsdl.com/oltas/servlet/CaptchaServicetansearch?rand=0.21658415133741138")
+            request = WebRequest.Create(OltasUrl & "CaptchaServicetansearch?rand=0.21658415133741138")
             request.ContentType = "application/x-www-form-urlencoded"
             request.CookieContainer = New CookieContainer
             request.CookieContainer = pLocalCookeis
@@ -201,14 +203,14 @@ Retry:
         System.Net.ServicePointManager.Expect100Continue = True
         System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf AcceptAllCertifications
-        Dim ChRequest2 As HttpWebRequest = System.Net.WebRequest.Create("https://tin.tin.nsdl.com/oltas/servlet/TanSearch")
+        Dim ChRequest2 As HttpWebRequest = System.Net.WebRequest.Create(OltasUrl & "TanSearch")
 
         ChRequest2.Method = "POST"
         ChRequest2.ContentType = "application/x-www-form-urlencoded"
         ' Cookies are sent as one raw header built from the shared strPCookies, which GetCaptcha
         ' fills. The captcha text belongs to that session, so GetCaptcha must run first.
         ChRequest2.Headers.Add(String.Format("Cookie: captch = {0}; JSESSIONID = {1}; TRACKIT = {2}; tin.tin_cookie = {3}", strPCookies(0, 1), strPCookies(1, 1), strPCookies(2, 1), strPCookies(3, 1)))
-        ChRequest2.Referer = "https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
+        ChRequest2.Referer = OltasUrl & "TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
         Using stream As IO.Stream = ChRequest2.GetRequestStream()
             Dim byteArray As Byte() = Encoding.UTF8.GetBytes(CheckPost_Data)
             stream.Write(byteArray, 0, byteArray.Length)
