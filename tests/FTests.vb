@@ -181,4 +181,37 @@ Public Class FTests
         Assert.That(Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No).Count, [Is].EqualTo(2))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
+
+    ' Opens a correction step of frmRevisedM as its toggle button does; returns the messages shown.
+    Private Function OpenStep(revised As Form, button As String) As List(Of String)
+        Return Dialogs.Answer(Sub() CType(Member(revised, button), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On)
+    End Function
+
+    Private Function GridRows(formName As String, grid As String) As Integer
+        Return CType(Member(DefaultForm(formName), grid), DataGridView).Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
+    End Function
+
+    <Test>
+    Public Sub Job61_ChallanCorrectionListsTheStatementsChallans()
+        Dim revised As Form = OpenCorrection("PNEC61611A", "CHALLAN CO")
+        Assert.That(OpenStep(revised, "RadToggleButton2"), [Is].Empty)
+        Assert.That(GridRows("frmChallaninfo", "DGChallan"), [Is].EqualTo(1))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    <Test>
+    Public Sub Job63_SalaryCorrectionOfAStatementWithoutSalaryFindsNone()
+        Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO")
+        Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
+        Assert.That(GridRows("ShowDeductee", "DgvEmpSalary"), [Is].EqualTo(0))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    <Test>
+    Public Sub Job65_PanUpdateListsTheDeducteesPans()
+        Dim revised As Form = OpenCorrection("PNEC65651A", "PAN CO")
+        Assert.That(OpenStep(revised, "RadToggleButton5"), [Is].Empty)
+        Assert.That(GridRows("frmPaninfo", "DGDeducteePan"), [Is].EqualTo(2))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
 End Class

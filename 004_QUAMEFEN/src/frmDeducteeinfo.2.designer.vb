@@ -785,6 +785,47 @@ Partial Class frmDeducteeinfo
         Me.Controls.Add(Me.txt13)
         Me.Controls.Add(Me.txtDatePaymentDate)
         Me.Controls.Add(Me.Label18)
+        ' The controls declared in frmDeducteeinfo.vb, made the same plain way in rows below the others.
+        Me.RadLabel29 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel29"}
+        Me.chkIsTDSliable27EQSubmitted = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkIsTDSliable27EQSubmitted"}
+        Me.chkIsTDSliable27EQ = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkIsTDSliable27EQ"}
+        Me.RadLabel30 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel30"}
+        Me.Panel3 = New System.Windows.Forms.Panel() With {.Name = "Panel3"}
+        Me.Panel6 = New System.Windows.Forms.Panel() With {.Name = "Panel6"}
+        Me.RadCheckBox3 = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "RadCheckBox3"}
+        Me.RadLabel36 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel36"}
+        Me.RadLabel34 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel34"}
+        Me.RadCheckBox2 = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "RadCheckBox2"}
+        Me.RadCheckBox1 = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "RadCheckBox1"}
+        Me.RadLabel35 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel35"}
+        Me.chkAmtDeposited = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkAmtDeposited"}
+        Me.RadLabel33 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel33"}
+        Me.chkNewRegime = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkNewRegime"}
+        Me.RadLabel32 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel32"}
+        Me.chkGrossedUp = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkGrossedUp"}
+        Me.RadLabel31 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel31"}
+        Me.Panel10 = New System.Windows.Forms.Panel() With {.Name = "Panel10"}
+        Me.chkAmtDepositedUser = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkAmtDepositedUser"}
+        Me.RadLabel37 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel37"}
+        Me.chkNewRegimeUser = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkNewRegimeUser"}
+        Me.RadLabel38 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel38"}
+        Me.chkGrossedUpUser = New Telerik.WinControls.UI.RadCheckBox() With {.Name = "chkGrossedUpUser"}
+        Me.RadLabel39 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel39"}
+        Me.RadLabel40 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel40"}
+        Me.RadLabel41 = New Telerik.WinControls.UI.RadLabel() With {.Name = "RadLabel41"}
+        Me.txtUniqueIdForm121A = New Telerik.WinControls.UI.RadTextBox() With {.Name = "txtUniqueIdForm121A"}
+        Me.txtUniqueIdForm121C = New Telerik.WinControls.UI.RadTextBox() With {.Name = "txtUniqueIdForm121C"}
+        Me.Panel12 = New System.Windows.Forms.Panel() With {.Name = "Panel12"}
+        Me.Panel13 = New System.Windows.Forms.Panel() With {.Name = "Panel13"}
+        Me.SplitContainer1 = New System.Windows.Forms.SplitContainer() With {.Name = "SplitContainer1"}
+        Me.SplitContainer2 = New System.Windows.Forms.SplitContainer() With {.Name = "SplitContainer2"}
+        Me.SplitContainer3 = New System.Windows.Forms.SplitContainer() With {.Name = "SplitContainer3"}
+        Me.Panel14 = New System.Windows.Forms.Panel() With {.Name = "Panel14"}
+        Dim declaredApart() As Control = {Me.RadLabel29, Me.chkIsTDSliable27EQSubmitted, Me.chkIsTDSliable27EQ, Me.RadLabel30, Me.Panel3, Me.Panel6, Me.RadCheckBox3, Me.RadLabel36, Me.RadLabel34, Me.RadCheckBox2, Me.RadCheckBox1, Me.RadLabel35, Me.chkAmtDeposited, Me.RadLabel33, Me.chkNewRegime, Me.RadLabel32, Me.chkGrossedUp, Me.RadLabel31, Me.Panel10, Me.chkAmtDepositedUser, Me.RadLabel37, Me.chkNewRegimeUser, Me.RadLabel38, Me.chkGrossedUpUser, Me.RadLabel39, Me.RadLabel40, Me.RadLabel41, Me.txtUniqueIdForm121A, Me.txtUniqueIdForm121C, Me.Panel12, Me.Panel13, Me.SplitContainer1, Me.SplitContainer2, Me.SplitContainer3, Me.Panel14}
+        For i As Integer = 0 To declaredApart.Length - 1
+            declaredApart(i).SetBounds(5 + (i Mod 7) * 136, y0 + 1373 + (i \ 7) * 28, 130, 24)
+            Me.Controls.Add(declaredApart(i))
+        Next
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1000, 650)
         Me.Name = "frmDeducteeinfo"

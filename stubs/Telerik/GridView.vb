@@ -40,6 +40,7 @@ Namespace Telerik.WinControls.UI
         Private ReadOnly _autoColumns As New List(Of DataGridViewColumn)
         Private _lastRow As GridViewRowInfo
         Private _rebinding As Boolean
+        Private _generatingColumns As Boolean
         Private _adding As DataGridViewRow
         Private _endingNewLine As Boolean
         Private _autoGenerate As Boolean = True
@@ -428,6 +429,22 @@ Namespace Telerik.WinControls.UI
             _autoColumns.Clear()
             If Not _autoGenerate OrElse DataSource Is Nothing Then Return
             Dim props = BindingLists.ItemProperties(DataSource, DataMember)
+            ' Telerik raises CurrentRowChanged once the columns stand, not while each one is added.
+            _generatingColumns = True
+            Try
+                AddColumns(props)
+            Finally
+                _generatingColumns = False
+            End Try
+            Dim now = CurrentRow
+            If now IsNot _lastRow AndAlso now IsNot Nothing Then
+                Dim old = _lastRow
+                _lastRow = now
+                RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
+            End If
+        End Sub
+
+        Private Sub AddColumns(props As PropertyDescriptorCollection)
             For Each p As PropertyDescriptor In props
                 If GetType(IList).IsAssignableFrom(p.PropertyType) OrElse GetType(IListSource).IsAssignableFrom(p.PropertyType) Then Continue For
                 If MyBase.Columns.Cast(Of DataGridViewColumn)().Any(Function(c) String.Equals(c.DataPropertyName, p.Name, StringComparison.OrdinalIgnoreCase)) Then Continue For
@@ -668,7 +685,7 @@ Namespace Telerik.WinControls.UI
                 If Not CommitAdding() Then BackToAdding()
             End If
             Dim now = CurrentRow
-            If now IsNot _lastRow AndAlso Not (_rebinding AndAlso now Is Nothing) Then
+            If now IsNot _lastRow AndAlso Not _generatingColumns AndAlso Not (_rebinding AndAlso now Is Nothing) Then
                 Dim old = _lastRow
                 _lastRow = now
                 RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
