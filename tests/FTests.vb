@@ -212,6 +212,6 @@ Public Class FTests
         Dim revised As Form = OpenCorrection("PNEC65651A", "PAN CO")
         Assert.That(OpenStep(revised, "RadToggleButton5"), [Is].Empty)
         Assert.That(GridRows("frmPaninfo", "DGDeducteePan"), [Is].EqualTo(2))
-        Dialogs.Answer(Sub() revised.Close())
+        Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
     End Sub
 End Class

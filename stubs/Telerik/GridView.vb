@@ -417,6 +417,21 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
+        ' Mono's grid also rebinds when its window is made or destroyed (a form shown or closed): no row change to none then either.
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            _rebinding = True
+            Try
+                MyBase.OnHandleCreated(e)
+            Finally
+                _rebinding = False
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnHandleDestroyed(e As EventArgs)
+            _rebinding = True
+            MyBase.OnHandleDestroyed(e)
+        End Sub
+
         Protected Overrides Sub OnDataMemberChanged(e As EventArgs)
             GenerateColumns()
             MyBase.OnDataMemberChanged(e)
