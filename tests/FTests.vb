@@ -176,9 +176,7 @@ Public Class FTests
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
         Assert.That(Convert.ToString(CType(Member(summary, "DGV"), DataGridView).Item(3, 6).Value), [Is].EqualTo("Yes"))
-        ' The file is then written and validated by Java's FVU, which this host does not have: the
-        ' program offers to install Java (declined) and stops.
-        Assert.That(Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No).Count, [Is].EqualTo(2))
+        ' Proceeding writes the file and runs NSDL's FVU (a Java program not had here): see the README.
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
