@@ -176,7 +176,7 @@ Public Class FTests
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
         Assert.That(Convert.ToString(CType(Member(summary, "DGV"), DataGridView).Item(3, 6).Value), [Is].EqualTo("Yes"))
-        ' Proceeding writes the file and runs NSDL's FVU (a Java program not had here): see the README.
+        ' Proceeding writes the file and runs NSDL's FVU, a Java program not had here.
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
