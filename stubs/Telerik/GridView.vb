@@ -40,6 +40,8 @@ Namespace Telerik.WinControls.UI
         Private ReadOnly _autoColumns As New List(Of DataGridViewColumn)
         Private _lastRow As GridViewRowInfo
         Private _rebinding As Boolean
+        Private _windowRebinding As Boolean
+        Private _generatingColumns As Boolean
         Private _adding As DataGridViewRow
         Private _endingNewLine As Boolean
         Private _autoGenerate As Boolean = True
@@ -451,6 +453,21 @@ Namespace Telerik.WinControls.UI
             MyBase.OnSelectionChanged(e)
         End Sub
 
+        ' Mono's grid also rebinds when its window is made or destroyed (a form shown or closed): no row change to none then either.
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            _windowRebinding = True
+            Try
+                MyBase.OnHandleCreated(e)
+            Finally
+                _windowRebinding = False
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnHandleDestroyed(e As EventArgs)
+            _windowRebinding = True
+            MyBase.OnHandleDestroyed(e)
+        End Sub
+
         Protected Overrides Sub OnDataMemberChanged(e As EventArgs)
             GenerateColumns()
             MyBase.OnDataMemberChanged(e)
@@ -463,6 +480,22 @@ Namespace Telerik.WinControls.UI
             _autoColumns.Clear()
             If Not _autoGenerate OrElse DataSource Is Nothing Then Return
             Dim props = BindingLists.ItemProperties(DataSource, DataMember)
+            ' Telerik raises CurrentRowChanged once the columns stand, not while each one is added.
+            _generatingColumns = True
+            Try
+                AddColumns(props)
+            Finally
+                _generatingColumns = False
+            End Try
+            Dim now = CurrentRow
+            If now IsNot _lastRow AndAlso now IsNot Nothing Then
+                Dim old = _lastRow
+                _lastRow = now
+                RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
+            End If
+        End Sub
+
+        Private Sub AddColumns(props As PropertyDescriptorCollection)
             For Each p As PropertyDescriptor In props
                 If GetType(IList).IsAssignableFrom(p.PropertyType) OrElse GetType(IListSource).IsAssignableFrom(p.PropertyType) Then Continue For
                 If MyBase.Columns.Cast(Of DataGridViewColumn)().Any(Function(c) String.Equals(c.DataPropertyName, p.Name, StringComparison.OrdinalIgnoreCase)) Then Continue For
@@ -730,7 +763,7 @@ Namespace Telerik.WinControls.UI
                 If Not CommitAdding() Then BackToAdding()
             End If
             Dim now = CurrentRow
-            If now IsNot _lastRow AndAlso Not (_rebinding AndAlso now Is Nothing) Then
+            If now IsNot _lastRow AndAlso Not _generatingColumns AndAlso Not ((_rebinding OrElse _windowRebinding) AndAlso now Is Nothing) Then
                 Dim old = _lastRow
                 _lastRow = now
                 RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
