@@ -135,7 +135,8 @@ Public Class DTests
         Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes(0), MouseButtons.Left, 1, 0, 0)}))
         Dim list As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
         Dim newBtn As Object = list.GetType().GetField("_TlsNewChln", BF).GetValue(list)
-        Dialogs.Answer(Sub() newBtn.PerformClick())
+        ' The blank form lists the quarter's challans with no error dialog.
+        Assert.That(Dialogs.Answer(Sub() newBtn.PerformClick()), [Is].Empty)
         Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
         ' The blank form sets both dates from text, then the rest of its fields.

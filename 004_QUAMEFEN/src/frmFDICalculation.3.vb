@@ -182,7 +182,7 @@ Partial Public Class frmFDICalculation
             ' least one row. Its empty text makes GetChallanValue skip the lookup.
             Dim SqlStr As String = "SELECT TOP 1  '' AS SerialNumber,'' AS ChallnID FROM HeadEntryTaxDeposit2013 UNION ALL " &
                                     "SELECT HET.ChallanNo, HET.Challanid AS ChallnID FROM HeadEntryTaxDeposit2013 HET WHERE " &
-                                   "HET.FinYear = " & gCurrentFinyear & " AND HET.FormCode ='" & Replace(formcode, "'", "''") & "' AND HET.Orgid = '" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' AND HET.ChallanMonth IN(" & GetChMonth(gCurrentQuarter) & ")"
+                                   "HET.FinYear = " & gCurrentFinyear & " AND HET.FormCode ='" & Replace(formcode, "'", "''") & "' AND HET.Orgid = '" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' AND HET.ChallanMonth IN " & GetChMonth(gCurrentQuarter)
             Dim Dttemp As New DataTable
             Dttemp = DataAccessLayer.ClsDLDataManager.getTable(SqlStr, True, False)
             If IsNothing(Dttemp) = False Then
