@@ -36,7 +36,7 @@ Public Class ETests
                         watcher.Stop()
                         grid.Rows(0).IsCurrent = True : grid.Rows(0).IsSelected = True
                         CType(s.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("ToolStripButton2").PerformClick()
-                    ElseIf ticks > 100 Then
+                    ElseIf ticks > 300 Then
                         s.Close()
                     End If
                 Next
@@ -74,6 +74,53 @@ Public Class ETests
         Dim saved As New ClsClientAllowanceEntertainmentDetails2021(summaryId, 0, False, "admin", False)
         Assert.That(ClsClientAllowanceEntertainmentDetails2021.IsDataPresent, [Is].True)
         Assert.That({saved.AllowanceReceived, saved.ExemptedAllowance, saved.TaxableAllowance}, [Is].EqualTo({6000.0, 4000.0, 2000.0}))
+    End Sub
+
+    <Test>
+    Public Sub Job35_TransportAllowanceReachesTheSalary()
+        Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK4321L")
+        ' The program opens the salary screen as its default instance, which frmSalary2021 updates on closing.
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim f As Form = CType(forms.GetType().GetProperty("FrmSalaryDetails2026", BF).GetValue(forms), Form)
+        f.Show()
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
+        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
+        ' The allowance screens first ask for the salary schedule (its Salary tab): a basic of 6,00,000 for the year.
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        ' April 4,000 to a blind employee, May 3,000: exempt 3,200 + 0, taxable 800 + 3,000.
+        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String)
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                ticks += 1
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible OrElse Not d.Modal Then Continue For
+                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Button).PerformClick()))
+                    If ticks > 300 Then
+                        d.DialogResult = DialogResult.Cancel : d.Close()
+                    ElseIf TypeOf d Is QUAMEFEN.frmTransportAllowance Then
+                        If stage <> 1 Then Continue For
+                        stage = 2
+                        CType(d.Controls.Find("txt1_1", True)(0), CheckBox).Checked = True
+                        d.Controls.Find("txt0_1", True)(0).Text = "4000"
+                        d.Controls.Find("txt0_2", True)(0).Text = "3000"
+                        click("btnSaveClose")
+                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
+                        If stage = 0 AndAlso d.Controls.Find("btnTransportAllowance", True)(0).Visible Then stage = 1 : click("btnTransportAllowance")
+                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmTransportAllowance)().Any() Then stage = 3 : click("btnAllowanceSaveClose")
+                    ElseIf d IsNot f Then
+                        said.Add(d.Text) : d.DialogResult = DialogResult.Yes
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        CType(f.Controls.Find("btnAllowances", True)(0), Button).PerformClick()
+        watcher.Stop() : watcher.Dispose()
+        f.Close()
+        Dim summary As DataRow = ClsDLDataManager.ReturnDT("select * from AllowanceTransportSummary where ParentRefId = '" & salaryId & "'").Rows(0)
+        Assert.That({CDbl(summary("AllowanceReceived")), CDbl(summary("ExemptedAllowance")), CDbl(summary("TaxableAllowance"))}, [Is].EqualTo({7000.0, 3200.0, 3800.0}), String.Join(" | ", said))
     End Sub
 
 End Class
