@@ -146,4 +146,68 @@ Public Class CTests
         Assert.That(CType(Member(list, "_DtTo"), DateTimePicker).Value.Date, [Is].EqualTo(New Date(2024, 3, 31)))
         list.Close()
     End Sub
+    <Test>
+    Public Sub Job29_GetChallansListsTheTansChallansFromOltas()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/oltas/servlet/"
+        free.Stop()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "oltas29")
+        IO.Directory.CreateDirectory(folder)
+        IO.File.Delete(IO.Path.Combine(folder, "captcha.txt"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "records.xml"), "<oltas>" &
+            "<challan tan='PNES12345A' bsr='0510002' date='07/06/2023' serial='00081' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='PNES12345A' bsr='6390009' date='05/01/2024' serial='00082' amount='900' major='0020' minor='200' mode='B' section='194J'/>" &
+            "<challan tan='PNES12345A' bsr='0510002' date='07/06/2024' serial='00083' amount='700' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='MUMX12345B' bsr='0510002' date='07/07/2023' serial='00084' amount='800' major='0020' minor='200' mode='B' section='194C'/></oltas>")
+        Dim nsdl As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Nsdl.exe") & """ " & url & " """ & IO.Path.Combine(folder, "records.xml") & """") With {.UseShellExecute = False})
+        Dim oltas As FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", BF)
+        Dim before As Object = oltas.GetValue(Nothing)
+        Try
+            Dim stopAt As Date = Now.AddSeconds(30)
+            Do Until Now > stopAt OrElse Listens(url)
+                Threading.Thread.Sleep(100)
+            Loop
+            ' the program reads NsdlOltasUrl once; the address is pointed at the stand-in as that setting would
+            oltas.SetValue(Nothing, url)
+            IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "ChTemp"))
+            Dim list As New QUAMEFEN.FrmChallanList With {.TanNo = "PNES12345A", .FinYear = "2023-24", .FormCode = "26Q"}
+            list.Show()
+            ' the user reads the captcha (the stand-in's captcha.txt) into the dialog; any other dialog is answered OK
+            Dim told As New List(Of String), giveUp As Date = Now.AddSeconds(60)
+            Dim watcher As New Timer With {.Interval = 100}
+            AddHandler watcher.Tick, Sub()
+                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                             If Not (f.Modal AndAlso f.Visible) Then Continue For
+                                             If TypeOf f Is QUAMEFEN.frmGetCaptcha AndAlso Now < giveUp Then
+                                                 f.Controls.Find("txtcaptcha", True)(0).Text = IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last()
+                                                 CType(f.Controls.Find("btnok", True)(0), Object).PerformClick()
+                                             Else
+                                                 told.Add(f.Text) : f.DialogResult = DialogResult.OK
+                                             End If
+                                         Next
+                                     End Sub
+            watcher.Start()
+            CType(Member(list, "_BtnGet"), Object).PerformClick()
+            watcher.Stop()
+            Dim grid = CType(Member(list, "_DgvChallans"), Telerik.WinControls.UI.RadGridView)
+            Assert.That(grid.Rows.Count, [Is].EqualTo(2), String.Join(" | ", told))
+            Assert.That(Convert.ToString(grid.Rows(0).Cells("Challan No").Value), [Is].EqualTo("81"))
+            Assert.That(Convert.ToString(grid.Rows(1).Cells("BSR Code").Value), [Is].EqualTo("6390009"))
+            list.Close()
+        Finally
+            oltas.SetValue(Nothing, before)
+            nsdl.Kill()
+        End Try
+    End Sub
+
+    Private Shared Function Listens(url As String) As Boolean
+        Try
+            Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
+                Return True
+            End Using
+        Catch ex As Net.Sockets.SocketException
+            Return False
+        End Try
+    End Function
 End Class

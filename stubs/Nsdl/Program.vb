@@ -133,11 +133,11 @@ Module Program
         Captchas.Remove(Session(ctx))
         Dim fromDate As Date = Day(form("TAN_FROM_DT_DD"), form("TAN_FROM_DT_MM"), form("TAN_FROM_DT_YY"))
         Dim toDate As Date = Day(form("TAN_TO_DT_DD"), form("TAN_TO_DT_MM"), form("TAN_TO_DT_YY"))
-        ' the program reads the third table; its first two rows are titles. Each challan row carries the fields of the
+        ' the program reads the third table; its first row titles the columns (the program counts them there). Each challan row carries the fields of the
         ' confirm-amount form as hidden inputs, one after each cell
         Dim list As New StringBuilder("<table><tr><td>TAN</td><td>" & tan & "</td></tr></table><table><tr><td>From</td><td>" & fromDate.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture) &
                                       "</td><td>To</td><td>" & toDate.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture) & "</td></tr></table>" &
-                                      "<table><tr><td colspan='9'>Challan details</td></tr><tr><td>Sr.No.</td><td>BSR Code</td><td>Date of Deposit</td><td>Challan Serial No.</td>" &
+                                      "<table><tr><td>Sr.No.</td><td>BSR Code</td><td>Date of Deposit</td><td>Challan Serial No.</td>" &
                                       "<td>Date of Receipt</td><td>Major Head</td><td>Minor Head</td><td>Section</td><td>Amount</td></tr>")
         Dim no As Integer = 0
         For Each c In ofTan
