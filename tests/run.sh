@@ -8,6 +8,8 @@ runner="$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/nunit.consolerunner/3
 # A copy of the runner of this checkout's own: the program's folder (Application.StartupPath) is the agent's,
 # where the program finds its helper GetCsiApp.exe and the files it writes, so checkouts do not share it.
 mkdir -p bin/runner && cp -ru "$(dirname "$runner")"/. bin/runner/ && runner="bin/runner/nunit3-console.exe"
+# Mono's file dialogs fall back to the Desktop folder and stop with a message box where it is missing.
+mkdir -p "$HOME/Desktop"
 export MONO_IOMAP=all
 out="$(mktemp)"
 xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
