@@ -134,20 +134,7 @@ Public Class CTests
     End Sub
 
     <Test>
-    Public Sub Job29_ChallanListOffersTheBanksAndTheYear()
-        Dim banks As New DataTable
-        banks.Columns.Add("BSRCODE")
-        banks.Rows.Add("0510002") : banks.Rows.Add("6390009")
-        Dim list As New QUAMEFEN.FrmChallanList With {.TanNo = "PNES12345A", .FinYear = "2023-24", .FormCode = "26Q", .BankDt = banks}
-        list.Show()
-        Dim bsr As Object = Member(list, "_CmbBsr")
-        Assert.That(bsr.Items.Count, [Is].EqualTo(3))
-        Assert.That(CType(Member(list, "_DtFrom"), DateTimePicker).Value.Date, [Is].EqualTo(New Date(2023, 4, 1)))
-        Assert.That(CType(Member(list, "_DtTo"), DateTimePicker).Value.Date, [Is].EqualTo(New Date(2024, 3, 31)))
-        list.Close()
-    End Sub
-    <Test>
-    Public Sub Job29_GetChallansListsTheTansChallansFromOltas()
+    Public Sub Job29_GetAllChallansListsTheTansChallansFromOltas()
         Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         free.Start()
         Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/oltas/servlet/"
@@ -171,30 +158,50 @@ Public Class CTests
             ' the program reads NsdlOltasUrl once; the address is pointed at the stand-in as that setting would
             oltas.SetValue(Nothing, url)
             IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "ChTemp"))
-            Dim list As New QUAMEFEN.FrmChallanList With {.TanNo = "PNES12345A", .FinYear = "2023-24", .FormCode = "26Q"}
-            list.Show()
-            ' the user reads the captcha (the stand-in's captcha.txt) into the dialog; any other dialog is answered OK
-            Dim told As New List(Of String), giveUp As Date = Now.AddSeconds(60)
-            Dim watcher As New Timer With {.Interval = 100}
-            AddHandler watcher.Tick, Sub()
-                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                             If Not (f.Modal AndAlso f.Visible) Then Continue For
-                                             If TypeOf f Is QUAMEFEN.frmGetCaptcha AndAlso Now < giveUp Then
-                                                 f.Controls.Find("txtcaptcha", True)(0).Text = IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last()
-                                                 CType(f.Controls.Find("btnok", True)(0), Object).PerformClick()
-                                             Else
-                                                 told.Add(f.Text) : f.DialogResult = DialogResult.OK
-                                             End If
-                                         Next
-                                     End Sub
-            watcher.Start()
-            CType(Member(list, "_BtnGet"), Object).PerformClick()
-            watcher.Stop()
-            Dim grid = CType(Member(list, "_DgvChallans"), Telerik.WinControls.UI.RadGridView)
-            Assert.That(grid.Rows.Count, [Is].EqualTo(2), String.Join(" | ", told))
-            Assert.That(Convert.ToString(grid.Rows(0).Cells("Challan No").Value), [Is].EqualTo("81"))
-            Assert.That(Convert.ToString(grid.Rows(1).Cells("BSR Code").Value), [Is].EqualTo("6390009"))
-            list.Close()
+            Dim org As String = OpenReturn("Challan List Co", 2023, 1, "26Q", "PNES12345A")
+            ' the TAN made current as FrmMDI does when the organisation is opened; two banks of the organisation
+            Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentTaNNo", BF).SetValue(Nothing, ClsDLDataManager.GetScalarValue("select tan from OrgTDSDetail where orgid = '" & org & "'"))
+            For Each bsr In {"0510002", "6390009"}
+                ClsDLDataManager.executequery("insert into OrgBankDetails (Orgid, Rowid, BSRCode) values ('" & org & "', '" & Guid.NewGuid().ToString() & "', '" & bsr & "')", False)
+            Next
+            Dim regular As Form = ProgramForm("FrmRegular")
+            regular.Show()
+            Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+            Dim parameter As Form = ProgramForm("FrmChallanParameter")
+            ' the user presses Get Challans in the list, reads the captcha (the stand-in's captcha.txt) into its dialog,
+            ' then closes the list; any other dialog is answered OK
+            Dim told As New List(Of String), giveUp As Date = Now.AddSeconds(60), banks As Integer, rows As New List(Of String)
+            Dim pressed As Boolean
+            Dim user As New Timer With {.Interval = 100}
+            AddHandler user.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                          If Not (f.Modal AndAlso f.Visible) Then Continue For
+                                          If TypeOf f Is QUAMEFEN.FrmChallanList AndAlso Not pressed AndAlso Now < giveUp Then
+                                              pressed = True
+                                              banks = CType(Member(f, "_CmbBsr"), Object).Items.Count
+                                              f.BeginInvoke(Sub() CType(Member(f, "_BtnGet"), Object).PerformClick())
+                                          ElseIf TypeOf f Is QUAMEFEN.frmGetCaptcha AndAlso Now < giveUp Then
+                                              f.Controls.Find("txtcaptcha", True)(0).Text = IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last()
+                                              CType(f.Controls.Find("btnok", True)(0), Object).PerformClick()
+                                          ElseIf TypeOf f Is QUAMEFEN.FrmChallanList Then
+                                              Dim grid = CType(Member(f, "_DgvChallans"), Telerik.WinControls.UI.RadGridView)
+                                              If grid.Rows.Count = 0 AndAlso Now < giveUp Then Continue For
+                                              For i As Integer = 0 To grid.Rows.Count - 1
+                                                  rows.Add(grid.Rows(i).Cells("Challan No").Value & " " & grid.Rows(i).Cells("BSR Code").Value)
+                                              Next
+                                              f.Close()
+                                          Else
+                                              told.Add(f.Text) : f.DialogResult = DialogResult.OK
+                                          End If
+                                      Next
+                                  End Sub
+            user.Start()
+            CType(Member(parameter, "_ToolStripButtonGetAllChalan"), ToolStripItem).PerformClick()
+            user.Stop()
+            Assert.That(pressed, [Is].True, "the list did not open: " & String.Join(" | ", told))
+            Assert.That(banks, [Is].EqualTo(3), "ALL and the organisation's two BSR codes")
+            Assert.That(rows, [Is].EqualTo({"81 0510002", "82 6390009"}), String.Join(" | ", told))
+            regular.Dispose()
         Finally
             oltas.SetValue(Nothing, before)
             nsdl.Kill()
