@@ -95,28 +95,73 @@ Public Class CTests
     End Sub
 
     <Test>
-    Public Sub Job24_ChallansAreExportedToExcelAndReadBack()
-        Dim org As New ClsDLOrganization("")
-        org.Oname = "Challan Export Co"
-        Assert.That(org.save1(), [Is].True)
-        Dim challan As New ClsDLChallan(ClsDLOrganization.NeworgID, 2024, 8)
-        challan.FormCode = "26Q" : challan.ChallanNo = "00077" : challan.BSRCode = "0510002"
-        challan.DateDeposit = New Date(2024, 9, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500
-        Assert.That(challan.saveChallan("admin", ""), [Is].True)
-        ' The challan form numbers each saved challan in ChallanSerial (SaveAndNext).
-        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', 1)", False)
+    Public Sub Job24_ChallansExportedToExcelAreImportedIntoAnotherReturn()
+        Dim from As String = OpenReturn("Challan Export Co", 2024, 1, "26Q")
+        Dim ids As New List(Of String)
+        For Each c In {({"00077", "3"}), ({"00078", "4"})}
+            Dim challan As New ClsDLChallan(from, 2024, CInt(c(1)))
+            challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = c(0) : challan.BSRCode = "0510002"
+            challan.DateDeposit = New Date(2024, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500
+            Assert.That(challan.saveChallan("admin", ""), [Is].True)
+            ' The challan form numbers each saved challan in ChallanSerial (SaveAndNext).
+            ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', " & (ids.Count + 1) & ")", False)
+            ids.Add(challan.ChallanID)
+        Next
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "ChallanExport")
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         ' ImportToolStripMenuItem1_Click -> ExportEmpFile -> FillEmpinExcel (the folder dialog left out).
         Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel", BF).Invoke(Nothing,
-                                      New Object() {"Deposit26Q2013.xls", New String() {challan.ChallanID}, folder, 5, 2024, "26Q"}))
+                                      New Object() {"Deposit26Q2013.xls", ids.ToArray(), folder, 5, 2024, "26Q"}))
         Dim file As String = IO.Path.Combine(folder, "Deposit26Q2024.xls")
-        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(file, "Deposit", 1, 2024, "").Tables(0)
-        Assert.That(sheet.Rows.Count, [Is].EqualTo(1))
-        Assert.That(Convert.ToString(sheet.Rows(0)("Transfer voucher / challan serial No")), [Is].EqualTo("00077"))
-        Assert.That(Convert.ToString(sheet.Rows(0)("BSR Code")), [Is].EqualTo("0510002"))
+        ' Another return imports the sheet through its challan list: the file picked in the open dialog, then
+        ' Validate in the import screen finds the month of the second challan (July) outside the quarter; the user
+        ' corrects it and validates again.
+        Dim into As String = OpenReturn("Challan Import Co", 2024, 1, "26Q")
+        Dim regular As Form = ProgramForm("FrmRegular")
+        regular.Show()
+        Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+        Dim parameter As Form = ProgramForm("FrmChallanParameter")
+        Dim errors As New List(Of String), told As New List(Of String), giveUp As Date = Now.AddSeconds(60), busy As Boolean
+        Dim user As New Timer With {.Interval = 100}
+        AddHandler user.Tick, Sub()
+                                  For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                      If Not (f.Modal AndAlso f.Visible) Then Continue For
+                                      If busy AndAlso TypeOf f Is QUAMEFEN.FrmImportExcel Then Continue For
+                                      Dim name As Control = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Text = "Deposit.xls")
+                                      If name IsNot Nothing AndAlso Now < giveUp Then
+                                          name.Text = file
+                                          AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                      ElseIf TypeOf f Is QUAMEFEN.FrmImportExcel AndAlso Now < giveUp Then
+                                          Dim sheet As DataTable = CType(f.GetType().GetField("DSOrg", BF).GetValue(f), DataSet).Tables(0)
+                                          busy = True
+                                          f.BeginInvoke(Sub()
+                                                            Try
+                                                                CType(Member(f, "_btnValidate"), Object).PerformClick()
+                                                                errors.Add(CType(Member(f, "_Label2"), Control).Text)
+                                                                sheet.Rows(1)("Month") = "June"
+                                                                CType(Member(f, "_btnValidate"), Object).PerformClick()
+                                                            Finally
+                                                                If Not f.IsDisposed Then f.Close()
+                                                                busy = False
+                                                            End Try
+                                                        End Sub)
+                                      Else
+                                          told.Add(String.Join(" ", AllControls(f).Select(Function(c) c.Text))) : f.DialogResult = DialogResult.OK
+                                      End If
+                                  Next
+                              End Sub
+        user.Start()
+        CType(Member(parameter, "_ToolStripMenuItem4"), ToolStripItem).PerformClick()
+        user.Stop()
+        Assert.That(errors, [Is].EqualTo({"Total Error(s) : 1"}), String.Join(" | ", told))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from HeadEntryTaxDeposit2013 where OrgId = '" & into & "' and ChallanMonth = 3 and ChallanNo in ('00077', '00078')"), [Is].EqualTo("2"), String.Join(" | ", told))
+        regular.Dispose()
     End Sub
+
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
 
     <Test>
     Public Sub Job28_InterestOnLateDepositIsCalculated()

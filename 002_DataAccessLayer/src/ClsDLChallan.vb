@@ -861,10 +861,10 @@ Public Class ClsDLChallan
             ' Both tables are written inside one transaction, so the imported challans and their
             ' serial rows are committed together or rolled back together.
             DataAccessLayer.ClsDLDataManager.attachTransaction(tran)
-            If saveCompleteTable(DtChallan, currentuser, tran) Then
+            If Not saveCompleteTable(DtChallan, currentuser, tran) Then
                 Throw New Exception("DataType Mismatch")
             End If
-            If saveCompleteTable(DtSerial, currentuser, tran) Then
+            If Not saveCompleteTable(DtSerial, currentuser, tran) Then
                 Throw New Exception("DataType Mismatch")
             End If
             tran.Commit()

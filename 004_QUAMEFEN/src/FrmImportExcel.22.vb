@@ -9,7 +9,15 @@ Partial Public Class FrmImportExcel
     Inherits Telerik.WinControls.UI.RadForm
 
     Public Sub ValidateExcelData2013(ByVal DSOrg As DataSet, ByRef dgvError As Telerik.WinControls.UI.RadGridView)
-        ValidateExcelData(DSOrg, dgvError)
+        ' The challan list names a 2013 challan sheet HeadEntryTaxDeposit2013 (as the save reads it);
+        ' the deposit rules of ValidateExcelData read it from 2013 on as HeadEntryTaxDeposit.
+        Dim challans As DataTable = DSOrg.Tables("HeadEntryTaxDeposit2013")
+        If challans IsNot Nothing Then challans.TableName = "HeadEntryTaxDeposit"
+        Try
+            ValidateExcelData(DSOrg, dgvError)
+        Finally
+            If challans IsNot Nothing Then challans.TableName = "HeadEntryTaxDeposit2013"
+        End Try
     End Sub
 
     Public Sub ValidateExcelData2020(ByVal DSOrg As DataSet, ByRef dgvError As Telerik.WinControls.UI.RadGridView)
