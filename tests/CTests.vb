@@ -40,26 +40,48 @@ Public Class CTests
     End Function
 
     <Test>
-    Public Sub Job23_NewChallanFromTheChallanListIsSavedWithItsSerial()
-        ' Demo mode: the challan list starts on the first quarter.
-        Dim org As String = OpenReturn("Challan Entry Co", 2024, 1, "26Q")
-        ' FrmRegular's tree node: OpenChallan -> FrmChallanParameter; its New button picks the 2013 form for 2024.
+    Public Sub Job23_ChallansEnteredFromTheChallanListAreSavedWithTheirBankAndSerials()
+        ' Demo mode: the first tax year (2026-27) and its first quarter; New picks the 2026 form.
+        Dim org As String = OpenReturn("Challan Entry Co", 2026, 1, "26Q")
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
         Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
         Dim list As Form = ProgramForm("FrmChallanParameter")
         Dialogs.Answer(Sub() CType(Member(list, "_TlsNewChln"), ToolStripItem).PerformClick())
-        Dim entry As Form = ProgramForm("FrmTaxDepositTrial2013")
+        Dim entry As Form = ProgramForm("FrmTaxDepositTrial2026")
         Assert.That(entry.Visible, [Is].True)
-        CType(Member(entry, "_cmbTaxDepositMonthValue"), ComboBox).SelectedIndex = 1
-        CType(Member(entry, "_txtDtIncomeTax"), Control).Text = "1500"
-        CType(Member(entry, "_txtDtInterest"), Control).Text = "45"
-        CType(Member(entry, "_txtDtChallanNo"), Control).Text = "00081"
-        CType(Member(entry, "_txtDtBankCode"), Control).Text = "0510002"
-        CType(Member(entry, "_txtDtDateDeposit"), Control).Text = "07/06/2024"
-        Dim told = Dialogs.Answer(Sub() CType(Member(entry, "_tlsBtnTaxDtOk"), ToolStripItem).PerformClick(), DialogResult.No)
-        Assert.That(ClsDLDataManager.GetScalarValue("select TotalAmount from HeadEntryTaxDeposit2013 where OrgId = '" & org & "' and ChallanNo = '00081'"), [Is].EqualTo("1545"), String.Join(" | ", told))
-        Assert.That(ClsDLDataManager.GetScalarValue("select s.SerialNumber from ChallanSerial s join HeadEntryTaxDeposit2013 h on h.ChallanID = s.ChallnID where h.OrgId = '" & org & "'"), [Is].EqualTo("1"))
+        Dim save = Function(month As Integer, tax As String, serial As String, deposited As String) As List(Of String)
+                       CType(Member(entry, "_cmbTaxDepositMonthValue"), Object).SelectedIndex = month
+                       CType(Member(entry, "_txtDtIncomeTax"), Control).Text = tax
+                       CType(Member(entry, "_txtDtChallanNo"), Control).Text = serial
+                       CType(Member(entry, "_txtDtDateDeposit"), Control).Text = deposited
+                       Return Dialogs.Answer(Sub() CType(Member(entry, "_tlsBtnTaxDtOk"), ToolStripItem).PerformClick(), DialogResult.No)
+                   End Function
+        ' Saved before a bank is given: the form asks for the BSR code and saves nothing.
+        save(0, "1500", "00081", "07/05/2026")
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from HeadEntryTaxDeposit2013 where OrgId = '" & org & "'"), [Is].EqualTo("0"))
+        ' Add Bank: the bank details dialog saves the organisation's bank, which the challan then takes.
+        Dim bank As New Timer With {.Interval = 100}
+        AddHandler bank.Tick, Sub()
+                                  Dim d As Form = Application.OpenForms.OfType(Of QUAMEFEN.FrmEnterBankDetails)().FirstOrDefault(Function(x) x.Visible)
+                                  If d Is Nothing Then Return
+                                  bank.Stop()
+                                  For Each v In {({"TxtBankName", "STATE BANK"}), ({"TxtBankBranch", "PUNE MAIN"}), ({"TxtBankBSRCode", "0510002"})}
+                                      d.Controls.Find(v(0), True)(0).Text = v(1)
+                                  Next
+                                  Dialogs.Answer(Sub() CType(d.Controls.Find("Button1", True)(0), Object).PerformClick())
+                                  d.Close()
+                              End Sub
+        bank.Start()
+        CType(Member(entry, "_BtnAddBank"), Object).PerformClick()
+        bank.Dispose()
+        Assert.That(CType(Member(entry, "_txtDtBankCode"), Control).Text, [Is].EqualTo("0510002"))
+        save(0, "1500", "00081", "07/05/2026")
+        save(1, "900", "00082", "07/06/2026")
+        Dim saved As DataTable = ClsDLDataManager.getTable("select h.ChallanNo, h.BSRCode, h.TotalAmount, s.SerialNumber from HeadEntryTaxDeposit2013 h join ChallanSerial s on h.ChallanID = s.ChallnID where h.OrgId = '" & org & "' order by h.ChallanNo", True, False)
+        Assert.That(saved.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Convert.ToString(v)))),
+                    [Is].EqualTo({"00081 0510002 1500 1", "00082 0510002 900 2"}))
+        Assert.That(ClsDLDataManager.GetScalarValue("select BankBranch from OrgBankDetails where Orgid = '" & org & "' and BSRCode = '0510002'"), [Is].EqualTo("PUNE MAIN"))
         regular.Dispose()
     End Sub
 
