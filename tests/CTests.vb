@@ -87,33 +87,50 @@ Public Class CTests
 
     <Test>
     Public Sub Job27_ChallanReportListsTheChallansAndFillsTheITNS281Form()
-        Dim org As String = OpenReturn("Challan Report Co", 2024, 1, "26Q", "PNER12345E")
-        Dim challan As New ClsDLChallan(org, 2024, 1)
-        challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = "00091" : challan.BSRCode = "0510002"
-        challan.DateDeposit = New Date(2024, 5, 7) : challan.IncomeTax = 2600 : challan.TotalAmount = 2600
-        Assert.That(challan.saveChallan("admin", ""), [Is].True)
-        ' FrmChallanParameter.TlsReport_Click: the report for the current organisation, no section from 2013.
-        Dim info As Form = ProgramForm("frmTaxChallanInfo")
-        info.GetType().GetField("orgname").SetValue(info, org)
-        info.GetType().GetField("sectioncode").SetValue(info, "")
-        info.Show()
-        ' Picking a year in the list fetches the quarter's challans.
-        CType(Member(info, "_TSAssyr"), Object).SelectedIndex = 1
-        Dim grid = CType(Member(info, "_DataGridViewChallan"), Telerik.WinControls.UI.RadGridView)
-        Assert.That(grid.Rows.Count, [Is].EqualTo(1))
-        Assert.That(Convert.ToString(grid.Rows(0).Cells("Challan No").Value), [Is].EqualTo("00091"))
-        CType(grid, DataGridView).CurrentCell = CType(grid, DataGridView).Rows(0).Cells(1)
-        ' Print on the selected row opens the ITNS 281 form filled from the organisation and the challan.
-        Dim itns As Form = ProgramForm("TaxChallan")
-        Dim tan As String = "", companies As String = ""
+        Dim org As String = OpenReturn("Challan Report Co", 2026, 1, "26Q", "PNER12345E")
+        For Each c In {({"00091", "2600"}), ({"00092", "700"})}
+            Dim challan As New ClsDLChallan(org, 2026, 2)
+            challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = c(0) : challan.BSRCode = "0510002"
+            challan.DateDeposit = New Date(2026, 6, 7) : challan.IncomeTax = CDbl(c(1)) : challan.TotalAmount = CDbl(c(1))
+            Assert.That(challan.saveChallan("admin", ""), [Is].True)
+        Next
+        Dim regular As Form = ProgramForm("FrmRegular")
+        regular.Show()
+        Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+        ' Report in the challan list opens the report dialog; the user picks the year, then prints the
+        ' selected challan on the ITNS 281 form, filled from the organisation and the challan.
+        Dim info As Form = ProgramForm("frmTaxChallanInfo"), itns As Form = ProgramForm("TaxChallan")
+        Dim tan As String = "", companies As String = "", listed As New List(Of String), started As Boolean
         AddHandler itns.Load, Sub()
                                   tan = String.Concat(Enumerable.Range(1, 10).Select(Function(i) CType(Member(itns, "_t" & i), Control).Text))
                                   companies = CType(Member(itns, "_txtcompanies"), Control).Text
                               End Sub
-        Dialogs.Answer(Sub() CType(Member(info, "_tlsbtnPrintChallan"), ToolStripItem).PerformClick())
+        Dim user As New Timer With {.Interval = 100}
+        AddHandler user.Tick, Sub()
+                                  If itns.Visible Then itns.DialogResult = DialogResult.OK
+                                  If Not info.Visible OrElse started Then Return
+                                  started = True
+                                  info.BeginInvoke(Sub()
+                                                       Try
+                                                           CType(Member(info, "_TSAssyr"), Object).SelectedIndex = 1
+                                                           Dim grid = CType(Member(info, "_DataGridViewChallan"), Telerik.WinControls.UI.RadGridView)
+                                                           For i As Integer = 0 To grid.Rows.Count - 1
+                                                               listed.Add(Convert.ToString(grid.Rows(i).Cells("Challan No").Value))
+                                                           Next
+                                                           CType(grid, DataGridView).CurrentCell = CType(grid, DataGridView).Rows(0).Cells(1)
+                                                           Dialogs.Answer(Sub() CType(Member(info, "_tlsbtnPrintChallan"), ToolStripItem).PerformClick())
+                                                       Finally
+                                                           info.Close()
+                                                       End Try
+                                                   End Sub)
+                              End Sub
+        user.Start()
+        CType(Member(ProgramForm("FrmChallanParameter"), "_TlsReport"), ToolStripItem).PerformClick()
+        user.Stop()
+        Assert.That(listed, [Is].EqualTo({"00091", "00092"}))
         Assert.That(tan, [Is].EqualTo("PNER12345E"))
         Assert.That(companies, [Is].EqualTo("NON-COMPANIES"))
-        info.Dispose()
+        regular.Dispose()
     End Sub
 
     <Test>
