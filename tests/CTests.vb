@@ -203,18 +203,34 @@ Public Class CTests
     End Function
 
     <Test>
-    Public Sub Job28_InterestOnLateDepositIsCalculated()
-        Dim calc As New QUAMEFEN.FrmIntCalTDS24
-        For Each n In {"duedtOfPymt", "duedtOfDedu"}
-            CType(Member(calc, "_" & n), DateTimePicker).Value = New Date(2024, 6, 10)
-        Next
-        CType(Member(calc, "_duedtOfDepo"), DateTimePicker).Value = New Date(2024, 7, 7)
-        CType(Member(calc, "_actdtOfDepo"), DateTimePicker).Value = New Date(2024, 8, 5)
-        CType(Member(calc, "_txtTaxAmt"), Control).Text = "1500"
-        ' 10 June to 5 August, deposited after the due date: 2 started months at 1.5% of 1500.
-        Assert.That(CType(Member(calc, "_txtNoOfTDS"), Control).Text, [Is].EqualTo("2"))
-        Assert.That(CType(Member(calc, "_txtTotalTDS"), Control).Text, [Is].EqualTo("45"))
-        calc.Dispose()
+    Public Sub Job28_InterestOnLateDepositIsCalculatedIntoTheChallan()
+        OpenReturn("Challan Interest Co", 2026, 1, "26Q")
+        Dim regular As Form = ProgramForm("FrmRegular")
+        regular.Show()
+        Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+        Dialogs.Answer(Sub() CType(Member(ProgramForm("FrmChallanParameter"), "_TlsNewChln"), ToolStripItem).PerformClick())
+        Dim entry As Form = ProgramForm("FrmTaxDepositTrial2026")
+        CType(Member(entry, "_txtDtIncomeTax"), Control).Text = "900"
+        ' The challan form's Interest Calculator: deducted 10 April, due 7 May, deposited 7 June; Get Amount.
+        Dim months As String = "", user As New Timer With {.Interval = 100}
+        AddHandler user.Tick, Sub()
+                                  Dim calc As Form = Application.OpenForms.OfType(Of QUAMEFEN.FrmIntCalTDS24)().FirstOrDefault(Function(x) x.Visible)
+                                  If calc Is Nothing Then Return
+                                  user.Stop()
+                                  For Each d In {({"duedtOfPymt", "10/04/2026"}), ({"duedtOfDedu", "10/04/2026"}), ({"duedtOfDepo", "07/05/2026"}), ({"actdtOfDepo", "07/06/2026"})}
+                                      CType(Member(calc, "_" & d(0)), DateTimePicker).Value = Date.ParseExact(d(1), "dd/MM/yyyy", Nothing)
+                                  Next
+                                  months = CType(Member(calc, "_txtNoOfTDS"), Control).Text
+                                  CType(Member(calc, "_btnGetamount"), Object).PerformClick()
+                              End Sub
+        user.Start()
+        CType(Member(entry, "_Button1"), Object).PerformClick()
+        user.Dispose()
+        ' 2 started months at 1.5% of 900
+        Assert.That(months, [Is].EqualTo("2"))
+        Assert.That(CType(Member(entry, "_txtDtInterest"), Control).Text, [Is].EqualTo("27"))
+        Assert.That(CType(Member(entry, "_txtDtTotalAmount"), Control).Text, [Is].EqualTo("927"))
+        regular.Dispose()
     End Sub
 
     <Test>
