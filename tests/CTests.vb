@@ -2,7 +2,7 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.Reflection
 
-' Challans (jobs 23, 24, 28, 29), through the program's own screens and modules. The program's
+' Challans (jobs 23, 24, 27, 28, 29), through the program's own screens and modules. The program's
 ' module and controls are Friend, so they are reached by reflection.
 <TestFixture>
 Public Class CTests
