@@ -33,12 +33,14 @@ Public Class DTests
     End Function
 
     <Test>
-    Public Sub Job30_NewDeductionIsSavedAgainstItsChallanAndListed()
+    Public Sub Job30_NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
         Dim org As String = NewOrganisation("Deduction Co")
-        Dim ded As New ClsDLDeductee("", org, False)
-        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
-        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
-        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        For Each d In {({"1", "ASHA RAO", "ABCPR1234A"}), ({"2", "VIKRAM SINGH", "PANNOTAVBL"})}
+            Dim ded As New ClsDLDeductee("", org, False)
+            ded.D_DeducteeCode = CInt(d(0)) : ded.D_DeducteeType = 1 : ded.D_Name = d(1) : ded.D_PAN = d(2)
+            ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+            Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        Next
         Dim challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, 5000, 5000, '00011', '0510002', '2026-06-06')", False)
         ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
@@ -51,38 +53,65 @@ Public Class DTests
                            regular.Show()
                            regular.OpenTransaction("26Q")
                        End Sub)
-        Dim list As Form = DefaultForm("FrmTransactionParameter")
-        Dim newBtn As Object = list.GetType().GetField("_TlsNewTrns", BF).GetValue(list)
-        Dialogs.Answer(Sub() newBtn.PerformClick())
-        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().First()
-        Application.DoEvents()
+        Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
+        Dim editor As Form = Nothing
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim openNew = Sub(deductee As String)
+                          Dim list As Form = DefaultForm("FrmTransactionParameter")
+                          Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
+                          editor = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
+                          Application.DoEvents()
+                          Dialogs.Answer(Sub()
+                                             c("CboDeDeducteeName").DroppedDown = True
+                                             c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
+                                             c("CboDeDeducteeName").DroppedDown = False
+                                             c("cmbChlnSerial").SelectedIndex = 1
+                                         End Sub)
+                      End Sub
+        Dim save = Sub() Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor).PerformClick())
+        openNew("ASHA RAO")
         ' The amount box the user types in is the one that is read: not under its label, and not
         ' beside a shown cash-withdrawal box.
         Dim amount As Control = c("TxtPaymentAmt")
         Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5)) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
-        Dim saveBtn As Object = editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor)
-        Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
-        Dialogs.Answer(Sub()
-                           c("CboDeDeducteeName").DroppedDown = True
-                           c("CboDeDeducteeName").SelectedIndex = 1
-                           c("CboDeDeducteeName").DroppedDown = False
-                           c("cmbChlnSerial").SelectedIndex = 1
-                           ' 10% of 60000 is more than the 5000 challan holds: refused.
-                           c("TxtPaymentAmt").Text = "60000"
-                       End Sub)
-        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        ' The first section, 392(7), deducts a fixed 10%: 6000 on 60000 is more than the 5000
+        ' challan holds, and the save is refused.
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "60000")
+        save()
         Assert.That(saved(), [Is].EqualTo("0"))
+        ' Section 1026 (fees for technical services) ticked in the section popup: its rate is read
+        ' from the rate table.
+        Dim pickSection = Sub(code As String)
+                              Dim pick As New Timer With {.Interval = 100}
+                              AddHandler pick.Tick, Sub()
+                                                        Dim popup As Form = Application.OpenForms("popup")
+                                                        If popup Is Nothing Then Return
+                                                        pick.Stop()
+                                                        Dim g = CType(popup.Controls(0), Telerik.WinControls.UI.RadGridView)
+                                                        Dim r As Integer = Enumerable.Range(0, g.Rows.Count).First(Function(i) g.Rows(i).Cells("SecCode").Value.ToString = code)
+                                                        GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, {New DataGridViewCellEventArgs(0, r)})
+                                                    End Sub
+                              pick.Start()
+                              GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                          End Sub
+        pickSection("1026")
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
-        Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("2000"))
-        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        Assert.That({c("txtOtherRateTDSAct").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"2", "400"}))
+        save()
         Assert.That(saved(), [Is].EqualTo("1"))
         Dim row As DataRow = ClsDLDataManager.getTable("select * from DeducteeTransactions2013 where Orgid = '" & org & "'", True, False).Rows(0)
-        Assert.That({row("DeducteeId"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "'"), 20000.0, 2000.0, challan}))
+        Assert.That({row("DeducteeId"), row("SectionCode"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR1234A'"), "1026", 20000.0, 400.0, challan}))
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where TransactionID = '" & row("Transactionid").ToString & "'"), [Is].EqualTo("1"))
-        ' The list opens again with the new row.
-        list = DefaultForm("FrmTransactionParameter")
-        Assert.That(CObj(list.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(1))
+        ' A deductee with no PAN is deducted at 20% (section 206AA) under the same section.
+        openNew("VIKRAM SINGH")
+        pickSection("1026")
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "10000")
+        Assert.That({c("txtOtherRateTDSOth").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"20", "2000"}))
+        save()
+        ' The list opens again with both rows.
+        Assert.That(saved(), [Is].EqualTo("2"))
+        Dim shown As Form = DefaultForm("FrmTransactionParameter")
+        Assert.That(CObj(shown.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(2))
     End Sub
 
     <Test>

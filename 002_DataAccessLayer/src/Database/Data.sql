@@ -717,3 +717,16 @@ INSERT INTO [NewSections2025] ([Sec2025], [SecCode], [Sl No], [Nature], [Form]) 
     (N'393(2)', N'1041', N'3', N'Any income by way of interest payable in respect of monies borrowed from a source outside India by way of issue of rupee denominated bond before the 1st July, 2023.', N'27Q'),
     (N'393(3)', N'1065', N'5.D(b)', N'Payment of certain amounts in cash by bank/ post office / co-operative society to a deductee being a person other than co-operative society', N'27Q')
 GO
+
+-- TDS rates the 2026 deduction screen reads (MasterOtherTaxRate by Section1 = the section's shown
+-- code, [Option] = SelectOption2, "1" for these 26Q sections, FinancialYear = the year). Only rates
+-- the Income-tax Act, 2025 fixes itself: section 393(1), Table Sl. No. 6(i) contract work 1% if the
+-- contractor is an individual or HUF, else 2%; Sl. No. 6(iii) 2% for fees for technical services,
+-- film royalty or call centre, 10% for the other fees (professional services, director's fees).
+-- Sections at "rates in force" (Finance Act of the year) and those the screen fixes in code get no row.
+INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surcharge], [EducationCess], [SHEC], [Option]) VALUES
+    (N'2026', N'393(1)-6(i).D(a)', 1, 0, 0, 0, N'1'),
+    (N'2026', N'393(1)-6(i).D(b)', 2, 0, 0, 0, N'1'),
+    (N'2026', N'393(1)-6(iii).D(a)', 2, 0, 0, 0, N'1'),
+    (N'2026', N'393(1)-6(iii).D(b)', 10, 0, 0, 0, N'1')
+GO
