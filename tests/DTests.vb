@@ -115,14 +115,16 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job32_DeductionsAreExportedToTheSheetTheImportReads()
+    Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
-        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
-        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 3000, 3000)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 5000, 5000)", False)
         ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
         ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
         ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran2 & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 20000, 2000, 2000, 2000, 2000, '2026-06-12', '2026-06-12')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran2 & "')", False)
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
         ' The list keeps the quarter's rows for "export with data".
@@ -134,19 +136,27 @@ Public Class DTests
         ' ExportWithDataToolStripMenuItem_Click -> ExportEmpFile -> FillEmpinExcel (the folder dialog left out).
         Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "26Q"}))
         Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET26Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
-        Assert.That(sheet.Rows.Count, [Is].EqualTo(1))
-        Assert.That(Convert.ToString(sheet.Rows(0)("Deductee Name")), [Is].EqualTo("RAVI SHARMA"))
+        Assert.That(sheet.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r("Deductee Name")) & " " & Convert.ToString(r("PaymentAmount"))), [Is].EquivalentTo({"RAVI SHARMA 30000", "RAVI SHARMA 20000"}))
         ' The sheet goes back in as TstrBtnImport_Click hands it to the import screen.
         ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
         Dim ds As DataSet = sheet.DataSet
         sheet.TableName = "DeducteeTransactions2013"
         ds.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '26Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
+        ' A payment date outside the quarter is reported, and nothing is imported.
+        Dim paid As Object = sheet.Rows(1)("DateAmountPaid")
+        sheet.Rows(1)("DateAmountPaid") = New Date(2026, 8, 10)
         Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = ds, .sImpType = "TRANSACTION"}
-        Dialogs.Answer(Sub()
-                           import.Show()
-                           CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick()
-                       End Sub)
-        Assert.That(ClsDLDataManager.GetScalarValue("select PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "' and DeducteeId = '" & dedId & "'"), [Is].EqualTo("30000"))
+        Dim validate = Sub() Dialogs.Answer(Sub() CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick())
+        Dialogs.Answer(Sub() import.Show())
+        validate()
+        Dim errors As Telerik.WinControls.UI.RadGridView = import.Controls.Find("dgvErrorList", True)(0)
+        Assert.That({errors.RowCount, Convert.ToString(errors.Rows(0).Cells(3).Value)}, [Is].EqualTo(New Object() {1, "DateAmountPaid"}))
+        Dim imported = Function() ClsDLDataManager.GetScalarValue("select sum(PaymentAmount) from DeducteeTransactions2013 where Orgid = '" & org & "' and DeducteeId = '" & dedId & "'")
+        Assert.That(imported(), [Is].EqualTo(""))
+        ' Mended in the import grid, both rows go in.
+        sheet.Rows(1)("DateAmountPaid") = paid
+        validate()
+        Assert.That(imported(), [Is].EqualTo("50000"))
     End Sub
 
     <Test>
