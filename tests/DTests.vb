@@ -184,12 +184,13 @@ Public Class DTests
                                       c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
                                       c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"
                                       c("cmbTDSApplicable").SelectedIndex = 1
-                                      c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31)
-                                      c("txtFDAmount").Text = "100000" : c("txtMaturityAmt").Text = "107000"
-                                      c("txtPayablePeriod").Text = "1" : c("txtInterestPaid").Text = "7000"
-                                      fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick()
+                                      c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31) : c("cmbGLHeadID").Text = "475"
+                                      c("txtFDAmount").Text = "100000" : c("txtROIn").Text = "7"
                                   End Sub)
-        Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778"))
+        ' Simple interest (GL head 475) paid yearly: 7% of 100000 falls in this quarter.
+        Assert.That({c("txtMaturityAmt").Text, c("txtPayablePeriod").Text, c("txtInterestPaid").Text}, [Is].EqualTo({"107,000.00", "7,000.00", "7,000.00"}))
+        Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum || ' ' || InterestPayablePeriod from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778 7,000.00"))
     End Sub
 
     <Test>

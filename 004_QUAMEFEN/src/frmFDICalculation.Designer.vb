@@ -620,6 +620,7 @@ Partial Class frmFDICalculation
         Me.Label2.SetBounds(10, 815, 160, 22)
         Me.Controls.Add(Me.dtOpening)
         Me.dtOpening.SetBounds(195, 815, 160, 22)
+        Me.dtOpening.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.Controls.Add(Me.Panel8)
         Me.Panel8.SetBounds(10, 843, 740, 120)
         Me.Controls.Add(Me.Panel6)
@@ -638,6 +639,7 @@ Partial Class frmFDICalculation
         Me.Label5.SetBounds(380, 1355, 160, 22)
         Me.Controls.Add(Me.dtMaturity)
         Me.dtMaturity.SetBounds(565, 1355, 160, 22)
+        Me.dtMaturity.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.Controls.Add(Me.Label6)
         Me.Label6.Text = "Label6"
         Me.Label6.SetBounds(10, 1383, 160, 22)
