@@ -178,8 +178,10 @@ Public Class DTests
         Assert.That(Dialogs.Answer(Sub() newBtn.PerformClick()), [Is].Empty)
         Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
-        ' The blank form sets both dates from text, then the rest of its fields.
-        Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex}, [Is].EqualTo(New Object() {Date.Today, 0}))
+        ' The blank form sets both dates from text, then the rest of its fields; the FD fields are
+        ' not covered by the challan panels the form docks (they sit in Panel9).
+        Dim name As Control = c("txtName")
+        Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex, fd.GetChildAtPoint(name.Location + New Size(5, 5)) Is name}, [Is].EqualTo(New Object() {Date.Today, 0, True}))
         Dialogs.Answer(Sub()
                                       c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
                                       c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"

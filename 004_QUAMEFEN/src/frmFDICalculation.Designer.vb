@@ -621,13 +621,13 @@ Partial Class frmFDICalculation
         Me.Controls.Add(Me.dtOpening)
         Me.dtOpening.SetBounds(195, 815, 160, 22)
         Me.dtOpening.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.Controls.Add(Me.Panel8)
+        Me.Panel9.Controls.Add(Me.Panel8)
         Me.Panel8.SetBounds(10, 843, 740, 120)
-        Me.Controls.Add(Me.Panel6)
+        Me.Panel9.Controls.Add(Me.Panel6)
         Me.Panel6.SetBounds(10, 971, 740, 120)
         Me.Controls.Add(Me.Panel9)
         Me.Panel9.SetBounds(10, 1099, 740, 120)
-        Me.Controls.Add(Me.Panel7)
+        Me.Panel9.Controls.Add(Me.Panel7)
         Me.Panel7.SetBounds(10, 1227, 740, 120)
         Me.Controls.Add(Me.Label4)
         Me.Label4.Text = "Label4"
