@@ -79,10 +79,14 @@ Public Class ETests
     <Test>
     Public Sub Job35_TransportAllowanceReachesTheSalary()
         Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK4321L")
-        ' The program opens the salary screen as its default instance, which frmSalary2021 updates on closing.
+        ' The salary list's New button hosts the salary screen (its default instance) in the workspace.
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim f As Form = CType(forms.GetType().GetProperty("FrmSalaryDetails2026", BF).GetValue(forms), Form)
-        f.Show()
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
         PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
         f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
         Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
@@ -118,9 +122,14 @@ Public Class ETests
         watcher.Start()
         CType(f.Controls.Find("btnAllowances", True)(0), Button).PerformClick()
         watcher.Stop() : watcher.Dispose()
-        f.Close()
+        ' Closing frmSalary2021 closes the salary screen and opens it again on the salary saved with the allowance.
+        Dim reopened As Form = defaultForm("FrmSalaryDetails2026")
+        Dim shown As String = reopened.Controls.Find("TxtFld1a", True)(0).Text
+        Dialogs.Answer(Sub() workspace.Dispose())
         Dim summary As DataRow = ClsDLDataManager.ReturnDT("select * from AllowanceTransportSummary where ParentRefId = '" & salaryId & "'").Rows(0)
         Assert.That({CDbl(summary("AllowanceReceived")), CDbl(summary("ExemptedAllowance")), CDbl(summary("TaxableAllowance"))}, [Is].EqualTo({7000.0, 3200.0, 3800.0}), String.Join(" | ", said))
+        Assert.That({reopened IsNot f, f.IsDisposed}, [Is].EqualTo({True, True}))
+        Assert.That({CDbl(shown), CDbl(ClsDLDataManager.GetScalarValue("select fld1a from EmployeeSalaryDetails where Salaryid = '" & salaryId & "'"))}, [Is].EqualTo({607000.0, 607000.0}))
     End Sub
 
 End Class

@@ -42,7 +42,7 @@ Namespace Telerik.WinControls.UI
     End Class
 
     Partial Public Class RadFormControlBase
-        Inherits Form
+        Inherits WinFormsStandIn.Form
     End Class
 
     Partial Public Class RadFormElement
