@@ -129,7 +129,30 @@ Public Class ETests
         Dim summary As DataRow = ClsDLDataManager.ReturnDT("select * from AllowanceTransportSummary where ParentRefId = '" & salaryId & "'").Rows(0)
         Assert.That({CDbl(summary("AllowanceReceived")), CDbl(summary("ExemptedAllowance")), CDbl(summary("TaxableAllowance"))}, [Is].EqualTo({7000.0, 3200.0, 3800.0}), String.Join(" | ", said))
         Assert.That({reopened IsNot f, f.IsDisposed}, [Is].EqualTo({True, True}))
-        Assert.That({CDbl(shown), CDbl(ClsDLDataManager.GetScalarValue("select fld1a from EmployeeSalaryDetails where Salaryid = '" & salaryId & "'"))}, [Is].EqualTo({607000.0, 607000.0}))
+        Dim salary As DataRow = ClsDLDataManager.ReturnDT("select fld1a, fld2 from EmployeeSalaryDetails where Salaryid = '" & salaryId & "'").Rows(0)
+        Assert.That({CDbl(shown), CDbl(salary("fld1a")), CDbl(salary("fld2"))}, [Is].EqualTo({607000.0, 607000.0, 3200.0}))
+    End Sub
+
+
+    <Test>
+    Public Sub GratuityExemptionCountsTheTypedYearsOfServiceUpToTheCap()
+        Dim emp As String = NewEmployee("SURESH NAIR", "ABMPN2468Q")
+        Settings("G_DeducteeID") = emp
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 720000)", False)
+        Dim f As New QUAMEFEN.frmGratuity
+        Dialogs.Answer(Sub() f.Show())
+        ' Not covered by the Gratuity Act: half the average salary of the last ten months for each year
+        ' of service, at most 20,00,000 and the gratuity received. The received amount goes in last,
+        ' as its change recomputes the exemption.
+        Dim exempt = Function(received As String, years As String, average As String) As Double
+                         f.Controls.Find("txtTotServiceYears", True)(0).Text = years
+                         f.Controls.Find("Last10MonthAvgSalary", True)(0).Text = average
+                         f.Controls.Find("txtInputRent1", True)(0).Text = received
+                         Return CDbl(f.Controls.Find("txtExemptedValue", True)(0).Text)
+                     End Function
+        ' 30,000 x 14 years of 6,00,000 received; 60,000 x 40 years = 24,00,000 is capped.
+        Assert.That({exempt("600000", "14", "60000"), exempt("2500000", "40", "120000")}, [Is].EqualTo({420000.0, 2000000.0}))
+        f.Close()
     End Sub
 
 End Class

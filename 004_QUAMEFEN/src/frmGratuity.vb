@@ -300,9 +300,9 @@ Public Class frmGratuity
 
         Dim objRetirementBenefits As New RetirementBenefits()
 
-        ' The calculation reads the year count from ServiceLengthYear. The rounded figure in
-        ' txtTotServiceYears only reaches GratuityBenefitsDetails.
-        results = objRetirementBenefits.GraguityCalculation(ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False), CheckNumericValue(txtInputRent1.Text), IsCoveredUnderPaymentOfGratuityAct1972.Checked, IsSeasonalEstablishment.Checked, IsWagesBasedOnPieceRate.Checked, CheckNumericValue(ServiceLengthYear.Text), CheckNumericValue(ServiceLengthMonth.Text), CheckNumericValue(ServiceLengthDays.Text), CheckNumericValue(txtLastDrawnSalary.Text), CheckNumericValue(ExemptionClaimed.Text), CheckNumericValue(Last10MonthAvgSalary.Text), CheckNumericValue(ServiceLengthYear.Text), gCurrentFinyear)
+        ' The calculation counts the years in txtTotServiceYears (typed, or rounded from the
+        ' service-length popup), the figure that is also saved.
+        results = objRetirementBenefits.GraguityCalculation(ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False), CheckNumericValue(txtInputRent1.Text), IsCoveredUnderPaymentOfGratuityAct1972.Checked, IsSeasonalEstablishment.Checked, IsWagesBasedOnPieceRate.Checked, CheckNumericValue(ServiceLengthYear.Text), CheckNumericValue(ServiceLengthMonth.Text), CheckNumericValue(ServiceLengthDays.Text), CheckNumericValue(txtLastDrawnSalary.Text), CheckNumericValue(ExemptionClaimed.Text), CheckNumericValue(Last10MonthAvgSalary.Text), CheckNumericValue(txtTotServiceYears.Text), gCurrentFinyear)
         ' Kept for the summary update in SaveData.
         finalExemptedValue = results.ExemptedAmount
         finalTaxableValue = results.TaxableAmount

@@ -781,7 +781,7 @@ Partial Class frmMotarCarInfoPerquisite
         'lblExceed
         '
         Me.lblExceed.Font = New System.Drawing.Font("Segoe UI", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblExceed.Location = New System.Drawing.Point(1, 27)
+        Me.lblExceed.Location = New System.Drawing.Point(101, 28)
         Me.lblExceed.Name = "lblExceed"
         Me.lblExceed.Size = New System.Drawing.Size(89, 37)
         Me.lblExceed.TabIndex = 113
@@ -791,7 +791,7 @@ Partial Class frmMotarCarInfoPerquisite
         'lblDoesNotexceed
         '
         Me.lblDoesNotexceed.Font = New System.Drawing.Font("Segoe UI", 7.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblDoesNotexceed.Location = New System.Drawing.Point(101, 28)
+        Me.lblDoesNotexceed.Location = New System.Drawing.Point(1, 27)
         Me.lblDoesNotexceed.Name = "lblDoesNotexceed"
         Me.lblDoesNotexceed.Size = New System.Drawing.Size(81, 49)
         Me.lblDoesNotexceed.TabIndex = 112

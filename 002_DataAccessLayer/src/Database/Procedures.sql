@@ -653,7 +653,8 @@ BEGIN
     --   fld1b  perquisites u/s 17(2) = taxable perquisites
     --   fld1c  profits in lieu of salary u/s 17(3) = profit-in-lieu perquisite + VRS/retrenchment compensation
     --   fld4b  entertainment allowance deduction u/s 16(ii)
-    --   EmployeeAllowances: one row per section 10 exemption (texts as the return import writes them).
+    --   EmployeeAllowances: one row per section 10 exemption (texts as the return import writes them),
+    --   fld2   allowances exempt u/s 10 = the sum of those rows.
     -- Each part is written only when its detail data exists (salary schedule rows, allowance,
     -- perquisite or retirement summary rows), so amounts typed on the salary screen stay otherwise.
     DECLARE @OrgText VARCHAR(50)
@@ -841,6 +842,8 @@ BEGIN
     IF @Ex10_14 > 0
         INSERT INTO EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, [Section], AllDesc, AllAmt, RecordFlag)
         VALUES (@OrgText, @SalText, @SalText + '-10_14', @finyear, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', @Ex10_14, 'O')
+    UPDATE EmployeesalaryDetails SET fld2 = (SELECT ISNULL(SUM(AllAmt), 0) FROM EmployeeAllowances WHERE Salaryid = @SalText) WHERE Salaryid = @Salaryid
+    UPDATE EmployeePensionDetails SET fld2 = (SELECT ISNULL(SUM(AllAmt), 0) FROM EmployeeAllowances WHERE Salaryid = @SalText) WHERE Salaryid = @Salaryid
 END
 GO
 
