@@ -79,10 +79,14 @@ Public Class ETests
     <Test>
     Public Sub Job35_TransportAllowanceReachesTheSalary()
         Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK4321L")
-        ' The program opens the salary screen as its default instance, which frmSalary2021 updates on closing.
+        ' The salary list's New button hosts the salary screen (its default instance) in the workspace.
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim f As Form = CType(forms.GetType().GetProperty("FrmSalaryDetails2026", BF).GetValue(forms), Form)
-        f.Show()
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
         PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
         f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
         Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
@@ -118,9 +122,37 @@ Public Class ETests
         watcher.Start()
         CType(f.Controls.Find("btnAllowances", True)(0), Button).PerformClick()
         watcher.Stop() : watcher.Dispose()
-        f.Close()
+        ' Closing frmSalary2021 closes the salary screen and opens it again on the salary saved with the allowance.
+        Dim reopened As Form = defaultForm("FrmSalaryDetails2026")
+        Dim shown As String = reopened.Controls.Find("TxtFld1a", True)(0).Text
+        Dialogs.Answer(Sub() workspace.Dispose())
         Dim summary As DataRow = ClsDLDataManager.ReturnDT("select * from AllowanceTransportSummary where ParentRefId = '" & salaryId & "'").Rows(0)
         Assert.That({CDbl(summary("AllowanceReceived")), CDbl(summary("ExemptedAllowance")), CDbl(summary("TaxableAllowance"))}, [Is].EqualTo({7000.0, 3200.0, 3800.0}), String.Join(" | ", said))
+        Assert.That({reopened IsNot f, f.IsDisposed}, [Is].EqualTo({True, True}))
+        Dim salary As DataRow = ClsDLDataManager.ReturnDT("select fld1a, fld2 from EmployeeSalaryDetails where Salaryid = '" & salaryId & "'").Rows(0)
+        Assert.That({CDbl(shown), CDbl(salary("fld1a")), CDbl(salary("fld2"))}, [Is].EqualTo({607000.0, 607000.0, 3200.0}))
+    End Sub
+
+
+    <Test>
+    Public Sub GratuityExemptionCountsTheTypedYearsOfServiceUpToTheCap()
+        Dim emp As String = NewEmployee("SURESH NAIR", "ABMPN2468Q")
+        Settings("G_DeducteeID") = emp
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 720000)", False)
+        Dim f As New QUAMEFEN.frmGratuity
+        Dialogs.Answer(Sub() f.Show())
+        ' Not covered by the Gratuity Act: half the average salary of the last ten months for each year
+        ' of service, at most 20,00,000 and the gratuity received. The received amount goes in last,
+        ' as its change recomputes the exemption.
+        Dim exempt = Function(received As String, years As String, average As String) As Double
+                         f.Controls.Find("txtTotServiceYears", True)(0).Text = years
+                         f.Controls.Find("Last10MonthAvgSalary", True)(0).Text = average
+                         f.Controls.Find("txtInputRent1", True)(0).Text = received
+                         Return CDbl(f.Controls.Find("txtExemptedValue", True)(0).Text)
+                     End Function
+        ' 30,000 x 14 years of 6,00,000 received; 60,000 x 40 years = 24,00,000 is capped.
+        Assert.That({exempt("600000", "14", "60000"), exempt("2500000", "40", "120000")}, [Is].EqualTo({420000.0, 2000000.0}))
+        f.Close()
     End Sub
 
 End Class
