@@ -2,7 +2,7 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.IO
 
-' Online services (jobs 10, 19, 20, 31, 57, 58, 72, 73): the program's own dialogs, which start the helper
+' Online services (jobs 10, 19, 20, 25, 26, 31, 57, 58, 72, 73): the program's own dialogs, which start the helper
 ' GetCsiApp.exe from the program folder (Application.StartupPath, here the test runner's folder) and read the
 ' files it writes there. The helper is the stand-in of stubs/GetCsiApp; its portal records are written here.
 <TestFixture>
@@ -69,7 +69,7 @@ Public Class HTests
         Return org
     End Function
 
-    ''' First-quarter 26Q challans of the bank 0510002 deposited on the day, each {number, amount}; their ids.
+    ''' First-quarter 26Q challans of the bank 0510002 deposited on the day, each {number, amount}, numbered 1, 2, ...; their ids.
     Private Shared Function SaveChallans(org As String, day As Date, ParamArray challans As Object()()) As List(Of String)
         Dim ids As New List(Of String)
         For Each c In challans
@@ -78,8 +78,32 @@ Public Class HTests
             challan.DateDeposit = day : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
             Assert.That(challan.saveChallan("admin", ""), [Is].True)
             ids.Add(challan.ChallanID)
+            ' numbered in the list as the challan screen does after saving
+            ClsDLDataManager.executequery("insert into ChallanSerial(ChallnID,SerialNumber)values('" & challan.ChallanID & "'," & ids.Count & ")", False)
         Next
         Return ids
+    End Function
+
+    ''' Starts a stand-in server of the tests' folder on the address with its records file, and waits until it listens.
+    Private Shared Function StartServer(exe As String, url As String, records As String) As Process
+        Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe) & """ " & url & " """ & records & """") With {.UseShellExecute = False})
+        Assert.That(WaitFor(Function()
+                                Try
+                                    Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
+                                        Return True
+                                    End Using
+                                Catch ex As Net.Sockets.SocketException
+                                    Return False
+                                End Try
+                            End Function), [Is].True, exe & " listens")
+        Return server
+    End Function
+
+    Private Shared Function FreeUrl(path As String) As String
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        FreeUrl = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & path
+        free.Stop()
     End Function
 
     <Test>
@@ -170,25 +194,13 @@ Public Class HTests
 
     <Test>
     Public Sub Job31_Section194NRateComesFromThePortalAfterTheOtp()
-        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        free.Start()
-        Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/iec/"
-        free.Stop()
+        Dim url As String = FreeUrl("/iec/")
         Dim records As String = Path.Combine(Path.GetTempPath(), "eportal194n")
         Directory.CreateDirectory(records)
         File.WriteAllText(Path.Combine(records, "records.xml"), "<portal><pan no='ABCPD1234E' mobile='9876543210' itrFiled='false'/></portal>")
         File.Delete(Path.Combine(records, "sms.txt"))
-        Dim portal As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EPortal.exe") & """ " & url & " """ & Path.Combine(records, "records.xml") & """") With {.UseShellExecute = False})
+        Dim portal As Process = StartServer("EPortal.exe", url, Path.Combine(records, "records.xml"))
         Try
-            Assert.That(WaitFor(Function()
-                                    Try
-                                        Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
-                                            Return True
-                                        End Using
-                                    Catch ex As Net.Sockets.SocketException
-                                        Return False
-                                    End Try
-                                End Function), [Is].True, "the stand-in portal listens")
             ' the form's address, from the setting EportalUrl, points at the stand-in portal (settings are read-only once read)
             Dim f As New QUAMEFEN.frmVerify194NApplicability
             f.GetType().GetField("EportalUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, url)
@@ -250,6 +262,46 @@ Public Class HTests
         End Try
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(0) & "'"), [Is].EqualTo("Matched"))
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(1) & "'"), [Is].EqualTo("Unmatched"), "booked with another amount")
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job25_OltasStatusOfAllChallansIsWrittenToTheChallans()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2025, 6, 5), {"00030", 400D}, {"00031", 1500D}, {"00032", 900D})
+        Dim url As String = FreeUrl("/oltas/servlet/"), records As String = Path.Combine(Path.GetTempPath(), "oltas25")
+        Directory.CreateDirectory(records)
+        File.WriteAllText(Path.Combine(records, "records.xml"), "<oltas>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00031' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00032' amount='990' major='0020' minor='200' mode='B' section='194J'/></oltas>")
+        Dim nsdl As Process = StartServer("Nsdl.exe", url, Path.Combine(records, "records.xml"))
+        ' the program reads the appSetting NsdlOltasUrl once; the address is pointed at the stand-in as that setting would
+        Dim oltas As Reflection.FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Dim before As Object = oltas.GetValue(Nothing)
+        oltas.SetValue(Nothing, url)
+        ' the user types the captcha shown (the stand-in's captcha.txt) into the dialog
+        Dim user As New Timer With {.Interval = 200}
+        AddHandler user.Tick, Sub()
+                                  Dim dialog As Form = Application.OpenForms.OfType(Of QUAMEFEN.frmGetCaptcha)().FirstOrDefault(Function(d) d.Visible)
+                                  If dialog Is Nothing Then Return
+                                  Find(dialog, "txtcaptcha").Text = File.ReadAllLines(Path.Combine(records, "captcha.txt")).Last()
+                                  CType(Find(dialog, "btnok"), Object).PerformClick()
+                              End Sub
+        Dim f As New QUAMEFEN.FrmChallanParameter
+        Try
+            f.Show()
+            user.Start()
+            CType(f.GetType().GetField("_ToolStripButtonGetAllChalanStatus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Object).PerformClick()
+        Finally
+            user.Stop()
+            oltas.SetValue(Nothing, before)
+            nsdl.Kill()
+        End Try
+        Dim status As Func(Of Integer, Object) = Function(i) ClsDLDataManager.GetScalarValue("select challan_status_indic from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(i) & "'")
+        ' the first in the list is not at NSDL (the others are found before the list reaches it, and keep their status)
+        Assert.That(status(0), [Is].EqualTo("2"), "not at NSDL")
+        Assert.That(status(1), [Is].EqualTo("1"), "amount matched")
+        Assert.That(status(2), [Is].EqualTo("0"), "amount not matched")
         f.Close()
     End Sub
 End Class

@@ -481,10 +481,9 @@ Partial Public Class FrmChallanParameter
                         ' Only a single exact match is updated. Zero or several matching rows
                         ' leave the status untouched.
                         If rowResult.Length = 1 Then
-                            ' Columns 1 and 19 are read by position, so the grid table's column
-                            ' order must not change.
-                            OrgId = rowResult(0).ItemArray(1).ToString.Trim
-                            CurrentChallanId = rowResult(0).ItemArray(19).ToString.Trim
+                            ' The row's organisation and challan ids, read by name as the screen's other readers do.
+                            OrgId = rowResult(0)("OrgID").ToString.Trim
+                            CurrentChallanId = rowResult(0)("Challanid").ToString.Trim
 
                             ' "Amount Not Matched" must be tested before "Amount Matched", because
                             ' the second text is contained in the first. Status 0 means not

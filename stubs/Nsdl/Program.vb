@@ -116,13 +116,18 @@ Module Program
         Dim tan As String = (If(form("TAN_NO"), "").Split(","c)(0)).Trim().ToUpperInvariant()
         Dim ofTan = Records.Elements("challan").Where(Function(c) Attr(c, "tan").ToUpperInvariant() = tan).ToList()
         If If(form("submit"), "").StartsWith("Confirm") Then
-            Dim rows As New StringBuilder("<table><tr><td>Sr.No.</td><td>BSR Code</td><td>Challan Serial No.</td><td>Status</td></tr>")
+            ' as the challan list: the rows in the third table, the status in the ninth column
+            Dim rows As New StringBuilder("<table><tr><td>TAN</td><td>" & tan & "</td></tr></table><table><tr><td>Confirm Amount</td></tr></table>" &
+                                          "<table><tr><td>Sr.No.</td><td>BSR Code</td><td>Date of Deposit</td><td>Challan Serial No.</td><td>Date of Receipt</td>" &
+                                          "<td>Major Head</td><td>Minor Head</td><td>Payment Mode</td><td>Status</td></tr>")
             For i As Integer = 1 To CInt(Val(form("NO_OF_ROWS")))
                 Dim n As Integer = i
                 Dim same = ofTan.Where(Function(c) Attr(c, "bsr") = form("RS_BSR_CD_" & n) AndAlso Val(Attr(c, "serial")) = Val(form("RS_CHALLAN_SQ_NO_" & n)) AndAlso
                                            Date.ParseExact(Attr(c, "date"), "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("ddMMyy") = form("RS_CHALLAN_DATE_" & n)).ToList()
                 Dim status As String = If(same.Count = 0, "Record Not Found", If(same.Any(Function(c) Val(Attr(c, "amount")) = Val(form("RS_AMT_" & n))), "Amount Matched", "Amount Not Matched"))
-                rows.Append("<tr><td>" & n & "</td><td>" & form("RS_BSR_CD_" & n) & "</td><td>" & form("RS_CHALLAN_SQ_NO_" & n) & "</td><td>" & status & "</td></tr>")
+                Dim deposited As String = Date.ParseExact(form("RS_CHALLAN_DATE_" & n), "ddMMyy", CultureInfo.InvariantCulture).ToString("d-M-yyyy")
+                rows.Append("<tr><td>" & n & "</td><td>" & form("RS_BSR_CD_" & n) & "</td><td>" & deposited & "</td><td>" & form("RS_CHALLAN_SQ_NO_" & n) & "</td><td>" & deposited &
+                            "</td><td>" & form("RS_MAJOR_CD_" & n) & "</td><td>" & form("RS_MINOR_CD_" & n) & "</td><td>" & form("RS_PAY_MODE_" & n) & "</td><td>" & status & "</td></tr>")
             Next
             Return Page(rows.Append("</table>").ToString())
         End If
@@ -144,7 +149,8 @@ Module Program
             Dim d As Date = Date.ParseExact(Attr(c, "date"), "dd/MM/yyyy", CultureInfo.InvariantCulture)
             If d < fromDate OrElse d > toDate Then Continue For
             no += 1
-            Dim cells = {no.ToString(), Attr(c, "bsr"), d.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture), CInt(Val(Attr(c, "serial"))).ToString(), d.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture),
+            ' dates as the program reads them: day-month-year in digits without leading zeros (FrmChallanParameter.getFormatedDate)
+            Dim cells = {no.ToString(), Attr(c, "bsr"), d.ToString("d-M-yyyy"), CInt(Val(Attr(c, "serial"))).ToString(), d.ToString("d-M-yyyy"),
                          Attr(c, "major") & "-Income Tax", Attr(c, "minor"), Attr(c, "section"), "XXXXX"}
             Dim values = {no.ToString(), Attr(c, "bsr"), d.ToString("ddMMyy"), CInt(Val(Attr(c, "serial"))).ToString(), d.ToString("yyyyMMdd"), Attr(c, "major"), Attr(c, "minor"), Attr(c, "mode")}
             Dim names = {"RS_NO", "RS_BSR_CD", "RS_CHALLAN_DATE", "RS_CHALLAN_SQ_NO", "RS_RECEIVED_DATE", "RS_MAJOR_CD", "RS_MINOR_CD", "RS_PAY_MODE"}
