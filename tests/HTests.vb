@@ -37,6 +37,7 @@ Public Class HTests
 
     <OneTimeTearDown>
     Public Sub RemoveWhatWasPlaced()
+        If Directory.Exists(Path.Combine(Folder, "TracesActivity")) Then Directory.Delete(Path.Combine(Folder, "TracesActivity"), True)
         For Each f As String In Placed.Concat({"Error.txt", "ViewBin.txt", "TANVerify.txt", "PANVerify.txt", "AadharLinkStatus.txt", "RRRNumber.txt", "UploadResult.txt"}.Select(Function(n) Path.Combine(Folder, n)))
             If File.Exists(f) Then File.Delete(f)
         Next
@@ -302,6 +303,47 @@ Public Class HTests
         Assert.That(status(0), [Is].EqualTo("2"), "not at NSDL")
         Assert.That(status(1), [Is].EqualTo("1"), "amount matched")
         Assert.That(status(2), [Is].EqualTo("0"), "amount not matched")
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job70_BulkPanVerificationOnTracesShowsAResultPerPan()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        ' employees (the form shown first, 24Q) of the year's transactions; "PANNOTAVBL" is one the request leaves out
+        For Each d In {({"ABCPD1234E", "RAVI"}), ({"AAKPL7777Q", "LATA"}), ({"AAAPZ9999Z", "ZUBIN"}), ({"PANNOTAVBL", "MOHAN"})}
+            Dim id As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgID, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & id & "', 1, '" & d(1) & "', '" & d(0) & "', 0)", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Transactionid, Orgid, DeducteeId, Finyear) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & id & "', 2025)", False)
+        Next
+        ' the service as installed beside the program (extracted by the program), and the .NET runtime it checks for where this machine has it
+        Place("TracesActivity.zip", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TracesActivity.zip")))
+        If Directory.Exists(Path.Combine(Folder, "TracesActivity")) Then Directory.Delete(Path.Combine(Folder, "TracesActivity"), True)
+        Environment.SetEnvironmentVariable("ProgramW6432", Path.GetDirectoryName(If(Environment.GetEnvironmentVariable("DOTNET_ROOT"), "/usr/share/dotnet")))
+        ' as FrmMDI opens it from the deductor's TRACES link
+        Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2025-26", .FinYearList = "2025-26"}
+        f.Show()
+        CType(Find(f, "CmbRequest"), Object).Text = "Bulk Pan Varification"
+        Find(f, "txtUid").Text = "PNEA12345B"
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        ' the user reads the result dialog; any other dialog is answered OK
+        Dim rows As New List(Of String), told As New List(Of String)
+        Dim user As New Timer With {.Interval = 200}
+        AddHandler user.Tick, Sub()
+                                  For Each shown As Form In Application.OpenForms.Cast(Of Form)().Where(Function(d) d.Modal AndAlso d.Visible).ToList()
+                                      If TypeOf shown Is QUAMEFEN.FrmBulkPANResult Then
+                                          Dim grid As Func(Of Control, DataGridView) = Function(c) If(TryCast(c, DataGridView), c.Controls.Cast(Of Control).Select(Function(x) grid(x)).FirstOrDefault(Function(g) g IsNot Nothing))
+                                          For Each r As DataGridViewRow In grid(shown).Rows
+                                              rows.Add(String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.Value))))
+                                          Next
+                                      End If
+                                      told.Add(shown.Text) : shown.DialogResult = DialogResult.OK
+                                  Next
+                              End Sub
+        user.Start()
+        CType(Find(f, "BtnReq"), Object).PerformClick()
+        WaitFor(Function() rows.Count > 0)
+        user.Stop()
+        Assert.That(rows, [Is].EqualTo({"ABCPD1234E|RAVI DESAI|Active|Linked", "AAKPL7777Q|LATA KULKARNI|Active|Not linked", "AAAPZ9999Z||PAN does not exist|"}), String.Join(" | ", told))
         f.Close()
     End Sub
 End Class
