@@ -27,7 +27,8 @@ Public Class HTests
             "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
             "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/>" &
             "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00021' amount='700'/>" &
-            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00022' amount='999'/></portal>"))
+            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00022' amount='999'/>" &
+            "<request tan='PNEA12345B' form='24Q' fy='2025' quarter='1' kind='Form16' number='0000007'/></portal>"))
     End Sub
 
     Private Sub Place(name As String, data As Byte())
@@ -37,7 +38,9 @@ Public Class HTests
 
     <OneTimeTearDown>
     Public Sub RemoveWhatWasPlaced()
-        If Directory.Exists(Path.Combine(Folder, "TracesActivity")) Then Directory.Delete(Path.Combine(Folder, "TracesActivity"), True)
+        For Each d As String In {"TracesActivity", "Downloads"}.Select(Function(n) Path.Combine(Folder, n)).Where(Function(n) Directory.Exists(n))
+            Directory.Delete(d, True)
+        Next
         For Each f As String In Placed.Concat({"Error.txt", "ViewBin.txt", "TANVerify.txt", "PANVerify.txt", "AadharLinkStatus.txt", "RRRNumber.txt", "UploadResult.txt"}.Select(Function(n) Path.Combine(Folder, n)))
             If File.Exists(f) Then File.Delete(f)
         Next
@@ -317,7 +320,9 @@ Public Class HTests
         Next
         ' the service as installed beside the program (extracted by the program), and the .NET runtime it checks for where this machine has it
         Place("TracesActivity.zip", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TracesActivity.zip")))
-        If Directory.Exists(Path.Combine(Folder, "TracesActivity")) Then Directory.Delete(Path.Combine(Folder, "TracesActivity"), True)
+        For Each d As String In {"TracesActivity", "Downloads"}.Select(Function(n) Path.Combine(Folder, n)).Where(Function(n) Directory.Exists(n))
+            Directory.Delete(d, True)
+        Next
         Environment.SetEnvironmentVariable("ProgramW6432", Path.GetDirectoryName(If(Environment.GetEnvironmentVariable("DOTNET_ROOT"), "/usr/share/dotnet")))
         ' as FrmMDI opens it from the deductor's TRACES link
         Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2025-26", .FinYearList = "2025-26"}
@@ -344,6 +349,22 @@ Public Class HTests
         WaitFor(Function() rows.Count > 0)
         user.Stop()
         Assert.That(rows, [Is].EqualTo({"ABCPD1234E|RAVI DESAI|Active|Linked", "AAKPL7777Q|LATA KULKARNI|Active|Not linked", "AAAPZ9999Z||PAN does not exist|"}), String.Join(" | ", told))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub Job71_RequestedForm16FileIsDownloadedFromTraces()
+        Dim org As String = OpenReturn("PNEA12345B", "24Q", 2025, 1)
+        Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2025-26", .FinYearList = "2025-26"}
+        f.Show()
+        CType(Find(f, "CmbRequest"), Object).Text = "Bulk Form 16 File"
+        Find(f, "txtUid").Text = "PNEA12345B"
+        Find(f, "txtPwd").Text = "Tr@ces1"
+        ' the helper's window is closed when its work is done
+        Dialogs.Answer(Sub() CType(Find(f, "BtnDwnld"), Object).PerformClick())
+        ' (under Mono the helper takes its name a moment after it starts, so the program may stop waiting early)
+        Dim file16 As String = Path.Combine(Folder, "Downloads", "PNEA12345B_Form16_2025_Q1_0000007.txt")
+        Assert.That(WaitFor(Function() File.Exists(file16)), [Is].True, "the Form 16 files asked for earlier")
         f.Close()
     End Sub
 End Class

@@ -14,6 +14,7 @@
 '   challanstatus: Type User Pwd FinYear Form Qtr <xml><Row>BSRCode DateOfDeposit ChallanAmount ChallanNo</Row></xml> TAN challanstatus -> ChallanStatus.txt
 '   certificate197validation: Type User Pwd FinYear Form Qtr <xml><Row>DeducteePAN SectionCode</Row></xml> TAN ... -> Certificate197Validation.txt
 '   viewBin:       Type TAN Form AIN FromMonth FromYear ToMonth ToYear <xml><ChallanNo ID="" Value=""/></xml> viewBin -> ViewBin.txt (<bin> records)
+'   tracesdownload: Type User Pwd FinYear Form Qtr Kind TAN tracesdownload -> Downloads\ (the files of the <request/>s the TRACES service stand-in kept)
 Imports System.Globalization
 Imports System.IO
 Imports System.Xml.Linq
@@ -72,6 +73,7 @@ Module Program
                 Case "challanstatus" : ChallanStatus(args)
                 Case "certificate197validation" : Certificate197(args)
                 Case "viewbin" : ViewBin(args)
+                Case "tracesdownload" : TracesDownload(args)
                 Case Else
                     If args.Length = 7 Then
                         DownloadCsi(args)
@@ -270,5 +272,21 @@ Module Program
             result.Add(New XElement("row", New XElement("PAN", pan), New XElement("CertNum", If(cert Is Nothing, "No certificate found", Attr(cert, "number"))), New XElement("Download", "")))
         Next
         File.WriteAllText(Path.Combine(Folder, "Certificate197Validation.txt"), result.ToString())
+    End Sub
+
+    ''' The files asked for earlier on TRACES (<request tan form fy quarter kind number/>, kept by the TRACES service stand-in) of the
+    ''' TAN, form, year and quarter whose kind begins with the one chosen ("Form 16" takes 16 and 16A), saved as the browser does.
+    Private Sub TracesDownload(args As String())
+        If Not Login(args(1).Trim(), args(2).Trim()) Then Fail("Error: invalid user id or password.") : Exit Sub
+        Dim fy As String = args(3).Split("-"c)(0).Trim(), qtr As String = args(5).Trim().TrimStart("Q"c, "q"c), kind As String = args(6).Replace(" ", "")
+        Dim asked = Portal.Elements("request").Where(Function(r) String.Equals(Attr(r, "tan"), args(7).Trim(), StringComparison.OrdinalIgnoreCase) AndAlso
+            String.Equals(Attr(r, "form"), args(4).Trim(), StringComparison.OrdinalIgnoreCase) AndAlso Attr(r, "fy") = fy AndAlso Attr(r, "quarter") = qtr AndAlso
+            Attr(r, "kind").StartsWith(kind, StringComparison.OrdinalIgnoreCase)).ToList()
+        If asked.Count = 0 Then Fail("Error: no requested file is available for download.") : Exit Sub
+        Directory.CreateDirectory(Path.Combine(Folder, "Downloads"))
+        For Each r In asked
+            File.WriteAllText(Path.Combine(Folder, "Downloads", Attr(r, "tan") & "_" & Attr(r, "kind") & "_" & fy & "_Q" & qtr & "_" & Attr(r, "number") & ".txt"),
+                              "TRACES " & Attr(r, "kind") & " of " & Attr(r, "form") & " " & args(3) & " " & args(5) & " for " & Attr(r, "tan") & ", request " & Attr(r, "number") & Environment.NewLine)
+        Next
     End Sub
 End Module
