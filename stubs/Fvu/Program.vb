@@ -15,6 +15,8 @@ Module Program
             Console.Error.WriteLine("TDS_FVU_STANDALONE <statement.txt> <statement.err> <statement.fvu> ...")
             Return 2
         End If
+        ' Started through a Windows path ("...\FVU2026\TDS_FVU_STANDALONE.jar") Mono does not look beside it for the PDF library.
+        AddHandler AppDomain.CurrentDomain.AssemblyResolve, Function(sender, e) Beside(New Reflection.AssemblyName(e.Name).Name & ".dll")
         Dim input As String = Local(args(0)), errFile As String = Local(args(1)), fvuFile As String = Local(args(2))
         Dim folder As String = Path.GetDirectoryName(input)
         Dim form As String = Path.GetFileNameWithoutExtension(input)
@@ -70,6 +72,11 @@ Module Program
             If records(j)(1) = kind Then n += 1
         Next
         Return n
+    End Function
+
+    Private Function Beside(ByVal file As String) As Reflection.Assembly
+        Dim p As String = Path.Combine(Path.GetDirectoryName(Local(Reflection.Assembly.GetEntryAssembly().Location)), file)
+        Return If(IO.File.Exists(p), Reflection.Assembly.LoadFrom(p), Nothing)
     End Function
 
     ' The program names its folders as Windows does ("C:\Return\..."); here the same path in the "/" form.
