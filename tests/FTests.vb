@@ -69,6 +69,41 @@ Public Class FTests
         Assert.That(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "PNEF57575A.csi")), [Is].False)
     End Sub
 
+    ' A 26Q challan of quarter 1 deposited on depositDate, with one deduction of 10 May 2026 for each (name, PAN).
+    Private Sub ChallanWithDeductions(org As String, depositDate As String, ParamArray deductees As String()())
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit, challan_status_indic) values ('" & org & "', '" & challan & "', 2026, 7, '26Q', 1, 0, '1027', 2000, 2000, '00021', '0510001', '" & depositDate & "', '1')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        For i As Integer = 0 To deductees.Length - 1
+            Dim ded As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', " & (i + 1) & ", 1, '" & deductees(i)(0) & "', '" & deductees(i)(1) & "')", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & ded & "', '1027', 2026, '26Q', 1, 10000, 1000, 1000, 1000, 1000, '2026-05-10', '2026-05-10')", False)
+            ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', " & (i + 1) & ", '" & tran & "')", False)
+        Next
+    End Sub
+
+    <Test>
+    Public Sub Job55_ReviewCountsTheMissingPanAndTheLateDepositAndExportsTheList()
+        Dim org As String = OpenOrganisation("Review Co", "PNER55555A")
+        ' Deducted on 10 May, deposited on 15 July (due 7 June); one deductee without a PAN. The rate of the section, as the rate table holds it.
+        ChallanWithDeductions(org, "2026-07-15", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "PANNOTAVBL"})
+        ClsDLDataManager.executequery("insert into MasterOtherTaxRate (FinancialYear, Section1, TaxRate) values ('2026', '393(1)-6(iii).D(b)', 10)", False)
+        Dim filing As Form = DefaultForm("Frmfiling")
+        filing.Show()
+        Dialogs.Answer(Sub() filing.GetType().GetMethod("ToolStripDPN_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        Dim review As DataGridView = CType(Member(filing, "DGV"), DataGridView)
+        ' Valid PANs, PANNOTAVBL; interest on late deposit: 1.5% a month for 3 months on 2 x 1000.
+        Assert.That({review.Item(0, 2).Value, review.Item(2, 2).Value, review.Item(0, 6).Value}, [Is].EqualTo({1, 1, 90}))
+        Assert.That(CType(Member(filing, "sExportDefault"), ArrayList).ToArray(), [Is].EqualTo({"Late Payment"}))
+        Dim list As String = IO.Path.Combine(Application.StartupPath, "DefaultList.xls")
+        If IO.File.Exists(list) Then IO.File.Delete(list)
+        ' Saved, then handed to the system to open: nothing here opens an .xls, and the program says so.
+        Dialogs.Answer(Sub() filing.GetType().GetMethod("btnExport_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        filing.Close()
+        Assert.That(IO.File.Exists(list), [Is].True)
+        IO.File.Delete(list)
+    End Sub
+
     ' A consolidated statement of tax year 2026, quarter 1, form 140 (26Q), as TRACES gives it.
     Private Function ConsoFile(tan As String, name As String) As String
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))

@@ -224,6 +224,7 @@ Partial Public Class Frmfiling
         Me.TbPageReview.Text = "Tb Page Review"
         Me.TbPageReview.Name = "TbPageReview"
         Me.DGV.Name = "DGV"
+        Me.DGV.ColumnCount = 5
         Me.RadTextBox1.Name = "RadTextBox1"
         Me.RadTextBox1.Size = New System.Drawing.Size(160, 22)
         Me.RadPanel1.Name = "RadPanel1"

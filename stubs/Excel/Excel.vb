@@ -12,6 +12,8 @@ Namespace ExcelStandIn
         Public Property DisplayAlerts As Boolean = True
         Public Property ScreenUpdating As Boolean = True
         Public Property SheetsInNewWorkbook As Integer = 1
+        ' Excel 2016's version number, which the program reads to see that Excel is installed.
+        Public ReadOnly Property Version As String = "16.0"
         Public ReadOnly Property Workbooks As New Workbooks(Me)
         Friend Active As Workbook
 
