@@ -69,6 +69,27 @@ Public Class FTests
         Assert.That(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "PNEF57575A.csi")), [Is].False)
     End Sub
 
+    ' Job 57 as demo mode lets it run: the correction's generation asks for the CSI file (the regular return's stops at the licence).
+    <Test>
+    Public Sub Job57_ChosenCsiFileMustBeACsiFile()
+        Dim revised As Form = OpenCorrection("PNEC57571A", "CSI CHOICE CO")
+        CorrectDeductorEmail(revised, "tds@csi.in")
+        Dialogs.Answer(Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On)
+        Dim summary As Form = DefaultForm("FrmCurrectionSummary")
+        Dim wrong As String = IO.Path.Combine(IO.Path.GetTempPath(), "PNEC57571A.txt")
+        IO.File.WriteAllText(wrong, "not a CSI file")
+        ' The program is started from its own folder, where java.exe is found.
+        Dim cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        ' Acknowledgement numbers, "choose CSI file?" Yes, the file chosen, "Wrong file selected".
+        Dim seen = AnswerWithFile(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), wrong, DialogResult.Yes)
+        Environment.CurrentDirectory = cwd
+        Dialogs.Answer(Sub() revised.Close())
+        Assert.That(seen.Count, [Is].EqualTo(3))
+        Dim quarter As String = Application.StartupPath.Substring(0, 1) & ":\Return\Revised\2026\Q1"
+        Assert.That(IO.Directory.Exists(quarter) AndAlso IO.Directory.GetDirectories(quarter, "*PNEC57571A").Length > 0, [Is].False)
+    End Sub
+
     ' A 26Q challan of quarter 1 deposited on depositDate, with one deduction of 10 May 2026 for each (name, PAN).
     Private Sub ChallanWithDeductions(org As String, depositDate As String, ParamArray deductees As String()())
         Dim challan As String = Guid.NewGuid.ToString
