@@ -1,8 +1,8 @@
 ' Test helper: runs a piece of the program and answers each modal dialog (message boxes
 ' included) that it opens, keeping the dialog's texts so that a test can check what the user
-' was told.
+' was told. With fileName, a file dialog gets that name typed and its Save/Open button pressed.
 Public Class Dialogs
-    Public Shared Function Answer(ByVal action As Action, Optional ByVal reply As DialogResult = DialogResult.OK) As List(Of String)
+    Public Shared Function Answer(ByVal action As Action, Optional ByVal reply As DialogResult = DialogResult.OK, Optional ByVal fileName As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
@@ -10,7 +10,7 @@ Public Class Dialogs
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If f.Modal AndAlso f.Visible Then
                         seen.Add(TextsOf(f))
-                        f.DialogResult = reply
+                        If fileName Is Nothing OrElse Not TypeIn(f, fileName) Then f.DialogResult = reply
                     End If
                 Next
             End Sub
@@ -22,6 +22,20 @@ Public Class Dialogs
             watcher.Dispose()
         End Try
         Return seen
+    End Function
+
+    Private Shared Function TypeIn(ByVal f As Form, ByVal fileName As String) As Boolean
+        Dim all As List(Of Control) = Descendants(f)
+        Dim box = all.OfType(Of ComboBox)().FirstOrDefault(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown)
+        Dim accept = all.OfType(Of Button)().FirstOrDefault(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", "")))
+        If box Is Nothing OrElse accept Is Nothing Then Return False
+        box.Text = fileName
+        accept.PerformClick()
+        Return True
+    End Function
+
+    Private Shared Function Descendants(ByVal c As Control) As List(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Descendants(x))).ToList()
     End Function
 
     Private Shared Function TextsOf(ByVal c As Control) As String

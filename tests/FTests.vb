@@ -82,10 +82,10 @@ Public Class FTests
         Dim cwd As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         ' Acknowledgement numbers, "choose CSI file?" Yes, the file chosen, "Wrong file selected".
-        Dim seen = AnswerWithFile(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), wrong, DialogResult.Yes)
+        Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.Yes, wrong)
         Environment.CurrentDirectory = cwd
         Dialogs.Answer(Sub() revised.Close())
-        Assert.That(seen.Count, [Is].EqualTo(3))
+        Assert.That(seen.Count, [Is].EqualTo(4))
         Dim quarter As String = Application.StartupPath.Substring(0, 1) & ":\Return\Revised\2026\Q1"
         Assert.That(IO.Directory.Exists(quarter) AndAlso IO.Directory.GetDirectories(quarter, "*PNEC57571A").Length > 0, [Is].False)
     End Sub
@@ -125,36 +125,6 @@ Public Class FTests
         IO.File.Delete(list)
     End Sub
 
-    ' Runs action; a file dialog it opens gets fileName typed and its Save/Open button pressed, other dialogs get reply.
-    Private Function AnswerWithFile(action As Action, fileName As String, reply As DialogResult) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim watcher As New Timer With {.Interval = 100}
-        AddHandler watcher.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If Not (f.Modal AndAlso f.Visible) Then Continue For
-                    Dim box = FindAll(f).OfType(Of ComboBox)().FirstOrDefault(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown)
-                    Dim button = FindAll(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
-                    If box IsNot Nothing AndAlso button IsNot Nothing Then
-                        box.Text = fileName : button.PerformClick()
-                    Else
-                        seen.Add(f.Text) : f.DialogResult = reply
-                    End If
-                Next
-            End Sub
-        watcher.Start()
-        Try
-            action()
-        Finally
-            watcher.Dispose()
-        End Try
-        Return seen
-    End Function
-
-    Private Function FindAll(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(FindAll(x)))
-    End Function
-
     <Test>
     Public Sub Job56_GridsAreExportedToOneWorkbook()
         Dim org As String = OpenOrganisation("Export Grid Co", "PNEX56565A")
@@ -163,10 +133,10 @@ Public Class FTests
         filing.Show()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "FilingGrids.xls")
         If IO.File.Exists(file) Then IO.File.Delete(file)
-        ' Yes: all grids (challans, deductees), each on its own sheet; then "File Saved".
-        Dim seen = AnswerWithFile(Sub() filing.GetType().GetMethod("TlExportExcel_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}), file, DialogResult.Yes)
+        ' The save dialog; Yes: all grids (challans, deductees), each on its own sheet; then "File Saved".
+        Dim seen = Dialogs.Answer(Sub() filing.GetType().GetMethod("TlExportExcel_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}), DialogResult.Yes, file)
         filing.Close()
-        Assert.That(seen.Count, [Is].EqualTo(2))
+        Assert.That(seen.Count, [Is].EqualTo(3))
         Dim book As String = IO.File.ReadAllText(file, Text.Encoding.GetEncoding("iso-8859-1"))
         Assert.That(book.Contains("RAVI KUMAR") AndAlso book.Contains("LATA SINGH"), [Is].True)
     End Sub
