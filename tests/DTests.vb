@@ -33,12 +33,14 @@ Public Class DTests
     End Function
 
     <Test>
-    Public Sub Job30_NewDeductionIsSavedAgainstItsChallanAndListed()
+    Public Sub Job30_NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
         Dim org As String = NewOrganisation("Deduction Co")
-        Dim ded As New ClsDLDeductee("", org, False)
-        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "ASHA RAO" : ded.D_PAN = "ABCPR1234A"
-        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
-        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        For Each d In {({"1", "ASHA RAO", "ABCPR1234A"}), ({"2", "VIKRAM SINGH", "PANNOTAVBL"})}
+            Dim ded As New ClsDLDeductee("", org, False)
+            ded.D_DeducteeCode = CInt(d(0)) : ded.D_DeducteeType = 1 : ded.D_Name = d(1) : ded.D_PAN = d(2)
+            ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+            Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        Next
         Dim challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, 5000, 5000, '00011', '0510002', '2026-06-06')", False)
         ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
@@ -51,49 +53,78 @@ Public Class DTests
                            regular.Show()
                            regular.OpenTransaction("26Q")
                        End Sub)
-        Dim list As Form = DefaultForm("FrmTransactionParameter")
-        Dim newBtn As Object = list.GetType().GetField("_TlsNewTrns", BF).GetValue(list)
-        Dialogs.Answer(Sub() newBtn.PerformClick())
-        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().First()
-        Application.DoEvents()
+        Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
+        Dim editor As Form = Nothing
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim openNew = Sub(deductee As String)
+                          Dim list As Form = DefaultForm("FrmTransactionParameter")
+                          Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
+                          editor = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
+                          Application.DoEvents()
+                          Dialogs.Answer(Sub()
+                                             c("CboDeDeducteeName").DroppedDown = True
+                                             c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
+                                             c("CboDeDeducteeName").DroppedDown = False
+                                             c("cmbChlnSerial").SelectedIndex = 1
+                                         End Sub)
+                      End Sub
+        Dim save = Sub() Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor).PerformClick())
+        openNew("ASHA RAO")
         ' The amount box the user types in is the one that is read: not under its label, and not
         ' beside a shown cash-withdrawal box.
         Dim amount As Control = c("TxtPaymentAmt")
         Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5)) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
-        Dim saveBtn As Object = editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor)
-        Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
-        Dialogs.Answer(Sub()
-                           c("CboDeDeducteeName").DroppedDown = True
-                           c("CboDeDeducteeName").SelectedIndex = 1
-                           c("CboDeDeducteeName").DroppedDown = False
-                           c("cmbChlnSerial").SelectedIndex = 1
-                           ' 10% of 60000 is more than the 5000 challan holds: refused.
-                           c("TxtPaymentAmt").Text = "60000"
-                       End Sub)
-        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        ' The first section, 392(7), deducts a fixed 10%: 6000 on 60000 is more than the 5000
+        ' challan holds, and the save is refused.
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "60000")
+        save()
         Assert.That(saved(), [Is].EqualTo("0"))
+        ' Section 1026 (fees for technical services) ticked in the section popup: its rate is read
+        ' from the rate table.
+        Dim pickSection = Sub(code As String)
+                              Dim pick As New Timer With {.Interval = 100}
+                              AddHandler pick.Tick, Sub()
+                                                        Dim popup As Form = Application.OpenForms("popup")
+                                                        If popup Is Nothing Then Return
+                                                        pick.Stop()
+                                                        Dim g = CType(popup.Controls(0), Telerik.WinControls.UI.RadGridView)
+                                                        Dim r As Integer = Enumerable.Range(0, g.Rows.Count).First(Function(i) g.Rows(i).Cells("SecCode").Value.ToString = code)
+                                                        GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, {New DataGridViewCellEventArgs(0, r)})
+                                                    End Sub
+                              pick.Start()
+                              GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                          End Sub
+        pickSection("1026")
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
-        Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("2000"))
-        Dialogs.Answer(Sub() saveBtn.PerformClick())
+        Assert.That({c("txtOtherRateTDSAct").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"2", "400"}))
+        save()
         Assert.That(saved(), [Is].EqualTo("1"))
         Dim row As DataRow = ClsDLDataManager.getTable("select * from DeducteeTransactions2013 where Orgid = '" & org & "'", True, False).Rows(0)
-        Assert.That({row("DeducteeId"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "'"), 20000.0, 2000.0, challan}))
+        Assert.That({row("DeducteeId"), row("SectionCode"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR1234A'"), "1026", 20000.0, 400.0, challan}))
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where TransactionID = '" & row("Transactionid").ToString & "'"), [Is].EqualTo("1"))
-        ' The list opens again with the new row.
-        list = DefaultForm("FrmTransactionParameter")
-        Assert.That(CObj(list.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(1))
+        ' A deductee with no PAN is deducted at 20% (section 206AA) under the same section.
+        openNew("VIKRAM SINGH")
+        pickSection("1026")
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "10000")
+        Assert.That({c("txtOtherRateTDSOth").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"20", "2000"}))
+        save()
+        ' The list opens again with both rows.
+        Assert.That(saved(), [Is].EqualTo("2"))
+        Dim shown As Form = DefaultForm("FrmTransactionParameter")
+        Assert.That(CObj(shown.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(2))
     End Sub
 
     <Test>
-    Public Sub Job32_DeductionsAreExportedToTheSheetTheImportReads()
+    Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
-        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
-        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 3000, 3000)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 5000, 5000)", False)
         ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
         ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
         ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran2 & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 20000, 2000, 2000, 2000, 2000, '2026-06-12', '2026-06-12')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran2 & "')", False)
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
         ' The list keeps the quarter's rows for "export with data".
@@ -105,19 +136,27 @@ Public Class DTests
         ' ExportWithDataToolStripMenuItem_Click -> ExportEmpFile -> FillEmpinExcel (the folder dialog left out).
         Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "26Q"}))
         Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET26Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
-        Assert.That(sheet.Rows.Count, [Is].EqualTo(1))
-        Assert.That(Convert.ToString(sheet.Rows(0)("Deductee Name")), [Is].EqualTo("RAVI SHARMA"))
+        Assert.That(sheet.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r("Deductee Name")) & " " & Convert.ToString(r("PaymentAmount"))), [Is].EquivalentTo({"RAVI SHARMA 30000", "RAVI SHARMA 20000"}))
         ' The sheet goes back in as TstrBtnImport_Click hands it to the import screen.
         ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
         Dim ds As DataSet = sheet.DataSet
         sheet.TableName = "DeducteeTransactions2013"
         ds.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '26Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
+        ' A payment date outside the quarter is reported, and nothing is imported.
+        Dim paid As Object = sheet.Rows(1)("DateAmountPaid")
+        sheet.Rows(1)("DateAmountPaid") = New Date(2026, 8, 10)
         Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = ds, .sImpType = "TRANSACTION"}
-        Dialogs.Answer(Sub()
-                           import.Show()
-                           CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick()
-                       End Sub)
-        Assert.That(ClsDLDataManager.GetScalarValue("select PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "' and DeducteeId = '" & dedId & "'"), [Is].EqualTo("30000"))
+        Dim validate = Sub() Dialogs.Answer(Sub() CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick())
+        Dialogs.Answer(Sub() import.Show())
+        validate()
+        Dim errors As Telerik.WinControls.UI.RadGridView = import.Controls.Find("dgvErrorList", True)(0)
+        Assert.That({errors.RowCount, Convert.ToString(errors.Rows(0).Cells(3).Value)}, [Is].EqualTo(New Object() {1, "DateAmountPaid"}))
+        Dim imported = Function() ClsDLDataManager.GetScalarValue("select sum(PaymentAmount) from DeducteeTransactions2013 where Orgid = '" & org & "' and DeducteeId = '" & dedId & "'")
+        Assert.That(imported(), [Is].EqualTo(""))
+        ' Mended in the import grid, both rows go in.
+        sheet.Rows(1)("DateAmountPaid") = paid
+        validate()
+        Assert.That(imported(), [Is].EqualTo("50000"))
     End Sub
 
     <Test>
@@ -139,18 +178,21 @@ Public Class DTests
         Assert.That(Dialogs.Answer(Sub() newBtn.PerformClick()), [Is].Empty)
         Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
-        ' The blank form sets both dates from text, then the rest of its fields.
-        Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex}, [Is].EqualTo(New Object() {Date.Today, 0}))
+        ' The blank form sets both dates from text, then the rest of its fields; the FD fields are
+        ' not covered by the challan panels the form docks (they sit in Panel9).
+        Dim name As Control = c("txtName")
+        Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex, fd.GetChildAtPoint(name.Location + New Size(5, 5)) Is name}, [Is].EqualTo(New Object() {Date.Today, 0, True}))
         Dialogs.Answer(Sub()
                                       c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
                                       c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"
                                       c("cmbTDSApplicable").SelectedIndex = 1
-                                      c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31)
-                                      c("txtFDAmount").Text = "100000" : c("txtMaturityAmt").Text = "107000"
-                                      c("txtPayablePeriod").Text = "1" : c("txtInterestPaid").Text = "7000"
-                                      fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick()
+                                      c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31) : c("cmbGLHeadID").Text = "475"
+                                      c("txtFDAmount").Text = "100000" : c("txtROIn").Text = "7"
                                   End Sub)
-        Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778"))
+        ' Simple interest (GL head 475) paid yearly: 7% of 100000 falls in this quarter.
+        Assert.That({c("txtMaturityAmt").Text, c("txtPayablePeriod").Text, c("txtInterestPaid").Text}, [Is].EqualTo({"107,000.00", "7,000.00", "7,000.00"}))
+        Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum || ' ' || InterestPayablePeriod from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778 7,000.00"))
     End Sub
 
     <Test>
