@@ -106,9 +106,8 @@ Public Class FTests
     <Test>
     Public Sub Job55_ReviewCountsTheMissingPanAndTheLateDepositAndExportsTheList()
         Dim org As String = OpenOrganisation("Review Co", "PNER55555A")
-        ' Deducted on 10 May, deposited on 15 July (due 7 June); one deductee without a PAN. The rate of the section, as the rate table holds it.
+        ' Deducted on 10 May, deposited on 15 July (due 7 June); one deductee without a PAN.
         ChallanWithDeductions(org, "2026-07-15", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "PANNOTAVBL"})
-        ClsDLDataManager.executequery("insert into MasterOtherTaxRate (FinancialYear, Section1, TaxRate) values ('2026', '393(1)-6(iii).D(b)', 10)", False)
         Dim filing As Form = DefaultForm("Frmfiling")
         filing.Show()
         Dialogs.Answer(Sub() filing.GetType().GetMethod("ToolStripDPN_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
