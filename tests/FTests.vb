@@ -69,6 +69,77 @@ Public Class FTests
         Assert.That(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "PNEF57575A.csi")), [Is].False)
     End Sub
 
+    ' Job 57 as demo mode lets it run: the correction's generation asks for the CSI file (the regular return's stops at the licence).
+    <Test>
+    Public Sub Job57_ChosenCsiFileMustBeACsiFile()
+        Dim revised As Form = OpenCorrection("PNEC57571A", "CSI CHOICE CO")
+        CorrectDeductorEmail(revised, "tds@csi.in")
+        Dialogs.Answer(Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On)
+        Dim summary As Form = DefaultForm("FrmCurrectionSummary")
+        Dim wrong As String = IO.Path.Combine(IO.Path.GetTempPath(), "PNEC57571A.txt")
+        IO.File.WriteAllText(wrong, "not a CSI file")
+        ' The program is started from its own folder, where java.exe is found.
+        Dim cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        ' Acknowledgement numbers, "choose CSI file?" Yes, the file chosen, "Wrong file selected".
+        Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.Yes, wrong)
+        Environment.CurrentDirectory = cwd
+        Dialogs.Answer(Sub() revised.Close())
+        Assert.That(seen.Count, [Is].EqualTo(4))
+        Dim quarter As String = Application.StartupPath.Substring(0, 1) & ":\Return\Revised\2026\Q1"
+        Assert.That(IO.Directory.Exists(quarter) AndAlso IO.Directory.GetDirectories(quarter, "*PNEC57571A").Length > 0, [Is].False)
+    End Sub
+
+    ' A 26Q challan of quarter 1 deposited on depositDate, with one deduction of 10 May 2026 for each (name, PAN).
+    Private Sub ChallanWithDeductions(org As String, depositDate As String, ParamArray deductees As String()())
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit, challan_status_indic) values ('" & org & "', '" & challan & "', 2026, 7, '26Q', 1, 0, '1027', 2000, 2000, '00021', '0510001', '" & depositDate & "', '1')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        For i As Integer = 0 To deductees.Length - 1
+            Dim ded As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ded & "', " & (i + 1) & ", 1, '" & deductees(i)(0) & "', '" & deductees(i)(1) & "')", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & ded & "', '1027', 2026, '26Q', 1, 10000, 1000, 1000, 1000, 1000, '2026-05-10', '2026-05-10')", False)
+            ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', " & (i + 1) & ", '" & tran & "')", False)
+        Next
+    End Sub
+
+    <Test>
+    Public Sub Job55_ReviewCountsTheMissingPanAndTheLateDepositAndExportsTheList()
+        Dim org As String = OpenOrganisation("Review Co", "PNER55555A")
+        ' Deducted on 10 May, deposited on 15 July (due 7 June); one deductee without a PAN.
+        ChallanWithDeductions(org, "2026-07-15", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "PANNOTAVBL"})
+        Dim filing As Form = DefaultForm("Frmfiling")
+        filing.Show()
+        Dialogs.Answer(Sub() filing.GetType().GetMethod("ToolStripDPN_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        Dim review As DataGridView = CType(Member(filing, "DGV"), DataGridView)
+        ' Valid PANs, PANNOTAVBL; interest on late deposit: 1.5% a month for 3 months on 2 x 1000.
+        Assert.That({review.Item(0, 2).Value, review.Item(2, 2).Value, review.Item(0, 6).Value}, [Is].EqualTo({1, 1, 90}))
+        Assert.That(CType(Member(filing, "sExportDefault"), ArrayList).ToArray(), [Is].EqualTo({"Late Payment"}))
+        Dim list As String = IO.Path.Combine(Application.StartupPath, "DefaultList.xls")
+        If IO.File.Exists(list) Then IO.File.Delete(list)
+        ' Saved, then handed to the system to open: nothing here opens an .xls, and the program says so.
+        Dialogs.Answer(Sub() filing.GetType().GetMethod("btnExport_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        filing.Close()
+        Assert.That(IO.File.Exists(list), [Is].True)
+        IO.File.Delete(list)
+    End Sub
+
+    <Test>
+    Public Sub Job56_GridsAreExportedToOneWorkbook()
+        Dim org As String = OpenOrganisation("Export Grid Co", "PNEX56565A")
+        ChallanWithDeductions(org, "2026-06-05", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "ABCPL5678G"})
+        Dim filing As Form = DefaultForm("Frmfiling")
+        filing.Show()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "FilingGrids.xls")
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        ' The save dialog; Yes: all grids (challans, deductees), each on its own sheet; then "File Saved".
+        Dim seen = Dialogs.Answer(Sub() filing.GetType().GetMethod("TlExportExcel_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}), DialogResult.Yes, file)
+        filing.Close()
+        Assert.That(seen.Count, [Is].EqualTo(3))
+        Dim book As String = IO.File.ReadAllText(file, Text.Encoding.GetEncoding("iso-8859-1"))
+        Assert.That(book.Contains("RAVI KUMAR") AndAlso book.Contains("LATA SINGH"), [Is].True)
+    End Sub
+
     ' A consolidated statement of tax year 2026, quarter 1, form 140 (26Q), as TRACES gives it.
     Private Function ConsoFile(tan As String, name As String) As String
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
