@@ -212,4 +212,54 @@ Public Class FTests
         Assert.That(GridRows("frmPaninfo", "DGDeducteePan"), [Is].EqualTo(2))
         Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
     End Sub
+
+    Private Function Grid(f As Form, name As String) As Telerik.WinControls.UI.RadGridView
+        Return CType(Member(f, name), Telerik.WinControls.UI.RadGridView)
+    End Function
+
+    ' C3 (job 62): bulk update picks the statement's challan and one deduction; that deduction is
+    ' corrected (first refused: deposited differs from deducted) and a new one is added.
+    <Test>
+    Public Sub Job62_DeductionCorrectedAndAddedInC3()
+        Dim revised As Form = OpenCorrection("PNEC62621A", "DEDUCTION CO")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62621A'")
+        Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, TotalTaxDeposited from DeducteeTransactionsRevised where OrgId = '" & org & "' order by RecordFlag, PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
+        Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
+        Dim info As Form = DefaultForm("frmDeducteeinfo")
+        Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
+        Dim bulk As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of Form)().First(Function(f) f.Name = "FrmBulkUpdate")
+        Grid(bulk, "DgvChSelect").Rows(0).Cells(0).Value = True
+        CType(Member(bulk, "TbConMain"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(bulk, "TbpTransaction"), Telerik.WinControls.UI.RadPageViewPage)
+        Grid(bulk, "DgvBulk").Rows(0).Cells(0).Value = True
+        Assert.That(Dialogs.Answer(Sub() CType(Member(bulk, "btnClose"), Object).PerformClick()), [Is].Empty)
+        Dim deductions = Grid(info, "DGDeducteeC3")
+        Assert.That(deductions.Rows.Count, [Is].EqualTo(1))
+        ' The row is picked (as a click does), Enter enables Modify; 10000 paid (TDS 1000) becomes 8000 (TDS 800).
+        deductions.CurrentRow = deductions.Rows(0)
+        info.GetType().GetMethod("SelectDeducteeDoubleClick", BF).Invoke(info, Nothing)
+        GetType(Control).GetMethod("OnKeyDown", BF).Invoke(deductions, New Object() {New KeyEventArgs(Keys.Enter)})
+        CType(Member(info, "btnModify"), Object).PerformClick()
+        Dim box = Function(n As String) CType(Member(info, n), Control)
+        box("txtAmtpayment").Text = "8000" : box("txtTdsamt").Text = "800" : box("txtTotaltax").Text = "800" : box("txtTotaltaxDeposited").Text = "1000"
+        Assert.That(Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick()).Count, [Is].EqualTo(1))
+        Assert.That(rows(), [Is].EqualTo("O:5000:500 O:10000:1000"))
+        box("txtTotaltaxDeposited").Text = "800"
+        Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick())
+        Assert.That(rows(), [Is].EqualTo("O:5000:500 U:8000:800"))
+        ' A new deduction of 2000 for LATA SINGH against challan 1 (TDS worked out as 200).
+        Assert.That(Dialogs.Answer(Sub() CType(Member(info, "AddTranMenu"), Object).PerformClick()), [Is].Empty)
+        Dim entry As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026Revised)().First()
+        Dim c = Function(n As String) CObj(entry.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").DroppedDown = True
+                           c("CboDeDeducteeName").SelectedIndex = 1
+                           c("CboDeDeducteeName").DroppedDown = False
+                           c("cmbChlnSerial").SelectedIndex = 1
+                           c("TxtPaymentAmt").Text = "2000"
+                       End Sub)
+        Assert.That(c("CboDeducteePAN").Text, [Is].EqualTo("ABCPL5678G"))
+        Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
+        Assert.That(rows(), [Is].EqualTo("A:2000:200 O:5000:500 U:8000:800"))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
 End Class

@@ -1270,6 +1270,9 @@ Public Class FrmTaxDepositTrial2013Revised
     ''' The challan number gets an error mark only when book entry is off.
     ''' </summary>
     Private Sub txtDtDateDeposit_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDtDateDeposit.Validating, txtDtChallanNo.Validating
+        ' A default instance closed before it was ever loaded (as the entry screens' FormClosing
+        ' does) has no error providers yet; Mono still validates its boxes on Close.
+        If Errprov(0) Is Nothing Then Exit Sub
         With sender
             Select Case .Name
 

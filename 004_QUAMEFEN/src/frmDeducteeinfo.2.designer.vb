@@ -272,6 +272,10 @@ Partial Class frmDeducteeinfo
         Me.btnDDSClear.Name = "btnDDSClear" : Me.btnDDSClear.Text = "DDSClear"
         Me.btnDDSGo.Name = "btnDDSGo" : Me.btnDDSGo.Text = "DDSGo"
         Me.CboDeducteeSearch.Name = "CboDeducteeSearch"
+        ' Search modes as the code reads them: 0 all, 1 deductee name, 2 PAN, 3 record number.
+        For Each item As String In {"All", "Deductee Name", "PAN", "DD Record No"}
+            Me.CboDeducteeSearch.Items.Add(item)
+        Next
         Me.txtDDSearch.Name = "txtDDSearch"
         Me.btnRevertData.Name = "btnRevertData" : Me.btnRevertData.Text = "Revert Data"
         Me.TextBox6.Name = "TextBox6"
@@ -293,6 +297,10 @@ Partial Class frmDeducteeinfo
         Me.CmbTdsDTaa.Name = "CmbTdsDTaa"
         Me.CmbtxtNatureRemittance.Name = "CmbtxtNatureRemittance"
         Me.CmbtxtTdsDTaa.Name = "CmbtxtTdsDTaa"
+        ' The code reads index 1 as rate "A" (Income Tax Act), 2 as "B" (DTAA), 0 as none; Yes/No for residency.
+        For Each c As Telerik.WinControls.UI.RadDropDownList In {Me.CmbTdsDTaa, Me.CmbtxtTdsDTaa}
+            c.Items.Add("") : c.Items.Add("A - As per Income Tax Act") : c.Items.Add("B - As per DTAA")
+        Next
         Me.txtCertificateno.Name = "txtCertificateno"
         Me.CmbCountryremittance.Name = "CmbCountryremittance"
         Me.CmbNatureRemittance.Name = "CmbNatureRemittance"
@@ -370,6 +378,9 @@ Partial Class frmDeducteeinfo
         Me.cmbtxtPermanentestablishment.Name = "cmbtxtPermanentestablishment"
         Me.RadLabel24.Name = "RadLabel24" : Me.RadLabel24.Text = "Label 24"
         Me.cmbtxtIsResStatus.Name = "cmbtxtIsResStatus"
+        For Each c As Telerik.WinControls.UI.RadDropDownList In {Me.cmbIsResStatus, Me.cmbtxtIsResStatus, Me.cmbPermanentestablishment, Me.cmbtxtPermanentestablishment}
+            c.Items.Add("Yes") : c.Items.Add("No")
+        Next
         Me.RadLabel23.Name = "RadLabel23" : Me.RadLabel23.Text = "Label 23"
         Me.ImpDataBank.Name = "ImpDataBank" : Me.ImpDataBank.Text = "Imp Data Bank"
         Me.btnAdd.Items.Add(Me.ImpDataBank)
@@ -420,6 +431,8 @@ Partial Class frmDeducteeinfo
         Me.btnSave.Name = "btnSave" : Me.btnSave.Text = "Save"
         Me.btnModify.Name = "btnModify" : Me.btnModify.Text = "Modify"
         Me.CmbDeducteeType.Name = "CmbDeducteeType"
+        ' The code saves the leading digit as the deductee type code (1 company, 2 other).
+        Me.CmbDeducteeType.Items.Add("1-Company") : Me.CmbDeducteeType.Items.Add("2-Non Company")
         Me.txt12.Name = "txt12"
         Me.txtTotaltaxDeposited.Name = "txtTotaltaxDeposited"
         Me.Label16.Name = "Label16" : Me.Label16.Text = "Label 16"
@@ -437,6 +450,7 @@ Partial Class frmDeducteeinfo
         Me.lstviewDeductee.Columns.Add(Me.ColumnHeader3)
         Me.txtSearch.Name = "txtSearch"
         Me.cmbSearch.Name = "cmbSearch"
+        Me.cmbSearch.Items.Add("All") : Me.cmbSearch.Items.Add("Challan No.") : Me.cmbSearch.Items.Add("Cheque No.")
         Me.btnclear.Name = "btnclear" : Me.btnclear.Text = "Clear"
         Me.Panel1.Name = "Panel1"
         Me.txt13.Name = "txt13"

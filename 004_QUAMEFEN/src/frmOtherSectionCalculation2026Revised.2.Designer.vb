@@ -434,6 +434,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.CmbtxtCountryremittance.Name = "CmbtxtCountryremittance"
         Me.CmbtxtNatureRemittance.Name = "CmbtxtNatureRemittance"
         Me.CmbtxtTdsDTaa.Name = "CmbtxtTdsDTaa"
+        Me.CmbtxtTdsDTaa.Items.AddRange(New String() {"", "A", "B"})
         Me.txtUniqAck15CA.Name = "txtUniqAck15CA"
         Me.LblUniqueAck15CA.Name = "LblUniqueAck15CA" : Me.LblUniqueAck15CA.Text = "Unique Ack 15CA"
         Me.LblNatureRemittance.Name = "LblNatureRemittance" : Me.LblNatureRemittance.Text = "Nature Remittance"
@@ -498,6 +499,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.threshLimit.Name = "threshLimit" : Me.threshLimit.Text = "Thresh Limit"
         Me.chkIsGrossedUp.Name = "chkIsGrossedUp" : Me.chkIsGrossedUp.Text = "Is Grossed Up"
         Me.cmbTotalAmountDeposited.Name = "cmbTotalAmountDeposited"
+        Me.cmbTotalAmountDeposited.Items.AddRange(New String() {"", "Yes", "No"})
         Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = "Label 2"
         Me.RadLabel3.Name = "RadLabel3" : Me.RadLabel3.Text = "Label 3"
         Me.txtEmpRefPPO.Name = "txtEmpRefPPO"
@@ -953,6 +955,10 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.Controls.Add(Me.TxtTotalValueofPurchase)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.pnl193OptionSelect)
+        Me.txtUniqueIdForm121 = New Telerik.WinControls.UI.RadTextBox() : Me.txtUniqueIdForm121.Name = "txtUniqueIdForm121"
+        Me.lblUniqueIdForm121 = New Telerik.WinControls.UI.RadLabel() : Me.lblUniqueIdForm121.Name = "lblUniqueIdForm121" : Me.lblUniqueIdForm121.Text = "Unique Id Form 121"
+        Me.GroupBox4.Controls.Add(Me.txtUniqueIdForm121) : Me.txtUniqueIdForm121.SetBounds(725, 67, 160, 22)
+        Me.GroupBox4.Controls.Add(Me.lblUniqueIdForm121) : Me.lblUniqueIdForm121.SetBounds(477, 67, 160, 22)
         Me.Controls.Add(Me.RadCommandBar1) : Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.ToolStrip2) : Me.ToolStrip2.Dock = System.Windows.Forms.DockStyle.Top
         Me.AutoScroll = True
