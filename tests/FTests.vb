@@ -213,6 +213,40 @@ Public Class FTests
         Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
     End Sub
 
+    ' Pension (job 64): the 26Q statement has no Annexure III, so the list says so; New opens the
+    ' pension screen (modal), where RAMESH KUMAR is picked and a pension of 300000 saved.
+    <Test>
+    Public Sub Job64_PensionerAddedToTheCorrection()
+        Dim revised As Form = OpenCorrection("PNEC64641A", "PENSION CO")
+        Assert.That(OpenStep(revised, "RadToggleButton8").Count, [Is].EqualTo(1))
+        Dim list As Form = DefaultForm("ShowPensioners")
+        Assert.That(GridRows("ShowPensioners", "DgvEmpSalary"), [Is].EqualTo(0))
+        Dim filled As Boolean = False
+        Dim watcher As New Timer With {.Interval = 200}
+        AddHandler watcher.Tick, Sub()
+                                     Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Name = "FrmPensionDetails2021Revised")
+                                     If f Is Nothing OrElse filled Then Return
+                                     filled = True
+                                     Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
+                                     c("txtName").Text = "RAM"
+                                     CType(c("lstviewDeductee"), ListView).Items(0).Selected = True
+                                     f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing)
+                                     c("TxtFld1a").Text = "300000"
+                                     ' Saved once this tick has returned; its message is answered, then the screen closed.
+                                     f.BeginInvoke(New MethodInvoker(Sub()
+                                                                         Dialogs.Answer(Sub() c("Button1").PerformClick())
+                                                                         f.Close()
+                                                                     End Sub))
+                                 End Sub
+        watcher.Start()
+        CType(Member(list, "btnNew"), Object).PerformClick()
+        watcher.Stop()
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC64641A'")
+        Dim ramesh As String = ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPK1234F'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select fld1a from EmployeePensionDetailsRevised where Empid = '" & ramesh & "'"), [Is].EqualTo("300000"))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
     Private Function Grid(f As Form, name As String) As Telerik.WinControls.UI.RadGridView
         Return CType(Member(f, name), Telerik.WinControls.UI.RadGridView)
     End Function
