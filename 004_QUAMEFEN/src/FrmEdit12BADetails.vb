@@ -240,7 +240,8 @@ Public Class FrmEdit12BADetails
 
     Private Sub TlsNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TlsNew.Click
         If DgvDetails.Rows.Count <= 0 Then Exit Sub
-        My.Settings.G_DeducteeID = ""
+        ' The list holds every salaried employee: the 12BA is entered for the selected one, as on Edit.
+        My.Settings.G_DeducteeID = DgvDetails.Rows(DgvDetails.CurrentRow.Index).Cells("Empid").Value.ToString
         FrmTabParent.Text = sProdName & gCurrentOrgName & " -12BA Details"
         With Frm12ba
             .ShowDialog(Me)
