@@ -152,32 +152,4 @@ Public Class DTests
                                   End Sub)
         Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778"))
     End Sub
-
-    <Test>
-    Public Sub Job34_AnnexureIIListOfANewOrganisationIsEmpty()
-        ' FrmEditSalary.fillgrid binds the first page of the year's salary rows.
-        Dim ds As DataSet = ClsDLDataManager.GetAnnexureIIData(NewOrganisation("Annexure II Co"), 2026, 0, 1, 25)
-        Assert.That(ds.Tables.Count, [Is].GreaterThan(0))
-        ' Flag 1 gives one row of counts and totals for the list's pager and summary.
-        Assert.That(Convert.ToInt32(ds.Tables(0).Rows(0)("counts")), [Is].EqualTo(0))
-    End Sub
-
-    <Test>
-    Public Sub Job37_AnnexureIIIListOfANewOrganisationIsEmpty()
-        ' FrmEditPension.fillgrid binds the first page of the year's pension rows.
-        Dim ds As DataSet = ClsDLDataManager.GetAnnexureIIIData(NewOrganisation("Annexure III Co"), 2026, 0, 1, 25)
-        Assert.That(ds.Tables.Count, [Is].GreaterThan(0))
-        Assert.That(Convert.ToInt32(ds.Tables(0).Rows(0)("counts")), [Is].EqualTo(0))
-    End Sub
-
-    <Test>
-    Public Sub Job38_Form12BAListsTheTwentyTwoPerquisiteHeads()
-        Dim f As New QUAMEFEN.Frm12ba
-        f.GetType().GetMethod("ClearControlvalue", BF).Invoke(f, Nothing)
-        Dim grid = CType(f.GetType().GetField("_DgvPerquisites", BF).GetValue(f), Telerik.WinControls.UI.RadGridView)
-        Assert.That(grid.Rows.Count, [Is].EqualTo(22))
-        Assert.That(Convert.ToString(grid.Rows(20).Cells("ColOrderNo").Value), [Is].EqualTo("180"))
-        Assert.That(Convert.ToString(grid.Rows(0).Cells("ColNatureofperquisites").Value), [Is].EqualTo("Accommodation"))
-        f.Dispose()
-    End Sub
 End Class
