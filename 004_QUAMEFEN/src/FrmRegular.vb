@@ -116,4 +116,8 @@ Partial Public Class FrmRegular
         FrmExemptDeductionReport.Show()
         Me.Text = sProdName & "-" & gCurrentOrgName & " - Exempt / Deduction Report"
     End Sub
+
+    Private Sub RadMenuItemExemptDeductionReport_Click(sender As Object, e As EventArgs) Handles RadMenuItemExemptDeductionReport.Click
+        OpenReportExemptDeduction()
+    End Sub
 End Class
