@@ -109,7 +109,6 @@ CREATE TABLE [EmployeesalaryDetails] (
     [Createdon] DATETIME,
     [LastUpdatedby] NVARCHAR(100),
     [LastUpdatedon] DATETIME,
-    [section] NVARCHAR(255),
     [ArrearsAdvancePaid157] FLOAT DEFAULT 0,
     [AcknowledgmentForm39] NVARCHAR(255),
     PRIMARY KEY ([Salaryid])
