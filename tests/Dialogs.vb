@@ -1,16 +1,16 @@
 ' Test helper: runs a piece of the program and answers each modal dialog (message boxes
 ' included) that it opens, keeping the dialog's texts so that a test can check what the user
-' was told.
+' was told. A dialog that work takes on (returns True for) is left to it and not answered.
 Public Class Dialogs
-    Public Shared Function Answer(ByVal action As Action, Optional ByVal reply As DialogResult = DialogResult.OK) As List(Of String)
-        Dim seen As New List(Of String)
+    Public Shared Function Answer(ByVal action As Action, Optional ByVal reply As DialogResult = DialogResult.OK, Optional ByVal work As Func(Of Form, Boolean) = Nothing) As List(Of String)
+        Dim seen As New List(Of String), taken As New HashSet(Of Form)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.Modal AndAlso f.Visible Then
+                    If f.Modal AndAlso f.Visible AndAlso Not taken.Contains(f) Then
                         seen.Add(TextsOf(f))
-                        f.DialogResult = reply
+                        If work IsNot Nothing AndAlso work(f) Then taken.Add(f) Else f.DialogResult = reply
                     End If
                 Next
             End Sub
