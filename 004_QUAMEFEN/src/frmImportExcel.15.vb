@@ -34,7 +34,7 @@ Partial Public Class FrmImportExcel
                     Dim i As Integer
                     Dim vSelRow(), sRow() As DataRow
                     Dim orgtype As String = Convert.ToString(DataAccessLayer.ClsDLDataManager.GetScalarValue("Select OrgType from OrganizationMaster where OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'"))
-                    dt = getTable("Select DeducteeID,Deducteecode,pan,RecState from deducteemaster where  OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'", True, False)
+                    dt = getTable("Select DeducteeID,Deducteecode,pan,RecState,EMPCODE as [EMP CODE] from deducteemaster where  OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'", True, False)
                     dt2 = getTable("Select Empid from EmployeesalaryDetails where finyear = " & modCommon.gCurrentFinyear & " and OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'", True, False)
 
                     For vSecRecID = 0 To DSOrg.Tables(0).Rows.Count - 1
@@ -42,15 +42,15 @@ Partial Public Class FrmImportExcel
                             AddGridText(vSecRecID, "PAN", "PAN", "PAN/EMP Sr. No. must be in Salary Sheet.", dgvError)
                         End If
 
-                        empcode = DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE").ToString
+                        empcode = DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE").ToString
                         pannnn = DSOrg.Tables(0).Rows(vSecRecID)("PAN").ToString
 
                         If empcode <> "" And pannnn <> "" Then
-                            If dt.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE"))) & "'").Length = 0 Then
+                            If dt.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(vSecRecID, "PAN", "PAN", LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & " PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
 
-                            vSelRow = dt.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE"))) & "'")
+                            vSelRow = dt.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE"))) & "'")
 
                             If vSelRow.Length > 0 Then
                                 RecState = vSelRow(0).Item("RecState").ToString()
@@ -58,16 +58,16 @@ Partial Public Class FrmImportExcel
                                     AddGridText(vSecRecID, "PAN", "PAN", "Salary Record already imported please delete the previous Record", dgvError)
                                 End If
                             End If
-                            sRow = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE"))) & "'")
+                            sRow = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE"))) & "'")
                             If sRow.Length > 1 Then
                                 AddGridText(vSecRecID, "PAN", "PAN", "Duplicate PAN/EMP Sr. No. in Salary Sheet", dgvError)
                             End If
                         ElseIf empcode <> "" Then
-                            If dt.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE"))) & "'").Length = 0 Then
+                            If dt.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(vSecRecID, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
 
-                            vSelRow = dt.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE"))) & "'")
+                            vSelRow = dt.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE"))) & "'")
 
                             If vSelRow.Length > 0 Then
                                 RecState = vSelRow(0).Item("RecState").ToString()
@@ -81,7 +81,7 @@ Partial Public Class FrmImportExcel
                                 End If
 
                             End If
-                            sRow = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMPCODE"))) & "'")
+                            sRow = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(vSecRecID)("EMP CODE"))) & "'")
                             If sRow.Length > 1 Then
                                 AddGridText(vSecRecID, "EMP CODE", "EMP CODE", "Duplicate EMP Sr. No. in Salary Sheet", dgvError)
                             End If

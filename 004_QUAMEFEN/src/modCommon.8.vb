@@ -238,7 +238,7 @@ Partial Module modCommon
                 ' The COM reference is released only for non-.xlsm targets; for .xlsm only Quit
                 ' runs.
                 If Not foldername.ToLower().Contains(".xlsm") Then
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(objApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
                 End If
                 objApp = Nothing
                 ShowMessage("Data exported to Excel Succesfully in '" & foldername & "'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)

@@ -508,6 +508,17 @@ Namespace ExcelStandIn
                 Return If(d Is Nothing, Nothing, d.Value)
             End Get
             Set(v As Object)
+                Dim grid = TryCast(v, Array)
+                If grid IsNot Nothing AndAlso grid.Rank = 2 Then
+                    ' A two-dimensional array fills the range cell by cell from its first element, as Excel does.
+                    For r As Integer = R1 To Math.Min(R2, R1 + grid.GetLength(0) - 1)
+                        For c As Integer = C1 To Math.Min(C2, C1 + grid.GetLength(1) - 1)
+                            Dim d = Sheet.Cell(r, c, True)
+                            d.Value = Convert(grid.GetValue(grid.GetLowerBound(0) + r - R1, grid.GetLowerBound(1) + c - C1), d.NumberFormat)
+                        Next
+                    Next
+                    Return
+                End If
                 ForEach(Sub(d) d.Value = Convert(v, d.NumberFormat))
             End Set
         End Property

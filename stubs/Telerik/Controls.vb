@@ -19,14 +19,20 @@ Namespace Telerik.WinControls.UI
         End Property
         ' Under Mono a dialog disposed inside its own ShowDialog breaks the modal loop and leaves its
         ' owner disabled; the dialog is ended first and disposed once ShowDialog has returned.
-        ' A result already given (a dialog disposed while it closes) is kept.
+        ' A result already given (a dialog disposed while it closes) is kept; a dialog hidden while its
+        ' ShowDialog still runs (messages pumped by DoEvents) waits for it to return.
         Private _disposeWhenHidden As Boolean
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing AndAlso Modal AndAlso Visible Then
                 If DialogResult = DialogResult.None Then DialogResult = DialogResult.Cancel
                 If Not _disposeWhenHidden Then
                     _disposeWhenHidden = True
-                    AddHandler VisibleChanged, Sub() If Not Visible Then BeginInvoke(New Action(Sub() Dispose()))
+                    Dim later As New Timer With {.Interval = 50}
+                    AddHandler later.Tick, Sub()
+                                               If Modal Then Return
+                                               later.Dispose() : Dispose()
+                                           End Sub
+                    AddHandler VisibleChanged, Sub() If Not Visible Then later.Start()
                 End If
                 Return
             End If
