@@ -58,8 +58,8 @@ Public Class BTests
         Dim org As String = Guid.NewGuid.ToString, src As String = Guid.NewGuid.ToString, dst As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & src & "', 1, 'A KUMAR', 'ABCPK1111K')", False)
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & dst & "', 2, 'A KUMAR', 'ABCPK1111K')", False)
-        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & src & "', 2024)", False)
-        Assert.That(ClsDLDataManager.MergeDeductees(org, 2024, src, dst), [Is].True)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & src & "', 2026)", False)
+        Assert.That(ClsDLDataManager.MergeDeductees(org, 2026, src, dst), [Is].True)
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where DeducteeId = '" & dst & "'"), [Is].EqualTo("1"))
     End Sub
 

@@ -135,12 +135,12 @@ Public Class CTests
 
     <Test>
     Public Sub Job24_ChallansExportedToExcelAreImportedIntoAnotherReturn()
-        Dim from As String = OpenReturn("Challan Export Co", 2024, 1, "26Q")
+        Dim from As String = OpenReturn("Challan Export Co", 2026, 1, "26Q")
         Dim ids As New List(Of String)
         For Each c In {({"00077", "3"}), ({"00078", "4"})}
-            Dim challan As New ClsDLChallan(from, 2024, CInt(c(1)))
+            Dim challan As New ClsDLChallan(from, 2026, CInt(c(1)))
             challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = c(0) : challan.BSRCode = "0510002"
-            challan.DateDeposit = New Date(2024, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500
+            challan.DateDeposit = New Date(2026, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500
             Assert.That(challan.saveChallan("admin", ""), [Is].True)
             ' The challan form numbers each saved challan in ChallanSerial (SaveAndNext).
             ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', " & (ids.Count + 1) & ")", False)
@@ -151,12 +151,12 @@ Public Class CTests
         IO.Directory.CreateDirectory(folder)
         ' ImportToolStripMenuItem1_Click -> ExportEmpFile -> FillEmpinExcel (the folder dialog left out).
         Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel", BF).Invoke(Nothing,
-                                      New Object() {"Deposit26Q2013.xls", ids.ToArray(), folder, 5, 2024, "26Q"}))
-        Dim file As String = IO.Path.Combine(folder, "Deposit26Q2024.xls")
+                                      New Object() {"Deposit26Q2013.xls", ids.ToArray(), folder, 5, 2026, "26Q"}))
+        Dim file As String = IO.Path.Combine(folder, "Deposit26Q2026.xls")
         ' Another return imports the sheet through its challan list: the file picked in the open dialog, then
         ' Validate in the import screen finds the month of the second challan (July) outside the quarter; the user
         ' corrects it and validates again.
-        Dim into As String = OpenReturn("Challan Import Co", 2024, 1, "26Q")
+        Dim into As String = OpenReturn("Challan Import Co", 2026, 1, "26Q")
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
         Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
@@ -243,10 +243,10 @@ Public Class CTests
         IO.Directory.CreateDirectory(folder)
         IO.File.Delete(IO.Path.Combine(folder, "captcha.txt"))
         IO.File.WriteAllText(IO.Path.Combine(folder, "records.xml"), "<oltas>" &
-            "<challan tan='PNES12345A' bsr='0510002' date='07/06/2023' serial='00081' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
-            "<challan tan='PNES12345A' bsr='6390009' date='05/01/2024' serial='00082' amount='900' major='0020' minor='200' mode='B' section='194J'/>" &
-            "<challan tan='PNES12345A' bsr='0510002' date='07/06/2024' serial='00083' amount='700' major='0020' minor='200' mode='B' section='194C'/>" &
-            "<challan tan='MUMX12345B' bsr='0510002' date='07/07/2023' serial='00084' amount='800' major='0020' minor='200' mode='B' section='194C'/></oltas>")
+            "<challan tan='PNES12345A' bsr='0510002' date='07/05/2026' serial='00081' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='PNES12345A' bsr='6390009' date='05/06/2026' serial='00082' amount='900' major='0020' minor='200' mode='B' section='194J'/>" &
+            "<challan tan='PNES12345A' bsr='0510002' date='07/03/2026' serial='00083' amount='700' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='MUMX12345B' bsr='0510002' date='07/06/2026' serial='00084' amount='800' major='0020' minor='200' mode='B' section='194C'/></oltas>")
         Dim nsdl As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Nsdl.exe") & """ " & url & " """ & IO.Path.Combine(folder, "records.xml") & """") With {.UseShellExecute = False})
         Dim oltas As FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", BF)
         Dim before As Object = oltas.GetValue(Nothing)
@@ -258,7 +258,7 @@ Public Class CTests
             ' the program reads NsdlOltasUrl once; the address is pointed at the stand-in as that setting would
             oltas.SetValue(Nothing, url)
             IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "ChTemp"))
-            Dim org As String = OpenReturn("Challan List Co", 2023, 1, "26Q", "PNES12345A")
+            Dim org As String = OpenReturn("Challan List Co", 2026, 1, "26Q", "PNES12345A")
             ' the TAN made current as FrmMDI does when the organisation is opened; two banks of the organisation
             Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentTaNNo", BF).SetValue(Nothing, ClsDLDataManager.GetScalarValue("select tan from OrgTDSDetail where orgid = '" & org & "'"))
             For Each bsr In {"0510002", "6390009"}

@@ -53,29 +53,29 @@ Public Class DataAccessLayerTests
         Dim orgId As String = ClsDLOrganization.NeworgID
         Assert.That(New ClsDLOrganization(orgId).Oname, [Is].EqualTo("Shree Traders"))
 
-        ' A challan of that deductor for June 2024 ...
-        Dim challan As New ClsDLChallan(orgId, 2024, 6)
+        ' A challan of that deductor for May 2026, deposited in June ...
+        Dim challan As New ClsDLChallan(orgId, 2026, 5)
         challan.FormCode = "26Q"
         challan.ChallanNo = "00042"
         challan.BSRCode = "0510002"
-        challan.DateDeposit = New Date(2024, 7, 5)
+        challan.DateDeposit = New Date(2026, 6, 5)
         challan.IncomeTax = 1500
         challan.TotalAmount = 1500
         Assert.That(challan.saveChallan("admin", ""), [Is].True)
-        Dim stored As New ClsDLChallan(challan.ChallanID, False, 2024)
+        Dim stored As New ClsDLChallan(challan.ChallanID, False, 2026)
         Assert.That(stored.ChallanNo, [Is].EqualTo("00042"))
-        Assert.That(stored.DateDeposit, [Is].EqualTo(New Date(2024, 7, 5)))
+        Assert.That(stored.DateDeposit, [Is].EqualTo(New Date(2026, 6, 5)))
 
         ' The challan grid's totals come from the stored procedure usp_GetChallanData.
-        ClsDLDataManager.executequery("update HeadEntryTaxDeposit2013 set CH_Qtr = 2 where Challanid = '" & challan.ChallanID & "'", False)
-        Dim totals As DataTable = ClsDLDataManager.GetChallanData(orgId, 2, 2024, "26Q", 0, 1).Tables(0)
+        ClsDLDataManager.executequery("update HeadEntryTaxDeposit2013 set CH_Qtr = 1 where Challanid = '" & challan.ChallanID & "'", False)
+        Dim totals As DataTable = ClsDLDataManager.GetChallanData(orgId, 1, 2026, "26Q", 0, 1).Tables(0)
         Assert.That(totals.Rows(0)("counts"), [Is].EqualTo(1))
         Assert.That(CDbl(totals.Rows(0)("SummaryTotalAmount")), [Is].EqualTo(1500))
 
         ' ... and a deduction paid through it.
-        Dim tran As New ClsDLTransaction(orgId, Guid.NewGuid().ToString(), False, 2024)
+        Dim tran As New ClsDLTransaction(orgId, Guid.NewGuid().ToString(), False, 2026)
         tran.Challanid = challan.ChallanID
-        tran.Finyear = 2024
+        tran.Finyear = 2026
         tran.FormCode = "26Q"
         tran.PaymentAmount = 15000
         Assert.That(tran.saveTransaction("admin"), [Is].True)

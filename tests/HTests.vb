@@ -23,12 +23,12 @@ Public Class HTests
             "<portal><user id='PNEA12345B' password='Tr@ces1' mobile='9876543210'/>" &
             "<tan no='PNEA12345B' name='ASHA TRADERS PRIVATE LIMITED' category='Company' state='MAHARASHTRA'/>" &
             "<pan no='ABCPD1234E' name='RAVI DESAI' status='Active' aadhaar='123412341234'/><pan no='AAKPL7777Q' name='LATA KULKARNI'/>" &
-            "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='1' type='R' rrr='123456789012345'/>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00011' amount='15000' section='194C'/>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2024' serial='00042' amount='900' section='194J'/>" &
-            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00021' amount='700'/>" &
-            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2025' challan='00022' amount='999'/>" &
-            "<request tan='PNEA12345B' form='24Q' fy='2025' quarter='1' kind='Form16' number='0000007'/></portal>"))
+            "<statement tan='PNEA12345B' form='26Q' fy='2025' quarter='4' type='R' rrr='123456789012345'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2026' serial='00011' amount='15000' section='194C'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00042' amount='900' section='194J'/>" &
+            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2026' challan='00021' amount='700'/>" &
+            "<bin tan='PNEA12345B' ain='1234567' month='May' year='2026' challan='00022' amount='999'/>" &
+            "<request tan='PNEA12345B' form='24Q' fy='2025' quarter='4' kind='Form16' number='0000007'/></portal>"))
     End Sub
 
     Private Sub Place(name As String, data As Byte())
@@ -60,6 +60,9 @@ Public Class HTests
         Return f.Controls.Find(name, True)(0)
     End Function
 
+    ''' The years FrmMDI hands on to the TRACES screen (its year list, newest first); in demo mode 2026-27 is the one selected.
+    Private Shared ReadOnly YearList As String = String.Join(",", Enumerable.Range(0, 20).Select(Function(i) (2026 - i) & "-" & ((2027 - i) Mod 100).ToString("00")))
+
     ''' A deductor with its TAN made the current one (as FrmMDI opens it), with the form, year and quarter open, as ReturnType sets them.
     Private Shared Function OpenReturn(tan As String, form As String, year As Integer, quarter As Integer) As String
         Dim org As String = Guid.NewGuid.ToString
@@ -77,7 +80,7 @@ Public Class HTests
     Private Shared Function SaveChallans(org As String, day As Date, ParamArray challans As Object()()) As List(Of String)
         Dim ids As New List(Of String)
         For Each c In challans
-            Dim challan As New ClsDLChallan(org, 2025, 6)
+            Dim challan As New ClsDLChallan(org, 2026, 6)
             challan.FormCode = "26Q" : challan.ChallanNo = CStr(c(0)) : challan.BSRCode = "0510002"
             challan.DateDeposit = day : challan.IncomeTax = CDec(c(1)) : challan.TotalAmount = CDec(c(1)) : challan.Ch_Qtr = 1
             Assert.That(challan.saveChallan("admin", ""), [Is].True)
@@ -145,8 +148,8 @@ Public Class HTests
 
     <Test>
     Public Sub Job57_CsiFileIsDownloadedWithTheRememberedLogin()
-        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
-        QUAMEFEN.My.MySettings.Default.CsiToDate = New Date(2024, 4, 1)
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
+        QUAMEFEN.My.MySettings.Default.CsiToDate = New Date(2026, 6, 30)
         Dim f As New QUAMEFEN.frmCSIDownload("Frmfiling", "CSI", "Q1", 0)
         ' the login is kept (encrypted) when "remember" is ticked, and read back the next time
         ClsDLDataManager.CSIDetails(org, "CSIRemember", "SET", "1")
@@ -162,15 +165,15 @@ Public Class HTests
         Assert.That(told, [Is].Empty)
         Assert.That(QUAMEFEN.frmCSIDownload.CSIFileName, [Is].EqualTo(Path.Combine(Folder, "PNEA12345B.csi")))
         Dim csi As String() = File.ReadAllLines(QUAMEFEN.frmCSIDownload.CSIFileName)
-        Assert.That(csi, Has.Some.StartsWith("0510002^05062025^00011^15000.00"))
-        Assert.That(csi, Has.None.StartsWith("0510002^05062024"))
+        Assert.That(csi, Has.Some.StartsWith("0510002^05062026^00011^15000.00"))
+        Assert.That(csi, Has.None.StartsWith("0510002^05062025"), "deposited in the year before")
         File.Delete(QUAMEFEN.frmCSIDownload.CSIFileName)
     End Sub
 
     <Test>
     Public Sub Job73_PreviousTokenNumberIsFetched()
-        OpenReturn("PNEA12345B", "26Q", 2025, 2)
-        Dim f As New QUAMEFEN.frmCSIDownload("SelectPersonResponsible", "gettoken", "Q2", 0)
+        OpenReturn("PNEA12345B", "26Q", 2026, 1)
+        Dim f As New QUAMEFEN.frmCSIDownload("SelectPersonResponsible", "gettoken", "Q1", 0)
         f.Show()
         Find(f, "txtUserId").Text = "PNEA12345B"
         Find(f, "txtPwd").Text = "Tr@ces1"
@@ -178,13 +181,13 @@ Public Class HTests
                            CType(Find(f, "btnok"), Object).PerformClick()
                            WaitFor(Function() f.RRRNumber <> "")
                        End Sub)
-        Assert.That(f.RRRNumber, [Is].EqualTo("123456789012345"), "the statement of Q1, the quarter before")
+        Assert.That(f.RRRNumber, [Is].EqualTo("123456789012345"), "the statement of 2025-26 Q4, the quarter before")
     End Sub
 
     <Test>
     Public Sub Job58_ValidatedReturnIsUploadedAndGetsTheNextToken()
-        OpenReturn("PNEA12345B", "26Q", 2025, 2)
-        Dim fvu As String = Path.Combine(Path.GetTempPath(), "26Q_Q2.fvu")
+        OpenReturn("PNEA12345B", "26Q", 2026, 1)
+        Dim fvu As String = Path.Combine(Path.GetTempPath(), "26Q_Q1.fvu")
         File.WriteAllText(fvu, "FH^NS1^R^14122026^1^D^PNEA12345B^1^^^^^^^^^^^^")
         Dim f As New QUAMEFEN.frmFvuFileUpload
         f.Show()
@@ -225,10 +228,10 @@ Public Class HTests
 
     <Test>
     Public Sub Job72_TracesChallanStatusIsWrittenToTheChallans()
-        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
-        Dim ids As List(Of String) = SaveChallans(org, New Date(2025, 6, 5), {"00011", 15000D}, {"00012", 4000D})
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 6, 5), {"00011", 15000D}, {"00012", 4000D})
         ' as FrmTracesAccount (request "Challan Status") hands them on
-        Dim f As New QUAMEFEN.FrmChallan With {.tOrgidP = org, .FinYear = "2025-26", .FormType = "26Q", .TanNo = "PNEA12345B", .UserID = "PNEA12345B", .Pwd = "Tr@ces1", .Qtr = "Q1"}
+        Dim f As New QUAMEFEN.FrmChallan With {.tOrgidP = org, .FinYear = "2026-27", .FormType = "26Q", .TanNo = "PNEA12345B", .UserID = "PNEA12345B", .Pwd = "Tr@ces1", .Qtr = "Q1"}
         f.Show()
         Assert.That(WaitFor(Function() CType(Find(f, "DgvPanList"), Object).RowCount = 2), [Is].True)
         Dialogs.Answer(Sub() CType(Find(f, "btnPanvarify"), Object).PerformClick())
@@ -239,13 +242,13 @@ Public Class HTests
 
     <Test>
     Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
-        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
-        Dim ids As List(Of String) = SaveChallans(org, New Date(2025, 5, 7), {"00021", 700D}, {"00022", 800D})
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 5, 7), {"00021", 700D}, {"00022", 800D})
         Dim f As New QUAMEFEN.FrmChallanParameter
         f.Show()
         Assert.That(CType(Find(f, "DgvOrgList"), Object).RowCount, [Is].EqualTo(2))
-        ' the user picks the year of the quarter's months in the dialog and submits; a dialog left open is closed after a minute
+        ' the user picks the year of the quarter's months in the dialog (it offers the year after, 2027, which its list lacks) and submits; a dialog left open is closed after a minute
         Dim shownAt As Date = Now
         Dim user As New Timer With {.Interval = 200}
         AddHandler user.Tick, Sub()
@@ -253,8 +256,8 @@ Public Class HTests
                                   If dialog Is Nothing Then Return
                                   If Now > shownAt.AddMinutes(1) Then user.Stop() : dialog.Close() : Return
                                   If Not dialog.Controls.OfType(Of Telerik.WinControls.UI.RadButton)().First().Enabled Then Return
-                                  For Each pick In dialog.Controls.OfType(Of Telerik.WinControls.UI.RadDropDownList)().Where(Function(d) d.Text = "2026")
-                                      pick.Text = "2025"
+                                  For Each pick In dialog.Controls.OfType(Of Telerik.WinControls.UI.RadDropDownList)().Where(Function(d) d.Text = "2027" OrElse d.Text = "")
+                                      pick.Text = "2026"
                                   Next
                                   dialog.Controls.OfType(Of Telerik.WinControls.UI.RadButton)().First().PerformClick()
                               End Sub
@@ -271,13 +274,13 @@ Public Class HTests
 
     <Test>
     Public Sub Job25_OltasStatusOfAllChallansIsWrittenToTheChallans()
-        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
-        Dim ids As List(Of String) = SaveChallans(org, New Date(2025, 6, 5), {"00030", 400D}, {"00031", 1500D}, {"00032", 900D})
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 6, 5), {"00030", 400D}, {"00031", 1500D}, {"00032", 900D})
         Dim url As String = FreeUrl("/oltas/servlet/"), records As String = Path.Combine(Path.GetTempPath(), "oltas25")
         Directory.CreateDirectory(records)
         File.WriteAllText(Path.Combine(records, "records.xml"), "<oltas>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00031' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
-            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2025' serial='00032' amount='990' major='0020' minor='200' mode='B' section='194J'/></oltas>")
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2026' serial='00031' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2026' serial='00032' amount='990' major='0020' minor='200' mode='B' section='194J'/></oltas>")
         Dim nsdl As Process = StartServer("Nsdl.exe", url, Path.Combine(records, "records.xml"))
         ' the program reads the appSetting NsdlOltasUrl once; the address is pointed at the stand-in as that setting would
         Dim oltas As Reflection.FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
@@ -311,12 +314,12 @@ Public Class HTests
 
     <Test>
     Public Sub Job70_BulkPanVerificationOnTracesShowsAResultPerPan()
-        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2025, 1)
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         ' employees (the form shown first, 24Q) of the year's transactions; "PANNOTAVBL" is one the request leaves out
         For Each d In {({"ABCPD1234E", "RAVI"}), ({"AAKPL7777Q", "LATA"}), ({"AAAPZ9999Z", "ZUBIN"}), ({"PANNOTAVBL", "MOHAN"})}
             Dim id As String = Guid.NewGuid.ToString
             ClsDLDataManager.executequery("insert into DeducteeMaster (OrgID, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & id & "', 1, '" & d(1) & "', '" & d(0) & "', 0)", False)
-            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Transactionid, Orgid, DeducteeId, Finyear) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & id & "', 2025)", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Transactionid, Orgid, DeducteeId, Finyear) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & id & "', 2026)", False)
         Next
         ' the service as installed beside the program (extracted by the program), and the .NET runtime it checks for where this machine has it
         Place("TracesActivity.zip", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TracesActivity.zip")))
@@ -325,7 +328,7 @@ Public Class HTests
         Next
         Environment.SetEnvironmentVariable("ProgramW6432", Path.GetDirectoryName(If(Environment.GetEnvironmentVariable("DOTNET_ROOT"), "/usr/share/dotnet")))
         ' as FrmMDI opens it from the deductor's TRACES link
-        Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2025-26", .FinYearList = "2025-26"}
+        Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2026-27", .FinYearList = YearList}
         f.Show()
         CType(Find(f, "CmbRequest"), Object).Text = "Bulk Pan Varification"
         Find(f, "txtUid").Text = "PNEA12345B"
@@ -354,16 +357,19 @@ Public Class HTests
 
     <Test>
     Public Sub Job71_RequestedForm16FileIsDownloadedFromTraces()
-        Dim org As String = OpenReturn("PNEA12345B", "24Q", 2025, 1)
-        Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2025-26", .FinYearList = "2025-26"}
+        Dim org As String = OpenReturn("PNEA12345B", "24Q", 2026, 1)
+        Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2026-27", .FinYearList = YearList}
         f.Show()
         CType(Find(f, "CmbRequest"), Object).Text = "Bulk Form 16 File"
+        ' the files asked for the statement filed earlier, 2025-26 Q4, a year of the list
+        CType(Find(f, "CmbFinYear"), Object).Text = "2025-26"
+        CType(Find(f, "CmbQtr"), Object).Text = "Q4"
         Find(f, "txtUid").Text = "PNEA12345B"
         Find(f, "txtPwd").Text = "Tr@ces1"
         ' the helper's window is closed when its work is done
         Dialogs.Answer(Sub() CType(Find(f, "BtnDwnld"), Object).PerformClick())
         ' (under Mono the helper takes its name a moment after it starts, so the program may stop waiting early)
-        Dim file16 As String = Path.Combine(Folder, "Downloads", "PNEA12345B_Form16_2025_Q1_0000007.txt")
+        Dim file16 As String = Path.Combine(Folder, "Downloads", "PNEA12345B_Form16_2025_Q4_0000007.txt")
         Assert.That(WaitFor(Function() File.Exists(file16)), [Is].True, "the Form 16 files asked for earlier")
         f.Close()
     End Sub
