@@ -268,20 +268,22 @@ Public Class CTests
             regular.Show()
             Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
             Dim parameter As Form = ProgramForm("FrmChallanParameter")
-            ' the user presses Get Challans in the list, reads the captcha (the stand-in's captcha.txt) into its dialog,
-            ' then closes the list; any other dialog is answered OK
+            ' the user presses Get Challans in the list and mistypes the captcha (the stand-in's captcha.txt); told that
+            ' nothing was found, presses Get Challans again and types the new one right, then closes the list; any other
+            ' dialog is answered OK
             Dim told As New List(Of String), giveUp As Date = Now.AddSeconds(60), banks As Integer, rows As New List(Of String)
-            Dim pressed As Boolean
+            Dim presses, typed As Integer
             Dim user As New Timer With {.Interval = 100}
             AddHandler user.Tick, Sub()
                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                           If Not (f.Modal AndAlso f.Visible) Then Continue For
-                                          If TypeOf f Is QUAMEFEN.FrmChallanList AndAlso Not pressed AndAlso Now < giveUp Then
-                                              pressed = True
+                                          If TypeOf f Is QUAMEFEN.FrmChallanList AndAlso presses = told.Count AndAlso presses < 2 AndAlso Now < giveUp Then
+                                              presses += 1
                                               banks = CType(Member(f, "_CmbBsr"), Object).Items.Count
                                               f.BeginInvoke(Sub() CType(Member(f, "_BtnGet"), Object).PerformClick())
                                           ElseIf TypeOf f Is QUAMEFEN.frmGetCaptcha AndAlso Now < giveUp Then
-                                              f.Controls.Find("txtcaptcha", True)(0).Text = IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last()
+                                              typed += 1
+                                              f.Controls.Find("txtcaptcha", True)(0).Text = If(typed = 1, "0", IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last())
                                               CType(f.Controls.Find("btnok", True)(0), Object).PerformClick()
                                           ElseIf TypeOf f Is QUAMEFEN.FrmChallanList Then
                                               Dim grid = CType(Member(f, "_DgvChallans"), Telerik.WinControls.UI.RadGridView)
@@ -291,14 +293,17 @@ Public Class CTests
                                               Next
                                               f.Close()
                                           Else
-                                              told.Add(f.Text) : f.DialogResult = DialogResult.OK
+                                              ' (under Mono a message box keeps its text in msgbox_text)
+                                              Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BF)
+                                              told.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f)))) : f.DialogResult = DialogResult.OK
                                           End If
                                       Next
                                   End Sub
             user.Start()
             CType(Member(parameter, "_ToolStripButtonGetAllChalan"), ToolStripItem).PerformClick()
             user.Stop()
-            Assert.That(pressed, [Is].True, "the list did not open: " & String.Join(" | ", told))
+            Assert.That(presses, [Is].GreaterThan(0), "the list did not open: " & String.Join(" | ", told))
+            Assert.That(told, [Is].EqualTo({"No challan found for TAN PNES12345A."}), "the mistyped captcha")
             Assert.That(banks, [Is].EqualTo(3), "ALL and the organisation's two BSR codes")
             Assert.That(rows, [Is].EqualTo({"81 0510002", "82 6390009"}), String.Join(" | ", told))
             regular.Dispose()

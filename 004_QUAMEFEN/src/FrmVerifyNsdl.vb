@@ -137,6 +137,7 @@ Retry:
                     End If
                 Next
             Next
+            response.Close()
 
             ' The captcha is requested with the cookies from the first POST, so the image belongs
             ' to that session.
