@@ -11,7 +11,6 @@ Imports System.IO
 Imports System.Net
 Imports System.Text
 Imports System.Web.Script.Serialization
-Imports System.Xml.Linq
 
 Module Program
     Private ReadOnly Json As New JavaScriptSerializer()

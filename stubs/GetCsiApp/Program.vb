@@ -17,7 +17,6 @@
 '   tracesdownload: Type User Pwd FinYear Form Qtr Kind TAN tracesdownload -> Downloads\ (the files of the <request/>s the TRACES service stand-in kept)
 Imports System.Globalization
 Imports System.IO
-Imports System.Xml.Linq
 
 Module Program
 

@@ -6,13 +6,11 @@
 '   POST <prefix>TanSearch  submit=Confirm Amount   each row's amount against the record: Amount Matched / Not Matched
 ' Usage: Nsdl.exe http://localhost:8732/oltas/servlet/ records.xml
 ' records.xml: <oltas><challan tan="" bsr="" date="dd/MM/yyyy" serial="" amount="" major="0020" minor="200" mode="B" section="194C"/></oltas>
-Imports System.Drawing
 Imports System.Globalization
 Imports System.IO
 Imports System.Net
 Imports System.Text
 Imports System.Web
-Imports System.Xml.Linq
 
 Module Program
     Private ReadOnly Captchas As New Dictionary(Of String, String)   ' JSESSIONID -> captcha text

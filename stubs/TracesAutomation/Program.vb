@@ -13,7 +13,6 @@ Imports System.IO
 Imports System.Net
 Imports System.Text
 Imports System.Web.Script.Serialization
-Imports System.Xml.Linq
 
 Module Program
     ' (the program names it with Windows separators, "<folder>\TracesAutomation.exe", which Mono keeps in the location)
