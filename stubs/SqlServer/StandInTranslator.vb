@@ -93,6 +93,9 @@ Namespace SqlStandIn
                     Case TSqlTokenType.Identifier : Return If(Quote.Contains(i), Q(s), s)
                     Case TSqlTokenType.HexLiteral : Return "X'" & s.Substring(2) & If(s.Length Mod 2 = 1, "0", "") & "'"
                     Case TSqlTokenType.Money : Return s.TrimStart("$"c)
+                    Case TSqlTokenType.Integer, TSqlTokenType.Numeric, TSqlTokenType.Real
+                        ' SQL Server reads "2026and" as a number and a keyword; SQLite needs the space.
+                        If i + 1 < Me.T.Count AndAlso Not String.IsNullOrEmpty(Me.T(i + 1).Text) AndAlso Char.IsLetter(Me.T(i + 1).Text(0)) Then Return s & " "
                 End Select
                 Return s
             End Function
