@@ -58,10 +58,9 @@ Partial Class frmDomesticServantPerquisite
         ' matching MI box in the next line, so both controls of a row point at one stored entry.
         ' Keep the two assignments paired when rows are added or reordered.
         CheckBox1.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(0)
-        ' The MI box is found by name at run time: Panel1, then "Panel3", then "MI" plus the row
-        ' number. If either name is changed in the designer, the Controls lookup returns Nothing.
-        ' Setting Tag then throws at run time; the compiler does not catch it.
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "1"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(0)
+        ' The MI button is found by name in Panel2: "MI" plus the row number; its click hands the
+        ' Tag to the row's detail dialog.
+        Panel2.Controls("MI" & "1").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(0)
         ' A row already computed gets its salary, amount recovered and taxable value locked. The
         ' perquisite name box (NOP) is left as it is. This block only ever disables. Nothing in
         ' this method re-enables a row that a previous load disabled.
@@ -77,7 +76,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec2.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(1)
         txtTP2.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(1)
         CheckBox2.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(1)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "2"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(1)
+        Panel2.Controls("MI" & "2").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(1)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(1) = True Then
             EnableDisableControl(txtSalary2, "Disabled")
             EnableDisableControl(txtAmoRec2, "Disabled")
@@ -88,7 +87,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec3.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(2)
         txtTP3.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(2)
         CheckBox3.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(2)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "3"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(2)
+        Panel2.Controls("MI" & "3").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(2)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(2) = True Then
             EnableDisableControl(txtSalary3, "Disabled")
             EnableDisableControl(txtAmoRec3, "Disabled")
@@ -99,7 +98,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec4.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(3)
         txtTP4.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(3)
         CheckBox4.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(3)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "4"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(3)
+        Panel2.Controls("MI" & "4").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(3)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(3) = True Then
             EnableDisableControl(txtSalary4, "Disabled")
             EnableDisableControl(txtAmoRec4, "Disabled")
@@ -110,7 +109,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec5.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(4)
         txtTP5.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(4)
         CheckBox5.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(4)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "5"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(4)
+        Panel2.Controls("MI" & "5").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(4)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(4) = True Then
             EnableDisableControl(txtSalary5, "Disabled")
             EnableDisableControl(txtAmoRec5, "Disabled")
@@ -121,7 +120,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec6.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(5)
         txtTP6.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(5)
         CheckBox6.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(5)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "6"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(5)
+        Panel2.Controls("MI" & "6").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(5)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(5) = True Then
             EnableDisableControl(txtSalary6, "Disabled")
             EnableDisableControl(txtAmoRec6, "Disabled")
@@ -132,7 +131,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec7.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(6)
         txtTP7.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(6)
         CheckBox7.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(6)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "7"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(6)
+        Panel2.Controls("MI" & "7").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(6)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(6) = True Then
             EnableDisableControl(txtSalary7, "Disabled")
             EnableDisableControl(txtAmoRec7, "Disabled")
@@ -143,7 +142,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec8.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(7)
         txtTP8.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(7)
         CheckBox8.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(7)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "8"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(7)
+        Panel2.Controls("MI" & "8").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(7)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(7) = True Then
             EnableDisableControl(txtSalary8, "Disabled")
             EnableDisableControl(txtAmoRec8, "Disabled")
@@ -154,7 +153,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec9.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(8)
         txtTP9.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(8)
         CheckBox9.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(8)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "9"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(8)
+        Panel2.Controls("MI" & "9").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(8)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(8) = True Then
             EnableDisableControl(txtSalary9, "Disabled")
             EnableDisableControl(txtAmoRec9, "Disabled")
@@ -165,7 +164,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec10.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(9)
         txtTP10.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(9)
         CheckBox10.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(9)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "10"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(9)
+        Panel2.Controls("MI" & "10").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(9)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(9) = True Then
             EnableDisableControl(txtSalary10, "Disabled")
             EnableDisableControl(txtAmoRec10, "Disabled")
@@ -176,7 +175,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec11.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(10)
         txtTP11.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(10)
         CheckBox11.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(10)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "11"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(10)
+        Panel2.Controls("MI" & "11").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(10)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(10) = True Then
             EnableDisableControl(txtSalary11, "Disabled")
             EnableDisableControl(txtAmoRec11, "Disabled")
@@ -187,7 +186,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec12.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(11)
         txtTP12.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(11)
         CheckBox12.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(11)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "12"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(11)
+        Panel2.Controls("MI" & "12").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(11)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(11) = True Then
             EnableDisableControl(txtSalary12, "Disabled")
             EnableDisableControl(txtAmoRec12, "Disabled")
@@ -198,7 +197,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec13.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(12)
         txtTP13.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(12)
         CheckBox13.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(12)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "13"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(12)
+        Panel2.Controls("MI" & "13").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(12)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(12) = True Then
             EnableDisableControl(txtSalary13, "Disabled")
             EnableDisableControl(txtAmoRec13, "Disabled")
@@ -209,7 +208,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec14.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(13)
         txtTP14.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(13)
         CheckBox14.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(13)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "14"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(13)
+        Panel2.Controls("MI" & "14").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(13)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(13) = True Then
             EnableDisableControl(txtSalary14, "Disabled")
             EnableDisableControl(txtAmoRec14, "Disabled")
@@ -220,7 +219,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec15.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(14)
         txtTP15.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(14)
         CheckBox15.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(14)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "15"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(14)
+        Panel2.Controls("MI" & "15").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(14)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(14) = True Then
             EnableDisableControl(txtSalary15, "Disabled")
             EnableDisableControl(txtAmoRec15, "Disabled")
@@ -231,7 +230,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec16.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(15)
         txtTP16.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(15)
         CheckBox16.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(15)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "16"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(15)
+        Panel2.Controls("MI" & "16").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(15)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(15) = True Then
             EnableDisableControl(txtSalary16, "Disabled")
             EnableDisableControl(txtAmoRec16, "Disabled")
@@ -242,7 +241,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec17.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(16)
         txtTP17.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(16)
         CheckBox17.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(16)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "17"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(16)
+        Panel2.Controls("MI" & "17").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(16)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(16) = True Then
             EnableDisableControl(txtSalary17, "Disabled")
             EnableDisableControl(txtAmoRec17, "Disabled")
@@ -253,7 +252,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec18.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(17)
         txtTP18.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(17)
         CheckBox18.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(17)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "18"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(17)
+        Panel2.Controls("MI" & "18").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(17)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(17) = True Then
             EnableDisableControl(txtSalary18, "Disabled")
             EnableDisableControl(txtAmoRec18, "Disabled")
@@ -264,7 +263,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec19.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(18)
         txtTP19.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(18)
         CheckBox19.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(18)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "19"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(18)
+        Panel2.Controls("MI" & "19").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(18)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(18) = True Then
             EnableDisableControl(txtSalary19, "Disabled")
             EnableDisableControl(txtAmoRec19, "Disabled")
@@ -275,7 +274,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec20.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(19)
         txtTP20.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(19)
         CheckBox20.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(19)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "20"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(19)
+        Panel2.Controls("MI" & "20").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(19)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(19) = True Then
             EnableDisableControl(txtSalary20, "Disabled")
             EnableDisableControl(txtAmoRec20, "Disabled")
@@ -286,7 +285,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec21.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(20)
         txtTP21.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(20)
         CheckBox21.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(20)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "21"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(20)
+        Panel2.Controls("MI" & "21").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(20)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(20) = True Then
             EnableDisableControl(txtSalary21, "Disabled")
             EnableDisableControl(txtAmoRec21, "Disabled")
@@ -297,7 +296,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec22.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(21)
         txtTP22.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(21)
         CheckBox22.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(21)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "22"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(21)
+        Panel2.Controls("MI" & "22").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(21)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(21) = True Then
             EnableDisableControl(txtSalary22, "Disabled")
             EnableDisableControl(txtAmoRec22, "Disabled")
@@ -308,7 +307,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec23.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(22)
         txtTP23.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(22)
         CheckBox23.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(22)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "23"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(22)
+        Panel2.Controls("MI" & "23").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(22)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(22) = True Then
             EnableDisableControl(txtSalary23, "Disabled")
             EnableDisableControl(txtAmoRec23, "Disabled")
@@ -321,7 +320,7 @@ Partial Class frmDomesticServantPerquisite
         txtAmoRec24.Text = DomesticServantPerquisiteDetails.MonthlyAmountRecovered(23)
         txtTP24.Text = DomesticServantPerquisiteDetails.MonthlyTaxablePerquisite(23)
         CheckBox24.Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(23)
-        CType(CType(Panel1.Controls("Panel3"), Panel).Controls("MI" & "24"), RadMaskedEditBox).Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(23)
+        Panel2.Controls("MI" & "24").Tag = DomesticServantPerquisiteDetails.PerquisiteDomesticServantUniqID(23)
         If DomesticServantPerquisiteDetails.MonthlyIsPerquisiteComputed(23) = True Then
             EnableDisableControl(txtSalary24, "Disabled")
             EnableDisableControl(txtAmoRec24, "Disabled")
