@@ -40,11 +40,10 @@ Partial Class frmLeaveEntitledBenefit
     Friend WithEvents AddNewRowLabel As LinkLabel
 
     ''' <summary>
-    ''' These arrays are declared without bounds, so each stays Nothing until it is allocated.
-    ''' Indexing one before that throws a NullReferenceException.
+    ''' One error provider per band (24), filled in Shown.
     ''' </summary>
-    Private ErrProv() As ErrorProvider
-    Private CompErrProv() As ErrorProvider
+    Private ErrProv(23) As ErrorProvider
+    Private CompErrProv(23) As ErrorProvider
     ''' <summary>
     ''' Dim at class level is Private in Visual Basic. This starts at 0 for every new form instance.
     ''' </summary>
