@@ -235,10 +235,7 @@ Public Class CTests
 
     <Test>
     Public Sub Job29_GetAllChallansListsTheTansChallansFromOltas()
-        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        free.Start()
-        Dim url As String = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/oltas/servlet/"
-        free.Stop()
+        Dim url As String = HTests.FreeUrl("/oltas/servlet/")
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "oltas29")
         IO.Directory.CreateDirectory(folder)
         IO.File.Delete(IO.Path.Combine(folder, "captcha.txt"))
@@ -247,14 +244,10 @@ Public Class CTests
             "<challan tan='PNES12345A' bsr='6390009' date='05/06/2026' serial='00082' amount='900' major='0020' minor='200' mode='B' section='194J'/>" &
             "<challan tan='PNES12345A' bsr='0510002' date='07/03/2026' serial='00083' amount='700' major='0020' minor='200' mode='B' section='194C'/>" &
             "<challan tan='MUMX12345B' bsr='0510002' date='07/06/2026' serial='00084' amount='800' major='0020' minor='200' mode='B' section='194C'/></oltas>")
-        Dim nsdl As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Nsdl.exe") & """ " & url & " """ & IO.Path.Combine(folder, "records.xml") & """") With {.UseShellExecute = False})
+        Dim nsdl As Process = HTests.StartServer("Nsdl.exe", url, IO.Path.Combine(folder, "records.xml"))
         Dim oltas As FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", BF)
         Dim before As Object = oltas.GetValue(Nothing)
         Try
-            Dim stopAt As Date = Now.AddSeconds(30)
-            Do Until Now > stopAt OrElse Listens(url)
-                Threading.Thread.Sleep(100)
-            Loop
             ' the program reads NsdlOltasUrl once; the address is pointed at the stand-in as that setting would
             oltas.SetValue(Nothing, url)
             IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "ChTemp"))
@@ -312,14 +305,4 @@ Public Class CTests
             nsdl.Kill()
         End Try
     End Sub
-
-    Private Shared Function Listens(url As String) As Boolean
-        Try
-            Using c As New Net.Sockets.TcpClient("localhost", New Uri(url).Port)
-                Return True
-            End Using
-        Catch ex As Net.Sockets.SocketException
-            Return False
-        End Try
-    End Function
 End Class

@@ -92,7 +92,7 @@ Public Class HTests
     End Function
 
     ''' Starts a stand-in server of the tests' folder on the address with its records file, and waits until it listens.
-    Private Shared Function StartServer(exe As String, url As String, records As String) As Process
+    Friend Shared Function StartServer(exe As String, url As String, records As String) As Process
         Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe) & """ " & url & " """ & records & """") With {.UseShellExecute = False})
         Assert.That(WaitFor(Function()
                                 Try
@@ -106,7 +106,7 @@ Public Class HTests
         Return server
     End Function
 
-    Private Shared Function FreeUrl(path As String) As String
+    Friend Shared Function FreeUrl(path As String) As String
         Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         free.Start()
         FreeUrl = "http://localhost:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & path
