@@ -391,4 +391,21 @@ Partial Public Class FrmDeducteeMaster15GH
     End Sub
 #End Region
 #End Region
+    Private Sub DTP_DOB_ValueChanged(sender As Object, e As EventArgs) Handles DTP_DOB.ValueChanged
+        Try
+            If FirstTimeLoad = False Then objDeductee.D_DateofBirth = DTP_DOB.Value
+            dtflag = True
+        Catch ex As Exception
+            getErrorMsg()
+            Clslogger.LogInfo(ex)
+        End Try
+    End Sub
+    ' Marks the mobile box by the rule ValidationCheck applies to it.
+    Private Sub txtDedMobile_Validating(sender As Object, e As CancelEventArgs) Handles txtDedMobile.Validating
+        If Regex.IsMatch(txtDedMobile.Text, "^[789]\d{9}$") Then
+            ErrProv(10).SetError(txtDedMobile, "")
+        Else
+            ErrProv(10).SetError(txtDedMobile, "Invalid Mobile Number, Please enter a valid 10 Digit Mobile Number ")
+        End If
+    End Sub
 End Class

@@ -84,6 +84,15 @@ Partial Public Class FrmPensionDetails2021Revised
             End If
         End If
     End Sub
+    ' Names this grid for txtBoxSalarydetails_KeyPress and hooks it to the cell editor, as DgvLender's does.
+    Private Sub DgvSuperannuation_CellEditorInitialized(sender As Object, e As Telerik.WinControls.UI.GridViewCellEventArgs) Handles DgvSuperannuation.CellEditorInitialized
+        dgvedit = "DgvSuperannuation"
+        If e.ActiveEditor IsNot Nothing AndAlso TypeOf e.Column Is Telerik.WinControls.UI.GridViewTextBoxColumn Then
+            Dim editorElement As Telerik.WinControls.UI.RadTextBoxEditorElement = TryCast(DirectCast(e.ActiveEditor, Telerik.WinControls.UI.RadTextBoxEditor).EditorElement, Telerik.WinControls.UI.RadTextBoxEditorElement)
+            RemoveHandler editorElement.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
+            AddHandler editorElement.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
+        End If
+    End Sub
     ''' <summary>
     ''' Every edited row gets a GUID Rowid if it has none yet. UserAddedRow does the same, so a row
     ''' ends up keyed whichever event runs first.

@@ -368,6 +368,15 @@ Partial Public Class FrmSalaryDetails2021
 
         End If
     End Sub
+    ' Names this grid for txtBoxSalarydetails_KeyPress and hooks it to the cell editor, as DgvLender's does.
+    Private Sub DgvSuperannuation_CellEditorInitialized(sender As Object, e As Telerik.WinControls.UI.GridViewCellEventArgs) Handles DgvSuperannuation.CellEditorInitialized
+        dgvedit = "DgvSuperannuation"
+        If e.ActiveEditor IsNot Nothing AndAlso TypeOf e.Column Is Telerik.WinControls.UI.GridViewTextBoxColumn Then
+            Dim editorElement As Telerik.WinControls.UI.RadTextBoxEditorElement = TryCast(DirectCast(e.ActiveEditor, Telerik.WinControls.UI.RadTextBoxEditor).EditorElement, Telerik.WinControls.UI.RadTextBoxEditorElement)
+            RemoveHandler editorElement.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
+            AddHandler editorElement.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
+        End If
+    End Sub
 
     Private Sub DgvLender_CellEndEdit(sender As Object, e As GridViewCellEventArgs) _
         Handles DgvLender.CellEndEdit
