@@ -214,7 +214,6 @@ Partial Class FrmRegular
             mi.Text = mi.Name : mi.Available = False
             Me.RadMenuItem48.Items.Add(mi)
         Next
-        Me.RadMenuItem10.Available = False : Me.RadMenuItem30.Available = False : Me.RadMenuItem67.Available = False
         For Each mi As Telerik.WinControls.UI.RadMenuItem In {Me.MnuSupport, Me.SepSupport, Me.MnuRegister, Me.SepRegister}
             mi.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
         Next

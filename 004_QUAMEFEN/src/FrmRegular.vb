@@ -99,8 +99,8 @@ Partial Public Class FrmRegular
         lblWait.Refresh()
     End Sub
 
-    ''' <summary>Blinks the "New Update ... Available." notice set in FrmRegular_Load.</summary>
-    Private Sub Timer_Tick(sender As Object, e As EventArgs)
+    ''' <summary>Blinks the demo notice (Timer1) or the "New Update ... Available." notice set in FrmRegular_Load.</summary>
+    Private Sub Timer_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         DemoLabel.ForeColor = If(DemoLabel.ForeColor = Color.Red, Color.Blue, Color.Red)
     End Sub
 
@@ -119,5 +119,67 @@ Partial Public Class FrmRegular
 
     Private Sub RadMenuItemExemptDeductionReport_Click(sender As Object, e As EventArgs) Handles RadMenuItemExemptDeductionReport.Click
         OpenReportExemptDeduction()
+    End Sub
+
+    ''' <summary>Report Form 16, as the node NodeRep16 of the 24Q tree.</summary>
+    Private Sub RadMenuItem10_Click(sender As Object, e As EventArgs) Handles RadMenuItem10.Click
+        ShowSelectedListType(CStr(IIf(gCurrentFinyear < 2021, "", My.Settings.ShowFrm16ListType)))
+        FrmEditSalary.ToolStripButton6.Visibility = Telerik.WinControls.ElementVisibility.Visible
+    End Sub
+
+    ''' <summary>Report Form 27D, as the node NodeRep27d of the 27EQ tree.</summary>
+    Private Sub RadMenuItem30_Click(sender As Object, e As EventArgs) Handles RadMenuItem30.Click
+        OpenForthLink("27EQ")
+    End Sub
+
+    ''' <summary>Group Master, as the node NodeGrpMaster of the organisation tree.</summary>
+    Private Sub RadMenuItem67_Click(sender As Object, e As EventArgs) Handles RadMenuItem67.Click
+        ClosePrvForms()
+        Dim child As New FrmAddGroup
+        child.TopLevel = False
+        child.FromOrg = False
+        child.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        PnlMain.Controls.Add(child)
+        child.Dock = DockStyle.Fill
+        child.BringToFront()
+        child.Show()
+    End Sub
+
+    ''' <summary>Help > Support (registered users), as the main window's Support node.</summary>
+    Private Sub MnuSupport_Click(sender As Object, e As EventArgs) Handles MnuSupport.Click
+        Try
+            If IsConnectionAvailable() = True Then
+                modCommon.CreateChatHtml()
+                Process.Start(modCommon.SupportChatlinkUrl)
+            Else
+                ShowMessage("Internet connection is required to open the Site", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            End If
+        Catch ex As Exception
+            getErrorMsg()
+            Clslogger.LogInfo(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The status-bar notice: "Demo Version" opens the registration as Help > Register does; the
+    ''' "New Update ... Available." notice starts the live update as the main window's does.
+    ''' </summary>
+    Private Sub DemoLabel_Click(sender As Object, e As EventArgs) Handles DemoLabel.Click
+        Try
+            If Not bRegisteredUser Then
+                CryptoCls.DoRegistration()
+            ElseIf IsConnectionAvailable() = True Then
+                KillLiveUpdateExe()
+                Process.Start(Application.StartupPath & "\eTdsLiveUpdate.exe")
+            End If
+        Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            Clslogger.LogInfo(ex)
+        End Try
+    End Sub
+
+    ''' <summary>Alt+H opens the Help page, the main window's key for its Help page.</summary>
+    Private Sub FrmRegular_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
+        If e.Alt And e.KeyCode = Keys.H Then RadPageView1.SelectedPage = PageHelp
     End Sub
 End Class
