@@ -118,9 +118,9 @@ Partial Class CyleVan_FrmUserRegistration
 		End Try
 		' Key parts are normalised in the text boxes themselves, so the later comparison against
 		' the stored CDKey sees the same trimmed, upper-case form.
-		txtKey1.Text = Replace(Trim(UCase(txtKey1.Text)), "�", "0")
-		txtKey2.Text = Replace(Trim(UCase(txtKey2.Text)), "�", "0")
-		txtKey3.Text = Replace(Trim(UCase(txtKey3.Text)), "�", "0")
+		txtKey1.Text = Replace(Trim(UCase(txtKey1.Text)), "�", "0", 1, -1, CompareMethod.Binary)
+		txtKey2.Text = Replace(Trim(UCase(txtKey2.Text)), "�", "0", 1, -1, CompareMethod.Binary)
+		txtKey3.Text = Replace(Trim(UCase(txtKey3.Text)), "�", "0", 1, -1, CompareMethod.Binary)
 		' For example "AB12", "CD34" and "EF56" give "AB12-CD34-EF56".
 		sCDKey = txtKey1.Text & "-" & txtKey2.Text & "-" & txtKey3.Text
 

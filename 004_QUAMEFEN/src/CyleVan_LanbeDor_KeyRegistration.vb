@@ -116,7 +116,7 @@ Module CyleVan_LanbeDor_KeyRegistration
             XCfKey = Val(DeCodeString(JoinStr2))
 
             ' Only this third part is compared; the other two are returned as decoded.
-            If XCfKey <> MasterCDKey Then
+            If XCfKey <> Val(MasterCDKey) Then
                 ShowMessage("Invalid CD-Key", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                 DecodeSftKey = False
             Else

@@ -45,6 +45,7 @@ Partial Public Class FrmMDI
 	Private Sub KillLiveUpdateExe()
 		Dim lProc As Process
 		For Each lProc In Process.GetProcesses()
+			Try ' a process that ends meanwhile has no name to read
 			If UCase(lProc.ProcessName) = UCase("eTdsLiveUpdate") Then
 				lProc.Kill()
 			End If
@@ -54,6 +55,8 @@ Partial Public Class FrmMDI
 			If UCase(lProc.ProcessName) = UCase("eTdsLiveUpdatePop") Then
 				lProc.Kill()
 			End If
+			Catch ex As InvalidOperationException
+			End Try
 		Next
 		Dim Letds2012Path As String = My.Application.Info.DirectoryPath & "\eTdsLiveUpdateN.exe"
 		If System.IO.File.Exists(Letds2012Path) Then

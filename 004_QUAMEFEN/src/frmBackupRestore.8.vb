@@ -268,7 +268,7 @@ Partial Public Class frmBackupRestore
             ' The "Select top 1" adapter exists so the command builder can generate an INSERT from
             ' the table's columns. "]" is doubled so a table name containing it stays inside the
             ' brackets.
-            Dim cn As OleDbDataAdapter = New OleDbDataAdapter("Select top 1 * From [" + dt.TableName.ToString.Replace("]", "]]") + "]", conn)
+            Dim cn As OleDbDataAdapter = New OleDbDataAdapter("Select top 1 * From [" + dt.TableName.ToString.Replace("]", "]]") + "]", ClsDLDataManager.conn)
             Dim cb As OleDbCommandBuilder = New OleDbCommandBuilder(cn)
             cb.RefreshSchema()
             ' Brackets are set before GetInsertCommand so the generated column names are quoted,
@@ -282,7 +282,7 @@ Partial Public Class frmBackupRestore
             ' "WHERE 1=0" returns no rows. FillSchema with SchemaType.Source still gives the
             ' database column types and lengths, which are passed to FixDataTypes with the backup
             ' table.
-            Using da = New OleDbDataAdapter(String.Format("SELECT * FROM [{0}] WHERE 1=0", dt.TableName.ToString.Replace("]", "]]")), conn)
+            Using da = New OleDbDataAdapter(String.Format("SELECT * FROM [{0}] WHERE 1=0", dt.TableName.ToString.Replace("]", "]]")), ClsDLDataManager.conn)
                 da.FillSchema(schematable, SchemaType.Source)
             End Using
             FixDataTypes(dt, schematable)

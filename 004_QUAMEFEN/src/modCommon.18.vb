@@ -146,6 +146,7 @@ Module modCommon
     ''' </summary>
     Public Sub KillLiveUpdateExe()
         For Each proc As System.Diagnostics.Process In Process.GetProcesses
+            Try ' a process that ends meanwhile has no name to read
             If UCase(proc.ProcessName) = UCase("eTdsLiveUpdate") Then
                 proc.Kill()
             End If
@@ -158,6 +159,8 @@ Module modCommon
             If UCase(proc.ProcessName) = UCase("eTDS_ServicePack") Then
                 proc.Kill()
             End If
+            Catch ex As InvalidOperationException
+            End Try
 
         Next
 
@@ -488,7 +491,7 @@ Module modCommon
 
     Public Sub UserWorking()
         Try
-            ExecuteQuery("Update UserLoginChk Set LoginTime='" & DateTime.Now.ToString("F") & "', LoggedIn = 1 where  Usrname='" & Replace(strUser, "'", "''") & "' and ClientHostName='" & strClient.ToString.Replace("'", "''") & "' ", True)
+            ExecuteQuery("Update UserLoginChk Set LoginTime='" & DateTime.Now.ToString("F") & "', LoggedIn = 1 where  Usrname='" & Replace(strUser, "'", "''") & "' and ClientHostName='" & Replace(strClient, "'", "''") & "' ", True)
 
         Catch ex As Exception
             getErrorMsg()
