@@ -273,7 +273,7 @@ Public Class ServerCredentials
                 connStr = DecryptString(connStr)
                 connStrB = DecryptString(connStrB)
                 ' The new connection strings are only read when the application starts again.
-                Application.Restart()
+                WinFormsStandIn.Application.Restart()
 
             End If
 

@@ -1,0 +1,24 @@
+' Stands in for the maker's updater eTdsLiveUpdate.exe, which the program starts from its folder for a
+' live update and for a service pack; it fetches them from the maker's update server, which cannot be
+' had here. Started beside the program, it reads the installed version from the program's own record
+' (the highest LiveUpdateNo of table etdsLiveUpdate, through the program's data layer and the program's
+' configuration QUAMEFEN.exe.config) and tells the user that version and that no update source can be
+' reached here.
+Module Program
+    Sub Main()
+        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        ' The program's data layer reads its connection from the configuration of the program.
+        Dim setup As New AppDomainSetup With {.ApplicationBase = folder, .ConfigurationFile = IO.Path.Combine(folder, "QUAMEFEN.exe.config")}
+        Dim programDomain As AppDomain = AppDomain.CreateDomain("QUAMEFEN", Nothing, setup)
+        programDomain.DoCallBack(AddressOf ReadVersion)
+        Dim version As String = CStr(programDomain.GetData("version"))
+        AppDomain.Unload(programDomain)
+        MessageBox.Show("Installed version: " & If(version = "", "not recorded", version) & vbCrLf & vbCrLf &
+                        "No update source can be reached here: live updates and service packs come from the maker's update server, which is not available.",
+                        "eTDS Live Update", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub ReadVersion()
+        AppDomain.CurrentDomain.SetData("version", DataAccessLayer.ClsDLDataManager.GetScalarValue("select max(LiveUpdateNo) from etdsLiveUpdate"))
+    End Sub
+End Module
