@@ -6,13 +6,13 @@
 ' reached here.
 Module Program
     Sub Main()
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
-        ' The program's data layer reads its connection from the configuration of the program.
-        Dim setup As New AppDomainSetup With {.ApplicationBase = folder, .ConfigurationFile = IO.Path.Combine(folder, "QUAMEFEN.exe.config")}
-        Dim programDomain As AppDomain = AppDomain.CreateDomain("QUAMEFEN", Nothing, setup)
+        ' The program's data layer reads its connection from the program's configuration: it runs in a
+        ' domain of that configuration.
+        Dim folder As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location)
+        Dim programDomain As AppDomain = AppDomain.CreateDomain("QUAMEFEN", Nothing,
+            New AppDomainSetup With {.ApplicationBase = folder, .ConfigurationFile = IO.Path.Combine(folder, "QUAMEFEN.exe.config")})
         programDomain.DoCallBack(AddressOf ReadVersion)
         Dim version As String = CStr(programDomain.GetData("version"))
-        AppDomain.Unload(programDomain)
         MessageBox.Show("Installed version: " & If(version = "", "not recorded", version) & vbCrLf & vbCrLf &
                         "No update source can be reached here: live updates and service packs come from the maker's update server, which is not available.",
                         "eTDS Live Update", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -21,4 +21,5 @@ Module Program
     Private Sub ReadVersion()
         AppDomain.CurrentDomain.SetData("version", DataAccessLayer.ClsDLDataManager.GetScalarValue("select max(LiveUpdateNo) from etdsLiveUpdate"))
     End Sub
+
 End Module

@@ -80,7 +80,7 @@ Namespace SqlStandIn
 
         Public Sub Open()
             Dim isNew = FilePath IsNot Nothing AndAlso Not File.Exists(FilePath)
-            Conn = New SqliteConnection("Data Source=" & If(FilePath, ":memory:") & ";Version=3;")
+            Conn = New SqliteConnection("Data Source=" & If(FilePath, ":memory:") & ";Version=3;Journal Mode=WAL;") ' Mono.Data.Sqlite's default (Delete) waits for every other process to let go of the file
             Conn.Open()
             Exec("PRAGMA journal_mode=WAL") : Exec("PRAGMA synchronous=NORMAL") : Exec("PRAGMA foreign_keys=OFF")
             Exec("CREATE TABLE IF NOT EXISTS __standin_modules(name TEXT PRIMARY KEY COLLATE NOCASE, type TEXT, definition TEXT)")
