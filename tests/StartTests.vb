@@ -88,17 +88,50 @@ Public Class StartTests
         Dim program = GetType(QUAMEFEN.FrmMDI).Assembly, common = program.GetType("QUAMEFEN.modCommon")
         Dim f = CType(Activator.CreateInstance(program.GetType("QUAMEFEN.CyleVan_FrmUserRegistration"), True), Form)
         f.Show()
-        For Each v In {({"txtKey1", "AB123"}), ({"txtKey2", "CD345"}), ({"txtKey3", "EF567"}), ({"txtFName", "ASHA"}), ({"txtLName", "RAO"}), ({"txtDesignation", "CA"}),
+        For Each v In {({"txtKey1", "ABCD"}), ({"txtKey2", "EFGH"}), ({"txtKey3", "JKLM"}), ({"txtFName", "ASHA"}), ({"txtLName", "RAO"}), ({"txtDesignation", "CA"}),
                        ({"txtCompName", "RAO AND CO"}), ({"txtFlat", "4"}), ({"txtStreet", "FC ROAD"}), ({"txtAddress2", "SHIVAJINAGAR"}), ({"txtCity", "PUNE"}),
                        ({"txtPinCode", "411004"}), ({"txtState", "MAHARASHTRA"}), ({"txtCountry", "INDIA"}), ({"txtBusPh", "02025550000"}), ({"txtmobph", "9822000000"}), ({"txtEMail", "asha@rao.in"})}
             f.Controls.Find(v(0), True)(0).Text = v(1)
         Next
-        Dialogs.Answer(Sub() Click(f.Controls.Find("lnkSubmit", True)(0)))
+        ' One OK box of the program's (Mono's message box holds its text "Invalid CD-Key" in no control), no error question.
+        Assert.That(Dialogs.Answer(Sub() Click(f.Controls.Find("lnkSubmit", True)(0))), [Is].EqualTo({"Valrelix's e-TDS Returns OK"}))
+        Assert.That(f.Controls.Find("txtKey3", True)(0).Text, [Is].EqualTo("JKLM"))
         Assert.That(f.DialogResult, [Is].Not.EqualTo(DialogResult.OK))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from UserRegistrationInfo where FName = 'ASHA'"), [Is].EqualTo("0"))
         f.Dispose()
         common.GetMethod("DoActivation").Invoke(Nothing, {True})
         Assert.That(common.GetField("bRegisteredUser").GetValue(Nothing), [Is].False)
+    End Sub
+
+    ' Whether the updater was started from the program's folder (it runs under mono: its name is on the command line); it is ended here.
+    Private Shared Function UpdaterStarted() As Boolean
+        For i As Integer = 1 To 50
+            For Each p In Process.GetProcesses()
+                Try
+                    If IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("eTdsLiveUpdate.exe") Then p.Kill() : Return True
+                Catch ex As Exception ' ended meanwhile
+                End Try
+            Next
+            Threading.Thread.Sleep(100)
+        Next
+        Return False
+    End Function
+
+    <Test>
+    Public Sub Job6_7_LiveUpdateAndServicePackStartTheUpdaterBesideTheProgram()
+        Dim updater As String = IO.Path.Combine(Application.StartupPath, "eTdsLiveUpdate.exe")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eTdsLiveUpdate.exe"), updater, True)
+        Dim mdi = ShownMainWindow()
+        Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        ' The service pack question is answered with its OK button.
+        Dim ok = Function(d As Form) d.AcceptButton IsNot Nothing AndAlso d.GetType().Name = "CustumMessage" AndAlso d.BeginInvoke(Sub() CType(d.AcceptButton, Button).PerformClick()) IsNot Nothing
+        Dim open = Function(page As String) Dialogs.Answer(Sub() pages.SelectedPage = CType(mdi.Controls.Find(page, True)(0), Telerik.WinControls.UI.RadPageViewPage), work:=ok)
+        Assert.That(open("PageLive"), [Is].Empty)
+        Assert.That(UpdaterStarted(), [Is].True, "live update")
+        Assert.That(open("PageServicePack").Single(), Does.Contain("service pack"))
+        Assert.That(UpdaterStarted(), [Is].True, "service pack")
+        IO.File.Delete(updater)
+        mdi.Dispose()
     End Sub
 
     <Test>

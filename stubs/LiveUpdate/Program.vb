@@ -11,8 +11,12 @@ Module Program
         Dim folder As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location)
         Dim programDomain As AppDomain = AppDomain.CreateDomain("QUAMEFEN", Nothing,
             New AppDomainSetup With {.ApplicationBase = folder, .ConfigurationFile = IO.Path.Combine(folder, "QUAMEFEN.exe.config")})
-        programDomain.DoCallBack(AddressOf ReadVersion)
-        Dim version As String = CStr(programDomain.GetData("version"))
+        Dim version As String = ""
+        Try
+            programDomain.DoCallBack(AddressOf ReadVersion)
+            version = CStr(programDomain.GetData("version"))
+        Catch ex As Exception ' no program's configuration or data layer beside it: no version to tell
+        End Try
         MessageBox.Show("Installed version: " & If(version = "", "not recorded", version) & vbCrLf & vbCrLf &
                         "No update source can be reached here: live updates and service packs come from the maker's update server, which is not available.",
                         "eTDS Live Update", MessageBoxButtons.OK, MessageBoxIcon.Information)
