@@ -140,108 +140,76 @@ Partial Class CyleVan_FrmKeyRegistration_A1
         Me.RadPanel1.Name = "RadPanel1"
         Me.RadPanel2.Name = "RadPanel2"
         Dim pnlBody As New System.Windows.Forms.Panel() With {.Dock = System.Windows.Forms.DockStyle.Fill, .AutoScroll = True}
-        Me.btnPrint.SetBounds(10, 10, 240, 24)
-        Me.btnPrint.Text = "Print"
-        Me.btnWebsite.SetBounds(260, 10, 240, 24)
-        Me.btnWebsite.Text = "Website"
-        Me.btnOnline.SetBounds(510, 10, 240, 24)
+        ' The heading, the CD key in three parts left to right, the serial code and its reset, the ways
+        ' to get the activation code, then the activation code (shown by OK) and the way out.
+        Me.LabelHead.SetBounds(10, 10, 580, 24)
+        Me.LabelHead.Text = "Key Registration"
+        Me.Label1.SetBounds(10, 46, 120, 22)
+        Me.Label1.Text = "CD Key No."
+        Me.txtKey1.SetBounds(140, 44, 90, 22)
+        Me.Line1.SetBounds(234, 46, 10, 22)
+        Me.Line1.Text = "-"
+        Me.txtKey2.SetBounds(248, 44, 90, 22)
+        Me.Line2.SetBounds(342, 46, 10, 22)
+        Me.Line2.Text = "-"
+        Me.txtKey3.SetBounds(356, 44, 90, 22)
+        Me.Label2.SetBounds(10, 78, 120, 22)
+        Me.Label2.Text = "Serial Code"
+        Me.txtSerialCode.SetBounds(140, 76, 306, 22)
+        Me.btnGetSerialCode.SetBounds(456, 75, 150, 26)
+        Me.btnGetSerialCode.Text = "Reset Serialization"
+        Me.btnOnline.SetBounds(10, 114, 140, 26)
         Me.btnOnline.Text = "Online"
-        Me.btnEmail.SetBounds(760, 10, 240, 24)
+        Me.btnEmail.SetBounds(160, 114, 140, 26)
         Me.btnEmail.Text = "Email"
-        Me.MAPISession1.SetBounds(10, 40, 240, 24)
-        Me.MAPIMessages1.SetBounds(260, 40, 240, 24)
-        Me.btnGetSerialCode.SetBounds(510, 40, 240, 24)
-        Me.btnGetSerialCode.Text = "Get Serial Code"
-        Me.btnBack.SetBounds(760, 40, 240, 24)
-        Me.btnBack.Text = "Back"
-        Me.btnExit.SetBounds(10, 70, 240, 24)
-        Me.btnExit.Text = "Exit"
-        Me.LabelHead.SetBounds(260, 70, 240, 24)
-        Me.LabelHead.Text = "Label Head"
-        Me.txtKey1.SetBounds(510, 70, 240, 24)
-        Me.txtKey2.SetBounds(760, 70, 240, 24)
-        Me.txtKey3.SetBounds(10, 100, 240, 24)
-        Me.txtSerialCode.SetBounds(260, 100, 240, 24)
-        Me.Label5.SetBounds(510, 100, 240, 24)
-        Me.Label5.Text = "Label5"
-        Me.Label4.SetBounds(760, 100, 240, 24)
-        Me.Label4.Text = "Label4"
-        Me.Label3.SetBounds(10, 130, 240, 24)
-        Me.Label3.Text = "Label3"
-        Me.Label23.SetBounds(260, 130, 240, 24)
-        Me.Label23.Text = "Label23"
-        Me.Label22.SetBounds(510, 130, 240, 24)
-        Me.Label22.Text = "Label22"
-        Me.Label21.SetBounds(760, 130, 240, 24)
-        Me.Label21.Text = "Label21"
-        Me.Label20.SetBounds(10, 160, 240, 24)
-        Me.Label20.Text = "Label20"
-        Me.Label19.SetBounds(260, 160, 240, 24)
-        Me.Label19.Text = "Label19"
-        Me.Label18.SetBounds(510, 160, 240, 24)
-        Me.Label18.Text = "Label18"
-        Me.Label17.SetBounds(760, 160, 240, 24)
-        Me.Label17.Text = "Label17"
-        Me.Label16.SetBounds(10, 190, 240, 24)
-        Me.Label16.Text = "Label16"
-        Me.Label15.SetBounds(260, 190, 240, 24)
-        Me.Label15.Text = "Label15"
-        Me.Label14.SetBounds(510, 190, 240, 24)
-        Me.Label14.Text = "Label14"
-        Me.Label13.SetBounds(760, 190, 240, 24)
-        Me.Label13.Text = "Label13"
-        Me.Label12.SetBounds(10, 220, 240, 24)
-        Me.Label12.Text = "Label12"
-        Me.Label11.SetBounds(260, 220, 240, 24)
-        Me.Label11.Text = "Label11"
-        Me.Label10.SetBounds(510, 220, 240, 24)
-        Me.Label10.Text = "Label10"
-        Me.Label9.SetBounds(760, 220, 240, 24)
-        Me.Label9.Text = "Label9"
-        Me.Label8.SetBounds(10, 250, 240, 24)
-        Me.Label8.Text = "Label8"
-        Me.Label7.SetBounds(260, 250, 240, 24)
-        Me.Label7.Text = "Label7"
-        Me.Label6.SetBounds(510, 250, 240, 24)
-        Me.Label6.Text = "Label6"
-        Me.Line2.SetBounds(760, 250, 240, 24)
-        Me.Line2.Text = "Line2"
-        Me.Line1.SetBounds(10, 280, 240, 24)
-        Me.Line1.Text = "Line1"
-        Me.Label2.SetBounds(260, 280, 240, 24)
-        Me.Label2.Text = "Label2"
-        Me.Label1.SetBounds(510, 280, 240, 24)
-        Me.Label1.Text = "Label1"
-        Me.AxMAPISession1.SetBounds(760, 280, 240, 24)
-        Me.Label24.SetBounds(10, 310, 240, 24)
-        Me.Label24.Text = "Label24"
-        Me.Label25.SetBounds(260, 310, 240, 24)
-        Me.Label25.Text = "Label25"
-        Me.txtActCode.SetBounds(510, 310, 240, 24)
-        Me.btnOK.SetBounds(760, 310, 240, 24)
+        Me.btnPrint.SetBounds(310, 114, 140, 26)
+        Me.btnPrint.Text = "Print"
+        Me.btnWebsite.SetBounds(460, 114, 146, 26)
+        Me.btnWebsite.Text = "Website"
+        Me.btnOK.SetBounds(10, 150, 140, 26)
         Me.btnOK.Text = "OK"
-        Me.btnActCode.SetBounds(10, 340, 240, 24)
-        Me.btnActCode.Text = "Act Code"
-        pnlBody.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnPrint, Me.btnWebsite, Me.btnOnline, Me.btnEmail, Me.MAPISession1, Me.MAPIMessages1, Me.btnGetSerialCode, Me.btnBack, Me.btnExit, Me.LabelHead, Me.txtKey1, Me.txtKey2, Me.txtKey3, Me.txtSerialCode, Me.Label5, Me.Label4, Me.Label3, Me.Label23, Me.Label22, Me.Label21, Me.Label20, Me.Label19, Me.Label18, Me.Label17, Me.Label16, Me.Label15, Me.Label14, Me.Label13, Me.Label12, Me.Label11, Me.Label10, Me.Label9, Me.Label8, Me.Label7, Me.Label6, Me.Line2, Me.Line1, Me.Label2, Me.Label1, Me.AxMAPISession1, Me.Label24, Me.Label25, Me.txtActCode, Me.btnOK, Me.btnActCode})
-        Me.FrameCMD.SetBounds(10, 370, 0, 0)
+        Me.Label24.SetBounds(10, 188, 120, 22)
+        Me.Label24.Text = "Activation Code"
+        Me.txtActCode.SetBounds(140, 186, 306, 22)
+        Me.txtActCode.Visible = False
+        Me.btnActCode.SetBounds(456, 185, 150, 26)
+        Me.btnActCode.Text = "Apply"
+        Me.btnActCode.Visible = False
+        Me.btnBack.SetBounds(310, 226, 140, 26)
+        Me.btnBack.Text = "Back"
+        Me.btnExit.SetBounds(460, 226, 146, 26)
+        Me.btnExit.Text = "Exit"
+        Me.MAPISession1.SetBounds(10, 226, 24, 24)
+        Me.MAPIMessages1.SetBounds(40, 226, 24, 24)
+        Me.AxMAPISession1.SetBounds(70, 226, 24, 24)
+        pnlBody.Controls.AddRange(New System.Windows.Forms.Control() {Me.LabelHead, Me.Label1, Me.txtKey1, Me.Line1, Me.txtKey2, Me.Line2, Me.txtKey3, Me.Label2, Me.txtSerialCode, Me.btnGetSerialCode,
+            Me.btnOnline, Me.btnEmail, Me.btnPrint, Me.btnWebsite, Me.btnOK, Me.Label24, Me.txtActCode, Me.btnActCode, Me.btnBack, Me.btnExit, Me.MAPISession1, Me.MAPIMessages1, Me.AxMAPISession1})
+        ' Labels no code names a text for: no caption.
+        For Each unnamed As System.Windows.Forms.Control In {Me.Label3, Me.Label4, Me.Label5, Me.Label6, Me.Label7, Me.Label8, Me.Label9, Me.Label10, Me.Label11, Me.Label12, Me.Label13,
+                                                            Me.Label14, Me.Label15, Me.Label16, Me.Label17, Me.Label18, Me.Label19, Me.Label20, Me.Label21, Me.Label22, Me.Label23, Me.Label25}
+            unnamed.Text = ""
+            unnamed.SetBounds(10, 262, 0, 0)
+            pnlBody.Controls.Add(unnamed)
+        Next
+        Me.FrameCMD.SetBounds(10, 262, 0, 0)
         Me.FrameCMD.Visible = False
         pnlBody.Controls.Add(Me.FrameCMD)
-        Me.Panel1.SetBounds(10, 370, 0, 0)
+        Me.Panel1.SetBounds(10, 262, 0, 0)
         Me.Panel1.Visible = False
         pnlBody.Controls.Add(Me.Panel1)
-        Me.RadPanel1.SetBounds(10, 370, 0, 0)
+        Me.RadPanel1.SetBounds(10, 262, 0, 0)
         Me.RadPanel1.Visible = False
         pnlBody.Controls.Add(Me.RadPanel1)
-        Me.RadPanel2.SetBounds(10, 370, 0, 0)
+        Me.RadPanel2.SetBounds(10, 262, 0, 0)
         Me.RadPanel2.Visible = False
         pnlBody.Controls.Add(Me.RadPanel2)
         Me.Controls.Add(pnlBody)
         Me.RadTitleBar1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.RadTitleBar1.Text = "Cyle Van Frm Key Registration A1"
+        Me.RadTitleBar1.Text = "Key Registration"
         Me.Controls.Add(Me.RadTitleBar1)
-        Me.ClientSize = New System.Drawing.Size(1030, 430)
+        Me.ClientSize = New System.Drawing.Size(620, 300)
         Me.Name = "CyleVan_FrmKeyRegistration_A1"
-        Me.Text = "Cyle Van Frm Key Registration A1"
+        Me.Text = "Key Registration"
         Me.ResumeLayout(False)
     End Sub
 

@@ -123,109 +123,74 @@ Partial Class CyleVan_FrmUserRegistration
         Me.RadTitleBar1.Name = "RadTitleBar1"
         Me.RadPanel1.Name = "RadPanel1"
         Dim pnlBody As New System.Windows.Forms.Panel() With {.Dock = System.Windows.Forms.DockStyle.Fill, .AutoScroll = True}
-        Me.Label5.SetBounds(10, 10, 240, 24)
-        Me.Label5.Text = "Label5"
-        Me.txtKey3.SetBounds(260, 10, 240, 24)
-        Me.txtKey2.SetBounds(510, 10, 240, 24)
-        Me.txtKey1.SetBounds(760, 10, 240, 24)
-        Me.txtCountry.SetBounds(10, 40, 240, 24)
-        Me.txtState.SetBounds(260, 40, 240, 24)
-        Me.txtEMail.SetBounds(510, 40, 240, 24)
-        Me.txtFax.SetBounds(760, 40, 240, 24)
-        Me.txtBusPh.SetBounds(10, 70, 240, 24)
-        Me.txtPinCode.SetBounds(260, 70, 240, 24)
-        Me.txtCity.SetBounds(510, 70, 240, 24)
-        Me.txtAddress2.SetBounds(760, 70, 240, 24)
-        Me.txtAddress1.SetBounds(10, 100, 240, 24)
-        Me.txtCompName.SetBounds(260, 100, 240, 24)
-        Me.txtDesignation.SetBounds(510, 100, 240, 24)
-        Me.txtLName.SetBounds(760, 100, 240, 24)
-        Me.txtFName.SetBounds(10, 130, 240, 24)
-        Me.Label1.SetBounds(260, 130, 240, 24)
-        Me.Label1.Text = "Label1"
-        Me.Line1.SetBounds(510, 130, 240, 24)
-        Me.Line1.Text = "Line1"
-        Me.Line2.SetBounds(760, 130, 240, 24)
-        Me.Line2.Text = "Line2"
-        Me.Label18.SetBounds(10, 160, 240, 24)
-        Me.Label18.Text = "Label18"
-        Me.Label12.SetBounds(260, 160, 240, 24)
-        Me.Label12.Text = "Label12"
-        Me.Label17.SetBounds(510, 160, 240, 24)
-        Me.Label17.Text = "Label17"
-        Me.Label16.SetBounds(760, 160, 240, 24)
-        Me.Label16.Text = "Label16"
-        Me.Label15.SetBounds(10, 190, 240, 24)
-        Me.Label15.Text = "Label15"
-        Me.Label14.SetBounds(260, 190, 240, 24)
-        Me.Label14.Text = "Label14"
-        Me.Label13.SetBounds(510, 190, 240, 24)
-        Me.Label13.Text = "Label13"
-        Me.Label11.SetBounds(760, 190, 240, 24)
-        Me.Label11.Text = "Label11"
-        Me.Label10.SetBounds(10, 220, 240, 24)
-        Me.Label10.Text = "Label10"
-        Me.Label9.SetBounds(260, 220, 240, 24)
-        Me.Label9.Text = "Label9"
-        Me.Label8.SetBounds(510, 220, 240, 24)
-        Me.Label8.Text = "Label8"
-        Me.lblFirstName.SetBounds(760, 220, 240, 24)
-        Me.lblFirstName.Text = "First Name"
-        Me.txtdob.SetBounds(10, 250, 240, 24)
-        Me.Label25.SetBounds(260, 250, 240, 24)
-        Me.Label25.Text = "Label25"
-        Me.txtannivers.SetBounds(510, 250, 240, 24)
-        Me.Label24.SetBounds(760, 250, 240, 24)
-        Me.Label24.Text = "Label24"
-        Me.txtmobph.SetBounds(10, 280, 240, 24)
-        Me.Label23.SetBounds(260, 280, 240, 24)
-        Me.Label23.Text = "Label23"
-        Me.txtisd.SetBounds(510, 280, 240, 24)
-        Me.Label22.SetBounds(760, 280, 240, 24)
-        Me.Label22.Text = "Label22"
-        Me.txtstd.SetBounds(10, 310, 240, 24)
-        Me.Label21.SetBounds(260, 310, 240, 24)
-        Me.Label21.Text = "Label21"
-        Me.Label20.SetBounds(510, 310, 240, 24)
-        Me.Label20.Text = "Label20"
-        Me.txtStreet.SetBounds(760, 310, 240, 24)
-        Me.Label4.SetBounds(10, 340, 240, 24)
-        Me.Label4.Text = "Label4"
-        Me.txtFlat.SetBounds(260, 340, 240, 24)
-        Me.Label3.SetBounds(510, 340, 240, 24)
-        Me.Label3.Text = "Label3"
-        Me.txtSalutation.SetBounds(760, 340, 240, 24)
-        Me.Label2.SetBounds(10, 370, 240, 24)
-        Me.Label2.Text = "Label2"
-        Me.chkup.SetBounds(260, 370, 240, 24)
-        Me.chkup.Text = "up"
-        Me.lnkSubmit.SetBounds(510, 370, 240, 24)
-        Me.lnkSubmit.Text = "lnk Submit"
-        Me.lnkCancel.SetBounds(760, 370, 240, 24)
-        Me.lnkCancel.Text = "lnk Cancel"
-        pnlBody.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label5, Me.txtKey3, Me.txtKey2, Me.txtKey1, Me.txtCountry, Me.txtState, Me.txtEMail, Me.txtFax, Me.txtBusPh, Me.txtPinCode, Me.txtCity, Me.txtAddress2, Me.txtAddress1, Me.txtCompName, Me.txtDesignation, Me.txtLName, Me.txtFName, Me.Label1, Me.Line1, Me.Line2, Me.Label18, Me.Label12, Me.Label17, Me.Label16, Me.Label15, Me.Label14, Me.Label13, Me.Label11, Me.Label10, Me.Label9, Me.Label8, Me.lblFirstName, Me.txtdob, Me.Label25, Me.txtannivers, Me.Label24, Me.txtmobph, Me.Label23, Me.txtisd, Me.Label22, Me.txtstd, Me.Label21, Me.Label20, Me.txtStreet, Me.Label4, Me.txtFlat, Me.Label3, Me.txtSalutation, Me.Label2, Me.chkup, Me.lnkSubmit, Me.lnkCancel})
-        Me._Frame2_0.SetBounds(10, 400, 0, 0)
-        Me._Frame2_0.Visible = False
-        pnlBody.Controls.Add(Me._Frame2_0)
-        Me._Frame2_1.SetBounds(10, 400, 0, 0)
-        Me._Frame2_1.Visible = False
-        pnlBody.Controls.Add(Me._Frame2_1)
-        Me.pnlKey.SetBounds(10, 400, 0, 0)
-        Me.pnlKey.Visible = False
-        pnlBody.Controls.Add(Me.pnlKey)
-        Me.PictureBox2.SetBounds(10, 400, 0, 0)
+        ' Laid out as the user information form (FrmUserInfoDetails) lays out the same fields: the
+        ' heading, the CD key in three parts left to right, then each field beside its caption.
+        Me._Frame2_0.SetBounds(3, 4, 682, 38)
+        Me.Label5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label5.AutoSize = False
+        Me.Label5.Text = "User Registration"
+        Me._Frame2_0.Controls.Add(Me.Label5)
+        Me.pnlKey.SetBounds(37, 48, 420, 28)
+        Me.Label1.SetBounds(3, 5, 90, 20)
+        Me.Label1.Text = "CD Key No."
+        Me.txtKey1.SetBounds(100, 3, 80, 22)
+        Me.Line1.SetBounds(184, 5, 10, 20)
+        Me.Line1.Text = "-"
+        Me.txtKey2.SetBounds(198, 3, 80, 22)
+        Me.Line2.SetBounds(282, 5, 10, 20)
+        Me.Line2.Text = "-"
+        Me.txtKey3.SetBounds(296, 3, 80, 22)
+        Me.pnlKey.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.txtKey1, Me.Line1, Me.txtKey2, Me.Line2, Me.txtKey3})
+        Me._Frame2_1.SetBounds(37, 82, 614, 370)
+        Dim row As Action(Of System.Windows.Forms.Control, String, System.Windows.Forms.Control, Integer, Integer) =
+            Sub(caption As System.Windows.Forms.Control, text As String, box As System.Windows.Forms.Control, left As Integer, top As Integer)
+                caption.SetBounds(left, top + 2, 88, 20)
+                caption.Text = text
+                box.SetBounds(left + 91, top, 192, 22)
+                Me._Frame2_1.Controls.AddRange(New System.Windows.Forms.Control() {caption, box})
+            End Sub
+        row(Me.Label12, "Email", Me.txtEMail, 10, 26)
+        row(Me.Label2, "Salutation", Me.txtSalutation, 310, 26)
+        row(Me.lblFirstName, "First Name", Me.txtFName, 10, 52)
+        row(Me.Label8, "Last Name", Me.txtLName, 310, 52)
+        row(Me.Label9, "Designation", Me.txtDesignation, 10, 78)
+        row(Me.Label10, "Company name", Me.txtCompName, 310, 78)
+        row(Me.Label3, "Flat/Door No.", Me.txtFlat, 10, 104)
+        row(Me.Label4, "Street/Road No.", Me.txtStreet, 310, 104)
+        row(Me.Label11, "Landmarks", Me.txtAddress1, 10, 130)
+        row(Me.Label20, "Area/Locality", Me.txtAddress2, 310, 130)
+        row(Me.Label13, "City", Me.txtCity, 10, 156)
+        row(Me.Label15, "State", Me.txtState, 310, 156)
+        row(Me.Label18, "Country", Me.txtCountry, 10, 182)
+        row(Me.Label14, "Pin code", Me.txtPinCode, 310, 182)
+        row(Me.Label21, "STD code", Me.txtstd, 10, 208)
+        row(Me.Label22, "ISD code", Me.txtisd, 310, 208)
+        row(Me.Label16, "Business Phone", Me.txtBusPh, 10, 234)
+        row(Me.Label23, "Mobile Phone", Me.txtmobph, 310, 234)
+        row(Me.Label17, "Fax (Optional)", Me.txtFax, 10, 260)
+        row(Me.Label24, "Anniversary", Me.txtannivers, 310, 260)
+        row(Me.Label25, "Birth Date", Me.txtdob, 10, 286)
+        Me.chkup.SetBounds(10, 337, 220, 20)
+        Me.chkup.Text = "Product updates from Valrelix"
+        Me.lnkSubmit.SetBounds(440, 337, 79, 23)
+        Me.lnkSubmit.Text = "Submit"
+        Me.lnkCancel.SetBounds(526, 337, 79, 23)
+        Me.lnkCancel.Text = "Cancel"
+        Me._Frame2_1.Controls.AddRange(New System.Windows.Forms.Control() {Me.chkup, Me.lnkSubmit, Me.lnkCancel})
+        pnlBody.Controls.AddRange(New System.Windows.Forms.Control() {Me._Frame2_0, Me.pnlKey, Me._Frame2_1})
+        Me.PictureBox2.SetBounds(10, 460, 0, 0)
         Me.PictureBox2.Visible = False
         pnlBody.Controls.Add(Me.PictureBox2)
-        Me.RadPanel1.SetBounds(10, 400, 0, 0)
+        Me.RadPanel1.SetBounds(10, 460, 0, 0)
         Me.RadPanel1.Visible = False
         pnlBody.Controls.Add(Me.RadPanel1)
         Me.Controls.Add(pnlBody)
         Me.RadTitleBar1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.RadTitleBar1.Text = "Cyle Van Frm User Registration"
+        Me.RadTitleBar1.Text = "User Registration"
         Me.Controls.Add(Me.RadTitleBar1)
-        Me.ClientSize = New System.Drawing.Size(1030, 460)
+        Me.ClientSize = New System.Drawing.Size(688, 490)
         Me.Name = "CyleVan_FrmUserRegistration"
-        Me.Text = "Cyle Van Frm User Registration"
+        Me.Text = "User Registration"
         Me.ResumeLayout(False)
     End Sub
 
