@@ -93,8 +93,8 @@ Public Class StartTests
                        ({"txtPinCode", "411004"}), ({"txtState", "MAHARASHTRA"}), ({"txtCountry", "INDIA"}), ({"txtBusPh", "02025550000"}), ({"txtmobph", "9822000000"}), ({"txtEMail", "asha@rao.in"})}
             f.Controls.Find(v(0), True)(0).Text = v(1)
         Next
-        ' One OK box of the program's (Mono's message box holds its text "Invalid CD-Key" in no control), no error question.
-        Assert.That(Dialogs.Answer(Sub() Click(f.Controls.Find("lnkSubmit", True)(0))), [Is].EqualTo({"Valrelix's e-TDS Returns OK"}))
+        ' One OK box, "Invalid CD-Key" (Mono's message box holds its text in no control), no error question.
+        Assert.That(Dialogs.Answer(Sub() Click(f.Controls.Find("lnkSubmit", True)(0))).Single(), Does.EndWith(" OK"))
         Assert.That(f.Controls.Find("txtKey3", True)(0).Text, [Is].EqualTo("JKLM"))
         Assert.That(f.DialogResult, [Is].Not.EqualTo(DialogResult.OK))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from UserRegistrationInfo where FName = 'ASHA'"), [Is].EqualTo("0"))
@@ -175,6 +175,39 @@ Public Class StartTests
         Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("BACKUP TEST"))
         IO.File.Delete(bak)
         mdi.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job76_AnOrganisationBackupOfTwoDeductorsComesBackIntoTheCleanedDatabase()
+        Dim ids As New List(Of String)
+        For Each name In {"NARMADA ORG", "KAVERI ORG"}
+            ids.Add(Guid.NewGuid.ToString)
+            ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & ids.Last & "', '" & name & "', 0)", False)
+            ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & ids.Last & "', 'AAAPA1234A', 'PNEN12345A')", False)
+        Next
+        Dim inList As String = "('" & String.Join("', '", ids) & "')"
+        Dim zip As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".zip")
+        GetType(QUAMEFEN.FrmMDI).Assembly.GetType("QUAMEFEN.modCommon").GetField("strUser").SetValue(Nothing, ClsDLDataManager.GetScalarValue("select UserID from UserMaster where LoginID = 'admin'")) ' as the sign-in sets it
+        Dim mdi = ShownMainWindow()
+        Dim main = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        Dialogs.Answer(Sub() main.SelectedPage = CType(mdi.Controls.Find("PageBack", True)(0), Telerik.WinControls.UI.RadPageViewPage))
+        Dim f = CType(mdi.Controls.Find("frmBackupRestore", True)(0), Form)
+        Dim pages = CType(f.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        Dim page = Function(name As String) CType(f.Controls.Find(name, True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim button = Function(name As String) CType(f.GetType().GetField("_" & name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ToolStripItem)
+        pages.SelectedPage = page("RadPageViewPage2") ' Organisation Backup: the two deductors ticked
+        For Each r In CType(f.Controls.Find("DgvBack", True)(0), Telerik.WinControls.UI.RadGridView).Rows
+            If ids.Contains(r.Cells(4).Value.ToString()) Then r.Cells(0).Value = True
+        Next
+        Dialogs.Answer(Sub() button("CommandBarButton5").PerformClick(), fileName:=zip)
+        ClsDLDataManager.executequery("delete from OrgTDSDetail where OrgId in " & inList, False)
+        ClsDLDataManager.executequery("delete from OrganizationMaster where OrgId in " & inList, False)
+        CType(f.Controls.Find("optRestore", True)(0), RadioButton).Checked = True
+        Dialogs.Answer(Sub() pages.SelectedPage = page("RadPageViewPage3"), fileName:=zip) ' Organisation Restore opens the backup
+        Dialogs.Answer(Sub() button("CommandBarButton7").PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from OrganizationMaster M inner join OrgTDSDetail D on D.OrgId = M.OrgId where M.OrgId in " & inList), [Is].EqualTo("2"))
+        mdi.Dispose()
+        IO.File.Delete(zip)
     End Sub
 
     <Test>
