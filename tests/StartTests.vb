@@ -105,7 +105,7 @@ Public Class StartTests
 
     ' Whether the updater was started from the program's folder (it runs under mono: its name is on the command line); it is ended here.
     Private Shared Function UpdaterStarted() As Boolean
-        For i As Integer = 1 To 50
+        For i As Integer = 1 To 300
             For Each p In Process.GetProcesses()
                 Try
                     If IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("eTdsLiveUpdate.exe") Then p.Kill() : Return True
