@@ -100,7 +100,7 @@ Partial Class frmAnnualQuarterReturns
         Me.SuspendLayout()
         Me.pnlFind.Name = "pnlFind"
         Me.pnlAcknowledgement.Name = "pnlAcknowledgement"
-        Me.gbAcknowledgement.Text = "gb Acknowledgement"
+        Me.gbAcknowledgement.Text = "Provisional Receipt Numbers"
         Me.gbAcknowledgement.Name = "gbAcknowledgement"
         Me.butCancel.Text = "Cancel"
         Me.butCancel.Name = "butCancel"
@@ -116,19 +116,19 @@ Partial Class frmAnnualQuarterReturns
         Me.txtSecondQ.Size = New System.Drawing.Size(160, 22)
         Me.txtFirstQ.Name = "txtFirstQ"
         Me.txtFirstQ.Size = New System.Drawing.Size(160, 22)
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = "Quarter 4"
         Me.Label4.Name = "Label4"
         Me.Label4.AutoSize = True
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = "Quarter 3"
         Me.Label3.Name = "Label3"
         Me.Label3.AutoSize = True
-        Me.lblSecond.Text = "Second"
+        Me.lblSecond.Text = "Quarter 2"
         Me.lblSecond.Name = "lblSecond"
         Me.lblSecond.AutoSize = True
-        Me.lblFirst.Text = "First"
+        Me.lblFirst.Text = "Quarter 1"
         Me.lblFirst.Name = "lblFirst"
         Me.lblFirst.AutoSize = True
-        Me.GroupBox1.Text = "Group Box1"
+        Me.GroupBox1.Text = "Find"
         Me.GroupBox1.Name = "GroupBox1"
         Me.cmbAndOr.Name = "cmbAndOr"
         Me.cmbAndOr.Size = New System.Drawing.Size(160, 22)
@@ -153,26 +153,26 @@ Partial Class frmAnnualQuarterReturns
         Me.cmbField1.Size = New System.Drawing.Size(160, 22)
         Me.RadCommandBar1.Name = "RadCommandBar1"
         Me.TlsCmbQuarter.Name = "TlsCmbQuarter"
-        Me.ToolStripLabel3.Text = "Tool Strip Label3"
+        Me.ToolStripLabel3.Text = "Section"
         Me.ToolStripLabel3.Name = "ToolStripLabel3"
         Me.tlscmbAnnualOtherSection.Name = "tlscmbAnnualOtherSection"
-        Me.tlsBtnAnnualPrint.Text = "Btn Annual Print"
+        Me.tlsBtnAnnualPrint.Text = "Print"
         Me.tlsBtnAnnualPrint.Name = "tlsBtnAnnualPrint"
-        Me.tlsBtnAnnualPrint2.Text = "Btn Annual Print2"
+        Me.tlsBtnAnnualPrint2.Text = "Print"
         Me.tlsBtnAnnualPrint2.Name = "tlsBtnAnnualPrint2"
         Me.PrintForSelectedEmployeesToolStripMenuItem.Text = "Print For Selected Employees"
         Me.PrintForSelectedEmployeesToolStripMenuItem.Name = "PrintForSelectedEmployeesToolStripMenuItem"
         Me.PrintForAllEmployeesToolStripMenuItem.Text = "Print For All Employees"
         Me.PrintForAllEmployeesToolStripMenuItem.Name = "PrintForAllEmployeesToolStripMenuItem"
-        Me.tlsBtnAcknowledgment.Text = "Btn Acknowledgment"
+        Me.tlsBtnAcknowledgment.Text = "Acknowledgement"
         Me.tlsBtnAcknowledgment.Name = "tlsBtnAcknowledgment"
-        Me.ToolStripButton1.Text = "Tool Strip Button1"
+        Me.ToolStripButton1.Text = "Find"
         Me.ToolStripButton1.Name = "ToolStripButton1"
-        Me.ToolStripButton3.Text = "Tool Strip Button3"
+        Me.ToolStripButton3.Text = "TRACES PDF Converter"
         Me.ToolStripButton3.Name = "ToolStripButton3"
-        Me.ToolStripButton2.Text = "Tool Strip Button2"
+        Me.ToolStripButton2.Text = "Form 16A NSDL Files"
         Me.ToolStripButton2.Name = "ToolStripButton2"
-        Me.tlsBtnAnnualClose.Text = "Btn Annual Close"
+        Me.tlsBtnAnnualClose.Text = "Close"
         Me.tlsBtnAnnualClose.Name = "tlsBtnAnnualClose"
         Me.dgGridViewOrgEmp.Name = "dgGridViewOrgEmp"
         Me.dgGridViewOrgEmp.Dock = System.Windows.Forms.DockStyle.Fill
@@ -184,31 +184,27 @@ Partial Class frmAnnualQuarterReturns
         Me.pnlFind.AutoSize = True
         Me.pnlFind.MinimumSize = New System.Drawing.Size(200, 40)
         flow1.Controls.Add(Me.pnlFind)
-        Me.pnlAcknowledgement.AutoSize = True
-        Me.pnlAcknowledgement.MinimumSize = New System.Drawing.Size(200, 40)
-        flow1.Controls.Add(Me.pnlAcknowledgement)
         Me.Controls.Add(flow1)
+        Me.pnlAcknowledgement.SetBounds(100, 80, 750, 130)
+        Me.Controls.Add(Me.pnlAcknowledgement)
+        Me.pnlAcknowledgement.BringToFront()
         Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.RadCommandBar1)
         Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlFind.Controls.Add(Me.GroupBox1)
         Me.gbAcknowledgement.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlAcknowledgement.Controls.Add(Me.gbAcknowledgement)
-        Dim flow2 As New System.Windows.Forms.FlowLayoutPanel()
-        flow2.AutoSize = True
-        flow2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        flow2.Dock = System.Windows.Forms.DockStyle.Fill
-        flow2.Controls.Add(Me.butCancel)
-        flow2.Controls.Add(Me.butOk)
-        flow2.Controls.Add(Me.txtFourthQ)
-        flow2.Controls.Add(Me.txtThirdQ)
-        flow2.Controls.Add(Me.txtSecondQ)
-        flow2.Controls.Add(Me.txtFirstQ)
-        flow2.Controls.Add(Me.Label4)
-        flow2.Controls.Add(Me.Label3)
-        flow2.Controls.Add(Me.lblSecond)
-        flow2.Controls.Add(Me.lblFirst)
-        Me.gbAcknowledgement.Controls.Add(flow2)
+        For Each c As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.lblFirst, Me.txtFirstQ, Me.lblSecond, Me.txtSecondQ, Me.Label3, Me.txtThirdQ, Me.Label4, Me.txtFourthQ, Me.butOk, Me.butCancel} : Me.gbAcknowledgement.Controls.Add(c) : Next
+        Me.lblFirst.Location = New System.Drawing.Point(10, 27)
+        Me.txtFirstQ.Location = New System.Drawing.Point(180, 25)
+        Me.lblSecond.Location = New System.Drawing.Point(390, 27)
+        Me.txtSecondQ.Location = New System.Drawing.Point(560, 25)
+        Me.Label3.Location = New System.Drawing.Point(10, 57)
+        Me.txtThirdQ.Location = New System.Drawing.Point(180, 55)
+        Me.Label4.Location = New System.Drawing.Point(390, 57)
+        Me.txtFourthQ.Location = New System.Drawing.Point(560, 55)
+        Me.butOk.Location = New System.Drawing.Point(10, 88)
+        Me.butCancel.Location = New System.Drawing.Point(390, 88)
         Dim flow3 As New System.Windows.Forms.FlowLayoutPanel()
         flow3.AutoSize = True
         flow3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink

@@ -38,7 +38,7 @@ Partial Class FrmPivot
         Me.exporter = New Telerik.WinControls.UI.Export.PivotExportToExcelML(Me.Dgv)
         Me.SuspendLayout()
         Me.RadCommandBar1.Name = "RadCommandBar1"
-        Me.ToolStripButton2.Text = "Tool Strip Button2"
+        Me.ToolStripButton2.Text = "Close"
         Me.ToolStripButton2.Name = "ToolStripButton2"
         Me.Dgv.Name = "Dgv"
         Me.TlsExport.Text = "Export"
@@ -55,7 +55,7 @@ Partial Class FrmPivot
         Me.CommandBarStripElement1.Items.Add(Me.CommandBarSeparator1)
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Name = "FrmPivot"
-        Me.Text = "Frm Pivot"
+        Me.Text = "Detailed Report"
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -176,36 +176,36 @@ Partial Public Class Frmfiling
         Me.RichTextBoxOutput.Name = "RichTextBoxOutput"
         Me.WebBrowser1.Name = "WebBrowser1"
         Me.WBWarning.Name = "WBWarning"
-        Me.LblValidIndicator.Text = "Lbl Valid Indicator"
+        Me.LblValidIndicator.Text = ""
         Me.LblValidIndicator.Name = "LblValidIndicator"
         Me.LblValidIndicator.AutoSize = True
         Me.RadCommandBar1.Name = "RadCommandBar1"
-        Me.ToolStripLabel3.Text = "Tool Strip Label3"
+        Me.ToolStripLabel3.Text = "Quarter"
         Me.ToolStripLabel3.Name = "ToolStripLabel3"
         Me.ToolStripComboBoxQuarter.Name = "ToolStripComboBoxQuarter"
-        Me.ToolStripButton2.Text = "Tool Strip Button2"
+        Me.ToolStripButton2.Text = "Generate"
         Me.ToolStripButton2.Name = "ToolStripButton2"
-        Me.ToolStripButton7.Text = "Tool Strip Button7"
+        Me.ToolStripButton7.Text = "Print / Open"
         Me.ToolStripButton7.Name = "ToolStripButton7"
-        Me.ToolStripButton4.Text = "Tool Strip Button4"
+        Me.ToolStripButton4.Text = "Print FVU Output"
         Me.ToolStripButton4.Name = "ToolStripButton4"
-        Me.ToolStripButton5.Text = "Tool Strip Button5"
+        Me.ToolStripButton5.Text = "Open Form 27A"
         Me.ToolStripButton5.Name = "ToolStripButton5"
-        Me.ToolStripButton6.Text = "Tool Strip Button6"
+        Me.ToolStripButton6.Text = "Open Return Folder"
         Me.ToolStripButton6.Name = "ToolStripButton6"
-        Me.TstrPrintWarningPage.Text = "Tstr Print Warning Page"
+        Me.TstrPrintWarningPage.Text = "Print Warning Page"
         Me.TstrPrintWarningPage.Name = "TstrPrintWarningPage"
-        Me.ToolStripButton1.Text = "Tool Strip Button1"
+        Me.ToolStripButton1.Text = "Form 27A"
         Me.ToolStripButton1.Name = "ToolStripButton1"
-        Me.TlExportExcel.Text = "Tl Export Excel"
+        Me.TlExportExcel.Text = "Export to Excel"
         Me.TlExportExcel.Name = "TlExportExcel"
-        Me.ToolStripUploadFile.Text = "Tool Strip Upload File"
+        Me.ToolStripUploadFile.Text = "Upload Return"
         Me.ToolStripUploadFile.Name = "ToolStripUploadFile"
-        Me.ToolStripDPN.Text = "Tool Strip DPN"
+        Me.ToolStripDPN.Text = "Review"
         Me.ToolStripDPN.Name = "ToolStripDPN"
-        Me.ToolStripButtonClose.Text = "Tool Strip Button Close"
+        Me.ToolStripButtonClose.Text = "Close"
         Me.ToolStripButtonClose.Name = "ToolStripButtonClose"
-        Me.TlsBtnGetLink.Text = "Btn Get Link"
+        Me.TlsBtnGetLink.Text = "Get CSI File"
         Me.TlsBtnGetLink.Name = "TlsBtnGetLink"
         Me.DataGridViewChallan.Name = "DataGridViewChallan"
         Me.DataGridViewDeductee.Name = "DataGridViewDeductee"
@@ -225,26 +225,27 @@ Partial Public Class Frmfiling
         Me.TbPageReview.Name = "TbPageReview"
         Me.DGV.Name = "DGV"
         Me.DGV.ColumnCount = 5
+        Me.DGV.ColumnHeadersVisible = False
         Me.RadTextBox1.Name = "RadTextBox1"
         Me.RadTextBox1.Size = New System.Drawing.Size(160, 22)
         Me.RadPanel1.Name = "RadPanel1"
         Me.BindingNavigator1.Name = "BindingNavigator1"
-        Me.BindingNavigatorCountItem.Text = "Binding Navigator Count Item"
+        Me.BindingNavigatorCountItem.Text = "of {0}"
         Me.BindingNavigatorCountItem.Name = "BindingNavigatorCountItem"
-        Me.BindingNavigatorMoveFirstItem.Text = "Binding Navigator Move First Item"
+        Me.BindingNavigatorMoveFirstItem.Text = "First"
         Me.BindingNavigatorMoveFirstItem.Name = "BindingNavigatorMoveFirstItem"
-        Me.BindingNavigatorMovePreviousItem.Text = "Binding Navigator Move Previous Item"
+        Me.BindingNavigatorMovePreviousItem.Text = "Previous"
         Me.BindingNavigatorMovePreviousItem.Name = "BindingNavigatorMovePreviousItem"
         Me.BindingNavigatorSeparator.Name = "BindingNavigatorSeparator"
         Me.BindingNavigatorPositionItem.Name = "BindingNavigatorPositionItem"
         Me.BindingNavigatorSeparator1.Name = "BindingNavigatorSeparator1"
-        Me.BindingNavigatorMoveNextItem.Text = "Binding Navigator Move Next Item"
+        Me.BindingNavigatorMoveNextItem.Text = "Next"
         Me.BindingNavigatorMoveNextItem.Name = "BindingNavigatorMoveNextItem"
-        Me.BindingNavigatorMoveLastItem.Text = "Binding Navigator Move Last Item"
+        Me.BindingNavigatorMoveLastItem.Text = "Last"
         Me.BindingNavigatorMoveLastItem.Name = "BindingNavigatorMoveLastItem"
         Me.BindingNavigatorSeparator2.Name = "BindingNavigatorSeparator2"
         Me.ToolStripComboBox1.Name = "ToolStripComboBox1"
-        Me.ToolStripLabel1.Text = "Tool Strip Label1"
+        Me.ToolStripLabel1.Text = "Records per page"
         Me.ToolStripLabel1.Name = "ToolStripLabel1"
         Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Controls.Add(Me.TabControl1)
@@ -277,7 +278,7 @@ Partial Public Class Frmfiling
         flow2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         flow2.Dock = System.Windows.Forms.DockStyle.Top
         Me.RadPanel1.AutoSize = True
-        Me.RadPanel1.MinimumSize = New System.Drawing.Size(200, 40)
+        Me.RadPanel1.MinimumSize = New System.Drawing.Size(300, 40)
         flow2.Controls.Add(Me.RadPanel1)
         Me.TbPageReview.Controls.Add(flow2)
         Dim flow3 As New System.Windows.Forms.FlowLayoutPanel()
@@ -336,7 +337,7 @@ Partial Public Class Frmfiling
         Me.BindingNavigator1.MoveNextItem = Me.BindingNavigatorMoveNextItem
         Me.BindingNavigator1.MoveLastItem = Me.BindingNavigatorMoveLastItem
         Me.BindingNavigator1.PositionItem = Me.BindingNavigatorPositionItem
-        Me.btnExport = New Telerik.WinControls.UI.RadButton() : Me.btnExport.Name = "btnExport" : Me.btnExport.Text = "Export" : Me.RadPanel1.Controls.Add(Me.btnExport)
+        Me.btnExport = New Telerik.WinControls.UI.RadButton() : Me.btnExport.Name = "btnExport" : Me.btnExport.Text = "Export" : flow3.Controls.Add(Me.btnExport)
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Name = "Frmfiling"
         Me.Text = "Generate Return"

@@ -33,11 +33,11 @@ Partial Class frmSelectEmployee
         Me.lstview = New Telerik.WinControls.UI.RadGridView()
         Me.SuspendLayout()
         Me.RadCommandBar1.Name = "RadCommandBar1"
-        Me.tlsButSelectAll.Text = "But Select All"
+        Me.tlsButSelectAll.Text = "Select All"
         Me.tlsButSelectAll.Name = "tlsButSelectAll"
         Me.tlsbutPrint.Text = "Print"
         Me.tlsbutPrint.Name = "tlsbutPrint"
-        Me.tlsButClose.Text = "But Close"
+        Me.tlsButClose.Text = "Close"
         Me.tlsButClose.Name = "tlsButClose"
         Me.lstview.Name = "lstview"
         Me.lstview.AllowAddNewRow = False
@@ -57,7 +57,7 @@ Partial Class frmSelectEmployee
         Me.CommandBarStripElement1.Items.Add(Me.tlsButClose)
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Name = "frmSelectEmployee"
-        Me.Text = "frm Select Employee"
+        Me.Text = "Select Employees"
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
