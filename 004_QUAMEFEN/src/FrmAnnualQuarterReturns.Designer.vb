@@ -184,10 +184,9 @@ Partial Class frmAnnualQuarterReturns
         Me.pnlFind.AutoSize = True
         Me.pnlFind.MinimumSize = New System.Drawing.Size(200, 40)
         flow1.Controls.Add(Me.pnlFind)
+        Me.pnlAcknowledgement.Size = New System.Drawing.Size(750, 130)
+        flow1.Controls.Add(Me.pnlAcknowledgement)
         Me.Controls.Add(flow1)
-        Me.pnlAcknowledgement.SetBounds(100, 80, 750, 130)
-        Me.Controls.Add(Me.pnlAcknowledgement)
-        Me.pnlAcknowledgement.BringToFront()
         Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.RadCommandBar1)
         Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Fill

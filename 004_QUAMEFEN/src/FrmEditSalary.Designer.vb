@@ -236,8 +236,8 @@ Partial Class FrmEditSalary
         Me.CommandBarRowElement2 = New Telerik.WinControls.UI.CommandBarRowElement()
         Me.CommandBarRowElement2.Name = "CommandBarRowElement2"
         Me.SuspendLayout()
-        Me.Controls.Add(Me.pnlAcknowledgement)
         Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.pnlAcknowledgement)
         Me.Controls.Add(Me.BindingNavigator1)
         Me.Controls.Add(Me.RadCommandBar1)
         Me.Panel1.Controls.Add(Me.DgvEmp)
@@ -340,7 +340,7 @@ Partial Class FrmEditSalary
         Me.butCancel.Text = "Cancel"
         Me.butCancel.Location = New System.Drawing.Point(390, 70)
         Me.butCancel.Size = New System.Drawing.Size(120, 24)
-        Me.pnlAcknowledgement.SetBounds(200, 120, 750, 130)
+        Me.pnlAcknowledgement.Height = 130 : Me.pnlAcknowledgement.Dock = System.Windows.Forms.DockStyle.Top
         Me.gbAcknowledgement.Text = "Provisional Receipt Numbers"
         Me.Panel2.Height = 4
         Me.ToolStripButton3.Text = "New"

@@ -424,14 +424,14 @@ Foo:
                         ToYear = gCurrentFinyear
                     End If
             End Select
-            Url = "https://tin.tin.nsdl.com/oltas/servlet/TanSearch?TAN_NO=" & TanNo & "&TAN_FROM_DT_DD=" & fromDD & "&TAN_FROM_DT_MM=" & FromMonth & "&TAN_FROM_DT_YY=" & gCurrentFinyear & "&TAN_TO_DT_DD=" & ToDD & "&TAN_TO_DT_MM=" & ToMonth & "&TAN_TO_DT_YY=" & ToYear & "&HIDDEN_TAN_FROM_DT_DD=01&HIDDEN_TAN_FROM_DT_MM=" & FromMonth & "&HIDDEN_TAN_TO_DT_DD=" & ToDD & "&HIDDEN_TAN_TO_DT_MM=" & ToMonth & "&HIDDEN_TAN_TO_DT_YY=" & ToYear & "&appUser=T&submit=Download+Challan+file&appUser=T"
+            Url = FrmVerifyNsdl.OltasUrl & "TanSearch?TAN_NO=" & TanNo & "&TAN_FROM_DT_DD=" & fromDD & "&TAN_FROM_DT_MM=" & FromMonth & "&TAN_FROM_DT_YY=" & gCurrentFinyear & "&TAN_TO_DT_DD=" & ToDD & "&TAN_TO_DT_MM=" & ToMonth & "&TAN_TO_DT_YY=" & ToYear & "&HIDDEN_TAN_FROM_DT_DD=01&HIDDEN_TAN_FROM_DT_MM=" & FromMonth & "&HIDDEN_TAN_TO_DT_DD=" & ToDD & "&HIDDEN_TAN_TO_DT_MM=" & ToMonth & "&HIDDEN_TAN_TO_DT_YY=" & ToYear & "&appUser=T&submit=Download+Challan+file&appUser=T"
             CsiPath = SaveCSI(Url)
             If Len(CsiPath) < 1 Then Return CsiPath
             If CsiPath.IndexOf("csi") < 0 Then
                 If IsConnectionAvailable() Then
                     FrmBrowser.formname = formname
                     FrmBrowser.action = "CSI"
-                    FrmBrowser.WebBrowser1.Navigate("https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++")
+                    FrmBrowser.WebBrowser1.Navigate(FrmVerifyNsdl.OltasUrl & "TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++")
                     FrmBrowser.Show()
                 Else
                     ShowMessage("Internet connection is required to open the Site", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)

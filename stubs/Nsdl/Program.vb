@@ -4,6 +4,8 @@
 '   GET  <prefix>CaptchaServicetansearch            the session's captcha, a PNG; its text is appended to captcha.txt
 '   POST <prefix>TanSearch  submit=View Challan details   the TAN's challans deposited between the dates (third table)
 '   POST <prefix>TanSearch  submit=Confirm Amount   each row's amount against the record: Amount Matched / Not Matched
+'   POST <prefix>TanSearch?TAN_NO=..&submit=Download Challan file   the CSI file <TAN>.csi of the TAN's challans deposited between
+'                                                   the dates (modCommon.GETCsiFile); a TAN with no challan is refused (404)
 ' Usage: Nsdl.exe http://localhost:8732/oltas/servlet/ records.xml
 ' records.xml: <oltas><challan tan="" bsr="" date="dd/MM/yyyy" serial="" amount="" major="0020" minor="200" mode="B" section="194C"/></oltas>
 Imports System.Globalization
@@ -19,7 +21,7 @@ Module Program
 
     ' A plain socket server: under Mono the program's body-less POST carries no Content-Length, which HttpListener refuses (411).
     Private Class Ctx
-        Public Method, PathAndQuery, Cookie, Body, SetCookie As String
+        Public Method, PathAndQuery, Cookie, Body, SetCookie, Status, Disposition As String
         Public Function Query(name As String) As String
             Return HttpUtility.ParseQueryString(If(PathAndQuery.Contains("?"), PathAndQuery.Substring(PathAndQuery.IndexOf("?"c) + 1), ""))(name)
         End Function
@@ -54,11 +56,13 @@ Module Program
                 Dim type As String = "text/html", answer As Byte(), status As String = "200 OK"
                 Try
                     answer = Serve(c, type)
+                    If c.Status IsNot Nothing Then status = c.Status
                 Catch ex As Exception
                     answer = Encoding.UTF8.GetBytes("<html><body>Error: " & HttpUtility.HtmlEncode(ex.Message) & "</body></html>") : status = "500 Internal Server Error"
                 End Try
                 Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Type: " & type & vbCrLf & "Content-Length: " & answer.Length & vbCrLf &
-                    If(c.SetCookie Is Nothing, "", "Set-Cookie: " & c.SetCookie & vbCrLf) & "Connection: close" & vbCrLf & vbCrLf)
+                    If(c.SetCookie Is Nothing, "", "Set-Cookie: " & c.SetCookie & vbCrLf) &
+                    If(c.Disposition Is Nothing, "", "Content-Disposition: " & c.Disposition & vbCrLf) & "Connection: close" & vbCrLf & vbCrLf)
                 stream.Write(head, 0, head.Length)
                 stream.Write(answer, 0, answer.Length)
             End Using
@@ -110,6 +114,7 @@ Module Program
             ctx.SetCookie = "JSESSIONID=" & Guid.NewGuid().ToString("N") & "; Path=/"
             Return Page("<form>TAN Based View</form>")
         End If
+        If If(ctx.Query("submit"), "").StartsWith("Download") Then Return Csi(ctx, type)
         Dim form As Specialized.NameValueCollection = HttpUtility.ParseQueryString(ctx.Body)
         Dim tan As String = (If(form("TAN_NO"), "").Split(","c)(0)).Trim().ToUpperInvariant()
         Dim ofTan = Records.Elements("challan").Where(Function(c) Attr(c, "tan").ToUpperInvariant() = tan).ToList()
@@ -160,5 +165,25 @@ Module Program
             list.Append("</tr>")
         Next
         Return Page(list.Append("</table>").ToString() & If(no = 0, "Record Not Found", ""))
+    End Function
+
+    ' The CSI file: a line naming the TAN and the period, then one line per challan deposited in it (BSR^date^serial^amount^section),
+    ' as the GetCsiApp stand-in writes it.
+    Private Function Csi(ctx As Ctx, ByRef type As String) As Byte()
+        Dim tan As String = If(ctx.Query("TAN_NO"), "").Trim().ToUpperInvariant()
+        Dim ofTan = Records.Elements("challan").Where(Function(c) Attr(c, "tan").ToUpperInvariant() = tan).ToList()
+        If tan = "" OrElse ofTan.Count = 0 Then ctx.Status = "404 Not Found" : Return Page("No challan found for TAN " & HttpUtility.HtmlEncode(tan) & ".")
+        Dim fromDate As Date = Day(ctx.Query("TAN_FROM_DT_DD"), ctx.Query("TAN_FROM_DT_MM"), ctx.Query("TAN_FROM_DT_YY"))
+        Dim toDate As Date = Day(ctx.Query("TAN_TO_DT_DD"), ctx.Query("TAN_TO_DT_MM"), ctx.Query("TAN_TO_DT_YY"))
+        Dim lines As New StringBuilder("TAN^" & tan & "^FROM^" & fromDate.ToString("ddMMyyyy") & "^TO^" & toDate.ToString("ddMMyyyy") & vbCrLf)
+        For Each c In ofTan
+            Dim d As Date = Date.ParseExact(Attr(c, "date"), "dd/MM/yyyy", CultureInfo.InvariantCulture)
+            If d < fromDate OrElse d > toDate Then Continue For
+            lines.Append(String.Join("^", Attr(c, "bsr"), d.ToString("ddMMyyyy"), Attr(c, "serial"),
+                                     Decimal.Parse(Attr(c, "amount"), CultureInfo.InvariantCulture).ToString("0.00", CultureInfo.InvariantCulture), Attr(c, "section")) & vbCrLf)
+        Next
+        type = "text/plain"
+        ctx.Disposition = "attachment; filename=" & tan & ".csi"
+        Return Encoding.ASCII.GetBytes(lines.ToString())
     End Function
 End Module
