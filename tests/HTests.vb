@@ -366,8 +366,8 @@ Public Class HTests
         CType(Find(f, "CmbQtr"), Object).Text = "Q4"
         Find(f, "txtUid").Text = "PNEA12345B"
         Find(f, "txtPwd").Text = "Tr@ces1"
-        ' the helper's window is closed when its work is done
-        Dialogs.Answer(Sub() CType(Find(f, "BtnDwnld"), Object).PerformClick())
+        ' the helper's window closes itself when its work is done: no window is left for the user to close
+        Assert.That(Dialogs.Answer(Sub() CType(Find(f, "BtnDwnld"), Object).PerformClick()), [Is].Empty)
         ' (under Mono the helper takes its name a moment after it starts, so the program may stop waiting early)
         Dim file16 As String = Path.Combine(Folder, "Downloads", "PNEA12345B_Form16_2025_Q4_0000007.txt")
         Assert.That(WaitFor(Function() File.Exists(file16)), [Is].True, "the Form 16 files asked for earlier")

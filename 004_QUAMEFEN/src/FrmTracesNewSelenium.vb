@@ -448,6 +448,9 @@ Public Class FrmTracesNewSelenium
             Me.Visible = False
             Application.DoEvents()
             Call TracesDownload(downloadparam)
+            ' The download is done: the window closes (enabled again after the wait, once the dialog's loop runs, as
+            ' Mono ends ShowDialog neither for a Close inside Load nor for a disabled form).
+            Me.Enabled = True : Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
 
         End If
 
