@@ -144,7 +144,7 @@ Public Class GTests
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         ' The TRACES download: one PDF per PAN and the text file that lists them.
-        For Each pan In {"ABCPN1234M"}
+        For Each pan In {"ABCPN1234M", "ABCPZ9999Z"}
             IO.File.WriteAllText(IO.Path.Combine(folder, pan & "_Q1_2026-27.pdf"), "%PDF-1.4 " & pan)
         Next
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
@@ -152,23 +152,27 @@ Public Class GTests
         IO.File.WriteAllLines(textFile, {
             rec(30, New Dictionary(Of Integer, String) From {{0, "FH"}, {2, "16A"}, {15, "2026"}, {26, "20260531"}}),
             rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPN1234M"}, {2, "MEERA NAIR"}, {3, "12 MG ROAD"}, {30, "REF001"}}),
-            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPZ9999Z"}, {2, "ZUBIN ZAVERI"}, {3, "4 LINK ROAD"}, {30, "REF002"}})})
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPZ9999Z"}, {2, "ZUBIN ZAVERI"}, {3, "4 LINK ROAD"}, {30, "REF002"}}),
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPQ5555Q"}, {2, "QADIR KHAN"}, {3, "9 FORT"}, {30, "REF003"}})})
         Dim f As New QUAMEFEN.FrmNsdlPdfFiles
         Dialogs.Answer(Sub() f.Show())
         CType(Member(f, "txtFolder"), Control).Text = folder
         CType(Member(f, "txtTextFile"), Control).Text = textFile
-        Dialogs.Answer(Sub() CType(Member(f, "Button1"), Button).PerformClick())
+        Dim told = Dialogs.Answer(Sub() CType(Member(f, "Button1"), Button).PerformClick())
         Dim grid = CType(Member(f, "DGV"), DataGridView)
-        ' A PAN with no certificate in the folder is not listed.
-        Assert.That(grid.RowCount, [Is].EqualTo(1))
+        ' Both PANs with a certificate in the folder are listed (the third has none); the grid draws its rows.
+        Assert.That(grid.RowCount, [Is].EqualTo(2))
         Assert.That(grid.Item(4, 0).Value.ToString.Trim, [Is].EqualTo("MEERA NAIR"))
-        grid.Item(0, 0).Value = True
+        Using bmp As New Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(bmp, New Rectangle(Point.Empty, grid.Size))
+        End Using
+        grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
         Dim outbox As String = If(Configuration.ConfigurationManager.AppSettings("MailOutFolder"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox"))
         Dim before As String() = If(IO.Directory.Exists(outbox), IO.Directory.GetDirectories(outbox), New String() {})
-        ' Mail (Button6 -> MailFiles), with the window hidden: Mono's DataGridView fails to repaint
-        ' while a message box disables the window.
-        f.Hide()
-        Dialogs.Answer(Sub() f.GetType().GetMethod("MailFiles", BF).Invoke(f, {grid}), DialogResult.Yes)
+        ' Print, then E-Mail, answered Yes, on the shown window.
+        told.AddRange(Dialogs.Answer(Sub() CType(Member(f, "Button3"), Button).PerformClick(), DialogResult.Yes))
+        told.AddRange(Dialogs.Answer(Sub() CType(Member(f, "Button6"), Button).PerformClick(), DialogResult.Yes))
+        Assert.That(told, Has.None.Contains("Close the Application"))
         ' Only the payee found in the deductee master, with an e-mail address, is mailed.
         Dim sent = IO.Directory.GetDirectories(outbox).Except(before).ToList
         Assert.That(sent.Count, [Is].EqualTo(1))
