@@ -110,15 +110,19 @@ Public Class FTests
         ChallanWithDeductions(org, "2026-07-15", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "PANNOTAVBL"})
         Dim filing As Form = DefaultForm("Frmfiling")
         filing.Show()
-        Dialogs.Answer(Sub() filing.GetType().GetMethod("ToolStripDPN_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        Dialogs.Answer(Sub() CType(Member(filing, "ToolStripDPN"), Telerik.WinControls.UI.CommandBarButton).PerformClick())
         Dim review As DataGridView = CType(Member(filing, "DGV"), DataGridView)
         ' Valid PANs, PANNOTAVBL; interest on late deposit: 1.5% a month for 3 months on 2 x 1000.
         Assert.That({review.Item(0, 2).Value, review.Item(2, 2).Value, review.Item(0, 6).Value}, [Is].EqualTo({1, 1, 90}))
         Assert.That(CType(Member(filing, "sExportDefault"), ArrayList).ToArray(), [Is].EqualTo({"Late Payment"}))
         Dim list As String = IO.Path.Combine(Application.StartupPath, "DefaultList.xls")
         If IO.File.Exists(list) Then IO.File.Delete(list)
-        ' Saved, then handed to the system to open: nothing here opens an .xls, and the program says so.
-        Dialogs.Answer(Sub() filing.GetType().GetMethod("btnExport_Click", BF).Invoke(filing, New Object() {Nothing, EventArgs.Empty}))
+        ' The review's Export button, uncovered on the review page; saved, then handed to the system to open: nothing
+        ' here opens an .xls, and the program says so.
+        Dim export = CType(Member(filing, "btnExport"), Control)
+        CType(Member(filing, "TabControl1"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(filing, "TbPageReview"), Telerik.WinControls.UI.RadPageViewPage)
+        Assert.That(export.Parent.GetChildAtPoint(New Point(export.Left + export.Width \ 2, export.Top + export.Height \ 2)), [Is].SameAs(export))
+        Dialogs.Answer(Sub() CType(export, Button).PerformClick())
         filing.Close()
         Assert.That(IO.File.Exists(list), [Is].True)
         IO.File.Delete(list)
