@@ -171,6 +171,41 @@ Public Class HTests
     End Sub
 
     <Test>
+    Public Sub Job57_CsiLinkDownloadsTheTansChallansFromNsdl()
+        Dim url As String = FreeUrl("/oltas/servlet/"), records As String = Path.Combine(Path.GetTempPath(), "oltas57")
+        Directory.CreateDirectory(records)
+        File.WriteAllText(Path.Combine(records, "records.xml"), "<oltas>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/06/2026' serial='00031' amount='1500' major='0020' minor='200' mode='B' section='194C'/>" &
+            "<challan tan='PNEA12345B' bsr='0510002' date='05/03/2026' serial='00029' amount='700' major='0020' minor='200' mode='B' section='194C'/></oltas>")
+        Dim nsdl As Process = StartServer("Nsdl.exe", url, Path.Combine(records, "records.xml"))
+        Dim oltas As Reflection.FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Dim before As Object = oltas.GetValue(Nothing)
+        oltas.SetValue(Nothing, url)
+        Dim told As New Dictionary(Of String, List(Of String))
+        Try
+            ' the filing screen's Get CSI File link, for a TAN NSDL knows and for one it does not
+            For Each tan In {"PNEA12345B", "PNEZ99999Z"}
+                OpenReturn(tan, "26Q", 2026, 1)
+                Dim filing As New QUAMEFEN.Frmfiling
+                filing.Show()
+                told(tan) = Dialogs.Answer(Sub() CType(filing.GetType().GetField("_TlsBtnGetLink", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(filing), Object).PerformClick())
+                filing.Close()
+            Next
+        Finally
+            oltas.SetValue(Nothing, before)
+            nsdl.Kill()
+        End Try
+        Assert.That(told("PNEA12345B"), [Is].Empty)
+        Dim csi As String() = File.ReadAllLines(Path.Combine(Folder, "PNEA12345B.csi"))
+        File.Delete(Path.Combine(Folder, "PNEA12345B.csi"))
+        Assert.That(csi, Has.Some.StartsWith("0510002^05062026^00031^1500.00"))
+        Assert.That(csi, Has.None.StartsWith("0510002^05032026"), "deposited in the year before")
+        ' refused: the program's help on a CSI file not got
+        Assert.That(told("PNEZ99999Z"), Has.Count.EqualTo(1).And.Some.Contains("could not be downloaded"))
+        Assert.That(File.Exists(Path.Combine(Folder, "PNEZ99999Z.csi")), [Is].False)
+    End Sub
+
+    <Test>
     Public Sub Job73_PreviousTokenNumberIsFetched()
         OpenReturn("PNEA12345B", "26Q", 2026, 1)
         Dim f As New QUAMEFEN.frmCSIDownload("SelectPersonResponsible", "gettoken", "Q1", 0)
