@@ -79,6 +79,7 @@ Public Class GTests
         Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
         Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
         Dim boxes = {"txtFirstQ", "txtSecondQ", "txtThirdQ", "txtFourthQ"}.Select(Function(n) CType(Member(f, n), Control)).ToArray
+        AssertWithinPanel(f, boxes)
         ' No fourth statement yet: the box says so until a number is given.
         Assert.That(boxes(3).Text, Does.StartWith("Not available"))
         boxes(0).Text = "QRSTUV12" : boxes(1).Text = "QRSTUV34" : boxes(3).Text = ""
@@ -89,6 +90,34 @@ Public Class GTests
         Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
         Assert.That(boxes(0).Text, [Is].EqualTo("QRSTUV12"))
         f.Close()
+    End Sub
+
+    ' The receipt-number panel is shown uncovered, and its four boxes and their captions lie inside it.
+    Private Sub AssertWithinPanel(f As Form, boxes As Control())
+        Dim panel = CType(Member(f, "pnlAcknowledgement"), Control)
+        Dim centre As Point = f.PointToClient(panel.PointToScreen(New Point(panel.Width \ 2, panel.Height - 5)))
+        Assert.That(f.GetChildAtPoint(centre), [Is].SameAs(panel).Or.SameAs(panel.Parent))
+        For Each c In boxes.Concat({"lblFirst", "lblSecond", "Label3", "Label4"}.Select(Function(n) CType(Member(f, n), Control)))
+            Assert.That(panel.ClientRectangle.Contains(panel.RectangleToClient(c.Parent.RectangleToScreen(c.Bounds))), [Is].True, c.Name)
+            Assert.That(c.Text, [Is].Not.EqualTo(c.Name))
+        Next
+    End Sub
+
+    <Test>
+    Public Sub Job42_Form16ReceiptNumbersAreTypedSavedAndShownAgain()
+        OpenOrganisation("Form 16 Token Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
+        Dim f As Form = DefaultForm("FrmEditSalary")
+        Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
+        Dim boxes = {"txtFirstQ", "txtSecondQ", "txtThirdQ", "txtFourthQ"}.Select(Function(n) CType(Member(f, n), Control)).ToArray
+        AssertWithinPanel(f, boxes)
+        boxes(0).Text = "RECEIPT24Q1" : boxes(1).Text = "RECEIPT24Q2"
+        Dialogs.Answer(Sub() CType(Member(f, "butOk"), Button).PerformClick())
+        boxes(1).Text = ""
+        Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
+        Assert.That({boxes(0).Text, boxes(1).Text}, [Is].EqualTo({"RECEIPT24Q1", "RECEIPT24Q2"}))
     End Sub
 
     <Test>
