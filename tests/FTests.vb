@@ -120,7 +120,9 @@ Public Class FTests
         ' The review's Export button, uncovered on the review page; saved, then handed to the system to open: nothing
         ' here opens an .xls, and the program says so.
         Dim export = CType(Member(filing, "btnExport"), Control)
-        CType(Member(filing, "TabControl1"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(filing, "TbPageReview"), Telerik.WinControls.UI.RadPageViewPage)
+        Dim tc = CType(Member(filing, "TabControl1"), Telerik.WinControls.UI.RadPageView)
+        tc.SelectedPage = CType(Member(filing, "TbPageReview"), Telerik.WinControls.UI.RadPageViewPage)
+        Assert.That(tc.TabPages.Cast(Of TabPage).Where(Function(p) p.Visible).Select(Function(p) p.Text), [Is].EqualTo({"Review"}), "only the review page is shown")
         Assert.That(export.Parent.GetChildAtPoint(New Point(export.Left + export.Width \ 2, export.Top + export.Height \ 2)), [Is].SameAs(export))
         Dialogs.Answer(Sub() CType(export, Button).PerformClick())
         filing.Close()

@@ -126,7 +126,8 @@ Namespace Telerik.WinControls.UI
                 Return TryCast(If(_changing AndAlso _shown IsNot Nothing, _shown, SelectedTab), RadPageViewPage)
             End Get
             Set(value As RadPageViewPage)
-                If value Is Nothing OrElse value Is SelectedTab OrElse (_changing AndAlso value Is _shown) Then Return
+                ' (a page not in the view is not selected; Mono would select none)
+                If value Is Nothing OrElse value Is SelectedTab OrElse (_changing AndAlso value Is _shown) OrElse Not TabPages.Contains(value) Then Return
                 If Not Ask(value) Then Return
                 _asked = value
                 Try
@@ -134,8 +135,20 @@ Namespace Telerik.WinControls.UI
                 Finally
                     _asked = Nothing
                 End Try
+                ShowOnlySelected()
             End Set
         End Property
+
+        ' Mono keeps the selected index by number when pages are taken out of the view, so the page shown before
+        ' may stay visible over the one selected (or a selection at that number changes nothing). Only the
+        ' selected page is shown, as on the .NET Framework.
+        Private Sub ShowOnlySelected()
+            ' (Mono's TabPage.Visible setter does nothing; Control's Hide and Show do the work)
+            For Each p As TabPage In TabPages
+                If p IsNot SelectedTab AndAlso p.Visible Then p.Hide()
+            Next
+            If SelectedTab IsNot Nothing AndAlso Not SelectedTab.Visible Then SelectedTab.Show()
+        End Sub
 
         Private Function Ask(page As TabPage) As Boolean
             If Not page.Enabled Then Return False
@@ -160,6 +173,7 @@ Namespace Telerik.WinControls.UI
         Private _changing As Boolean, _shown As TabPage
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            ShowOnlySelected()
             MyBase.OnSelectedIndexChanged(e)
             _shown = SelectedTab
             RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
