@@ -79,6 +79,7 @@ Public Class GTests
         Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
         Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
         Dim boxes = {"txtFirstQ", "txtSecondQ", "txtThirdQ", "txtFourthQ"}.Select(Function(n) CType(Member(f, n), Control)).ToArray
+        AssertWithinPanel(f, boxes)
         ' No fourth statement yet: the box says so until a number is given.
         Assert.That(boxes(3).Text, Does.StartWith("Not available"))
         boxes(0).Text = "QRSTUV12" : boxes(1).Text = "QRSTUV34" : boxes(3).Text = ""
@@ -89,6 +90,34 @@ Public Class GTests
         Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
         Assert.That(boxes(0).Text, [Is].EqualTo("QRSTUV12"))
         f.Close()
+    End Sub
+
+    ' The receipt-number panel is shown uncovered, and its four boxes and their captions lie inside it.
+    Private Sub AssertWithinPanel(f As Form, boxes As Control())
+        Dim panel = CType(Member(f, "pnlAcknowledgement"), Control)
+        Dim centre As Point = f.PointToClient(panel.PointToScreen(New Point(panel.Width \ 2, panel.Height - 5)))
+        Assert.That(f.GetChildAtPoint(centre), [Is].SameAs(panel).Or.SameAs(panel.Parent))
+        For Each c In boxes.Concat({"lblFirst", "lblSecond", "Label3", "Label4"}.Select(Function(n) CType(Member(f, n), Control)))
+            Assert.That(panel.ClientRectangle.Contains(panel.RectangleToClient(c.Parent.RectangleToScreen(c.Bounds))), [Is].True, c.Name)
+            Assert.That(c.Text, [Is].Not.EqualTo(c.Name))
+        Next
+    End Sub
+
+    <Test>
+    Public Sub Job42_Form16ReceiptNumbersAreTypedSavedAndShownAgain()
+        OpenOrganisation("Form 16 Token Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
+        Dim f As Form = DefaultForm("FrmEditSalary")
+        Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
+        Dim boxes = {"txtFirstQ", "txtSecondQ", "txtThirdQ", "txtFourthQ"}.Select(Function(n) CType(Member(f, n), Control)).ToArray
+        AssertWithinPanel(f, boxes)
+        boxes(0).Text = "RECEIPT24Q1" : boxes(1).Text = "RECEIPT24Q2"
+        Dialogs.Answer(Sub() CType(Member(f, "butOk"), Button).PerformClick())
+        boxes(1).Text = ""
+        Dialogs.Answer(Sub() CType(Member(f, "tlsBtnAcknowledgment"), ToolStripItem).PerformClick())
+        Assert.That({boxes(0).Text, boxes(1).Text}, [Is].EqualTo({"RECEIPT24Q1", "RECEIPT24Q2"}))
     End Sub
 
     <Test>
@@ -144,7 +173,7 @@ Public Class GTests
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         ' The TRACES download: one PDF per PAN and the text file that lists them.
-        For Each pan In {"ABCPN1234M"}
+        For Each pan In {"ABCPN1234M", "ABCPZ9999Z"}
             IO.File.WriteAllText(IO.Path.Combine(folder, pan & "_Q1_2026-27.pdf"), "%PDF-1.4 " & pan)
         Next
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
@@ -152,23 +181,27 @@ Public Class GTests
         IO.File.WriteAllLines(textFile, {
             rec(30, New Dictionary(Of Integer, String) From {{0, "FH"}, {2, "16A"}, {15, "2026"}, {26, "20260531"}}),
             rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPN1234M"}, {2, "MEERA NAIR"}, {3, "12 MG ROAD"}, {30, "REF001"}}),
-            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPZ9999Z"}, {2, "ZUBIN ZAVERI"}, {3, "4 LINK ROAD"}, {30, "REF002"}})})
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPZ9999Z"}, {2, "ZUBIN ZAVERI"}, {3, "4 LINK ROAD"}, {30, "REF002"}}),
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPQ5555Q"}, {2, "QADIR KHAN"}, {3, "9 FORT"}, {30, "REF003"}})})
         Dim f As New QUAMEFEN.FrmNsdlPdfFiles
         Dialogs.Answer(Sub() f.Show())
         CType(Member(f, "txtFolder"), Control).Text = folder
         CType(Member(f, "txtTextFile"), Control).Text = textFile
-        Dialogs.Answer(Sub() CType(Member(f, "Button1"), Button).PerformClick())
+        Dim told = Dialogs.Answer(Sub() CType(Member(f, "Button1"), Button).PerformClick())
         Dim grid = CType(Member(f, "DGV"), DataGridView)
-        ' A PAN with no certificate in the folder is not listed.
-        Assert.That(grid.RowCount, [Is].EqualTo(1))
+        ' Both PANs with a certificate in the folder are listed (the third has none); the grid draws its rows.
+        Assert.That(grid.RowCount, [Is].EqualTo(2))
         Assert.That(grid.Item(4, 0).Value.ToString.Trim, [Is].EqualTo("MEERA NAIR"))
-        grid.Item(0, 0).Value = True
+        Using bmp As New Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(bmp, New Rectangle(Point.Empty, grid.Size))
+        End Using
+        grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
         Dim outbox As String = If(Configuration.ConfigurationManager.AppSettings("MailOutFolder"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox"))
         Dim before As String() = If(IO.Directory.Exists(outbox), IO.Directory.GetDirectories(outbox), New String() {})
-        ' Mail (Button6 -> MailFiles), with the window hidden: Mono's DataGridView fails to repaint
-        ' while a message box disables the window.
-        f.Hide()
-        Dialogs.Answer(Sub() f.GetType().GetMethod("MailFiles", BF).Invoke(f, {grid}), DialogResult.Yes)
+        ' Print, then E-Mail, answered Yes, on the shown window.
+        told.AddRange(Dialogs.Answer(Sub() CType(Member(f, "Button3"), Button).PerformClick(), DialogResult.Yes))
+        told.AddRange(Dialogs.Answer(Sub() CType(Member(f, "Button6"), Button).PerformClick(), DialogResult.Yes))
+        Assert.That(told, Has.None.Contains("Close the Application"))
         ' Only the payee found in the deductee master, with an e-mail address, is mailed.
         Dim sent = IO.Directory.GetDirectories(outbox).Except(before).ToList
         Assert.That(sent.Count, [Is].EqualTo(1))
