@@ -6,6 +6,10 @@ Partial Public Class FrmPensionDetails2021Revised
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If Len(Trim(txtName.Text)) = 0 Then
+            ShowMessage("Please select a deductee first.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
         If (PnlChapVIA80C.Visible = True Or PnlChapterVIAOthers.Visible = True Or PnlAllowances.Visible = True) Then
             ShowMessage("First save the ChapterVIA and Allowances detail to Save the Pension Details", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub

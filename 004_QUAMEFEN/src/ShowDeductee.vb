@@ -107,23 +107,26 @@ Public Class ShowDeductee
         Try
             gCurrentFormCode = "24Q"
             Dim frm As Object = SalaryForm()
+            ' txtName and Button1 are Friend, which a late-bound call does not reach: found by name.
+            Dim txtName As Control = CType(frm, Form).Controls.Find("txtName", True)(0)
+            Dim Button1 As Control = CType(frm, Form).Controls.Find("Button1", True)(0)
             If Not addNew AndAlso DgvEmpSalary.CurrentRow IsNot Nothing Then
                 My.Settings.G_DeducteeID = Convert.ToString(DgvEmpSalary.CurrentRow.Cells("Empid").Value)
                 frm.SalaryidRevised = Convert.ToString(DgvEmpSalary.CurrentRow.Cells("Salaryid").Value)
-                frm.txtName.Text = Convert.ToString(DgvEmpSalary.CurrentRow.Cells("Name").Value)
+                txtName.Text = Convert.ToString(DgvEmpSalary.CurrentRow.Cells("Name").Value)
                 frm.SalaryRecordFlag = Convert.ToString(DgvEmpSalary.CurrentRow.Cells("Record Flag").Value)
                 frm.bAddNewRevised = False
-                frm.txtName.Enabled = False
-                frm.Button1.Text = "Update"
+                txtName.Enabled = False
+                Button1.Text = "Update"
             Else
                 My.Settings.G_DeducteeID = ""
                 My.Settings.Save()
                 frm.SalaryidRevised = ""
-                frm.txtName.Text = ""
-                frm.txtName.Visible = True
-                frm.txtName.Enabled = True
+                txtName.Text = ""
+                txtName.Visible = True
+                txtName.Enabled = True
                 frm.bAddNewRevised = True
-                frm.Button1.Text = "Save"
+                Button1.Text = "Save"
             End If
             frm.ShowDialog(Me)
         Catch ex As Exception
