@@ -268,11 +268,24 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
+    ' C4 (job 63): the 26Q statement has no salary, so the list says so; New opens the year's
+    ' salary screen (modal) blank, its name box open for picking an employee and its button Save.
     <Test>
-    Public Sub Job63_SalaryCorrectionOfAStatementWithoutSalaryFindsNone()
+    Public Sub Job63_SalaryCorrectionNewOpensTheSalaryScreen()
         Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO")
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
         Assert.That(GridRows("ShowDeductee", "DgvEmpSalary"), [Is].EqualTo(0))
+        Dim shown As String = ""
+        Dim seen = Dialogs.Answer(Sub() CType(Member(DefaultForm("ShowDeductee"), "btnNew"), Object).PerformClick(),
+                                  work:=Function(f As Form)
+                                            If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
+                                            Dim c = Function(n As String) f.Controls.Find(n, True)(0)
+                                            shown = c("txtName").Text & "|" & c("txtName").Enabled & "|" & c("Button1").Text
+                                            f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                                            Return True
+                                        End Function)
+        Assert.That(seen.Count, [Is].EqualTo(1))
+        Assert.That(shown, [Is].EqualTo("|True|Save"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
