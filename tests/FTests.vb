@@ -306,12 +306,15 @@ Public Class FTests
         Dim list As Form = DefaultForm("ShowPensioners")
         Assert.That(GridRows("ShowPensioners", "DgvEmpSalary"), [Is].EqualTo(0))
         Dim filled As Boolean = False
+        Dim refused As List(Of String) = Nothing
         Dim watcher As New Timer With {.Interval = 200}
         AddHandler watcher.Tick, Sub()
                                      Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Name = "FrmPensionDetails2021Revised")
                                      If f Is Nothing OrElse filled Then Return
                                      filled = True
                                      Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
+                                     ' Saving before a pensioner is picked is refused (one message, nothing stored).
+                                     refused = Dialogs.Answer(Sub() c("Button1").PerformClick(), work:=Function(x) x Is f)
                                      c("txtName").Text = "RAM"
                                      CType(c("lstviewDeductee"), ListView).Items(0).Selected = True
                                      f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing)
@@ -328,6 +331,8 @@ Public Class FTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC64641A'")
         Dim ramesh As String = ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPK1234F'")
         Assert.That(ClsDLDataManager.GetScalarValue("select fld1a from EmployeePensionDetailsRevised where Empid = '" & ramesh & "'"), [Is].EqualTo("300000"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from EmployeePensionDetailsRevised where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        Assert.That(refused.Count, [Is].EqualTo(2))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 

@@ -50,7 +50,7 @@ Partial Class frmPaninfo
     Friend WithEvents btnRevert As Telerik.WinControls.UI.RadButton
 
     'The form's designer layout is not in the repository: every declared control is created here, named,
-    'labelled from its name and placed in the plainest way (tool bars docked, the rest in rows, scrolling).
+    'captioned with the field it stands for and placed in the container that the code addresses.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -87,27 +87,28 @@ Partial Class frmPaninfo
         Me.btnRevert = New Telerik.WinControls.UI.RadButton()
         Me.SuspendLayout()
         Me.btnGo.Name = "btnGo" : Me.btnGo.Text = "Go"
-        Me.Label2.Name = "Label2" : Me.Label2.Text = "Label 2"
-        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Group Box 1"
-        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Group Box 2"
+        Me.Label2.Name = "Label2" : Me.Label2.Text = "Deductees"
+        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Update PAN"
+        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Transactions of the Deductee"
         Me.btnClose.Name = "btnClose" : Me.btnClose.Text = "Close"
         Me.btnSave.Name = "btnSave" : Me.btnSave.Text = "Save"
         Me.btnModify.Name = "btnModify" : Me.btnModify.Text = "Modify"
         Me.TextBox4.Name = "TextBox4"
-        Me.Label3.Name = "Label3" : Me.Label3.Text = "Label 3"
-        Me.ChkAll.Name = "ChkAll" : Me.ChkAll.Text = "All"
+        Me.Label3.Name = "Label3" : Me.Label3.Text = "New PAN"
+        Me.ChkAll.Name = "ChkAll" : Me.ChkAll.Text = "Check All"
         Me.btnClear.Name = "btnClear" : Me.btnClear.Text = "Clear"
         Me.txtSearch.Name = "txtSearch"
         Me.cmbSearch.Name = "cmbSearch"
+        Me.cmbSearch.Items.Add("All") : Me.cmbSearch.Items.Add("Name") : Me.cmbSearch.Items.Add("PAN")
         Me.Panel1.Name = "Panel1"
-        Me.Label4.Name = "Label4" : Me.Label4.Text = "Label 4"
+        Me.Label4.Name = "Label4" : Me.Label4.Text = "Search By"
         Me.BtnHelp.Name = "BtnHelp" : Me.BtnHelp.Text = "Help"
         Me.Panel2.Name = "Panel2"
-        Me.lblInvalidPan.Name = "lblInvalidPan" : Me.lblInvalidPan.Text = "Invalid Pan"
+        Me.lblInvalidPan.Name = "lblInvalidPan" : Me.lblInvalidPan.Text = "Invalid Pan No. (0)"
         Me.TextBox3.Name = "TextBox3"
-        Me.lblUpdatePan.Name = "lblUpdatePan" : Me.lblUpdatePan.Text = "Update Pan"
-        Me.Label6.Name = "Label6" : Me.Label6.Text = "Label 6"
-        Me.lblpanupdatecount2.Name = "lblpanupdatecount2" : Me.lblpanupdatecount2.Text = "Panupdatecount 2"
+        Me.lblUpdatePan.Name = "lblUpdatePan" : Me.lblUpdatePan.Text = "(0)"
+        Me.Label6.Name = "Label6" : Me.Label6.Text = "Updated PAN"
+        Me.lblpanupdatecount2.Name = "lblpanupdatecount2" : Me.lblpanupdatecount2.Text = "PAN updated more than once"
         Me.TextBox6.Name = "TextBox6"
         Me.DGDeducteePan.Name = "DGDeducteePan"
         Me.DGUpdatePanGrid.Name = "DGUpdatePanGrid"
@@ -117,69 +118,52 @@ Partial Class frmPaninfo
         Me.RadPanel3.Name = "RadPanel3"
         Me.RadPanel4.Name = "RadPanel4"
         Me.btnRevert.Name = "btnRevert" : Me.btnRevert.Text = "Revert"
-        Dim y0 As Integer = 5
-        Me.btnGo.Location = New System.Drawing.Point(5, y0 + 0) : Me.btnGo.Size = New System.Drawing.Size(110, 24)
-        Me.Label2.Location = New System.Drawing.Point(121, y0 + 0) : Me.Label2.Size = New System.Drawing.Size(130, 21)
-        Me.GroupBox1.Location = New System.Drawing.Point(257, y0 + 0) : Me.GroupBox1.Size = New System.Drawing.Size(130, 24)
-        Me.GroupBox2.Location = New System.Drawing.Point(393, y0 + 0) : Me.GroupBox2.Size = New System.Drawing.Size(130, 24)
-        Me.btnClose.Location = New System.Drawing.Point(529, y0 + 0) : Me.btnClose.Size = New System.Drawing.Size(110, 24)
-        Me.btnSave.Location = New System.Drawing.Point(645, y0 + 0) : Me.btnSave.Size = New System.Drawing.Size(110, 24)
-        Me.btnModify.Location = New System.Drawing.Point(761, y0 + 0) : Me.btnModify.Size = New System.Drawing.Size(110, 24)
-        Me.TextBox4.Location = New System.Drawing.Point(5, y0 + 28) : Me.TextBox4.Size = New System.Drawing.Size(130, 21)
-        Me.Label3.Location = New System.Drawing.Point(141, y0 + 28) : Me.Label3.Size = New System.Drawing.Size(130, 21)
-        Me.ChkAll.Location = New System.Drawing.Point(277, y0 + 28) : Me.ChkAll.Size = New System.Drawing.Size(130, 21)
-        Me.btnClear.Location = New System.Drawing.Point(413, y0 + 28) : Me.btnClear.Size = New System.Drawing.Size(110, 24)
-        Me.txtSearch.Location = New System.Drawing.Point(529, y0 + 28) : Me.txtSearch.Size = New System.Drawing.Size(130, 21)
-        Me.cmbSearch.Location = New System.Drawing.Point(665, y0 + 28) : Me.cmbSearch.Size = New System.Drawing.Size(130, 21)
-        Me.Panel1.Location = New System.Drawing.Point(801, y0 + 28) : Me.Panel1.Size = New System.Drawing.Size(130, 24)
-        Me.Label4.Location = New System.Drawing.Point(5, y0 + 56) : Me.Label4.Size = New System.Drawing.Size(130, 21)
-        Me.BtnHelp.Location = New System.Drawing.Point(141, y0 + 56) : Me.BtnHelp.Size = New System.Drawing.Size(110, 24)
-        Me.Panel2.Location = New System.Drawing.Point(257, y0 + 56) : Me.Panel2.Size = New System.Drawing.Size(130, 24)
-        Me.lblInvalidPan.Location = New System.Drawing.Point(393, y0 + 56) : Me.lblInvalidPan.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox3.Location = New System.Drawing.Point(529, y0 + 56) : Me.TextBox3.Size = New System.Drawing.Size(130, 21)
-        Me.lblUpdatePan.Location = New System.Drawing.Point(665, y0 + 56) : Me.lblUpdatePan.Size = New System.Drawing.Size(130, 21)
-        Me.Label6.Location = New System.Drawing.Point(801, y0 + 56) : Me.Label6.Size = New System.Drawing.Size(130, 21)
-        Me.lblpanupdatecount2.Location = New System.Drawing.Point(5, y0 + 84) : Me.lblpanupdatecount2.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox6.Location = New System.Drawing.Point(141, y0 + 84) : Me.TextBox6.Size = New System.Drawing.Size(130, 21)
-        Me.DGDeducteePan.Location = New System.Drawing.Point(5, y0 + 109) : Me.DGDeducteePan.Size = New System.Drawing.Size(960, 180)
-        Me.DGUpdatePanGrid.Location = New System.Drawing.Point(5, y0 + 293) : Me.DGUpdatePanGrid.Size = New System.Drawing.Size(960, 180)
-        Me.RadPanel1.Location = New System.Drawing.Point(5, y0 + 477) : Me.RadPanel1.Size = New System.Drawing.Size(130, 24)
-        Me.RadPropertyGrid1.Location = New System.Drawing.Point(141, y0 + 477) : Me.RadPropertyGrid1.Size = New System.Drawing.Size(300, 150)
-        Me.RadPanel2.Location = New System.Drawing.Point(447, y0 + 477) : Me.RadPanel2.Size = New System.Drawing.Size(130, 24)
-        Me.RadPanel3.Location = New System.Drawing.Point(583, y0 + 477) : Me.RadPanel3.Size = New System.Drawing.Size(130, 24)
-        Me.RadPanel4.Location = New System.Drawing.Point(719, y0 + 477) : Me.RadPanel4.Size = New System.Drawing.Size(130, 24)
-        Me.btnRevert.Location = New System.Drawing.Point(855, y0 + 477) : Me.btnRevert.Size = New System.Drawing.Size(110, 24)
-        Me.Controls.Add(Me.btnGo)
-        Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.GroupBox2)
-        Me.Controls.Add(Me.btnClose)
-        Me.Controls.Add(Me.btnSave)
-        Me.Controls.Add(Me.btnModify)
-        Me.Controls.Add(Me.TextBox4)
-        Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.ChkAll)
-        Me.Controls.Add(Me.btnClear)
-        Me.Controls.Add(Me.txtSearch)
-        Me.Controls.Add(Me.cmbSearch)
-        Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.BtnHelp)
+        'Search bar on top (Go and Clear in Panel1, which the search choice moves beside the search box),
+        'the deductees' list, the file details on the right, and below the list GroupBox1 (new PAN and
+        'the buttons that Desablecontrol/Enabledcontrol switch) beside GroupBox2 (the deductee's rows).
+        Dim P = Function(x As Integer, y As Integer) New System.Drawing.Point(x, y)
+        Dim Z = Function(w As Integer, h As Integer) New System.Drawing.Size(w, h)
+        Me.RadPanel2.Location = P(0, 0) : Me.RadPanel2.Size = Z(1000, 34) : Me.RadPanel2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label4.Location = P(5, 7) : Me.Label4.Size = Z(65, 21)
+        Me.cmbSearch.Location = P(72, 6) : Me.cmbSearch.Size = Z(100, 21)
+        Me.txtSearch.Location = P(178, 6) : Me.txtSearch.Size = Z(160, 21)
+        Me.Panel1.Location = P(178, 3) : Me.Panel1.Size = Z(150, 28)
+        Me.btnGo.Location = P(2, 2) : Me.btnGo.Size = Z(70, 24)
+        Me.btnClear.Location = P(76, 2) : Me.btnClear.Size = Z(70, 24)
+        Me.TextBox3.Location = P(520, 6) : Me.TextBox3.Size = Z(20, 21) : Me.TextBox3.BackColor = System.Drawing.Color.Red
+        Me.lblInvalidPan.Location = P(544, 7) : Me.lblInvalidPan.Size = Z(130, 21)
+        Me.Label6.Location = P(680, 7) : Me.Label6.Size = Z(80, 21)
+        Me.lblUpdatePan.Location = P(762, 7) : Me.lblUpdatePan.Size = Z(40, 21)
+        Me.BtnHelp.Location = P(900, 5) : Me.BtnHelp.Size = Z(80, 24)
+        Me.RadPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label4, Me.cmbSearch, Me.txtSearch, Me.Panel1, Me.TextBox3, Me.lblInvalidPan, Me.Label6, Me.lblUpdatePan, Me.BtnHelp})
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnGo, Me.btnClear})
+        Me.Label2.Location = P(5, 38) : Me.Label2.Size = Z(200, 21)
+        Me.DGDeducteePan.Location = P(5, 60) : Me.DGDeducteePan.Size = Z(690, 250)
+        Me.RadPanel1.Location = P(700, 38) : Me.RadPanel1.Size = Z(295, 607)
+        Me.RadPropertyGrid1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RadPanel1.Controls.Add(Me.RadPropertyGrid1)
+        Me.RadPanel4.Location = P(5, 315) : Me.RadPanel4.Size = Z(690, 300)
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Left : Me.GroupBox1.Size = Z(300, 300)
+        Me.GroupBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RadPanel4.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox2, Me.GroupBox1})
+        Me.Label3.Location = P(10, 25) : Me.Label3.Size = Z(70, 21)
+        Me.TextBox4.Location = P(85, 25) : Me.TextBox4.Size = Z(130, 21)
+        Me.ChkAll.Location = P(85, 55) : Me.ChkAll.Size = Z(130, 21)
+        Me.btnModify.Location = P(10, 90) : Me.btnModify.Size = Z(90, 24)
+        Me.btnSave.Location = P(10, 90) : Me.btnSave.Size = Z(90, 24)
+        Me.btnClose.Location = P(106, 90) : Me.btnClose.Size = Z(90, 24)
+        Me.GroupBox1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label3, Me.TextBox4, Me.ChkAll, Me.btnModify, Me.btnSave, Me.btnClose})
+        Me.DGUpdatePanGrid.Location = P(5, 20) : Me.DGUpdatePanGrid.Size = Z(375, 240)
+        Me.DGUpdatePanGrid.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right Or System.Windows.Forms.AnchorStyles.Bottom
+        Me.GroupBox2.Controls.Add(Me.DGUpdatePanGrid)
+        Me.RadPanel3.Location = P(5, 617) : Me.RadPanel3.Size = Z(690, 30)
+        Me.btnRevert.Location = P(560, 3) : Me.btnRevert.Size = Z(110, 24)
+        Me.TextBox6.Location = P(5, 5) : Me.TextBox6.Size = Z(20, 21)
+        Me.lblpanupdatecount2.Location = P(30, 6) : Me.lblpanupdatecount2.Size = Z(220, 21)
+        Me.RadPanel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnRevert, Me.TextBox6, Me.lblpanupdatecount2})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadPanel1, Me.Label2, Me.DGDeducteePan, Me.RadPanel4, Me.RadPanel3, Me.RadPanel2})
+        Me.Panel2.Visible = False
         Me.Controls.Add(Me.Panel2)
-        Me.Controls.Add(Me.lblInvalidPan)
-        Me.Controls.Add(Me.TextBox3)
-        Me.Controls.Add(Me.lblUpdatePan)
-        Me.Controls.Add(Me.Label6)
-        Me.Controls.Add(Me.lblpanupdatecount2)
-        Me.Controls.Add(Me.TextBox6)
-        Me.Controls.Add(Me.DGDeducteePan)
-        Me.Controls.Add(Me.DGUpdatePanGrid)
-        Me.Controls.Add(Me.RadPanel1)
-        Me.Controls.Add(Me.RadPropertyGrid1)
-        Me.Controls.Add(Me.RadPanel2)
-        Me.Controls.Add(Me.RadPanel3)
-        Me.Controls.Add(Me.RadPanel4)
-        Me.Controls.Add(Me.btnRevert)
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1000, 650)
         Me.Name = "frmPaninfo"
