@@ -298,7 +298,7 @@ Public Class FTests
     End Sub
 
     ' Pension (job 64): the 26Q statement has no Annexure III, so the list says so; New opens the
-    ' pension screen (modal), where RAMESH KUMAR is picked and a pension of 300000 saved.
+    ' pension screen (modal), where RAM is typed, RAMESH KUMAR picked and a pension of 300000 saved.
     <Test>
     Public Sub Job64_PensionerAddedToTheCorrection()
         Dim revised As Form = OpenCorrection("PNEC64641A", "PENSION CO")
@@ -306,7 +306,7 @@ Public Class FTests
         Dim list As Form = DefaultForm("ShowPensioners")
         Assert.That(GridRows("ShowPensioners", "DgvEmpSalary"), [Is].EqualTo(0))
         Dim filled As Boolean = False
-        Dim refused As List(Of String) = Nothing
+        Dim refused As List(Of String) = Nothing, typed As List(Of String) = Nothing
         Dim watcher As New Timer With {.Interval = 200}
         AddHandler watcher.Tick, Sub()
                                      Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Name = "FrmPensionDetails2021Revised")
@@ -315,7 +315,13 @@ Public Class FTests
                                      Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
                                      ' Saving before a pensioner is picked is refused (one message, nothing stored).
                                      refused = Dialogs.Answer(Sub() c("Button1").PerformClick(), work:=Function(x) x Is f)
-                                     c("txtName").Text = "RAM"
+                                     typed = Dialogs.Answer(Sub()
+                                                                For Each ch As Char In "RAM"
+                                                                    GetType(Control).GetMethod("OnKeyDown", BF).Invoke(c("txtName"), New Object() {New KeyEventArgs(CType(AscW(ch), Keys))})
+                                                                    c("txtName").Text &= ch
+                                                                Next
+                                                            End Sub, work:=Function(x) x Is f)
+                                     If CType(c("lstviewDeductee"), ListView).Items.Count = 0 Then f.Close() : Return
                                      CType(c("lstviewDeductee"), ListView).Items(0).Selected = True
                                      f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing)
                                      c("TxtFld1a").Text = "300000"
@@ -328,6 +334,7 @@ Public Class FTests
         watcher.Start()
         CType(Member(list, "btnNew"), Object).PerformClick()
         watcher.Stop()
+        Assert.That(typed, [Is].Empty)
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC64641A'")
         Dim ramesh As String = ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPK1234F'")
         Assert.That(ClsDLDataManager.GetScalarValue("select fld1a from EmployeePensionDetailsRevised where Empid = '" & ramesh & "'"), [Is].EqualTo("300000"))

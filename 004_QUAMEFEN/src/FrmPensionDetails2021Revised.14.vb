@@ -407,7 +407,6 @@ Partial Public Class FrmPensionDetails2021Revised
         TxtFld10.Text = "0"
         TxtRebate.Text = "0"
         txtAftRebate.Text = "0"
-        txtName.Text = ""
     End Sub
 
 #End Region
