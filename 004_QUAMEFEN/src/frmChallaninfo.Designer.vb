@@ -125,7 +125,7 @@ Partial Class frmChallaninfo
     Friend WithEvents Panel3 As Telerik.WinControls.UI.RadGroupBox
 
     'The form's designer layout is not in the repository: every declared control is created here, named,
-    'labelled from its name and placed in the plainest way (tool bars docked, the rest in rows, scrolling).
+    'captioned with the field it stands for and placed in the container that the code addresses.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -237,18 +237,18 @@ Partial Class frmChallaninfo
         Me.Panel3 = New Telerik.WinControls.UI.RadGroupBox()
         Me.SuspendLayout()
         Me.btnGo.Name = "btnGo" : Me.btnGo.Text = "Go"
-        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Group Box 1"
-        Me.Label10.Name = "Label10" : Me.Label10.Text = "Label 10"
-        Me.Label9.Name = "Label9" : Me.Label9.Text = "Label 9"
-        Me.Label8.Name = "Label8" : Me.Label8.Text = "Label 8"
-        Me.Label7.Name = "Label7" : Me.Label7.Text = "Label 7"
-        Me.Label6.Name = "Label6" : Me.Label6.Text = "Label 6"
-        Me.Label5.Name = "Label5" : Me.Label5.Text = "Label 5"
-        Me.Label4.Name = "Label4" : Me.Label4.Text = "Label 4"
-        Me.Label3.Name = "Label3" : Me.Label3.Text = "Label 3"
-        Me.Label14.Name = "Label14" : Me.Label14.Text = "Label 14"
-        Me.Label13.Name = "Label13" : Me.Label13.Text = "Label 13"
-        Me.Label11.Name = "Label11" : Me.Label11.Text = "Label 11"
+        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Challan Details"
+        Me.Label10.Name = "Label10" : Me.Label10.Text = "Original"
+        Me.Label9.Name = "Label9" : Me.Label9.Text = "Book Entry"
+        Me.Label8.Name = "Label8" : Me.Label8.Text = "Section"
+        Me.Label7.Name = "Label7" : Me.Label7.Text = "Date of Deposit"
+        Me.Label6.Name = "Label6" : Me.Label6.Text = "BSR Code"
+        Me.Label5.Name = "Label5" : Me.Label5.Text = "Cheque/DD No."
+        Me.Label4.Name = "Label4" : Me.Label4.Text = "Challan No."
+        Me.Label3.Name = "Label3" : Me.Label3.Text = "Challan Serial No."
+        Me.Label14.Name = "Label14" : Me.Label14.Text = "Interest"
+        Me.Label13.Name = "Label13" : Me.Label13.Text = "Education Cess + SHEC"
+        Me.Label11.Name = "Label11" : Me.Label11.Text = "Corrected"
         Me.txtOthers.Name = "txtOthers"
         Me.txtEcessShac.Name = "txtEcessShac"
         Me.txtDateofDeposit.Name = "txtDateofDeposit"
@@ -259,6 +259,7 @@ Partial Class frmChallaninfo
         Me.txtChequeDDNo.Name = "txtChequeDDNo"
         Me.txtChallanno.Name = "txtChallanno"
         Me.cmbSearch.Name = "cmbSearch"
+        Me.cmbSearch.Items.Add("All") : Me.cmbSearch.Items.Add("Challan No.") : Me.cmbSearch.Items.Add("Cheque No.")
         Me.txtSearch.Name = "txtSearch"
         Me.btnClear.Name = "btnClear" : Me.btnClear.Text = "Clear"
         Me.txt6.Name = "txt6"
@@ -272,52 +273,52 @@ Partial Class frmChallaninfo
         Me.txt9.Name = "txt9"
         Me.txt8.Name = "txt8"
         Me.txt7.Name = "txt7"
-        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Group Box 2"
+        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Amounts"
         Me.btnClose.Name = "btnClose" : Me.btnClose.Text = "Close"
         Me.btnSave.Name = "btnSave" : Me.btnSave.Text = "Save"
         Me.btnModify.Name = "btnModify" : Me.btnModify.Text = "Modify"
-        Me.Label12.Name = "Label12" : Me.Label12.Text = "Label 12"
-        Me.Chkcorrectbook.Name = "Chkcorrectbook" : Me.Chkcorrectbook.Text = "Correctbook"
-        Me.Chksubbook.Name = "Chksubbook" : Me.Chksubbook.Text = "Subbook"
+        Me.Label12.Name = "Label12" : Me.Label12.Text = "Income Tax"
+        Me.Chkcorrectbook.Name = "Chkcorrectbook" : Me.Chkcorrectbook.Text = "Book Entry"
+        Me.Chksubbook.Name = "Chksubbook" : Me.Chksubbook.Text = "Book Entry"
         Me.txt12.Name = "txt12"
         Me.Panel1.Name = "Panel1"
         Me.txt14.Name = "txt14"
         Me.txt13.Name = "txt13"
         Me.txtOthers1.Name = "txtOthers1"
         Me.txtIntrest1.Name = "txtIntrest1"
-        Me.Label15.Name = "Label15" : Me.Label15.Text = "Label 15"
-        Me.Label16.Name = "Label16" : Me.Label16.Text = "Label 16"
+        Me.Label15.Name = "Label15" : Me.Label15.Text = "Others"
+        Me.Label16.Name = "Label16" : Me.Label16.Text = "Fee"
         Me.txt15.Name = "txt15"
         Me.txtSurchargeAmt.Name = "txtSurchargeAmt"
         Me.Surcharge.Name = "Surcharge" : Me.Surcharge.Text = "Surcharge"
         Me.txtSectionCode.Name = "txtSectionCode"
-        Me.Label22.Name = "Label22" : Me.Label22.Text = "Label 22"
+        Me.Label22.Name = "Label22" : Me.Label22.Text = "Unmatch Challan"
         Me.TextBox5.Name = "TextBox5"
-        Me.Label24.Name = "Label24" : Me.Label24.Text = "Label 24"
+        Me.Label24.Name = "Label24" : Me.Label24.Text = "Partial Challan"
         Me.TextBox3.Name = "TextBox3"
-        Me.Label25.Name = "Label25" : Me.Label25.Text = "Label 25"
+        Me.Label25.Name = "Label25" : Me.Label25.Text = "Update Challan"
         Me.TextBox4.Name = "TextBox4"
         Me.BtnHelp.Name = "BtnHelp" : Me.BtnHelp.Text = "Help"
         Me.Panel2.Name = "Panel2"
-        Me.Label26.Name = "Label26" : Me.Label26.Text = "Label 26"
-        Me.Label23.Name = "Label23" : Me.Label23.Text = "Label 23"
-        Me.Label28.Name = "Label28" : Me.Label28.Text = "Label 28"
-        Me.Label27.Name = "Label27" : Me.Label27.Text = "Label 27"
+        Me.Label26.Name = "Label26" : Me.Label26.Text = "Challan Amount"
+        Me.Label23.Name = "Label23" : Me.Label23.Text = "Total Tax Deposited (Deductees)"
+        Me.Label28.Name = "Label28" : Me.Label28.Text = "Interest + Others"
+        Me.Label27.Name = "Label27" : Me.Label27.Text = "Balance"
         Me.TextBox9.Name = "TextBox9"
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox6.Name = "TextBox6"
         Me.txtFee10.Name = "txtFee10"
         Me.txtFees.Name = "txtFees"
-        Me.Label29.Name = "Label29" : Me.Label29.Text = "Label 29"
+        Me.Label29.Name = "Label29" : Me.Label29.Text = "Total Amount"
         Me.CmbCorr_MinorHead.Name = "CmbCorr_MinorHead"
         Me.CmbSub_minorhead.Name = "CmbSub_minorhead"
-        Me.Label30.Name = "Label30" : Me.Label30.Text = "Label 30"
-        Me.RadGroupBox1.Name = "RadGroupBox1" : Me.RadGroupBox1.Text = "Group Box 1"
+        Me.Label30.Name = "Label30" : Me.Label30.Text = "Interest (allocated)"
+        Me.RadGroupBox1.Name = "RadGroupBox1" : Me.RadGroupBox1.Text = "Challan Amount"
         Me.RadPanel1.Name = "RadPanel1"
         Me.RadPropertyGrid1.Name = "RadPropertyGrid1"
         Me.RadPanel2.Name = "RadPanel2"
-        Me.RadLabel1.Name = "RadLabel1" : Me.RadLabel1.Text = "Label 1"
+        Me.RadLabel1.Name = "RadLabel1" : Me.RadLabel1.Text = "Others (allocated)"
         Me.RadPanel3.Name = "RadPanel3"
         Me.DGChallan.Name = "DGChallan"
         Me.RadLabel14.Name = "RadLabel14" : Me.RadLabel14.Text = "Label 14"
@@ -330,231 +331,129 @@ Partial Class frmChallaninfo
         Me.RadLabel11.Name = "RadLabel11" : Me.RadLabel11.Text = "Label 11"
         Me.RadLabel12.Name = "RadLabel12" : Me.RadLabel12.Text = "Label 12"
         Me.RadLabel13.Name = "RadLabel13" : Me.RadLabel13.Text = "Label 13"
-        Me.RadLabel4.Name = "RadLabel4" : Me.RadLabel4.Text = "Label 4"
-        Me.RadLabel5.Name = "RadLabel5" : Me.RadLabel5.Text = "Label 5"
-        Me.RadLabel6.Name = "RadLabel6" : Me.RadLabel6.Text = "Label 6"
-        Me.RadLabel7.Name = "RadLabel7" : Me.RadLabel7.Text = "Label 7"
-        Me.RadLabel8.Name = "RadLabel8" : Me.RadLabel8.Text = "Label 8"
-        Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = "Label 2"
-        Me.RadLabel3.Name = "RadLabel3" : Me.RadLabel3.Text = "Label 3"
+        Me.RadLabel4.Name = "RadLabel4" : Me.RadLabel4.Text = "Original"
+        Me.RadLabel5.Name = "RadLabel5" : Me.RadLabel5.Text = "Corrected"
+        Me.RadLabel6.Name = "RadLabel6" : Me.RadLabel6.Text = "Search By"
+        Me.RadLabel7.Name = "RadLabel7" : Me.RadLabel7.Text = "Challans"
+        Me.RadLabel8.Name = "RadLabel8" : Me.RadLabel8.Text = "Minor Head"
+        Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = "Original"
+        Me.RadLabel3.Name = "RadLabel3" : Me.RadLabel3.Text = "Corrected"
         Me.RadGroupBox3.Name = "RadGroupBox3" : Me.RadGroupBox3.Text = "Group Box 3"
         Me.RadGroupBox2.Name = "RadGroupBox2" : Me.RadGroupBox2.Text = "Group Box 2"
-        Me.RadLabel19.Name = "RadLabel19" : Me.RadLabel19.Text = "Label 19"
+        Me.RadLabel19.Name = "RadLabel19" : Me.RadLabel19.Text = "Overbooked Challan"
         Me.RadTextBox1.Name = "RadTextBox1"
-        Me.Panel3.Name = "Panel3" : Me.Panel3.Text = "Panel 3"
-        Dim y0 As Integer = 5
-        Me.btnGo.Location = New System.Drawing.Point(5, y0 + 0) : Me.btnGo.Size = New System.Drawing.Size(110, 24)
-        Me.GroupBox1.Location = New System.Drawing.Point(121, y0 + 0) : Me.GroupBox1.Size = New System.Drawing.Size(130, 24)
-        Me.Label10.Location = New System.Drawing.Point(257, y0 + 0) : Me.Label10.Size = New System.Drawing.Size(130, 21)
-        Me.Label9.Location = New System.Drawing.Point(393, y0 + 0) : Me.Label9.Size = New System.Drawing.Size(130, 21)
-        Me.Label8.Location = New System.Drawing.Point(529, y0 + 0) : Me.Label8.Size = New System.Drawing.Size(130, 21)
-        Me.Label7.Location = New System.Drawing.Point(665, y0 + 0) : Me.Label7.Size = New System.Drawing.Size(130, 21)
-        Me.Label6.Location = New System.Drawing.Point(801, y0 + 0) : Me.Label6.Size = New System.Drawing.Size(130, 21)
-        Me.Label5.Location = New System.Drawing.Point(5, y0 + 28) : Me.Label5.Size = New System.Drawing.Size(130, 21)
-        Me.Label4.Location = New System.Drawing.Point(141, y0 + 28) : Me.Label4.Size = New System.Drawing.Size(130, 21)
-        Me.Label3.Location = New System.Drawing.Point(277, y0 + 28) : Me.Label3.Size = New System.Drawing.Size(130, 21)
-        Me.Label14.Location = New System.Drawing.Point(413, y0 + 28) : Me.Label14.Size = New System.Drawing.Size(130, 21)
-        Me.Label13.Location = New System.Drawing.Point(549, y0 + 28) : Me.Label13.Size = New System.Drawing.Size(130, 21)
-        Me.Label11.Location = New System.Drawing.Point(685, y0 + 28) : Me.Label11.Size = New System.Drawing.Size(130, 21)
-        Me.txtOthers.Location = New System.Drawing.Point(821, y0 + 28) : Me.txtOthers.Size = New System.Drawing.Size(130, 21)
-        Me.txtEcessShac.Location = New System.Drawing.Point(5, y0 + 53) : Me.txtEcessShac.Size = New System.Drawing.Size(130, 21)
-        Me.txtDateofDeposit.Location = New System.Drawing.Point(141, y0 + 53) : Me.txtDateofDeposit.Size = New System.Drawing.Size(130, 21)
-        Me.txtBSRCode.Location = New System.Drawing.Point(277, y0 + 53) : Me.txtBSRCode.Size = New System.Drawing.Size(130, 21)
-        Me.txtTotalAmount.Location = New System.Drawing.Point(413, y0 + 53) : Me.txtTotalAmount.Size = New System.Drawing.Size(130, 21)
-        Me.txtInstrest.Location = New System.Drawing.Point(549, y0 + 53) : Me.txtInstrest.Size = New System.Drawing.Size(130, 21)
-        Me.txtTdsAmount.Location = New System.Drawing.Point(685, y0 + 53) : Me.txtTdsAmount.Size = New System.Drawing.Size(130, 21)
-        Me.txtChequeDDNo.Location = New System.Drawing.Point(821, y0 + 53) : Me.txtChequeDDNo.Size = New System.Drawing.Size(130, 21)
-        Me.txtChallanno.Location = New System.Drawing.Point(5, y0 + 78) : Me.txtChallanno.Size = New System.Drawing.Size(130, 21)
-        Me.cmbSearch.Location = New System.Drawing.Point(141, y0 + 78) : Me.cmbSearch.Size = New System.Drawing.Size(130, 21)
-        Me.txtSearch.Location = New System.Drawing.Point(277, y0 + 78) : Me.txtSearch.Size = New System.Drawing.Size(130, 21)
-        Me.btnClear.Location = New System.Drawing.Point(413, y0 + 78) : Me.btnClear.Size = New System.Drawing.Size(110, 24)
-        Me.txt6.Location = New System.Drawing.Point(529, y0 + 78) : Me.txt6.Size = New System.Drawing.Size(130, 21)
-        Me.txt5.Location = New System.Drawing.Point(665, y0 + 78) : Me.txt5.Size = New System.Drawing.Size(130, 21)
-        Me.txt4.Location = New System.Drawing.Point(801, y0 + 78) : Me.txt4.Size = New System.Drawing.Size(130, 21)
-        Me.txt3.Location = New System.Drawing.Point(5, y0 + 106) : Me.txt3.Size = New System.Drawing.Size(130, 21)
-        Me.txt2.Location = New System.Drawing.Point(141, y0 + 106) : Me.txt2.Size = New System.Drawing.Size(130, 21)
-        Me.txt1.Location = New System.Drawing.Point(277, y0 + 106) : Me.txt1.Size = New System.Drawing.Size(130, 21)
-        Me.txt11.Location = New System.Drawing.Point(413, y0 + 106) : Me.txt11.Size = New System.Drawing.Size(130, 21)
-        Me.txt10.Location = New System.Drawing.Point(549, y0 + 106) : Me.txt10.Size = New System.Drawing.Size(130, 21)
-        Me.txt9.Location = New System.Drawing.Point(685, y0 + 106) : Me.txt9.Size = New System.Drawing.Size(130, 21)
-        Me.txt8.Location = New System.Drawing.Point(821, y0 + 106) : Me.txt8.Size = New System.Drawing.Size(130, 21)
-        Me.txt7.Location = New System.Drawing.Point(5, y0 + 131) : Me.txt7.Size = New System.Drawing.Size(130, 21)
-        Me.GroupBox2.Location = New System.Drawing.Point(141, y0 + 131) : Me.GroupBox2.Size = New System.Drawing.Size(130, 24)
-        Me.btnClose.Location = New System.Drawing.Point(277, y0 + 131) : Me.btnClose.Size = New System.Drawing.Size(110, 24)
-        Me.btnSave.Location = New System.Drawing.Point(393, y0 + 131) : Me.btnSave.Size = New System.Drawing.Size(110, 24)
-        Me.btnModify.Location = New System.Drawing.Point(509, y0 + 131) : Me.btnModify.Size = New System.Drawing.Size(110, 24)
-        Me.Label12.Location = New System.Drawing.Point(625, y0 + 131) : Me.Label12.Size = New System.Drawing.Size(130, 21)
-        Me.Chkcorrectbook.Location = New System.Drawing.Point(761, y0 + 131) : Me.Chkcorrectbook.Size = New System.Drawing.Size(130, 21)
-        Me.Chksubbook.Location = New System.Drawing.Point(5, y0 + 159) : Me.Chksubbook.Size = New System.Drawing.Size(130, 21)
-        Me.txt12.Location = New System.Drawing.Point(141, y0 + 159) : Me.txt12.Size = New System.Drawing.Size(130, 21)
-        Me.Panel1.Location = New System.Drawing.Point(277, y0 + 159) : Me.Panel1.Size = New System.Drawing.Size(130, 24)
-        Me.txt14.Location = New System.Drawing.Point(413, y0 + 159) : Me.txt14.Size = New System.Drawing.Size(130, 21)
-        Me.txt13.Location = New System.Drawing.Point(549, y0 + 159) : Me.txt13.Size = New System.Drawing.Size(130, 21)
-        Me.txtOthers1.Location = New System.Drawing.Point(685, y0 + 159) : Me.txtOthers1.Size = New System.Drawing.Size(130, 21)
-        Me.txtIntrest1.Location = New System.Drawing.Point(821, y0 + 159) : Me.txtIntrest1.Size = New System.Drawing.Size(130, 21)
-        Me.Label15.Location = New System.Drawing.Point(5, y0 + 187) : Me.Label15.Size = New System.Drawing.Size(130, 21)
-        Me.Label16.Location = New System.Drawing.Point(141, y0 + 187) : Me.Label16.Size = New System.Drawing.Size(130, 21)
-        Me.txt15.Location = New System.Drawing.Point(277, y0 + 187) : Me.txt15.Size = New System.Drawing.Size(130, 21)
-        Me.txtSurchargeAmt.Location = New System.Drawing.Point(413, y0 + 187) : Me.txtSurchargeAmt.Size = New System.Drawing.Size(130, 21)
-        Me.Surcharge.Location = New System.Drawing.Point(549, y0 + 187) : Me.Surcharge.Size = New System.Drawing.Size(130, 21)
-        Me.txtSectionCode.Location = New System.Drawing.Point(685, y0 + 187) : Me.txtSectionCode.Size = New System.Drawing.Size(130, 21)
-        Me.Label22.Location = New System.Drawing.Point(821, y0 + 187) : Me.Label22.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox5.Location = New System.Drawing.Point(5, y0 + 212) : Me.TextBox5.Size = New System.Drawing.Size(130, 21)
-        Me.Label24.Location = New System.Drawing.Point(141, y0 + 212) : Me.Label24.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox3.Location = New System.Drawing.Point(277, y0 + 212) : Me.TextBox3.Size = New System.Drawing.Size(130, 21)
-        Me.Label25.Location = New System.Drawing.Point(413, y0 + 212) : Me.Label25.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox4.Location = New System.Drawing.Point(549, y0 + 212) : Me.TextBox4.Size = New System.Drawing.Size(130, 21)
-        Me.BtnHelp.Location = New System.Drawing.Point(685, y0 + 212) : Me.BtnHelp.Size = New System.Drawing.Size(110, 24)
-        Me.Panel2.Location = New System.Drawing.Point(801, y0 + 212) : Me.Panel2.Size = New System.Drawing.Size(130, 24)
-        Me.Label26.Location = New System.Drawing.Point(5, y0 + 240) : Me.Label26.Size = New System.Drawing.Size(130, 21)
-        Me.Label23.Location = New System.Drawing.Point(141, y0 + 240) : Me.Label23.Size = New System.Drawing.Size(130, 21)
-        Me.Label28.Location = New System.Drawing.Point(277, y0 + 240) : Me.Label28.Size = New System.Drawing.Size(130, 21)
-        Me.Label27.Location = New System.Drawing.Point(413, y0 + 240) : Me.Label27.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox9.Location = New System.Drawing.Point(549, y0 + 240) : Me.TextBox9.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox8.Location = New System.Drawing.Point(685, y0 + 240) : Me.TextBox8.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox7.Location = New System.Drawing.Point(821, y0 + 240) : Me.TextBox7.Size = New System.Drawing.Size(130, 21)
-        Me.TextBox6.Location = New System.Drawing.Point(5, y0 + 265) : Me.TextBox6.Size = New System.Drawing.Size(130, 21)
-        Me.txtFee10.Location = New System.Drawing.Point(141, y0 + 265) : Me.txtFee10.Size = New System.Drawing.Size(130, 21)
-        Me.txtFees.Location = New System.Drawing.Point(277, y0 + 265) : Me.txtFees.Size = New System.Drawing.Size(130, 21)
-        Me.Label29.Location = New System.Drawing.Point(413, y0 + 265) : Me.Label29.Size = New System.Drawing.Size(130, 21)
-        Me.CmbCorr_MinorHead.Location = New System.Drawing.Point(549, y0 + 265) : Me.CmbCorr_MinorHead.Size = New System.Drawing.Size(130, 21)
-        Me.CmbSub_minorhead.Location = New System.Drawing.Point(685, y0 + 265) : Me.CmbSub_minorhead.Size = New System.Drawing.Size(130, 21)
-        Me.Label30.Location = New System.Drawing.Point(821, y0 + 265) : Me.Label30.Size = New System.Drawing.Size(130, 21)
-        Me.RadGroupBox1.Location = New System.Drawing.Point(5, y0 + 290) : Me.RadGroupBox1.Size = New System.Drawing.Size(130, 24)
-        Me.RadPanel1.Location = New System.Drawing.Point(141, y0 + 290) : Me.RadPanel1.Size = New System.Drawing.Size(130, 24)
-        Me.RadPropertyGrid1.Location = New System.Drawing.Point(277, y0 + 290) : Me.RadPropertyGrid1.Size = New System.Drawing.Size(300, 150)
-        Me.RadPanel2.Location = New System.Drawing.Point(583, y0 + 290) : Me.RadPanel2.Size = New System.Drawing.Size(130, 24)
-        Me.RadLabel1.Location = New System.Drawing.Point(719, y0 + 290) : Me.RadLabel1.Size = New System.Drawing.Size(130, 21)
-        Me.RadPanel3.Location = New System.Drawing.Point(855, y0 + 290) : Me.RadPanel3.Size = New System.Drawing.Size(130, 24)
-        Me.DGChallan.Location = New System.Drawing.Point(5, y0 + 444) : Me.DGChallan.Size = New System.Drawing.Size(960, 180)
-        Me.RadLabel14.Location = New System.Drawing.Point(5, y0 + 628) : Me.RadLabel14.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel15.Location = New System.Drawing.Point(141, y0 + 628) : Me.RadLabel15.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel16.Location = New System.Drawing.Point(277, y0 + 628) : Me.RadLabel16.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel17.Location = New System.Drawing.Point(413, y0 + 628) : Me.RadLabel17.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel18.Location = New System.Drawing.Point(549, y0 + 628) : Me.RadLabel18.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel9.Location = New System.Drawing.Point(685, y0 + 628) : Me.RadLabel9.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel10.Location = New System.Drawing.Point(821, y0 + 628) : Me.RadLabel10.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel11.Location = New System.Drawing.Point(5, y0 + 653) : Me.RadLabel11.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel12.Location = New System.Drawing.Point(141, y0 + 653) : Me.RadLabel12.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel13.Location = New System.Drawing.Point(277, y0 + 653) : Me.RadLabel13.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel4.Location = New System.Drawing.Point(413, y0 + 653) : Me.RadLabel4.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel5.Location = New System.Drawing.Point(549, y0 + 653) : Me.RadLabel5.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel6.Location = New System.Drawing.Point(685, y0 + 653) : Me.RadLabel6.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel7.Location = New System.Drawing.Point(821, y0 + 653) : Me.RadLabel7.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel8.Location = New System.Drawing.Point(5, y0 + 678) : Me.RadLabel8.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel2.Location = New System.Drawing.Point(141, y0 + 678) : Me.RadLabel2.Size = New System.Drawing.Size(130, 21)
-        Me.RadLabel3.Location = New System.Drawing.Point(277, y0 + 678) : Me.RadLabel3.Size = New System.Drawing.Size(130, 21)
-        Me.RadGroupBox3.Location = New System.Drawing.Point(413, y0 + 678) : Me.RadGroupBox3.Size = New System.Drawing.Size(130, 24)
-        Me.RadGroupBox2.Location = New System.Drawing.Point(549, y0 + 678) : Me.RadGroupBox2.Size = New System.Drawing.Size(130, 24)
-        Me.RadLabel19.Location = New System.Drawing.Point(685, y0 + 678) : Me.RadLabel19.Size = New System.Drawing.Size(130, 21)
-        Me.RadTextBox1.Location = New System.Drawing.Point(821, y0 + 678) : Me.RadTextBox1.Size = New System.Drawing.Size(130, 21)
-        Me.Panel3.Location = New System.Drawing.Point(5, y0 + 706) : Me.Panel3.Size = New System.Drawing.Size(130, 24)
-        Me.Controls.Add(Me.btnGo)
-        Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.Label10)
-        Me.Controls.Add(Me.Label9)
-        Me.Controls.Add(Me.Label8)
-        Me.Controls.Add(Me.Label7)
-        Me.Controls.Add(Me.Label6)
-        Me.Controls.Add(Me.Label5)
-        Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.Label14)
-        Me.Controls.Add(Me.Label13)
-        Me.Controls.Add(Me.Label11)
-        Me.Controls.Add(Me.txtOthers)
-        Me.Controls.Add(Me.txtEcessShac)
-        Me.Controls.Add(Me.txtDateofDeposit)
-        Me.Controls.Add(Me.txtBSRCode)
-        Me.Controls.Add(Me.txtTotalAmount)
-        Me.Controls.Add(Me.txtInstrest)
-        Me.Controls.Add(Me.txtTdsAmount)
-        Me.Controls.Add(Me.txtChequeDDNo)
-        Me.Controls.Add(Me.txtChallanno)
-        Me.Controls.Add(Me.cmbSearch)
-        Me.Controls.Add(Me.txtSearch)
-        Me.Controls.Add(Me.btnClear)
-        Me.Controls.Add(Me.txt6)
-        Me.Controls.Add(Me.txt5)
-        Me.Controls.Add(Me.txt4)
-        Me.Controls.Add(Me.txt3)
-        Me.Controls.Add(Me.txt2)
-        Me.Controls.Add(Me.txt1)
-        Me.Controls.Add(Me.txt11)
-        Me.Controls.Add(Me.txt10)
-        Me.Controls.Add(Me.txt9)
-        Me.Controls.Add(Me.txt8)
-        Me.Controls.Add(Me.txt7)
-        Me.Controls.Add(Me.GroupBox2)
-        Me.Controls.Add(Me.btnClose)
-        Me.Controls.Add(Me.btnSave)
-        Me.Controls.Add(Me.btnModify)
-        Me.Controls.Add(Me.Label12)
-        Me.Controls.Add(Me.Chkcorrectbook)
-        Me.Controls.Add(Me.Chksubbook)
-        Me.Controls.Add(Me.txt12)
-        Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.txt14)
-        Me.Controls.Add(Me.txt13)
-        Me.Controls.Add(Me.txtOthers1)
-        Me.Controls.Add(Me.txtIntrest1)
-        Me.Controls.Add(Me.Label15)
-        Me.Controls.Add(Me.Label16)
-        Me.Controls.Add(Me.txt15)
-        Me.Controls.Add(Me.txtSurchargeAmt)
-        Me.Controls.Add(Me.Surcharge)
-        Me.Controls.Add(Me.txtSectionCode)
-        Me.Controls.Add(Me.Label22)
-        Me.Controls.Add(Me.TextBox5)
-        Me.Controls.Add(Me.Label24)
-        Me.Controls.Add(Me.TextBox3)
-        Me.Controls.Add(Me.Label25)
-        Me.Controls.Add(Me.TextBox4)
-        Me.Controls.Add(Me.BtnHelp)
-        Me.Controls.Add(Me.Panel2)
-        Me.Controls.Add(Me.Label26)
-        Me.Controls.Add(Me.Label23)
-        Me.Controls.Add(Me.Label28)
-        Me.Controls.Add(Me.Label27)
-        Me.Controls.Add(Me.TextBox9)
-        Me.Controls.Add(Me.TextBox8)
-        Me.Controls.Add(Me.TextBox7)
-        Me.Controls.Add(Me.TextBox6)
-        Me.Controls.Add(Me.txtFee10)
-        Me.Controls.Add(Me.txtFees)
-        Me.Controls.Add(Me.Label29)
-        Me.Controls.Add(Me.CmbCorr_MinorHead)
-        Me.Controls.Add(Me.CmbSub_minorhead)
-        Me.Controls.Add(Me.Label30)
-        Me.Controls.Add(Me.RadGroupBox1)
-        Me.Controls.Add(Me.RadPanel1)
-        Me.Controls.Add(Me.RadPropertyGrid1)
-        Me.Controls.Add(Me.RadPanel2)
-        Me.Controls.Add(Me.RadLabel1)
-        Me.Controls.Add(Me.RadPanel3)
-        Me.Controls.Add(Me.DGChallan)
-        Me.Controls.Add(Me.RadLabel14)
-        Me.Controls.Add(Me.RadLabel15)
-        Me.Controls.Add(Me.RadLabel16)
-        Me.Controls.Add(Me.RadLabel17)
-        Me.Controls.Add(Me.RadLabel18)
-        Me.Controls.Add(Me.RadLabel9)
-        Me.Controls.Add(Me.RadLabel10)
-        Me.Controls.Add(Me.RadLabel11)
-        Me.Controls.Add(Me.RadLabel12)
-        Me.Controls.Add(Me.RadLabel13)
-        Me.Controls.Add(Me.RadLabel4)
-        Me.Controls.Add(Me.RadLabel5)
-        Me.Controls.Add(Me.RadLabel6)
-        Me.Controls.Add(Me.RadLabel7)
-        Me.Controls.Add(Me.RadLabel8)
-        Me.Controls.Add(Me.RadLabel2)
-        Me.Controls.Add(Me.RadLabel3)
-        Me.Controls.Add(Me.RadGroupBox3)
-        Me.Controls.Add(Me.RadGroupBox2)
-        Me.Controls.Add(Me.RadLabel19)
-        Me.Controls.Add(Me.RadTextBox1)
-        Me.Controls.Add(Me.Panel3)
+        Me.Panel3.Name = "Panel3" : Me.Panel3.Text = "Minor Head"
+        'Search bar on top (Go and Clear in Panel1, which the search choice moves beside the search box),
+        'the challans, then GroupBox1 (the challan's particulars), GroupBox2 (its amounts) and Panel3 (minor
+        'head), each row a caption, the original (txt1..txt15, read-only) and the corrected box; the counts
+        'and the challan amount summary beside them.
+        Dim P = Function(x As Integer, y As Integer) New System.Drawing.Point(x, y)
+        Dim Z = Function(w As Integer, h As Integer) New System.Drawing.Size(w, h)
+        Me.RadPanel2.Location = P(0, 0) : Me.RadPanel2.Size = Z(1000, 34)
+        Me.RadLabel6.Location = P(5, 7) : Me.RadLabel6.Size = Z(65, 21)
+        Me.cmbSearch.Location = P(72, 6) : Me.cmbSearch.Size = Z(110, 21)
+        Me.txtSearch.Location = P(188, 6) : Me.txtSearch.Size = Z(140, 21)
+        Me.Panel1.Location = P(188, 3) : Me.Panel1.Size = Z(150, 28)
+        Me.btnGo.Location = P(2, 2) : Me.btnGo.Size = Z(70, 24)
+        Me.btnClear.Location = P(76, 2) : Me.btnClear.Size = Z(70, 24)
+        Me.Panel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnGo, Me.btnClear})
+        Me.btnModify.Location = P(600, 5) : Me.btnModify.Size = Z(90, 24)
+        Me.btnSave.Location = P(600, 5) : Me.btnSave.Size = Z(90, 24)
+        Me.btnClose.Location = P(696, 5) : Me.btnClose.Size = Z(90, 24)
+        Me.BtnHelp.Location = P(792, 5) : Me.BtnHelp.Size = Z(90, 24)
+        Me.RadPanel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadLabel6, Me.cmbSearch, Me.txtSearch, Me.Panel1, Me.btnModify, Me.btnSave, Me.btnClose, Me.BtnHelp})
+        Me.RadLabel7.Location = P(5, 38) : Me.RadLabel7.Size = Z(200, 21)
+        Me.DGChallan.Location = P(5, 60) : Me.DGChallan.Size = Z(690, 200)
+        Me.RadPanel1.Location = P(700, 38) : Me.RadPanel1.Size = Z(295, 160)
+        Me.RadPropertyGrid1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RadPanel1.Controls.Add(Me.RadPropertyGrid1)
+        Me.GroupBox1.Location = P(5, 265) : Me.GroupBox1.Size = Z(390, 220)
+        Me.Label10.Location = P(150, 14) : Me.Label10.Size = Z(110, 18)
+        Me.Label11.Location = P(270, 14) : Me.Label11.Size = Z(110, 18)
+        Me.Label3.Location = P(8, 34) : Me.Label3.Size = Z(140, 21)
+        Me.txt1.Location = P(150, 34) : Me.txt1.Size = Z(110, 21)
+        Me.txt12.Location = P(270, 34) : Me.txt12.Size = Z(110, 21)
+        Me.Label4.Location = P(8, 60) : Me.Label4.Size = Z(140, 21)
+        Me.txt2.Location = P(150, 60) : Me.txt2.Size = Z(110, 21)
+        Me.txtChallanno.Location = P(270, 60) : Me.txtChallanno.Size = Z(110, 21)
+        Me.Label5.Location = P(8, 86) : Me.Label5.Size = Z(140, 21)
+        Me.txt3.Location = P(150, 86) : Me.txt3.Size = Z(110, 21)
+        Me.txtChequeDDNo.Location = P(270, 86) : Me.txtChequeDDNo.Size = Z(110, 21)
+        Me.Label6.Location = P(8, 112) : Me.Label6.Size = Z(140, 21)
+        Me.txt8.Location = P(150, 112) : Me.txt8.Size = Z(110, 21)
+        Me.txtBSRCode.Location = P(270, 112) : Me.txtBSRCode.Size = Z(110, 21)
+        Me.Label7.Location = P(8, 138) : Me.Label7.Size = Z(140, 21)
+        Me.txt9.Location = P(150, 138) : Me.txt9.Size = Z(110, 21)
+        Me.txtDateofDeposit.Location = P(270, 138) : Me.txtDateofDeposit.Size = Z(110, 21)
+        Me.Label8.Location = P(8, 164) : Me.Label8.Size = Z(140, 21)
+        Me.txt7.Location = P(150, 164) : Me.txt7.Size = Z(110, 21)
+        Me.txtSectionCode.Location = P(270, 164) : Me.txtSectionCode.Size = Z(110, 21)
+        Me.Label9.Location = P(8, 190) : Me.Label9.Size = Z(140, 21)
+        Me.Chksubbook.Location = P(150, 190) : Me.Chksubbook.Size = Z(110, 21)
+        Me.Chkcorrectbook.Location = P(270, 190) : Me.Chkcorrectbook.Size = Z(110, 21)
+        Me.GroupBox1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label10, Me.Label11, Me.Label3, Me.txt1, Me.txt12, Me.Label4, Me.txt2, Me.txtChallanno, Me.Label5, Me.txt3, Me.txtChequeDDNo, Me.Label6, Me.txt8, Me.txtBSRCode, Me.Label7, Me.txt9, Me.txtDateofDeposit, Me.Label8, Me.txt7, Me.txtSectionCode, Me.Label9, Me.Chksubbook, Me.Chkcorrectbook})
+        Me.Panel3.Location = P(5, 489) : Me.Panel3.Size = Z(390, 64)
+        Me.RadLabel4.Location = P(150, 14) : Me.RadLabel4.Size = Z(110, 18)
+        Me.RadLabel5.Location = P(270, 14) : Me.RadLabel5.Size = Z(110, 18)
+        Me.RadLabel8.Location = P(8, 34) : Me.RadLabel8.Size = Z(140, 21)
+        Me.CmbSub_minorhead.Location = P(150, 34) : Me.CmbSub_minorhead.Size = Z(110, 21)
+        Me.CmbCorr_MinorHead.Location = P(270, 34) : Me.CmbCorr_MinorHead.Size = Z(110, 21)
+        Me.Panel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadLabel4, Me.RadLabel5, Me.RadLabel8, Me.CmbSub_minorhead, Me.CmbCorr_MinorHead})
+        Me.GroupBox2.Location = P(400, 265) : Me.GroupBox2.Size = Z(390, 272)
+        Me.RadLabel2.Location = P(150, 14) : Me.RadLabel2.Size = Z(110, 18)
+        Me.RadLabel3.Location = P(270, 14) : Me.RadLabel3.Size = Z(110, 18)
+        Me.Label12.Location = P(8, 34) : Me.Label12.Size = Z(140, 21)
+        Me.txt4.Location = P(150, 34) : Me.txt4.Size = Z(110, 21)
+        Me.txtTdsAmount.Location = P(270, 34) : Me.txtTdsAmount.Size = Z(110, 21)
+        Me.Surcharge.Location = P(8, 60) : Me.Surcharge.Size = Z(140, 21)
+        Me.txt15.Location = P(150, 60) : Me.txt15.Size = Z(110, 21)
+        Me.txtSurchargeAmt.Location = P(270, 60) : Me.txtSurchargeAmt.Size = Z(110, 21)
+        Me.Label13.Location = P(8, 86) : Me.Label13.Size = Z(140, 21)
+        Me.txt10.Location = P(150, 86) : Me.txt10.Size = Z(110, 21)
+        Me.txtEcessShac.Location = P(270, 86) : Me.txtEcessShac.Size = Z(110, 21)
+        Me.Label14.Location = P(8, 112) : Me.Label14.Size = Z(140, 21)
+        Me.txt5.Location = P(150, 112) : Me.txt5.Size = Z(110, 21)
+        Me.txtInstrest.Location = P(270, 112) : Me.txtInstrest.Size = Z(110, 21)
+        Me.Label15.Location = P(8, 138) : Me.Label15.Size = Z(140, 21)
+        Me.txt11.Location = P(150, 138) : Me.txt11.Size = Z(110, 21)
+        Me.txtOthers.Location = P(270, 138) : Me.txtOthers.Size = Z(110, 21)
+        Me.Label16.Location = P(8, 164) : Me.Label16.Size = Z(140, 21)
+        Me.txtFee10.Location = P(150, 164) : Me.txtFee10.Size = Z(110, 21)
+        Me.txtFees.Location = P(270, 164) : Me.txtFees.Size = Z(110, 21)
+        Me.Label29.Location = P(8, 190) : Me.Label29.Size = Z(140, 21)
+        Me.txt6.Location = P(150, 190) : Me.txt6.Size = Z(110, 21)
+        Me.txtTotalAmount.Location = P(270, 190) : Me.txtTotalAmount.Size = Z(110, 21)
+        Me.Label30.Location = P(8, 216) : Me.Label30.Size = Z(140, 21)
+        Me.txt13.Location = P(150, 216) : Me.txt13.Size = Z(110, 21)
+        Me.txtIntrest1.Location = P(270, 216) : Me.txtIntrest1.Size = Z(110, 21)
+        Me.RadLabel1.Location = P(8, 242) : Me.RadLabel1.Size = Z(140, 21)
+        Me.txt14.Location = P(150, 242) : Me.txt14.Size = Z(110, 21)
+        Me.txtOthers1.Location = P(270, 242) : Me.txtOthers1.Size = Z(110, 21)
+        Me.GroupBox2.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadLabel2, Me.RadLabel3, Me.Label12, Me.txt4, Me.txtTdsAmount, Me.Surcharge, Me.txt15, Me.txtSurchargeAmt, Me.Label13, Me.txt10, Me.txtEcessShac, Me.Label14, Me.txt5, Me.txtInstrest, Me.Label15, Me.txt11, Me.txtOthers, Me.Label16, Me.txtFee10, Me.txtFees, Me.Label29, Me.txt6, Me.txtTotalAmount, Me.Label30, Me.txt13, Me.txtIntrest1, Me.RadLabel1, Me.txt14, Me.txtOthers1})
+        Me.RadGroupBox1.Location = P(795, 265) : Me.RadGroupBox1.Size = Z(200, 230)
+        Me.Label26.Location = P(8, 22) : Me.Label26.Size = Z(185, 18)
+        Me.TextBox6.Location = P(8, 41) : Me.TextBox6.Size = Z(120, 21)
+        Me.Label23.Location = P(8, 70) : Me.Label23.Size = Z(185, 18)
+        Me.TextBox7.Location = P(8, 89) : Me.TextBox7.Size = Z(120, 21)
+        Me.Label28.Location = P(8, 118) : Me.Label28.Size = Z(185, 18)
+        Me.TextBox8.Location = P(8, 137) : Me.TextBox8.Size = Z(120, 21)
+        Me.Label27.Location = P(8, 166) : Me.Label27.Size = Z(185, 18)
+        Me.TextBox9.Location = P(8, 185) : Me.TextBox9.Size = Z(120, 21)
+        Me.RadGroupBox1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label26, Me.TextBox6, Me.Label23, Me.TextBox7, Me.Label28, Me.TextBox8, Me.Label27, Me.TextBox9})
+        Me.RadPanel3.Location = P(700, 200) : Me.RadPanel3.Size = Z(295, 60)
+        Me.TextBox5.Location = P(5, 5) : Me.TextBox5.Size = Z(18, 21)
+        Me.Label22.Location = P(27, 6) : Me.Label22.Size = Z(120, 21)
+        Me.TextBox3.Location = P(150, 5) : Me.TextBox3.Size = Z(18, 21)
+        Me.Label24.Location = P(172, 6) : Me.Label24.Size = Z(120, 21)
+        Me.TextBox4.Location = P(5, 31) : Me.TextBox4.Size = Z(18, 21)
+        Me.Label25.Location = P(27, 32) : Me.Label25.Size = Z(120, 21)
+        Me.RadTextBox1.Location = P(150, 31) : Me.RadTextBox1.Size = Z(18, 21)
+        Me.RadLabel19.Location = P(172, 32) : Me.RadLabel19.Size = Z(120, 21)
+        Me.RadPanel3.Controls.AddRange(New System.Windows.Forms.Control() {Me.TextBox5, Me.Label22, Me.TextBox3, Me.Label24, Me.TextBox4, Me.Label25, Me.RadTextBox1, Me.RadLabel19})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadPanel2, Me.RadLabel7, Me.DGChallan, Me.RadPanel1, Me.RadPanel3, Me.GroupBox1, Me.Panel3, Me.GroupBox2, Me.RadGroupBox1})
+        For Each unused As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.Panel2, Me.RadGroupBox2, Me.RadGroupBox3, Me.RadLabel9, Me.RadLabel10, Me.RadLabel11, Me.RadLabel12, Me.RadLabel13, Me.RadLabel14, Me.RadLabel15, Me.RadLabel16, Me.RadLabel17, Me.RadLabel18}
+            unused.Text = "" : unused.Visible = False : Me.Controls.Add(unused)
+        Next
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1000, 650)
         Me.Name = "frmChallaninfo"
