@@ -62,7 +62,7 @@ Partial Class frmDeducteeinfo
     Friend WithEvents DGChallanC3 As Telerik.WinControls.UI.RadGridView
 
     'The form's designer layout is not in the repository: every declared control is created here, named,
-    'labelled from its name and placed in the plainest way (tool bars docked, the rest in rows, scrolling).
+    'captioned with the field it stands for; the fields lie in the group boxes the code addresses (below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -258,19 +258,19 @@ Partial Class frmDeducteeinfo
         Me.PnlDed.Name = "PnlDed"
         Me.Panel8.Name = "Panel8"
         Me.ChkSelectAll.Name = "ChkSelectAll" : Me.ChkSelectAll.Text = "Select All"
-        Me.Label25.Name = "Label25" : Me.Label25.Text = "Label 25"
+        Me.Label25.Name = "Label25" : Me.Label25.Text = "Delete Deductee"
         Me.TextBox4.Name = "TextBox4"
-        Me.Label26.Name = "Label26" : Me.Label26.Text = "Label 26"
+        Me.Label26.Name = "Label26" : Me.Label26.Text = "Update Deductee"
         Me.TextBox3.Name = "TextBox3"
-        Me.Label27.Name = "Label27" : Me.Label27.Text = "Label 27"
+        Me.Label27.Name = "Label27" : Me.Label27.Text = "Add Deductee"
         Me.TextBox5.Name = "TextBox5"
         Me.BtnHelp.Name = "BtnHelp" : Me.BtnHelp.Text = "Help"
-        Me.Label20.Name = "Label20" : Me.Label20.Text = "Label 20"
+        Me.Label20.Name = "Label20" : Me.Label20.Text = "New Challan"
         Me.txtDeducteeName.Name = "txtDeducteeName"
-        Me.lblSearchDed.Name = "lblSearchDed" : Me.lblSearchDed.Text = "Search Ded"
+        Me.lblSearchDed.Name = "lblSearchDed" : Me.lblSearchDed.Text = "Search Deductee"
         Me.PnlDedSearch.Name = "PnlDedSearch"
-        Me.btnDDSClear.Name = "btnDDSClear" : Me.btnDDSClear.Text = "DDSClear"
-        Me.btnDDSGo.Name = "btnDDSGo" : Me.btnDDSGo.Text = "DDSGo"
+        Me.btnDDSClear.Name = "btnDDSClear" : Me.btnDDSClear.Text = "Clear"
+        Me.btnDDSGo.Name = "btnDDSGo" : Me.btnDDSGo.Text = "Go"
         Me.CboDeducteeSearch.Name = "CboDeducteeSearch"
         ' Search modes as the code reads them: 0 all, 1 deductee name, 2 PAN, 3 record number.
         For Each item As String In {"All", "Deductee Name", "PAN", "DD Record No"}
@@ -279,19 +279,19 @@ Partial Class frmDeducteeinfo
         Me.txtDDSearch.Name = "txtDDSearch"
         Me.btnRevertData.Name = "btnRevertData" : Me.btnRevertData.Text = "Revert Data"
         Me.TextBox6.Name = "TextBox6"
-        Me.Label2.Name = "Label2" : Me.Label2.Text = "Label 2"
+        Me.Label2.Name = "Label2" : Me.Label2.Text = "Name"
         Me.TextBox7.Name = "TextBox7"
-        Me.Label28.Name = "Label28" : Me.Label28.Text = "Label 28"
+        Me.Label28.Name = "Label28" : Me.Label28.Text = "Rate as per"
         Me.TextBox8.Name = "TextBox8"
-        Me.Label29.Name = "Label29" : Me.Label29.Text = "Label 29"
+        Me.Label29.Name = "Label29" : Me.Label29.Text = "Nature of Remittance"
         Me.TextBox9.Name = "TextBox9"
-        Me.Label30.Name = "Label30" : Me.Label30.Text = "Label 30"
+        Me.Label30.Name = "Label30" : Me.Label30.Text = "Country of Remittance"
         Me.PnlChallan.Name = "PnlChallan"
-        Me.Label31.Name = "Label31" : Me.Label31.Text = "Label 31"
-        Me.Label35.Name = "Label35" : Me.Label35.Text = "Label 35"
-        Me.Label34.Name = "Label34" : Me.Label34.Text = "Label 34"
-        Me.Label33.Name = "Label33" : Me.Label33.Text = "Label 33"
-        Me.Label32.Name = "Label32" : Me.Label32.Text = "Label 32"
+        Me.Label31.Name = "Label31" : Me.Label31.Text = "15CA Acknowledgement No."
+        Me.Label35.Name = "Label35" : Me.Label35.Text = "Original"
+        Me.Label34.Name = "Label34" : Me.Label34.Text = "Corrected"
+        Me.Label33.Name = "Label33" : Me.Label33.Text = "Original"
+        Me.Label32.Name = "Label32" : Me.Label32.Text = "Certificate No. u/s 197"
         Me.txtunAck.Name = "txtunAck"
         Me.txtCertno10.Name = "txtCertno10"
         Me.CmbTdsDTaa.Name = "CmbTdsDTaa"
@@ -306,7 +306,7 @@ Partial Class frmDeducteeinfo
         Me.CmbNatureRemittance.Name = "CmbNatureRemittance"
         Me.CmbtxtCountryremittance.Name = "CmbtxtCountryremittance"
         Me.txtUniqAck15CA.Name = "txtUniqAck15CA"
-        Me.Label36.Name = "Label36" : Me.Label36.Text = "Label 36"
+        Me.Label36.Name = "Label36" : Me.Label36.Text = "Corrected"
         Me.txtSection10.Name = "txtSection10"
         Me.CboC3Section.Name = "CboC3Section"
         Me.btnBulkUpdate.Name = "btnBulkUpdate" : Me.btnBulkUpdate.Text = "Bulk Update"
@@ -317,95 +317,95 @@ Partial Class frmDeducteeinfo
         Me.RadGroupBox2.Name = "RadGroupBox2" : Me.RadGroupBox2.Text = "Group Box 2"
         Me.DGChallanC3.Name = "DGChallanC3"
         Me.DGDeducteeC3.Name = "DGDeducteeC3"
-        Me.RadLabel17.Name = "RadLabel17" : Me.RadLabel17.Text = "Label 17"
-        Me.RadLabel18.Name = "RadLabel18" : Me.RadLabel18.Text = "Label 18"
-        Me.RadLabel19.Name = "RadLabel19" : Me.RadLabel19.Text = "Label 19"
-        Me.RadLabel20.Name = "RadLabel20" : Me.RadLabel20.Text = "Label 20"
-        Me.RadLabel12.Name = "RadLabel12" : Me.RadLabel12.Text = "Label 12"
-        Me.RadLabel13.Name = "RadLabel13" : Me.RadLabel13.Text = "Label 13"
-        Me.RadLabel14.Name = "RadLabel14" : Me.RadLabel14.Text = "Label 14"
-        Me.RadLabel15.Name = "RadLabel15" : Me.RadLabel15.Text = "Label 15"
-        Me.RadLabel16.Name = "RadLabel16" : Me.RadLabel16.Text = "Label 16"
-        Me.RadLabel7.Name = "RadLabel7" : Me.RadLabel7.Text = "Label 7"
-        Me.RadLabel8.Name = "RadLabel8" : Me.RadLabel8.Text = "Label 8"
-        Me.RadLabel9.Name = "RadLabel9" : Me.RadLabel9.Text = "Label 9"
-        Me.RadLabel10.Name = "RadLabel10" : Me.RadLabel10.Text = "Label 10"
-        Me.RadLabel11.Name = "RadLabel11" : Me.RadLabel11.Text = "Label 11"
-        Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = "Label 2"
-        Me.RadLabel3.Name = "RadLabel3" : Me.RadLabel3.Text = "Label 3"
-        Me.RadLabel4.Name = "RadLabel4" : Me.RadLabel4.Text = "Label 4"
-        Me.RadLabel5.Name = "RadLabel5" : Me.RadLabel5.Text = "Label 5"
-        Me.RadLabel6.Name = "RadLabel6" : Me.RadLabel6.Text = "Label 6"
-        Me.RadLabel1.Name = "RadLabel1" : Me.RadLabel1.Text = "Label 1"
+        Me.RadLabel17.Name = "RadLabel17" : Me.RadLabel17.Text = "Rate as per"
+        Me.RadLabel18.Name = "RadLabel18" : Me.RadLabel18.Text = "Nature of Remittance"
+        Me.RadLabel19.Name = "RadLabel19" : Me.RadLabel19.Text = "Country of Remittance"
+        Me.RadLabel20.Name = "RadLabel20" : Me.RadLabel20.Text = "15CA Acknowledgement No."
+        Me.RadLabel12.Name = "RadLabel12" : Me.RadLabel12.Text = "Reason for Lower Deduction"
+        Me.RadLabel13.Name = "RadLabel13" : Me.RadLabel13.Text = "Total Tax Deposited"
+        Me.RadLabel14.Name = "RadLabel14" : Me.RadLabel14.Text = "Date of Payment"
+        Me.RadLabel15.Name = "RadLabel15" : Me.RadLabel15.Text = "Section"
+        Me.RadLabel16.Name = "RadLabel16" : Me.RadLabel16.Text = "Book Entry"
+        Me.RadLabel7.Name = "RadLabel7" : Me.RadLabel7.Text = "Date of Deduction"
+        Me.RadLabel8.Name = "RadLabel8" : Me.RadLabel8.Text = "Deductee Type"
+        Me.RadLabel9.Name = "RadLabel9" : Me.RadLabel9.Text = "TDS"
+        Me.RadLabel10.Name = "RadLabel10" : Me.RadLabel10.Text = "Ecess+SHEC"
+        Me.RadLabel11.Name = "RadLabel11" : Me.RadLabel11.Text = "Rate"
+        Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = "Name"
+        Me.RadLabel3.Name = "RadLabel3" : Me.RadLabel3.Text = "PAN"
+        Me.RadLabel4.Name = "RadLabel4" : Me.RadLabel4.Text = "Amount Paid"
+        Me.RadLabel5.Name = "RadLabel5" : Me.RadLabel5.Text = "Surcharge"
+        Me.RadLabel6.Name = "RadLabel6" : Me.RadLabel6.Text = "Total Tax Deducted"
+        Me.RadLabel1.Name = "RadLabel1" : Me.RadLabel1.Text = "Certificate No. u/s 197"
         Me.RadGroupBox3.Name = "RadGroupBox3" : Me.RadGroupBox3.Text = "Group Box 3"
         Me.RadGroupBox4.Name = "RadGroupBox4" : Me.RadGroupBox4.Text = "Group Box 4"
         Me.btnaddTransaction.Name = "btnaddTransaction" : Me.btnaddTransaction.Text = "Add Transaction"
-        Me.AddTranMenu.Name = "AddTranMenu" : Me.AddTranMenu.Text = "Add Tran Menu"
+        Me.AddTranMenu.Name = "AddTranMenu" : Me.AddTranMenu.Text = "Add Transaction"
         Me.btnaddTransaction.Items.Add(Me.AddTranMenu)
-        Me.ImpTranMenu.Name = "ImpTranMenu" : Me.ImpTranMenu.Text = "Imp Tran Menu"
+        Me.ImpTranMenu.Name = "ImpTranMenu" : Me.ImpTranMenu.Text = "Import Transactions"
         Me.btnaddTransaction.Items.Add(Me.ImpTranMenu)
-        Me.ExpoBlankMenu.Name = "ExpoBlankMenu" : Me.ExpoBlankMenu.Text = "Expo Blank Menu"
+        Me.ExpoBlankMenu.Name = "ExpoBlankMenu" : Me.ExpoBlankMenu.Text = "Export Blank Sheet"
         Me.btnaddTransaction.Items.Add(Me.ExpoBlankMenu)
         Me.btnAdd.Name = "btnAdd" : Me.btnAdd.Text = "Add"
-        Me.AddChlMenu.Name = "AddChlMenu" : Me.AddChlMenu.Text = "Add Chl Menu"
+        Me.AddChlMenu.Name = "AddChlMenu" : Me.AddChlMenu.Text = "Add Challan"
         Me.btnAdd.Items.Add(Me.AddChlMenu)
-        Me.ImpChlMenu.Name = "ImpChlMenu" : Me.ImpChlMenu.Text = "Imp Chl Menu"
+        Me.ImpChlMenu.Name = "ImpChlMenu" : Me.ImpChlMenu.Text = "Import Challans"
         Me.btnAdd.Items.Add(Me.ImpChlMenu)
-        Me.ExpoChlSheet.Name = "ExpoChlSheet" : Me.ExpoChlSheet.Text = "Expo Chl Sheet"
+        Me.ExpoChlSheet.Name = "ExpoChlSheet" : Me.ExpoChlSheet.Text = "Export Challan Sheet"
         Me.btnAdd.Items.Add(Me.ExpoChlSheet)
-        Me.AddDeducteeMenu.Name = "AddDeducteeMenu" : Me.AddDeducteeMenu.Text = "Add Deductee Menu"
+        Me.AddDeducteeMenu.Name = "AddDeducteeMenu" : Me.AddDeducteeMenu.Text = "Add Deductee"
         Me.btnAdd.Items.Add(Me.AddDeducteeMenu)
         Me.txtDedAddress.Name = "txtDedAddress"
-        Me.lblDedTIN.Name = "lblDedTIN" : Me.lblDedTIN.Text = "Ded TIN"
+        Me.lblDedTIN.Name = "lblDedTIN" : Me.lblDedTIN.Text = "TIN"
         Me.txtDedTIN.Name = "txtDedTIN"
-        Me.lblDedAddress.Name = "lblDedAddress" : Me.lblDedAddress.Text = "Ded Address"
-        Me.lblDedContactNo.Name = "lblDedContactNo" : Me.lblDedContactNo.Text = "Ded Contact No"
+        Me.lblDedAddress.Name = "lblDedAddress" : Me.lblDedAddress.Text = "Address"
+        Me.lblDedContactNo.Name = "lblDedContactNo" : Me.lblDedContactNo.Text = "Contact No."
         Me.txtDedContactNo.Name = "txtDedContactNo"
         Me.txtDedAddressCorrection.Name = "txtDedAddressCorrection"
-        Me.lblDedTINCorrection.Name = "lblDedTINCorrection" : Me.lblDedTINCorrection.Text = "Ded TINCorrection"
+        Me.lblDedTINCorrection.Name = "lblDedTINCorrection" : Me.lblDedTINCorrection.Text = "TIN"
         Me.txtDedTINCorrection.Name = "txtDedTINCorrection"
-        Me.lblDedAddressCorrection.Name = "lblDedAddressCorrection" : Me.lblDedAddressCorrection.Text = "Ded Address Correction"
-        Me.lblDedContactNoCorrection.Name = "lblDedContactNoCorrection" : Me.lblDedContactNoCorrection.Text = "Ded Contact No Correction"
+        Me.lblDedAddressCorrection.Name = "lblDedAddressCorrection" : Me.lblDedAddressCorrection.Text = "Address"
+        Me.lblDedContactNoCorrection.Name = "lblDedContactNoCorrection" : Me.lblDedContactNoCorrection.Text = "Contact No."
         Me.txtDedContactNoCorrection.Name = "txtDedContactNoCorrection"
-        Me.lblDedEmail.Name = "lblDedEmail" : Me.lblDedEmail.Text = "Ded Email"
+        Me.lblDedEmail.Name = "lblDedEmail" : Me.lblDedEmail.Text = "Email ID"
         Me.txtDedEmailID.Name = "txtDedEmailID"
-        Me.lblDedEmailCorrection.Name = "lblDedEmailCorrection" : Me.lblDedEmailCorrection.Text = "Ded Email Correction"
+        Me.lblDedEmailCorrection.Name = "lblDedEmailCorrection" : Me.lblDedEmailCorrection.Text = "Email ID"
         Me.txtDedEmailIDCorrection.Name = "txtDedEmailIDCorrection"
-        Me.RadLabel21.Name = "RadLabel21" : Me.RadLabel21.Text = "Label 21"
-        Me.RadLabel22.Name = "RadLabel22" : Me.RadLabel22.Text = "Label 22"
+        Me.RadLabel21.Name = "RadLabel21" : Me.RadLabel21.Text = "Resident"
+        Me.RadLabel22.Name = "RadLabel22" : Me.RadLabel22.Text = "Permanent Establishment in India"
         Me.cmbIsResStatus.Name = "cmbIsResStatus"
         Me.cmbPermanentestablishment.Name = "cmbPermanentestablishment"
         Me.cmbtxtPermanentestablishment.Name = "cmbtxtPermanentestablishment"
-        Me.RadLabel24.Name = "RadLabel24" : Me.RadLabel24.Text = "Label 24"
+        Me.RadLabel24.Name = "RadLabel24" : Me.RadLabel24.Text = "Permanent Establishment in India"
         Me.cmbtxtIsResStatus.Name = "cmbtxtIsResStatus"
         For Each c As Telerik.WinControls.UI.RadDropDownList In {Me.cmbIsResStatus, Me.cmbtxtIsResStatus, Me.cmbPermanentestablishment, Me.cmbtxtPermanentestablishment}
             c.Items.Add("Yes") : c.Items.Add("No")
         Next
-        Me.RadLabel23.Name = "RadLabel23" : Me.RadLabel23.Text = "Label 23"
-        Me.ImpDataBank.Name = "ImpDataBank" : Me.ImpDataBank.Text = "Imp Data Bank"
+        Me.RadLabel23.Name = "RadLabel23" : Me.RadLabel23.Text = "Resident"
+        Me.ImpDataBank.Name = "ImpDataBank" : Me.ImpDataBank.Text = "Import Data Bank"
         Me.btnAdd.Items.Add(Me.ImpDataBank)
         Me.txt14.Name = "txt14"
-        Me.RadLabel26.Name = "RadLabel26" : Me.RadLabel26.Text = "Label 26"
+        Me.RadLabel26.Name = "RadLabel26" : Me.RadLabel26.Text = "Cash withdrawal in excess of Rs.1 crore"
         Me.txtAmtpaymentA.Name = "txtAmtpaymentA"
-        Me.RadLabel25.Name = "RadLabel25" : Me.RadLabel25.Text = "Label 25"
+        Me.RadLabel25.Name = "RadLabel25" : Me.RadLabel25.Text = "Cash withdrawal in excess of Rs.1 crore"
         Me.txt15.Name = "txt15"
-        Me.RadLabel27.Name = "RadLabel27" : Me.RadLabel27.Text = "Label 27"
+        Me.RadLabel27.Name = "RadLabel27" : Me.RadLabel27.Text = "Cash withdrawal in excess of Rs.3 crore"
         Me.txtAmtpaymentB.Name = "txtAmtpaymentB"
-        Me.RadLabel28.Name = "RadLabel28" : Me.RadLabel28.Text = "Label 28"
-        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Group Box 1"
-        Me.Label14.Name = "Label14" : Me.Label14.Text = "Label 14"
-        Me.Label13.Name = "Label13" : Me.Label13.Text = "Label 13"
-        Me.Label11.Name = "Label11" : Me.Label11.Text = "Label 11"
-        Me.Label10.Name = "Label10" : Me.Label10.Text = "Label 10"
-        Me.Label9.Name = "Label9" : Me.Label9.Text = "Label 9"
-        Me.Label8.Name = "Label8" : Me.Label8.Text = "Label 8"
-        Me.Label7.Name = "Label7" : Me.Label7.Text = "Label 7"
-        Me.Label6.Name = "Label6" : Me.Label6.Text = "Label 6"
-        Me.Label5.Name = "Label5" : Me.Label5.Text = "Label 5"
-        Me.Label4.Name = "Label4" : Me.Label4.Text = "Label 4"
-        Me.Label3.Name = "Label3" : Me.Label3.Text = "Label 3"
+        Me.RadLabel28.Name = "RadLabel28" : Me.RadLabel28.Text = "Cash withdrawal in excess of Rs.3 crore"
+        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Deduction Details"
+        Me.Label14.Name = "Label14" : Me.Label14.Text = "Total Tax Deposited"
+        Me.Label13.Name = "Label13" : Me.Label13.Text = "Reason for Lower Deduction"
+        Me.Label11.Name = "Label11" : Me.Label11.Text = "Rate"
+        Me.Label10.Name = "Label10" : Me.Label10.Text = "Ecess+SHEC"
+        Me.Label9.Name = "Label9" : Me.Label9.Text = "TDS"
+        Me.Label8.Name = "Label8" : Me.Label8.Text = "Deductee Type"
+        Me.Label7.Name = "Label7" : Me.Label7.Text = "Date of Deduction"
+        Me.Label6.Name = "Label6" : Me.Label6.Text = "Total Tax Deducted"
+        Me.Label5.Name = "Label5" : Me.Label5.Text = "Surcharge"
+        Me.Label4.Name = "Label4" : Me.Label4.Text = "Amount Paid"
+        Me.Label3.Name = "Label3" : Me.Label3.Text = "PAN"
         Me.btnGo.Name = "btnGo" : Me.btnGo.Text = "Go"
-        Me.lblSearch.Name = "lblSearch" : Me.lblSearch.Text = "Search"
+        Me.lblSearch.Name = "lblSearch" : Me.lblSearch.Text = "Search By"
         Me.txtReason.Name = "txtReason"
         Me.txtrateTax.Name = "txtrateTax"
         Me.txtEcessShec.Name = "txtEcessShec"
@@ -425,7 +425,7 @@ Partial Class frmDeducteeinfo
         Me.txt10.Name = "txt10"
         Me.txt9.Name = "txt9"
         Me.txt8.Name = "txt8"
-        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Group Box 2"
+        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Actions"
         Me.btnDelete.Name = "btnDelete" : Me.btnDelete.Text = "Delete"
         Me.btnClose.Name = "btnClose" : Me.btnClose.Text = "Close"
         Me.btnSave.Name = "btnSave" : Me.btnSave.Text = "Save"
@@ -435,18 +435,18 @@ Partial Class frmDeducteeinfo
         Me.CmbDeducteeType.Items.Add("1-Company") : Me.CmbDeducteeType.Items.Add("2-Non Company")
         Me.txt12.Name = "txt12"
         Me.txtTotaltaxDeposited.Name = "txtTotaltaxDeposited"
-        Me.Label16.Name = "Label16" : Me.Label16.Text = "Label 16"
+        Me.Label16.Name = "Label16" : Me.Label16.Text = "Date of Payment"
         Me.lbPan.Name = "lbPan"
-        Me.Label17.Name = "Label17" : Me.Label17.Text = "Label 17"
-        Me.Chkcorrectbook.Name = "Chkcorrectbook" : Me.Chkcorrectbook.Text = "Correctbook"
-        Me.Chksubbook.Name = "Chksubbook" : Me.Chksubbook.Text = "Subbook"
+        Me.Label17.Name = "Label17" : Me.Label17.Text = "Section"
+        Me.Chkcorrectbook.Name = "Chkcorrectbook" : Me.Chkcorrectbook.Text = "Book Entry"
+        Me.Chksubbook.Name = "Chksubbook" : Me.Chksubbook.Text = "Book Entry"
         Me.lstviewDeductee.Name = "lstviewDeductee"
-        Me.ColumnHeader1.Name = "ColumnHeader1" : Me.ColumnHeader1.Text = "Column Header 1"
+        Me.ColumnHeader1.Name = "ColumnHeader1" : Me.ColumnHeader1.Text = "Id"
         Me.lstviewDeductee.Columns.Add(Me.ColumnHeader1)
-        Me.ColumnHeader2.Name = "ColumnHeader2" : Me.ColumnHeader2.Text = "Column Header 2"
+        Me.ColumnHeader2.Name = "ColumnHeader2" : Me.ColumnHeader2.Text = "Name"
         Me.lstviewDeductee.Columns.Add(Me.ColumnHeader2)
         Me.btnCreateMaster.Name = "btnCreateMaster" : Me.btnCreateMaster.Text = "Create Master"
-        Me.ColumnHeader3.Name = "ColumnHeader3" : Me.ColumnHeader3.Text = "Column Header 3"
+        Me.ColumnHeader3.Name = "ColumnHeader3" : Me.ColumnHeader3.Text = "PAN"
         Me.lstviewDeductee.Columns.Add(Me.ColumnHeader3)
         Me.txtSearch.Name = "txtSearch"
         Me.cmbSearch.Name = "cmbSearch"
@@ -455,7 +455,7 @@ Partial Class frmDeducteeinfo
         Me.Panel1.Name = "Panel1"
         Me.txt13.Name = "txt13"
         Me.txtDatePaymentDate.Name = "txtDatePaymentDate"
-        Me.Label18.Name = "Label18" : Me.Label18.Text = "Label 18"
+        Me.Label18.Name = "Label18" : Me.Label18.Text = "Book Entry"
         Dim y0 As Integer = 5
         Me.Label19.Location = New System.Drawing.Point(5, y0 + 0) : Me.Label19.Size = New System.Drawing.Size(130, 21)
         Me.Panel2.Location = New System.Drawing.Point(141, y0 + 0) : Me.Panel2.Size = New System.Drawing.Size(130, 24)
@@ -839,6 +839,94 @@ Partial Class frmDeducteeinfo
         For i As Integer = 0 To declaredApart.Length - 1
             declaredApart(i).SetBounds(5 + (i Mod 7) * 136, y0 + 1373 + (i \ 7) * 28, 130, 24)
             Me.Controls.Add(declaredApart(i))
+        Next
+        'GroupBox1 holds each field of the deduction as the code fills, compares and saves it: its caption, the
+        'original (txt1..txt15, read-only) and the corrected box (the 27Q/27EQ and deductee contact fields in a
+        'second column), so that Enabledcontrol/Desablecontrol/Clearcontrol reach them; GroupBox2 holds the
+        'buttons those keep usable (Bulk Update and Help beside it). The other controls keep their rows below.
+        Dim mine As New List(Of System.Windows.Forms.Control)
+        Dim Put = Sub(c As System.Windows.Forms.Control, host As System.Windows.Forms.Control, x As Integer, y As Integer, w As Integer)
+                      c.Location = New System.Drawing.Point(x, y) : c.Width = w : host.Controls.Add(c) : mine.Add(c)
+                  End Sub
+        Put(Me.DGChallanC3, Me, 5, 5, 690) : Me.DGChallanC3.Height = 150
+        Put(Me.RadPanel1, Me, 700, 5, 295) : Me.RadPanel1.Height = 150
+        Me.RadPropertyGrid1.Dock = System.Windows.Forms.DockStyle.Fill : Me.RadPanel1.Controls.Add(Me.RadPropertyGrid1) : mine.Add(Me.RadPropertyGrid1)
+        Put(Me.DGDeducteeC3, Me, 5, 160, 690) : Me.DGDeducteeC3.Height = 180
+        Put(Me.GroupBox2, Me, 700, 160, 295) : Me.GroupBox2.Height = 148
+        Put(Me.btnModify, Me.GroupBox2, 8, 22, 135) : Me.btnModify.Height = 24
+        Put(Me.btnSave, Me.GroupBox2, 153, 22, 135) : Me.btnSave.Height = 24
+        Put(Me.btnDelete, Me.GroupBox2, 8, 52, 135) : Me.btnDelete.Height = 24
+        Put(Me.btnClose, Me.GroupBox2, 153, 52, 135) : Me.btnClose.Height = 24
+        Put(Me.btnAdd, Me.GroupBox2, 8, 82, 135) : Me.btnAdd.Height = 24
+        Put(Me.btnaddTransaction, Me.GroupBox2, 153, 82, 135) : Me.btnaddTransaction.Height = 24
+        Put(Me.btnRevertData, Me.GroupBox2, 8, 112, 135) : Me.btnRevertData.Height = 24
+        Put(Me.btnBulkUpdate, Me, 708, 314, 135) : Me.btnBulkUpdate.Height = 24
+        Put(Me.BtnHelp, Me, 853, 314, 135) : Me.BtnHelp.Height = 24
+        Me.btnSave.Location = Me.btnModify.Location
+        Put(Me.GroupBox1, Me, 5, 345, 990) : Me.GroupBox1.Height = 492
+        Put(Me.Label33, Me.GroupBox1, 210, 18, 120) : Put(Me.Label34, Me.GroupBox1, 335, 18, 120)
+        Put(Me.Label35, Me.GroupBox1, 700, 18, 130) : Put(Me.Label36, Me.GroupBox1, 840, 18, 130)
+        Put(Me.Label2, Me.GroupBox1, 8, 40, 200) : Put(Me.txt1, Me.GroupBox1, 210, 40, 120) : Put(Me.txtDeducteeName, Me.GroupBox1, 335, 40, 120)
+        Put(Me.RadLabel2, Me.GroupBox1, 8, 40, 200) : Me.RadLabel2.Visible = False
+        Put(Me.Label3, Me.GroupBox1, 8, 66, 200) : Put(Me.txt2, Me.GroupBox1, 210, 66, 120) : Put(Me.lbPan, Me.GroupBox1, 335, 66, 120)
+        Put(Me.RadLabel3, Me.GroupBox1, 8, 66, 200) : Me.RadLabel3.Visible = False
+        Put(Me.Label4, Me.GroupBox1, 8, 92, 200) : Put(Me.txt3, Me.GroupBox1, 210, 92, 120) : Put(Me.txtAmtpayment, Me.GroupBox1, 335, 92, 120)
+        Put(Me.RadLabel4, Me.GroupBox1, 8, 92, 200) : Me.RadLabel4.Visible = False
+        Put(Me.Label5, Me.GroupBox1, 8, 118, 200) : Put(Me.txt4, Me.GroupBox1, 210, 118, 120) : Put(Me.txtSurcharge, Me.GroupBox1, 335, 118, 120)
+        Put(Me.RadLabel5, Me.GroupBox1, 8, 118, 200) : Me.RadLabel5.Visible = False
+        Put(Me.Label6, Me.GroupBox1, 8, 144, 200) : Put(Me.txt5, Me.GroupBox1, 210, 144, 120) : Put(Me.txtTotaltax, Me.GroupBox1, 335, 144, 120)
+        Put(Me.RadLabel6, Me.GroupBox1, 8, 144, 200) : Me.RadLabel6.Visible = False
+        Put(Me.Label7, Me.GroupBox1, 8, 170, 200) : Put(Me.txt6, Me.GroupBox1, 210, 170, 120) : Put(Me.txtDeductionDate, Me.GroupBox1, 335, 170, 120)
+        Put(Me.RadLabel7, Me.GroupBox1, 8, 170, 200) : Me.RadLabel7.Visible = False
+        Put(Me.Label8, Me.GroupBox1, 8, 196, 200) : Put(Me.txt7, Me.GroupBox1, 210, 196, 120) : Put(Me.CmbDeducteeType, Me.GroupBox1, 335, 196, 120)
+        Put(Me.RadLabel8, Me.GroupBox1, 8, 196, 200) : Me.RadLabel8.Visible = False
+        Put(Me.Label9, Me.GroupBox1, 8, 222, 200) : Put(Me.txt8, Me.GroupBox1, 210, 222, 120) : Put(Me.txtTdsamt, Me.GroupBox1, 335, 222, 120)
+        Put(Me.RadLabel9, Me.GroupBox1, 8, 222, 200) : Me.RadLabel9.Visible = False
+        Put(Me.Label10, Me.GroupBox1, 8, 248, 200) : Put(Me.txt9, Me.GroupBox1, 210, 248, 120) : Put(Me.txtEcessShec, Me.GroupBox1, 335, 248, 120)
+        Put(Me.RadLabel10, Me.GroupBox1, 8, 248, 200) : Me.RadLabel10.Visible = False
+        Put(Me.Label11, Me.GroupBox1, 8, 274, 200) : Put(Me.txt10, Me.GroupBox1, 210, 274, 120) : Put(Me.txtrateTax, Me.GroupBox1, 335, 274, 120)
+        Put(Me.RadLabel11, Me.GroupBox1, 8, 274, 200) : Me.RadLabel11.Visible = False
+        Put(Me.Label13, Me.GroupBox1, 8, 300, 200) : Put(Me.txt11, Me.GroupBox1, 210, 300, 120) : Put(Me.txtReason, Me.GroupBox1, 335, 300, 120)
+        Put(Me.RadLabel12, Me.GroupBox1, 8, 300, 200) : Me.RadLabel12.Visible = False
+        Put(Me.Label14, Me.GroupBox1, 8, 326, 200) : Put(Me.txt12, Me.GroupBox1, 210, 326, 120) : Put(Me.txtTotaltaxDeposited, Me.GroupBox1, 335, 326, 120)
+        Put(Me.RadLabel13, Me.GroupBox1, 8, 326, 200) : Me.RadLabel13.Visible = False
+        Put(Me.Label16, Me.GroupBox1, 8, 352, 200) : Put(Me.txt13, Me.GroupBox1, 210, 352, 120) : Put(Me.txtDatePaymentDate, Me.GroupBox1, 335, 352, 120)
+        Put(Me.RadLabel14, Me.GroupBox1, 8, 352, 200) : Me.RadLabel14.Visible = False
+        Put(Me.RadLabel25, Me.GroupBox1, 8, 378, 200) : Put(Me.txt14, Me.GroupBox1, 210, 378, 120) : Put(Me.txtAmtpaymentA, Me.GroupBox1, 335, 378, 120)
+        Put(Me.RadLabel26, Me.GroupBox1, 8, 378, 200) : Me.RadLabel26.Visible = False
+        Put(Me.RadLabel27, Me.GroupBox1, 8, 404, 200) : Put(Me.txt15, Me.GroupBox1, 210, 404, 120) : Put(Me.txtAmtpaymentB, Me.GroupBox1, 335, 404, 120)
+        Put(Me.RadLabel28, Me.GroupBox1, 8, 404, 200) : Me.RadLabel28.Visible = False
+        Put(Me.Label17, Me.GroupBox1, 8, 430, 200) : Put(Me.txtSection10, Me.GroupBox1, 210, 430, 120) : Put(Me.CboC3Section, Me.GroupBox1, 335, 430, 120)
+        Put(Me.RadLabel15, Me.GroupBox1, 8, 430, 200) : Me.RadLabel15.Visible = False
+        Put(Me.Label18, Me.GroupBox1, 8, 456, 200) : Put(Me.Chksubbook, Me.GroupBox1, 210, 456, 120) : Put(Me.Chkcorrectbook, Me.GroupBox1, 335, 456, 120)
+        Put(Me.RadLabel16, Me.GroupBox1, 8, 456, 200) : Me.RadLabel16.Visible = False
+        Put(Me.Label28, Me.GroupBox1, 470, 40, 225) : Put(Me.CmbTdsDTaa, Me.GroupBox1, 700, 40, 130) : Put(Me.CmbtxtTdsDTaa, Me.GroupBox1, 840, 40, 130)
+        Put(Me.RadLabel17, Me.GroupBox1, 470, 40, 225) : Me.RadLabel17.Visible = False
+        Put(Me.Label29, Me.GroupBox1, 470, 66, 225) : Put(Me.CmbNatureRemittance, Me.GroupBox1, 700, 66, 130) : Put(Me.CmbtxtNatureRemittance, Me.GroupBox1, 840, 66, 130)
+        Put(Me.RadLabel18, Me.GroupBox1, 470, 66, 225) : Me.RadLabel18.Visible = False
+        Put(Me.Label30, Me.GroupBox1, 470, 92, 225) : Put(Me.CmbCountryremittance, Me.GroupBox1, 700, 92, 130) : Put(Me.CmbtxtCountryremittance, Me.GroupBox1, 840, 92, 130)
+        Put(Me.RadLabel19, Me.GroupBox1, 470, 92, 225) : Me.RadLabel19.Visible = False
+        Put(Me.Label31, Me.GroupBox1, 470, 118, 225) : Put(Me.txtunAck, Me.GroupBox1, 700, 118, 130) : Put(Me.txtUniqAck15CA, Me.GroupBox1, 840, 118, 130)
+        Put(Me.RadLabel20, Me.GroupBox1, 470, 118, 225) : Me.RadLabel20.Visible = False
+        Put(Me.Label32, Me.GroupBox1, 470, 144, 225) : Put(Me.txtCertno10, Me.GroupBox1, 700, 144, 130) : Put(Me.txtCertificateno, Me.GroupBox1, 840, 144, 130)
+        Put(Me.RadLabel1, Me.GroupBox1, 470, 144, 225) : Me.RadLabel1.Visible = False
+        Put(Me.RadLabel21, Me.GroupBox1, 470, 170, 225) : Put(Me.cmbIsResStatus, Me.GroupBox1, 700, 170, 130) : Put(Me.cmbtxtIsResStatus, Me.GroupBox1, 840, 170, 130)
+        Put(Me.RadLabel23, Me.GroupBox1, 470, 170, 225) : Me.RadLabel23.Visible = False
+        Put(Me.RadLabel22, Me.GroupBox1, 470, 196, 225) : Put(Me.cmbPermanentestablishment, Me.GroupBox1, 700, 196, 130) : Put(Me.cmbtxtPermanentestablishment, Me.GroupBox1, 840, 196, 130)
+        Put(Me.RadLabel24, Me.GroupBox1, 470, 196, 225) : Me.RadLabel24.Visible = False
+        Put(Me.lblDedAddress, Me.GroupBox1, 470, 222, 225) : Put(Me.txtDedAddress, Me.GroupBox1, 700, 222, 130) : Put(Me.txtDedAddressCorrection, Me.GroupBox1, 840, 222, 130)
+        Put(Me.lblDedAddressCorrection, Me.GroupBox1, 470, 222, 225) : Me.lblDedAddressCorrection.Visible = False
+        Put(Me.lblDedTIN, Me.GroupBox1, 470, 248, 225) : Put(Me.txtDedTIN, Me.GroupBox1, 700, 248, 130) : Put(Me.txtDedTINCorrection, Me.GroupBox1, 840, 248, 130)
+        Put(Me.lblDedTINCorrection, Me.GroupBox1, 470, 248, 225) : Me.lblDedTINCorrection.Visible = False
+        Put(Me.lblDedContactNo, Me.GroupBox1, 470, 274, 225) : Put(Me.txtDedContactNo, Me.GroupBox1, 700, 274, 130) : Put(Me.txtDedContactNoCorrection, Me.GroupBox1, 840, 274, 130)
+        Put(Me.lblDedContactNoCorrection, Me.GroupBox1, 470, 274, 225) : Me.lblDedContactNoCorrection.Visible = False
+        Put(Me.lblDedEmail, Me.GroupBox1, 470, 300, 225) : Put(Me.txtDedEmailID, Me.GroupBox1, 700, 300, 130) : Put(Me.txtDedEmailIDCorrection, Me.GroupBox1, 840, 300, 130)
+        Put(Me.lblDedEmailCorrection, Me.GroupBox1, 470, 300, 225) : Me.lblDedEmailCorrection.Visible = False
+        For Each c As System.Windows.Forms.Control In New System.Windows.Forms.Control() {Me.Label19, Me.RadGroupBox1, Me.RadGroupBox2, Me.RadGroupBox3, Me.RadGroupBox4}
+            c.Text = "" : c.Visible = False
+        Next
+        For Each c As System.Windows.Forms.Control In Me.Controls
+            If Not mine.Contains(c) Then c.Top += 800
         Next
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1000, 650)
