@@ -68,7 +68,7 @@ Partial Class frmOtherSectionCalculation2013Revised
     Friend WithEvents Label16 As Telerik.WinControls.UI.RadLabel
 
     'The form's designer layout is not in the repository: every declared control is created here, named,
-    'labelled from its name and placed in the plainest way (tool bars docked, the rest in rows, scrolling).
+    'then captioned and placed as the regular form of the same name has each control (below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -253,92 +253,92 @@ Partial Class frmOtherSectionCalculation2013Revised
         Me.SuspendLayout()
         Me.pnl193OptionSelect.Name = "pnl193OptionSelect"
         Me.ToolStrip2.Name = "ToolStrip2"
-        Me.tlsBtnPanelOk.Name = "tlsBtnPanelOk" : Me.tlsBtnPanelOk.Text = "Btn Panel Ok"
+        Me.tlsBtnPanelOk.Name = "tlsBtnPanelOk" : Me.tlsBtnPanelOk.Text = "OK"
         Me.ToolStrip2.Items.Add(Me.tlsBtnPanelOk)
-        Me.ToolStripSeparator12.Name = "ToolStripSeparator12" : Me.ToolStripSeparator12.Text = "Tool Strip Separator 12"
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12" : Me.ToolStripSeparator12.Text = ""
         Me.ToolStrip2.Items.Add(Me.ToolStripSeparator12)
-        Me.tlsBtnPanelClose.Name = "tlsBtnPanelClose" : Me.tlsBtnPanelClose.Text = "Btn Panel Close"
+        Me.tlsBtnPanelClose.Name = "tlsBtnPanelClose" : Me.tlsBtnPanelClose.Text = "Close"
         Me.ToolStrip2.Items.Add(Me.tlsBtnPanelClose)
         Me.tlslblSectionNo.Name = "tlslblSectionNo" : Me.tlslblSectionNo.Text = "Lbl Section No"
         Me.ToolStrip2.Items.Add(Me.tlslblSectionNo)
         Me.tlslblSectionName.Name = "tlslblSectionName" : Me.tlslblSectionName.Text = "Lbl Section Name"
         Me.ToolStrip2.Items.Add(Me.tlslblSectionName)
-        Me.RadioButton21.Name = "RadioButton21" : Me.RadioButton21.Text = "Io Button 21"
-        Me.RadioButton22.Name = "RadioButton22" : Me.RadioButton22.Text = "Io Button 22"
-        Me.RadioButton23.Name = "RadioButton23" : Me.RadioButton23.Text = "Io Button 23"
-        Me.RadioButton24.Name = "RadioButton24" : Me.RadioButton24.Text = "Io Button 24"
-        Me.RadioButton25.Name = "RadioButton25" : Me.RadioButton25.Text = "Io Button 25"
-        Me.RadioButton26.Name = "RadioButton26" : Me.RadioButton26.Text = "Io Button 26"
-        Me.RadioButton27.Name = "RadioButton27" : Me.RadioButton27.Text = "Io Button 27"
-        Me.RadioButton28.Name = "RadioButton28" : Me.RadioButton28.Text = "Io Button 28"
-        Me.RadioButton29.Name = "RadioButton29" : Me.RadioButton29.Text = "Io Button 29"
-        Me.RadioButton30.Name = "RadioButton30" : Me.RadioButton30.Text = "Io Button 30"
-        Me.btnDecrease.Name = "btnDecrease" : Me.btnDecrease.Text = "Decrease"
-        Me.btnIncrease.Name = "btnIncrease" : Me.btnIncrease.Text = "Increase"
-        Me.RadioButton10.Name = "RadioButton10" : Me.RadioButton10.Text = "Io Button 10"
-        Me.RadioButton9.Name = "RadioButton9" : Me.RadioButton9.Text = "Io Button 9"
-        Me.RadioButton8.Name = "RadioButton8" : Me.RadioButton8.Text = "Io Button 8"
-        Me.RadioButton7.Name = "RadioButton7" : Me.RadioButton7.Text = "Io Button 7"
-        Me.RadioButton6.Name = "RadioButton6" : Me.RadioButton6.Text = "Io Button 6"
-        Me.Label31.Name = "Label31" : Me.Label31.Text = "Label 31"
-        Me.Label30.Name = "Label30" : Me.Label30.Text = "Label 30"
-        Me.Label29.Name = "Label29" : Me.Label29.Text = "Label 29"
-        Me.Label28.Name = "Label28" : Me.Label28.Text = "Label 28"
-        Me.Label27.Name = "Label27" : Me.Label27.Text = "Label 27"
-        Me.Label26.Name = "Label26" : Me.Label26.Text = "Label 26"
-        Me.RadioButton5.Name = "RadioButton5" : Me.RadioButton5.Text = "Io Button 5"
-        Me.RadioButton4.Name = "RadioButton4" : Me.RadioButton4.Text = "Io Button 4"
-        Me.Label25.Name = "Label25" : Me.Label25.Text = "Label 25"
-        Me.Label24.Name = "Label24" : Me.Label24.Text = "Label 24"
-        Me.Label23.Name = "Label23" : Me.Label23.Text = "Label 23"
-        Me.RadioButton3.Name = "RadioButton3" : Me.RadioButton3.Text = "Io Button 3"
-        Me.RadioButton2.Name = "RadioButton2" : Me.RadioButton2.Text = "Io Button 2"
-        Me.RadioButton1.Name = "RadioButton1" : Me.RadioButton1.Text = "Io Button 1"
-        Me.Label21.Name = "Label21" : Me.Label21.Text = "Label 21"
-        Me.Label20.Name = "Label20" : Me.Label20.Text = "Label 20"
-        Me.Label19.Name = "Label19" : Me.Label19.Text = "Label 19"
-        Me.Label18.Name = "Label18" : Me.Label18.Text = "Label 18"
-        Me.BtnCreateEmp.Name = "BtnCreateEmp" : Me.BtnCreateEmp.Text = "Create Emp"
-        Me.Lbl1.Name = "Lbl1" : Me.Lbl1.Text = "Lbl 1"
-        Me.Button2.Name = "Button2" : Me.Button2.Text = "Button 2"
+        Me.RadioButton21.Name = "RadioButton21" : Me.RadioButton21.Text = ""
+        Me.RadioButton22.Name = "RadioButton22" : Me.RadioButton22.Text = ""
+        Me.RadioButton23.Name = "RadioButton23" : Me.RadioButton23.Text = ""
+        Me.RadioButton24.Name = "RadioButton24" : Me.RadioButton24.Text = ""
+        Me.RadioButton25.Name = "RadioButton25" : Me.RadioButton25.Text = ""
+        Me.RadioButton26.Name = "RadioButton26" : Me.RadioButton26.Text = ""
+        Me.RadioButton27.Name = "RadioButton27" : Me.RadioButton27.Text = ""
+        Me.RadioButton28.Name = "RadioButton28" : Me.RadioButton28.Text = ""
+        Me.RadioButton29.Name = "RadioButton29" : Me.RadioButton29.Text = ""
+        Me.RadioButton30.Name = "RadioButton30" : Me.RadioButton30.Text = ""
+        Me.btnDecrease.Name = "btnDecrease" : Me.btnDecrease.Text = "<"
+        Me.btnIncrease.Name = "btnIncrease" : Me.btnIncrease.Text = ">"
+        Me.RadioButton10.Name = "RadioButton10" : Me.RadioButton10.Text = ""
+        Me.RadioButton9.Name = "RadioButton9" : Me.RadioButton9.Text = ""
+        Me.RadioButton8.Name = "RadioButton8" : Me.RadioButton8.Text = ""
+        Me.RadioButton7.Name = "RadioButton7" : Me.RadioButton7.Text = ""
+        Me.RadioButton6.Name = "RadioButton6" : Me.RadioButton6.Text = ""
+        Me.Label31.Name = "Label31" : Me.Label31.Text = ""
+        Me.Label30.Name = "Label30" : Me.Label30.Text = ""
+        Me.Label29.Name = "Label29" : Me.Label29.Text = ""
+        Me.Label28.Name = "Label28" : Me.Label28.Text = ""
+        Me.Label27.Name = "Label27" : Me.Label27.Text = ""
+        Me.Label26.Name = "Label26" : Me.Label26.Text = ""
+        Me.RadioButton5.Name = "RadioButton5" : Me.RadioButton5.Text = ""
+        Me.RadioButton4.Name = "RadioButton4" : Me.RadioButton4.Text = ""
+        Me.Label25.Name = "Label25" : Me.Label25.Text = ""
+        Me.Label24.Name = "Label24" : Me.Label24.Text = ""
+        Me.Label23.Name = "Label23" : Me.Label23.Text = ""
+        Me.RadioButton3.Name = "RadioButton3" : Me.RadioButton3.Text = ""
+        Me.RadioButton2.Name = "RadioButton2" : Me.RadioButton2.Text = ""
+        Me.RadioButton1.Name = "RadioButton1" : Me.RadioButton1.Text = ""
+        Me.Label21.Name = "Label21" : Me.Label21.Text = ""
+        Me.Label20.Name = "Label20" : Me.Label20.Text = ""
+        Me.Label19.Name = "Label19" : Me.Label19.Text = ""
+        Me.Label18.Name = "Label18" : Me.Label18.Text = ""
+        Me.BtnCreateEmp.Name = "BtnCreateEmp" : Me.BtnCreateEmp.Text = "&Create New Deductee"
+        Me.Lbl1.Name = "Lbl1" : Me.Lbl1.Text = "Section of Payment"
+        Me.Button2.Name = "Button2" : Me.Button2.Text = "S&earch"
         Me.cmbOtherSectionCode.Name = "cmbOtherSectionCode"
         Me.CboDeDeducteeName.Name = "CboDeDeducteeName"
-        Me.btnOtherSelOption.Name = "btnOtherSelOption" : Me.btnOtherSelOption.Text = "Other Sel Option"
+        Me.btnOtherSelOption.Name = "btnOtherSelOption" : Me.btnOtherSelOption.Text = "Select Option"
         Me.CboDeducteePAN.Name = "CboDeducteePAN"
-        Me.Button1.Name = "Button1" : Me.Button1.Text = "Button 1"
+        Me.Button1.Name = "Button1" : Me.Button1.Text = "En&ter Salary Details"
         Me.CboDeducteeCode.Name = "CboDeducteeCode"
-        Me.Lbl14.Name = "Lbl14" : Me.Lbl14.Text = "Lbl 14"
-        Me.Lbl13.Name = "Lbl13" : Me.Lbl13.Text = "Lbl 13"
-        Me.Lbl15.Name = "Lbl15" : Me.Lbl15.Text = "Lbl 15"
-        Me.Label11.Name = "Label11" : Me.Label11.Text = "Label 11"
+        Me.Lbl14.Name = "Lbl14" : Me.Lbl14.Text = ""
+        Me.Lbl13.Name = "Lbl13" : Me.Lbl13.Text = ""
+        Me.Lbl15.Name = "Lbl15" : Me.Lbl15.Text = ""
+        Me.Label11.Name = "Label11" : Me.Label11.Text = "Select Challan Serial"
         Me.cmbChlnSerial.Name = "cmbChlnSerial"
-        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Group Box 2"
+        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Challan Information"
         Me.txtChallan.Name = "txtChallan"
-        Me.Label36.Name = "Label36" : Me.Label36.Text = "Label 36"
+        Me.Label36.Name = "Label36" : Me.Label36.Text = "Challan No."
         Me.txtDateDeposit.Name = "txtDateDeposit"
-        Me.Label34.Name = "Label34" : Me.Label34.Text = "Label 34"
+        Me.Label34.Name = "Label34" : Me.Label34.Text = "Date on which tax Deposit"
         Me.txtBSR.Name = "txtBSR"
-        Me.Label17.Name = "Label17" : Me.Label17.Text = "Label 17"
+        Me.Label17.Name = "Label17" : Me.Label17.Text = "BSR Code"
         Me.txtTDSDetails.Name = "txtTDSDetails"
-        Me.Label16.Name = "Label16" : Me.Label16.Text = "Label 16"
+        Me.Label16.Name = "Label16" : Me.Label16.Text = "TDS +Surcharge + EC + SHEC"
         Me.txtOthers.Name = "txtOthers"
         Me.txtInerest.Name = "txtInerest"
-        Me.Label15.Name = "Label15" : Me.Label15.Text = "Label 15"
-        Me.Label14.Name = "Label14" : Me.Label14.Text = "Label 14"
+        Me.Label15.Name = "Label15" : Me.Label15.Text = "Interest"
+        Me.Label14.Name = "Label14" : Me.Label14.Text = "Others"
         Me.TxtChallanAmount.Name = "TxtChallanAmount"
         Me.txtTotChlnAmount.Name = "txtTotChlnAmount"
-        Me.Label12.Name = "Label12" : Me.Label12.Text = "Label 12"
-        Me.Label13.Name = "Label13" : Me.Label13.Text = "Label 13"
+        Me.Label12.Name = "Label12" : Me.Label12.Text = "Balance available for allocation Rs."
+        Me.Label13.Name = "Label13" : Me.Label13.Text = "Total Challan Amount"
         ' ToolTip1
         Me.LblCertificateno.Name = "LblCertificateno" : Me.LblCertificateno.Text = "Certificateno"
         Me.txtCertificateno197.Name = "txtCertificateno197"
         Me.LblTDSrateITACT.Name = "LblTDSrateITACT" : Me.LblTDSrateITACT.Text = "TDSrate ITACT"
-        Me.LblUniqueAck15CA.Name = "LblUniqueAck15CA" : Me.LblUniqueAck15CA.Text = "Unique Ack 15CA"
+        Me.LblUniqueAck15CA.Name = "LblUniqueAck15CA" : Me.LblUniqueAck15CA.Text = ""
         Me.LblNatureRemittance.Name = "LblNatureRemittance" : Me.LblNatureRemittance.Text = "Nature Remittance"
         Me.LblCountryRemittance.Name = "LblCountryRemittance" : Me.LblCountryRemittance.Text = "Country Remittance"
         Me.txtUniqAck15CA.Name = "txtUniqAck15CA"
         Me.txtFees.Name = "txtFees"
-        Me.Label1.Name = "Label1" : Me.Label1.Text = "Label 1"
+        Me.Label1.Name = "Label1" : Me.Label1.Text = ""
         Me.CmbtxtTdsDTaa.Name = "CmbtxtTdsDTaa"
         Me.CmbtxtNatureRemittance.Name = "CmbtxtNatureRemittance"
         Me.CmbtxtCountryremittance.Name = "CmbtxtCountryremittance"
@@ -350,32 +350,32 @@ Partial Class frmOtherSectionCalculation2013Revised
         Me.Panel7.Name = "Panel7"
         Me.Panel9.Name = "Panel9"
         Me.Panel10.Name = "Panel10"
-        Me.HLP1.Name = "HLP1" : Me.HLP1.Text = "HLP 1"
-        Me.CheckBox1.Name = "CheckBox1" : Me.CheckBox1.Text = "Check Box 1"
-        Me.Label2.Name = "Label2" : Me.Label2.Text = "Label 2"
-        Me.Label3.Name = "Label3" : Me.Label3.Text = "Label 3"
+        Me.HLP1.Name = "HLP1" : Me.HLP1.Text = "!"
+        Me.CheckBox1.Name = "CheckBox1" : Me.CheckBox1.Text = "Save it for Revised Return"
+        Me.Label2.Name = "Label2" : Me.Label2.Text = ""
+        Me.Label3.Name = "Label3" : Me.Label3.Text = ""
         Me.RadCommandBar1.Name = "RadCommandBar1"
         Me.CommandBarRowElement1.Name = "CommandBarRowElement1"
         Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
         Me.CommandBarStripElement1.Name = "CommandBarStripElement1"
         Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
-        Me.tlsBtnSaveNext.Name = "tlsBtnSaveNext" : Me.tlsBtnSaveNext.Text = "Btn Save Next"
+        Me.tlsBtnSaveNext.Name = "tlsBtnSaveNext" : Me.tlsBtnSaveNext.Text = "Save and &Next"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnSaveNext)
-        Me.TlsBtnSaveNew.Name = "TlsBtnSaveNew" : Me.TlsBtnSaveNew.Text = "Btn Save New"
+        Me.TlsBtnSaveNew.Name = "TlsBtnSaveNew" : Me.TlsBtnSaveNew.Text = "&Save and New"
         Me.CommandBarStripElement1.Items.Add(Me.TlsBtnSaveNew)
-        Me.tlsBtnSaveClose.Name = "tlsBtnSaveClose" : Me.tlsBtnSaveClose.Text = "Btn Save Close"
+        Me.tlsBtnSaveClose.Name = "tlsBtnSaveClose" : Me.tlsBtnSaveClose.Text = "Sa&ve and Close"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnSaveClose)
-        Me.ToolStripButton1.Name = "ToolStripButton1" : Me.ToolStripButton1.Text = "Tool Strip Button 1"
+        Me.ToolStripButton1.Name = "ToolStripButton1" : Me.ToolStripButton1.Text = "New"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
-        Me.ToolStripButton2.Name = "ToolStripButton2" : Me.ToolStripButton2.Text = "Tool Strip Button 2"
+        Me.ToolStripButton2.Name = "ToolStripButton2" : Me.ToolStripButton2.Text = "&Edit"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
-        Me.ToolStripButton3.Name = "ToolStripButton3" : Me.ToolStripButton3.Text = "Tool Strip Button 3"
+        Me.ToolStripButton3.Name = "ToolStripButton3" : Me.ToolStripButton3.Text = "Save"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton3)
-        Me.ToolStripButton5.Name = "ToolStripButton5" : Me.ToolStripButton5.Text = "Tool Strip Button 5"
+        Me.ToolStripButton5.Name = "ToolStripButton5" : Me.ToolStripButton5.Text = "&Print"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton5)
-        Me.tlsBtnOtherCalcCancel.Name = "tlsBtnOtherCalcCancel" : Me.tlsBtnOtherCalcCancel.Text = "Btn Other Calc Cancel"
+        Me.tlsBtnOtherCalcCancel.Name = "tlsBtnOtherCalcCancel" : Me.tlsBtnOtherCalcCancel.Text = "C&ancel"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcCancel)
-        Me.ToolStripButton6.Name = "ToolStripButton6" : Me.ToolStripButton6.Text = "Tool Strip Button 6"
+        Me.ToolStripButton6.Name = "ToolStripButton6" : Me.ToolStripButton6.Text = "&Close"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton6)
         Me.RadScrollablePanel1.Name = "RadScrollablePanel1"
         Me.lblDedTIN.Name = "lblDedTIN" : Me.lblDedTIN.Text = "Ded TIN"
@@ -388,33 +388,33 @@ Partial Class frmOtherSectionCalculation2013Revised
         Me.txtDedEmailId.Name = "txtDedEmailId"
         Me.CommandBarRowElement2.Name = "CommandBarRowElement2"
         Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement2)
-        Me.lblstarnature.Name = "lblstarnature" : Me.lblstarnature.Text = "Starnature"
-        Me.lblMsg26Q194I194ARevised.Name = "lblMsg26Q194I194ARevised" : Me.lblMsg26Q194I194ARevised.Text = "Msg 26Q 194I 194ARevised"
+        Me.lblstarnature.Name = "lblstarnature" : Me.lblstarnature.Text = "starnature"
+        Me.lblMsg26Q194I194ARevised.Name = "lblMsg26Q194I194ARevised" : Me.lblMsg26Q194I194ARevised.Text = ""
         Me.TxtPaymentAmtA.Name = "TxtPaymentAmtA"
         Me.LblAmtPaymentA.Name = "LblAmtPaymentA" : Me.LblAmtPaymentA.Text = "Amt Payment A"
         Me.chkLRSRemittance.Name = "chkLRSRemittance" : Me.chkLRSRemittance.Text = "LRSRemittance"
-        Me.chkBox194N3Preceeding.Name = "chkBox194N3Preceeding" : Me.chkBox194N3Preceeding.Text = "Box 194N 3Preceeding"
+        Me.chkBox194N3Preceeding.Name = "chkBox194N3Preceeding" : Me.chkBox194N3Preceeding.Text = ""
         Me.LblAmtPaymentB.Name = "LblAmtPaymentB" : Me.LblAmtPaymentB.Text = "Amt Payment B"
-        Me.SplitContainer1.Name = "SplitContainer1" : Me.SplitContainer1.Text = "Split Container 1"
-        Me.GroupBox4.Name = "GroupBox4" : Me.GroupBox4.Text = "Group Box 4"
-        Me.LblTaxDeductedandPayable.Name = "LblTaxDeductedandPayable" : Me.LblTaxDeductedandPayable.Text = "Tax Deductedand Payable"
+        Me.SplitContainer1.Name = "SplitContainer1" : Me.SplitContainer1.Text = ""
+        Me.GroupBox4.Name = "GroupBox4" : Me.GroupBox4.Text = ""
+        Me.LblTaxDeductedandPayable.Name = "LblTaxDeductedandPayable" : Me.LblTaxDeductedandPayable.Text = "Total tax (deducted or collected )  and  Payable "
         Me.LblTaxDeducted.Name = "LblTaxDeducted" : Me.LblTaxDeducted.Text = "Tax Deducted"
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox6.Name = "TextBox6"
         Me.CmbRemarks.Name = "CmbRemarks"
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.LblReason.Name = "LblReason" : Me.LblReason.Text = "Reason"
-        Me.Lbl24.Name = "Lbl24" : Me.Lbl24.Text = "Lbl 24"
+        Me.Lbl24.Name = "Lbl24" : Me.Lbl24.Text = ""
         Me.grpOtherRateTaxDeduction.Name = "grpOtherRateTaxDeduction" : Me.grpOtherRateTaxDeduction.Text = "Grp Other Rate Tax Deduction"
-        Me.Label9.Name = "Label9" : Me.Label9.Text = "Label 9"
-        Me.Lbl31.Name = "Lbl31" : Me.Lbl31.Text = "Lbl 31"
+        Me.Label9.Name = "Label9" : Me.Label9.Text = "Tax deducted at Source (Prescribed/Normal Rate)"
+        Me.Lbl31.Name = "Lbl31" : Me.Lbl31.Text = "Total"
         Me.TextBox12.Name = "TextBox12"
         Me.txtOtherRateTotalOth.Name = "txtOtherRateTotalOth"
         Me.Panel1.Name = "Panel1"
-        Me.Lbl26.Name = "Lbl26" : Me.Lbl26.Text = "Lbl 26"
-        Me.Lbl23.Name = "Lbl23" : Me.Lbl23.Text = "Lbl 23"
-        Me.Lbl20.Name = "Lbl20" : Me.Lbl20.Text = "Lbl 20"
-        Me.Lbl17.Name = "Lbl17" : Me.Lbl17.Text = "Lbl 17"
+        Me.Lbl26.Name = "Lbl26" : Me.Lbl26.Text = "Amount (Rs.)"
+        Me.Lbl23.Name = "Lbl23" : Me.Lbl23.Text = "TDS Rate (if Edit)"
+        Me.Lbl20.Name = "Lbl20" : Me.Lbl20.Text = "TDS Rate"
+        Me.Lbl17.Name = "Lbl17" : Me.Lbl17.Text = "Particulars"
         Me.TxtSHECPres.Name = "TxtSHECPres"
         Me.TxtTDSPres.Name = "TxtTDSPres"
         Me.TxtSurPres.Name = "TxtSurPres"
@@ -427,25 +427,25 @@ Partial Class frmOtherSectionCalculation2013Revised
         Me.txtOtherRateTDSAct.Name = "txtOtherRateTDSAct"
         Me.txtOtherRateSurchargeAct.Name = "txtOtherRateSurchargeAct"
         Me.txtOtherRateECAct.Name = "txtOtherRateECAct"
-        Me.Lbl7.Name = "Lbl7" : Me.Lbl7.Text = "Lbl 7"
-        Me.Lbl6.Name = "Lbl6" : Me.Lbl6.Text = "Lbl 6"
-        Me.Lbl5.Name = "Lbl5" : Me.Lbl5.Text = "Lbl 5"
-        Me.Lbl4.Name = "Lbl4" : Me.Lbl4.Text = "Lbl 4"
+        Me.Lbl7.Name = "Lbl7" : Me.Lbl7.Text = ""
+        Me.Lbl6.Name = "Lbl6" : Me.Lbl6.Text = ""
+        Me.Lbl5.Name = "Lbl5" : Me.Lbl5.Text = ""
+        Me.Lbl4.Name = "Lbl4" : Me.Lbl4.Text = ""
         Me.Panel3.Name = "Panel3"
         Me.PnlSurch201327Q.Name = "PnlSurch201327Q"
-        Me.CheckBox3.Name = "CheckBox3" : Me.CheckBox3.Text = "Check Box 3"
-        Me.CheckBox2.Name = "CheckBox2" : Me.CheckBox2.Text = "Check Box 2"
-        Me.chkSurchargeCheck.Name = "chkSurchargeCheck" : Me.chkSurchargeCheck.Text = "Surcharge Check"
-        Me.LblAmtPayment.Name = "LblAmtPayment" : Me.LblAmtPayment.Text = "Amt Payment"
+        Me.CheckBox3.Name = "CheckBox3" : Me.CheckBox3.Text = ""
+        Me.CheckBox2.Name = "CheckBox2" : Me.CheckBox2.Text = ""
+        Me.chkSurchargeCheck.Name = "chkSurchargeCheck" : Me.chkSurchargeCheck.Text = "Surcharge"
+        Me.LblAmtPayment.Name = "LblAmtPayment" : Me.LblAmtPayment.Text = "Amount of Payment"
         Me.TxtPaymentAmt.Name = "TxtPaymentAmt"
-        Me.LblDesc.Name = "LblDesc" : Me.LblDesc.Text = "Desc"
+        Me.LblDesc.Name = "LblDesc" : Me.LblDesc.Text = "Description of Payment(Optional)"
         Me.txtOtherDescPayment.Name = "txtOtherDescPayment"
-        Me.Chkbookentry2.Name = "Chkbookentry2" : Me.Chkbookentry2.Text = "Bookentry 2"
+        Me.Chkbookentry2.Name = "Chkbookentry2" : Me.Chkbookentry2.Text = "Payment by Book Entry"
         Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.Lbl3.Name = "Lbl3" : Me.Lbl3.Text = "Lbl 3"
-        Me.Lbl25.Name = "Lbl25" : Me.Lbl25.Text = "Lbl 25"
+        Me.Lbl3.Name = "Lbl3" : Me.Lbl3.Text = ""
+        Me.Lbl25.Name = "Lbl25" : Me.Lbl25.Text = "Total Value of Purchase"
         Me.TxtTotalValueofPurchase.Name = "TxtTotalValueofPurchase"
-        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Group Box 1"
+        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = ""
         Dim y0 As Integer = 5 + 64
         Me.pnl193OptionSelect.Location = New System.Drawing.Point(5, y0 + 0) : Me.pnl193OptionSelect.Size = New System.Drawing.Size(130, 24)
         Me.RadioButton21.Location = New System.Drawing.Point(141, y0 + 0) : Me.RadioButton21.Size = New System.Drawing.Size(130, 21)
@@ -765,8 +765,457 @@ Partial Class frmOtherSectionCalculation2013Revised
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.ToolStrip2) : Me.ToolStrip2.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.RadCommandBar1) : Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
+        'Each control as the regular form of the same name lays it out: its container, place, size and docking.
+        Me.pnl193OptionSelect.Location = New System.Drawing.Point(389, 153)
+        Me.pnl193OptionSelect.Size = New System.Drawing.Size(37, 31)
+        Me.ToolStrip2.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip2.Size = New System.Drawing.Size(37, 25)
+        Me.tlsBtnPanelOk.Size = New System.Drawing.Size(27, 17)
+        Me.ToolStripSeparator12.Size = New System.Drawing.Size(6, 25)
+        Me.tlsBtnPanelClose.Size = New System.Drawing.Size(43, 17)
+        Me.tlslblSectionNo.Size = New System.Drawing.Size(109, 13)
+        Me.tlslblSectionName.Size = New System.Drawing.Size(109, 13)
+        Me.RadioButton21.Location = New System.Drawing.Point(131, 197)
+        Me.RadioButton21.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton22.Location = New System.Drawing.Point(239, 230)
+        Me.RadioButton22.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton23.Location = New System.Drawing.Point(131, 230)
+        Me.RadioButton23.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton24.Location = New System.Drawing.Point(12, 230)
+        Me.RadioButton24.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton25.Location = New System.Drawing.Point(245, 187)
+        Me.RadioButton25.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton26.Location = New System.Drawing.Point(17, 182)
+        Me.RadioButton26.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton27.Location = New System.Drawing.Point(16, 197)
+        Me.RadioButton27.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton28.Location = New System.Drawing.Point(245, 207)
+        Me.RadioButton28.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton29.Location = New System.Drawing.Point(131, 174)
+        Me.RadioButton29.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton30.Location = New System.Drawing.Point(245, 164)
+        Me.RadioButton30.Size = New System.Drawing.Size(108, 17)
+        Me.btnDecrease.Location = New System.Drawing.Point(39, 153)
+        Me.btnDecrease.Size = New System.Drawing.Size(30, 23)
+        Me.btnIncrease.Location = New System.Drawing.Point(80, 153)
+        Me.btnIncrease.Size = New System.Drawing.Size(30, 23)
+        Me.RadioButton10.Location = New System.Drawing.Point(291, 92)
+        Me.RadioButton10.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton9.Location = New System.Drawing.Point(291, 118)
+        Me.RadioButton9.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton8.Location = New System.Drawing.Point(291, 141)
+        Me.RadioButton8.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton7.Location = New System.Drawing.Point(175, 141)
+        Me.RadioButton7.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton6.Location = New System.Drawing.Point(175, 110)
+        Me.RadioButton6.Size = New System.Drawing.Size(101, 17)
+        Me.Label31.Location = New System.Drawing.Point(95, 106)
+        Me.Label31.Size = New System.Drawing.Size(45, 18)
+        Me.Label30.Location = New System.Drawing.Point(95, 122)
+        Me.Label30.Size = New System.Drawing.Size(45, 18)
+        Me.Label29.Location = New System.Drawing.Point(95, 135)
+        Me.Label29.Size = New System.Drawing.Size(45, 18)
+        Me.Label28.Location = New System.Drawing.Point(39, 60)
+        Me.Label28.Size = New System.Drawing.Size(45, 18)
+        Me.Label27.Location = New System.Drawing.Point(32, 122)
+        Me.Label27.Size = New System.Drawing.Size(45, 18)
+        Me.Label26.Location = New System.Drawing.Point(32, 137)
+        Me.Label26.Size = New System.Drawing.Size(45, 18)
+        Me.RadioButton5.Location = New System.Drawing.Point(298, 65)
+        Me.RadioButton5.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton4.Location = New System.Drawing.Point(183, 66)
+        Me.RadioButton4.Size = New System.Drawing.Size(101, 17)
+        Me.Label25.Location = New System.Drawing.Point(32, 106)
+        Me.Label25.Size = New System.Drawing.Size(45, 18)
+        Me.Label24.Location = New System.Drawing.Point(69, 73)
+        Me.Label24.Size = New System.Drawing.Size(45, 18)
+        Me.Label23.Location = New System.Drawing.Point(12, 73)
+        Me.Label23.Size = New System.Drawing.Size(45, 18)
+        Me.RadioButton3.Location = New System.Drawing.Point(298, 36)
+        Me.RadioButton3.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton2.Location = New System.Drawing.Point(191, 42)
+        Me.RadioButton2.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton1.Location = New System.Drawing.Point(175, 27)
+        Me.RadioButton1.Size = New System.Drawing.Size(101, 17)
+        Me.Label21.Location = New System.Drawing.Point(116, 29)
+        Me.Label21.Size = New System.Drawing.Size(45, 18)
+        Me.Label20.Location = New System.Drawing.Point(86, 48)
+        Me.Label20.Size = New System.Drawing.Size(45, 18)
+        Me.Label19.Location = New System.Drawing.Point(18, 48)
+        Me.Label19.Size = New System.Drawing.Size(45, 18)
+        Me.Label18.Location = New System.Drawing.Point(18, 32)
+        Me.Label18.Size = New System.Drawing.Size(45, 18)
+        Me.BtnCreateEmp.Location = New System.Drawing.Point(454, 18)
+        Me.BtnCreateEmp.Size = New System.Drawing.Size(147, 23)
+        Me.Lbl1.Location = New System.Drawing.Point(17, 158)
+        Me.Lbl1.Size = New System.Drawing.Size(103, 18)
+        Me.Button2.Location = New System.Drawing.Point(454, 49)
+        Me.Button2.Size = New System.Drawing.Size(147, 22)
+        Me.cmbOtherSectionCode.Location = New System.Drawing.Point(151, 155)
+        Me.cmbOtherSectionCode.Size = New System.Drawing.Size(86, 20)
+        Me.CboDeDeducteeName.Location = New System.Drawing.Point(237, 94)
+        Me.CboDeDeducteeName.Size = New System.Drawing.Size(108, 20)
+        Me.btnOtherSelOption.Location = New System.Drawing.Point(248, 153)
+        Me.btnOtherSelOption.Size = New System.Drawing.Size(107, 22)
+        Me.CboDeducteePAN.Location = New System.Drawing.Point(237, 69)
+        Me.CboDeducteePAN.Size = New System.Drawing.Size(108, 20)
+        Me.Button1.Location = New System.Drawing.Point(454, 77)
+        Me.Button1.Size = New System.Drawing.Size(147, 23)
+        Me.CboDeducteeCode.Location = New System.Drawing.Point(237, 37)
+        Me.CboDeducteeCode.Size = New System.Drawing.Size(108, 20)
+        Me.Lbl14.Location = New System.Drawing.Point(13, 99)
+        Me.Lbl14.Size = New System.Drawing.Size(59, 18)
+        Me.Lbl13.Location = New System.Drawing.Point(13, 40)
+        Me.Lbl13.Size = New System.Drawing.Size(111, 18)
+        Me.Lbl15.Location = New System.Drawing.Point(12, 72)
+        Me.Lbl15.Size = New System.Drawing.Size(51, 18)
+        Me.Label11.Location = New System.Drawing.Point(13, 12)
+        Me.Label11.Size = New System.Drawing.Size(106, 18)
+        Me.cmbChlnSerial.Location = New System.Drawing.Point(237, 11)
+        Me.cmbChlnSerial.Size = New System.Drawing.Size(108, 20)
+        Me.GroupBox2.Location = New System.Drawing.Point(4, 44)
+        Me.GroupBox2.Size = New System.Drawing.Size(872, 105)
+        Me.txtChallan.Location = New System.Drawing.Point(776, 14)
+        Me.txtChallan.Size = New System.Drawing.Size(90, 20)
+        Me.Label36.Location = New System.Drawing.Point(639, 17)
+        Me.Label36.Size = New System.Drawing.Size(64, 18)
+        Me.txtDateDeposit.Location = New System.Drawing.Point(363, 14)
+        Me.txtDateDeposit.Size = New System.Drawing.Size(86, 20)
+        Me.Label34.Location = New System.Drawing.Point(241, 17)
+        Me.Label34.Size = New System.Drawing.Size(137, 18)
+        Me.txtBSR.Location = New System.Drawing.Point(147, 14)
+        Me.txtBSR.Size = New System.Drawing.Size(85, 20)
+        Me.Label17.Location = New System.Drawing.Point(7, 17)
+        Me.Label17.Size = New System.Drawing.Size(55, 18)
+        Me.txtTDSDetails.Location = New System.Drawing.Point(147, 46)
+        Me.txtTDSDetails.Size = New System.Drawing.Size(86, 20)
+        Me.Label16.Location = New System.Drawing.Point(7, 49)
+        Me.Label16.Size = New System.Drawing.Size(155, 18)
+        Me.txtOthers.Location = New System.Drawing.Point(363, 46)
+        Me.txtOthers.Size = New System.Drawing.Size(86, 20)
+        Me.txtInerest.Location = New System.Drawing.Point(540, 46)
+        Me.txtInerest.Size = New System.Drawing.Size(86, 20)
+        Me.Label15.Location = New System.Drawing.Point(460, 49)
+        Me.Label15.Size = New System.Drawing.Size(44, 18)
+        Me.Label14.Location = New System.Drawing.Point(241, 49)
+        Me.Label14.Size = New System.Drawing.Size(40, 18)
+        Me.TxtChallanAmount.Location = New System.Drawing.Point(253, 80)
+        Me.TxtChallanAmount.Size = New System.Drawing.Size(115, 21)
+        Me.txtTotChlnAmount.Location = New System.Drawing.Point(776, 46)
+        Me.txtTotChlnAmount.Size = New System.Drawing.Size(90, 20)
+        Me.Label12.Location = New System.Drawing.Point(8, 81)
+        Me.Label12.Size = New System.Drawing.Size(249, 18)
+        Me.Label13.Location = New System.Drawing.Point(639, 49)
+        Me.Label13.Size = New System.Drawing.Size(115, 18)
+        Me.Label1.Location = New System.Drawing.Point(792, 193)
+        Me.Label1.Size = New System.Drawing.Size(39, 18)
+        Me.Panel2.Location = New System.Drawing.Point(2, 63)
+        Me.Panel2.Size = New System.Drawing.Size(29, 33)
+        Me.HLP1.Location = New System.Drawing.Point(823, 40)
+        Me.HLP1.Size = New System.Drawing.Size(18, 22)
+        Me.CheckBox1.Location = New System.Drawing.Point(597, 74)
+        Me.CheckBox1.Size = New System.Drawing.Size(223, 20)
+        Me.Label2.Location = New System.Drawing.Point(95, 135)
+        Me.Label2.Size = New System.Drawing.Size(39, 18)
+        Me.Label3.Location = New System.Drawing.Point(39, 60)
+        Me.Label3.Size = New System.Drawing.Size(39, 18)
+        Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox4.Location = New System.Drawing.Point(4, 659)
+        Me.GroupBox4.Size = New System.Drawing.Size(847, 79)
+        Me.LblTaxDeductedandPayable.Location = New System.Drawing.Point(12, 16)
+        Me.LblTaxDeductedandPayable.Size = New System.Drawing.Size(244, 18)
+        Me.LblTaxDeducted.Location = New System.Drawing.Point(12, 45)
+        Me.LblTaxDeducted.Size = New System.Drawing.Size(126, 18)
+        Me.TextBox5.Location = New System.Drawing.Point(359, 14)
+        Me.TextBox5.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox6.Location = New System.Drawing.Point(359, 42)
+        Me.TextBox6.Size = New System.Drawing.Size(112, 20)
+        Me.CmbRemarks.Location = New System.Drawing.Point(725, 41)
+        Me.CmbRemarks.Size = New System.Drawing.Size(93, 20)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(725, 17)
+        Me.DateTimePicker2.Size = New System.Drawing.Size(93, 20)
+        Me.LblReason.Location = New System.Drawing.Point(477, 41)
+        Me.LblReason.Size = New System.Drawing.Size(135, 33)
+        Me.Lbl24.Location = New System.Drawing.Point(478, 19)
+        Me.Lbl24.Size = New System.Drawing.Size(121, 18)
+        Me.grpOtherRateTaxDeduction.Location = New System.Drawing.Point(4, 421)
+        Me.grpOtherRateTaxDeduction.Size = New System.Drawing.Size(844, 232)
+        Me.Label9.Location = New System.Drawing.Point(6, 8)
+        Me.Label9.Size = New System.Drawing.Size(356, 18)
+        Me.Lbl31.Location = New System.Drawing.Point(11, 208)
+        Me.Lbl31.Size = New System.Drawing.Size(31, 18)
+        Me.TextBox12.Location = New System.Drawing.Point(586, 204)
+        Me.TextBox12.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTotalOth.Location = New System.Drawing.Point(366, 204)
+        Me.txtOtherRateTotalOth.Size = New System.Drawing.Size(170, 20)
+        Me.Panel1.Location = New System.Drawing.Point(4, 30)
+        Me.Panel1.Size = New System.Drawing.Size(834, 33)
+        Me.TxtSHECPres.Location = New System.Drawing.Point(586, 169)
+        Me.TxtSHECPres.Size = New System.Drawing.Size(170, 20)
+        Me.TxtTDSPres.Location = New System.Drawing.Point(586, 73)
+        Me.TxtTDSPres.Size = New System.Drawing.Size(170, 20)
+        Me.TxtSurPres.Location = New System.Drawing.Point(586, 105)
+        Me.TxtSurPres.Size = New System.Drawing.Size(170, 20)
+        Me.TxtECessPres.Location = New System.Drawing.Point(586, 137)
+        Me.TxtECessPres.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSHECOth.Location = New System.Drawing.Point(366, 169)
+        Me.txtOtherRateSHECOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTDSOth.Location = New System.Drawing.Point(367, 73)
+        Me.txtOtherRateTDSOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSurchargeOth.Location = New System.Drawing.Point(366, 105)
+        Me.txtOtherRateSurchargeOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateECOth.Location = New System.Drawing.Point(366, 137)
+        Me.txtOtherRateECOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSHECAct.Location = New System.Drawing.Point(148, 169)
+        Me.txtOtherRateSHECAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTDSAct.Location = New System.Drawing.Point(148, 73)
+        Me.txtOtherRateTDSAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSurchargeAct.Location = New System.Drawing.Point(148, 105)
+        Me.txtOtherRateSurchargeAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateECAct.Location = New System.Drawing.Point(148, 132)
+        Me.txtOtherRateECAct.Size = New System.Drawing.Size(170, 20)
+        Me.Lbl7.Location = New System.Drawing.Point(11, 173)
+        Me.Lbl7.Size = New System.Drawing.Size(56, 18)
+        Me.Lbl6.Location = New System.Drawing.Point(11, 141)
+        Me.Lbl6.Size = New System.Drawing.Size(104, 18)
+        Me.Lbl5.Location = New System.Drawing.Point(11, 109)
+        Me.Lbl5.Size = New System.Drawing.Size(79, 18)
+        Me.Lbl4.Location = New System.Drawing.Point(11, 77)
+        Me.Lbl4.Size = New System.Drawing.Size(49, 18)
+        Me.Panel3.Location = New System.Drawing.Point(4, 363)
+        Me.Panel3.Size = New System.Drawing.Size(839, 58)
+        Me.chkSurchargeCheck.Location = New System.Drawing.Point(320, 7)
+        Me.chkSurchargeCheck.Size = New System.Drawing.Size(70, 18)
+        Me.LblAmtPayment.Location = New System.Drawing.Point(7, 8)
+        Me.LblAmtPayment.Size = New System.Drawing.Size(106, 18)
+        Me.TxtPaymentAmt.Location = New System.Drawing.Point(216, 5)
+        Me.TxtPaymentAmt.Size = New System.Drawing.Size(98, 20)
+        Me.LblDesc.Location = New System.Drawing.Point(405, 11)
+        Me.LblDesc.Size = New System.Drawing.Size(173, 18)
+        Me.txtOtherDescPayment.Location = New System.Drawing.Point(609, 8)
+        Me.txtOtherDescPayment.Size = New System.Drawing.Size(226, 20)
+        Me.Chkbookentry2.Location = New System.Drawing.Point(441, 30)
+        Me.Chkbookentry2.Size = New System.Drawing.Size(136, 18)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(728, 10)
+        Me.DateTimePicker1.Size = New System.Drawing.Size(94, 20)
+        Me.Lbl3.Location = New System.Drawing.Point(433, 12)
+        Me.Lbl3.Size = New System.Drawing.Size(147, 18)
+        Me.Lbl25.Location = New System.Drawing.Point(13, 12)
+        Me.Lbl25.Size = New System.Drawing.Size(123, 18)
+        Me.TxtTotalValueofPurchase.Location = New System.Drawing.Point(237, 11)
+        Me.TxtTotalValueofPurchase.Size = New System.Drawing.Size(99, 20)
+        Me.GroupBox1.Location = New System.Drawing.Point(4, 182)
+        Me.GroupBox1.Size = New System.Drawing.Size(862, 127)
+        Me.Panel3.Controls.Add(Me.chkSurchargeCheck)
+        Me.Panel3.Controls.Add(Me.LblAmtPayment)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmt)
+        Me.Panel3.Controls.Add(Me.LblDesc)
+        Me.Panel3.Controls.Add(Me.txtOtherDescPayment)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label9)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl31)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TextBox12)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTotalOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Panel1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSHECPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtTDSPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSurPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtECessPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl7)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl6)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl5)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl4)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton21)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton22)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton24)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton25)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton27)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton28)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton29)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton30)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnDecrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnIncrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton10)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton9)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton8)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton7)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton6)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label31)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label30)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label29)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label28)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label27)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton5)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton4)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label25)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label24)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton3)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton2)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton1)
+        Me.pnl193OptionSelect.Controls.Add(Me.ToolStrip2)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label21)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label20)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label19)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label18)
+        Me.GroupBox2.Controls.Add(Me.txtChallan)
+        Me.GroupBox2.Controls.Add(Me.Label36)
+        Me.GroupBox2.Controls.Add(Me.txtDateDeposit)
+        Me.GroupBox2.Controls.Add(Me.CheckBox1)
+        Me.GroupBox2.Controls.Add(Me.Label34)
+        Me.GroupBox2.Controls.Add(Me.txtBSR)
+        Me.GroupBox2.Controls.Add(Me.Label17)
+        Me.GroupBox2.Controls.Add(Me.txtTDSDetails)
+        Me.GroupBox2.Controls.Add(Me.Label16)
+        Me.GroupBox2.Controls.Add(Me.txtOthers)
+        Me.GroupBox2.Controls.Add(Me.txtInerest)
+        Me.GroupBox2.Controls.Add(Me.Label15)
+        Me.GroupBox2.Controls.Add(Me.Label14)
+        Me.GroupBox2.Controls.Add(Me.TxtChallanAmount)
+        Me.GroupBox2.Controls.Add(Me.txtTotChlnAmount)
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.Label13)
+        Me.GroupBox1.Controls.Add(Me.BtnCreateEmp)
+        Me.GroupBox1.Controls.Add(Me.Button2)
+        Me.GroupBox1.Controls.Add(Me.CboDeDeducteeName)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteePAN)
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteeCode)
+        Me.GroupBox1.Controls.Add(Me.Lbl14)
+        Me.GroupBox1.Controls.Add(Me.Lbl13)
+        Me.GroupBox1.Controls.Add(Me.Lbl15)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.cmbChlnSerial)
+        Me.GroupBox4.Controls.Add(Me.HLP1)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeductedandPayable)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeducted)
+        Me.GroupBox4.Controls.Add(Me.TextBox5)
+        Me.GroupBox4.Controls.Add(Me.TextBox6)
+        Me.GroupBox4.Controls.Add(Me.CmbRemarks)
+        Me.GroupBox4.Controls.Add(Me.DateTimePicker2)
+        Me.GroupBox4.Controls.Add(Me.LblReason)
+        Me.GroupBox4.Controls.Add(Me.Lbl24)
+        Me.GroupBox2.Controls.Add(Me.txtFees)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmtA)
+        Me.GroupBox1.Controls.Add(Me.chkBox194N3Preceeding)
+        Me.Panel3.Controls.Add(Me.Lbl3)
+        Me.Panel3.Controls.Add(Me.chkSurchargeCheck)
+        Me.Panel3.Controls.Add(Me.LblAmtPayment)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmt)
+        Me.Panel3.Controls.Add(Me.LblDesc)
+        Me.Panel3.Controls.Add(Me.txtOtherDescPayment)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label9)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl31)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TextBox12)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTotalOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Panel1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSHECPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtTDSPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSurPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtECessPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl7)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl6)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl5)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl4)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton21)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton22)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton24)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton25)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton27)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton28)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton29)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton30)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnDecrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnIncrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton10)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton9)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton8)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton7)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton6)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label31)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label30)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label29)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label28)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label27)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton5)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton4)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label25)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label24)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton3)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton2)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton1)
+        Me.pnl193OptionSelect.Controls.Add(Me.ToolStrip2)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label21)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label20)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label19)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label18)
+        Me.GroupBox2.Controls.Add(Me.txtChallan)
+        Me.GroupBox2.Controls.Add(Me.Label36)
+        Me.GroupBox2.Controls.Add(Me.txtDateDeposit)
+        Me.GroupBox2.Controls.Add(Me.CheckBox1)
+        Me.GroupBox2.Controls.Add(Me.Label34)
+        Me.GroupBox2.Controls.Add(Me.txtBSR)
+        Me.GroupBox2.Controls.Add(Me.Label17)
+        Me.GroupBox2.Controls.Add(Me.txtTDSDetails)
+        Me.GroupBox2.Controls.Add(Me.Label16)
+        Me.GroupBox2.Controls.Add(Me.txtOthers)
+        Me.GroupBox2.Controls.Add(Me.txtInerest)
+        Me.GroupBox2.Controls.Add(Me.Label15)
+        Me.GroupBox2.Controls.Add(Me.Label14)
+        Me.GroupBox2.Controls.Add(Me.TxtChallanAmount)
+        Me.GroupBox2.Controls.Add(Me.txtTotChlnAmount)
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.Label13)
+        Me.GroupBox1.Controls.Add(Me.BtnCreateEmp)
+        Me.GroupBox1.Controls.Add(Me.Button2)
+        Me.GroupBox1.Controls.Add(Me.CboDeDeducteeName)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteePAN)
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteeCode)
+        Me.GroupBox1.Controls.Add(Me.Lbl14)
+        Me.GroupBox1.Controls.Add(Me.Lbl13)
+        Me.GroupBox1.Controls.Add(Me.Lbl15)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.cmbChlnSerial)
+        Me.GroupBox4.Controls.Add(Me.HLP1)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeductedandPayable)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeducted)
+        Me.GroupBox4.Controls.Add(Me.TextBox5)
+        Me.GroupBox4.Controls.Add(Me.TextBox6)
+        Me.GroupBox4.Controls.Add(Me.CmbRemarks)
+        Me.GroupBox4.Controls.Add(Me.DateTimePicker2)
+        Me.GroupBox4.Controls.Add(Me.LblReason)
+        Me.GroupBox4.Controls.Add(Me.Lbl24)
+        Me.GroupBox2.Controls.Add(Me.txtFees)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmtA)
+        Me.GroupBox1.Controls.Add(Me.chkBox194N3Preceeding)
+        Me.Panel3.Controls.Add(Me.Lbl3)
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(1000, 650)
+        Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmOtherSectionCalculation2013Revised"
         Me.ResumeLayout(False)
         Me.PerformLayout()

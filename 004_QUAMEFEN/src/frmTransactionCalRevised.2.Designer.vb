@@ -41,7 +41,7 @@ Partial Class frmTransactionCalRevised
     Friend WithEvents TextBox19 As Telerik.WinControls.UI.RadTextBox
 
     'The form's designer layout is not in the repository: every declared control is created here, named,
-    'labelled from its name and placed in the plainest way (tool bars docked, the rest in rows, scrolling).
+    'then captioned and placed as the regular form of the same name has each control (below).
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -281,36 +281,36 @@ Partial Class frmTransactionCalRevised
         Me.SuspendLayout()
         Me.LblTaxDeducted.Name = "LblTaxDeducted" : Me.LblTaxDeducted.Text = "Tax Deducted"
         Me.TextBox5.Name = "TextBox5"
-        Me.LblTaxDeductedandPayable.Name = "LblTaxDeductedandPayable" : Me.LblTaxDeductedandPayable.Text = "Tax Deductedand Payable"
+        Me.LblTaxDeductedandPayable.Name = "LblTaxDeductedandPayable" : Me.LblTaxDeductedandPayable.Text = "Total tax (deducted or collected )  and  Payable "
         Me.TextBox7.Name = "TextBox7"
-        Me.CheckBox1.Name = "CheckBox1" : Me.CheckBox1.Text = "Check Box 1"
-        Me.btnOtherSelOption.Name = "btnOtherSelOption" : Me.btnOtherSelOption.Text = "Other Sel Option"
+        Me.CheckBox1.Name = "CheckBox1" : Me.CheckBox1.Text = "Save it for Revised Return"
+        Me.btnOtherSelOption.Name = "btnOtherSelOption" : Me.btnOtherSelOption.Text = "Select Option"
         Me.txtSectionHeading.Name = "txtSectionHeading"
         Me.cmbOtherSectionCode.Name = "cmbOtherSectionCode"
-        Me.Lbl1.Name = "Lbl1" : Me.Lbl1.Text = "Lbl 1"
+        Me.Lbl1.Name = "Lbl1" : Me.Lbl1.Text = "Section of Payment"
         Me.TxtTotalValueofPurchase.Name = "TxtTotalValueofPurchase"
-        Me.Lbl25.Name = "Lbl25" : Me.Lbl25.Text = "Lbl 25"
+        Me.Lbl25.Name = "Lbl25" : Me.Lbl25.Text = "Total Value of Purchase"
         Me.DateTimePicker2.Name = "DateTimePicker2"
-        Me.Lbl24.Name = "Lbl24" : Me.Lbl24.Text = "Lbl 24"
+        Me.Lbl24.Name = "Lbl24" : Me.Lbl24.Text = ""
         Me.TextBox3.Name = "TextBox3"
-        Me.LabelLessPresRate.Name = "LabelLessPresRate" : Me.LabelLessPresRate.Text = "Label Less Pres Rate"
+        Me.LabelLessPresRate.Name = "LabelLessPresRate" : Me.LabelLessPresRate.Text = ""
         Me.Panel1.Name = "Panel1"
         Me.TxtSHECPres.Name = "TxtSHECPres"
         Me.TxtTDSPres.Name = "TxtTDSPres"
         Me.TxtSurPres.Name = "TxtSurPres"
         Me.TxtECessPres.Name = "TxtECessPres"
         Me.Panel2.Name = "Panel2"
-        Me.Lbl27.Name = "Lbl27" : Me.Lbl27.Text = "Lbl 27"
-        Me.Lbl28.Name = "Lbl28" : Me.Lbl28.Text = "Lbl 28"
-        Me.Lbl30.Name = "Lbl30" : Me.Lbl30.Text = "Lbl 30"
-        Me.Lbl31.Name = "Lbl31" : Me.Lbl31.Text = "Lbl 31"
+        Me.Lbl27.Name = "Lbl27" : Me.Lbl27.Text = "Amount (Rs.)"
+        Me.Lbl28.Name = "Lbl28" : Me.Lbl28.Text = "TDS Rate (Please Enter)"
+        Me.Lbl30.Name = "Lbl30" : Me.Lbl30.Text = "Particulars"
+        Me.Lbl31.Name = "Lbl31" : Me.Lbl31.Text = "Total"
         Me.TextBox12.Name = "TextBox12"
         Me.txtOtherRateTotalOth.Name = "txtOtherRateTotalOth"
-        Me.Lbl26.Name = "Lbl26" : Me.Lbl26.Text = "Lbl 26"
-        Me.Lbl23.Name = "Lbl23" : Me.Lbl23.Text = "Lbl 23"
-        Me.Lbl20.Name = "Lbl20" : Me.Lbl20.Text = "Lbl 20"
-        Me.Lbl17.Name = "Lbl17" : Me.Lbl17.Text = "Lbl 17"
-        Me.Lbl8.Name = "Lbl8" : Me.Lbl8.Text = "Lbl 8"
+        Me.Lbl26.Name = "Lbl26" : Me.Lbl26.Text = "Amount (Rs.)"
+        Me.Lbl23.Name = "Lbl23" : Me.Lbl23.Text = "TDS Rate (if Edit)"
+        Me.Lbl20.Name = "Lbl20" : Me.Lbl20.Text = "TDS Rate"
+        Me.Lbl17.Name = "Lbl17" : Me.Lbl17.Text = "Particulars"
+        Me.Lbl8.Name = "Lbl8" : Me.Lbl8.Text = "Total"
         Me.TextBox14.Name = "TextBox14"
         Me.TextBox15.Name = "TextBox15"
         Me.TextBox16.Name = "TextBox16"
@@ -321,196 +321,196 @@ Partial Class frmTransactionCalRevised
         Me.TextBox21.Name = "TextBox21"
         Me.TextBox22.Name = "TextBox22"
         Me.TextBox23.Name = "TextBox23"
-        Me.Lbl9.Name = "Lbl9" : Me.Lbl9.Text = "Lbl 9"
-        Me.Lbl10.Name = "Lbl10" : Me.Lbl10.Text = "Lbl 10"
-        Me.Lbl11.Name = "Lbl11" : Me.Lbl11.Text = "Lbl 11"
-        Me.Lbl12.Name = "Lbl12" : Me.Lbl12.Text = "Lbl 12"
+        Me.Lbl9.Name = "Lbl9" : Me.Lbl9.Text = "SHEC"
+        Me.Lbl10.Name = "Lbl10" : Me.Lbl10.Text = "Education Cess"
+        Me.Lbl11.Name = "Lbl11" : Me.Lbl11.Text = "Surcharge"
+        Me.Lbl12.Name = "Lbl12" : Me.Lbl12.Text = "TDS"
         Me.chkNonDomesticCheck.Name = "chkNonDomesticCheck" : Me.chkNonDomesticCheck.Text = "Non Domestic Check"
-        Me.lblNonDomesticCheck.Name = "lblNonDomesticCheck" : Me.lblNonDomesticCheck.Text = "Non Domestic Check"
+        Me.lblNonDomesticCheck.Name = "lblNonDomesticCheck" : Me.lblNonDomesticCheck.Text = "Non-Domestic Company"
         Me.pnl193OptionSelect.Name = "pnl193OptionSelect"
-        Me.RadioButton21.Name = "RadioButton21" : Me.RadioButton21.Text = "Io Button 21"
-        Me.RadioButton22.Name = "RadioButton22" : Me.RadioButton22.Text = "Io Button 22"
-        Me.RadioButton23.Name = "RadioButton23" : Me.RadioButton23.Text = "Io Button 23"
-        Me.RadioButton24.Name = "RadioButton24" : Me.RadioButton24.Text = "Io Button 24"
-        Me.RadioButton25.Name = "RadioButton25" : Me.RadioButton25.Text = "Io Button 25"
-        Me.RadioButton26.Name = "RadioButton26" : Me.RadioButton26.Text = "Io Button 26"
-        Me.RadioButton27.Name = "RadioButton27" : Me.RadioButton27.Text = "Io Button 27"
-        Me.RadioButton28.Name = "RadioButton28" : Me.RadioButton28.Text = "Io Button 28"
-        Me.RadioButton29.Name = "RadioButton29" : Me.RadioButton29.Text = "Io Button 29"
-        Me.RadioButton30.Name = "RadioButton30" : Me.RadioButton30.Text = "Io Button 30"
-        Me.btnDecrease.Name = "btnDecrease" : Me.btnDecrease.Text = "Decrease"
-        Me.btnIncrease.Name = "btnIncrease" : Me.btnIncrease.Text = "Increase"
-        Me.RadioButton10.Name = "RadioButton10" : Me.RadioButton10.Text = "Io Button 10"
-        Me.RadioButton9.Name = "RadioButton9" : Me.RadioButton9.Text = "Io Button 9"
-        Me.RadioButton8.Name = "RadioButton8" : Me.RadioButton8.Text = "Io Button 8"
-        Me.RadioButton7.Name = "RadioButton7" : Me.RadioButton7.Text = "Io Button 7"
-        Me.RadioButton6.Name = "RadioButton6" : Me.RadioButton6.Text = "Io Button 6"
-        Me.Label31.Name = "Label31" : Me.Label31.Text = "Label 31"
-        Me.Label30.Name = "Label30" : Me.Label30.Text = "Label 30"
-        Me.Label29.Name = "Label29" : Me.Label29.Text = "Label 29"
-        Me.Label28.Name = "Label28" : Me.Label28.Text = "Label 28"
-        Me.Label27.Name = "Label27" : Me.Label27.Text = "Label 27"
-        Me.Label26.Name = "Label26" : Me.Label26.Text = "Label 26"
-        Me.RadioButton5.Name = "RadioButton5" : Me.RadioButton5.Text = "Io Button 5"
-        Me.RadioButton4.Name = "RadioButton4" : Me.RadioButton4.Text = "Io Button 4"
-        Me.Label25.Name = "Label25" : Me.Label25.Text = "Label 25"
-        Me.Label24.Name = "Label24" : Me.Label24.Text = "Label 24"
-        Me.Label23.Name = "Label23" : Me.Label23.Text = "Label 23"
-        Me.RadioButton3.Name = "RadioButton3" : Me.RadioButton3.Text = "Io Button 3"
-        Me.RadioButton2.Name = "RadioButton2" : Me.RadioButton2.Text = "Io Button 2"
-        Me.RadioButton1.Name = "RadioButton1" : Me.RadioButton1.Text = "Io Button 1"
+        Me.RadioButton21.Name = "RadioButton21" : Me.RadioButton21.Text = ""
+        Me.RadioButton22.Name = "RadioButton22" : Me.RadioButton22.Text = ""
+        Me.RadioButton23.Name = "RadioButton23" : Me.RadioButton23.Text = ""
+        Me.RadioButton24.Name = "RadioButton24" : Me.RadioButton24.Text = ""
+        Me.RadioButton25.Name = "RadioButton25" : Me.RadioButton25.Text = ""
+        Me.RadioButton26.Name = "RadioButton26" : Me.RadioButton26.Text = ""
+        Me.RadioButton27.Name = "RadioButton27" : Me.RadioButton27.Text = ""
+        Me.RadioButton28.Name = "RadioButton28" : Me.RadioButton28.Text = ""
+        Me.RadioButton29.Name = "RadioButton29" : Me.RadioButton29.Text = ""
+        Me.RadioButton30.Name = "RadioButton30" : Me.RadioButton30.Text = ""
+        Me.btnDecrease.Name = "btnDecrease" : Me.btnDecrease.Text = "<"
+        Me.btnIncrease.Name = "btnIncrease" : Me.btnIncrease.Text = ">"
+        Me.RadioButton10.Name = "RadioButton10" : Me.RadioButton10.Text = ""
+        Me.RadioButton9.Name = "RadioButton9" : Me.RadioButton9.Text = ""
+        Me.RadioButton8.Name = "RadioButton8" : Me.RadioButton8.Text = ""
+        Me.RadioButton7.Name = "RadioButton7" : Me.RadioButton7.Text = ""
+        Me.RadioButton6.Name = "RadioButton6" : Me.RadioButton6.Text = ""
+        Me.Label31.Name = "Label31" : Me.Label31.Text = ""
+        Me.Label30.Name = "Label30" : Me.Label30.Text = ""
+        Me.Label29.Name = "Label29" : Me.Label29.Text = ""
+        Me.Label28.Name = "Label28" : Me.Label28.Text = ""
+        Me.Label27.Name = "Label27" : Me.Label27.Text = ""
+        Me.Label26.Name = "Label26" : Me.Label26.Text = ""
+        Me.RadioButton5.Name = "RadioButton5" : Me.RadioButton5.Text = ""
+        Me.RadioButton4.Name = "RadioButton4" : Me.RadioButton4.Text = ""
+        Me.Label25.Name = "Label25" : Me.Label25.Text = ""
+        Me.Label24.Name = "Label24" : Me.Label24.Text = ""
+        Me.Label23.Name = "Label23" : Me.Label23.Text = ""
+        Me.RadioButton3.Name = "RadioButton3" : Me.RadioButton3.Text = ""
+        Me.RadioButton2.Name = "RadioButton2" : Me.RadioButton2.Text = ""
+        Me.RadioButton1.Name = "RadioButton1" : Me.RadioButton1.Text = ""
         Me.ToolStrip2.Name = "ToolStrip2"
-        Me.tlsBtnPanelOk.Name = "tlsBtnPanelOk" : Me.tlsBtnPanelOk.Text = "Btn Panel Ok"
+        Me.tlsBtnPanelOk.Name = "tlsBtnPanelOk" : Me.tlsBtnPanelOk.Text = "OK"
         Me.ToolStrip2.Items.Add(Me.tlsBtnPanelOk)
-        Me.ToolStripSeparator12.Name = "ToolStripSeparator12" : Me.ToolStripSeparator12.Text = "Tool Strip Separator 12"
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12" : Me.ToolStripSeparator12.Text = ""
         Me.ToolStrip2.Items.Add(Me.ToolStripSeparator12)
-        Me.tlsBtnPanelClose.Name = "tlsBtnPanelClose" : Me.tlsBtnPanelClose.Text = "Btn Panel Close"
+        Me.tlsBtnPanelClose.Name = "tlsBtnPanelClose" : Me.tlsBtnPanelClose.Text = "Close"
         Me.ToolStrip2.Items.Add(Me.tlsBtnPanelClose)
         Me.tlslblSectionNo.Name = "tlslblSectionNo" : Me.tlslblSectionNo.Text = "Lbl Section No"
         Me.ToolStrip2.Items.Add(Me.tlslblSectionNo)
         Me.tlslblSectionName.Name = "tlslblSectionName" : Me.tlslblSectionName.Text = "Lbl Section Name"
         Me.ToolStrip2.Items.Add(Me.tlslblSectionName)
-        Me.Label21.Name = "Label21" : Me.Label21.Text = "Label 21"
-        Me.Label20.Name = "Label20" : Me.Label20.Text = "Label 20"
-        Me.Label19.Name = "Label19" : Me.Label19.Text = "Label 19"
-        Me.Label18.Name = "Label18" : Me.Label18.Text = "Label 18"
+        Me.Label21.Name = "Label21" : Me.Label21.Text = ""
+        Me.Label20.Name = "Label20" : Me.Label20.Text = ""
+        Me.Label19.Name = "Label19" : Me.Label19.Text = ""
+        Me.Label18.Name = "Label18" : Me.Label18.Text = ""
         Me.pnl193OptionSelect1.Name = "pnl193OptionSelect1"
-        Me.RadioButton11.Name = "RadioButton11" : Me.RadioButton11.Text = "Io Button 11"
-        Me.RadioButton12.Name = "RadioButton12" : Me.RadioButton12.Text = "Io Button 12"
-        Me.RadioButton13.Name = "RadioButton13" : Me.RadioButton13.Text = "Io Button 13"
-        Me.RadioButton14.Name = "RadioButton14" : Me.RadioButton14.Text = "Io Button 14"
-        Me.RadioButton15.Name = "RadioButton15" : Me.RadioButton15.Text = "Io Button 15"
-        Me.Label22.Name = "Label22" : Me.Label22.Text = "Label 22"
-        Me.Label1.Name = "Label1" : Me.Label1.Text = "Label 1"
-        Me.Label2.Name = "Label2" : Me.Label2.Text = "Label 2"
-        Me.Label3.Name = "Label3" : Me.Label3.Text = "Label 3"
-        Me.Label4.Name = "Label4" : Me.Label4.Text = "Label 4"
-        Me.Label5.Name = "Label5" : Me.Label5.Text = "Label 5"
-        Me.RadioButton16.Name = "RadioButton16" : Me.RadioButton16.Text = "Io Button 16"
-        Me.RadioButton17.Name = "RadioButton17" : Me.RadioButton17.Text = "Io Button 17"
-        Me.Label6.Name = "Label6" : Me.Label6.Text = "Label 6"
-        Me.Label7.Name = "Label7" : Me.Label7.Text = "Label 7"
-        Me.Label8.Name = "Label8" : Me.Label8.Text = "Label 8"
-        Me.RadioButton18.Name = "RadioButton18" : Me.RadioButton18.Text = "Io Button 18"
-        Me.RadioButton19.Name = "RadioButton19" : Me.RadioButton19.Text = "Io Button 19"
-        Me.RadioButton20.Name = "RadioButton20" : Me.RadioButton20.Text = "Io Button 20"
+        Me.RadioButton11.Name = "RadioButton11" : Me.RadioButton11.Text = ""
+        Me.RadioButton12.Name = "RadioButton12" : Me.RadioButton12.Text = ""
+        Me.RadioButton13.Name = "RadioButton13" : Me.RadioButton13.Text = ""
+        Me.RadioButton14.Name = "RadioButton14" : Me.RadioButton14.Text = ""
+        Me.RadioButton15.Name = "RadioButton15" : Me.RadioButton15.Text = ""
+        Me.Label22.Name = "Label22" : Me.Label22.Text = ""
+        Me.Label1.Name = "Label1" : Me.Label1.Text = ""
+        Me.Label2.Name = "Label2" : Me.Label2.Text = ""
+        Me.Label3.Name = "Label3" : Me.Label3.Text = ""
+        Me.Label4.Name = "Label4" : Me.Label4.Text = ""
+        Me.Label5.Name = "Label5" : Me.Label5.Text = ""
+        Me.RadioButton16.Name = "RadioButton16" : Me.RadioButton16.Text = ""
+        Me.RadioButton17.Name = "RadioButton17" : Me.RadioButton17.Text = ""
+        Me.Label6.Name = "Label6" : Me.Label6.Text = ""
+        Me.Label7.Name = "Label7" : Me.Label7.Text = ""
+        Me.Label8.Name = "Label8" : Me.Label8.Text = ""
+        Me.RadioButton18.Name = "RadioButton18" : Me.RadioButton18.Text = ""
+        Me.RadioButton19.Name = "RadioButton19" : Me.RadioButton19.Text = ""
+        Me.RadioButton20.Name = "RadioButton20" : Me.RadioButton20.Text = ""
         Me.ToolStrip3.Name = "ToolStrip3"
-        Me.tlsBtnPanelOk1.Name = "tlsBtnPanelOk1" : Me.tlsBtnPanelOk1.Text = "Btn Panel Ok 1"
+        Me.tlsBtnPanelOk1.Name = "tlsBtnPanelOk1" : Me.tlsBtnPanelOk1.Text = "OK"
         Me.ToolStrip3.Items.Add(Me.tlsBtnPanelOk1)
-        Me.ToolStripSeparator7.Name = "ToolStripSeparator7" : Me.ToolStripSeparator7.Text = "Tool Strip Separator 7"
+        Me.ToolStripSeparator7.Name = "ToolStripSeparator7" : Me.ToolStripSeparator7.Text = ""
         Me.ToolStrip3.Items.Add(Me.ToolStripSeparator7)
-        Me.tlsBtnPanelClose1.Name = "tlsBtnPanelClose1" : Me.tlsBtnPanelClose1.Text = "Btn Panel Close 1"
+        Me.tlsBtnPanelClose1.Name = "tlsBtnPanelClose1" : Me.tlsBtnPanelClose1.Text = "Close"
         Me.ToolStrip3.Items.Add(Me.tlsBtnPanelClose1)
-        Me.tlslblSectionNo1.Name = "tlslblSectionNo1" : Me.tlslblSectionNo1.Text = "Lbl Section No 1"
+        Me.tlslblSectionNo1.Name = "tlslblSectionNo1" : Me.tlslblSectionNo1.Text = ""
         Me.ToolStrip3.Items.Add(Me.tlslblSectionNo1)
-        Me.tlslblSectionName1.Name = "tlslblSectionName1" : Me.tlslblSectionName1.Text = "Lbl Section Name 1"
+        Me.tlslblSectionName1.Name = "tlslblSectionName1" : Me.tlslblSectionName1.Text = ""
         Me.ToolStrip3.Items.Add(Me.tlslblSectionName1)
-        Me.Label40.Name = "Label40" : Me.Label40.Text = "Label 40"
-        Me.Label41.Name = "Label41" : Me.Label41.Text = "Label 41"
-        Me.Label42.Name = "Label42" : Me.Label42.Text = "Label 42"
-        Me.Label43.Name = "Label43" : Me.Label43.Text = "Label 43"
+        Me.Label40.Name = "Label40" : Me.Label40.Text = ""
+        Me.Label41.Name = "Label41" : Me.Label41.Text = ""
+        Me.Label42.Name = "Label42" : Me.Label42.Text = ""
+        Me.Label43.Name = "Label43" : Me.Label43.Text = ""
         Me.pnlOtherEdit.Name = "pnlOtherEdit"
-        Me.Label47.Name = "Label47" : Me.Label47.Text = "Label 47"
-        Me.Label46.Name = "Label46" : Me.Label46.Text = "Label 46"
-        Me.Label45.Name = "Label45" : Me.Label45.Text = "Label 45"
-        Me.Label44.Name = "Label44" : Me.Label44.Text = "Label 44"
+        Me.Label47.Name = "Label47" : Me.Label47.Text = ""
+        Me.Label46.Name = "Label46" : Me.Label46.Text = ""
+        Me.Label45.Name = "Label45" : Me.Label45.Text = ""
+        Me.Label44.Name = "Label44" : Me.Label44.Text = ""
         Me.dgridviewOtherEdit1.Name = "dgridviewOtherEdit1"
         Me.ToolStrip4.Name = "ToolStrip4"
-        Me.tlsBtnPanelOk2.Name = "tlsBtnPanelOk2" : Me.tlsBtnPanelOk2.Text = "Btn Panel Ok 2"
+        Me.tlsBtnPanelOk2.Name = "tlsBtnPanelOk2" : Me.tlsBtnPanelOk2.Text = "OK"
         Me.ToolStrip4.Items.Add(Me.tlsBtnPanelOk2)
-        Me.ToolStripSeparator8.Name = "ToolStripSeparator8" : Me.ToolStripSeparator8.Text = "Tool Strip Separator 8"
+        Me.ToolStripSeparator8.Name = "ToolStripSeparator8" : Me.ToolStripSeparator8.Text = ""
         Me.ToolStrip4.Items.Add(Me.ToolStripSeparator8)
-        Me.tlsBtnPanelClose2.Name = "tlsBtnPanelClose2" : Me.tlsBtnPanelClose2.Text = "Btn Panel Close 2"
+        Me.tlsBtnPanelClose2.Name = "tlsBtnPanelClose2" : Me.tlsBtnPanelClose2.Text = "Close"
         Me.ToolStrip4.Items.Add(Me.tlsBtnPanelClose2)
-        Me.chkSurchargeCheck.Name = "chkSurchargeCheck" : Me.chkSurchargeCheck.Text = "Surcharge Check"
+        Me.chkSurchargeCheck.Name = "chkSurchargeCheck" : Me.chkSurchargeCheck.Text = "Surcharge"
         Me.CboDeducteePAN.Name = "CboDeducteePAN"
-        Me.Button2.Name = "Button2" : Me.Button2.Text = "Button 2"
+        Me.Button2.Name = "Button2" : Me.Button2.Text = "S&earch"
         ' ToolTip1
         Me.BtnClose.Name = "BtnClose" : Me.BtnClose.Text = "Close"
-        Me.lblReliefUnderSec89.Name = "lblReliefUnderSec89" : Me.lblReliefUnderSec89.Text = "Relief Under Sec 89"
+        Me.lblReliefUnderSec89.Name = "lblReliefUnderSec89" : Me.lblReliefUnderSec89.Text = ""
         Me.txtReliefUnderSec89.Name = "txtReliefUnderSec89"
-        Me.Label10.Name = "Label10" : Me.Label10.Text = "Label 10"
-        Me.Label9.Name = "Label9" : Me.Label9.Text = "Label 9"
+        Me.Label10.Name = "Label10" : Me.Label10.Text = "Tax deducted at Source (If Less than Prescribed Rate)"
+        Me.Label9.Name = "Label9" : Me.Label9.Text = "Tax deducted at Source (Prescribed/Normal Rate)"
         Me.cmbChlnSerial.Name = "cmbChlnSerial"
-        Me.Label11.Name = "Label11" : Me.Label11.Text = "Label 11"
+        Me.Label11.Name = "Label11" : Me.Label11.Text = "Select Challan Serial"
         Me.TxtChallanAmount.Name = "TxtChallanAmount"
-        Me.Label12.Name = "Label12" : Me.Label12.Text = "Label 12"
+        Me.Label12.Name = "Label12" : Me.Label12.Text = "Balance available for allocation Rs."
         Me.txtTotChlnAmount.Name = "txtTotChlnAmount"
-        Me.Label13.Name = "Label13" : Me.Label13.Text = "Label 13"
-        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Group Box 2"
+        Me.Label13.Name = "Label13" : Me.Label13.Text = "Total Challan Amount"
+        Me.GroupBox2.Name = "GroupBox2" : Me.GroupBox2.Text = "Challan Information"
         Me.txtInerest.Name = "txtInerest"
-        Me.Label15.Name = "Label15" : Me.Label15.Text = "Label 15"
-        Me.Label14.Name = "Label14" : Me.Label14.Text = "Label 14"
+        Me.Label15.Name = "Label15" : Me.Label15.Text = "Interest"
+        Me.Label14.Name = "Label14" : Me.Label14.Text = "Others"
         Me.txtChequeNumber.Name = "txtChequeNumber"
-        Me.Label35.Name = "Label35" : Me.Label35.Text = "Label 35"
+        Me.Label35.Name = "Label35" : Me.Label35.Text = "Cheque No."
         Me.txtDateDeposit.Name = "txtDateDeposit"
-        Me.Label34.Name = "Label34" : Me.Label34.Text = "Label 34"
+        Me.Label34.Name = "Label34" : Me.Label34.Text = "Date on which tax Deposit"
         Me.txtBSR.Name = "txtBSR"
-        Me.Label17.Name = "Label17" : Me.Label17.Text = "Label 17"
+        Me.Label17.Name = "Label17" : Me.Label17.Text = "BSR Code"
         Me.txtTDSDetails.Name = "txtTDSDetails"
-        Me.Label16.Name = "Label16" : Me.Label16.Text = "Label 16"
+        Me.Label16.Name = "Label16" : Me.Label16.Text = "TDS +Surcharge + EC + SHEC"
         Me.txtOthers.Name = "txtOthers"
         Me.txtChallan.Name = "txtChallan"
-        Me.Label36.Name = "Label36" : Me.Label36.Text = "Label 36"
+        Me.Label36.Name = "Label36" : Me.Label36.Text = "Challan No."
         Me.ToolStrip1.Name = "ToolStrip1"
-        Me.ToolStripButton11.Name = "ToolStripButton11" : Me.ToolStripButton11.Text = "Tool Strip Button 11"
+        Me.ToolStripButton11.Name = "ToolStripButton11" : Me.ToolStripButton11.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripButton11)
-        Me.ToolStripSeparator1.Name = "ToolStripSeparator1" : Me.ToolStripSeparator1.Text = "Tool Strip Separator 1"
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1" : Me.ToolStripSeparator1.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripSeparator1)
-        Me.ToolStripButton21.Name = "ToolStripButton21" : Me.ToolStripButton21.Text = "Tool Strip Button 21"
+        Me.ToolStripButton21.Name = "ToolStripButton21" : Me.ToolStripButton21.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripButton21)
-        Me.ToolStripSeparator2.Name = "ToolStripSeparator2" : Me.ToolStripSeparator2.Text = "Tool Strip Separator 2"
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2" : Me.ToolStripSeparator2.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripSeparator2)
-        Me.ToolStripButton31.Name = "ToolStripButton31" : Me.ToolStripButton31.Text = "Tool Strip Button 31"
+        Me.ToolStripButton31.Name = "ToolStripButton31" : Me.ToolStripButton31.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripButton31)
-        Me.ToolStripSeparator3.Name = "ToolStripSeparator3" : Me.ToolStripSeparator3.Text = "Tool Strip Separator 3"
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3" : Me.ToolStripSeparator3.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripSeparator3)
-        Me.TlsBtnSaveNew1.Name = "TlsBtnSaveNew1" : Me.TlsBtnSaveNew1.Text = "Btn Save New 1"
+        Me.TlsBtnSaveNew1.Name = "TlsBtnSaveNew1" : Me.TlsBtnSaveNew1.Text = ""
         Me.ToolStrip1.Items.Add(Me.TlsBtnSaveNew1)
-        Me.ToolStripButton51.Name = "ToolStripButton51" : Me.ToolStripButton51.Text = "Tool Strip Button 51"
+        Me.ToolStripButton51.Name = "ToolStripButton51" : Me.ToolStripButton51.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripButton51)
-        Me.ToolStripSeparator5.Name = "ToolStripSeparator5" : Me.ToolStripSeparator5.Text = "Tool Strip Separator 5"
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5" : Me.ToolStripSeparator5.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripSeparator5)
-        Me.tlsBtnOtherCalcCancel1.Name = "tlsBtnOtherCalcCancel1" : Me.tlsBtnOtherCalcCancel1.Text = "Btn Other Calc Cancel 1"
+        Me.tlsBtnOtherCalcCancel1.Name = "tlsBtnOtherCalcCancel1" : Me.tlsBtnOtherCalcCancel1.Text = ""
         Me.ToolStrip1.Items.Add(Me.tlsBtnOtherCalcCancel1)
-        Me.ToolStripButton61.Name = "ToolStripButton61" : Me.ToolStripButton61.Text = "Tool Strip Button 61"
+        Me.ToolStripButton61.Name = "ToolStripButton61" : Me.ToolStripButton61.Text = ""
         Me.ToolStrip1.Items.Add(Me.ToolStripButton61)
-        Me.BtnCreateEmp.Name = "BtnCreateEmp" : Me.BtnCreateEmp.Text = "Create Emp"
-        Me.tlsBtnSaveNext1.Name = "tlsBtnSaveNext1" : Me.tlsBtnSaveNext1.Text = "Btn Save Next 1"
+        Me.BtnCreateEmp.Name = "BtnCreateEmp" : Me.BtnCreateEmp.Text = "&Create New Deductee"
+        Me.tlsBtnSaveNext1.Name = "tlsBtnSaveNext1" : Me.tlsBtnSaveNext1.Text = ""
         Me.ToolStrip1.Items.Add(Me.tlsBtnSaveNext1)
-        Me.tlsBtnSaveClose1.Name = "tlsBtnSaveClose1" : Me.tlsBtnSaveClose1.Text = "Btn Save Close 1"
+        Me.tlsBtnSaveClose1.Name = "tlsBtnSaveClose1" : Me.tlsBtnSaveClose1.Text = ""
         Me.ToolStrip1.Items.Add(Me.tlsBtnSaveClose1)
         Me.Panel3.Name = "Panel3"
         Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.Lbl3.Name = "Lbl3" : Me.Lbl3.Text = "Lbl 3"
-        Me.GroupBox4.Name = "GroupBox4" : Me.GroupBox4.Text = "Group Box 4"
-        Me.HLP1.Name = "HLP1" : Me.HLP1.Text = "HLP 1"
-        Me.Chkbookentry2.Name = "Chkbookentry2" : Me.Chkbookentry2.Text = "Bookentry 2"
+        Me.Lbl3.Name = "Lbl3" : Me.Lbl3.Text = ""
+        Me.GroupBox4.Name = "GroupBox4" : Me.GroupBox4.Text = ""
+        Me.HLP1.Name = "HLP1" : Me.HLP1.Text = "!"
+        Me.Chkbookentry2.Name = "Chkbookentry2" : Me.Chkbookentry2.Text = "Payment by Book Entry"
         Me.RadCommandBar1.Name = "RadCommandBar1"
         Me.CommandBarRowElement1.Name = "CommandBarRowElement1"
         Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
         Me.CommandBarStripElement1.Name = "CommandBarStripElement1"
         Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
-        Me.tlsBtnSaveNext.Name = "tlsBtnSaveNext" : Me.tlsBtnSaveNext.Text = "Btn Save Next"
+        Me.tlsBtnSaveNext.Name = "tlsBtnSaveNext" : Me.tlsBtnSaveNext.Text = "Save and &Next"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnSaveNext)
-        Me.TlsBtnSaveNew.Name = "TlsBtnSaveNew" : Me.TlsBtnSaveNew.Text = "Btn Save New"
+        Me.TlsBtnSaveNew.Name = "TlsBtnSaveNew" : Me.TlsBtnSaveNew.Text = "&Save and New"
         Me.CommandBarStripElement1.Items.Add(Me.TlsBtnSaveNew)
-        Me.tlsBtnSaveClose.Name = "tlsBtnSaveClose" : Me.tlsBtnSaveClose.Text = "Btn Save Close"
+        Me.tlsBtnSaveClose.Name = "tlsBtnSaveClose" : Me.tlsBtnSaveClose.Text = "Sa&ve and Close"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnSaveClose)
-        Me.ToolStripButton1.Name = "ToolStripButton1" : Me.ToolStripButton1.Text = "Tool Strip Button 1"
+        Me.ToolStripButton1.Name = "ToolStripButton1" : Me.ToolStripButton1.Text = "New"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
-        Me.ToolStripButton2.Name = "ToolStripButton2" : Me.ToolStripButton2.Text = "Tool Strip Button 2"
+        Me.ToolStripButton2.Name = "ToolStripButton2" : Me.ToolStripButton2.Text = "&Edit"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
-        Me.ToolStripButton3.Name = "ToolStripButton3" : Me.ToolStripButton3.Text = "Tool Strip Button 3"
+        Me.ToolStripButton3.Name = "ToolStripButton3" : Me.ToolStripButton3.Text = "&Delete"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton3)
-        Me.ToolStripButton5.Name = "ToolStripButton5" : Me.ToolStripButton5.Text = "Tool Strip Button 5"
+        Me.ToolStripButton5.Name = "ToolStripButton5" : Me.ToolStripButton5.Text = "&Print"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton5)
-        Me.tlsBtnOtherCalcCancel.Name = "tlsBtnOtherCalcCancel" : Me.tlsBtnOtherCalcCancel.Text = "Btn Other Calc Cancel"
+        Me.tlsBtnOtherCalcCancel.Name = "tlsBtnOtherCalcCancel" : Me.tlsBtnOtherCalcCancel.Text = "C&ancel"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcCancel)
-        Me.ToolStripButton6.Name = "ToolStripButton6" : Me.ToolStripButton6.Text = "Tool Strip Button 6"
+        Me.ToolStripButton6.Name = "ToolStripButton6" : Me.ToolStripButton6.Text = "&Close"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton6)
         Me.grpOtherSectionCalc.Name = "grpOtherSectionCalc" : Me.grpOtherSectionCalc.Text = "Grp Other Section Calc"
-        Me.grpOtherSectionSelection.Name = "grpOtherSectionSelection" : Me.grpOtherSectionSelection.Text = "Grp Other Section Selection"
+        Me.grpOtherSectionSelection.Name = "grpOtherSectionSelection" : Me.grpOtherSectionSelection.Text = "Payment Information"
         Me.grpOtherRateTaxDeduction.Name = "grpOtherRateTaxDeduction" : Me.grpOtherRateTaxDeduction.Text = "Grp Other Rate Tax Deduction"
         Me.grpOtherAmtTaxDeducted.Name = "grpOtherAmtTaxDeducted" : Me.grpOtherAmtTaxDeducted.Text = "Grp Other Amt Tax Deducted"
         Me.txtOtherRateSHECOth.Name = "txtOtherRateSHECOth"
@@ -521,39 +521,39 @@ Partial Class frmTransactionCalRevised
         Me.txtOtherRateTDSAct.Name = "txtOtherRateTDSAct"
         Me.txtOtherRateSurchargeAct.Name = "txtOtherRateSurchargeAct"
         Me.txtOtherRateECAct.Name = "txtOtherRateECAct"
-        Me.Lbl7.Name = "Lbl7" : Me.Lbl7.Text = "Lbl 7"
-        Me.Lbl6.Name = "Lbl6" : Me.Lbl6.Text = "Lbl 6"
-        Me.Lbl5.Name = "Lbl5" : Me.Lbl5.Text = "Lbl 5"
-        Me.Lbl4.Name = "Lbl4" : Me.Lbl4.Text = "Lbl 4"
-        Me.tlsBtnOtherCalcOk.Name = "tlsBtnOtherCalcOk" : Me.tlsBtnOtherCalcOk.Text = "Btn Other Calc Ok"
+        Me.Lbl7.Name = "Lbl7" : Me.Lbl7.Text = ""
+        Me.Lbl6.Name = "Lbl6" : Me.Lbl6.Text = ""
+        Me.Lbl5.Name = "Lbl5" : Me.Lbl5.Text = ""
+        Me.Lbl4.Name = "Lbl4" : Me.Lbl4.Text = ""
+        Me.tlsBtnOtherCalcOk.Name = "tlsBtnOtherCalcOk" : Me.tlsBtnOtherCalcOk.Text = "&Save"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcOk)
-        Me.tlsBtnOtherCalcClose.Name = "tlsBtnOtherCalcClose" : Me.tlsBtnOtherCalcClose.Text = "Btn Other Calc Close"
+        Me.tlsBtnOtherCalcClose.Name = "tlsBtnOtherCalcClose" : Me.tlsBtnOtherCalcClose.Text = "&Close"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcClose)
-        Me.tlsBtnOtherCalcNew.Name = "tlsBtnOtherCalcNew" : Me.tlsBtnOtherCalcNew.Text = "Btn Other Calc New"
+        Me.tlsBtnOtherCalcNew.Name = "tlsBtnOtherCalcNew" : Me.tlsBtnOtherCalcNew.Text = "&New"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcNew)
-        Me.tlsBtnOtherCalcEdit.Name = "tlsBtnOtherCalcEdit" : Me.tlsBtnOtherCalcEdit.Text = "Btn Other Calc Edit"
+        Me.tlsBtnOtherCalcEdit.Name = "tlsBtnOtherCalcEdit" : Me.tlsBtnOtherCalcEdit.Text = "&Edit"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcEdit)
-        Me.tlsBtnOtherCalcDelete.Name = "tlsBtnOtherCalcDelete" : Me.tlsBtnOtherCalcDelete.Text = "Btn Other Calc Delete"
+        Me.tlsBtnOtherCalcDelete.Name = "tlsBtnOtherCalcDelete" : Me.tlsBtnOtherCalcDelete.Text = "&Delete"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcDelete)
-        Me.tlsBtnOtherCalcPrint.Name = "tlsBtnOtherCalcPrint" : Me.tlsBtnOtherCalcPrint.Text = "Btn Other Calc Print"
+        Me.tlsBtnOtherCalcPrint.Name = "tlsBtnOtherCalcPrint" : Me.tlsBtnOtherCalcPrint.Text = "&Print"
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcPrint)
-        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = "Group Box 1"
+        Me.GroupBox1.Name = "GroupBox1" : Me.GroupBox1.Text = ""
         Me.txtRecptType.Name = "txtRecptType"
-        Me.Lbl15.Name = "Lbl15" : Me.Lbl15.Text = "Lbl 15"
-        Me.Lbl14.Name = "Lbl14" : Me.Lbl14.Text = "Lbl 14"
-        Me.Lbl13.Name = "Lbl13" : Me.Lbl13.Text = "Lbl 13"
+        Me.Lbl15.Name = "Lbl15" : Me.Lbl15.Text = ""
+        Me.Lbl14.Name = "Lbl14" : Me.Lbl14.Text = ""
+        Me.Lbl13.Name = "Lbl13" : Me.Lbl13.Text = ""
         Me.txtOtherDescPayment.Name = "txtOtherDescPayment"
-        Me.LblDesc.Name = "LblDesc" : Me.LblDesc.Text = "Desc"
+        Me.LblDesc.Name = "LblDesc" : Me.LblDesc.Text = "Description of Payment(Optional)"
         Me.LblReason.Name = "LblReason" : Me.LblReason.Text = "Reason"
         Me.CmbRemarks.Name = "CmbRemarks"
-        Me.Button1.Name = "Button1" : Me.Button1.Text = "Button 1"
+        Me.Button1.Name = "Button1" : Me.Button1.Text = "En&ter Salary Details"
         Me.CboDeDeducteeName.Name = "CboDeDeducteeName"
         Me.CboDeducteeCode.Name = "CboDeducteeCode"
         Me.TextBox1.Name = "TextBox1"
-        Me.Lbl16.Name = "Lbl16" : Me.Lbl16.Text = "Lbl 16"
-        Me.LblPresRate.Name = "LblPresRate" : Me.LblPresRate.Text = "Pres Rate"
+        Me.Lbl16.Name = "Lbl16" : Me.Lbl16.Text = "Total Expense or Capital outgo under the section"
+        Me.LblPresRate.Name = "LblPresRate" : Me.LblPresRate.Text = "Total Amount out of (a) on which tax was deducted or collected at Prescribed rate"
         Me.TxtPaymentAmt.Name = "TxtPaymentAmt"
-        Me.LblAmtPayment.Name = "LblAmtPayment" : Me.LblAmtPayment.Text = "Amt Payment"
+        Me.LblAmtPayment.Name = "LblAmtPayment" : Me.LblAmtPayment.Text = "Amount of Payment"
         Me.TextBox6.Name = "TextBox6"
         Dim y0 As Integer = 5 + 160
         Me.LblTaxDeducted.Location = New System.Drawing.Point(5, y0 + 0) : Me.LblTaxDeducted.Size = New System.Drawing.Size(130, 21)
@@ -929,8 +929,771 @@ Partial Class frmTransactionCalRevised
         Me.Controls.Add(Me.ToolStrip4) : Me.ToolStrip4.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.ToolStrip1) : Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Controls.Add(Me.RadCommandBar1) : Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top
+        'Each control as the regular form of the same name lays it out: its container, place, size and docking.
+        Me.LblTaxDeducted.Location = New System.Drawing.Point(12, 45)
+        Me.LblTaxDeducted.Size = New System.Drawing.Size(126, 18)
+        Me.TextBox5.Location = New System.Drawing.Point(359, 14)
+        Me.TextBox5.Size = New System.Drawing.Size(112, 20)
+        Me.LblTaxDeductedandPayable.Location = New System.Drawing.Point(12, 16)
+        Me.LblTaxDeductedandPayable.Size = New System.Drawing.Size(244, 18)
+        Me.TextBox7.Location = New System.Drawing.Point(498, 27)
+        Me.TextBox7.Size = New System.Drawing.Size(24, 20)
+        Me.CheckBox1.Location = New System.Drawing.Point(597, 74)
+        Me.CheckBox1.Size = New System.Drawing.Size(223, 20)
+        Me.btnOtherSelOption.Location = New System.Drawing.Point(248, 153)
+        Me.btnOtherSelOption.Size = New System.Drawing.Size(107, 22)
+        Me.txtSectionHeading.Location = New System.Drawing.Point(411, 33)
+        Me.txtSectionHeading.Size = New System.Drawing.Size(35, 16)
+        Me.cmbOtherSectionCode.Location = New System.Drawing.Point(151, 155)
+        Me.cmbOtherSectionCode.Size = New System.Drawing.Size(86, 20)
+        Me.Lbl1.Location = New System.Drawing.Point(17, 158)
+        Me.Lbl1.Size = New System.Drawing.Size(103, 18)
+        Me.TxtTotalValueofPurchase.Location = New System.Drawing.Point(237, 11)
+        Me.TxtTotalValueofPurchase.Size = New System.Drawing.Size(99, 20)
+        Me.Lbl25.Location = New System.Drawing.Point(13, 12)
+        Me.Lbl25.Size = New System.Drawing.Size(123, 18)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(725, 17)
+        Me.DateTimePicker2.Size = New System.Drawing.Size(93, 20)
+        Me.Lbl24.Location = New System.Drawing.Point(478, 19)
+        Me.Lbl24.Size = New System.Drawing.Size(121, 18)
+        Me.TextBox3.Location = New System.Drawing.Point(298, 17)
+        Me.TextBox3.Size = New System.Drawing.Size(206, 20)
+        Me.LabelLessPresRate.Location = New System.Drawing.Point(5, 6)
+        Me.LabelLessPresRate.Size = New System.Drawing.Size(464, 18)
+        Me.Panel1.Location = New System.Drawing.Point(4, 30)
+        Me.Panel1.Size = New System.Drawing.Size(834, 33)
+        Me.TxtSHECPres.Location = New System.Drawing.Point(586, 169)
+        Me.TxtSHECPres.Size = New System.Drawing.Size(170, 20)
+        Me.TxtTDSPres.Location = New System.Drawing.Point(586, 73)
+        Me.TxtTDSPres.Size = New System.Drawing.Size(170, 20)
+        Me.TxtSurPres.Location = New System.Drawing.Point(586, 105)
+        Me.TxtSurPres.Size = New System.Drawing.Size(170, 20)
+        Me.TxtECessPres.Location = New System.Drawing.Point(586, 137)
+        Me.TxtECessPres.Size = New System.Drawing.Size(170, 20)
+        Me.Panel2.Location = New System.Drawing.Point(2, 63)
+        Me.Panel2.Size = New System.Drawing.Size(29, 33)
+        Me.Lbl27.Location = New System.Drawing.Point(377, 10)
+        Me.Lbl27.Size = New System.Drawing.Size(71, 18)
+        Me.Lbl28.Location = New System.Drawing.Point(142, 10)
+        Me.Lbl28.Size = New System.Drawing.Size(122, 18)
+        Me.Lbl30.Location = New System.Drawing.Point(13, 10)
+        Me.Lbl30.Size = New System.Drawing.Size(58, 18)
+        Me.Lbl31.Location = New System.Drawing.Point(11, 208)
+        Me.Lbl31.Size = New System.Drawing.Size(31, 18)
+        Me.TextBox12.Location = New System.Drawing.Point(586, 204)
+        Me.TextBox12.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTotalOth.Location = New System.Drawing.Point(366, 204)
+        Me.txtOtherRateTotalOth.Size = New System.Drawing.Size(170, 20)
+        Me.Lbl26.Location = New System.Drawing.Point(625, 12)
+        Me.Lbl26.Size = New System.Drawing.Size(71, 18)
+        Me.Lbl23.Location = New System.Drawing.Point(389, 12)
+        Me.Lbl23.Size = New System.Drawing.Size(90, 18)
+        Me.Lbl20.Location = New System.Drawing.Point(197, 12)
+        Me.Lbl20.Size = New System.Drawing.Size(51, 18)
+        Me.Lbl17.Location = New System.Drawing.Point(7, 12)
+        Me.Lbl17.Size = New System.Drawing.Size(58, 18)
+        Me.Lbl8.Location = New System.Drawing.Point(15, 260)
+        Me.Lbl8.Size = New System.Drawing.Size(31, 18)
+        Me.TextBox14.Location = New System.Drawing.Point(371, 256)
+        Me.TextBox14.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox15.Location = New System.Drawing.Point(147, 257)
+        Me.TextBox15.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox16.Location = New System.Drawing.Point(370, 215)
+        Me.TextBox16.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox17.Location = New System.Drawing.Point(370, 101)
+        Me.TextBox17.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox18.Location = New System.Drawing.Point(370, 139)
+        Me.TextBox18.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox19.Location = New System.Drawing.Point(370, 177)
+        Me.TextBox19.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox20.Location = New System.Drawing.Point(147, 216)
+        Me.TextBox20.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox21.Location = New System.Drawing.Point(147, 105)
+        Me.TextBox21.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox22.Location = New System.Drawing.Point(147, 140)
+        Me.TextBox22.Size = New System.Drawing.Size(112, 20)
+        Me.TextBox23.Location = New System.Drawing.Point(147, 178)
+        Me.TextBox23.Size = New System.Drawing.Size(112, 20)
+        Me.Lbl9.Location = New System.Drawing.Point(15, 219)
+        Me.Lbl9.Size = New System.Drawing.Size(33, 18)
+        Me.Lbl10.Location = New System.Drawing.Point(15, 181)
+        Me.Lbl10.Size = New System.Drawing.Size(81, 18)
+        Me.Lbl11.Location = New System.Drawing.Point(15, 143)
+        Me.Lbl11.Size = New System.Drawing.Size(56, 18)
+        Me.Lbl12.Location = New System.Drawing.Point(15, 105)
+        Me.Lbl12.Size = New System.Drawing.Size(26, 18)
+        Me.chkNonDomesticCheck.Location = New System.Drawing.Point(805, 178)
+        Me.chkNonDomesticCheck.Size = New System.Drawing.Size(15, 15)
+        Me.lblNonDomesticCheck.Location = New System.Drawing.Point(793, 147)
+        Me.lblNonDomesticCheck.Size = New System.Drawing.Size(130, 18)
+        Me.pnl193OptionSelect.Location = New System.Drawing.Point(389, 153)
+        Me.pnl193OptionSelect.Size = New System.Drawing.Size(37, 31)
+        Me.RadioButton21.Location = New System.Drawing.Point(131, 197)
+        Me.RadioButton21.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton22.Location = New System.Drawing.Point(239, 230)
+        Me.RadioButton22.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton23.Location = New System.Drawing.Point(131, 230)
+        Me.RadioButton23.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton24.Location = New System.Drawing.Point(12, 230)
+        Me.RadioButton24.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton25.Location = New System.Drawing.Point(245, 187)
+        Me.RadioButton25.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton26.Location = New System.Drawing.Point(17, 182)
+        Me.RadioButton26.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton27.Location = New System.Drawing.Point(16, 197)
+        Me.RadioButton27.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton28.Location = New System.Drawing.Point(245, 207)
+        Me.RadioButton28.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton29.Location = New System.Drawing.Point(131, 174)
+        Me.RadioButton29.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton30.Location = New System.Drawing.Point(245, 164)
+        Me.RadioButton30.Size = New System.Drawing.Size(108, 17)
+        Me.btnDecrease.Location = New System.Drawing.Point(39, 153)
+        Me.btnDecrease.Size = New System.Drawing.Size(30, 23)
+        Me.btnIncrease.Location = New System.Drawing.Point(80, 153)
+        Me.btnIncrease.Size = New System.Drawing.Size(30, 23)
+        Me.RadioButton10.Location = New System.Drawing.Point(291, 92)
+        Me.RadioButton10.Size = New System.Drawing.Size(108, 17)
+        Me.RadioButton9.Location = New System.Drawing.Point(291, 118)
+        Me.RadioButton9.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton8.Location = New System.Drawing.Point(291, 141)
+        Me.RadioButton8.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton7.Location = New System.Drawing.Point(175, 141)
+        Me.RadioButton7.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton6.Location = New System.Drawing.Point(175, 110)
+        Me.RadioButton6.Size = New System.Drawing.Size(101, 17)
+        Me.Label31.Location = New System.Drawing.Point(95, 106)
+        Me.Label31.Size = New System.Drawing.Size(45, 18)
+        Me.Label30.Location = New System.Drawing.Point(95, 122)
+        Me.Label30.Size = New System.Drawing.Size(45, 18)
+        Me.Label29.Location = New System.Drawing.Point(95, 135)
+        Me.Label29.Size = New System.Drawing.Size(45, 18)
+        Me.Label28.Location = New System.Drawing.Point(39, 60)
+        Me.Label28.Size = New System.Drawing.Size(45, 18)
+        Me.Label27.Location = New System.Drawing.Point(32, 122)
+        Me.Label27.Size = New System.Drawing.Size(45, 18)
+        Me.Label26.Location = New System.Drawing.Point(32, 137)
+        Me.Label26.Size = New System.Drawing.Size(45, 18)
+        Me.RadioButton5.Location = New System.Drawing.Point(298, 65)
+        Me.RadioButton5.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton4.Location = New System.Drawing.Point(183, 66)
+        Me.RadioButton4.Size = New System.Drawing.Size(101, 17)
+        Me.Label25.Location = New System.Drawing.Point(32, 106)
+        Me.Label25.Size = New System.Drawing.Size(45, 18)
+        Me.Label24.Location = New System.Drawing.Point(69, 73)
+        Me.Label24.Size = New System.Drawing.Size(45, 18)
+        Me.Label23.Location = New System.Drawing.Point(12, 73)
+        Me.Label23.Size = New System.Drawing.Size(45, 18)
+        Me.RadioButton3.Location = New System.Drawing.Point(298, 36)
+        Me.RadioButton3.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton2.Location = New System.Drawing.Point(191, 42)
+        Me.RadioButton2.Size = New System.Drawing.Size(101, 17)
+        Me.RadioButton1.Location = New System.Drawing.Point(175, 27)
+        Me.RadioButton1.Size = New System.Drawing.Size(101, 17)
+        Me.ToolStrip2.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip2.Size = New System.Drawing.Size(37, 25)
+        Me.tlsBtnPanelOk.Size = New System.Drawing.Size(27, 17)
+        Me.ToolStripSeparator12.Size = New System.Drawing.Size(6, 25)
+        Me.tlsBtnPanelClose.Size = New System.Drawing.Size(43, 17)
+        Me.tlslblSectionNo.Size = New System.Drawing.Size(109, 13)
+        Me.tlslblSectionName.Size = New System.Drawing.Size(109, 13)
+        Me.Label21.Location = New System.Drawing.Point(116, 29)
+        Me.Label21.Size = New System.Drawing.Size(45, 18)
+        Me.Label20.Location = New System.Drawing.Point(86, 48)
+        Me.Label20.Size = New System.Drawing.Size(45, 18)
+        Me.Label19.Location = New System.Drawing.Point(18, 48)
+        Me.Label19.Size = New System.Drawing.Size(45, 18)
+        Me.Label18.Location = New System.Drawing.Point(18, 32)
+        Me.Label18.Size = New System.Drawing.Size(45, 18)
+        Me.pnl193OptionSelect1.Location = New System.Drawing.Point(742, 71)
+        Me.pnl193OptionSelect1.Size = New System.Drawing.Size(36, 30)
+        Me.RadioButton11.Location = New System.Drawing.Point(291, 92)
+        Me.RadioButton11.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton12.Location = New System.Drawing.Point(291, 118)
+        Me.RadioButton12.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton13.Location = New System.Drawing.Point(291, 141)
+        Me.RadioButton13.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton14.Location = New System.Drawing.Point(175, 141)
+        Me.RadioButton14.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton15.Location = New System.Drawing.Point(175, 110)
+        Me.RadioButton15.Size = New System.Drawing.Size(103, 17)
+        Me.Label22.Location = New System.Drawing.Point(95, 106)
+        Me.Label22.Size = New System.Drawing.Size(45, 18)
+        Me.Label1.Location = New System.Drawing.Point(792, 193)
+        Me.Label1.Size = New System.Drawing.Size(39, 18)
+        Me.Label2.Location = New System.Drawing.Point(95, 135)
+        Me.Label2.Size = New System.Drawing.Size(39, 18)
+        Me.Label3.Location = New System.Drawing.Point(39, 60)
+        Me.Label3.Size = New System.Drawing.Size(39, 18)
+        Me.Label4.Location = New System.Drawing.Point(32, 122)
+        Me.Label4.Size = New System.Drawing.Size(39, 18)
+        Me.Label5.Location = New System.Drawing.Point(32, 137)
+        Me.Label5.Size = New System.Drawing.Size(39, 18)
+        Me.RadioButton16.Location = New System.Drawing.Point(298, 65)
+        Me.RadioButton16.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton17.Location = New System.Drawing.Point(183, 66)
+        Me.RadioButton17.Size = New System.Drawing.Size(103, 17)
+        Me.Label6.Location = New System.Drawing.Point(32, 106)
+        Me.Label6.Size = New System.Drawing.Size(39, 18)
+        Me.Label7.Location = New System.Drawing.Point(69, 73)
+        Me.Label7.Size = New System.Drawing.Size(39, 18)
+        Me.Label8.Location = New System.Drawing.Point(12, 73)
+        Me.Label8.Size = New System.Drawing.Size(39, 18)
+        Me.RadioButton18.Location = New System.Drawing.Point(298, 36)
+        Me.RadioButton18.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton19.Location = New System.Drawing.Point(191, 42)
+        Me.RadioButton19.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton20.Location = New System.Drawing.Point(175, 27)
+        Me.RadioButton20.Size = New System.Drawing.Size(103, 17)
+        Me.ToolStrip3.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip3.Size = New System.Drawing.Size(36, 25)
+        Me.tlsBtnPanelOk1.Size = New System.Drawing.Size(27, 17)
+        Me.ToolStripSeparator7.Size = New System.Drawing.Size(6, 25)
+        Me.tlsBtnPanelClose1.Size = New System.Drawing.Size(43, 17)
+        Me.tlslblSectionNo1.Size = New System.Drawing.Size(109, 13)
+        Me.tlslblSectionName1.Size = New System.Drawing.Size(109, 13)
+        Me.Label40.Location = New System.Drawing.Point(116, 29)
+        Me.Label40.Size = New System.Drawing.Size(45, 18)
+        Me.Label41.Location = New System.Drawing.Point(86, 48)
+        Me.Label41.Size = New System.Drawing.Size(45, 18)
+        Me.Label42.Location = New System.Drawing.Point(18, 48)
+        Me.Label42.Size = New System.Drawing.Size(45, 18)
+        Me.Label43.Location = New System.Drawing.Point(18, 32)
+        Me.Label43.Size = New System.Drawing.Size(45, 18)
+        Me.pnlOtherEdit.Location = New System.Drawing.Point(638, 71)
+        Me.pnlOtherEdit.Size = New System.Drawing.Size(39, 28)
+        Me.Label47.Location = New System.Drawing.Point(176, 162)
+        Me.Label47.Size = New System.Drawing.Size(45, 18)
+        Me.Label46.Location = New System.Drawing.Point(122, 162)
+        Me.Label46.Size = New System.Drawing.Size(45, 18)
+        Me.Label45.Location = New System.Drawing.Point(64, 162)
+        Me.Label45.Size = New System.Drawing.Size(45, 18)
+        Me.Label44.Location = New System.Drawing.Point(7, 162)
+        Me.Label44.Size = New System.Drawing.Size(45, 18)
+        Me.dgridviewOtherEdit1.Location = New System.Drawing.Point(18, 47)
+        Me.dgridviewOtherEdit1.Size = New System.Drawing.Size(194, 99)
+        Me.ToolStrip4.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip4.Size = New System.Drawing.Size(39, 25)
+        Me.tlsBtnPanelOk2.Size = New System.Drawing.Size(27, 17)
+        Me.ToolStripSeparator8.Size = New System.Drawing.Size(6, 25)
+        Me.tlsBtnPanelClose2.Size = New System.Drawing.Size(43, 17)
+        Me.chkSurchargeCheck.Location = New System.Drawing.Point(320, 7)
+        Me.chkSurchargeCheck.Size = New System.Drawing.Size(70, 18)
+        Me.CboDeducteePAN.Location = New System.Drawing.Point(237, 69)
+        Me.CboDeducteePAN.Size = New System.Drawing.Size(108, 20)
+        Me.Button2.Location = New System.Drawing.Point(454, 49)
+        Me.Button2.Size = New System.Drawing.Size(147, 22)
+        Me.BtnClose.Location = New System.Drawing.Point(841, 75)
+        Me.BtnClose.Size = New System.Drawing.Size(15, 22)
+        Me.lblReliefUnderSec89.Location = New System.Drawing.Point(801, 123)
+        Me.lblReliefUnderSec89.Size = New System.Drawing.Size(123, 18)
+        Me.txtReliefUnderSec89.Location = New System.Drawing.Point(800, 205)
+        Me.txtReliefUnderSec89.Size = New System.Drawing.Size(14, 20)
+        Me.Label10.Location = New System.Drawing.Point(786, 78)
+        Me.Label10.Size = New System.Drawing.Size(384, 18)
+        Me.Label9.Location = New System.Drawing.Point(6, 8)
+        Me.Label9.Size = New System.Drawing.Size(356, 18)
+        Me.cmbChlnSerial.Location = New System.Drawing.Point(237, 11)
+        Me.cmbChlnSerial.Size = New System.Drawing.Size(108, 20)
+        Me.Label11.Location = New System.Drawing.Point(13, 12)
+        Me.Label11.Size = New System.Drawing.Size(106, 18)
+        Me.TxtChallanAmount.Location = New System.Drawing.Point(253, 80)
+        Me.TxtChallanAmount.Size = New System.Drawing.Size(115, 21)
+        Me.Label12.Location = New System.Drawing.Point(8, 81)
+        Me.Label12.Size = New System.Drawing.Size(249, 18)
+        Me.txtTotChlnAmount.Location = New System.Drawing.Point(776, 46)
+        Me.txtTotChlnAmount.Size = New System.Drawing.Size(90, 20)
+        Me.Label13.Location = New System.Drawing.Point(639, 49)
+        Me.Label13.Size = New System.Drawing.Size(115, 18)
+        Me.GroupBox2.Location = New System.Drawing.Point(4, 44)
+        Me.GroupBox2.Size = New System.Drawing.Size(872, 105)
+        Me.txtInerest.Location = New System.Drawing.Point(540, 46)
+        Me.txtInerest.Size = New System.Drawing.Size(86, 20)
+        Me.Label15.Location = New System.Drawing.Point(460, 49)
+        Me.Label15.Size = New System.Drawing.Size(44, 18)
+        Me.Label14.Location = New System.Drawing.Point(241, 49)
+        Me.Label14.Size = New System.Drawing.Size(40, 18)
+        Me.txtChequeNumber.Location = New System.Drawing.Point(540, 14)
+        Me.txtChequeNumber.Size = New System.Drawing.Size(86, 20)
+        Me.Label35.Location = New System.Drawing.Point(460, 17)
+        Me.Label35.Size = New System.Drawing.Size(65, 18)
+        Me.txtDateDeposit.Location = New System.Drawing.Point(363, 14)
+        Me.txtDateDeposit.Size = New System.Drawing.Size(86, 20)
+        Me.Label34.Location = New System.Drawing.Point(241, 17)
+        Me.Label34.Size = New System.Drawing.Size(137, 18)
+        Me.txtBSR.Location = New System.Drawing.Point(147, 14)
+        Me.txtBSR.Size = New System.Drawing.Size(85, 20)
+        Me.Label17.Location = New System.Drawing.Point(7, 17)
+        Me.Label17.Size = New System.Drawing.Size(55, 18)
+        Me.txtTDSDetails.Location = New System.Drawing.Point(147, 46)
+        Me.txtTDSDetails.Size = New System.Drawing.Size(86, 20)
+        Me.Label16.Location = New System.Drawing.Point(7, 49)
+        Me.Label16.Size = New System.Drawing.Size(155, 18)
+        Me.txtOthers.Location = New System.Drawing.Point(363, 46)
+        Me.txtOthers.Size = New System.Drawing.Size(86, 20)
+        Me.txtChallan.Location = New System.Drawing.Point(776, 14)
+        Me.txtChallan.Size = New System.Drawing.Size(90, 20)
+        Me.Label36.Location = New System.Drawing.Point(639, 17)
+        Me.Label36.Size = New System.Drawing.Size(64, 18)
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Size = New System.Drawing.Size(883, 38)
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 38)
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 38)
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(6, 38)
+        Me.ToolStripSeparator5.Size = New System.Drawing.Size(6, 38)
+        Me.BtnCreateEmp.Location = New System.Drawing.Point(454, 18)
+        Me.BtnCreateEmp.Size = New System.Drawing.Size(147, 23)
+        Me.Panel3.Location = New System.Drawing.Point(4, 363)
+        Me.Panel3.Size = New System.Drawing.Size(839, 58)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(728, 10)
+        Me.DateTimePicker1.Size = New System.Drawing.Size(94, 20)
+        Me.Lbl3.Location = New System.Drawing.Point(433, 12)
+        Me.Lbl3.Size = New System.Drawing.Size(147, 18)
+        Me.GroupBox4.Location = New System.Drawing.Point(4, 659)
+        Me.GroupBox4.Size = New System.Drawing.Size(847, 79)
+        Me.HLP1.Location = New System.Drawing.Point(823, 40)
+        Me.HLP1.Size = New System.Drawing.Size(18, 22)
+        Me.Chkbookentry2.Location = New System.Drawing.Point(441, 30)
+        Me.Chkbookentry2.Size = New System.Drawing.Size(136, 18)
+        Me.tlsBtnSaveNext.Size = New System.Drawing.Size(125, 35)
+        Me.TlsBtnSaveNew.Size = New System.Drawing.Size(122, 35)
+        Me.tlsBtnSaveClose.Size = New System.Drawing.Size(128, 35)
+        Me.ToolStripButton1.Size = New System.Drawing.Size(56, 35)
+        Me.ToolStripButton2.Size = New System.Drawing.Size(51, 35)
+        Me.ToolStripButton3.Size = New System.Drawing.Size(69, 35)
+        Me.ToolStripButton5.Size = New System.Drawing.Size(56, 35)
+        Me.tlsBtnOtherCalcCancel.Size = New System.Drawing.Size(54, 35)
+        Me.ToolStripButton6.Size = New System.Drawing.Size(62, 35)
+        Me.grpOtherSectionCalc.Location = New System.Drawing.Point(4, 308)
+        Me.grpOtherSectionCalc.Size = New System.Drawing.Size(862, 56)
+        Me.grpOtherSectionSelection.Location = New System.Drawing.Point(538, 34)
+        Me.grpOtherSectionSelection.Size = New System.Drawing.Size(57, 14)
+        Me.grpOtherRateTaxDeduction.Location = New System.Drawing.Point(4, 421)
+        Me.grpOtherRateTaxDeduction.Size = New System.Drawing.Size(844, 232)
+        Me.grpOtherAmtTaxDeducted.Location = New System.Drawing.Point(804, 77)
+        Me.grpOtherAmtTaxDeducted.Size = New System.Drawing.Size(31, 43)
+        Me.txtOtherRateSHECOth.Location = New System.Drawing.Point(366, 169)
+        Me.txtOtherRateSHECOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTDSOth.Location = New System.Drawing.Point(367, 73)
+        Me.txtOtherRateTDSOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSurchargeOth.Location = New System.Drawing.Point(366, 105)
+        Me.txtOtherRateSurchargeOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateECOth.Location = New System.Drawing.Point(366, 137)
+        Me.txtOtherRateECOth.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSHECAct.Location = New System.Drawing.Point(148, 169)
+        Me.txtOtherRateSHECAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTDSAct.Location = New System.Drawing.Point(148, 73)
+        Me.txtOtherRateTDSAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSurchargeAct.Location = New System.Drawing.Point(148, 105)
+        Me.txtOtherRateSurchargeAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateECAct.Location = New System.Drawing.Point(148, 132)
+        Me.txtOtherRateECAct.Size = New System.Drawing.Size(170, 20)
+        Me.Lbl7.Location = New System.Drawing.Point(11, 173)
+        Me.Lbl7.Size = New System.Drawing.Size(56, 18)
+        Me.Lbl6.Location = New System.Drawing.Point(11, 141)
+        Me.Lbl6.Size = New System.Drawing.Size(104, 18)
+        Me.Lbl5.Location = New System.Drawing.Point(11, 109)
+        Me.Lbl5.Size = New System.Drawing.Size(79, 18)
+        Me.Lbl4.Location = New System.Drawing.Point(11, 77)
+        Me.Lbl4.Size = New System.Drawing.Size(49, 18)
+        Me.tlsBtnOtherCalcOk.Size = New System.Drawing.Size(60, 22)
+        Me.tlsBtnOtherCalcClose.Size = New System.Drawing.Size(62, 22)
+        Me.tlsBtnOtherCalcNew.Size = New System.Drawing.Size(56, 22)
+        Me.tlsBtnOtherCalcEdit.Size = New System.Drawing.Size(51, 22)
+        Me.tlsBtnOtherCalcDelete.Size = New System.Drawing.Size(69, 22)
+        Me.tlsBtnOtherCalcPrint.Size = New System.Drawing.Size(56, 22)
+        Me.GroupBox1.Location = New System.Drawing.Point(4, 182)
+        Me.GroupBox1.Size = New System.Drawing.Size(862, 127)
+        Me.txtRecptType.Location = New System.Drawing.Point(821, 76)
+        Me.txtRecptType.Size = New System.Drawing.Size(10, 20)
+        Me.Lbl15.Location = New System.Drawing.Point(12, 72)
+        Me.Lbl15.Size = New System.Drawing.Size(51, 18)
+        Me.Lbl14.Location = New System.Drawing.Point(13, 99)
+        Me.Lbl14.Size = New System.Drawing.Size(59, 18)
+        Me.Lbl13.Location = New System.Drawing.Point(13, 40)
+        Me.Lbl13.Size = New System.Drawing.Size(111, 18)
+        Me.txtOtherDescPayment.Location = New System.Drawing.Point(609, 8)
+        Me.txtOtherDescPayment.Size = New System.Drawing.Size(226, 20)
+        Me.LblDesc.Location = New System.Drawing.Point(405, 11)
+        Me.LblDesc.Size = New System.Drawing.Size(173, 18)
+        Me.LblReason.Location = New System.Drawing.Point(477, 41)
+        Me.LblReason.Size = New System.Drawing.Size(135, 33)
+        Me.CmbRemarks.Location = New System.Drawing.Point(725, 41)
+        Me.CmbRemarks.Size = New System.Drawing.Size(93, 20)
+        Me.Button1.Location = New System.Drawing.Point(454, 77)
+        Me.Button1.Size = New System.Drawing.Size(147, 23)
+        Me.CboDeDeducteeName.Location = New System.Drawing.Point(237, 94)
+        Me.CboDeDeducteeName.Size = New System.Drawing.Size(108, 20)
+        Me.CboDeducteeCode.Location = New System.Drawing.Point(237, 37)
+        Me.CboDeducteeCode.Size = New System.Drawing.Size(108, 20)
+        Me.TextBox1.Location = New System.Drawing.Point(786, 88)
+        Me.TextBox1.Size = New System.Drawing.Size(17, 20)
+        Me.Lbl16.Location = New System.Drawing.Point(793, 165)
+        Me.Lbl16.Size = New System.Drawing.Size(250, 18)
+        Me.LblPresRate.Location = New System.Drawing.Point(452, 32)
+        Me.LblPresRate.Size = New System.Drawing.Size(414, 18)
+        Me.TxtPaymentAmt.Location = New System.Drawing.Point(216, 5)
+        Me.TxtPaymentAmt.Size = New System.Drawing.Size(98, 20)
+        Me.LblAmtPayment.Location = New System.Drawing.Point(7, 8)
+        Me.LblAmtPayment.Size = New System.Drawing.Size(106, 18)
+        Me.TextBox6.Location = New System.Drawing.Point(359, 42)
+        Me.TextBox6.Size = New System.Drawing.Size(112, 20)
+        Me.grpOtherSectionCalc.Controls.Add(Me.Chkbookentry2)
+        Me.grpOtherSectionCalc.Controls.Add(Me.DateTimePicker1)
+        Me.grpOtherSectionCalc.Controls.Add(Me.Lbl3)
+        Me.grpOtherSectionCalc.Controls.Add(Me.Lbl25)
+        Me.grpOtherSectionCalc.Controls.Add(Me.TxtTotalValueofPurchase)
+        Me.Panel3.Controls.Add(Me.chkSurchargeCheck)
+        Me.Panel3.Controls.Add(Me.LblAmtPayment)
+        Me.Panel3.Controls.Add(Me.txtSectionHeading)
+        Me.Panel3.Controls.Add(Me.grpOtherSectionSelection)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmt)
+        Me.Panel3.Controls.Add(Me.LblPresRate)
+        Me.Panel3.Controls.Add(Me.TextBox7)
+        Me.Panel3.Controls.Add(Me.LblDesc)
+        Me.Panel3.Controls.Add(Me.txtOtherDescPayment)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TextBox1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.chkNonDomesticCheck)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label9)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.grpOtherAmtTaxDeducted)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl31)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl16)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TextBox12)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTotalOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.lblNonDomesticCheck)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Panel1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSHECPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtTDSPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSurPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtECessPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.lblReliefUnderSec89)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl7)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl6)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtReliefUnderSec89)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl5)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl4)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl8)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox14)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox15)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox16)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox17)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox18)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox19)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox20)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox21)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox22)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox23)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl9)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl10)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl11)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl12)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Panel2)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox3)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.LabelLessPresRate)
+        Me.Panel2.Controls.Add(Me.Lbl27)
+        Me.Panel2.Controls.Add(Me.Lbl28)
+        Me.Panel2.Controls.Add(Me.Lbl30)
+        Me.Panel1.Controls.Add(Me.Lbl26)
+        Me.Panel1.Controls.Add(Me.Lbl23)
+        Me.Panel1.Controls.Add(Me.Lbl20)
+        Me.Panel1.Controls.Add(Me.Lbl17)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton21)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton22)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton24)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton25)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton27)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton28)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton29)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton30)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnDecrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnIncrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton10)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton9)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton8)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton7)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton6)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label31)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label30)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label29)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label28)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label27)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton5)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton4)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label25)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label24)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton3)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton2)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton1)
+        Me.pnl193OptionSelect.Controls.Add(Me.ToolStrip2)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label21)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label20)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label19)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label18)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton11)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton12)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton13)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton14)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton15)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label22)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label2)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label3)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label4)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label5)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton16)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton17)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label6)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label7)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label8)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton18)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton19)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton20)
+        Me.pnl193OptionSelect1.Controls.Add(Me.ToolStrip3)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label40)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label41)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label42)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label43)
+        Me.pnlOtherEdit.Controls.Add(Me.Label47)
+        Me.pnlOtherEdit.Controls.Add(Me.Label46)
+        Me.pnlOtherEdit.Controls.Add(Me.Label45)
+        Me.pnlOtherEdit.Controls.Add(Me.Label44)
+        Me.pnlOtherEdit.Controls.Add(Me.dgridviewOtherEdit1)
+        Me.pnlOtherEdit.Controls.Add(Me.ToolStrip4)
+        Me.GroupBox2.Controls.Add(Me.txtChallan)
+        Me.GroupBox2.Controls.Add(Me.Label36)
+        Me.GroupBox2.Controls.Add(Me.txtChequeNumber)
+        Me.GroupBox2.Controls.Add(Me.BtnClose)
+        Me.GroupBox2.Controls.Add(Me.pnl193OptionSelect1)
+        Me.GroupBox2.Controls.Add(Me.Label35)
+        Me.GroupBox2.Controls.Add(Me.Label10)
+        Me.GroupBox2.Controls.Add(Me.txtRecptType)
+        Me.GroupBox2.Controls.Add(Me.txtDateDeposit)
+        Me.GroupBox2.Controls.Add(Me.pnlOtherEdit)
+        Me.GroupBox2.Controls.Add(Me.CheckBox1)
+        Me.GroupBox2.Controls.Add(Me.Label34)
+        Me.GroupBox2.Controls.Add(Me.txtBSR)
+        Me.GroupBox2.Controls.Add(Me.Label17)
+        Me.GroupBox2.Controls.Add(Me.txtTDSDetails)
+        Me.GroupBox2.Controls.Add(Me.Label16)
+        Me.GroupBox2.Controls.Add(Me.txtOthers)
+        Me.GroupBox2.Controls.Add(Me.txtInerest)
+        Me.GroupBox2.Controls.Add(Me.Label15)
+        Me.GroupBox2.Controls.Add(Me.Label14)
+        Me.GroupBox2.Controls.Add(Me.TxtChallanAmount)
+        Me.GroupBox2.Controls.Add(Me.txtTotChlnAmount)
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.Label13)
+        Me.GroupBox1.Controls.Add(Me.BtnCreateEmp)
+        Me.GroupBox1.Controls.Add(Me.Button2)
+        Me.GroupBox1.Controls.Add(Me.CboDeDeducteeName)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteePAN)
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteeCode)
+        Me.GroupBox1.Controls.Add(Me.Lbl14)
+        Me.GroupBox1.Controls.Add(Me.Lbl13)
+        Me.GroupBox1.Controls.Add(Me.Lbl15)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.cmbChlnSerial)
+        Me.GroupBox4.Controls.Add(Me.HLP1)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeductedandPayable)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeducted)
+        Me.GroupBox4.Controls.Add(Me.TextBox5)
+        Me.GroupBox4.Controls.Add(Me.TextBox6)
+        Me.GroupBox4.Controls.Add(Me.CmbRemarks)
+        Me.GroupBox4.Controls.Add(Me.DateTimePicker2)
+        Me.GroupBox4.Controls.Add(Me.LblReason)
+        Me.GroupBox4.Controls.Add(Me.Lbl24)
+        Me.grpOtherSectionCalc.Controls.Add(Me.Chkbookentry2)
+        Me.grpOtherSectionCalc.Controls.Add(Me.DateTimePicker1)
+        Me.grpOtherSectionCalc.Controls.Add(Me.Lbl3)
+        Me.grpOtherSectionCalc.Controls.Add(Me.Lbl25)
+        Me.grpOtherSectionCalc.Controls.Add(Me.TxtTotalValueofPurchase)
+        Me.Panel3.Controls.Add(Me.chkSurchargeCheck)
+        Me.Panel3.Controls.Add(Me.LblAmtPayment)
+        Me.Panel3.Controls.Add(Me.txtSectionHeading)
+        Me.Panel3.Controls.Add(Me.grpOtherSectionSelection)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmt)
+        Me.Panel3.Controls.Add(Me.LblPresRate)
+        Me.Panel3.Controls.Add(Me.TextBox7)
+        Me.Panel3.Controls.Add(Me.LblDesc)
+        Me.Panel3.Controls.Add(Me.txtOtherDescPayment)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TextBox1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.chkNonDomesticCheck)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Label9)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.grpOtherAmtTaxDeducted)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl31)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl16)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TextBox12)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTotalOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.lblNonDomesticCheck)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Panel1)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSHECPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtTDSPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtSurPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.TxtECessPres)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECOth)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSHECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateTDSAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateSurchargeAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtOtherRateECAct)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.lblReliefUnderSec89)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl7)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl6)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.txtReliefUnderSec89)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl5)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.Lbl4)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl8)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox14)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox15)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox16)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox17)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox18)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox19)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox20)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox21)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox22)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox23)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl9)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl10)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl11)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Lbl12)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.Panel2)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.TextBox3)
+        Me.grpOtherAmtTaxDeducted.Controls.Add(Me.LabelLessPresRate)
+        Me.Panel2.Controls.Add(Me.Lbl27)
+        Me.Panel2.Controls.Add(Me.Lbl28)
+        Me.Panel2.Controls.Add(Me.Lbl30)
+        Me.Panel1.Controls.Add(Me.Lbl26)
+        Me.Panel1.Controls.Add(Me.Lbl23)
+        Me.Panel1.Controls.Add(Me.Lbl20)
+        Me.Panel1.Controls.Add(Me.Lbl17)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton21)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton22)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton24)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton25)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton27)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton28)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton29)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton30)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnDecrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.btnIncrease)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton10)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton9)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton8)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton7)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton6)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label31)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label30)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label29)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label28)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label27)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label26)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton5)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton4)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label25)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label24)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label23)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton3)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton2)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton1)
+        Me.pnl193OptionSelect.Controls.Add(Me.ToolStrip2)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label21)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label20)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label19)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label18)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton11)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton12)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton13)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton14)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton15)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label22)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label2)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label3)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label4)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label5)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton16)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton17)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label6)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label7)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label8)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton18)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton19)
+        Me.pnl193OptionSelect1.Controls.Add(Me.RadioButton20)
+        Me.pnl193OptionSelect1.Controls.Add(Me.ToolStrip3)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label40)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label41)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label42)
+        Me.pnl193OptionSelect1.Controls.Add(Me.Label43)
+        Me.pnlOtherEdit.Controls.Add(Me.Label47)
+        Me.pnlOtherEdit.Controls.Add(Me.Label46)
+        Me.pnlOtherEdit.Controls.Add(Me.Label45)
+        Me.pnlOtherEdit.Controls.Add(Me.Label44)
+        Me.pnlOtherEdit.Controls.Add(Me.dgridviewOtherEdit1)
+        Me.pnlOtherEdit.Controls.Add(Me.ToolStrip4)
+        Me.GroupBox2.Controls.Add(Me.txtChallan)
+        Me.GroupBox2.Controls.Add(Me.Label36)
+        Me.GroupBox2.Controls.Add(Me.txtChequeNumber)
+        Me.GroupBox2.Controls.Add(Me.BtnClose)
+        Me.GroupBox2.Controls.Add(Me.pnl193OptionSelect1)
+        Me.GroupBox2.Controls.Add(Me.Label35)
+        Me.GroupBox2.Controls.Add(Me.Label10)
+        Me.GroupBox2.Controls.Add(Me.txtRecptType)
+        Me.GroupBox2.Controls.Add(Me.txtDateDeposit)
+        Me.GroupBox2.Controls.Add(Me.pnlOtherEdit)
+        Me.GroupBox2.Controls.Add(Me.CheckBox1)
+        Me.GroupBox2.Controls.Add(Me.Label34)
+        Me.GroupBox2.Controls.Add(Me.txtBSR)
+        Me.GroupBox2.Controls.Add(Me.Label17)
+        Me.GroupBox2.Controls.Add(Me.txtTDSDetails)
+        Me.GroupBox2.Controls.Add(Me.Label16)
+        Me.GroupBox2.Controls.Add(Me.txtOthers)
+        Me.GroupBox2.Controls.Add(Me.txtInerest)
+        Me.GroupBox2.Controls.Add(Me.Label15)
+        Me.GroupBox2.Controls.Add(Me.Label14)
+        Me.GroupBox2.Controls.Add(Me.TxtChallanAmount)
+        Me.GroupBox2.Controls.Add(Me.txtTotChlnAmount)
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.Label13)
+        Me.GroupBox1.Controls.Add(Me.BtnCreateEmp)
+        Me.GroupBox1.Controls.Add(Me.Button2)
+        Me.GroupBox1.Controls.Add(Me.CboDeDeducteeName)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteePAN)
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.CboDeducteeCode)
+        Me.GroupBox1.Controls.Add(Me.Lbl14)
+        Me.GroupBox1.Controls.Add(Me.Lbl13)
+        Me.GroupBox1.Controls.Add(Me.Lbl15)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.cmbChlnSerial)
+        Me.GroupBox4.Controls.Add(Me.HLP1)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeductedandPayable)
+        Me.GroupBox4.Controls.Add(Me.LblTaxDeducted)
+        Me.GroupBox4.Controls.Add(Me.TextBox5)
+        Me.GroupBox4.Controls.Add(Me.TextBox6)
+        Me.GroupBox4.Controls.Add(Me.CmbRemarks)
+        Me.GroupBox4.Controls.Add(Me.DateTimePicker2)
+        Me.GroupBox4.Controls.Add(Me.LblReason)
+        Me.GroupBox4.Controls.Add(Me.Lbl24)
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(1000, 650)
+        Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmTransactionCalRevised"
         Me.ResumeLayout(False)
         Me.PerformLayout()
