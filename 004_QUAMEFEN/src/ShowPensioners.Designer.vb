@@ -58,7 +58,7 @@ Partial Class ShowPensioners
         Me.btnGo.Name = "btnGo" : Me.btnGo.Text = "Go"
         Me.TlsSearchType.Name = "TlsSearchType"
         Me.txtsearch.Name = "txtsearch"
-        Me.Label11.Name = "Label11" : Me.Label11.Text = "Label 11"
+        Me.Label11.Name = "Label11" : Me.Label11.Text = "Search by"
         Me.btnNew.Name = "btnNew" : Me.btnNew.Text = "New"
         Me.btnDelete.Name = "btnDelete" : Me.btnDelete.Text = "Delete"
         Me.btnClose.Name = "btnClose" : Me.btnClose.Text = "Close"
