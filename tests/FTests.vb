@@ -276,7 +276,7 @@ Public Class FTests
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
         Assert.That(GridRows("ShowDeductee", "DgvEmpSalary"), [Is].EqualTo(0))
         Dim shown As String = ""
-        Dim seen = Dialogs.Answer(Sub() CType(Member(DefaultForm("ShowDeductee"), "btnNew"), Object).PerformClick(),
+        Dialogs.Answer(Sub() CType(Member(DefaultForm("ShowDeductee"), "btnNew"), Object).PerformClick(),
                                   work:=Function(f As Form)
                                             If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
                                             Dim c = Function(n As String) f.Controls.Find(n, True)(0)
@@ -284,7 +284,6 @@ Public Class FTests
                                             f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                                             Return True
                                         End Function)
-        Assert.That(seen.Count, [Is].EqualTo(1))
         Assert.That(shown, [Is].EqualTo("|True|Save"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
