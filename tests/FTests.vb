@@ -274,11 +274,23 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
+    ' C4 (job 63): the 26Q statement has no salary, so the list says so; New opens the year's
+    ' salary screen (modal) blank, its name box open for picking an employee and its button Save.
     <Test>
-    Public Sub Job63_SalaryCorrectionOfAStatementWithoutSalaryFindsNone()
+    Public Sub Job63_SalaryCorrectionNewOpensTheSalaryScreen()
         Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO")
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
         Assert.That(GridRows("ShowDeductee", "DgvEmpSalary"), [Is].EqualTo(0))
+        Dim shown As String = ""
+        Dialogs.Answer(Sub() CType(Member(DefaultForm("ShowDeductee"), "btnNew"), Object).PerformClick(),
+                                  work:=Function(f As Form)
+                                            If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
+                                            Dim c = Function(n As String) f.Controls.Find(n, True)(0)
+                                            shown = c("txtName").Text & "|" & c("txtName").Enabled & "|" & c("Button1").Text
+                                            f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                                            Return True
+                                        End Function)
+        Assert.That(shown, [Is].EqualTo("|True|Save"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
@@ -291,7 +303,7 @@ Public Class FTests
     End Sub
 
     ' Pension (job 64): the 26Q statement has no Annexure III, so the list says so; New opens the
-    ' pension screen (modal), where RAMESH KUMAR is picked and a pension of 300000 saved.
+    ' pension screen (modal), where RAM is typed, RAMESH KUMAR picked and a pension of 300000 saved.
     <Test>
     Public Sub Job64_PensionerAddedToTheCorrection()
         Dim revised As Form = OpenCorrection("PNEC64641A", "PENSION CO")
@@ -299,13 +311,22 @@ Public Class FTests
         Dim list As Form = DefaultForm("ShowPensioners")
         Assert.That(GridRows("ShowPensioners", "DgvEmpSalary"), [Is].EqualTo(0))
         Dim filled As Boolean = False
+        Dim refused As List(Of String) = Nothing, typed As List(Of String) = Nothing
         Dim watcher As New Timer With {.Interval = 200}
         AddHandler watcher.Tick, Sub()
                                      Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Name = "FrmPensionDetails2021Revised")
                                      If f Is Nothing OrElse filled Then Return
                                      filled = True
                                      Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
-                                     c("txtName").Text = "RAM"
+                                     ' Saving before a pensioner is picked is refused (one message, nothing stored).
+                                     refused = Dialogs.Answer(Sub() c("Button1").PerformClick(), work:=Function(x) x Is f)
+                                     typed = Dialogs.Answer(Sub()
+                                                                For Each ch As Char In "RAM"
+                                                                    GetType(Control).GetMethod("OnKeyDown", BF).Invoke(c("txtName"), New Object() {New KeyEventArgs(CType(AscW(ch), Keys))})
+                                                                    c("txtName").Text &= ch
+                                                                Next
+                                                            End Sub, work:=Function(x) x Is f)
+                                     If CType(c("lstviewDeductee"), ListView).Items.Count = 0 Then f.Close() : Return
                                      CType(c("lstviewDeductee"), ListView).Items(0).Selected = True
                                      f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing)
                                      c("TxtFld1a").Text = "300000"
@@ -318,9 +339,12 @@ Public Class FTests
         watcher.Start()
         CType(Member(list, "btnNew"), Object).PerformClick()
         watcher.Stop()
+        Assert.That(typed, [Is].Empty)
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC64641A'")
         Dim ramesh As String = ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPK1234F'")
         Assert.That(ClsDLDataManager.GetScalarValue("select fld1a from EmployeePensionDetailsRevised where Empid = '" & ramesh & "'"), [Is].EqualTo("300000"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from EmployeePensionDetailsRevised where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        Assert.That(refused.Count, [Is].EqualTo(2))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
