@@ -1621,6 +1621,15 @@ Partial Class FrmPensionDetails2021Revised
         Me.DgvSuperannuation.MasterTemplate.AllowColumnHeaderContextMenu = False
         Me.DgvSuperannuation.MasterTemplate.AllowColumnReorder = False
         Me.DgvSuperannuation.MasterTemplate.AllowDragToGroup = False
+        Me.DgvSuperannuation.MasterTemplate.AutoGenerateColumns = False
+        Me.DgvSuperannuation.MasterTemplate.Columns.AddRange(New Telerik.WinControls.UI.GridViewTextBoxColumn("Orgid", "OrgId") With {.IsVisible = False}, New Telerik.WinControls.UI.GridViewTextBoxColumn("Salaryid", "Salaryid") With {.IsVisible = False}, New Telerik.WinControls.UI.GridViewTextBoxColumn("Rowid", "Rowid") With {.IsVisible = False}, New Telerik.WinControls.UI.GridViewTextBoxColumn("FinYear", "Finyear") With {.IsVisible = False}, New Telerik.WinControls.UI.GridViewTextBoxColumn("WhetherContributionsPaid", "WhetherContributionsPaid") With {.IsVisible = False},
+            New Telerik.WinControls.UI.GridViewTextBoxColumn("NameSuperannuationFund", "NameSuperannuationFund") With {.HeaderText = "Name of superannuation fund", .Width = 250},
+            New Telerik.WinControls.UI.GridViewDateTimeColumn("Datefrom") With {.HeaderText = "Date from which the employee has contributed to the superannuation fund", .Width = 200, .FormatString = "{0:dd/MM/yyyy}"},
+            New Telerik.WinControls.UI.GridViewDateTimeColumn("DateTo") With {.HeaderText = "Date to which the employee has contributed to the superannuation fund", .Width = 200, .FormatString = "{0:dd/MM/yyyy}"},
+            New Telerik.WinControls.UI.GridViewDecimalColumn("AmtPrincipalSuper", "AmtPrincipalSuper") With {.HeaderText = "Amount of contribution repaid on account of principal and interest from superannuation fund", .Width = 250},
+            New Telerik.WinControls.UI.GridViewDecimalColumn("AvgRateTaxProceedingThreeYrs", "AvgRateTaxProceedingThreeYrs") With {.HeaderText = "Average rate of deduction of tax", .Width = 100},
+            New Telerik.WinControls.UI.GridViewDecimalColumn("AmtDeductionSuper", "AmtDeductionSuper") With {.HeaderText = "Amount of tax deducted on repayment of superannuation fund", .Width = 200},
+            New Telerik.WinControls.UI.GridViewDecimalColumn("GrossTotIncome", "GrossTotIncome") With {.HeaderText = "Gross total income including contribution repaid on account of principal and interest from superannuation fund", .Width = 300})
         Me.DgvSuperannuation.MasterTemplate.EnableAlternatingRowColor = True
         Me.DgvSuperannuation.MasterTemplate.EnableGrouping = False
         Me.DgvSuperannuation.MasterTemplate.EnableSorting = False
