@@ -62,6 +62,39 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job34_SuperannuationFundRepaymentIsSavedWithTheSalary()
+        Dim emp As String = NewEmployee("USHA MENON", "ABMPM1357R")
+        ' Annexure II > New: the salary list hosts the salary screen (its default instance) in the workspace.
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        CType(f.Controls.Find("chkSuperAnnuationCheck", True)(0), CheckBox).Checked = True
+        Dim said = Dialogs.Answer(Sub() CType(f.Controls.Find("btnSuperAnnuation", True)(0), Button).PerformClick())
+        ' The fund's name, the years of contribution and the amounts, typed into the new-row line
+        ' cell after cell (Tab), then Enter, which adds the row.
+        Dim grid = CType(f.Controls.Find("DgvSuperannuation", True)(0), DataGridView)
+        For Each c In {({"NameSuperannuationFund", "STAFF FUND"}), ({"Datefrom", New Date(2010, 4, 1).ToShortDateString}), ({"DateTo", New Date(2026, 3, 31).ToShortDateString}), ({"AmtPrincipalSuper", "250000"}), ({"AvgRateTaxProceedingThreeYrs", "12.5"}), ({"AmtDeductionSuper", "31250"}), ({"GrossTotIncome", "1050000"})}
+            grid.CurrentCell = grid.Rows(0).Cells(c(0))
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = c(1)
+        Next
+        grid.CurrentCell = grid.Rows(1).Cells("NameSuperannuationFund")
+        Dim panelSave = CType(f.Controls.Find("btnSuperannuationSave", True)(0), Button)
+        panelSave.Focus()
+        panelSave.PerformClick()
+        f.Controls.Find("TxtFld1a", True)(0).Text = "800000"
+        said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Dim row As DataRow = ClsDLDataManager.ReturnDT("select s.* from EmployeeSuperAnnuationAdditional s inner join EmployeeSalaryDetails e on e.Salaryid = s.Salaryid where e.EmpId = '" & emp & "'").Rows(0)
+        Assert.That(String.Join("/", row("NameSuperannuationFund"), Format(CDate(row("Datefrom")), "yyyy-MM-dd"), Format(CDate(row("DateTo")), "yyyy-MM-dd"), CDbl(row("AmtPrincipalSuper")), CDbl(row("AvgRateTaxProceedingThreeYrs")), CDbl(row("AmtDeductionSuper")), CDbl(row("GrossTotIncome")), row("Finyear")), [Is].EqualTo("STAFF FUND/2010-04-01/2026-03-31/250000/12.5/31250/1050000/2026"), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub EntertainmentAllowanceIsSplitAndSavedForItsSummary()
         Dim summaryId As String = Guid.NewGuid.ToString
         Dim details As New ClsClientAllowanceEntertainmentDetails2021(summaryId, 0, False, "admin", False)
