@@ -70,6 +70,19 @@ Public Class GTests
     End Sub
 
     <Test>
+    Public Sub Job44_Form27DListKeepsTheFirstQuarterOfTheDemo()
+        OpenOrganisation("Quarter TCS Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        ' The workspace's menu Form 27EQ > Report Form 27D lists the collectees of the quarter on its combo, Quarter-1.
+        Dialogs.Answer(Sub() CType(Member(workspace, "RadMenuItem30"), Telerik.WinControls.UI.RadMenuItem).PerformClick())
+        Dim quarter As Integer = CInt(Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentQuarter", BF).GetValue(Nothing))
+        Dim shown As String = CType(Member(workspace, "lblQuarter"), ToolStripItem).Text
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That({shown, CStr(quarter)}, [Is].EqualTo({"Quarter 1", "1"}))
+    End Sub
+
+    <Test>
     Public Sub Job42_AcknowledgementNumbersAreSavedForTheReturn()
         Dim org As String = OpenOrganisation("Token Co")
         Dim workspace As Form = DefaultForm("FrmRegular")

@@ -1187,8 +1187,8 @@ Public Class frmAnnualQuarterReturns
         End If
 
         'Not allowing All quarter selection when financial year is >2009
-        If gCurrentFinyear > 2009 And gCurrentQuarter = 0 Then
-            ' For years after 2009 with the stored quarter at 0, the change is ignored.
+        If gCurrentFinyear > 2009 And TlsCmbQuarter.SelectedIndex = 0 Then
+            ' For years after 2009 the blank first entry (index 0) is not taken as a quarter.
             Exit Sub
         End If
 
