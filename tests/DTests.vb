@@ -115,6 +115,35 @@ Public Class DTests
     End Sub
 
     <Test>
+    Public Sub Job30_RentOptionsOfSection194IAreCaptionedOnTheOptionPanel()
+        Dim org As String = NewOrganisation("Rent Options Co")
+        Dim ded As New ClsDLDeductee("", org, False)
+        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "MEENA JOSHI" : ded.D_PAN = "ABCPJ4321M"
+        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+        Assert.That(ded.save1("", True, False, "", 2024), [Is].True)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2024) : SetGlobal("gCurrentQuarter", 1)
+        ' A 2024-25 return (the 2013 deduction screen): 26Q > Annexure I > New, section 194I.
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction("26Q")
+                       End Sub)
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
+        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2013)().Last()
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact("MEENA JOSHI")
+                           c("cmbOtherSectionCode").SelectedIndex = c("cmbOtherSectionCode").FindStringExact("194I")
+                       End Sub)
+        Dim said = Dialogs.Answer(Sub() c("btnOtherSelOption").PerformClick())
+        Dim shown = {c("pnl193OptionSelect").Visible, c("Label18").Text, c("Label19").Text}
+        Dialogs.Answer(Sub() regular.Dispose())
+        Assert.That(shown, [Is].EqualTo(New Object() {True, "Plant, machinery or equipment", "Land, building, furniture or fittings"}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
         Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString

@@ -730,3 +730,51 @@ INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surch
     (N'2026', N'393(1)-6(iii).D(a)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-6(iii).D(b)', 10, 0, 0, 0, N'1')
 GO
+
+-- Option captions of the deduction screens' option panels (btnOtherSelOption: pnl193OptionSelect),
+-- read by Section1 = the section's code. SectionTextN is the caption of option N of the rate the
+-- panel picks (MasterOtherTaxRate.[Option]): 193 options 1 and 4; 194C 1 to 3; 194I 6 and 7 in
+-- SectionText1/2 (4IA plant and machinery, 4IB land and building); 194J 3 (4JA) and 4 (4JB);
+-- 194LC texts 2 to 4 for options 2, 1 and 3; K (TCS) options 1 and 2. The 2026 code
+-- 393(1)-6(i).D(a) is section 194C's panel. Section 195 spans two pages of 13 texts each:
+-- 195 texts 1-7 and 195A 1-6, then 195A 7, 195B 1-7 and 195C 1-5, headings (no option) at the
+-- page's 6th, 10th and 11th text and at the 4th, 5th and 11th; the options are 1-10 and 11-20.
+INSERT INTO [MasterOtherSectionHead] ([Sl_No], [formtype], [Section1], [SectionText], [SectionText1], [SectionText2], [SectionText3], [SectionText4], [SectionText5], [SectionText6], [SectionText7]) VALUES
+    (1, N'26Q', N'193', N'Interest on securities to a resident', N'Interest on securities', NULL, NULL, N'8% Savings (Taxable) Bonds, 2003', NULL, NULL, NULL),
+    (2, N'26Q', N'194C', N'Payment to a resident contractor/sub-contractor', N'Payment to contractor', N'Payment to sub-contractor', N'Advertising contract', NULL, NULL, NULL, NULL),
+    (3, N'26Q', N'393(1)-6(i).D(a)', N'Payment to a resident contractor/sub-contractor', N'Payment to contractor', N'Payment to sub-contractor', N'Advertising contract', NULL, NULL, NULL, NULL),
+    (4, N'26Q', N'194I', N'Rent to a resident', N'Plant, machinery or equipment', N'Land, building, furniture or fittings', NULL, NULL, NULL, NULL, NULL),
+    (5, N'26Q', N'194J', N'Fees for professional or technical services to a resident', NULL, NULL, N'Payee operating a call centre', N'Any other case', NULL, NULL, NULL),
+    (6, N'27Q', N'194LC', N'Income by way of interest from Indian company engaged in certain business', NULL, N'Long-term bonds listed on a stock exchange in an IFSC', N'Foreign currency loan or bond', N'IFSC bonds issued on/after 1 July 2023', NULL, NULL, NULL),
+    (7, N'27Q', N'195', N'Payment of other sum to a non-resident',
+        N'A. Income from investment of a non-resident Indian (foreign exchange asset)',
+        N'B. Long-term capital gains of a non-resident Indian (section 115E)',
+        N'C. Long-term capital gains referred to in section 112(1)(c)(iii) or section 112A',
+        N'D. Short-term capital gains referred to in section 111A',
+        N'E. Other long-term capital gains (not referred to in sections 10(33), 10(36), 112A and 115E)',
+        N'F. Income payable by the Government or an Indian concern by way of',
+        N'(a) Interest on money borrowed or debt incurred in foreign currency'),
+    (8, N'27Q', N'195A', N'Payment of other sum to a non-resident',
+        N'(b) Royalty',
+        N'(c) Fees for technical services',
+        N'G. Other income of a person other than a company',
+        N'(a) Capital gains',
+        N'(1) Short-term capital gains referred to in section 111A',
+        N'(2) Long-term capital gains',
+        N'(b) Winnings from lotteries, crossword puzzles, card games and other games'),
+    (9, N'27Q', N'195B', N'Payment of other sum to a non-resident',
+        N'(c) Winnings from horse races',
+        N'(d) Any other income',
+        N'H. Other income of a company other than a domestic company',
+        N'(a) Capital gains',
+        N'(1) Short-term capital gains referred to in section 111A',
+        N'(2) Long-term capital gains',
+        N'(b) Winnings from lotteries, crossword puzzles, card games and other games'),
+    (10, N'27Q', N'195C', N'Payment of other sum to a non-resident',
+        N'(c) Winnings from horse races',
+        N'(d) Any other income',
+        N'I. Income of a foreign institutional investor or an offshore fund',
+        N'(a) Income from securities (section 115AD)',
+        N'(b) Income from units purchased in foreign currency (section 115AB)', NULL, NULL),
+    (11, N'27EQ', N'K', N'Sale of jewellery and bullion or any other goods or providing any other service', N'Bullion (cash above Rs. 2 lakh)', N'Jewellery (cash above Rs. 5 lakh)', NULL, NULL, NULL, NULL, NULL)
+GO
