@@ -58,6 +58,8 @@ Partial Public Class FrmDeducteeMaster
                 DTP_WithCurrentEmplr.Value = DateTime.Today
             Else
                 If My.Settings.G_DeducteeID <> "" Then ShowMessage("Record has been successfully updated", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                ' The record is written (save1 empties its table): the dates that closing validates are not copied back.
+                FirstTimeLoad = True
                 Me.Close()
             End If
             Clslogger.LogInfo(" Leaving BtnSave_Click for saving Deductee Record")
