@@ -451,6 +451,12 @@ Public Class FrmTracesNewSelenium
 
         End If
 
+        ' Registration is a form on the TRACES site itself: it opens there, as the program's other TRACES pages do.
+        If ProcessFor = "RegisterTAN" Then
+            System.Diagnostics.Process.Start(NavigateUrl)
+            Me.Close()
+        End If
+
         If ProcessFor = "" Then
             Me.Close()
         End If
