@@ -100,7 +100,7 @@ Partial Class FrmDeducteeMaster
         Me.cmbPermanentestablishment = New Telerik.WinControls.UI.RadDropDownList()
         Me.txtISDCode = New Telerik.WinControls.UI.RadTextBox()
         Me.txtEmpRefPPO = New Telerik.WinControls.UI.RadTextBox()
-        Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
+        Me.SplitContainer1 = New WinFormsStandIn.SplitContainer()
         Me.lblEmpRef = New Telerik.WinControls.UI.RadLabel()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.lbresStatus = New Telerik.WinControls.UI.RadLabel()
@@ -1430,7 +1430,7 @@ Partial Class FrmDeducteeMaster
         'FrmDeducteeMaster
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(855, 669)
         Me.Controls.Add(Me.RadPanel1)

@@ -4,7 +4,7 @@ Partial Public Class FrmDeducteeMaster
     Inherits Telerik.WinControls.UI.RadForm
 
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer1 As WinFormsStandIn.SplitContainer
     Friend WithEvents BtnValidation As Telerik.WinControls.UI.RadButton
     Friend WithEvents CM1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
