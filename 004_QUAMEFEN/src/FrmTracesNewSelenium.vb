@@ -451,9 +451,14 @@ Public Class FrmTracesNewSelenium
 
         End If
 
-        ' Registration is a form on the TRACES site itself: it opens there, as the program's other TRACES pages do.
+        ' Registration is a form on the TRACES site itself: it opens there in the browser, as the program's
+        ' other TRACES pages do (frmTDSUserGuide), and this window closes.
         If ProcessFor = "RegisterTAN" Then
-            System.Diagnostics.Process.Start(NavigateUrl)
+            Try
+                System.Diagnostics.Process.Start(NavigateUrl)
+            Catch ex As Exception
+                getErrorMsg()
+            End Try
             Me.Close()
         End If
 
