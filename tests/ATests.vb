@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Deductors (jobs 9, 12, 13 and 15), through the code the main window and the return workspace
+' Deductors (jobs 9, 11, 12, 13 and 15), through the code the main window and the return workspace
 ' run: the organisation form, the group master screen, the deletion FrmRegular.RemoveOrg calls and
 ' the workspace's Home.
 <TestFixture>
@@ -63,6 +63,30 @@ Public Class ATests
         Dialogs.Answer(Sub() save.PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select City from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("MUMBAI"))
         Assert.That(count(), [Is].EqualTo("1"))
+        mdi.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job11_RegisterOnTracesLeavesNoIdleTracesWindow()
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        pages.SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim f As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        f.Controls.Find("txtTAN", True)(0).Text = "PNEA12345B"
+        ' The registration page goes to the browser; a TRACES window still open after five seconds is idle: noted and closed.
+        Dim idle As Boolean = False
+        Dialogs.Answer(Sub() CType(f.Controls.Find("btnRegister", True)(0), Button).PerformClick(), work:=Function(d As Form)
+                                                                                                               If TypeOf d IsNot QUAMEFEN.FrmTracesNewSelenium Then Return False
+                                                                                                               Dim t As New Timer With {.Interval = 5000}
+                                                                                                               AddHandler t.Tick, Sub()
+                                                                                                                                      t.Stop()
+                                                                                                                                      If Not d.IsDisposed AndAlso d.Visible Then idle = True : d.Close()
+                                                                                                                                  End Sub
+                                                                                                               t.Start()
+                                                                                                               Return True
+                                                                                                           End Function)
+        Assert.That(idle, [Is].False, "no idle TRACES window")
         mdi.Dispose()
     End Sub
 

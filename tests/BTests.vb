@@ -37,6 +37,42 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job16_StatesBeforeAndAfterTheEighthAreKeptOnReopenAndOnAnEditOfThePin()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'STATE TEST', 0)", False)
+        ProgramSetting("gCurrentOrgID") = org
+        GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear").SetValue(Nothing, 2026)
+        Dim open = Function(id As String) As Form
+                       ProgramSetting("G_DeducteeID") = id
+                       Dim f As New QUAMEFEN.FrmDeducteeMaster
+                       f.Show()
+                       Return f
+                   End Function
+        Dim state = Function(pan As String) ClsDLDataManager.GetScalarValue("select p.Text from DeducteeMaster d inner join PickCode p on p.PickCode = 4 and p.SysCode = d.State where d.OrgId = '" & org & "' and d.PAN = '" & pan & "'")
+        For Each d In {({"ANIL ROY", "ABCPR1111A", "ANDAMAN AND NICOBAR ISLANDS"}), ({"LATA KULKARNI", "AAKPL7777Q", "MAHARASHTRA"})}
+            Dim f As Form = open("")
+            For Each field In {({"txtName", d(0)}), ({"TextBoxPANNo", d(1)}), ({"txt_Town_City_Dist", "PUNE"}), ({"TextBoxPIN", "411001"}), ({"CmbState", d(2)})}
+                f.Controls.Find(field(0), True)(0).Text = field(1)
+            Next
+            ' Without the designation the validation panel opens under the fields; Save stays in sight above it.
+            Dim save = CType(f.Controls.Find("BtnSave", True)(0), Button), fields = CType(f.Controls.Find("SplitContainer1", True)(0), SplitContainer).Panel1
+            Dialogs.Answer(Sub() save.PerformClick())
+            Assert.That(fields.ClientRectangle.Contains(fields.RectangleToClient(save.RectangleToScreen(save.ClientRectangle))), [Is].True)
+            f.Controls.Find("txtDesigOfEmp", True)(0).Text = "CLERK"
+            ' "Do you wish to save another record" -> No closes the form, with no error.
+            Dim told = Dialogs.Answer(Sub() save.PerformClick(), DialogResult.No)
+            Assert.That(told.Count, [Is].EqualTo(1), String.Join(" | ", told))
+            Assert.That(f.IsDisposed, [Is].True)
+            Assert.That(state(d(1)), [Is].EqualTo(d(2)))
+            f = open(ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = '" & d(1) & "'"))
+            Assert.That(f.Controls.Find("CmbState", True)(0).Text, [Is].EqualTo(d(2)))
+            f.Controls.Find("TextBoxPIN", True)(0).Text = "411002"
+            Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick())
+            Assert.That(state(d(1)), [Is].EqualTo(d(2)), "after an edit of the PIN")
+        Next
+    End Sub
+
+    <Test>
     Public Sub Job18_DeducteesAreImportedFromAnExcelWorkbook()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Deductee.xls")
         Dim head As String = "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,DateofBirth,DateofJoining,Gender,FatherName,EmailID,Designation,RecptType"

@@ -138,6 +138,28 @@ Public Class HTests
     End Sub
 
     <Test>
+    Public Sub Job19_ThePanCheckButtonOfTheDeducteeMasterVerifiesThePan()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'PAN CHECK CO', 0)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
+        Dim f As New QUAMEFEN.FrmDeducteeMaster
+        f.Show()
+        Find(f, "txtName").Text = "LATA KULKARNI"
+        Find(f, "TextBoxPANNo").Text = "AAKPL7777Q"
+        Dim check As Control = Find(f, "Panhelp")
+        Assert.That(f.ClientRectangle.Contains(f.RectangleToClient(check.RectangleToScreen(check.ClientRectangle))), [Is].True, "the PAN check button lies inside the form")
+        Dim verdict As String = ""
+        Dialogs.Answer(Sub() CType(check, Object).PerformClick(), work:=Function(d As Form)
+                                                                        Dim label As Control = Find(d, "lblMessage")
+                                                                        AddHandler label.TextChanged, Sub() If label.Text.Contains("PAN") Then verdict = label.Text : d.Close()
+                                                                        Return True
+                                                                    End Function)
+        Assert.That(verdict, [Is].EqualTo("Active - LATA KULKARNI Valid PAN"))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job20_PanAadhaarLinkStatusIsShown()
         Dim f As New QUAMEFEN.frmPanAadharLinkStatus("ABCPD1234E", "123412341234", False)
         f.Show()
