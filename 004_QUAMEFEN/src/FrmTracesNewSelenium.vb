@@ -454,6 +454,17 @@ Public Class FrmTracesNewSelenium
 
         End If
 
+        ' Registration is a form on the TRACES site itself: it opens there in the browser, as the program's
+        ' other TRACES pages do (frmTDSUserGuide), and this window closes.
+        If ProcessFor = "RegisterTAN" Then
+            Try
+                System.Diagnostics.Process.Start(NavigateUrl)
+            Catch ex As Exception
+                getErrorMsg()
+            End Try
+            Me.Close()
+        End If
+
         If ProcessFor = "" Then
             Me.Close()
         End If
