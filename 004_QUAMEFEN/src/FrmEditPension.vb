@@ -1071,8 +1071,8 @@ Public Class FrmEditPension
         Dim totalPageNum As Int64 = Math.Floor(totalRowCount)
 
         ' The upper bound is inclusive, so floor + 1 entries are added: 2.4 floors to 2 and the
-        ' loop adds 3 placeholders. Entries are appended to whatever tables already holds, which
-        ' is why Load and the page-size handler clear it first.
+        ' loop adds 3 placeholders. The placeholders of the previous fill are cleared first.
+        Me.tables.Clear()
         For i As Long = 0 To totalPageNum
             Me.tables.Add(dtn.Clone)
         Next

@@ -986,6 +986,7 @@ Public Class FrmEditSalary
         ' then runs 0 to 2 and adds three page entries.
         Dim amountOfPages As Decimal = Convert.ToDecimal(Convert.ToInt64(dtn.Rows(0)("counts")) / pageSize)
         Dim num As Int64 = Math.Floor(amountOfPages)
+        tables.Clear()
         For i As Int64 = 0 To num
 
             ' Each entry is an empty clone used only as a page placeholder for the
