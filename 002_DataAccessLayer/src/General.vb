@@ -908,7 +908,7 @@ Public Class General
         End If
         Return dtbView
     End Function
-    Public Shared Function SalExporttoExcel(ByVal EmpID As String, ByVal finyear As Integer, ByVal orgid As String) As DataSet
+    Public Shared Function SalExporttoExcel(ByVal EmpID As String, ByVal finyear As Integer, ByVal orgid As String, Optional ByVal detailsTable As String = "EmployeeSalaryDetails") As DataSet
         Dim dtbView As DataSet = Nothing
         Dim str() As String
         Dim SSQL As String = ""
@@ -1208,6 +1208,10 @@ Public Class General
                 End If
 
             End If
+            ' Annexure III takes the same figures from the pension records.
+            For i As Integer = 0 To str.Length - 1
+                str(i) = Replace(str(i), "EmployeeSalaryDetails", detailsTable, , , CompareMethod.Text)
+            Next
             dtbView = ClsDLDataManager.getDataSet(str)
             Return dtbView
 

@@ -541,9 +541,9 @@ Partial Class frmGasWaterElectricityPerquisite
         'frmGasWaterElectricityPerquisite
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
-        Me.ClientSize = New System.Drawing.Size(870, 483)
+        Me.ClientSize = New System.Drawing.Size(1145, 483)
         Me.Controls.Add(Me.Panel1)
         Me.KeyPreview = True
         Me.Name = "frmGasWaterElectricityPerquisite"

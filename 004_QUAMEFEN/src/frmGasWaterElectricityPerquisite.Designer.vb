@@ -437,7 +437,7 @@ Partial Class frmGasWaterElectricityPerquisite
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(870, 483)
+        Me.Panel1.Size = New System.Drawing.Size(1145, 483)
         Me.Panel1.TabIndex = 0
         '
         'Label3
@@ -646,7 +646,7 @@ Partial Class frmGasWaterElectricityPerquisite
         Me.Panel2.Controls.Add(Me.MI18)
         Me.Panel2.Controls.Add(Me.NOP1)
         Me.Panel2.Location = New System.Drawing.Point(3, 57)
-        Me.Panel2.MaximumSize = New System.Drawing.Size(852, 330)
+        Me.Panel2.MaximumSize = New System.Drawing.Size(1136, 330)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(852, 27)
         Me.Panel2.TabIndex = 51

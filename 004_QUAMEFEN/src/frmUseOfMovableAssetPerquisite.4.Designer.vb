@@ -954,5 +954,6 @@ Partial Class frmUseOfMovableAssetPerquisite
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(33, 15)
         Me.Label2.TabIndex = 325
+        Me.Label2.Text = "S.No"
     End Sub
 End Class

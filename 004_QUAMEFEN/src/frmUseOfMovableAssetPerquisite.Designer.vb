@@ -448,7 +448,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(998, 503)
+        Me.Panel1.Size = New System.Drawing.Size(1145, 483)
         Me.Panel1.TabIndex = 0
         '
         'txtRentPaidTotal
@@ -467,7 +467,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         'Label7
         '
         Me.Label7.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label7.Location = New System.Drawing.Point(501, 6)
+        Me.Label7.Location = New System.Drawing.Point(502, 3)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(110, 31)
         Me.Label7.TabIndex = 332
@@ -478,7 +478,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         '
         Me.Label3.AutoSize = True
         Me.Label3.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label3.Location = New System.Drawing.Point(244, 6)
+        Me.Label3.Location = New System.Drawing.Point(255, 6)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(79, 15)
         Me.Label3.TabIndex = 327
@@ -704,7 +704,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         Me.Panel2.Controls.Add(Me.MI18)
         Me.Panel2.Controls.Add(Me.NOP1)
         Me.Panel2.Location = New System.Drawing.Point(3, 43)
-        Me.Panel2.MaximumSize = New System.Drawing.Size(990, 330)
+        Me.Panel2.MaximumSize = New System.Drawing.Size(1136, 330)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(990, 28)
         Me.Panel2.TabIndex = 51

@@ -12,7 +12,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         '
         Me.Label1.AutoSize = True
         Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label1.Location = New System.Drawing.Point(260, 3)
+        Me.Label1.Location = New System.Drawing.Point(125, 6)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(71, 15)
         Me.Label1.TabIndex = 326
@@ -21,7 +21,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         'Label6
         '
         Me.Label6.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label6.Location = New System.Drawing.Point(625, 3)
+        Me.Label6.Location = New System.Drawing.Point(759, 3)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(108, 31)
         Me.Label6.TabIndex = 330
@@ -31,7 +31,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         'Label5
         '
         Me.Label5.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label5.Location = New System.Drawing.Point(496, 3)
+        Me.Label5.Location = New System.Drawing.Point(632, 3)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(116, 30)
         Me.Label5.TabIndex = 329
@@ -52,6 +52,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         '
         Me.txtTaxablePerquisiteTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txtTaxablePerquisiteTotal.Enabled = False
+        Me.txtTaxablePerquisiteTotal.Location = New System.Drawing.Point(760, 78)
         Me.txtTaxablePerquisiteTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtTaxablePerquisiteTotal.MaxLength = 15
         Me.txtTaxablePerquisiteTotal.Name = "txtTaxablePerquisiteTotal"
@@ -64,6 +65,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         '
         Me.totalLabel.AutoSize = True
         Me.totalLabel.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.totalLabel.Location = New System.Drawing.Point(317, 81)
         Me.totalLabel.Name = "totalLabel"
         Me.totalLabel.Size = New System.Drawing.Size(34, 15)
         Me.totalLabel.TabIndex = 331
@@ -73,6 +75,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         '
         Me.txtAmoRecTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txtAmoRecTotal.Enabled = False
+        Me.txtAmoRecTotal.Location = New System.Drawing.Point(636, 78)
         Me.txtAmoRecTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtAmoRecTotal.MaxLength = 15
         Me.txtAmoRecTotal.Name = "txtAmoRecTotal"
@@ -85,6 +88,7 @@ Partial Class frmUseOfMovableAssetPerquisite
         '
         Me.txtSalaryTotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txtSalaryTotal.Enabled = False
+        Me.txtSalaryTotal.Location = New System.Drawing.Point(371, 78)
         Me.txtSalaryTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtSalaryTotal.MaxLength = 15
         Me.txtSalaryTotal.Name = "txtSalaryTotal"
@@ -99,9 +103,9 @@ Partial Class frmUseOfMovableAssetPerquisite
         'frmUseOfMovableAssetPerquisite
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
-        Me.ClientSize = New System.Drawing.Size(765, 429)
+        Me.ClientSize = New System.Drawing.Size(1145, 483)
         Me.Controls.Add(Me.Panel1)
         Me.KeyPreview = True
         Me.Name = "frmUseOfMovableAssetPerquisite"

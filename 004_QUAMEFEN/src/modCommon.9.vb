@@ -312,8 +312,8 @@ Module modCommon
             End If
         Next
         EmployeeID = Mid(EmployeeID, 1, Len(EmployeeID) - 1)
-        ' Salary data always uses gCurrentFinyear and the current organisation.
-        DtEmployee = DataAccessLayer.General.SalExporttoExcel(EmployeeID, gCurrentFinyear, My.Settings.gCurrentOrgID)
+        ' Salary data (pension data for Annexure III) always uses gCurrentFinyear and the current organisation.
+        DtEmployee = DataAccessLayer.General.SalExporttoExcel(EmployeeID, gCurrentFinyear, My.Settings.gCurrentOrgID, IIf(sFileName.StartsWith("annexure-III"), "EmployeePensionDetails", "EmployeeSalaryDetails"))
 
         If Mid(sDestFolerName, Len(sDestFolerName), 1) = "\" Then
             sDestFolerName = sDestFolerName & sFileName
