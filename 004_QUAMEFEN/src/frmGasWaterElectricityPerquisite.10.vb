@@ -471,7 +471,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                             intTemp = CInt(C.Name.Replace("NOP", ""))
                             SetControlerror(C, ErrProv(intTemp - 1), False)
                             ' A BlinkRate of 0 keeps the error icon steady instead of flashing.
-                            CType(ErrProv(intTemp - 1), WinFormsStandIn.ErrorProvider).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(intTemp - 1), 0)
                         End If
                     End If
                 Next

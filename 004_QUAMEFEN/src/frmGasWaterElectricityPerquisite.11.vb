@@ -122,7 +122,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                     ' Relies on the matched control being a RadTextBox; CType throws for any other
                     ' control type.
                     SetControlerror(CType(t, RadTextBox), ErrProv(intcount - 1), False)
-                    CType(ErrProv(intcount - 1), WinFormsStandIn.ErrorProvider).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(intcount - 1), 0)
                 End If
                 If t.Name.Contains("txtAmoRec") Then
                     ' Same naming rule for "txtAmoRec": "txtAmoRec7" gives 7 and leads to the name

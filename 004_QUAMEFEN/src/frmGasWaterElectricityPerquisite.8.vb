@@ -130,7 +130,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                         counter = CInt(ctl.Name.Replace("NOP", ""))
                         SetControlerror(CType(ctl, Telerik.WinControls.UI.RadTextBox), ErrProv(counter - 1), False)
                         ' A blink rate of 0 keeps the error icon steady instead of flashing.
-                        CType(ErrProv(counter - 1), WinFormsStandIn.ErrorProvider).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(counter - 1), 0)
                     End If
                 End If
             Next

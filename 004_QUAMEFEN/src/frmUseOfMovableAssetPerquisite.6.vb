@@ -68,7 +68,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
                         CtrlName = ctrl.Name.Replace("NOP", "")
                         SetControlerror(CType(ctrl, Telerik.WinControls.UI.RadTextBox), ErrProv(CtrlName - 1), False)
                         ' A blink rate of 0 keeps the error icon steady instead of flashing.
-                        CType(ErrProv(CtrlName - 1), WinFormsStandIn.ErrorProvider).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(CtrlName - 1), 0)
                     End If
                 End If
             Next

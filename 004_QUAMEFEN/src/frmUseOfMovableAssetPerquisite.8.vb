@@ -482,7 +482,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
                             SCnt = C.Name.Replace("NOP", "")
                             SetControlerror(C, ErrProv(SCnt - 1), False)
                             ' A blink rate of zero keeps the error icon steady.
-                            CType(ErrProv(SCnt - 1), WinFormsStandIn.ErrorProvider).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(SCnt - 1), 0)
                         End If
                     End If
                 Next

@@ -119,7 +119,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
                CO.Tag = "Mandatory"
                modCommon.SetControlerror(CObj(CO), ErrProv(num - 1), False)
                ' A blink rate of 0 keeps the icon from blinking.
-               CType(ErrProv(num - 1), WinFormsStandIn.ErrorProvider).BlinkRate = 0
+               WinFormsStandIn.SetBlinkRate(ErrProv(num - 1), 0)
             End If
             If CO.Name.Contains("txtAmoRec") Then
                num = CO.Name.Replace("txtAmoRec", "")

@@ -189,7 +189,7 @@ Partial Module modCommon
     ''' The array must already have a slot at ind. The provider is built new each time.
     ''' </summary>
     Sub AddErrorProvider1(ByRef xObj As Object, ByRef errprovider() As ErrorProvider, ByVal ind As Integer)
-        errprovider(ind) = New WinFormsStandIn.ErrorProvider
+        errprovider(ind) = New ErrorProvider
         errprovider(ind).SetIconAlignment(xObj, ErrorIconAlignment.MiddleRight)
         errprovider(ind).SetIconPadding(xObj, 2)
         errprovider(ind).BlinkRate = 500
