@@ -135,6 +135,27 @@ Public Class ETests
 
 
     <Test>
+    Public Sub Job35_EditShowsTheStandardDeductionAndTaxableSalaryOfTheAmountsHeld()
+        Dim emp As String = NewEmployee("MEERA IYER", "ABMPI5678M")
+        ' As the sub-forms leave it: 17(1) raised to 13,27,000, the standard deduction and taxable salary of the first save of 1.
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 1327000, 0, 0, 0, 1, 0, 0, 0, 1, 'Y')", False)
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        ' Annexure II of the 24Q tree lists the salary; Edit opens it.
+        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
+        Dim list As Form = defaultForm("FrmEditSalary")
+        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        Dim shown = {"TxtFld337A", "TxtFld11"}.Select(Function(n) CDbl(f.Controls.Find(n, True)(0).Text)).ToArray
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That(shown, [Is].EqualTo({75000.0, 1252000.0}))
+    End Sub
+
+    <Test>
     Public Sub GratuityExemptionCountsTheTypedYearsOfServiceUpToTheCap()
         Dim emp As String = NewEmployee("SURESH NAIR", "ABMPN2468Q")
         Settings("G_DeducteeID") = emp

@@ -804,6 +804,9 @@ Partial Public Class FrmSalaryDetails2026
             End If
             ' This runs only after every field and grid has been filled.
             UpdateSalaryData()
+            ' The boxes were filled while fetching, so no change ran the calculation: the standard
+            ' deduction and taxable salary are worked out for the amounts held.
+            UpdateFormCalculations()
 
             PnlAllowances.Size = New System.Drawing.Size(721, 201)
             If My.Settings.G_DeducteeID = "" Then
