@@ -25,6 +25,10 @@ Public Class ETests
     End Function
 
     ''' <summary>Picks the first employee that the salary screen's search (FrmSearchDeductee) lists.</summary>
+    Private Shared Function TextsOf(ByVal c As Control) As String
+        Return c.Text & " " & String.Join(" ", c.Controls.Cast(Of Control).Select(Function(x) TextsOf(x)))
+    End Function
+
     Private Shared Sub PickFirstEmployee(ByVal openSearch As Action)
         Dim watcher As New Timer With {.Interval = 100}, ticks As Integer = 0
         AddHandler watcher.Tick,
@@ -133,6 +137,62 @@ Public Class ETests
         Assert.That({CDbl(shown), CDbl(salary("fld1a")), CDbl(salary("fld2"))}, [Is].EqualTo({607000.0, 607000.0, 3200.0}))
     End Sub
 
+
+    <Test>
+    Public Sub Job35_GasElectricityRowIsTypedAndSavedIntoThePerquisites()
+        Dim emp As String = NewEmployee("ARJUN MENON", "ABMPM2468N")
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
+        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        ' Electricity bought from outside at 24,000, 4,000 recovered; keys pressed while the row's particulars are still empty.
+        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), inside As Boolean = False
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                ticks += 1
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible OrElse Not d.Modal Then Continue For
+                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)))
+                    If ticks > 300 Then
+                        d.DialogResult = DialogResult.Cancel : d.Close()
+                    ElseIf TypeOf d Is QUAMEFEN.frmGasWaterElectricityPerquisite Then
+                        ' Shown has given each row its error provider.
+                        If stage <> 1 OrElse CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) Is Nothing Then Continue For
+                        stage = 2
+                        Dim panel = d.Controls.Find("Panel2", True)(0)
+                        inside = {"NOP1", "ddFacilityProvided1", "txtSalary1", "txtAmoRec1", "txtTP1"}.All(Function(n) panel.ClientRectangle.Contains(d.Controls.Find(n, True)(0).Bounds))
+                        For k As Integer = 1 To 2
+                            d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.E)})
+                        Next
+                        d.Controls.Find("NOP1", True)(0).Text = "Electricity"
+                        CType(d.Controls.Find("ddFacilityProvided1", True)(0), Object).SelectedIndex = 2
+                        d.Controls.Find("txtSalary1", True)(0).Text = "24000"
+                        d.Controls.Find("txtAmoRec1", True)(0).Text = "4000"
+                        click("save_grid_changes_and_exit")
+                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
+                        If stage = 0 AndAlso d.Controls.Find("btnPerquisiteGasWaterElectricity", True)(0).Visible Then stage = 1 : click("btnPerquisiteGasWaterElectricity")
+                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmGasWaterElectricityPerquisite)().Any() Then stage = 3 : click("SavePerquisiteCloseBtn")
+                    ElseIf d IsNot f Then
+                        said.Add(TextsOf(d)) : d.DialogResult = DialogResult.Yes
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
+        watcher.Stop() : watcher.Dispose()
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That({inside, stage}, [Is].EqualTo({True, 3}), String.Join(" | ", said))
+        Assert.That(CDbl(ClsDLDataManager.GetScalarValue("select fld1b from EmployeeSalaryDetails where Salaryid = '" & salaryId & "'")), [Is].EqualTo(20000.0), String.Join(" | ", said))
+    End Sub
 
     <Test>
     Public Sub Job35_EditShowsTheStandardDeductionAndTaxableSalaryOfTheAmountsHeld()
