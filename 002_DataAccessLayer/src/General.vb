@@ -908,7 +908,7 @@ Public Class General
         End If
         Return dtbView
     End Function
-    Public Shared Function SalExporttoExcel(ByVal EmpID As String, ByVal finyear As Integer, ByVal orgid As String) As DataSet
+    Public Shared Function SalExporttoExcel(ByVal EmpID As String, ByVal finyear As Integer, ByVal orgid As String, Optional ByVal detailsTable As String = "EmployeeSalaryDetails") As DataSet
         Dim dtbView As DataSet = Nothing
         Dim str() As String
         Dim SSQL As String = ""
@@ -1186,9 +1186,9 @@ Public Class General
             str(0) = SSQL
 
             If finyear >= 2018 Then
-                str(1) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],[ExemptSection] as [Exemptsection],[Section],AllDesc as [DESCRIPTION],AllAmt as [AMOUNT 347] from EmployeeAllowances ea,EmployeesalaryDetails es,DeducteeMaster dm where ea.Salaryid = es.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " order by dm.DeducteeCode"
-                str(2) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],[SECTION],ecd.Description as [DESCRIPTION],GrossAmt as [GROSS AMOUNT],QualifyingAmt as [QUALIYFING AMOUNT],DeductibleAmt as [DEDUCTIBLE AMOUNT 356] from EmployeeChapVIADetails ecd,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = ecd.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " and [section] <> 'Others' order by dm.DeducteeCode"
-                str(3) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],ecd.Description as [SECTIONS OTHER THAN CHAPTER VIA 80CCF TO 80U],GrossAmt as [GROSS AMOUNT],QualifyingAmt as [QUALIYFING AMOUNT],DeductibleAmt as [DEDUCTIBLE AMOUNT 365] from EmployeeChapVIADetails ecd,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = ecd.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " and [section] = 'Others' order by dm.DeducteeCode"
+                str(1) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],[ExemptSection] as [Exemptsection],ea.[Section],AllDesc as [DESCRIPTION],AllAmt as [AMOUNT 347] from EmployeeAllowances ea,EmployeesalaryDetails es,DeducteeMaster dm where ea.Salaryid = es.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " order by dm.DeducteeCode"
+                str(2) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],ecd.[SECTION],ecd.Description as [DESCRIPTION],GrossAmt as [GROSS AMOUNT],QualifyingAmt as [QUALIYFING AMOUNT],DeductibleAmt as [DEDUCTIBLE AMOUNT 356] from EmployeeChapVIADetails ecd,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = ecd.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " and ecd.[section] <> 'Others' order by dm.DeducteeCode"
+                str(3) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],ecd.Description as [SECTIONS OTHER THAN CHAPTER VIA 80CCF TO 80U],GrossAmt as [GROSS AMOUNT],QualifyingAmt as [QUALIYFING AMOUNT],DeductibleAmt as [DEDUCTIBLE AMOUNT 365] from EmployeeChapVIADetails ecd,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = ecd.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " and ecd.[section] = 'Others' order by dm.DeducteeCode"
                 str(4) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],ellp.[LandLordName] as [Land Lord Name],ellp.LandLordPAN as [Land Lord PAN] from EmployeeHRAWithLandLordPAN ellp,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = ellp.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " order by dm.DeducteeCode"
                 str(5) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],elp.[LenderName] as [Lender Name],elp.LenderPAN as [Lender PAN] from EmployeeHousePropertyLenderPAN elp,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = elp.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " order by dm.DeducteeCode"
                 str(6) = "select dm.DeducteeCode as [Employee Serial No],PAN as [EMP PAN NO],esa.[NameSuperannuationFund] as [Name Superannuation Fund],esa.Datefrom as [Date from superannuation fund] ,esa.DateTo as [Date to superannuation fund] ,esa.AmtPrincipalSuper as [Amount of contribution repaid superannuation fund] ,esa.AvgRateTaxProceedingThreeYrs as [Average rate of deduction of tax] ,esa.AmtDeductionSuper as [Amount of tax deducted on repayment] ,esa.GrossTotIncome as [Gross total income superannuation fund] from EmployeeSuperAnnuationAdditional esa,EmployeesalaryDetails es,DeducteeMaster dm where es.Salaryid = esa.Salaryid and dm.deducteeid = es.empid and dm.orgid=es.orgid and es.Empid in (" & EmpID & ") and es.finyear=" & finyear & " order by dm.DeducteeCode"
@@ -1208,6 +1208,10 @@ Public Class General
                 End If
 
             End If
+            ' Annexure III takes the same figures from the pension records.
+            For i As Integer = 0 To str.Length - 1
+                str(i) = Replace(str(i), "EmployeeSalaryDetails", detailsTable, , , CompareMethod.Text)
+            Next
             dtbView = ClsDLDataManager.getDataSet(str)
             Return dtbView
 
