@@ -261,11 +261,11 @@ Public Class CTests
             regular.Show()
             Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
             Dim parameter As Form = ProgramForm("FrmChallanParameter")
-            ' the user presses Get Challans in the list and mistypes the captcha (the stand-in's captcha.txt); told that
-            ' nothing was found, presses Get Challans again and types the new one right, then closes the list; any other
+            ' the user presses Get Challans in the list and mistypes the captcha (the stand-in's captcha.txt); told it is wrong,
+            ' presses Get Challans again and types the new one right, then closes the list; any other
             ' dialog is answered OK
             Dim told As New List(Of String), giveUp As Date = Now.AddSeconds(60), banks As Integer, rows As New List(Of String)
-            Dim presses, typed As Integer
+            Dim presses, typed As Integer, pictures As New List(Of Boolean)
             Dim user As New Timer With {.Interval = 100}
             AddHandler user.Tick, Sub()
                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -276,13 +276,14 @@ Public Class CTests
                                               f.BeginInvoke(Sub() CType(Member(f, "_BtnGet"), Object).PerformClick())
                                           ElseIf TypeOf f Is QUAMEFEN.frmGetCaptcha AndAlso Now < giveUp Then
                                               typed += 1
+                                              pictures.Add(IO.File.Exists(CType(f, QUAMEFEN.frmGetCaptcha).captchacodepath))
                                               f.Controls.Find("txtcaptcha", True)(0).Text = If(typed = 1, "0", IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last())
                                               CType(f.Controls.Find("btnok", True)(0), Object).PerformClick()
                                           ElseIf TypeOf f Is QUAMEFEN.FrmChallanList Then
                                               Dim grid = CType(Member(f, "_DgvChallans"), Telerik.WinControls.UI.RadGridView)
                                               If grid.Rows.Count = 0 AndAlso Now < giveUp Then Continue For
                                               For i As Integer = 0 To grid.Rows.Count - 1
-                                                  rows.Add(grid.Rows(i).Cells("Challan No").Value & " " & grid.Rows(i).Cells("BSR Code").Value)
+                                                  rows.Add(grid.Rows(i).Cells("Challan No").Value & " " & grid.Rows(i).Cells("BSR Code").Value & " " & grid.Rows(i).Cells("Section").Value)
                                               Next
                                               f.Close()
                                           Else
@@ -296,9 +297,10 @@ Public Class CTests
             CType(Member(parameter, "_ToolStripButtonGetAllChalan"), ToolStripItem).PerformClick()
             user.Stop()
             Assert.That(presses, [Is].GreaterThan(0), "the list did not open: " & String.Join(" | ", told))
-            Assert.That(told, [Is].EqualTo({"No challan found for TAN PNES12345A."}), "the mistyped captcha")
+            Assert.That(told, [Is].EqualTo({"Invalid captcha code, please try again."}), "the mistyped captcha")
+            Assert.That(pictures, [Is].EqualTo({True, True}), "the captcha picture lies where the dialog shows it from")
             Assert.That(banks, [Is].EqualTo(3), "ALL and the organisation's two BSR codes")
-            Assert.That(rows, [Is].EqualTo({"81 0510002", "82 6390009"}), String.Join(" | ", told))
+            Assert.That(rows, [Is].EqualTo({"81 0510002 194C", "82 6390009 194J"}), String.Join(" | ", told))
             regular.Dispose()
         Finally
             oltas.SetValue(Nothing, before)

@@ -95,14 +95,18 @@ Public Class FrmChallanList
             If String.IsNullOrEmpty(captcha) Then Exit Sub
             Dim html As String = PostTanSearch(captcha)
             Dim ds As DataSet = FrmChallanParameter.ConvertHTMLToDataList(html, False)
-            If ds Is Nothing OrElse ds.Tables.Count < 3 OrElse ds.Tables(2).Rows.Count = 0 Then
+            If ds Is Nothing OrElse ds.Tables.Count < 3 Then
+                ' A page with no challan table: NSDL did not take the captcha code typed.
+                ShowMessage("Invalid captcha code, please try again.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                Exit Sub
+            ElseIf ds.Tables(2).Rows.Count = 0 Then
                 ShowMessage("No challan found for TAN " & TanNo & ".", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 Exit Sub
             End If
             Challans = ds.Tables(2)
-            ' Columns as in FrmChallanParameter.GetChallan: 2 BSR code, 3 deposit date, 4 challan no,
-            ' 6 major head, 8 payment mode, 9 status.
-            Dim names() As String = {"Sr No", "BSR Code", "Date of Deposit", "Challan No", "TAN", "Major Head", "Minor Head", "Payment Mode", "Status"}
+            ' Columns as the page titles them (its first row): 2 BSR code, 3 deposit date, 4 challan no,
+            ' 5 date of receipt, 6 major head, 7 minor head, 8 section, 9 amount.
+            Dim names() As String = {"Sr No", "BSR Code", "Date of Deposit", "Challan No", "Date of Receipt", "Major Head", "Minor Head", "Section", "Amount"}
             For i As Integer = 0 To Math.Min(names.Length, Challans.Columns.Count) - 1
                 Challans.Columns(i).ColumnName = names(i)
             Next

@@ -508,6 +508,9 @@ Partial Public Class FrmChallanParameter
                     ' Reopening the challan list shows the saved statuses. This only happens when
                     ' the first reply parsed into at least one table.
                     FrmRegular.OpenChallan(gCurrentFormCode)
+                Else
+                    ' A page with no table: NSDL did not take the captcha code typed.
+                    ShowMessage("Invalid captcha code, please try again.", MessageBoxButtons.OK, QUAMEFEN.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
 
 

@@ -160,8 +160,8 @@ Retry:
             Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(ImageStream)
             ' The ChTemp folder under the startup path must already exist. A failed save counts as
             ' a failed attempt.
-            img.Save(Application.StartupPath.ToString + "\ChTemp\CreateCaptcha.png")
-            pCapthaImagePath = Application.StartupPath.ToString + "\ChTemp\CreateCaptcha.png"
+            img.Save(IO.Path.Combine(Application.StartupPath, "ChTemp", "CreateCaptcha.png"))
+            pCapthaImagePath = IO.Path.Combine(Application.StartupPath, "ChTemp", "CreateCaptcha.png")
         Catch ex As Exception
             ' RetryCheckCounter is never reset here, so failures accumulate across calls on this
             ' instance. After the third, the error is shown, and a timeout message then turns the
@@ -455,8 +455,8 @@ Retry:
 
             Dim ImageStream As System.IO.Stream = response.GetResponseStream()
             Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(ImageStream)
-            img.Save(Application.StartupPath.ToString + "\ChTemp\CreateCaptchaBin.png")
-            pCapthaImagePath = Application.StartupPath.ToString + "\ChTemp\CreateCaptchaBin.png"
+            img.Save(IO.Path.Combine(Application.StartupPath, "ChTemp", "CreateCaptchaBin.png"))
+            pCapthaImagePath = IO.Path.Combine(Application.StartupPath, "ChTemp", "CreateCaptchaBin.png")
         Catch ex As Exception
             If ex.Message.Contains("The operation has timed out") Then
                 pCapthaImagePath = ""
