@@ -56,17 +56,20 @@ Public Class DTests
         Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
         Dim editor As Form = Nothing
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim pickDeductee = Sub(deductee As String)
+                               Dialogs.Answer(Sub()
+                                                  c("CboDeDeducteeName").DroppedDown = True
+                                                  c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
+                                                  c("CboDeDeducteeName").DroppedDown = False
+                                                  c("cmbChlnSerial").SelectedIndex = 1
+                                              End Sub)
+                           End Sub
         Dim openNew = Sub(deductee As String)
                           Dim list As Form = DefaultForm("FrmTransactionParameter")
                           Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
                           editor = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
                           Application.DoEvents()
-                          Dialogs.Answer(Sub()
-                                             c("CboDeDeducteeName").DroppedDown = True
-                                             c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
-                                             c("CboDeDeducteeName").DroppedDown = False
-                                             c("cmbChlnSerial").SelectedIndex = 1
-                                         End Sub)
+                          pickDeductee(deductee)
                       End Sub
         Dim save = Sub() Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor).PerformClick())
         openNew("ASHA RAO")
@@ -107,6 +110,10 @@ Public Class DTests
         pickSection("1026")
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "10000")
         Assert.That({c("txtOtherRateTDSOth").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"20", "2000"}))
+        ' The same when the deductee is chosen after the section.
+        pickDeductee("ASHA RAO")
+        pickDeductee("VIKRAM SINGH")
+        Assert.That({c("txtOtherRateTDSOth").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"20", "2000"}), "no-PAN deductee chosen after the section")
         save()
         ' The list opens again with both rows.
         Assert.That(saved(), [Is].EqualTo("2"))

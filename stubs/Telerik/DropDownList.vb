@@ -336,9 +336,25 @@ Namespace Telerik.WinControls.UI
                 End If
             End If
             _last = now
-            MyBase.OnSelectedIndexChanged(e)
-            RaiseEvent SelectedIndexChanged(Me, New PositionChangedEventArgs(now))
+            ' Lists bound to one data source share its position (CurrencyManager), which the base moves here: a handler
+            ' sees every such list on the new row, so their own changes are told after this one.
+            _moving += 1
+            Try
+                MyBase.OnSelectedIndexChanged(e)
+            Finally
+                _moving -= 1
+            End Try
+            Dim tell As Action = Sub() RaiseEvent SelectedIndexChanged(Me, New PositionChangedEventArgs(now))
+            If _moving > 0 Then _toTell.Add(tell) : Return
+            tell()
+            Do While _toTell.Count > 0
+                Dim nextOne As Action = _toTell(0)
+                _toTell.RemoveAt(0)
+                nextOne()
+            Loop
         End Sub
+        Private Shared _moving As Integer
+        Private Shared ReadOnly _toTell As New List(Of Action)
 
         Public Function FindItemExact(text As String, caseSensitive As Boolean) As RadListDataItem
             For i = 0 To Items.Count - 1
