@@ -124,16 +124,33 @@ Public Class DTests
     <Test>
     Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
-        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
-        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 5000, 5000)", False)
-        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
-        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
-        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
-        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran2 & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 20000, 2000, 2000, 2000, 2000, '2026-06-12', '2026-06-12')", False)
-        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran2 & "')", False)
+        ClsDLDataManager.executequery("insert into OrgBankDetails (Orgid, Rowid, BankName, BSRCode) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 'STATE BANK', '0510002')", False)
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
+        ' The challan is entered on the challan form (New in the 26Q challan list) for section 393(1)-6(iii).D(b) (1027).
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenChallan("26Q")
+                       End Sub)
+        Dim challans As Form = DefaultForm("FrmChallanParameter")
+        Dialogs.Answer(Sub() challans.GetType().GetField("_TlsNewChln", BF).GetValue(challans).PerformClick())
+        Dim entry As Form = DefaultForm("FrmTaxDepositTrial2026")
+        Dim field = Function(n As String) CObj(entry.GetType().GetField("_" & n, BF).GetValue(entry))
+        field("CboSection").SelectedValue = "1027"
+        field("cmbTaxDepositMonthValue").SelectedIndex = 1
+        For Each v In {({"txtDtIncomeTax", "5000"}), ({"txtDtChallanNo", "00031"}), ({"txtDtDateDeposit", "07/06/2026"})}
+            CType(field(v(0)), Control).Text = v(1)
+        Next
+        Dialogs.Answer(Sub() field("tlsBtnTaxDtOk").PerformClick(), DialogResult.No)
+        Dim challan As String = ClsDLDataManager.GetScalarValue("select ChallanID from HeadEntryTaxDeposit2013 where Orgid = '" & org & "' and SectionCode = '1027'")
+        Assert.That(challan, [Is].Not.Empty, "the challan is saved with its section")
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran2 & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 20000, 2000, 2000, 2000, 2000, '2026-06-15', '2026-06-15')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran2 & "')", False)
         ' The list keeps the quarter's rows for "export with data".
         Dim list As New QUAMEFEN.FrmTransactionParameter
         Dialogs.Answer(Sub() list.Show())
@@ -163,7 +180,8 @@ Public Class DTests
         ' Mended in the import grid, both rows go in.
         sheet.Rows(1)("DateAmountPaid") = paid
         validate()
-        Assert.That(imported(), [Is].EqualTo("50000"))
+        Assert.That(imported(), [Is].EqualTo("50000"), "the row paid on the 15th too")
+        regular.Dispose()
     End Sub
 
     <Test>

@@ -252,6 +252,8 @@ Partial Public Class FrmTaxDepositTrial2026
                 End If
             End If
 
+            ' The section chosen is kept with the challan; the deduction import checks each row against it.
+            ObjChallan.SectionCode = Convert.ToString(CboSection.SelectedValue)
             If ChallanEdit Then
                 ObjChallan.IncomeTax = txtDtIncomeTax.Text
                 ObjChallan.Surcharge = txtDtSurcharge.Text

@@ -71,7 +71,8 @@ Partial Public Class FrmTaxDepositTrial2026
 
     Private Sub FillSection()
         Dim QueryString As String
-        ObjSec.FillSectionWithText(CType(CboSection, Object), formcode)
+        ' The year's sections (from 2026 the codes a deduction takes), as the challan keeps one of them.
+        ObjSec.FillSection(CType(CboSection, Object), formcode, gCurrentFinyear)
         QueryString = ObjSec.getTextFormCode("194I")
         ' Moving away and back forces SelectedIndexChanged even when index 0 was already selected.
         CboSection.SelectedIndex = 0
@@ -245,6 +246,7 @@ Partial Public Class FrmTaxDepositTrial2026
             cmbTaxDepositMonthValue.SelectedIndex = 2
         End If
         cmbTaxDepositMonthValue.Enabled = False
+        CboSection.SelectedValue = ObjChallan.SectionCode
         txtDtIncomeTax.Text = Convert.ToString(ObjChallan.IncomeTax)
         txtDtSurcharge.Text = Convert.ToString(ObjChallan.Surcharge)
         ' Education cess and SHEC are shown together in one box.

@@ -364,9 +364,9 @@ Partial Module modCommon
     Public Function ConvertDate(ByVal iStr As String) As DateTime
         iStr = Replace(iStr, "-", "/")
         Dim dt As DateTime
-        ' en-US is fixed so the first number is read as the month whatever the machine's date
-        ' settings. Dashes are first turned into slashes.
-        dt = DateTime.Parse(iStr, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
+        ' Read in the culture the start sets (en-US with the short date dd/MM/yyyy, as ChangeDtFormat
+        ' has the user's settings), so the first number is the day. Dashes are first turned into slashes.
+        dt = DateTime.Parse(iStr, System.Globalization.CultureInfo.CurrentCulture)
 
         Return dt
     End Function
