@@ -172,6 +172,8 @@ Public Class DTests
         Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = ds, .sImpType = "TRANSACTION"}
         Dim validate = Sub() Dialogs.Answer(Sub() CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick())
         Dialogs.Answer(Sub() import.Show())
+        ' Validate and Close lie inside the dialog at the size it is given.
+        Assert.That({"btnValidate", "btnExit"}.Select(Function(b) import.ClientRectangle.Contains(import.RectangleToClient(import.Controls.Find(b, True)(0).RectangleToScreen(import.Controls.Find(b, True)(0).ClientRectangle)))), [Is].All.True)
         validate()
         Dim errors As Telerik.WinControls.UI.RadGridView = import.Controls.Find("dgvErrorList", True)(0)
         Assert.That({errors.RowCount, Convert.ToString(errors.Rows(0).Cells(3).Value)}, [Is].EqualTo(New Object() {1, "DateAmountPaid"}))
