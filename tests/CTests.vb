@@ -97,8 +97,8 @@ Public Class CTests
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
         Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
-        ' Report in the challan list opens the report dialog; the user picks the year, then prints the
-        ' selected challan on the ITNS 281 form, filled from the organisation and the challan.
+        ' Report in the challan list opens the report dialog; the user picks the year, then double-clicks the
+        ' current challan, printed on the ITNS 281 form, filled from the organisation and the challan.
         Dim info As Form = ProgramForm("frmTaxChallanInfo"), itns As Form = ProgramForm("TaxChallan")
         Dim tan As String = "", companies As String = "", listed As New List(Of String), started As Boolean
         AddHandler itns.Load, Sub()
@@ -117,8 +117,8 @@ Public Class CTests
                                                            For i As Integer = 0 To grid.Rows.Count - 1
                                                                listed.Add(Convert.ToString(grid.Rows(i).Cells("Challan No").Value))
                                                            Next
-                                                           CType(grid, DataGridView).CurrentCell = CType(grid, DataGridView).Rows(0).Cells(1)
-                                                           Dialogs.Answer(Sub() CType(Member(info, "_tlsbtnPrintChallan"), ToolStripItem).PerformClick())
+                                                           ' a double-click on the current (first) challan, not clicked before
+                                                           Dialogs.Answer(Sub() GetType(Control).GetMethod("OnDoubleClick", BF).Invoke(grid, {EventArgs.Empty}))
                                                        Finally
                                                            info.Close()
                                                        End Try

@@ -194,6 +194,8 @@ Namespace Telerik.WinControls.UI
                 Dim rows As IEnumerable = MyBase.SelectedRows
                 ' In cell selection the row of a selected cell (the current row) counts as selected.
                 If MyBase.SelectionMode = DataGridViewSelectionMode.CellSelect Then rows = MyBase.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) c.OwningRow).Distinct()
+                ' Telerik keeps the current row selected: before any row is clicked the current one is the selected row.
+                If Not rows.Cast(Of Object)().Any() AndAlso MyBase.CurrentRow IsNot Nothing Then rows = {MyBase.CurrentRow}
                 Return rows.OfType(Of GridViewRowInfo)().Where(Function(r) Not r.IsNewRow).OrderBy(Function(r) r.Index).ToList().AsReadOnly()
             End Get
         End Property
