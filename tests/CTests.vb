@@ -300,7 +300,7 @@ Public Class CTests
             Assert.That(told, [Is].EqualTo({"Invalid captcha code, please try again."}), "the mistyped captcha")
             Assert.That(pictures, [Is].EqualTo({True, True}), "the captcha picture lies where the dialog shows it from")
             Assert.That(banks, [Is].EqualTo(3), "ALL and the organisation's two BSR codes")
-            Assert.That(rows, [Is].EqualTo({"81 0510002 194C", "82 6390009 194J"}), String.Join(" | ", told))
+            Assert.That(rows, [Is].EqualTo({"81 0510002 B-194C", "82 6390009 B-194J"}), String.Join(" | ", told))
             regular.Dispose()
         Finally
             oltas.SetValue(Nothing, before)

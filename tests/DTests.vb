@@ -77,6 +77,8 @@ Public Class DTests
         ' beside a shown cash-withdrawal box.
         Dim amount As Control = c("TxtPaymentAmt")
         Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5)) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
+        ' The payment date is picked beside its caption; the Non filers box is not drawn over the toolbar.
+        Assert.That({CType(c("DateTimePicker1"), Control).Parent Is CType(c("Lbl3"), Control).Parent, CType(c("NonFiler206AB_CCA"), Control).Parent Is editor}, [Is].EqualTo({True, False}))
         ' The first section, 392(7), deducts a fixed 10%: 6000 on 60000 is more than the 5000
         ' challan holds, and the save is refused.
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "60000")
@@ -209,6 +211,10 @@ Public Class DTests
         ' not covered by the challan panels the form docks (they sit in Panel9).
         Dim name As Control = c("txtName")
         Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex, fd.GetChildAtPoint(name.Location + New Size(5, 5)) Is name}, [Is].EqualTo(New Object() {Date.Today, 0, True}))
+        ' The rate is typed in the box beside its caption, the one the calculation reads; no caption is a placeholder.
+        Dim rate As Control = c("txtROIn"), caption As Control = fd.GetChildAtPoint(rate.Location + New Size(-20, 5))
+        Dim placeholders = fd.Controls.Cast(Of Control)().Where(Function(x) x.Visible AndAlso Text.RegularExpressions.Regex.IsMatch(x.Text, "^(Label|Rad Label )\d+$"))
+        Assert.That({caption?.Text, CType(c("txtROI"), Control).Visible, placeholders.Count()}, [Is].EqualTo(New Object() {"Rate of Interest (%)", False, 0}))
         Dialogs.Answer(Sub()
                                       c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
                                       c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"

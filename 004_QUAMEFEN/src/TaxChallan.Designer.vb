@@ -776,6 +776,8 @@ Partial Class TaxChallan
         Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
         Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
         Me.ToolStripButton1.Text = "Tool Strip Button1"
+        ' no code gives this button anything to do
+        Me.ToolStripButton1.Visible = False
         Me.ToolStripButton2.Text = "Print"
         Me.TlsBtnEFiling.Text = "e-Pay Tax"
         Me.ToolStripButton3.Text = "Close"
@@ -787,7 +789,8 @@ Partial Class TaxChallan
         Me.TextBox80.SetBounds(760, 10, 240, 24)
         Me.TextBox81.SetBounds(10, 40, 240, 24)
         Me.Label6.SetBounds(260, 40, 240, 24)
-        Me.Label6.Text = "Label6"
+        ' the program writes nothing here and no field of the form goes with it
+        Me.Label6.Text = ""
         Me.TextBox83.SetBounds(510, 40, 240, 24)
         Me.TextBox84.SetBounds(760, 40, 240, 24)
         Me.TextBox86.SetBounds(10, 70, 240, 24)
@@ -811,7 +814,7 @@ Partial Class TaxChallan
         Me.TextBox104.SetBounds(510, 190, 240, 24)
         Me.TextBox105.SetBounds(760, 190, 240, 24)
         Me.Label7.SetBounds(10, 220, 240, 24)
-        Me.Label7.Text = "Label7"
+        Me.Label7.Text = ""
         Me.TextBox47.SetBounds(260, 220, 240, 24)
         Me.TextBox56.SetBounds(510, 220, 240, 24)
         Me.TextBox82.SetBounds(760, 220, 240, 24)
@@ -857,9 +860,9 @@ Partial Class TaxChallan
         Me.TextBox144.SetBounds(760, 520, 240, 24)
         Me.TextBox145.SetBounds(10, 550, 240, 24)
         Me.Label8.SetBounds(260, 550, 240, 24)
-        Me.Label8.Text = "Label8"
+        Me.Label8.Text = ""
         Me.Label9.SetBounds(510, 550, 240, 24)
-        Me.Label9.Text = "Label9"
+        Me.Label9.Text = ""
         Me.TextBox146.SetBounds(760, 550, 240, 24)
         Me.TextBox147.SetBounds(10, 580, 240, 24)
         Me.TextBox148.SetBounds(260, 580, 240, 24)

@@ -329,7 +329,8 @@ Partial Class frmFDICalculation
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(39, 18)
         Me.Label3.TabIndex = 76
-        Me.Label3.Text = "Label3"
+        ' no field of the form goes with this label and the code writes nothing to it
+        Me.Label3.Text = ""
         Me.CheckBox1.Font = New System.Drawing.Font("Verdana", 10.0!, System.Drawing.FontStyle.Bold)
         Me.CheckBox1.Location = New System.Drawing.Point(597, 74)
         Me.CheckBox1.Name = "CheckBox1"
@@ -616,10 +617,10 @@ Partial Class frmFDICalculation
         Me.Controls.Add(Me.Panel4)
         Me.Panel4.SetBounds(10, 687, 740, 120)
         Me.Controls.Add(Me.Label2)
-        Me.Label2.Text = "Label2"
-        Me.Label2.SetBounds(10, 815, 160, 22)
+        Me.Label2.Text = "Opening/Effective date of FD"
+        Me.Label2.SetBounds(10, 927, 180, 22)
         Me.Controls.Add(Me.dtOpening)
-        Me.dtOpening.SetBounds(195, 815, 160, 22)
+        Me.dtOpening.SetBounds(195, 927, 160, 22)
         Me.dtOpening.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.Panel9.Controls.Add(Me.Panel8)
         Me.Panel8.SetBounds(10, 843, 740, 120)
@@ -630,97 +631,98 @@ Partial Class frmFDICalculation
         Me.Panel9.Controls.Add(Me.Panel7)
         Me.Panel7.SetBounds(10, 1227, 740, 120)
         Me.Controls.Add(Me.Label4)
-        Me.Label4.Text = "Label4"
-        Me.Label4.SetBounds(10, 1355, 160, 22)
+        Me.Label4.Text = "FD Period"
+        Me.Label4.SetBounds(380, 955, 90, 22)
         Me.Controls.Add(Me.txtFDPeriod)
-        Me.txtFDPeriod.SetBounds(195, 1355, 160, 22)
+        Me.txtFDPeriod.SetBounds(565, 955, 160, 22)
         Me.Controls.Add(Me.Label5)
-        Me.Label5.Text = "Label5"
-        Me.Label5.SetBounds(380, 1355, 160, 22)
+        Me.Label5.Text = "(Month/Days)"
+        Me.Label5.SetBounds(470, 955, 90, 22)
         Me.Controls.Add(Me.dtMaturity)
-        Me.dtMaturity.SetBounds(565, 1355, 160, 22)
+        Me.dtMaturity.SetBounds(565, 927, 160, 22)
         Me.dtMaturity.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.Controls.Add(Me.Label6)
-        Me.Label6.Text = "Label6"
-        Me.Label6.SetBounds(10, 1383, 160, 22)
+        Me.Label6.Text = "Maturity Date"
+        Me.Label6.SetBounds(380, 927, 180, 22)
         Me.Controls.Add(Me.Label7)
-        Me.Label7.Text = "Label7"
-        Me.Label7.SetBounds(195, 1383, 160, 22)
+        Me.Label7.Text = "GL Head ID"
+        Me.Label7.SetBounds(10, 815, 180, 22)
         Me.Controls.Add(Me.txtCustNumb)
-        Me.txtCustNumb.SetBounds(380, 1383, 160, 22)
+        Me.txtCustNumb.SetBounds(195, 843, 160, 22)
         Me.Controls.Add(Me.Label8)
-        Me.Label8.Text = "Label8"
-        Me.Label8.SetBounds(565, 1383, 160, 22)
+        Me.Label8.Text = "Adm/Customer No"
+        Me.Label8.SetBounds(10, 843, 180, 22)
         Me.Controls.Add(Me.txtName)
-        Me.txtName.SetBounds(10, 1411, 160, 22)
+        Me.txtName.SetBounds(195, 871, 160, 22)
         Me.Controls.Add(Me.Label9)
-        Me.Label9.Text = "Tax deducted at Source (Prescribed/Normal Rate)"
-        Me.Label9.SetBounds(195, 1411, 160, 22)
+        Me.Label9.Text = "Annexure I Entry"
+        Me.Label9.SetBounds(10, 1067, 180, 22)
         Me.Controls.Add(Me.TextBoxPANNo)
-        Me.TextBoxPANNo.SetBounds(380, 1411, 160, 22)
+        Me.TextBoxPANNo.SetBounds(565, 871, 160, 22)
         Me.Controls.Add(Me.Label10)
-        Me.Label10.Text = "Tax deducted at Source (If Less than Prescribed Rate)"
-        Me.Label10.SetBounds(565, 1411, 160, 22)
+        Me.Label10.Text = "Form"
+        Me.Label10.SetBounds(380, 1067, 180, 22)
         Me.Controls.Add(Me.txtAddress)
-        Me.txtAddress.SetBounds(10, 1439, 160, 22)
+        Me.txtAddress.SetBounds(195, 899, 160, 22)
         Me.Controls.Add(Me.Label18)
-        Me.Label18.Text = "Label18"
-        Me.Label18.SetBounds(195, 1439, 160, 22)
+        Me.Label18.Text = "Fixed Deposit Receipt Number"
+        Me.Label18.SetBounds(380, 843, 180, 22)
         Me.Controls.Add(Me.Label19)
-        Me.Label19.Text = "Label19"
-        Me.Label19.SetBounds(380, 1439, 160, 22)
+        Me.Label19.Text = "Name"
+        Me.Label19.SetBounds(10, 871, 180, 22)
         Me.Controls.Add(Me.Label20)
-        Me.Label20.Text = "Label20"
-        Me.Label20.SetBounds(565, 1439, 160, 22)
+        Me.Label20.Text = "PAN"
+        Me.Label20.SetBounds(380, 871, 180, 22)
         Me.Controls.Add(Me.txtROI)
+        Me.txtROI.Visible = False
         Me.txtROI.SetBounds(10, 1467, 160, 22)
         Me.Controls.Add(Me.Label21)
-        Me.Label21.Text = "Label21"
-        Me.Label21.SetBounds(195, 1467, 160, 22)
+        Me.Label21.Text = "Address"
+        Me.Label21.SetBounds(10, 899, 180, 22)
         Me.Controls.Add(Me.LabelRecipientType)
-        Me.LabelRecipientType.Text = "Label Recipient Type"
-        Me.LabelRecipientType.SetBounds(380, 1467, 160, 22)
+        Me.LabelRecipientType.Text = "Recipient Type"
+        Me.LabelRecipientType.SetBounds(380, 899, 180, 22)
         Me.Controls.Add(Me.CmbRecipientType)
-        Me.CmbRecipientType.SetBounds(565, 1467, 160, 22)
+        Me.CmbRecipientType.SetBounds(565, 899, 160, 22)
         Me.Controls.Add(Me.txtFDAmount)
-        Me.txtFDAmount.SetBounds(10, 1495, 160, 22)
+        Me.txtFDAmount.SetBounds(195, 955, 160, 22)
         Me.Controls.Add(Me.Label22)
-        Me.Label22.Text = "Label22"
-        Me.Label22.SetBounds(195, 1495, 160, 22)
+        Me.Label22.Text = "FD Amount"
+        Me.Label22.SetBounds(10, 955, 180, 22)
         Me.Controls.Add(Me.txtMaturityAmt)
-        Me.txtMaturityAmt.SetBounds(380, 1495, 160, 22)
+        Me.txtMaturityAmt.SetBounds(565, 983, 160, 22)
         Me.Controls.Add(Me.Label23)
-        Me.Label23.Text = "Label23"
-        Me.Label23.SetBounds(565, 1495, 160, 22)
+        Me.Label23.Text = "Rate of Interest (%)"
+        Me.Label23.SetBounds(10, 983, 180, 22)
         Me.Controls.Add(Me.txtPayablePeriod)
-        Me.txtPayablePeriod.SetBounds(10, 1523, 160, 22)
+        Me.txtPayablePeriod.SetBounds(195, 1011, 160, 22)
         Me.Controls.Add(Me.Label24)
-        Me.Label24.Text = "Label24"
-        Me.Label24.SetBounds(195, 1523, 160, 22)
+        Me.Label24.Text = "Maturity Amount"
+        Me.Label24.SetBounds(380, 983, 180, 22)
         Me.Controls.Add(Me.txtInterestPaid)
-        Me.txtInterestPaid.SetBounds(380, 1523, 160, 22)
+        Me.txtInterestPaid.SetBounds(565, 1011, 160, 22)
         Me.Controls.Add(Me.Label25)
-        Me.Label25.Text = "Label25"
-        Me.Label25.SetBounds(565, 1523, 160, 22)
+        Me.Label25.Text = "Interest Payable for this period"
+        Me.Label25.SetBounds(10, 1011, 180, 22)
         Me.Controls.Add(Me.txtStatus)
-        Me.txtStatus.SetBounds(10, 1551, 160, 22)
+        Me.txtStatus.SetBounds(195, 1039, 160, 22)
         Me.Controls.Add(Me.Label26)
-        Me.Label26.Text = "Label26"
-        Me.Label26.SetBounds(195, 1551, 160, 22)
+        Me.Label26.Text = "Interest Paid"
+        Me.Label26.SetBounds(380, 1011, 180, 22)
         Me.Controls.Add(Me.Label27)
-        Me.Label27.Text = "Label27"
-        Me.Label27.SetBounds(380, 1551, 160, 22)
+        Me.Label27.Text = "Status"
+        Me.Label27.SetBounds(10, 1039, 180, 22)
         Me.Controls.Add(Me.cmbTDSApplicable)
-        Me.cmbTDSApplicable.SetBounds(565, 1551, 160, 22)
+        Me.cmbTDSApplicable.SetBounds(565, 1039, 160, 22)
         Me.Controls.Add(Me.RadLabel1)
-        Me.RadLabel1.Text = "Rad Label 1"
-        Me.RadLabel1.SetBounds(10, 1579, 160, 22)
+        Me.RadLabel1.Text = "Is TDS Applicable"
+        Me.RadLabel1.SetBounds(380, 1039, 180, 22)
         Me.Controls.Add(Me.cmbIsAnnexEntry)
-        Me.cmbIsAnnexEntry.SetBounds(195, 1579, 160, 22)
+        Me.cmbIsAnnexEntry.SetBounds(195, 1067, 160, 22)
         Me.Controls.Add(Me.txtFDRNumDeductee)
-        Me.txtFDRNumDeductee.SetBounds(380, 1579, 160, 22)
+        Me.txtFDRNumDeductee.SetBounds(565, 843, 160, 22)
         Me.Controls.Add(Me.cmbGLHeadID)
-        Me.cmbGLHeadID.SetBounds(565, 1579, 160, 22)
+        Me.cmbGLHeadID.SetBounds(195, 815, 160, 22)
         Me.Controls.Add(Me.lblDeducteeCode)
         Me.lblDeducteeCode.Text = "Deductee Code"
         Me.lblDeducteeCode.SetBounds(10, 1607, 160, 22)
@@ -735,17 +737,17 @@ Partial Class frmFDICalculation
         Me.CommandBarStripElement1.Items.Add(Me.TlsSave)
         Me.TlsSave.Text = "Tls Save"
         Me.Controls.Add(Me.cmbFormCode)
-        Me.cmbFormCode.SetBounds(195, 1607, 160, 22)
+        Me.cmbFormCode.SetBounds(565, 1067, 160, 22)
         Me.Controls.Add(Me.RadLabel2)
-        Me.RadLabel2.Text = "Rad Label 2"
-        Me.RadLabel2.SetBounds(380, 1607, 160, 22)
+        Me.RadLabel2.Text = "Mode Of Interest"
+        Me.RadLabel2.SetBounds(380, 815, 180, 22)
         Me.Controls.Add(Me.cmbModOfInt)
-        Me.cmbModOfInt.SetBounds(565, 1607, 160, 22)
+        Me.cmbModOfInt.SetBounds(565, 815, 160, 22)
         Me.Controls.Add(Me.lblNotApplicable)
         Me.lblNotApplicable.Text = "Not Applicable"
-        Me.lblNotApplicable.SetBounds(10, 1635, 160, 22)
+        Me.lblNotApplicable.SetBounds(10, 1095, 345, 22)
         Me.Controls.Add(Me.txtROIn)
-        Me.txtROIn.SetBounds(195, 1635, 160, 22)
+        Me.txtROIn.SetBounds(195, 983, 160, 22)
         Me.Controls.Add(Me.pnlAttachedItems)
         Me.pnlAttachedItems.SetBounds(10, 1663, 740, 120)
         Me.Controls.Add(Me.lnkLbl1)
@@ -768,8 +770,10 @@ Partial Class frmFDICalculation
         Me.Panel1.SetBounds(10, 2103, 740, 120)
         Me.Controls.Add(Me.Label3)
         Me.Label3.SetBounds(10, 2231, 160, 22)
-        Me.Controls.Add(Me.Label1)
-        Me.Label1.SetBounds(195, 2231, 160, 22)
+        ' the fee column's caption, placed over txtFees by the load code
+        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.Label1.Text = "Fee"
+        Me.Label1.SetBounds(540, 49, 80, 18)
         CType(Me.Label1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Label3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.CheckBox1, System.ComponentModel.ISupportInitialize).EndInit()

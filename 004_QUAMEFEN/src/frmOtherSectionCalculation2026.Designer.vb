@@ -1601,9 +1601,10 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.TaxDeductible206C)
         Me.TaxDeductible206C.Text = "Tax Deductible 206C"
         Me.TaxDeductible206C.SetBounds(10, 888, 160, 22)
-        Me.Controls.Add(Me.NonFiler206AB_CCA)
+        ' with the rate it raises (M. Rate at which tax deducted), whose top row is free where the code puts it (Lbl3's Left, Top 11)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.NonFiler206AB_CCA)
         Me.NonFiler206AB_CCA.Text = "Non Filer 206AB_CCA"
-        Me.NonFiler206AB_CCA.SetBounds(195, 888, 160, 22)
+        Me.NonFiler206AB_CCA.SetBounds(480, 11, 160, 22)
         Me.Controls.Add(Me.btn194NApplicability)
         Me.btn194NApplicability.Text = "194NApplicability"
         Me.btn194NApplicability.SetBounds(380, 888, 100, 22)
@@ -1649,12 +1650,17 @@ Partial Class frmOtherSectionCalculation2026
         Me.tlsBtnSaveClose.Text = "Sa&ve and Close"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton1)
         Me.ToolStripButton1.Text = "New"
+        ' New, Edit, Save and Print: the form's code gives them nothing to do
+        Me.ToolStripButton1.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton2)
         Me.ToolStripButton2.Text = "&Edit"
+        Me.ToolStripButton2.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton3)
         Me.ToolStripButton3.Text = "Save"
+        Me.ToolStripButton3.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton5)
         Me.ToolStripButton5.Text = "&Print"
+        Me.ToolStripButton5.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnOtherCalcCancel)
         Me.tlsBtnOtherCalcCancel.Text = "C&ancel"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton6)
@@ -1756,8 +1762,9 @@ Partial Class frmOtherSectionCalculation2026
         Me.Label41.SetBounds(10, 2732, 160, 22)
         Me.Controls.Add(Me.Chkbookentry2)
         Me.Chkbookentry2.SetBounds(195, 2732, 160, 22)
-        Me.Controls.Add(Me.DateTimePicker1)
-        Me.DateTimePicker1.SetBounds(380, 2732, 160, 22)
+        ' right of its caption Lbl3 (F. Date of payment/credit) in Panel3
+        Me.Panel3.Controls.Add(Me.DateTimePicker1)
+        Me.DateTimePicker1.SetBounds(686, 29, 140, 22)
         Me.Controls.Add(Me.TxtTotalValueofPurchase)
         Me.TxtTotalValueofPurchase.SetBounds(565, 2732, 160, 22)
         Me.Controls.Add(Me.Label40)
