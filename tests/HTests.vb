@@ -286,19 +286,30 @@ Public Class HTests
         Dim oltas As Reflection.FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
         Dim before As Object = oltas.GetValue(Nothing)
         oltas.SetValue(Nothing, url)
-        ' the user types the captcha shown (the stand-in's captcha.txt) into the dialog
+        ' the user mistypes the captcha shown (the stand-in's captcha.txt) the first time, then types it right
+        Dim typed As Integer
         Dim user As New Timer With {.Interval = 200}
         AddHandler user.Tick, Sub()
                                   Dim dialog As Form = Application.OpenForms.OfType(Of QUAMEFEN.frmGetCaptcha)().FirstOrDefault(Function(d) d.Visible)
                                   If dialog Is Nothing Then Return
-                                  Find(dialog, "txtcaptcha").Text = File.ReadAllLines(Path.Combine(records, "captcha.txt")).Last()
+                                  typed += 1
+                                  Find(dialog, "txtcaptcha").Text = If(typed = 1, "0", File.ReadAllLines(Path.Combine(records, "captcha.txt")).Last())
                                   CType(Find(dialog, "btnok"), Object).PerformClick()
                               End Sub
         Dim f As New QUAMEFEN.FrmChallanParameter
         Try
             f.Show()
             user.Start()
-            CType(f.GetType().GetField("_ToolStripButtonGetAllChalanStatus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Object).PerformClick()
+            ' (under Mono a message box keeps its text in msgbox_text)
+            Dim told As New List(Of String)
+            Dim press = Sub() Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButtonGetAllChalanStatus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Object).PerformClick(),
+                                             work:=Function(d)
+                                                       told.Add(Convert.ToString(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d)))
+                                                       Return TypeOf d Is QUAMEFEN.frmGetCaptcha
+                                                   End Function)
+            press()
+            Assert.That(told, Has.Member("Invalid captcha code, please try again."), "the mistyped code")
+            press()
         Finally
             user.Stop()
             oltas.SetValue(Nothing, before)
