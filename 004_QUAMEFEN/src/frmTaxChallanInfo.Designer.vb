@@ -77,7 +77,12 @@ Partial Class frmTaxChallanInfo
         Me.RadPanel1.Name = "RadPanel1"
         Me.RadCommandBar1.Rows.Add(Me.CommandBarRowElement1)
         Me.CommandBarRowElement1.Strips.Add(Me.CommandBarStripElement1)
-        Me.CommandBarStripElement1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tlslblChallanOrganisation, Me.tlscmbChallanOrganisation, Me.ToolStripLabel1, Me.TSAssyr, Me.tlslblChallanChallan, Me.tlscmbChallanChallan, Me.ToolStripLabel2, Me.tlscmbsection, Me.tlslblmonth, Me.tlscmbmonth, Me.tlsbtnPrintChallan, Me.ToolStripButton1})
+        Me.CommandBarStripElement1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tlslblChallanOrganisation, Me.tlscmbChallanOrganisation, Me.ToolStripLabel1, Me.TSAssyr, Me.tlslblChallanChallan, Me.tlscmbChallanChallan, Me.ToolStripLabel2, Me.tlscmbsection, Me.tlslblmonth, Me.tlscmbmonth})
+        ' Print Challan and Close on a strip of their own, and the lists narrower, so that every item lies within the 800 the form is given
+        Me.tlscmbChallanOrganisation.Width = 100 : Me.TSAssyr.Width = 75 : Me.tlscmbChallanChallan.Width = 70 : Me.tlscmbsection.Width = 50 : Me.tlscmbmonth.Width = 70
+        Dim CommandBarStripElement2 As New Telerik.WinControls.UI.CommandBarStripElement()
+        Me.CommandBarRowElement1.Strips.Add(CommandBarStripElement2)
+        CommandBarStripElement2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tlsbtnPrintChallan, Me.ToolStripButton1})
         Me.Controls.Add(Me.RadTitleBar1) : Me.RadTitleBar1.Dock = System.Windows.Forms.DockStyle.Top : Me.RadTitleBar1.BringToFront()
         Me.Controls.Add(Me.RadCommandBar1) : Me.RadCommandBar1.Dock = System.Windows.Forms.DockStyle.Top : Me.RadCommandBar1.BringToFront()
         Me.Controls.Add(Me.RadPanel1) : Me.RadPanel1.Dock = System.Windows.Forms.DockStyle.Fill : Me.RadPanel1.BringToFront()
