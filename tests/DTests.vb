@@ -56,17 +56,20 @@ Public Class DTests
         Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
         Dim editor As Form = Nothing
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim pickDeductee = Sub(deductee As String)
+                               Dialogs.Answer(Sub()
+                                                  c("CboDeDeducteeName").DroppedDown = True
+                                                  c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
+                                                  c("CboDeDeducteeName").DroppedDown = False
+                                                  c("cmbChlnSerial").SelectedIndex = 1
+                                              End Sub)
+                           End Sub
         Dim openNew = Sub(deductee As String)
                           Dim list As Form = DefaultForm("FrmTransactionParameter")
                           Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
                           editor = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
                           Application.DoEvents()
-                          Dialogs.Answer(Sub()
-                                             c("CboDeDeducteeName").DroppedDown = True
-                                             c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
-                                             c("CboDeDeducteeName").DroppedDown = False
-                                             c("cmbChlnSerial").SelectedIndex = 1
-                                         End Sub)
+                          pickDeductee(deductee)
                       End Sub
         Dim save = Sub() Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor).PerformClick())
         openNew("ASHA RAO")
@@ -74,6 +77,8 @@ Public Class DTests
         ' beside a shown cash-withdrawal box.
         Dim amount As Control = c("TxtPaymentAmt")
         Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5)) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
+        ' The payment date is picked beside its caption; the Non filers box is not drawn over the toolbar.
+        Assert.That({CType(c("DateTimePicker1"), Control).Parent Is CType(c("Lbl3"), Control).Parent, CType(c("NonFiler206AB_CCA"), Control).Parent Is editor}, [Is].EqualTo({True, False}))
         ' The first section, 392(7), deducts a fixed 10%: 6000 on 60000 is more than the 5000
         ' challan holds, and the save is refused.
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "60000")
@@ -107,6 +112,10 @@ Public Class DTests
         pickSection("1026")
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "10000")
         Assert.That({c("txtOtherRateTDSOth").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"20", "2000"}))
+        ' The same when the deductee is chosen after the section.
+        pickDeductee("ASHA RAO")
+        pickDeductee("VIKRAM SINGH")
+        Assert.That({c("txtOtherRateTDSOth").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"20", "2000"}), "no-PAN deductee chosen after the section")
         save()
         ' The list opens again with both rows.
         Assert.That(saved(), [Is].EqualTo("2"))
@@ -146,16 +155,33 @@ Public Class DTests
     <Test>
     Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
-        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
-        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, SectionCode, IncomeTax, TotalAmount) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, '1027', 5000, 5000)", False)
-        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
-        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
-        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
-        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran2 & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 20000, 2000, 2000, 2000, 2000, '2026-06-12', '2026-06-12')", False)
-        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran2 & "')", False)
+        ClsDLDataManager.executequery("insert into OrgBankDetails (Orgid, Rowid, BankName, BSRCode) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 'STATE BANK', '0510002')", False)
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
+        ' The challan is entered on the challan form (New in the 26Q challan list) for section 393(1)-6(iii).D(b) (1027).
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenChallan("26Q")
+                       End Sub)
+        Dim challans As Form = DefaultForm("FrmChallanParameter")
+        Dialogs.Answer(Sub() challans.GetType().GetField("_TlsNewChln", BF).GetValue(challans).PerformClick())
+        Dim entry As Form = DefaultForm("FrmTaxDepositTrial2026")
+        Dim field = Function(n As String) CObj(entry.GetType().GetField("_" & n, BF).GetValue(entry))
+        field("CboSection").SelectedValue = "1027"
+        field("cmbTaxDepositMonthValue").SelectedIndex = 1
+        For Each v In {({"txtDtIncomeTax", "5000"}), ({"txtDtChallanNo", "00031"}), ({"txtDtDateDeposit", "07/06/2026"})}
+            CType(field(v(0)), Control).Text = v(1)
+        Next
+        Dialogs.Answer(Sub() field("tlsBtnTaxDtOk").PerformClick(), DialogResult.No)
+        Dim challan As String = ClsDLDataManager.GetScalarValue("select ChallanID from HeadEntryTaxDeposit2013 where Orgid = '" & org & "' and SectionCode = '1027'")
+        Assert.That(challan, [Is].Not.Empty, "the challan is saved with its section")
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 30000, 3000, 3000, 3000, 3000, '2026-05-10', '2026-05-10')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran2 & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, 20000, 2000, 2000, 2000, 2000, '2026-06-15', '2026-06-15')", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran2 & "')", False)
         ' The list keeps the quarter's rows for "export with data".
         Dim list As New QUAMEFEN.FrmTransactionParameter
         Dialogs.Answer(Sub() list.Show())
@@ -177,6 +203,8 @@ Public Class DTests
         Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = ds, .sImpType = "TRANSACTION"}
         Dim validate = Sub() Dialogs.Answer(Sub() CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick())
         Dialogs.Answer(Sub() import.Show())
+        ' Validate and Close lie inside the dialog at the size it is given.
+        Assert.That({"btnValidate", "btnExit"}.Select(Function(b) import.ClientRectangle.Contains(import.RectangleToClient(import.Controls.Find(b, True)(0).RectangleToScreen(import.Controls.Find(b, True)(0).ClientRectangle)))), [Is].All.True)
         validate()
         Dim errors As Telerik.WinControls.UI.RadGridView = import.Controls.Find("dgvErrorList", True)(0)
         Assert.That({errors.RowCount, Convert.ToString(errors.Rows(0).Cells(3).Value)}, [Is].EqualTo(New Object() {1, "DateAmountPaid"}))
@@ -185,7 +213,8 @@ Public Class DTests
         ' Mended in the import grid, both rows go in.
         sheet.Rows(1)("DateAmountPaid") = paid
         validate()
-        Assert.That(imported(), [Is].EqualTo("50000"))
+        Assert.That(imported(), [Is].EqualTo("50000"), "the row paid on the 15th too")
+        regular.Dispose()
     End Sub
 
     <Test>
@@ -211,6 +240,10 @@ Public Class DTests
         ' not covered by the challan panels the form docks (they sit in Panel9).
         Dim name As Control = c("txtName")
         Assert.That({c("dtOpening").Value.Date, c("cmbModOfInt").SelectedIndex, fd.GetChildAtPoint(name.Location + New Size(5, 5)) Is name}, [Is].EqualTo(New Object() {Date.Today, 0, True}))
+        ' The rate is typed in the box beside its caption, the one the calculation reads; no caption is a placeholder.
+        Dim rate As Control = c("txtROIn"), caption As Control = fd.GetChildAtPoint(rate.Location + New Size(-20, 5))
+        Dim placeholders = fd.Controls.Cast(Of Control)().Where(Function(x) x.Visible AndAlso Text.RegularExpressions.Regex.IsMatch(x.Text, "^(Label|Rad Label )\d+$"))
+        Assert.That({caption?.Text, CType(c("txtROI"), Control).Visible, placeholders.Count()}, [Is].EqualTo(New Object() {"Rate of Interest (%)", False, 0}))
         Dialogs.Answer(Sub()
                                       c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
                                       c("txtFDRNumDeductee").Text = "FD778" : c("txtCustNumb").Text = "C1001"
