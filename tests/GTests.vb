@@ -125,6 +125,27 @@ Public Class GTests
     End Sub
 
     <Test>
+    Public Sub Job51_WithChallanReportNarrowsToTheChosenChallan()
+        OpenOrganisation("Challan Report Co")
+        ' The report layouts lie beside the program; the tests run from the runner's folder.
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "reports"))
+        For Each rpt In {"frmTaxDepositReport2013.rpt", "frmTaxChallanDepositReport2013.rpt"}
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "reports", rpt), IO.Path.Combine(Application.StartupPath, "reports", rpt), True)
+        Next
+        Dim f As Form = DefaultForm("frmEntryTaxReport")
+        Dialogs.Answer(Sub() f.Show())
+        Dim pick = Function(box As String, text As String) As String
+                       Dim l = CType(Member(f, box), Telerik.WinControls.UI.CommandBarDropDownList).List
+                       Dialogs.Answer(Sub() l.SelectedIndex = l.FindStringExact(text))
+                       Return f.GetType().GetField("crTaxReportViewer", BF).GetValue(f).ReportSource.RecordSelectionFormula
+                   End Function
+        ' The challan list opens on All, so the layout's first report takes every challan.
+        Assert.That(pick("tlscmbChallan", "With Challan"), Does.Not.Contain("Challanno"))
+        Assert.That(pick("tlscmbChallanNo", "00077"), Does.Contain("Challanno})='00077'"))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job52_PivotReportIsExportedToExcel()
         OpenOrganisation("Pivot Co")
         Dim f As New QUAMEFEN.FrmPivot

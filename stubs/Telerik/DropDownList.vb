@@ -340,6 +340,14 @@ Namespace Telerik.WinControls.UI
             RaiseEvent SelectedIndexChanged(Me, New PositionChangedEventArgs(now))
         End Sub
 
+        ' A list given a data source fills at once, placed on a form or not, and selects its first item
+        ' (raising SelectedIndexChanged), as Telerik's does.
+        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+            If DataSource IsNot Nothing AndAlso BindingContext Is Nothing Then BindingContext = New BindingContext()
+            MyBase.OnDataSourceChanged(e)
+            If DataSource IsNot Nothing AndAlso MyBase.SelectedIndex < 0 AndAlso MyBase.Items.Count > 0 Then MyBase.SelectedIndex = 0
+        End Sub
+
         Public Function FindItemExact(text As String, caseSensitive As Boolean) As RadListDataItem
             For i = 0 To Items.Count - 1
                 Dim it = Items(i)
