@@ -17,13 +17,14 @@ Namespace Telerik.WinControls.UI
                 MyBase.BackColor = If(value.A < 255, SystemColors.Control, value)
             End Set
         End Property
-        ' Under Mono a dialog disposed inside its own ShowDialog breaks the modal loop and leaves its
-        ' owner disabled; the dialog is ended first and disposed once ShowDialog has returned.
-        ' A result already given (a dialog disposed while it closes) is kept; a dialog hidden while its
-        ' ShowDialog still runs (messages pumped by DoEvents) waits for it to return.
+        ' Under Mono a dialog disposed inside its own ShowDialog (shown or hidden) breaks the modal
+        ' loop and leaves its owner disabled; the dialog is ended first and disposed once ShowDialog
+        ' has returned. A result already given (a dialog disposed while it closes) is kept.
+        ' The finalizer (disposing False) tears down no window, as on the .NET Framework.
         Private _disposeWhenHidden As Boolean
         Protected Overrides Sub Dispose(disposing As Boolean)
-            If disposing AndAlso Modal AndAlso Visible Then
+            If Not disposing Then Return
+            If Modal Then
                 If DialogResult = DialogResult.None Then DialogResult = DialogResult.Cancel
                 If Not _disposeWhenHidden Then
                     _disposeWhenHidden = True
@@ -32,7 +33,7 @@ Namespace Telerik.WinControls.UI
                                                If Modal Then Return
                                                later.Dispose() : Dispose()
                                            End Sub
-                    AddHandler VisibleChanged, Sub() If Not Visible Then later.Start()
+                    later.Start()
                 End If
                 Return
             End If
