@@ -955,6 +955,29 @@ Namespace Telerik.WinControls.UI
         End Property
     End Class
 
+    ' The check box of a cell being ticked; its Value is the cell's new value.
+    Partial Public Class RadCheckBoxEditor
+        Inherits BaseInputEditor
+        Private ReadOnly _cell As DataGridViewCell
+        Friend Sub New(cell As DataGridViewCell)
+            MyBase.New(cell.DataGridView)
+            _cell = cell
+        End Sub
+        Public Overrides Property Value As Object
+            Get
+                Return _cell.Value
+            End Get
+            Set(v As Object)
+                _cell.Value = v
+            End Set
+        End Property
+        Public Overrides ReadOnly Property EditorElement As RadItem
+            Get
+                Return Nothing
+            End Get
+        End Property
+    End Class
+
     '---------------------------------------------------------------- event arguments
 
     Public Delegate Sub GridViewCellEventHandler(sender As Object, e As GridViewCellEventArgs)

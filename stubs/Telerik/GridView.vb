@@ -637,12 +637,12 @@ Namespace Telerik.WinControls.UI
             If _footer IsNot Nothing Then _footer.Invalidate()
         End Sub
 
-        ' A check box takes its new value at once, as Telerik's does.
+        ' A check box takes its new value at once, as Telerik's does, and tells it with its editor as sender.
         Protected Overrides Sub OnCurrentCellDirtyStateChanged(e As EventArgs)
             MyBase.OnCurrentCellDirtyStateChanged(e)
             If IsCurrentCellDirty AndAlso TypeOf MyBase.CurrentCell Is DataGridViewCheckBoxCell Then
                 CommitEdit(DataGridViewDataErrorContexts.Commit)
-                RaiseEvent ValueChanged(Me, EventArgs.Empty)
+                RaiseEvent ValueChanged(New RadCheckBoxEditor(MyBase.CurrentCell), EventArgs.Empty)
             End If
         End Sub
 
