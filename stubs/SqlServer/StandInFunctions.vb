@@ -191,7 +191,7 @@ Namespace SqlStandIn
                         Return If(CBool(ConvertTo(v, GetType(Boolean))), 1L, 0L)
                     Case "DATETIME", "DATE", "SMALLDATETIME", "DATETIME2", "DATETIMEOFFSET"
                         Dim d As DateTime
-                        If TypeOf v Is String AndAlso (st = 101 OrElse st = 110) Then
+                        If TypeOf v Is String AndAlso (st = 101 OrElse st = 110 OrElse ((st = 20 OrElse st = 120) AndAlso Regex.IsMatch(CStr(v), "^\s*\d{1,2}[/-]\d{1,2}[/-]\d{4}"))) Then
                             d = DateTime.ParseExact(CStr(v).Trim(), {"M/d/yyyy", "M-d-yyyy", "M/d/yyyy HH:mm:ss"}, Inv, DateTimeStyles.AllowWhiteSpaces)
                         Else
                             d = ToDate(v)
