@@ -87,6 +87,11 @@ Namespace SqlStandIn
             ElseIf prov <> "" Then
                 Throw New ArgumentException("Keyword not supported: 'provider'.")
             End If
+            ' Only this machine's server is there: a Data Source naming no server or another machine is not found.
+            If wb Is Nothing AndAlso Not {".", "(local)", "localhost", Environment.MachineName}.Contains(DataSource.Split("\"c)(0).Trim(), StringComparer.OrdinalIgnoreCase) Then
+                Throw New SqlError(If(OleDbStyle, "[DBNETLIB][ConnectionOpen (Connect()).]SQL Server does not exist or access denied.",
+                    "A network-related or instance-specific error occurred while establishing a connection to SQL Server. The server was not found or was not accessible. Verify that the instance name is correct and that SQL Server is configured to allow remote connections. (provider: Named Pipes Provider, error: 40 - Could not open a connection to SQL Server)"))
+            End If
             Eng = If(wb, Engine.Get(Part("Initial Catalog", "Database")))
             _state = ConnectionState.Open
             OnStateChange(New StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open))
