@@ -64,6 +64,52 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub Job1_TheConnectionTestRefusesAnEmptyOrForeignServerName()
+        Dim f As New QUAMEFEN.ServerCredentials
+        Dialogs.Answer(Sub() f.Show())
+        ' The message box's text, as Mono's message box keeps it.
+        Dim told As New List(Of String)
+        Dim read = Function(d As Form)
+                       told.Add(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(d)))
+                       Return False
+                   End Function
+        Dim test = Function(server As String) As List(Of String)
+                       f.Controls.Find("ddlServer", True)(0).Text = server
+                       told.Clear()
+                       Dialogs.Answer(Sub() CType(f.Controls.Find("btnTestConn", True)(0), Button).PerformClick(), work:=read)
+                       Return told
+                   End Function
+        Assert.That(test(""), [Has].Some.Contains("Connection Failed"))
+        Assert.That(test("OTHERPC\ETDS2021"), [Has].Some.Contains("Connection Failed"))
+        f.Dispose()
+    End Sub
+
+    ' The sign-in dialog as the start shows it (never disposed): a refused password, then admin.
+    Private Shared Sub SignInAfterARefusedPassword()
+        Dim f As New QUAMEFEN.FrmNewRegular
+        Dim type = Function(d As Form)
+                       If d IsNot f Then Return False
+                       d.BeginInvoke(Sub()
+                                         For Each pwd In {"wrong", "admin"}
+                                             f.Controls.Find("txtUser", True)(0).Text = "admin"
+                                             f.Controls.Find("txtPassword", True)(0).Text = pwd
+                                             CType(f.Controls.Find("cmdSign", True)(0), Button).PerformClick()
+                                         Next
+                                     End Sub)
+                       Return True
+                   End Function
+        Assert.That(Dialogs.Answer(Sub() f.ShowDialog(), work:=type).Count, [Is].EqualTo(2))
+        Assert.That(f.DialogResult, [Is].EqualTo(DialogResult.OK))
+    End Sub
+
+    <Test>
+    Public Sub Job2_SignInAfterARefusedPasswordKeepsWorkingWhenTheCollectorRuns()
+        SignInAfterARefusedPassword()
+        GC.Collect() : GC.WaitForPendingFinalizers() : GC.Collect()
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from UserMaster where LoginID = 'admin'"), [Is].EqualTo("1"))
+    End Sub
+
+    <Test>
     Public Sub Job2_SwitchUserAppliesTheReadOnlyLevelAndAdminRestoresIt()
         ClsDLDataManager.executequery("insert into UserMaster (UserID, LoginID, LGPassword, AccessLevel) values ('" & Guid.NewGuid.ToString & "', 'viewer', 'view1', 2)", False)
         Dim mdi = ShownMainWindow()
