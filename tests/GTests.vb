@@ -338,6 +338,31 @@ Public Class GTests
     End Sub
 
     <Test>
+    Public Sub Job41_Form16ForAllEmployeesReturnsToAUsableWorkspace()
+        Dim org As String = OpenOrganisation("Salary All Co")
+        Dim ids As New List(Of String)
+        For Each emp In {"LEELA MENON", "RAJ KAPUR"}
+            ids.Add(Guid.NewGuid.ToString)
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ids.Last & "', 3, 2, '" & emp & "', 'ABCPM4321K')", False)
+            ClsDLDataManager.executequery("insert into EmployeesalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & ids.Last & "', 2026, 500000)", False)
+        Next
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
+        Dim salary As Form = DefaultForm("FrmEditSalary")
+        Dim asked As String = Nothing
+        Dim answer = Function(d As Form)
+                         If d.GetType().Name = "frmAuthorisedReportInfo" Then asked = CStr(d.GetType().GetField("empid").GetValue(d))
+                         Return False
+                     End Function
+        ' The employee list is skipped: every employee is sent to the report dialog.
+        SaveAs(Sub() CType(Member(salary, "ForAllEmployeesToolStripMenuItem"), ToolStripItem).PerformClick(), "", answer)
+        Assert.That(asked.Split(";"c), [Is].EquivalentTo(ids))
+        Application.DoEvents()
+        Assert.That(salary.Enabled AndAlso workspace.Enabled, [Is].True)
+    End Sub
+
+    <Test>
     Public Sub Job49_PanLetterIsAskedForTheTickedPayeesAndStopsAtTheDemoNotice()
         Dim org As String = OpenOrganisation("PAN Letter Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
