@@ -646,6 +646,15 @@ Namespace Telerik.WinControls.UI
             End If
         End Sub
 
+        ' Mono's check box only marks its cell dirty (no CurrentCellDirtyStateChanged): a click on it is taken the same way.
+        Protected Overrides Sub OnCellContentClick(e As DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(e)
+            If IsCurrentCellInEditMode AndAlso TypeOf MyBase.CurrentCell Is DataGridViewCheckBoxCell Then
+                CommitEdit(DataGridViewDataErrorContexts.Commit)
+                RaiseEvent ValueChanged(New RadCheckBoxEditor(MyBase.CurrentCell), EventArgs.Empty)
+            End If
+        End Sub
+
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
             _childRows = Nothing
             WatchBoundList()
