@@ -167,6 +167,27 @@ Public Class GTests
     End Sub
 
     <Test>
+    Public Sub Job51_WithChallanReportNarrowsToTheChosenChallan()
+        OpenOrganisation("Challan Report Co")
+        ' The report layouts lie beside the program; the tests run from the runner's folder.
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "reports"))
+        For Each rpt In {"frmTaxDepositReport2013.rpt", "frmTaxChallanDepositReport2013.rpt"}
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "reports", rpt), IO.Path.Combine(Application.StartupPath, "reports", rpt), True)
+        Next
+        Dim f As Form = DefaultForm("frmEntryTaxReport")
+        Dialogs.Answer(Sub() f.Show())
+        Dim pick = Function(box As String, text As String) As String
+                       Dim l = CType(Member(f, box), Telerik.WinControls.UI.CommandBarDropDownList).List
+                       Dialogs.Answer(Sub() l.SelectedIndex = l.FindStringExact(text))
+                       Return f.GetType().GetField("crTaxReportViewer", BF).GetValue(f).ReportSource.RecordSelectionFormula
+                   End Function
+        ' The challan list opens on All, so the layout's first report takes every challan.
+        Assert.That(pick("tlscmbChallan", "With Challan"), Does.Not.Contain("Challanno"))
+        Assert.That(pick("tlscmbChallanNo", "00077"), Does.Contain("Challanno})='00077'"))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job52_PivotReportIsExportedToExcel()
         OpenOrganisation("Pivot Co")
         Dim f As New QUAMEFEN.FrmPivot
@@ -360,6 +381,31 @@ Public Class GTests
         SaveAs(Sub() CType(Member(salary, "ForSelectedEmployeesToolStripMenuItem"), ToolStripItem).PerformClick(), "", answer)
         Assert.That(listed, [Is].EqualTo(2))
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where DeducteeID = '" & asked & "'"), [Is].EqualTo("SURESH PATIL"))
+    End Sub
+
+    <Test>
+    Public Sub Job41_Form16ForAllEmployeesReturnsToAUsableWorkspace()
+        Dim org As String = OpenOrganisation("Salary All Co")
+        Dim ids As New List(Of String)
+        For Each emp In {"LEELA MENON", "RAJ KAPUR"}
+            ids.Add(Guid.NewGuid.ToString)
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN) values ('" & org & "', '" & ids.Last & "', 3, 2, '" & emp & "', 'ABCPM4321K')", False)
+            ClsDLDataManager.executequery("insert into EmployeesalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & ids.Last & "', 2026, 500000)", False)
+        Next
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
+        Dim salary As Form = DefaultForm("FrmEditSalary")
+        Dim asked As String = Nothing
+        Dim answer = Function(d As Form)
+                         If d.GetType().Name = "frmAuthorisedReportInfo" Then asked = CStr(d.GetType().GetField("empid").GetValue(d))
+                         Return False
+                     End Function
+        ' The employee list is skipped: every employee is sent to the report dialog.
+        SaveAs(Sub() CType(Member(salary, "ForAllEmployeesToolStripMenuItem"), ToolStripItem).PerformClick(), "", answer)
+        Assert.That(asked.Split(";"c), [Is].EquivalentTo(ids))
+        Application.DoEvents()
+        Assert.That(salary.Enabled AndAlso workspace.Enabled, [Is].True)
     End Sub
 
     <Test>
