@@ -146,25 +146,26 @@ Public Class FTests
         Assert.That(book.Contains("RAVI KUMAR") AndAlso book.Contains("LATA SINGH"), [Is].True)
     End Sub
 
-    ' A consolidated statement of tax year 2026, quarter 1, form 140 (26Q), as TRACES gives it.
-    Private Function ConsoFile(tan As String, name As String) As String
+    ' A consolidated statement of tax year 2026, quarter 1, form 140 (26Q) or 138 (24Q), as TRACES gives it. Its
+    ' deductee records carry the date of deposit (field 25), which the 24Q import reads: without it the import stops.
+    Private Function ConsoFile(tan As String, name As String, Optional form As String = "140", Optional section As String = "1024") As String
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), tan & ".tds")
         IO.File.WriteAllLines(file, {
             rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "15072026"}, {5, "1"}, {6, "D"}, {7, tan}, {8, "1"}}),
-            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "140"}, {7, "123456789012345"}, {8, "123456789012345"}, {12, tan}, {14, "AAACT4321B"}, {15, "202728"}, {16, "202627"}, {17, "Q1"}, {18, name}, {19, "INDIA"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "11"}, {29, "23456789"}, {31, "K"},
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, form}, {7, "123456789012345"}, {8, "123456789012345"}, {12, tan}, {14, "AAACT4321B"}, {15, "202728"}, {16, "202627"}, {17, "Q1"}, {18, name}, {19, "INDIA"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "11"}, {29, "23456789"}, {31, "K"},
                 {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "INDIA"}, {43, "91"}, {44, "9876543210"}, {58, "ABCPS1234A"}}),
             rec(45, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "2"}, {11, "00001"}, {15, "0510001"}, {17, "07052026"}, {21, "1500"}, {26, "1500"}}),
-            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {7, "1"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "1000"}, {16, "1000"}, {18, "1000"}, {21, "10000"}, {22, "30042026"}, {23, "30042026"}, {33, "1024"}}),
-            rec(50, New Dictionary(Of Integer, String) From {{0, "5"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "2"}, {5, "O"}, {7, "1"}, {9, "ABCPL5678G"}, {12, "LATA SINGH"}, {13, "500"}, {16, "500"}, {18, "500"}, {21, "5000"}, {22, "30042026"}, {23, "30042026"}, {33, "1024"}})})
+            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {7, "1"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "1000"}, {16, "1000"}, {18, "1000"}, {21, "10000"}, {22, "30042026"}, {23, "30042026"}, {24, "07052026"}, {33, section}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "5"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "2"}, {5, "O"}, {7, "1"}, {9, "ABCPL5678G"}, {12, "LATA SINGH"}, {13, "500"}, {16, "500"}, {18, "500"}, {21, "5000"}, {22, "30042026"}, {23, "30042026"}, {24, "07052026"}, {33, section}})})
         Return file
     End Function
 
     ' Jobs 67 and 59 as the user runs them: the consolidated file is imported (import manager), then
     ' ReturnType's correction branch has Dialog2 check the chosen file against it and opens frmRevisedM.
-    Private Function OpenCorrection(tan As String, name As String) As Form
-        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
-        Dim file As String = ConsoFile(tan, name)
+    Private Function OpenCorrection(tan As String, name As String, Optional form As String = "26Q") As Form
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", form)
+        Dim file As String = If(form = "24Q", ConsoFile(tan, name, "138", "92B"), ConsoFile(tan, name))
         Dim import As Form = DefaultForm("FrmFVUImport")
         Dialogs.Answer(Sub()
                            CType(Member(import, "TextBox1"), Control).Text = file
@@ -274,23 +275,40 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C4 (job 63): the 26Q statement has no salary, so the list says so; New opens the year's
-    ' salary screen (modal) blank, its name box open for picking an employee and its button Save.
+    ' C4 (job 63) on a 24Q (form 138) statement: its employees have no Annexure II in quarter 1, so the
+    ' list says so; New opens the year's salary screen (modal), where an employee is picked by name and
+    ' a salary saved ('A'); a salary listed is opened (double-click), corrected and updated.
     <Test>
-    Public Sub Job63_SalaryCorrectionNewOpensTheSalaryScreen()
-        Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO")
+    Public Sub Job63_SalaryAddedAndCorrectedInC4()
+        ClsDLDataManager.gCurrentFinyear = 2026 ' as the main window's year list sets it
+        Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO", "24Q")
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
-        Assert.That(GridRows("ShowDeductee", "DgvEmpSalary"), [Is].EqualTo(0))
-        Dim shown As String = ""
-        Dialogs.Answer(Sub() CType(Member(DefaultForm("ShowDeductee"), "btnNew"), Object).PerformClick(),
-                                  work:=Function(f As Form)
-                                            If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
-                                            Dim c = Function(n As String) f.Controls.Find(n, True)(0)
-                                            shown = c("txtName").Text & "|" & c("txtName").Enabled & "|" & c("Button1").Text
-                                            f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
-                                            Return True
-                                        End Function)
-        Assert.That(shown, [Is].EqualTo("|True|Save"))
+        Dim list As Form = DefaultForm("ShowDeductee")
+        Dim grid = CType(Member(list, "DgvEmpSalary"), Telerik.WinControls.UI.RadGridView)
+        Dim shown As New List(Of String)
+        ' The salary screen: the employee typed and picked (when new), the gross salary typed, Save/Update.
+        Dim fill = Function(typedName As String, salary As String) Function(f As Form)
+                                                                      If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
+                                                                      Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
+                                                                      shown.Add(c("txtName").Text & "|" & c("Button1").Text)
+                                                                      If typedName <> "" Then
+                                                                          c("txtName").Text = typedName
+                                                                          CType(c("lstviewDeductee"), ListView).Items(0).Selected = True
+                                                                          f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing)
+                                                                      End If
+                                                                      c("TxtFld1a").Text = salary
+                                                                      f.BeginInvoke(New MethodInvoker(Sub() Dialogs.Answer(Sub() c("Button1").PerformClick())))
+                                                                      Return True
+                                                                  End Function
+        Dialogs.Answer(Sub() CType(Member(list, "btnNew"), Object).PerformClick(), work:=fill("RAMESH", "600000"))
+        Dialogs.Answer(Sub() CType(Member(list, "btnNew"), Object).PerformClick(), work:=fill("LATA", "400000"))
+        Assert.That(grid.Rows.Count, [Is].EqualTo(2))
+        grid.CurrentRow = grid.Rows.First(Function(r) CStr(r.Cells("Name").Value) = "LATA SINGH")
+        Dialogs.Answer(Sub() list.GetType().GetMethod("DgvEmpSalary_CellDoubleClick", BF).Invoke(list, New Object() {grid, New Telerik.WinControls.UI.GridViewCellEventArgs(grid.CurrentRow, grid.Columns(0), Nothing)}), work:=fill("", "450000"))
+        Assert.That(shown, [Is].EqualTo({"|Save", "|Save", "LATA SINGH|Update"}))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
+        Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
+        Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2))), [Is].EqualTo("LATA SINGH:450000:A RAMESH KUMAR:600000:A"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
