@@ -46,6 +46,19 @@ Public Class StartTests
         Assert.That(find(2, "XXXX"), [Is].Empty)
         mdi.Dispose()
     End Sub
+    <Test>
+    Public Sub Job13_14_TheSearchBarShowsEachControlInItsOrderInsideTheWindow()
+        Dim mdi = ShownMainWindow()
+        Dim bar = mdi.Controls.Find("PnlSearch", True)(0)
+        Dim right = 0
+        For Each n In {"RadLabel1", "CmbFinYear", "RadLabel2", "CmbSearch", "TxtSearch", "RadButton1", "RadLabel3", "cmbgroup", "btnAddGrp"}
+            Dim c = bar.Controls.Find(n, False)(0)
+            Assert.That(c.Left, [Is].GreaterThan(right), n)
+            right = c.Right
+        Next
+        Assert.That(right, [Is].LessThanOrEqualTo(bar.ClientSize.Width))
+        mdi.Dispose()
+    End Sub
     Private Shared Sub Click(c As Control)
         c.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
     End Sub

@@ -147,7 +147,9 @@ Partial Class FrmMDI
             Me.RadTreeView2.Nodes.Add(New Telerik.WinControls.UI.RadTreeNode(n(1)) With {.Name = n(0)})
         Next
         '
-        'PnlMain: search bar on top (placed left to right in FrmMDI_Load), organisation grid below
+        'PnlMain: search bar on top (placed left to right in FrmMDI_Load; the year list goes back to 101,6 on a year change,
+        'so the year caption keeps the width that puts it there; Add Group, not placed by the code, follows the Group list),
+        'organisation grid below
         '
         Me.PnlMain.Name = "PnlMain"
         Me.PnlMain.Dock = System.Windows.Forms.DockStyle.Fill
@@ -157,15 +159,15 @@ Partial Class FrmMDI
         Me.PnlSearch.Dock = System.Windows.Forms.DockStyle.Top
         Me.PnlSearch.Height = 36
         Me.PnlSearch.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadLabel1, Me.CmbFinYear, Me.RadLabel2, Me.CmbSearch, Me.TxtSearch, Me.RadButton1, Me.RadLabel3, Me.cmbgroup, Me.btnAddGrp})
-        Me.RadLabel1.Name = "RadLabel1" : Me.RadLabel1.Location = New System.Drawing.Point(6, 8) : Me.RadLabel1.AutoSize = True
+        Me.RadLabel1.Name = "RadLabel1" : Me.RadLabel1.Location = New System.Drawing.Point(6, 8) : Me.RadLabel1.AutoSize = False : Me.RadLabel1.Size = New System.Drawing.Size(85, 17)
         Me.CmbFinYear.Name = "CmbFinYear" : Me.CmbFinYear.Width = 100
         Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = "Search" : Me.RadLabel2.AutoSize = True
-        Me.CmbSearch.Name = "CmbSearch" : Me.CmbSearch.Width = 130
-        Me.TxtSearch.Name = "TxtSearch" : Me.TxtSearch.Width = 180
-        Me.RadButton1.Name = "RadButton1" : Me.RadButton1.Text = "Search" : Me.RadButton1.Width = 70
+        Me.CmbSearch.Name = "CmbSearch" : Me.CmbSearch.Width = 120
+        Me.TxtSearch.Name = "TxtSearch" : Me.TxtSearch.Width = 110
+        Me.RadButton1.Name = "RadButton1" : Me.RadButton1.Text = "Search" : Me.RadButton1.Width = 60
         Me.RadLabel3.Name = "RadLabel3" : Me.RadLabel3.Text = "Group" : Me.RadLabel3.AutoSize = True
-        Me.cmbgroup.Name = "cmbgroup" : Me.cmbgroup.Width = 160
-        Me.btnAddGrp.Name = "btnAddGrp" : Me.btnAddGrp.Text = "Add Group" : Me.btnAddGrp.Width = 80
+        Me.cmbgroup.Name = "cmbgroup" : Me.cmbgroup.Width = 110
+        Me.btnAddGrp.Name = "btnAddGrp" : Me.btnAddGrp.Text = "Add Group" : Me.btnAddGrp.SetBounds(754, 7, 70, 23)
         Me.PnlDgv.Name = "PnlDgv"
         Me.PnlDgv.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PnlDgv.Controls.Add(Me.DgvOrg)
