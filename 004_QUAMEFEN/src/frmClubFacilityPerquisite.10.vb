@@ -88,7 +88,7 @@ Partial Public Class frmClubFacilityPerquisite
                     Dim cb As Telerik.WinControls.UI.RadTextBox = ctrl
                     modCommon.SetControlerror(cb, ErrProv(i - 1), False)
                     ' A BlinkRate of 0 keeps the error icon steady instead of flashing.
-                    ErrProv(i - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(i - 1), 0)
                 End If
                 If ctrl.Name.Contains("txtAmoRec") Then
                     i = ctrl.Name.Replace("txtAmoRec", "")

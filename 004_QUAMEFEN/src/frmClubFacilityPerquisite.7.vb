@@ -164,7 +164,7 @@ Partial Public Class frmClubFacilityPerquisite
                         NOPNo = myControl.Name.Replace("NOP", "")
                         SetControlerror(CType(myControl, Telerik.WinControls.UI.RadTextBox), ErrProv(NOPNo - 1), False)
                         ' A blink rate of 0 keeps the error icon steady.
-                        ErrProv(NOPNo - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(NOPNo - 1), 0)
                     End If
                 End If
             Next

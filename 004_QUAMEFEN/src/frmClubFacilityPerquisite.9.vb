@@ -454,7 +454,7 @@ Partial Public Class frmClubFacilityPerquisite
                             modCommon.SetControlerror(DirectCast(rc, RadTextBox), ErrProv(CNO - 1), False)
                             ' A blink rate of zero keeps the error icon steady instead of
                             ' flashing.
-                            ErrProv(CNO - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(CNO - 1), 0)
                         End If
                     End If
                 Next

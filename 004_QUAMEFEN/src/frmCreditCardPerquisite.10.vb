@@ -529,7 +529,7 @@ Partial Public Class frmCreditCardPerquisite
                             SNO = CInt(ctl.Name.Replace("NOP", ""))
                             SetControlerror(CType(ctl, Telerik.WinControls.UI.RadTextBox), ErrProv(SNO - 1), False)
                             ' BlinkRate 0 shows the error icon without flashing.
-                            ErrProv(SNO - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(SNO - 1), 0)
 
 
                         End If

@@ -64,7 +64,7 @@ Partial Public Class frmCreditCardPerquisite
                     ' where NOP1 uses ErrProv(0) and NOP24 uses ErrProv(23).
                     SetControlerror(CType(Ctrl, RadTextBox), ErrProv(i - 1), False)
                     ' A BlinkRate of 0 keeps any remaining icon steady instead of flashing.
-                    ErrProv(i - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(i - 1), 0)
                 End If
 
                 If Ctrl.Name.Contains("txtAmoRec") Then

@@ -129,7 +129,7 @@ Partial Public Class frmCreditCardPerquisite
                         i = Ctrl.Name.Replace("NOP", "")
                         SetControlerror(CType(Ctrl, Telerik.WinControls.UI.RadTextBox), ErrProv(i - 1), False)
                         ' A BlinkRate of 0 keeps the error icon steady instead of flashing.
-                        ErrProv(i - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(i - 1), 0)
                     End If
                 End If
 

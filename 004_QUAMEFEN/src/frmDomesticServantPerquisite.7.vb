@@ -26,7 +26,7 @@ Partial Public Class frmDomesticServantPerquisite
                         Dim i As Integer = CInt(bc.Name.Replace("NOP", ""))
                         SetControlerror(CType(bc, Telerik.WinControls.UI.RadTextBox), ErrProv(i - 1), False)
                         ' A blink rate of zero keeps the error icon steady instead of flashing.
-                        ErrProv(i - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(i - 1), 0)
                     End If
                 End If
             Next

@@ -443,7 +443,7 @@ Partial Public Class frmDomesticServantPerquisite
                             Dim c As Telerik.WinControls.UI.RadTextBox = ctrl
                             SetControlerror(c, ErrProv(j - 1), False)
                             ' A BlinkRate of 0 keeps the error icon steady instead of flashing.
-                            ErrProv(j - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(j - 1), 0)
                         End If
                     End If
                 Next

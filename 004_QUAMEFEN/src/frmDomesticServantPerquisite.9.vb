@@ -24,7 +24,7 @@ Partial Public Class frmDomesticServantPerquisite
                     ctrl.Tag = "Mandatory"
                     SetControlerror(CType(ctrl, Telerik.WinControls.UI.RadTextBox), ErrProv(Cntr - 1), False)
                     ' A blink rate of 0 keeps the error icon from flashing.
-                    ErrProv(Cntr - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(Cntr - 1), 0)
 
                 End If
 

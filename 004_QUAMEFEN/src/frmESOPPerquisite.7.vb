@@ -156,7 +156,7 @@ Partial Class frmESOPPerquisite
                         Ctrl.Tag = "Mandatory"
                         k = Ctrl.Name.Replace("NOP", "")
                         SetControlerror(CType(Ctrl, Telerik.WinControls.UI.RadTextBox), ErrProv(k - 1), False)
-                        ErrProv(k - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(k - 1), 0)
                     End If
                 End If
             Next

@@ -574,7 +574,7 @@ CheckBox2.CheckStateChanged, CheckBox1.CheckStateChanged, CheckBox4.CheckStateCh
                     indx = CInt(ctrl.Name.Replace("NOP", ""))
                     ctrl.Tag = "Mandatory"
                     SetControlerror(CType(ctrl, Telerik.WinControls.UI.RadTextBox), ErrProv(indx - 1), False)
-                    ErrProv(indx - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(indx - 1), 0)
                 End If
                 If ctrl.Name.Contains("txtAmoRec") Then
                     indx = CInt(ctrl.Name.Replace("txtAmoRec", ""))

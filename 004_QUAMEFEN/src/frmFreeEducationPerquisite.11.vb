@@ -459,7 +459,7 @@ Partial Public Class frmFreeEducationPerquisite
                             ' Error providers are indexed from zero, so row 7 uses ErrProv(6).
                             modCommon.SetControlerror(CType(ctlNew, RadTextBox), ErrProv(SerialNoLocation - 1), False)
                             ' A blink rate of 0 keeps the error icon steady instead of flashing.
-                            ErrProv(SerialNoLocation - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(SerialNoLocation - 1), 0)
                         End If
                     End If
                 Next

@@ -36,7 +36,7 @@ Partial Public Class frmFreeEducationPerquisite
                     ' used, which is the slot the Shown handler registered for NOP12.
                     SetControlerror(CType(Ctrl, RadTextBox), ErrProv(counter - 1), False)
                     ' A BlinkRate of 0 stops the error icon from blinking.
-                    ErrProv(counter - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(counter - 1), 0)
                 End If
                 If Ctrl.Name.Contains("txtAmoRec") Then
                     ' txtAmoRecN pairs with txtSalaryN through the shared number. For txtAmoRec7

@@ -104,7 +104,7 @@ Partial Public Class frmFreeEducationPerquisite
                         ValueErrControlNo = CInt(c.Name.Replace("NOP", ""))
                         SetControlerror(c, ErrProv(ValueErrControlNo - 1), False)
                         ' A blink rate of 0 keeps the error icon steady instead of flashing.
-                        ErrProv(ValueErrControlNo - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(ValueErrControlNo - 1), 0)
                     End If
                 End If
             Next

@@ -61,7 +61,7 @@ Partial Public Class frmFreeTransportPerquisite
                     ctls.Tag = "Mandatory"
                     SetControlerror(CType(ctls, Telerik.WinControls.UI.RadTextBox), ErrProv(SrlNo - 1), False)
                     ' A blink rate of zero keeps the error icon steady the next time it is shown.
-                    ErrProv(SrlNo - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(SrlNo - 1), 0)
                 End If
                 If ctls.Name.Contains("txtAmoRec") Then
                     SrlNo = ctls.Name.Replace("txtAmoRec", "")

@@ -113,7 +113,7 @@ Partial Public Class frmFreeTransportPerquisite
                         i.Tag = "Mandatory"
                         intCount = i.Name.Replace("NOP", "")
                         modCommon.SetControlerror(CType(i, Telerik.WinControls.UI.RadTextBox), ErrProv(intCount - 1), False)
-                        ErrProv(intCount - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(intCount - 1), 0)
                     End If
                 End If
             Next

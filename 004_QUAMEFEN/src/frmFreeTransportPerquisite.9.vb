@@ -521,7 +521,7 @@ Partial Public Class frmFreeTransportPerquisite
                             ProvIndex = CInt(R.Name.Replace("NOP", ""))
                             modCommon.SetControlerror(CType(R, RadTextBox), ErrProv(ProvIndex - 1), False)
                             ' A blink rate of 0 keeps the error icon steady instead of flashing.
-                            ErrProv(ProvIndex - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(ProvIndex - 1), 0)
                         End If
                     End If
                 Next

@@ -157,7 +157,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
                     i = CInt(ctl.Name.Replace("NOP", ""))
                     ctl.Tag = "Mandatory"
                     modCommon.SetControlerror(CType(ctl, RadTextBox), ErrProv(i - 1), False)
-                    ErrProv(i - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(i - 1), 0)
                 End If
                 'For Loop for  Amount of Salary.........
                 If ctl.Name.Contains("txtAmoRec") Then

@@ -200,7 +200,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
                         x = obj.Name.Replace("NOP", "")
                         modCommon.SetControlerror(obj, ErrProv(x - 1), False)
                         ' A blink rate of 0 keeps the error icon steady instead of flashing.
-                        ErrProv(x - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(x - 1), 0)
                     End If
                 End If
             Next

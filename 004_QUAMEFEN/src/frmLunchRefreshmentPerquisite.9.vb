@@ -450,7 +450,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
                             numberval = CTRL.Name.Replace("NOP", "")
                             modCommon.SetControlerror(CType(CTRL, Telerik.WinControls.UI.RadTextBox), ErrProv(numberval - 1), False)
                             ' A BlinkRate of 0 keeps the error icon from blinking.
-                            ErrProv(numberval - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(numberval - 1), 0)
                         End If
                     End If
                 Next

@@ -535,7 +535,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
                     SetControlerror(CType(ctl, RadTextBox), ErrProv(Index - 1), False)
                     ' A blink rate of zero keeps the icon from flashing. It is set on each row's
                     ' provider every time errors are cleared.
-                    ErrProv(Index - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(Index - 1), 0)
                 End If
             End If
         Next

@@ -206,7 +206,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
 
                         SetControlerror(CType(ctlTxtBox, Telerik.WinControls.UI.RadTextBox), ErrProv(intCtr - 1), False)
                         ' An ErrorProvider with BlinkRate 0 shows a steady icon.
-                        ErrProv(intCtr - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(intCtr - 1), 0)
                     End If
 
                 End If

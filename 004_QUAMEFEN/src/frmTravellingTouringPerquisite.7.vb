@@ -33,7 +33,7 @@ Partial Public Class frmTravellingTouringPerquisite
                         TotalFields = CInt(ctrl.Name.Replace("NOP", ""))
                         SetControlerror(CType(ctrl, Telerik.WinControls.UI.RadTextBox), ErrProv(TotalFields - 1), False)
                         ' A BlinkRate of 0 keeps the error icon steady instead of blinking.
-                        ErrProv(TotalFields - 1).BlinkRate = 0
+                        WinFormsStandIn.SetBlinkRate(ErrProv(TotalFields - 1), 0)
                     End If
                 End If
             Next

@@ -424,7 +424,7 @@ Partial Class frmTravellingTouringPerquisite
                             ' number. For example, NOP12 gives 12 and uses ErrProv(11).
                             _Index = C.Name.Replace("NOP", "")
                             modCommon.SetControlerror(CType(C, Telerik.WinControls.UI.RadTextBox), ErrProv(_Index - 1), False)
-                            ErrProv(_Index - 1).BlinkRate = 0
+                            WinFormsStandIn.SetBlinkRate(ErrProv(_Index - 1), 0)
                         End If
                     End If
                 Next

@@ -18,7 +18,7 @@ Partial Public Class frmTravellingTouringPerquisite
                     ctl.Tag = "Mandatory"
                     SetControlerror(CType(ctl, Telerik.WinControls.UI.RadTextBox), ErrProv(i - 1), False)
                     ' A BlinkRate of 0 shows the icon steadily instead of flashing.
-                    ErrProv(i - 1).BlinkRate = 0
+                    WinFormsStandIn.SetBlinkRate(ErrProv(i - 1), 0)
                 End If
 
                 If ctl.Name.Contains("txtAmoRec") = True Then
