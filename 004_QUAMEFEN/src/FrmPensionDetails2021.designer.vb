@@ -1432,7 +1432,7 @@ Partial Class FrmPensionDetails2021
         Me.CmbIsNewResimeNoYes.TabIndex = 128
         Me.CmbIsNewResimeNoYes.ThemeName = "ValrelixETDS"
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoScroll = True
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange

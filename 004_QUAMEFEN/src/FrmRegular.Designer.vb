@@ -309,7 +309,7 @@ Partial Class FrmRegular
         '
         'FrmRegular
         '
-        Me.ClientSize = New System.Drawing.Size(1100, 680)
+        Me.ClientSize = New System.Drawing.Size(1180, 680)
         Me.Controls.Add(Me.RadDock1)
         Me.Controls.Add(Me.RadMenu2)
         Me.Controls.Add(Me.RadStatusStrip1)

@@ -72,6 +72,12 @@ Namespace Telerik.WinControls.UI
                 TextAlign = value
             End Set
         End Property
+        ' Telerik draws the caption at any button height; Mono's Button draws none when the button
+        ' is lower than a line of its font and its border (9 px), so the caption is drawn here then.
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If Height < Font.Height + 9 Then TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
+        End Sub
     End Class
 
     Partial Public Class RadButton
