@@ -228,6 +228,69 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub FollowUp34_SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
+        Dim emp As String = NewEmployee("NEHA JOSHI", "ABMPJ1357J")
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        ' The salary screen's value boxes lie inside the workspace beside its menu, without scrolling sideways.
+        Dim main = workspace.Controls.Find("PnlMain", True)(0), screen = main.RectangleToScreen(main.ClientRectangle)
+        Dim boxes = {"TxtFld1a", "CmbYesNo", "TxtFld17"}.Select(Function(n) f.Controls.Find(n, True)(0)).Select(Function(c) c.RectangleToScreen(c.ClientRectangle)).ToList
+        Dim inside = boxes.All(Function(r) screen.Left <= r.Left AndAlso r.Right <= screen.Right)
+        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
+        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        ' Each row form of the Perquisite tab, opened by its button; two keys pressed while its rows are empty.
+        Dim rows = {({"btnPerquisiteDomesticServant", "frmDomesticServantPerquisite"}), ({"btnPerquisiteEducation", "frmFreeEducationPerquisite"}), ({"btnPerquisiteMovableAsset", "frmMovableAssetSoldByEmployerPerquisite"}),
+                    ({"btnPerquisiteFreeTransport", "frmFreeTransportPerquisite"}), ({"btnPerquisiteLunchRefreshment", "frmLunchRefreshmentPerquisite"}), ({"btnPerquisiteTravelTourAccomodation", "frmTravellingTouringPerquisite"}),
+                    ({"btnPerquisiteClubFacility", "frmClubFacilityPerquisite"}), ({"btnPerquisiteEsop", "frmESOPPerquisite"}), ({"btnPerquisiteCreditCard", "frmCreditCardPerquisite"})}
+        Dim opened As Integer = 0, pressed As Integer = 0, ticks As Integer = 0, failed As New List(Of String), done As Boolean = False
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                ticks += 1
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible OrElse Not d.Modal Then Continue For
+                    If ticks > 600 Then
+                        d.DialogResult = DialogResult.Cancel : d.Close()
+                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
+                        If opened = pressed AndAlso opened < rows.Length AndAlso d.Controls.Find(rows(Math.Min(opened, rows.Length - 1))(0), True)(0).Visible AndAlso Application.OpenForms.Cast(Of Form).Count(Function(o) o.Modal AndAlso o.Visible) = 1 Then
+                            opened += 1
+                            Dim b = CType(d.Controls.Find(rows(opened - 1)(0), True)(0), Button)
+                            d.BeginInvoke(New Action(Sub() b.PerformClick()))
+                        ElseIf pressed = rows.Length AndAlso Not done AndAlso Application.OpenForms.Cast(Of Form).Count(Function(o) o.Modal AndAlso o.Visible) = 1 Then
+                            done = True : d.BeginInvoke(New Action(Sub() CType(d.Controls.Find("PerquisiteCancelBtn", True)(0), Button).PerformClick()))
+                        End If
+                    ElseIf opened > pressed AndAlso d.GetType().Name = rows(opened - 1)(1) Then
+                        If CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) Is Nothing Then Continue For
+                        pressed += 1
+                        Try
+                            For k As Integer = 1 To 2
+                                d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.D1)})
+                            Next
+                        Catch ex As Exception
+                            failed.Add(d.GetType().Name & ": " & ex.GetBaseException().Message)
+                        End Try
+                        d.BeginInvoke(New Action(Sub() d.Close()))
+                    ElseIf d IsNot f AndAlso Not rows.Any(Function(r) r(1) = d.GetType().Name) Then
+                        d.DialogResult = DialogResult.Yes
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
+        watcher.Stop() : watcher.Dispose()
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That(inside, [Is].True, screen.ToString & " " & String.Join(" ", boxes))
+        Assert.That(failed, [Is].Empty)
+        Assert.That(pressed, [Is].EqualTo(rows.Length))
+    End Sub
+
+    <Test>
     Public Sub Job35_EditShowsTheStandardDeductionAndTaxableSalaryOfTheAmountsHeld()
         Dim emp As String = NewEmployee("MEERA IYER", "ABMPI5678M")
         ' As the sub-forms leave it: 17(1) raised to 13,27,000, the standard deduction and taxable salary of the first save of 1.
