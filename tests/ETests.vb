@@ -258,7 +258,7 @@ Public Class ETests
                     If ticks > 600 Then
                         d.DialogResult = DialogResult.Cancel : d.Close()
                     ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
-                        If opened = pressed AndAlso opened < rows.Length AndAlso d.Controls.Find(rows(Math.Min(opened, rows.Length - 1))(0), True)(0).Visible AndAlso Application.OpenForms.Cast(Of Form).Count(Function(o) o.Modal AndAlso o.Visible) = 1 Then
+                        If opened = pressed AndAlso opened < rows.Length AndAlso d.Controls.Find(rows(opened)(0), True)(0).Visible AndAlso Application.OpenForms.Cast(Of Form).Count(Function(o) o.Modal AndAlso o.Visible) = 1 Then
                             opened += 1
                             Dim b = CType(d.Controls.Find(rows(opened - 1)(0), True)(0), Button)
                             d.BeginInvoke(New Action(Sub() b.PerformClick()))
