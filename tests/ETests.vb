@@ -228,7 +228,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub FollowUp34_SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
+    Public Sub Job35_SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
         Dim emp As String = NewEmployee("NEHA JOSHI", "ABMPJ1357J")
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
