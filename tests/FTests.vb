@@ -253,7 +253,24 @@ Public Class FTests
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
         Assert.That(Convert.ToString(CType(Member(summary, "DGV"), DataGridView).Item(3, 6).Value), [Is].EqualTo("Yes"))
-        ' Proceeding writes the file and runs NSDL's FVU, a Java program not had here.
+        ' OK: the acknowledgement dialog shows the file's receipt numbers; the consolidated file is picked
+        ' and OK pressed, no CSI file is chosen, and the file is written and checked by the FVU stand-in.
+        Dim cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No,
+                                  work:=Function(f As Form)
+                                            If f.Name <> "FrmAcknowledgementNo" Then IO.File.AppendAllText("/tmp/h36/dbg.txt", f.GetType().Name & ": " & Convert.ToString(f.GetType().GetField("msgbox_text", BF)?.GetValue(f)) & vbLf) 'DBG
+                                            If f.Name <> "FrmAcknowledgementNo" Then Return False
+                                            f.Controls.Find("txtFilePath", True)(0).Text = IO.Path.Combine(IO.Path.GetTempPath(), "PNEC66661A.tds")
+                                            ' Clicked after this tick, so that the watcher answers the dialogs it opens.
+                                            f.BeginInvoke(New MethodInvoker(Sub() CType(Member(f, "Button1"), Object).PerformClick()))
+                                            Return True
+                                        End Function)
+        Environment.CurrentDirectory = cwd
+        Dim shown As Form = DefaultForm("FrmFileShow")
+        Assert.That(shown.Visible, [Is].True, String.Join(" | ", seen))
+        Assert.That(CType(Member(shown, "LblValidIndicator"), Control).Text, [Is].EqualTo("Valid File Generated"))
+        shown.Close()
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
