@@ -164,6 +164,7 @@ Public Class FTests
     ' ReturnType's correction branch has Dialog2 check the chosen file against it and opens frmRevisedM.
     Private Function OpenCorrection(tan As String, name As String) As Form
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
+        ClsDLDataManager.gCurrentFinyear = 2026 ' as FrmMDI sets it with the year
         Dim file As String = ConsoFile(tan, name)
         Dim import As Form = DefaultForm("FrmFVUImport")
         Dialogs.Answer(Sub()
@@ -259,7 +260,6 @@ Public Class FTests
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No,
                                   work:=Function(f As Form)
-                                            If f.Name <> "FrmAcknowledgementNo" Then IO.File.AppendAllText("/tmp/h36/dbg.txt", f.GetType().Name & ": " & Convert.ToString(f.GetType().GetField("msgbox_text", BF)?.GetValue(f)) & vbLf) 'DBG
                                             If f.Name <> "FrmAcknowledgementNo" Then Return False
                                             f.Controls.Find("txtFilePath", True)(0).Text = IO.Path.Combine(IO.Path.GetTempPath(), "PNEC66661A.tds")
                                             ' Clicked after this tick, so that the watcher answers the dialogs it opens.
