@@ -164,7 +164,8 @@ Public Class FTests
     ' ReturnType's correction branch has Dialog2 check the chosen file against it and opens frmRevisedM.
     Private Function OpenCorrection(tan As String, name As String) As Form
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q")
-        ClsDLDataManager.gCurrentFinyear = 2026 ' as FrmMDI sets it with the year
+        ClsDLDataManager.gCurrentFinyear = 2026 ' as FrmMDI sets it with the year, and ReturnType's OK the version
+        Program.GetType("QUAMEFEN.GlobalRevisedFunction").GetField("VersionRevised", BF).SetValue(Nothing, "3.4")
         Dim file As String = ConsoFile(tan, name)
         Dim import As Form = DefaultForm("FrmFVUImport")
         Dialogs.Answer(Sub()
