@@ -255,8 +255,9 @@ Public Class FTests
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
         Assert.That(Convert.ToString(CType(Member(summary, "DGV"), DataGridView).Item(3, 6).Value), [Is].EqualTo("Yes"))
-        ' OK: the acknowledgement dialog shows the file's receipt numbers; the consolidated file is picked
-        ' and OK pressed, no CSI file is chosen, and the file is written and checked by the FVU stand-in.
+        ' OK: the acknowledgement dialog shows the file's receipt numbers; the consolidated file is put in its
+        ' box (Dialog2's OK, which OpenCorrection skips, fills it) and OK pressed, no CSI file is chosen, and
+        ' the file is written and checked by the FVU stand-in.
         Dim cwd As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No,
