@@ -165,6 +165,8 @@ Public Class FTests
     ' ReturnType's correction branch has Dialog2 check the chosen file against it and opens frmRevisedM.
     Private Function OpenCorrection(tan As String, name As String, Optional form As String = "26Q") As Form
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", form)
+        ClsDLDataManager.gCurrentFinyear = 2026 ' as FrmMDI sets it with the year, and ReturnType's OK the version
+        Program.GetType("QUAMEFEN.GlobalRevisedFunction").GetField("VersionRevised", BF).SetValue(Nothing, "3.4")
         Dim file As String = If(form = "24Q", ConsoFile(tan, name, "138", "92B"), ConsoFile(tan, name))
         Dim import As Form = DefaultForm("FrmFVUImport")
         Dialogs.Answer(Sub()
@@ -254,7 +256,24 @@ Public Class FTests
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
         Assert.That(Convert.ToString(CType(Member(summary, "DGV"), DataGridView).Item(3, 6).Value), [Is].EqualTo("Yes"))
-        ' Proceeding writes the file and runs NSDL's FVU, a Java program not had here.
+        ' OK: the acknowledgement dialog shows the file's receipt numbers; the consolidated file is put in its
+        ' box (Dialog2's OK, which OpenCorrection skips, fills it) and OK pressed, no CSI file is chosen, and
+        ' the file is written and checked by the FVU stand-in.
+        Dim cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No,
+                                  work:=Function(f As Form)
+                                            If f.Name <> "FrmAcknowledgementNo" Then Return False
+                                            f.Controls.Find("txtFilePath", True)(0).Text = IO.Path.Combine(IO.Path.GetTempPath(), "PNEC66661A.tds")
+                                            ' Clicked after this tick, so that the watcher answers the dialogs it opens.
+                                            f.BeginInvoke(New MethodInvoker(Sub() CType(Member(f, "Button1"), Object).PerformClick()))
+                                            Return True
+                                        End Function)
+        Environment.CurrentDirectory = cwd
+        Dim shown As Form = DefaultForm("FrmFileShow")
+        Assert.That(shown.Visible, [Is].True, String.Join(" | ", seen))
+        Assert.That(CType(Member(shown, "LblValidIndicator"), Control).Text, [Is].EqualTo("Valid File Generated"))
+        shown.Close()
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
@@ -280,7 +299,6 @@ Public Class FTests
     ' a salary saved ('A'); a salary listed is opened (double-click), corrected and updated.
     <Test>
     Public Sub Job63_SalaryAddedAndCorrectedInC4()
-        ClsDLDataManager.gCurrentFinyear = 2026 ' as the main window's year list sets it
         Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO", "24Q")
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
         Dim list As Form = DefaultForm("ShowDeductee")
