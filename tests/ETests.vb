@@ -244,7 +244,7 @@ Public Class ETests
         Dim inside = boxes.All(Function(r) screen.Left <= r.Left AndAlso r.Right <= screen.Right)
         f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
         Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
-        ' Each row form of the Perquisite tab, opened by its button; two keys pressed while its rows are empty.
+        ' Each row form of the Perquisite tab, opened by its button: its first row lies inside its row panel; two keys pressed while its rows are empty.
         Dim rows = {({"btnPerquisiteDomesticServant", "frmDomesticServantPerquisite"}), ({"btnPerquisiteEducation", "frmFreeEducationPerquisite"}), ({"btnPerquisiteMovableAsset", "frmMovableAssetSoldByEmployerPerquisite"}),
                     ({"btnPerquisiteFreeTransport", "frmFreeTransportPerquisite"}), ({"btnPerquisiteLunchRefreshment", "frmLunchRefreshmentPerquisite"}), ({"btnPerquisiteTravelTourAccomodation", "frmTravellingTouringPerquisite"}),
                     ({"btnPerquisiteClubFacility", "frmClubFacilityPerquisite"}), ({"btnPerquisiteEsop", "frmESOPPerquisite"}), ({"btnPerquisiteCreditCard", "frmCreditCardPerquisite"})}
@@ -268,6 +268,8 @@ Public Class ETests
                     ElseIf opened > pressed AndAlso d.GetType().Name = rows(opened - 1)(1) Then
                         If CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) Is Nothing Then Continue For
                         pressed += 1
+                        Dim p = d.Controls.Find("Panel2", True)(0)
+                        If p.Controls.Cast(Of Control).Any(Function(c) c.Visible AndAlso c.Top < 27 AndAlso (c.Bottom > p.ClientSize.Height OrElse c.Right > p.ClientSize.Width)) Then failed.Add(d.GetType().Name & ": first row outside its panel")
                         Try
                             For k As Integer = 1 To 2
                                 d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.D1)})

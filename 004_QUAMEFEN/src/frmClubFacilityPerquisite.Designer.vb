@@ -3103,7 +3103,7 @@ Partial Class frmClubFacilityPerquisite
         'frmClubFacilityPerquisite
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
         Me.ClientSize = New System.Drawing.Size(888, 480)
         Me.Controls.Add(Me.Panel1)

@@ -505,7 +505,7 @@ Partial Class frmLunchRefreshmentPerquisite
         'frmLunchRefreshmentPerquisite
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
         Me.ClientSize = New System.Drawing.Size(765, 429)
         Me.Controls.Add(Me.Panel1)

@@ -161,7 +161,7 @@ Partial Class frmMovableAssetSoldByEmployerPerquisite
         'frmMovableAssetSoldByEmployerPerquisite
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
         Me.ClientSize = New System.Drawing.Size(1064, 483)
         Me.Controls.Add(Me.Panel1)

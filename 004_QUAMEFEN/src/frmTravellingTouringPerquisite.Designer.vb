@@ -2731,7 +2731,7 @@ Partial Class frmTravellingTouringPerquisite
         'frmTravellingTouringPerquisite
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
         Me.ClientSize = New System.Drawing.Size(759, 480)
         Me.Controls.Add(Me.Panel1)
