@@ -268,8 +268,8 @@ Public Class ETests
                     ElseIf opened > pressed AndAlso d.GetType().Name = rows(opened - 1)(1) Then
                         If CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) Is Nothing Then Continue For
                         pressed += 1
-                        Dim p = d.Controls.Find("Panel2", True)(0)
-                        If p.Controls.Cast(Of Control).Any(Function(c) c.Visible AndAlso c.Top < 27 AndAlso (c.Bottom > p.ClientSize.Height OrElse c.Right > p.ClientSize.Width)) Then failed.Add(d.GetType().Name & ": first row outside its panel")
+                        Dim p = d.Controls.Find("Panel2", True)(0), seen = Rectangle.Intersect(p.RectangleToScreen(p.ClientRectangle), d.RectangleToScreen(d.ClientRectangle))
+                        If p.Controls.Cast(Of Control).Any(Function(c) c.Visible AndAlso c.Top < 27 AndAlso Not seen.Contains(c.RectangleToScreen(c.ClientRectangle))) Then failed.Add(d.GetType().Name & ": first row outside its panel")
                         Try
                             For k As Integer = 1 To 2
                                 d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.D1)})

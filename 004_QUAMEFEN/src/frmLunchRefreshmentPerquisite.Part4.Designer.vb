@@ -170,6 +170,7 @@ Partial Class frmLunchRefreshmentPerquisite
         'AddNewRowLabel
         '
         Me.AddNewRowLabel.AutoSize = True
+        Me.AddNewRowLabel.Location = New System.Drawing.Point(9, 72)
         Me.AddNewRowLabel.Name = "AddNewRowLabel"
         Me.AddNewRowLabel.Size = New System.Drawing.Size(65, 13)
         Me.AddNewRowLabel.TabIndex = 169
@@ -277,6 +278,7 @@ Partial Class frmLunchRefreshmentPerquisite
         Me.txtTaxablePerquisiteTotal.Enabled = False
         Me.txtTaxablePerquisiteTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtTaxablePerquisiteTotal.MaxLength = 15
+        Me.txtTaxablePerquisiteTotal.Location = New System.Drawing.Point(621, 77)
         Me.txtTaxablePerquisiteTotal.Name = "txtTaxablePerquisiteTotal"
         Me.txtTaxablePerquisiteTotal.Size = New System.Drawing.Size(107, 20)
         Me.txtTaxablePerquisiteTotal.TabIndex = 172
@@ -287,6 +289,7 @@ Partial Class frmLunchRefreshmentPerquisite
         '
         Me.totalLabel.AutoSize = True
         Me.totalLabel.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.totalLabel.Location = New System.Drawing.Point(317, 80)
         Me.totalLabel.Name = "totalLabel"
         Me.totalLabel.Size = New System.Drawing.Size(34, 15)
         Me.totalLabel.TabIndex = 331
@@ -298,6 +301,7 @@ Partial Class frmLunchRefreshmentPerquisite
         Me.txtAmoRecTotal.Enabled = False
         Me.txtAmoRecTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtAmoRecTotal.MaxLength = 15
+        Me.txtAmoRecTotal.Location = New System.Drawing.Point(497, 77)
         Me.txtAmoRecTotal.Name = "txtAmoRecTotal"
         Me.txtAmoRecTotal.Size = New System.Drawing.Size(107, 20)
         Me.txtAmoRecTotal.TabIndex = 171
@@ -310,6 +314,7 @@ Partial Class frmLunchRefreshmentPerquisite
         Me.txtSalaryTotal.Enabled = False
         Me.txtSalaryTotal.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtSalaryTotal.MaxLength = 15
+        Me.txtSalaryTotal.Location = New System.Drawing.Point(371, 77)
         Me.txtSalaryTotal.Name = "txtSalaryTotal"
         Me.txtSalaryTotal.Size = New System.Drawing.Size(107, 20)
         Me.txtSalaryTotal.TabIndex = 170
@@ -507,7 +512,7 @@ Partial Class frmLunchRefreshmentPerquisite
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
-        Me.ClientSize = New System.Drawing.Size(765, 429)
+        Me.ClientSize = New System.Drawing.Size(870, 480)
         Me.Controls.Add(Me.Panel1)
         Me.KeyPreview = True
         Me.Name = "frmLunchRefreshmentPerquisite"
