@@ -297,6 +297,7 @@ Public Class FTests
                                                                           f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing)
                                                                       End If
                                                                       c("TxtFld1a").Text = salary
+                                                                      c("TxtFld388A").Text = "100" ' other tax at source (388A): 387 stays the employee's deducted tax
                                                                       f.BeginInvoke(New MethodInvoker(Sub() Dialogs.Answer(Sub() c("Button1").PerformClick())))
                                                                       Return True
                                                                   End Function
@@ -307,8 +308,8 @@ Public Class FTests
         Dialogs.Answer(Sub() list.GetType().GetMethod("DgvEmpSalary_CellDoubleClick", BF).Invoke(list, New Object() {grid, New Telerik.WinControls.UI.GridViewCellEventArgs(grid.CurrentRow, grid.Columns(0), Nothing)}), work:=fill("", "450000"))
         Assert.That(shown, [Is].EqualTo({"|Save", "|Save", "LATA SINGH|Update"}))
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
-        Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
-        Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2))), [Is].EqualTo("LATA SINGH:450000:A RAMESH KUMAR:600000:A"))
+        Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag, S.fld16 from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
+        Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2) & ":" & CDbl(r(3)))), [Is].EqualTo("LATA SINGH:450000:A:500 RAMESH KUMAR:600000:A:1000"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
