@@ -12,7 +12,12 @@ mkdir -p bin/runner && cp -ru "$(dirname "$runner")"/. bin/runner/ && runner="bi
 mkdir -p "$HOME/Desktop"
 export MONO_IOMAP=all
 out="$(mktemp)"
-xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
+# The program finds and ends its helper by the process name GetCsiApp (KillGetCSIapp, Timer2_Tick of the TAN check), which
+# reaches every such process of the user: runs of other checkouts at the same time killed this run's helper, and the
+# form waiting on it closed. Each run gets its own process list (PID namespace with its own /proc) where unshare can
+# (under bash: xvfb-run as the namespace's first process never hears Xvfb is ready).
+pidns=(); unshare --pid --fork --mount-proc true 2>/dev/null && pidns=(unshare --pid --fork --mount-proc bash -c '"$@"; exit $?' bash)
+"${pidns[@]}" xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
 rc=${PIPESTATUS[0]}
 line="$(grep -m1 "Test Count:" "$out")"
 passed="$(sed -E 's/.*Passed: ([0-9]+).*/\1/' <<<"$line")"
