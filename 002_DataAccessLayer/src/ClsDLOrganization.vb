@@ -1860,7 +1860,7 @@ SERIES:     dt = DSOrg.Tables(4)
             If Statename = "CHATTISHGARH" Then
                 Statename = "CHHATISHGARH"
             End If
-            StateID = ClsDLDataManager.GetScalarValue("select Order1 from getStateOrder where Text='" & SqlLiteral(Statename) & "'")
+            StateID = ClsDLDataManager.GetScalarValue("select SysCode from getStateOrder where Text='" & SqlLiteral(Statename) & "'")
             Return StateID
         Else
             Return 0

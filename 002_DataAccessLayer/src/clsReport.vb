@@ -198,7 +198,7 @@ Public Class clsReport
     Public Function getAuthorzedPersonDetail(ByVal orgid As String) As DataTable
         Dim dt As New DataTable
         qs = "SELECT PRID , NameSignatory as [Name of signatory], ResponPerson as [Person responsible for deducting tax], PRDesignation as Designation, PRFatherName as  [Father's Name], PRFlatNo as [Flat No], PRPremises as Premises, PRRoad as Road, PRArea as Area, PRCity as City, text as State, PRPin as PIN, PRStdCOde + ' - ' + PRPhone AS [Phone no], '' AS [Fax No], PREmail as EMail, PRRemarks as Remarks "
-        qs = qs & "FROM OrgAuthorisedPersons left outer join pickcode on pickcode.Order1=OrgAuthorisedPersons.prstate and pickcode=4 "
+        qs = qs & "FROM OrgAuthorisedPersons left outer join pickcode on pickcode.SysCode=OrgAuthorisedPersons.prstate and pickcode=4 "
         qs = qs & "where orgid ='" & orgid & "'"
         dt = ClsDLDataManager.getTable(qs, True)
         Return dt

@@ -49,7 +49,7 @@ Partial Class FrmActiveDeductee
         Me.CommandBarStripElement2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CommandBarButton2})
         Me.CommandBarRowElement1.Strips.AddRange(Me.CommandBarStripElement1, Me.CommandBarStripElement2)
         Me.RadCommandBar1.Rows.AddRange(Me.CommandBarRowElement1, Me.CommandBarRowElement2, Me.CommandBarRowElement3, Me.CommandBarRowElement4)
-        Me.CmbActive.Items.AddRange(New String() {"All Deductees", "Inactive Deductees", "Active Deductees"})
+        Me.CmbActive.Items.AddRange(New String() {"All Deductees", "Active Deductees", "Inactive Deductees"})
         Me.cmbsearch.Items.AddRange(New String() {"All", "Deductee Code", "Deductee Name", "PAN"})
         Me.RadLabel2.SetBounds(6, 8, 40, 18)
         Me.CmbActive.SetBounds(50, 5, 150, 22)

@@ -56,7 +56,7 @@ Partial Public Class FrmDeducteeMaster
                     Dim s15 As New String("")
                     ' A DBNull state becomes "" and CInt("") throws, so the Catch selects the
                     ' first state. A null scalar becomes "" through the & "".
-                    s15 = ClsDLDataManager.GetScalarValue("select text from pickcode where pickcode = 4 And Order1 = " & CInt(IIf(IsDBNull(objDeductee.D_State), "", objDeductee.D_State))) & ""
+                    s15 = ClsDLDataManager.GetScalarValue("select text from pickcode where pickcode = 4 And SysCode = " & CInt(IIf(IsDBNull(objDeductee.D_State), "", objDeductee.D_State))) & ""
                     CmbState.Text = s15
                     SameState = CmbState.SelectedText
                 Catch ex As Exception

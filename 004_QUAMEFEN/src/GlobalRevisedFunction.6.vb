@@ -184,12 +184,12 @@ Partial Module GlobalRevisedFunction
     End Sub
 
     ''' <summary>
-    ''' Reads the Text of the PickCode row in group 4 whose Order1 equals SysCode.
+    ''' Reads the Text of the PickCode row in group 4 whose SysCode equals SysCode.
     ''' </summary>
     Public Function GetStateName(ByVal SysCode As Integer) As String
         Dim Qry As String
         Dim Str As String
-        Qry = "Select Text from PickCode where Pickcode=4 and Order1=" & SysCode & " "
+        Qry = "Select Text from PickCode where Pickcode=4 and SysCode=" & SysCode & " "
 
         Str = ClsDLDataManager.GetScalarValue(Qry)
         Return Str
@@ -222,7 +222,7 @@ Partial Module GlobalRevisedFunction
         Dim Qry As String
         Dim intValue As Integer
         StateName = Replace(StateName, "'", "''")
-        Qry = "Select Order1 from PickCode where Pickcode=4 and Text='" & StateName & "' "
+        Qry = "Select SysCode from PickCode where Pickcode=4 and Text='" & StateName & "' "
 
         intValue = ClsDLDataManager.GetScalarValue(Qry)
         Return intValue

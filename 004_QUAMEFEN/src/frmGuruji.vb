@@ -279,7 +279,7 @@ Public Class frmGuruji
             Dim RowID As String = Guid.NewGuid.ToString
 
             Dim CodeID As String = Guid.NewGuid.ToString
-            executequery("INSERT INTO PickCode ([PickItemID], [PickID], [PickCode], [Text], [Order1], [SysCode]) Values('" & RowID & "', '" & CodeID & "', 4, 'TELANGANA', 36, 155)", True)
+            executequery("INSERT INTO PickCode ([PickItemID], [PickID], [PickCode], [Text], [Order1], [SysCode]) Values('" & RowID & "', '" & CodeID & "', 4, 'TELANGANA', 35, 155)", True)
         End If
 
         If Val(GetScalarValue("Select COUNT(*) From PickCode Where [Text] = 'LADAKH' AND [PickCode] = 4")) > 0 Then
@@ -287,12 +287,13 @@ Public Class frmGuruji
             Dim RowID As String = Guid.NewGuid.ToString
 
             Dim CodeID As String = "B471188E-6D74-4864-AB4E-E5BA52B46644"
-            executequery("INSERT INTO PickCode ([PickItemID], [PickID], [PickCode], [Text], [Order1], [SysCode]) Values('" & RowID & "','" & CodeID & "' , 4, 'LADAKH', 37, 157)", True)
+            executequery("INSERT INTO PickCode ([PickItemID], [PickID], [PickCode], [Text], [Order1], [SysCode]) Values('" & RowID & "','" & CodeID & "' , 4, 'LADAKH', 36, 157)", True)
         End If
-        executequery("UPDATE PickCode SET PickCode.Order1 = 38 Where PickCode.[PickCode] = 4 AND PickCode.[Text] = 'FOREIGN COUNTRY' AND PickCode.SysCode = 1", True)
+        executequery("UPDATE PickCode SET PickCode.Order1 = 37 Where PickCode.[PickCode] = 4 AND PickCode.[Text] = 'FOREIGN COUNTRY' AND PickCode.SysCode = 1", True)
         ' Rewrites any TELANGANA row, including one just inserted with 155, to SysCode 156. The
-        ' three updates below then move stored references from 155 to 156.
-        executequery("UPDATE PickCode SET [Order1] = 36, [PickID] = 'B471188E-6D74-4864-AB4E-E5BA52B46644', [SysCode] = 156 Where [PickCode] = 4 AND [Text] = 'TELANGANA'", True)
+        ' three updates below then move stored references from 155 to 156. Order1 is the position
+        ' in GenricClass State's list (TELANGANA 35, LADAKH 36, FOREIGN COUNTRY 37).
+        executequery("UPDATE PickCode SET [Order1] = 35, [PickID] = 'B471188E-6D74-4864-AB4E-E5BA52B46644', [SysCode] = 156 Where [PickCode] = 4 AND [Text] = 'TELANGANA'", True)
         executequery("UPDATE PickCode SET [Text] = 'UNITED MEXICAN STATES' Where [Order1] = 160 AND [PickCode] = 29 AND [Text] = 'MEXICO'", True)
         executequery("UPDATE PickCode SET [Text] = 'DADRA & NAGAR HAVELI AND DAMAN & DIU' Where [PickCode] = 4 AND [Text] = 'DADRA AND NAGAR HAVELI'", True)
         executequery("UPDATE OrganizationMaster SET [State] = 156 Where [State] = 155", True)

@@ -5,15 +5,16 @@ Imports DataAccessLayer
 ''' statement (rows RecordFlag 'O' imported from the consolidated file, or the corrected 'U' copy once
 ''' saved) and saves the edited values as the 'U' copy of OrganizationMasterRevised, OrgTDSDetailRevised
 ''' and OrgAuthorisedPersonsRevised, which generatefilenew prefers for the batch header. Written from
-''' its callers (frmRevisedM step C1) and the tables generatefilenew reads.
+''' its callers (frmRevisedM step C1) and the tables generatefilenew reads. States are shown and typed by
+''' name and kept as their SysCode (PickCode group 4), the value the .tds import stores.
 ''' </summary>
 Public Class frmOrgInfo
 
     Private Shared ReadOnly Tables() As String = {"OrganizationMasterRevised", "OrgTDSDetailRevised", "OrgAuthorisedPersonsRevised"}
     Private Shared ReadOnly Fields()() As String = {
-        New String() {"OrgName", "FlatNo", "Premises", "PostOffice", "Area", "City", "Pincode", "EmailId", "Gstinno"},
+        New String() {"OrgName", "FlatNo", "Premises", "PostOffice", "Area", "City", "State", "Pincode", "EmailId", "Gstinno"},
         New String() {"Pan", "STDCode", "PhNo", "AltEmailId"},
-        New String() {"NameSignatory", "PRDesignation", "PRFlatNo", "PRPremises", "PRRoad", "PRArea", "PRCity", "PRPin", "PREmail", "PRStdCOde", "PRPhone", "prmobileno", "PRPan"}}
+        New String() {"NameSignatory", "PRDesignation", "PRFlatNo", "PRPremises", "PRRoad", "PRArea", "PRCity", "PRState", "PRPin", "PREmail", "PRStdCOde", "PRPhone", "prmobileno", "PRPan"}}
     Private Saved(2) As DataTable
 
     Private Function ConnStr() As String
@@ -44,7 +45,10 @@ Public Class frmOrgInfo
             If Saved(t).Rows.Count = 0 Then Saved(t) = LoadRows(Tables(t), "O")
             If Saved(t).Rows.Count = 0 Then Continue For
             For Each f In Fields(t)
-                If Saved(t).Columns.Contains(f) Then view.Rows.Add(Tables(t), f, Convert.ToString(Saved(t).Rows(0)(f)))
+                If Not Saved(t).Columns.Contains(f) Then Continue For
+                Dim value As String = Convert.ToString(Saved(t).Rows(0)(f))
+                If f.EndsWith("State") Then value = GlobalRevisedFunction.GetStateName(CInt(Val(value)))
+                view.Rows.Add(Tables(t), f, value)
             Next
         Next
         DGOrgInfo.DataSource = view
@@ -84,6 +88,13 @@ Public Class frmOrgInfo
                     For Each v As DataRow In view.Select("Table = '" & Tables(t) & "'")
                         Dim col = Saved(t).Columns(CStr(v("Field")))
                         Dim s As String = Convert.ToString(v("Value")).Trim
+                        If s.Length > 0 AndAlso col.ColumnName.EndsWith("State") Then
+                            Using q As New Global.SqlCommand("SELECT SysCode FROM getStateOrder WHERE [Text] = @Text", cn, tr)
+                                q.Parameters.AddWithValue("@Text", s)
+                                s = Convert.ToString(q.ExecuteScalar())
+                            End Using
+                            If s.Length = 0 Then Throw New ArgumentException("Not a state of the list: " & Convert.ToString(v("Value")))
+                        End If
                         If s.Length = 0 AndAlso col.DataType IsNot GetType(String) Then row(col) = DBNull.Value Else row(col) = Convert.ChangeType(s, col.DataType)
                     Next
                     row("RecordFlag") = "U"

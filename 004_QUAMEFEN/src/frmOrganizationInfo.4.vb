@@ -143,7 +143,7 @@ Re:             For I1 = 0 To dgvBankDetails.RowCount - 1
 
                         ' A DBNull state turns into CInt(""), which throws. The outer Catch then
                         ' ends the whole load, leaving the later rows and grids unfilled.
-                        dgvAuthorised.Rows(I6).Cells(11).Value = Convert.ToString(ClsDLDataManager.GetScalarValue("select text from pickcode where pickcode = 4 and Order1 = " & CInt(IIf(IsDBNull(objOrg.PRState(I6)), "", objOrg.PRState(I6)))))
+                        dgvAuthorised.Rows(I6).Cells(11).Value = Convert.ToString(ClsDLDataManager.GetScalarValue("select text from pickcode where pickcode = 4 and SysCode = " & CInt(IIf(IsDBNull(objOrg.PRState(I6)), "", objOrg.PRState(I6)))))
                         dgvAuthorised.Rows(I6).Cells(12).Value = IIf(IsDBNull(objOrg.PRPin(I6)), "", objOrg.PRPin(I6))
                         dgvAuthorised.Rows(I6).Cells(13).Value = IIf(IsDBNull(objOrg.PRFatherName(I6)), "", objOrg.PRFatherName(I6))
                         dgvAuthorised.Rows(I6).Cells(14).Value = IIf(IsDBNull(objOrg.PRStdCOde(I6)), "", objOrg.PRStdCOde(I6))

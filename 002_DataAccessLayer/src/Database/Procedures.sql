@@ -40,7 +40,8 @@ GO
 CREATE VIEW getStateOrder
 AS
 -- States (PickCode group 4): SysCode is what DeducteeMaster/OrganizationMaster.State hold,
--- Order1 is the state code of the return file and the position in the state lists.
+-- Order1 is the position in the state lists (GenricClass State); the return file's code is
+-- GenricClass StateRevised.getstatecode(SysCode).
 SELECT SysCode, [Text], Order1
 FROM PickCode
 WHERE PickCode = 4
