@@ -37,7 +37,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job16_StatesBeforeAndAfterTheEighthAreKeptOnReopenAndOnAnEditOfThePin()
+    Public Sub Job16_StatesAreKeptOnReopenAfterTheImportScreenAndOnAnEditOfThePin()
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'STATE TEST', 0)", False)
         ProgramSetting("gCurrentOrgID") = org
@@ -49,7 +49,10 @@ Public Class BTests
                        Return f
                    End Function
         Dim state = Function(pan As String) ClsDLDataManager.GetScalarValue("select p.Text from DeducteeMaster d inner join PickCode p on p.PickCode = 4 and p.SysCode = d.State where d.OrgId = '" & org & "' and d.PAN = '" & pan & "'")
-        For Each d In {({"ANIL ROY", "ABCPR1111A", "ANDAMAN AND NICOBAR ISLANDS"}), ({"LATA KULKARNI", "AAKPL7777Q", "MAHARASHTRA"})}
+        ' The recipient import screen was opened once: its load rewrites the state rows (frmGuruji.UpdateStatesList).
+        Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = New DataSet, .sImpType = "Others"}
+        Dialogs.Answer(Sub() import.Show()) : import.Close()
+        For Each d In {({"ANIL ROY", "ABCPR1111A", "ANDAMAN AND NICOBAR ISLANDS"}), ({"LATA KULKARNI", "AAKPL7777Q", "MAHARASHTRA"}), ({"RAVI REDDY", "ABCPR2222B", "TELANGANA"})}
             Dim f As Form = open("")
             For Each field In {({"txtName", d(0)}), ({"TextBoxPANNo", d(1)}), ({"txt_Town_City_Dist", "PUNE"}), ({"TextBoxPIN", "411001"}), ({"CmbState", d(2)})}
                 f.Controls.Find(field(0), True)(0).Text = field(1)

@@ -225,13 +225,14 @@ Public Class FTests
         Return seen
     End Function
 
-    ' C1 (job 60): the deductor's e-mail is corrected in frmOrgInfo and saved as the 'U' copy.
-    Private Sub CorrectDeductorEmail(revised As Form, email As String)
+    ' C1 (job 60): the deductor's e-mail (and state, by name) is corrected in frmOrgInfo and saved as the 'U' copy.
+    Private Sub CorrectDeductorEmail(revised As Form, email As String, Optional state As String = Nothing)
         CType(Member(revised, "RadToggleButton1"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
         Dim org As Form = DefaultForm("frmOrgInfo")
         CType(Member(org, "btnModify"), Object).PerformClick()
         Dim view As DataTable = CType(CType(Member(org, "DGOrgInfo"), Object).DataSource, DataTable)
         view.Select("Field = 'EmailId'")(0)("Value") = email
+        If state IsNot Nothing Then view.Select("Field = 'State'")(0)("Value") = state
         Dialogs.Answer(Sub() CType(Member(org, "btnSave"), Object).PerformClick())
     End Sub
 
@@ -242,6 +243,8 @@ Public Class FTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC60601A'")
         Assert.That(ClsDLDataManager.GetScalarValue("select EmailId from OrganizationMasterRevised where OrgId = '" & org & "' and RecordFlag = 'U'"), [Is].EqualTo("tds@deductor.in"))
         Assert.That(ClsDLDataManager.GetScalarValue("select EmailId from OrganizationMasterRevised where OrgId = '" & org & "' and RecordFlag = 'O'"), [Is].EqualTo("a@b.com"))
+        ' The conso's state code 9 is shown by name.
+        Assert.That(CType(CType(Member(DefaultForm("frmOrgInfo"), "DGOrgInfo"), Object).DataSource, DataTable).Select("Field = 'State'")(0)("Value"), [Is].EqualTo("DELHI"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
@@ -251,7 +254,7 @@ Public Class FTests
         Dim generate = Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
         ' Nothing corrected yet: the program says there is no correction data.
         Assert.That(Dialogs.Answer(generate).Count, [Is].EqualTo(1))
-        CorrectDeductorEmail(revised, "tds@correction.in")
+        CorrectDeductorEmail(revised, "tds@correction.in", "TELANGANA")
         Assert.That(Dialogs.Answer(generate), [Is].Empty)
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
@@ -273,6 +276,9 @@ Public Class FTests
         Dim shown As Form = DefaultForm("FrmFileShow")
         Assert.That(shown.Visible, [Is].True, String.Join(" | ", seen))
         Assert.That(CType(Member(shown, "LblValidIndicator"), Control).Text, [Is].EqualTo("Valid File Generated"))
+        ' The deductor's state is written as the code that the program's own .tds import reads as TELANGANA.
+        Dim bh As String() = IO.File.ReadAllLines(CStr(Member(shown, "sCreatedtextfile")) & "\140CQ1.txt").First(Function(l) l.Contains("^BH^")).Split("^"c)
+        Assert.That(ClsDLDataManager.GetScalarValue("select Text from PickCode where PickCode = 4 and SysCode = " & New GenricClass.StateRevised().GetSysCode(bh(25))), [Is].EqualTo("TELANGANA"), String.Join("^", bh))
         shown.Close()
         Dialogs.Answer(Sub() revised.Close())
     End Sub

@@ -114,7 +114,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrganizationMaster").Rows(inxves).Item("City") = emitems(24)
                 ' CInt throws on an empty or non-numeric state field, which ends the import with
                 ' False.
-                DatasetFVU.Tables("OrganizationMaster").Rows(inxves).Item("State") = CInt(emitems(25))
+                DatasetFVU.Tables("OrganizationMaster").Rows(inxves).Item("State") = stt.GetSysCode(CInt(emitems(25)))
                 DatasetFVU.Tables("OrganizationMaster").Rows(inxves).Item("Pincode") = emitems(26)
                 DatasetFVU.Tables("OrganizationMaster").Rows(inxves).Item("EmailId") = emitems(27)
                 ' Fields 54 to 60 are read only when the record has at least 69 fields, so shorter
@@ -147,7 +147,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRRoad") = emitems(36)
                 DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRArea") = emitems(37)
                 DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRCity") = emitems(38)
-                DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRState") = CInt(emitems(39))
+                DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRState") = stt.GetSysCode(CInt(emitems(39)))
                 DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRPin") = emitems(40)
                 DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PREmail") = emitems(41)
                 DatasetFVU.Tables("OrgAuthorisedPersons").Rows(inxves).Item("PRFax") = emitems(43)
@@ -245,7 +245,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("PostOffice") = emitems(22)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Area") = emitems(23)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("City") = emitems(24)
-                DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("State") = CInt(emitems(25))
+                DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("State") = stt.GetSysCode(CInt(emitems(25)))
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Pincode") = emitems(26)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("EmailId") = emitems(27)
                 ' The revised tables also carry Quarter and Finyear, which the master tables do
@@ -279,7 +279,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRRoad") = emitems(36)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRArea") = emitems(37)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRCity") = emitems(38)
-                DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRState") = CInt(emitems(39))
+                DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRState") = stt.GetSysCode(CInt(emitems(39)))
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRPin") = emitems(40)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PREmail") = emitems(41)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRFax") = emitems(43)
@@ -381,7 +381,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("PostOffice") = emitems(22)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Area") = emitems(23)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("City") = emitems(24)
-                DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("State") = CInt(emitems(25))
+                DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("State") = stt.GetSysCode(CInt(emitems(25)))
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Pincode") = emitems(26)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("EmailId") = emitems(27)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Quarter") = qurter
@@ -415,7 +415,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRRoad") = emitems(36)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRArea") = emitems(37)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRCity") = emitems(38)
-                DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRState") = CInt(emitems(39))
+                DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRState") = stt.GetSysCode(CInt(emitems(39)))
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRPin") = emitems(40)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PREmail") = emitems(41)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRFax") = emitems(43)

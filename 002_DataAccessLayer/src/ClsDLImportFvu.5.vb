@@ -88,7 +88,7 @@ Partial Public Class ClsDLImportFvu
             DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("Area") = emitems(23)
             DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("City") = emitems(24)
             ' CInt throws on non-numeric text, which ends the import with False.
-            DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("State") = CInt(emitems(25))
+            DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("State") = stt.GetSysCode(CInt(emitems(25)))
             DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("Pincode") = emitems(26)
             DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("EmailId") = emitems(27)
 
@@ -132,7 +132,7 @@ Partial Public Class ClsDLImportFvu
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRRoad") = emitems(36)
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRArea") = emitems(37)
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRCity") = emitems(38)
-            DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRState") = CInt(emitems(39))
+            DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRState") = stt.GetSysCode(CInt(emitems(39)))
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRPin") = emitems(40)
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PREmail") = emitems(41)
 
