@@ -1,8 +1,11 @@
-' Stands in for one member of System.Windows.Forms.Form that fails under Mono: Close. Mono's
+' Stands in for two members of System.Windows.Forms.Form that fail under Mono: Close and ShowDialog. Mono's
 ' ShowDialog disables every open form, forms hosted in a panel too, and its Close then ignores a
 ' disabled form, and any other form while a modal dialog is active; the .NET Framework closes it.
 ' Such a form is closed here as the .NET Framework closes it: the closing events (which may
-' cancel), the closed events, then Dispose. Everything else is Mono's own Form.
+' cancel), the closed events, then Dispose. Mono's ShowDialog re-enables the forms it disabled only
+' when the dialog's closed events are raised, so a dialog that ends by hiding itself (Visible = False,
+' which ends ShowDialog on both) leaves them disabled; the .NET Framework re-enables them whenever
+' the dialog's loop ends. Everything else is Mono's own Form.
 Namespace WinFormsStandIn
 
     Public Class Form
@@ -22,6 +25,21 @@ Namespace WinFormsStandIn
             OnFormClosed(New FormClosedEventArgs(CloseReason.UserClosing))
             Dispose()
         End Sub
+
+        Public Shadows Function ShowDialog() As DialogResult
+            Return ShowDialog(Nothing)
+        End Function
+
+        Public Shadows Function ShowDialog(owner As IWin32Window) As DialogResult
+            Dim disabled = System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(f) f IsNot Me AndAlso f.Enabled).ToList()
+            Try
+                Return MyBase.ShowDialog(owner)
+            Finally
+                For Each f In disabled.Where(Function(x) Not x.IsDisposed)
+                    f.Enabled = True
+                Next
+            End Try
+        End Function
 
     End Class
 
