@@ -1,11 +1,14 @@
-' Stands in for two members of System.Windows.Forms.Form that fail under Mono: Close and ShowDialog. Mono's
+' Stands in for three members of System.Windows.Forms.Form that fail under Mono: Close, ShowDialog and
+' ValidateChildren as a closing form calls it. Mono's
 ' ShowDialog disables every open form, forms hosted in a panel too, and its Close then ignores a
 ' disabled form, and any other form while a modal dialog is active; the .NET Framework closes it.
 ' Such a form is closed here as the .NET Framework closes it: the closing events (which may
 ' cancel), the closed events, then Dispose. Mono's ShowDialog re-enables the forms it disabled only
 ' when the dialog's closed events are raised, so a dialog that ends by hiding itself (Visible = False,
 ' which ends ShowDialog on both) leaves them disabled; the .NET Framework re-enables them whenever
-' the dialog's loop ends. Everything else is Mono's own Form.
+' the dialog's loop ends. A form that closes (WM_CLOSE) validates under Mono every control it holds, its
+' hosted forms' too; the .NET Framework validates only the focused control (Validate(True)), which is
+' done here through Mono's own ValidateControl. Everything else is Mono's own Form.
 Namespace WinFormsStandIn
 
     Public Class Form
@@ -39,6 +42,28 @@ Namespace WinFormsStandIn
                     f.Enabled = True
                 Next
             End Try
+        End Function
+
+        Private _closeMessage As Boolean
+
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg <> &H10 Then MyBase.WndProc(m) : Return
+            _closeMessage = True
+            Try
+                MyBase.WndProc(m)
+            Finally
+                _closeMessage = False
+            End Try
+        End Sub
+
+        Public Overrides Function ValidateChildren() As Boolean
+            If Not _closeMessage Then Return MyBase.ValidateChildren()
+            Dim focused As Control = ActiveControl
+            While TypeOf focused Is ContainerControl AndAlso CType(focused, ContainerControl).ActiveControl IsNot Nothing
+                focused = CType(focused, ContainerControl).ActiveControl
+            End While
+            If focused Is Nothing OrElse Not focused.Focused OrElse Not focused.CausesValidation Then Return True
+            Return CBool(GetType(ContainerControl).GetMethod("ValidateControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me, New Object() {focused}))
         End Function
 
     End Class
