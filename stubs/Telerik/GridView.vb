@@ -774,7 +774,10 @@ Namespace Telerik.WinControls.UI
                 If Not CommitAdding() Then BackToAdding()
             End If
             Dim now = CurrentRow
-            If now IsNot _lastRow AndAlso Not _generatingColumns AndAlso Not ((_rebinding OrElse _windowRebinding) AndAlso now Is Nothing) Then
+            ' A closing form's grid: Mono makes its window again while the form is disposed and rebinds, passing through rows
+            ' it is still adding; Telerik raises no row change for it.
+            Dim closing = _windowRebinding AndAlso FindForm() IsNot Nothing AndAlso FindForm().Disposing
+            If now IsNot _lastRow AndAlso Not _generatingColumns AndAlso Not closing AndAlso Not ((_rebinding OrElse _windowRebinding) AndAlso now Is Nothing) Then
                 Dim old = _lastRow
                 _lastRow = now
                 RaiseEvent CurrentRowChanged(Me, New CurrentRowChangedEventArgs(old, now))
