@@ -359,10 +359,24 @@ Namespace Telerik.WinControls.UI
     Partial Public Class RadTitleBar
         Inherits Label
         Private _down As Point
+        Private _form As Form
         Public Property AllowResize As Boolean
         Public Sub New()
             Height = 24
             TextAlign = ContentAlignment.MiddleLeft
+        End Sub
+        ' Telerik's bar shows its form's caption: taken when the bar is placed on the form and again whenever the caption changes.
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            If _form IsNot Nothing Then RemoveHandler _form.TextChanged, AddressOf FormTextChanged
+            MyBase.OnParentChanged(e)
+            _form = FindForm()
+            If _form IsNot Nothing Then
+                AddHandler _form.TextChanged, AddressOf FormTextChanged
+                Text = _form.Text
+            End If
+        End Sub
+        Private Sub FormTextChanged(sender As Object, e As EventArgs)
+            Text = _form.Text
         End Sub
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             MyBase.OnMouseDown(e)
