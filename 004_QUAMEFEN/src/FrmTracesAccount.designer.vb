@@ -301,7 +301,7 @@ Partial Class FrmTracesAccount
         '
         'BtnDwnld
         '
-        Me.BtnDwnld.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtnDwnld.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BtnDwnld.Location = New System.Drawing.Point(142, 341)
         Me.BtnDwnld.Name = "BtnDwnld"
         Me.BtnDwnld.Size = New System.Drawing.Size(75, 23)
