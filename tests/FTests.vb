@@ -200,6 +200,49 @@ Public Class FTests
         Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
     End Sub
 
+    ' Jobs 14 and 59 from the main window: the correction workspace opened through ReturnType (Correction, 140/26Q)
+    ' and Dialog2 (the consolidated file chosen in its file dialog), then left with its Exit page, gives the main
+    ' window back enabled.
+    <Test>
+    Public Sub Job59_CorrectionWorkspaceLeftWithExitGivesTheMainWindowBack()
+        Dim file As String = ConsoFile("PNEC59592A", "EXIT CO")
+        Dim import As Form = DefaultForm("FrmFVUImport")
+        Dialogs.Answer(Sub()
+                           CType(Member(import, "TextBox1"), Control).Text = file
+                           import.GetType().GetMethod("BtnFileBrowseImportProcess").Invoke(import, New Object() {file})
+                           import.GetType().GetMethod("Button1_Click").Invoke(import, New Object() {Nothing, EventArgs.Empty})
+                       End Sub, DialogResult.Yes)
+        QUAMEFEN.My.MySettings.Default.App_Single_User = True
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim grid = CType(mdi.Controls.Find("DgvOrg", True)(0), Telerik.WinControls.UI.RadGridView)
+        grid.CurrentRow = grid.Rows.First(Function(r) r.Cells(0).Value.ToString = "EXIT CO")
+        Dim pick As New Timer With {.Interval = 200}
+        AddHandler pick.Tick, Sub()
+                                  Dim rt = Application.OpenForms.OfType(Of QUAMEFEN.ReturnType)().FirstOrDefault(Function(x) x.Visible)
+                                  If rt Is Nothing Then Return
+                                  pick.Stop()
+                                  CType(rt.Controls.Find("rdbRevised", True)(0), RadioButton).Checked = True
+                                  CType(rt.Controls.Find("RadioButtonForm26Q", True)(0), RadioButton).Checked = True
+                                  Dialogs.Answer(Sub() CType(rt.Controls.Find("btnOK", True)(0), Button).PerformClick(), fileName:=file,
+                                                 work:=Function(f As Form)
+                                                           If f.Name <> "Dialog2" Then Return False
+                                                           f.BeginInvoke(New MethodInvoker(Sub() CType(Member(f, "OK_Button"), Object).PerformClick()))
+                                                           Return True
+                                                       End Function)
+                              End Sub
+        pick.Start()
+        Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        pages.SelectedPage = CType(mdi.Controls.Find("PageOpn", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        pick.Dispose()
+        Dim revised As Form = DefaultForm("frmRevisedM")
+        Assert.That(revised.Visible AndAlso Not mdi.Visible, [Is].True)
+        Dim left = CType(Member(revised, "RadPageView2"), Telerik.WinControls.UI.RadPageView)
+        Dialogs.Answer(Sub() left.SelectedPage = CType(Member(revised, "PageExit"), Telerik.WinControls.UI.RadPageViewPage))
+        Assert.That(mdi.Visible AndAlso mdi.Enabled, [Is].True)
+        mdi.Dispose()
+    End Sub
+
     ' Like Dialogs.Answer, but a modal form named in press has that button clicked instead.
     Private Function Answer(action As Action, press As Dictionary(Of String, String), Optional reply As DialogResult = DialogResult.OK) As List(Of String)
         Dim handled As New HashSet(Of Form)
@@ -252,6 +295,10 @@ Public Class FTests
         ' Nothing corrected yet: the program says there is no correction data.
         Assert.That(Dialogs.Answer(generate).Count, [Is].EqualTo(1))
         CorrectDeductorEmail(revised, "tds@correction.in")
+        ' Generated with C5 open on its second deductee (job 65): the PAN screen closes first.
+        OpenStep(revised, "RadToggleButton5")
+        Dim pans = CType(Member(DefaultForm("frmPaninfo"), "DGDeducteePan"), Telerik.WinControls.UI.RadGridView)
+        pans.CurrentRow = pans.Rows(1)
         Assert.That(Dialogs.Answer(generate), [Is].Empty)
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
@@ -291,6 +338,14 @@ Public Class FTests
         Dim revised As Form = OpenCorrection("PNEC61611A", "CHALLAN CO")
         Assert.That(OpenStep(revised, "RadToggleButton2"), [Is].Empty)
         Assert.That(GridRows("frmChallaninfo", "DGChallan"), [Is].EqualTo(1))
+        ' The challan loaded (Enter on the list), Modify, interest 10, Save; then C3 opens with no message (the
+        ' C2 form's emptied date box is not checked as the form closes).
+        Dim c2 As Form = DefaultForm("frmChallaninfo")
+        c2.GetType().GetMethod("ModifyChallan", BF).Invoke(c2, Nothing)
+        CType(Member(c2, "btnModify"), Object).PerformClick()
+        CType(Member(c2, "txtInstrest"), Control).Text = "10"
+        Assert.That(Dialogs.Answer(Sub() CType(Member(c2, "btnSave"), Object).PerformClick()).Count, [Is].EqualTo(1))
+        Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 

@@ -427,18 +427,30 @@ Public Class HTests
     Public Sub Job71_RequestedForm16FileIsDownloadedFromTraces()
         Dim org As String = OpenReturn("PNEA12345B", "24Q", 2026, 1)
         Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2026-27", .FinYearList = YearList}
-        f.Show()
-        CType(Find(f, "CmbRequest"), Object).Text = "Bulk Form 16 File"
-        ' the files asked for the statement filed earlier, 2025-26 Q4, a year of the list
-        CType(Find(f, "CmbFinYear"), Object).Text = "2025-26"
-        CType(Find(f, "CmbQtr"), Object).Text = "Q4"
-        Find(f, "txtUid").Text = "PNEA12345B"
-        Find(f, "txtPwd").Text = "Tr@ces1"
-        ' the helper's window closes itself when its work is done: no window is left for the user to close
-        Assert.That(Dialogs.Answer(Sub() CType(Find(f, "BtnDwnld"), Object).PerformClick()), [Is].Empty)
+        Dim stays As Boolean
+        ' shown as the main window's Traces Account link shows it (a dialog); Download pressed on it
+        Dim seen = Dialogs.Answer(Sub() f.ShowDialog(), work:=Function(d As Form)
+                                                                   If d IsNot f Then Return False
+                                                                   CType(Find(f, "CmbRequest"), Object).Text = "Bulk Form 16 File"
+                                                                   ' the files asked for the statement filed earlier, 2025-26 Q4, a year of the list
+                                                                   CType(Find(f, "CmbFinYear"), Object).Text = "2025-26"
+                                                                   CType(Find(f, "CmbQtr"), Object).Text = "Q4"
+                                                                   Find(f, "txtUid").Text = "PNEA12345B"
+                                                                   Find(f, "txtPwd").Text = "Tr@ces1"
+                                                                   f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                                       CType(Find(f, "BtnDwnld"), Object).PerformClick()
+                                                                                                       ' the dialog is not ended by the download
+                                                                                                       stays = f.Visible AndAlso f.DialogResult = DialogResult.None
+                                                                                                       f.Close()
+                                                                                                   End Sub))
+                                                                   Return True
+                                                               End Function)
+        ' the helper's window closes itself when its work is done: no window is left for the user to close; the
+        ' TRACES Account window stays for the next request
+        Assert.That(seen.Count, [Is].EqualTo(1), String.Join(" | ", seen))
+        Assert.That(stays, [Is].True)
         ' (under Mono the helper takes its name a moment after it starts, so the program may stop waiting early)
         Dim file16 As String = Path.Combine(Folder, "Downloads", "PNEA12345B_Form16_2025_Q4_0000007.txt")
         Assert.That(WaitFor(Function() File.Exists(file16)), [Is].True, "the Form 16 files asked for earlier")
-        f.Close()
     End Sub
 End Class
