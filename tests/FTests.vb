@@ -298,7 +298,7 @@ Public Class FTests
         ' Nothing corrected yet: the program says there is no correction data.
         Assert.That(Dialogs.Answer(generate).Count, [Is].EqualTo(1))
         CorrectDeductorEmail(revised, "tds@correction.in", "TELANGANA")
-                ' Generated with C5 open on its second deductee (job 65): the PAN screen closes first.
+        ' Generated with C5 open on its second deductee (job 65): the PAN screen closes first.
         OpenStep(revised, "RadToggleButton5")
         Dim pans = CType(Member(DefaultForm("frmPaninfo"), "DGDeducteePan"), Telerik.WinControls.UI.RadGridView)
         pans.CurrentRow = pans.Rows(1)
