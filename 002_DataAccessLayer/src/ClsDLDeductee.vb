@@ -65,6 +65,9 @@ Public Class ClsDLDeductee
             If DTDeductee.Rows.Count > 0 Then Return DTDeductee.Rows(0)("DeducteeCode").ToString Else Return ""
         End Get
         Set(ByVal value)
+            ' A deductee without an employee code of its own (EMPCODE, which the data bank import fills) is known by its Sr. No.: the
+            ' Annexure II export writes DeducteeCode as EMP CODE and the import finds the employee by EMPCODE.
+            If DTDeductee.Rows.Count > 0 AndAlso (IsDBNull(DTDeductee.Rows(0)("EMPCODE")) OrElse Convert.ToString(DTDeductee.Rows(0)("EMPCODE")) = Convert.ToString(DTDeductee.Rows(0)("DeducteeCode"))) Then DTDeductee.Rows(0)("EMPCODE") = value
             If DTDeductee.Rows.Count > 0 Then DTDeductee.Rows(0)("DeducteeCode") = value
         End Set
     End Property
