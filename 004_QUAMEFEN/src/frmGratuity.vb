@@ -266,7 +266,7 @@ Public Class frmGratuity
     ''' Shared by four boxes. It runs only after load, re-lays out the form, then copies every input
     ''' into GratuityBenefitsDetails.
     ''' </summary>
-    Private Sub txtInputRent1_TextChanged(sender As Object, e As EventArgs) Handles txtInputRent1.TextChanged, txtLastDrawnSalary.TextChanged, ExemptionClaimed.TextChanged, txtlast3month.TextChanged
+    Private Sub txtInputRent1_TextChanged(sender As Object, e As EventArgs) Handles txtInputRent1.TextChanged, txtLastDrawnSalary.TextChanged, ExemptionClaimed.TextChanged, txtlast3month.TextChanged, txtTotServiceYears.TextChanged
         If IsFormLoaded Then
             FormFuncationality()
             ' Lowercase letters and every non-word character are stripped, including '.', ',' and

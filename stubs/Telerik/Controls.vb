@@ -73,6 +73,12 @@ Namespace Telerik.WinControls.UI
                 TextAlign = value
             End Set
         End Property
+        ' Telerik keeps a button's caption on one line (its TextWrap is off); Mono's Button breaks a caption
+        ' wider than the button after a word, so "Save & Close" on a 78 px button read "Save &".
+        Public Sub New()
+            Dim flags = GetType(ButtonBase).GetField("text_format_flags", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If flags IsNot Nothing Then flags.SetValue(Me, CType(flags.GetValue(Me), TextFormatFlags) Or TextFormatFlags.SingleLine)
+        End Sub
         ' Telerik draws the caption at any button height; Mono's Button draws none when the button
         ' is lower than a line of its font and its border (9 px), so the caption is drawn here then.
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
