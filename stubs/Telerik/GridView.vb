@@ -580,8 +580,19 @@ Namespace Telerik.WinControls.UI
             ' Mono moves on to a fresh new-row line once a cell of the new line is ended; that move
             ' does not leave the row being added.
             _endingNewLine = e.RowIndex = AddingRowIndex AndAlso e.RowIndex = NewRowIndex
-            RaiseEvent CellEndEdit(Me, CellArgs(e.RowIndex, e.ColumnIndex))
             _editor = Nothing
+            ' On a bound grid Mono puts that cell's value into the row only after this event, and then steps onto the
+            ' fresh line; Telerik tells of the end with the value in the new row, which stays current.
+            If _endingNewLine AndAlso MyBase.DataSource IsNot Nothing Then
+                Dim r = _adding, c = e.ColumnIndex
+                BeginInvoke(New MethodInvoker(Sub()
+                                                  If r.DataGridView IsNot Me OrElse r.Index < 0 Then Return
+                                                  If MyBase.CurrentCell Is Nothing OrElse MyBase.CurrentCell.RowIndex <> r.Index Then MyBase.CurrentCell = r.Cells(c)
+                                                  RaiseEvent CellEndEdit(Me, CellArgs(r.Index, c))
+                                              End Sub))
+                Return
+            End If
+            RaiseEvent CellEndEdit(Me, CellArgs(e.RowIndex, e.ColumnIndex))
         End Sub
 
         Protected Overrides Sub OnCellClick(e As DataGridViewCellEventArgs)
@@ -732,6 +743,14 @@ Namespace Telerik.WinControls.UI
                 Return True
             End If
             If _adding.IsNewRow Then Return True
+            ' A new row left without a value in any shown cell is not added (Telerik raises nothing): the list's new
+            ' item that Mono made for it when the current cell reached the new-row line is taken back.
+            If Not _adding.Cells.Cast(Of DataGridViewCell)().Any(Function(c) c.OwningColumn.Visible AndAlso Convert.ToString(c.Value) <> "") Then
+                Dim item = TryCast(_adding.DataBoundItem, DataRowView)
+                _adding = Nothing
+                If item IsNot Nothing AndAlso item.IsNew Then item.CancelEdit()
+                Return True
+            End If
             Dim r = CType(_adding, GridViewRowInfo)
             Dim a As New GridViewRowCancelEventArgs(r)
             RaiseEvent UserAddingRow(Me, a)
@@ -773,6 +792,8 @@ Namespace Telerik.WinControls.UI
             ElseIf ai >= 0 AndAlso (MyBase.CurrentCell Is Nothing OrElse MyBase.CurrentCell.RowIndex <> ai) Then
                 If Not CommitAdding() Then BackToAdding()
             End If
+            ' The list's new item Mono adds when the current cell reaches the new-row line is Telerik's new row until filled.
+            If AddingRowIndex < 0 AndAlso MyBase.CurrentCell IsNot Nothing AndAlso MyBase.CurrentCell.RowIndex <> NewRowIndex AndAlso IsAddingStart(MyBase.CurrentCell.RowIndex) Then _adding = MyBase.Rows(MyBase.CurrentCell.RowIndex)
             Dim now = CurrentRow
             If now IsNot _lastRow AndAlso Not _generatingColumns AndAlso Not ((_rebinding OrElse _windowRebinding) AndAlso now Is Nothing) Then
                 Dim old = _lastRow
