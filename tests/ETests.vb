@@ -334,4 +334,27 @@ Public Class ETests
         f.Close()
     End Sub
 
+    <Test>
+    Public Sub Job35_GratuityUnderTheActCountsTheYearsOfServiceTypedLast()
+        Dim emp As String = NewEmployee("KIRAN RAO", "ABMPR1122K")
+        Settings("G_DeducteeID") = emp
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 600000)", False)
+        Dim f As New QUAMEFEN.frmGratuity
+        Dialogs.Answer(Sub() f.Show())
+        ' Covered by the Gratuity Act: 15 days' wages of 60,000 (26 to a month) for each of 11 years, 3,80,769 of the 5,00,000 received.
+        Dialogs.Answer(Sub() CType(f.Controls.Find("IsCoveredUnderPaymentOfGratuityAct1972", True)(0), CheckBox).Checked = True)
+        For Each box In {({"txtInputRent1", "500000"}), ({"txtLastDrawnSalary", "60000"}), ({"txtTotServiceYears", "11"})}
+            f.Controls.Find(box(0), True)(0).Text = box(1)
+        Next
+        ' The boxes and the length-of-service pop-up button lie inside the form.
+        Dim outside = {"txtInputRent1", "btnTotServiceYears", "txtTotServiceYears", "txtLastDrawnSalary", "txtExemptedValue"}.Where(Function(n)
+                                                                                                                                 Dim c = f.Controls.Find(n, True)(0)
+                                                                                                                                 Return Not f.ClientRectangle.Contains(f.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)))
+                                                                                                                             End Function).ToList
+        Dim exempt As Double = CDbl(f.Controls.Find("txtExemptedValue", True)(0).Text)
+        f.Close()
+        Assert.That(outside, [Is].Empty)
+        Assert.That(exempt, [Is].EqualTo(380769.0))
+    End Sub
+
 End Class

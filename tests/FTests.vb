@@ -316,7 +316,10 @@ Public Class FTests
                                                                       End If
                                                                       c("TxtFld1a").Text = salary
                                                                       c("TxtFld388A").Text = "100" ' other tax at source (388A): 387 stays the employee's deducted tax
-                                                                      f.BeginInvoke(New MethodInvoker(Sub() Dialogs.Answer(Sub() c("Button1").PerformClick())))
+                                                                      f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                                          If typedName = "RAMESH" Then TypeRows(f)
+                                                                                                          Dialogs.Answer(Sub() c("Button1").PerformClick())
+                                                                                                      End Sub))
                                                                       Return True
                                                                   End Function
         Dialogs.Answer(Sub() CType(Member(list, "btnNew"), Object).PerformClick(), work:=fill("RAMESH", "600000"))
@@ -328,7 +331,32 @@ Public Class FTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
         Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag, S.fld16 from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
         Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2) & ":" & CDbl(r(3)))), [Is].EqualTo("LATA SINGH:450000:A:500 RAMESH KUMAR:600000:A:1000"))
+        ' RAMESH's gratuity and allowance rows, each typed and left by Tab past its last cell, are saved alone.
+        Dim typed = ClsDLDataManager.getTable("select AllDesc, [Section], AllAmt from GratuityAllowancesRevised where Orgid = '" & org & "' union all select AllDesc, [Section], AllAmt from EmployeeAllowancesRevised where Orgid = '" & org & "'", True, False)
+        Assert.That(typed.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1) & "/" & CDbl(r(2))), [Is].EqualTo({"Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/150000", "Other special allowances under section 10(14)/Section 10(14)/20000"}))
         Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    ' In the gratuity and allowance grids of the C4 salary screen, as the user does: the exemption picked in the
+    ' new row, Tab to the amount, the amount typed, Tab past the last cell; then the panel's Save.
+    Private Sub TypeRows(f As Form)
+        Dim tab = Sub(g As DataGridView)
+                      GetType(DataGridView).GetMethod("ProcessDialogKey", BF).Invoke(g, New Object() {Keys.Tab})
+                      Application.DoEvents()
+                  End Sub
+        For Each row In {({"btnOpenGratuity", "DGVGratuity", "Gratuity under section 19(1)", "150000", "btnSaveGrauity"}), ({"BtnOpenAllowances", "DGVAllowances", "Other special allowances under section 10(14)", "20000", "Button6"})}
+            CType(f.Controls.Find(row(0), True)(0), Button).PerformClick()
+            Dim g = CType(f.Controls.Find(row(1), True)(0), DataGridView)
+            g.Focus()
+            g.CurrentCell = g.Rows(g.NewRowIndex).Cells("ExemptSection")
+            g.BeginEdit(True)
+            CType(g.EditingControl, ComboBox).SelectedItem = row(2)
+            tab(g) : tab(g) : tab(g)
+            g.BeginEdit(True)
+            g.EditingControl.Text = row(3)
+            tab(g)
+            Dialogs.Answer(Sub() CType(f.Controls.Find(row(4), True)(0), Button).PerformClick())
+        Next
     End Sub
 
     <Test>
