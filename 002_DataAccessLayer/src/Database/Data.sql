@@ -26,7 +26,7 @@ GO
 -- DeducteeMaster/OrganizationMaster.State: GenricClass StateRevised's code of the state, which the .tds
 -- import stores (GetSysCode of the file's code) and the return files write back (getstatecode: the
 -- file's code, 99 for FOREIGN COUNTRY). The group id is the one frmGuruji.UpdateStatesList writes. Texts are the
--- spellings the import code converts to (LAKHSWADEEP, ORISSA, UTTARANCHAL, CHHATISHGARH) and the
+-- spellings the import code converts to (LAKHSWADEEP, ORISSA, UTTARANCHAL, CHHATISHGARH; State's list holds the same) and the
 -- merged name UpdateStatesList sets (StateRevised's separate DAMAN & DIU, 74, has no row).
 INSERT INTO [PickCode] ([PickItemID], [PickID], [PickCode], [Text], [Order1], [SysCode], [ItemValue]) VALUES
     (N'49a8a3e9-ce01-5d75-9d41-20b8c128d785', N'B471188E-6D74-4864-AB4E-E5BA52B46644', 4, N'ANDAMAN AND NICOBAR ISLANDS', 1, 21, NULL),
