@@ -745,7 +745,6 @@ LoopEnd:
                 End Select
 
                 RecipientId = dtRecepient.Select("text = '" & SqlText(Convert.ToString(RecptTypeText)) & "'")(0).ItemArray(0)
-                DeducteeCode = General.RecipientTypeCode(General.GetRecipientCodeFromType(RecptTypeText))
                 Select Case RecipientId
                     Case 1, 2, 3
                     Case Else
