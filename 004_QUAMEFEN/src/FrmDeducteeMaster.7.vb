@@ -54,8 +54,6 @@ Partial Public Class FrmDeducteeMaster
                 txtDesigOfEmp.Text = ""
                 objDeductee = New ClsDLDeductee(My.Settings.G_DeducteeID, My.Settings.gCurrentOrgID, False)
                 txtDetucteeCode.Text = Convert.ToString(objDeductee.MaxRecptCode(My.Settings.gCurrentOrgID) + 1)
-                DTP_DOB.Value = DateTime.Today
-                DTP_WithCurrentEmplr.Value = DateTime.Today
             Else
                 If My.Settings.G_DeducteeID <> "" Then ShowMessage("Record has been successfully updated", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 ' The record is written (save1 empties its table): the dates that closing validates are not copied back.
