@@ -207,7 +207,12 @@ Namespace SqlStandIn
                     Return
                 End If
                 Select Case name
-                    Case "isnull" : X.Put(nt, nt, "ifnull")
+                    Case "isnull"
+                        X.Put(nt, nt, "ifnull")
+                        ' SQL Server gives ISNULL the type of its first argument: ISNULL(Status, 0) of an NVARCHAR column is N'0'.
+                        If f.Parameters.Count = 2 AndAlso IsCharColumn(f.Parameters(0)) AndAlso Not IsStr(f.Parameters(1)) Then
+                            X.Before(f.Parameters(1).FirstTokenIndex, "cast(") : X.After(f.Parameters(1).LastTokenIndex, " as text)")
+                        End If
                     Case "len" : X.Put(nt, nt, "length(rtrim") : X.After(f.LastTokenIndex, ")")
                     Case "datalength" : X.Put(nt, nt, "length")
                     Case "substring" : X.Put(nt, nt, "substr")
@@ -361,6 +366,24 @@ Namespace SqlStandIn
                     If ClrType(TypeText(DirectCast(e.GetType().GetProperty("DataType").GetValue(e), DataTypeReference))) Is GetType(DateTime) Then Return "D"c
                 End If
                 Return "S"c
+            End Function
+
+            ' A column of a known table (by its alias, or the statement's one table) declared with a character type.
+            Private Function IsCharColumn(e As ScalarExpression) As Boolean
+                While TypeOf e Is ParenthesisExpression
+                    e = DirectCast(e, ParenthesisExpression).Expression
+                End While
+                Dim c = TryCast(e, ColumnReferenceExpression), t As String = Nothing
+                If c Is Nothing OrElse c.MultiPartIdentifier Is Nothing Then Return False
+                Dim ids = c.MultiPartIdentifier.Identifiers
+                If ids.Count > 1 Then
+                    X.Aliases.TryGetValue(ids(ids.Count - 2).Value, t)
+                ElseIf X.Aliases.Values.Distinct(StringComparer.OrdinalIgnoreCase).Count() = 1 Then
+                    t = X.Aliases.Values.First()
+                End If
+                Dim cols = If(t Is Nothing, Nothing, R.Eng.Columns(t))
+                Dim col = If(cols Is Nothing, Nothing, cols.FirstOrDefault(Function(x) String.Equals(x(0), ids.Last().Value, StringComparison.OrdinalIgnoreCase)))
+                Return col IsNot Nothing AndAlso IsCharType(col(1)) AndAlso BaseType(col(1)) <> "UNIQUEIDENTIFIER"
             End Function
 
             Private Sub Norm(e As ScalarExpression, k As Char)
