@@ -32,8 +32,14 @@ Public Class BTests
         For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
             f.Controls.Find(field.Key, True)(0).Text = field.Value
         Next
-        Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
+        ' "Do you wish to save another record" -> Yes: the next deductee is saved with the dates left as they were.
+        Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.Yes)
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'"), [Is].EqualTo("MEENA IYER"))
+        For Each field In New Dictionary(Of String, String) From {{"txtName", "RAJ IYER"}, {"TextBoxPANNo", "ABCPI5678N"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600002"}, {"txtDesigOfEmp", "PEON"}}
+            f.Controls.Find(field.Key, True)(0).Text = field.Value
+        Next
+        Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
+        Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI5678N'"), [Is].EqualTo("2"))
     End Sub
 
     <Test>
@@ -52,7 +58,7 @@ Public Class BTests
         ' The recipient import screen was opened once: its load rewrites the state rows (frmGuruji.UpdateStatesList).
         Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = New DataSet, .sImpType = "Others"}
         Dialogs.Answer(Sub() import.Show()) : import.Close()
-        For Each d In {({"ANIL ROY", "ABCPR1111A", "ANDAMAN AND NICOBAR ISLANDS"}), ({"LATA KULKARNI", "AAKPL7777Q", "MAHARASHTRA"}), ({"RAVI REDDY", "ABCPR2222B", "TELANGANA"})}
+        For Each d In {({"ANIL ROY", "ABCPR1111A", "ANDAMAN AND NICOBAR ISLANDS"}), ({"LATA KULKARNI", "AAKPL7777Q", "MAHARASHTRA"}), ({"RAVI REDDY", "ABCPR2222B", "TELANGANA"}), ({"SITA DAS", "ABCPD3333C", "ORISSA"})}
             Dim f As Form = open("")
             For Each field In {({"txtName", d(0)}), ({"TextBoxPANNo", d(1)}), ({"txt_Town_City_Dist", "PUNE"}), ({"TextBoxPIN", "411001"}), ({"CmbState", d(2)})}
                 f.Controls.Find(field(0), True)(0).Text = field(1)
@@ -90,6 +96,15 @@ Public Class BTests
         Dim org As String = Guid.NewGuid.ToString
         Assert.That(ClsDLDeductee.saveDedDataToDB("admin", org, ds, New ProgressBar), [Is].True)
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPV1234R'"), [Is].EqualTo("RAVI VERMA"))
+        ' Recipients (Import > Recipient) follow with serial numbers of their own, which Edit opens them by.
+        Dim others As New DataTable("DeducteeMaster")
+        For Each c In "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,EmailId,RecptType,address,ContactNo,TIN,IsDeducteeResident,PermanentEstablishment".Split(","c) : others.Columns.Add(c) : Next
+        others.Rows.Add("ARUN JOSHI", "", "", "", "", "DEHRADUN", "UTTARANCHAL", "248001", "ABCPJ1111J", "", "Individual", "", "", "", "N", "")
+        others.Rows.Add("KAVITA BISHT", "", "", "", "", "DEHRADUN", "UTTARANCHAL", "248002", "ABCPB2222B", "", "Individual", "", "", "", "N", "")
+        Dim recipients As New DataSet
+        recipients.Tables.Add(others)
+        Assert.That(ClsDLDeductee.saveOtherDataToDB2017("admin", org, recipients, New ProgressBar), [Is].True)
+        Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPB2222B'"), [Is].EqualTo("3"))
     End Sub
 
     <Test>

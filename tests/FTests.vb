@@ -198,6 +198,13 @@ Public Class FTests
         Assert.That(revised.Visible, [Is].True)
         Assert.That(CType(Member(revised, "ToolStripStatusLabel4"), Object).Text, [Does].Contain("CONSO TRADERS"))
         Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
+        ' The deductor screen (job 9) opens on the imported organisation, whose OrgTDSDetail.Status the import leaves NULL.
+        Dim settings As Object = Program.GetType("QUAMEFEN.My.MySettings").GetProperty("Default", BF).GetValue(Nothing)
+        settings.GetType().GetProperty("gCurrentOrgID").SetValue(settings, org)
+        Dim deductor As New QUAMEFEN.frmOrganizationInfo
+        Assert.That(Dialogs.Answer(Sub() deductor.Show()), [Is].Empty)
+        Assert.That(CType(Member(deductor, "cmbState"), Control).Text, [Is].EqualTo("DELHI"))
+        Dialogs.Answer(Sub() deductor.Close(), DialogResult.Yes)
     End Sub
 
     ' Like Dialogs.Answer, but a modal form named in press has that button clicked instead.
