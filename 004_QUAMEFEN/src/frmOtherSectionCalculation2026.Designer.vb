@@ -293,7 +293,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.lblUniqueIdForm121 = New Telerik.WinControls.UI.RadLabel()
         Me.lblUniqueIdForm121.Name = "lblUniqueIdForm121"
         Me.Chkbookentry2 = New Telerik.WinControls.UI.RadCheckBox()
-        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker1 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl3 = New Telerik.WinControls.UI.RadLabel()
         Me.Lbl25 = New Telerik.WinControls.UI.RadLabel()
         Me.TxtTotalValueofPurchase = New Telerik.WinControls.UI.RadTextBox()

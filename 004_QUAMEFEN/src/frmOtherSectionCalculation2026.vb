@@ -60,7 +60,7 @@ Partial Public Class frmOtherSectionCalculation2026
     ''' A WinForms DateTimePicker always holds a date in Value, so reading Value alone cannot show
     ''' that no date was chosen.
     ''' </summary>
-    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker1 As WinFormsStandIn.DateTimePicker
     Friend WithEvents Lbl3 As Telerik.WinControls.UI.RadLabel
     Friend WithEvents Lbl25 As Telerik.WinControls.UI.RadLabel
     Friend WithEvents TxtTotalValueofPurchase As Telerik.WinControls.UI.RadTextBox

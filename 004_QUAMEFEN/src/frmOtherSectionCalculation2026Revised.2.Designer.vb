@@ -288,7 +288,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.LblDesc = New Telerik.WinControls.UI.RadLabel()
         Me.txtOtherDescPayment = New Telerik.WinControls.UI.RadTextBox()
         Me.Chkbookentry2 = New Telerik.WinControls.UI.RadCheckBox()
-        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker1 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl3 = New Telerik.WinControls.UI.RadLabel()
         Me.Lbl25 = New Telerik.WinControls.UI.RadLabel()
         Me.TxtTotalValueofPurchase = New Telerik.WinControls.UI.RadTextBox()

@@ -52,7 +52,7 @@ Partial Class frmOtherSectionCalculation2026Revised
     Friend WithEvents LblDesc As Telerik.WinControls.UI.RadLabel
     Friend WithEvents txtOtherDescPayment As Telerik.WinControls.UI.RadTextBox
     Friend WithEvents Chkbookentry2 As Telerik.WinControls.UI.RadCheckBox
-    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker1 As WinFormsStandIn.DateTimePicker
     Friend WithEvents Lbl3 As Telerik.WinControls.UI.RadLabel
     Friend WithEvents Lbl25 As Telerik.WinControls.UI.RadLabel
     Friend WithEvents TxtTotalValueofPurchase As Telerik.WinControls.UI.RadTextBox
