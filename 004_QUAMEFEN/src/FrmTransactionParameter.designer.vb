@@ -182,6 +182,9 @@ Partial Class FrmTransactionParameter
         Me.TlsEditTrns.Text = "Edit"
         Me.TlsDeleteTrns.Text = "Delete"
         Me.ToolStripDropDownButton2.Text = "Transaction"
+        ' The older New / Edit / Delete menu (ToolStripMenuItem1-3) opens the pre-2013 screen in any year;
+        ' the list's own New / Edit / Delete buttons open the year's screen, so the menu is not shown.
+        Me.ToolStripDropDownButton2.VisibleInStrip = False
         Me.TlsRefresh.Text = "Refresh"
         Me.ToolStripLabel3.Text = "Search"
         Me.TlsGo.Text = "Go"
