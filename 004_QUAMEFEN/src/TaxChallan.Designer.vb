@@ -1111,11 +1111,11 @@ Partial Class TaxChallan
         Me.TextBox290.SetBounds(10, 2170, 240, 24)
         Me.txtcompanies.SetBounds(260, 2170, 240, 24)
         Me.rb4.SetBounds(510, 2170, 240, 24)
-        Me.rb4.Text = "rb4"
+        Me.rb4.Text = "(0021) Non-Company Deductees"
         Me.rb3.SetBounds(760, 2170, 240, 24)
-        Me.rb3.Text = "rb3"
+        Me.rb3.Text = "(0020) Company Deductees"
         Me.Label38.SetBounds(10, 2200, 240, 24)
-        Me.Label38.Text = "Label38"
+        Me.Label38.Text = "Amount (in words)"
         Me.Label39.SetBounds(260, 2200, 240, 24)
         Me.Label39.Text = "Label39"
         Me.Label40.SetBounds(510, 2200, 240, 24)
@@ -1140,9 +1140,9 @@ Partial Class TaxChallan
         Me.TextBox9.SetBounds(10, 2320, 240, 24)
         Me.TextBox10.SetBounds(260, 2320, 240, 24)
         Me.rb2.SetBounds(510, 2320, 240, 24)
-        Me.rb2.Text = "rb2"
+        Me.rb2.Text = "(400) TDS/TCS Regular Assessment (Raised by I.T. Deptt.)"
         Me.rb1.SetBounds(760, 2320, 240, 24)
-        Me.rb1.Text = "rb1"
+        Me.rb1.Text = "(200) TDS/TCS Payable by Taxpayer"
         Me.TextBox11.SetBounds(10, 2350, 240, 24)
         Me.TextBox12.SetBounds(260, 2350, 240, 24)
         Me.TextBox13.SetBounds(510, 2350, 240, 24)

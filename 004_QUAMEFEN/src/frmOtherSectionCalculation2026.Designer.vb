@@ -1150,22 +1150,22 @@ Partial Class frmOtherSectionCalculation2026
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(39, 18)
         Me.Label3.TabIndex = 76
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = ""
         Me.Label40.Location = New System.Drawing.Point(116, 29)
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(45, 18)
         Me.Label40.TabIndex = 3
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = ""
         Me.Label41.Location = New System.Drawing.Point(86, 48)
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(45, 18)
         Me.Label41.TabIndex = 2
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = ""
         Me.Label42.Location = New System.Drawing.Point(18, 48)
         Me.Label42.Name = "Label42"
         Me.Label42.Size = New System.Drawing.Size(45, 18)
         Me.Label42.TabIndex = 1
-        Me.Label42.Text = "Label42"
+        Me.Label42.Text = ""
         Me.btnOtherSelOption.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
         Me.btnOtherSelOption.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnOtherSelOption.ForeColor = System.Drawing.Color.Black
@@ -1564,25 +1564,25 @@ Partial Class frmOtherSectionCalculation2026
         Me.CheckBox4.Text = "Check Box 4"
         Me.CheckBox4.SetBounds(565, 776, 160, 22)
         Me.Controls.Add(Me.Label37)
-        Me.Label37.Text = "Label 37"
+        Me.Label37.Text = ""
         Me.Label37.SetBounds(10, 804, 160, 22)
         Me.Controls.Add(Me.RadioButton37)
-        Me.RadioButton37.Text = "Radio Button 37"
+        Me.RadioButton37.Text = ""
         Me.RadioButton37.SetBounds(195, 804, 160, 22)
         Me.Controls.Add(Me.RadioButton38)
-        Me.RadioButton38.Text = "Radio Button 38"
+        Me.RadioButton38.Text = ""
         Me.RadioButton38.SetBounds(380, 804, 160, 22)
         Me.Controls.Add(Me.Label38)
-        Me.Label38.Text = "Label 38"
+        Me.Label38.Text = ""
         Me.Label38.SetBounds(565, 804, 160, 22)
         Me.Controls.Add(Me.RadioButton39)
-        Me.RadioButton39.Text = "Radio Button 39"
+        Me.RadioButton39.Text = ""
         Me.RadioButton39.SetBounds(10, 832, 160, 22)
         Me.Controls.Add(Me.Label39)
-        Me.Label39.Text = "Label 39"
+        Me.Label39.Text = ""
         Me.Label39.SetBounds(195, 832, 160, 22)
         Me.Controls.Add(Me.RadLabel1)
-        Me.RadLabel1.Text = "Rad Label 1"
+        Me.RadLabel1.Text = ""
         Me.RadLabel1.SetBounds(380, 832, 160, 22)
         Me.Controls.Add(Me.lblChallanDeposited)
         Me.lblChallanDeposited.Text = "Challan Deposited"
@@ -1708,7 +1708,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.LblCountryRemittance.Text = "Country Remittance"
         Me.LblCountryRemittance.SetBounds(10, 2080, 160, 22)
         Me.Controls.Add(Me.HLP2)
-        Me.HLP2.Text = "HLP2"
+        Me.HLP2.Text = ""
         Me.HLP2.SetBounds(195, 2080, 100, 22)
         Me.Controls.Add(Me.CmbtxtCountryremittance)
         Me.CmbtxtCountryremittance.SetBounds(380, 2080, 160, 22)
@@ -1735,24 +1735,24 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.SplitContainer1)
         Me.SplitContainer1.SetBounds(10, 2164, 740, 120)
         Me.Controls.Add(Me.Lbl261)
-        Me.Lbl261.Text = "261"
+        Me.Lbl261.Text = ""
         Me.Lbl261.SetBounds(10, 2292, 160, 22)
         Me.Controls.Add(Me.Lbl231)
-        Me.Lbl231.Text = "231"
+        Me.Lbl231.Text = ""
         Me.Lbl231.SetBounds(195, 2292, 160, 22)
         Me.Controls.Add(Me.Lbl201)
-        Me.Lbl201.Text = "201"
+        Me.Lbl201.Text = ""
         Me.Lbl201.SetBounds(380, 2292, 160, 22)
         Me.Controls.Add(Me.Lbl171)
-        Me.Lbl171.Text = "171"
+        Me.Lbl171.Text = ""
         Me.Lbl171.SetBounds(565, 2292, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
         Me.PnlSurch201327Q.SetBounds(10, 2320, 740, 120)
         Me.Controls.Add(Me.CheckBox3)
-        Me.CheckBox3.Text = "Check Box 3"
+        Me.CheckBox3.Text = ""
         Me.CheckBox3.SetBounds(10, 2448, 160, 22)
         Me.Controls.Add(Me.CheckBox2)
-        Me.CheckBox2.Text = "Check Box 2"
+        Me.CheckBox2.Text = ""
         Me.CheckBox2.SetBounds(195, 2448, 160, 22)
         Me.Controls.Add(Me.Panel11)
         Me.Panel11.SetBounds(10, 2476, 740, 120)

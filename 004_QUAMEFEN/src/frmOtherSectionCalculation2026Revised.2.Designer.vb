@@ -505,7 +505,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.txtEmpRefPPO.Name = "txtEmpRefPPO"
         Me.Panel11.Name = "Panel11"
         Me.SplitContainer1.Name = "SplitContainer1" : Me.SplitContainer1.Text = ""
-        Me.grpOtherRateTaxDeduction.Name = "grpOtherRateTaxDeduction" : Me.grpOtherRateTaxDeduction.Text = "Grp Other Rate Tax Deduction"
+        Me.grpOtherRateTaxDeduction.Name = "grpOtherRateTaxDeduction" : Me.grpOtherRateTaxDeduction.Text = ""
         Me.Label9.Name = "Label9" : Me.Label9.Text = "Tax deducted at Source (Prescribed/Normal Rate)"
         Me.Lbl31.Name = "Lbl31" : Me.Lbl31.Text = "Total"
         Me.TextBox12.Name = "TextBox12"
