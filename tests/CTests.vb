@@ -112,7 +112,7 @@ Public Class CTests
                                   started = True
                                   info.BeginInvoke(Sub()
                                                        Try
-                                                           Console.WriteLine("DBG year=" & CType(Member(info, "_TSAssyr"), Object).Text & " month=" & CType(Member(info, "_tlscmbmonth"), ToolStripItem).Available & " sec=" & CType(Member(info, "_tlscmbsection"), ToolStripItem).Available & " " & CType(Member(info, "_tlscmbsection"), Object).Text & " ch=" & CType(Member(info, "_tlscmbChallanChallan"), Object).SelectedIndex)
+                                                           CType(Member(info, "_TSAssyr"), Object).SelectedIndex = 1
                                                            Dim grid = CType(Member(info, "_DataGridViewChallan"), Telerik.WinControls.UI.RadGridView)
                                                            For i As Integer = 0 To grid.Rows.Count - 1
                                                                listed.Add(Convert.ToString(grid.Rows(i).Cells("Challan No").Value))

@@ -181,7 +181,7 @@ Partial Public Class frmFDICalculation
             ' The TOP 1 row adds a blank first entry, but only if HeadEntryTaxDeposit2013 holds at
             ' least one row. Its empty text makes GetChallanValue skip the lookup.
             Dim SqlStr As String = "SELECT TOP 1  '' AS SerialNumber,'' AS ChallnID FROM HeadEntryTaxDeposit2013 UNION ALL " &
-                                    "SELECT HET.ChallanNo, HET.Challanid AS ChallnID FROM HeadEntryTaxDeposit2013 HET WHERE " &
+                                    "SELECT CTS.SerialNumber, HET.Challanid AS ChallnID FROM HeadEntryTaxDeposit2013 HET INNER JOIN ChallanSerial CTS ON HET.Challanid = CTS.ChallnID WHERE " &
                                    "HET.FinYear = " & gCurrentFinyear & " AND HET.FormCode ='" & Replace(formcode, "'", "''") & "' AND HET.Orgid = '" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' AND HET.ChallanMonth IN " & GetChMonth(gCurrentQuarter)
             Dim Dttemp As New DataTable
             Dttemp = DataAccessLayer.ClsDLDataManager.getTable(SqlStr, True, False)

@@ -735,7 +735,7 @@ Partial Class frmFDICalculation
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton6)
         Me.ToolStripButton6.Text = "&Close"
         Me.CommandBarStripElement1.Items.Add(Me.TlsSave)
-        Me.TlsSave.Text = "Tls Save"
+        Me.TlsSave.Text = "Save"
         Me.Controls.Add(Me.cmbFormCode)
         Me.cmbFormCode.SetBounds(565, 1067, 160, 22)
         Me.Controls.Add(Me.RadLabel2)
@@ -751,7 +751,7 @@ Partial Class frmFDICalculation
         Me.Controls.Add(Me.pnlAttachedItems)
         Me.pnlAttachedItems.SetBounds(10, 1663, 740, 120)
         Me.Controls.Add(Me.lnkLbl1)
-        Me.lnkLbl1.Text = "lnk Lbl 1"
+        Me.lnkLbl1.Text = ""
         Me.lnkLbl1.SetBounds(10, 1791, 160, 22)
         Me.Controls.Add(Me.lblNote)
         Me.lblNote.Text = "Note"
