@@ -1430,6 +1430,11 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.GroupBox4.Controls.Add(Me.txtUniqueIdForm121)
         Me.GroupBox4.Controls.Add(Me.lblUniqueIdForm121)
         Me.Panel3.Controls.Add(Me.Lbl3)
+        ' The payment date is picked beside its caption Lbl3 on Panel3's second row, clear of the description, as on
+        ' the regular form (the code then places the picker by the caption's width).
+        Me.Lbl3.Location = New System.Drawing.Point(216, 31)
+        Me.Panel3.Controls.Add(Me.DateTimePicker1)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(686, 29)
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmOtherSectionCalculation2026Revised"
