@@ -140,7 +140,7 @@ Public Class CTests
         For Each c In {({"00077", "3"}), ({"00078", "4"})}
             Dim challan As New ClsDLChallan(from, 2026, CInt(c(1)))
             challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = c(0) : challan.BSRCode = "0510002"
-            challan.DateDeposit = New Date(2026, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500
+            challan.DateDeposit = New Date(2026, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500 : challan.SectionCode = "1027"
             Assert.That(challan.saveChallan("admin", ""), [Is].True)
             ' The challan form numbers each saved challan in ChallanSerial (SaveAndNext).
             ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', " & (ids.Count + 1) & ")", False)
@@ -194,7 +194,7 @@ Public Class CTests
         CType(Member(parameter, "_ToolStripMenuItem4"), ToolStripItem).PerformClick()
         user.Stop()
         Assert.That(errors, [Is].EqualTo({"Total Error(s) : 1"}), String.Join(" | ", told))
-        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from HeadEntryTaxDeposit2013 where OrgId = '" & into & "' and ChallanMonth = 3 and ChallanNo in ('00077', '00078')"), [Is].EqualTo("2"), String.Join(" | ", told))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from HeadEntryTaxDeposit2013 where OrgId = '" & into & "' and ChallanMonth = 3 and ChallanNo in ('00077', '00078') and SectionCode = '1027'"), [Is].EqualTo("2"), String.Join(" | ", told))
         regular.Dispose()
     End Sub
 
