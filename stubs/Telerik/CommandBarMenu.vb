@@ -214,6 +214,12 @@ Namespace Telerik.WinControls.UI
                 Return CType(Control, RadDropDownList)
             End Get
         End Property
+        ' A collapsed list is not drawn, as Telerik's element is not; Mono's host leaves its control shown when the item
+        ' is made unavailable.
+        Protected Overrides Sub OnAvailableChanged(e As EventArgs)
+            MyBase.OnAvailableChanged(e)
+            Control.Visible = Available
+        End Sub
         Public ReadOnly Property DropDownListElement As RadDropDownListElement
             Get
                 Return List.DropDownListElement
