@@ -256,6 +256,21 @@ Namespace Telerik.WinControls.UI
             End Get
         End Property
 
+        ' Telerik's Text is the text of the editable area: a text set by code picks no item (Enter, leaving the list or
+        ' opening it does), and an empty text clears the pick. Mono's ComboBox picks the item a text matches, so the
+        ' text goes to its edit box.
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                Dim edit = CType(GetType(ComboBox).GetField("textbox_ctrl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(Me), Control)
+                If edit Is Nothing OrElse MyBase.DropDownStyle = ComboBoxStyle.DropDownList Then MyBase.Text = value : Return
+                If String.IsNullOrEmpty(value) Then SelectedIndex = -1
+                edit.Text = value
+            End Set
+        End Property
+
         Public Shadows Property DropDownStyle As RadDropDownStyle
             Get
                 Return If(MyBase.DropDownStyle = ComboBoxStyle.DropDownList, RadDropDownStyle.DropDownList, RadDropDownStyle.DropDown)
