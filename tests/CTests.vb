@@ -97,7 +97,7 @@ Public Class CTests
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
         Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
-        ' Report in the challan list opens the report dialog; the user picks the year, then double-clicks the
+        ' Report in the challan list opens the report dialog listing the year's challans; the user double-clicks the
         ' current challan, printed on the ITNS 281 form, filled from the organisation and the challan.
         Dim info As Form = ProgramForm("frmTaxChallanInfo"), itns As Form = ProgramForm("TaxChallan")
         Dim tan As String = "", companies As String = "", listed As New List(Of String), started As Boolean
@@ -112,7 +112,6 @@ Public Class CTests
                                   started = True
                                   info.BeginInvoke(Sub()
                                                        Try
-                                                           CType(Member(info, "_TSAssyr"), Object).SelectedIndex = 1
                                                            Dim grid = CType(Member(info, "_DataGridViewChallan"), Telerik.WinControls.UI.RadGridView)
                                                            For i As Integer = 0 To grid.Rows.Count - 1
                                                                listed.Add(Convert.ToString(grid.Rows(i).Cells("Challan No").Value))
