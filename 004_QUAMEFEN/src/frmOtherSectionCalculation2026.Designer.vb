@@ -1451,7 +1451,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.HLP1.TabIndex = 104
         Me.HLP1.Text = "!"
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoScroll = True
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(246, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(241, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(899, 710)
@@ -1612,10 +1612,10 @@ Partial Class frmOtherSectionCalculation2026
         Me.btnInfo.Text = "Info"
         Me.btnInfo.SetBounds(565, 888, 100, 22)
         Me.Controls.Add(Me.RadioButton41)
-        Me.RadioButton41.Text = "Radio Button 41"
+        Me.RadioButton41.Text = ""
         Me.RadioButton41.SetBounds(10, 916, 160, 22)
         Me.Controls.Add(Me.RadioButton42)
-        Me.RadioButton42.Text = "Radio Button 42"
+        Me.RadioButton42.Text = ""
         Me.RadioButton42.SetBounds(195, 916, 160, 22)
         Me.Controls.Add(Me.chkIsGrossedUp)
         Me.chkIsGrossedUp.Text = "Is Grossed Up"
@@ -1874,6 +1874,31 @@ Partial Class frmOtherSectionCalculation2026
         CType(Me.Lbl15, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.GroupBox4, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.HLP1, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Challan Information: the code lines the challan's boxes up from txtChallan's Left across the group's width
+        ' (BSR code, date of deposit, tax, others, interest, fees), so the Challan No. starts the row, each caption
+        ' above its box; the total and the balance on the row below.
+        Me.Label36.Location = New System.Drawing.Point(8, 18)
+        Me.txtChallan.Location = New System.Drawing.Point(8, 36)
+        For Each caption As Control In {Me.Label17, Me.Label14, Me.Label15}
+            caption.Top = 18
+        Next
+        For Each caption As Control In {Me.Label34, Me.Label16}
+            CType(caption, Telerik.WinControls.UI.RadLabel).AutoSize = False
+            caption.Bounds = New System.Drawing.Rectangle(0, 4, 135, 32)
+        Next
+        For Each box As Control In {Me.txtBSR, Me.txtDateDeposit, Me.txtTDSDetails, Me.txtOthers, Me.txtInerest, Me.txtFees}
+            box.Top = 36
+        Next
+        Me.Label13.Location = New System.Drawing.Point(8, 72)
+        Me.txtTotChlnAmount.Location = New System.Drawing.Point(150, 70)
+        Me.Label12.Location = New System.Drawing.Point(330, 72)
+        Me.TxtChallanAmount.Location = New System.Drawing.Point(580, 70)
+        ' Amount row: the amount and the threshold tick (both placed by the code); below it the description, then
+        ' the date of payment's caption (placed after the amount by the code) and its picker.
+        Me.Panel3.Size = New System.Drawing.Size(868, 58)
+        Me.DateTimePicker1.Bounds = New System.Drawing.Rectangle(774, 29, 94, 20)
+        Me.LblDesc.Location = New System.Drawing.Point(7, 33)
+        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

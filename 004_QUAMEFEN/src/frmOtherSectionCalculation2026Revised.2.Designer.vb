@@ -1430,6 +1430,24 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.GroupBox4.Controls.Add(Me.txtUniqueIdForm121)
         Me.GroupBox4.Controls.Add(Me.lblUniqueIdForm121)
         Me.Panel3.Controls.Add(Me.Lbl3)
+        ' Challan Information as on the regular form: the code lines the challan's boxes up from txtChallan's Left across
+        ' the group's width, so the Challan No. starts the row, each caption above its box; the total and the balance below.
+        Me.Label36.Location = New System.Drawing.Point(8, 18)
+        Me.txtChallan.Location = New System.Drawing.Point(8, 36)
+        For Each caption As Control In {Me.Label17, Me.Label14, Me.Label15}
+            caption.Top = 18
+        Next
+        For Each caption As Control In {Me.Label34, Me.Label16}
+            CType(caption, Telerik.WinControls.UI.RadLabel).AutoSize = False
+            caption.Bounds = New System.Drawing.Rectangle(0, 4, 135, 32)
+        Next
+        For Each box As Control In {Me.txtBSR, Me.txtDateDeposit, Me.txtTDSDetails, Me.txtOthers, Me.txtInerest, Me.txtFees}
+            box.Top = 36
+        Next
+        Me.Label13.Location = New System.Drawing.Point(8, 72)
+        Me.txtTotChlnAmount.Location = New System.Drawing.Point(150, 70)
+        Me.Label12.Location = New System.Drawing.Point(330, 72)
+        Me.TxtChallanAmount.Location = New System.Drawing.Point(580, 70)
         ' The payment date is picked beside its caption Lbl3 on Panel3's second row, clear of the description, as on
         ' the regular form (the code then places the picker by the caption's width).
         Me.Lbl3.Location = New System.Drawing.Point(216, 31)
