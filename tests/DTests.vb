@@ -76,7 +76,7 @@ Public Class DTests
         ' The amount box the user types in is the one that is read: not under its label, and not
         ' beside a shown cash-withdrawal box.
         Dim amount As Control = c("TxtPaymentAmt")
-        Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5)) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
+        Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5), GetChildAtPointSkip.Invisible) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
         ' The payment date is picked beside its caption; the Non filers box is not drawn over the toolbar.
         Assert.That({CType(c("DateTimePicker1"), Control).Parent Is CType(c("Lbl3"), Control).Parent, CType(c("NonFiler206AB_CCA"), Control).Parent Is editor}, [Is].EqualTo({True, False}))
         ' The first section, 392(7), deducts a fixed 10%: 6000 on 60000 is more than the 5000
@@ -102,10 +102,14 @@ Public Class DTests
         pickSection("1026")
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
         Assert.That({c("txtOtherRateTDSAct").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"2", "400"}))
+        ' Paid on the 15th, picked in the date box; the challan's number shows whole within its group.
+        Dialogs.Answer(Sub() c("DateTimePicker1").Value = New Date(2026, 5, 15))
+        Dim chNo As Control = c("txtChallan")
+        Assert.That(chNo.Parent.ClientRectangle.Contains(chNo.Bounds), [Is].True)
         save()
         Assert.That(saved(), [Is].EqualTo("1"))
         Dim row As DataRow = ClsDLDataManager.getTable("select * from DeducteeTransactions2013 where Orgid = '" & org & "'", True, False).Rows(0)
-        Assert.That({row("DeducteeId"), row("SectionCode"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR1234A'"), "1026", 20000.0, 400.0, challan}))
+        Assert.That({row("DeducteeId"), row("SectionCode"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid"), row("DateAmountPaid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR1234A'"), "1026", 20000.0, 400.0, challan, New Date(2026, 5, 15)}))
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where TransactionID = '" & row("Transactionid").ToString & "'"), [Is].EqualTo("1"))
         ' A deductee with no PAN is deducted at 20% (section 206AA) under the same section.
         openNew("VIKRAM SINGH")
@@ -223,6 +227,10 @@ Public Class DTests
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         QUAMEFEN.My.MySettings.Default.GroupName = "ZALTAREL BANK"
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 2, '26Q', 1, 0, 50000, 50000, '00021', '0510002', '2026-06-06')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 1, 'MEERA IYER', 'ABCPI1234M', 1)", False)
         Dim regular As Object = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub()
                            regular.Show()
@@ -253,6 +261,10 @@ Public Class DTests
                                   End Sub)
         ' Simple interest (GL head 475) paid yearly: 7% of 100000 falls in this quarter.
         Assert.That({c("txtMaturityAmt").Text, c("txtPayablePeriod").Text, c("txtInterestPaid").Text}, [Is].EqualTo({"107,000.00", "7,000.00", "7,000.00"}))
+        ' The challan picked shows its amount and the balance left; picking the deductee keeps it.
+        Dialogs.Answer(Sub() c("cmbChlnSerial").SelectedIndex = 1)
+        Dialogs.Answer(Sub() c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact("MEERA IYER"))
+        Assert.That({c("cmbChlnSerial").Text, c("txtTotChlnAmount").Text, c("TxtChallanAmount").Text}, [Is].EqualTo({"1", "50000", "43000"}))
         Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum || ' ' || InterestPayablePeriod from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778 7,000.00"))
     End Sub

@@ -341,10 +341,11 @@ Partial Public Class frmFDICalculation
                     gcurrentFormCode = "27Q"
 
                 End If
+                Dim formChanged As Boolean = formcode <> gCurrentFormCode
                 formcode = gCurrentFormCode
-                ' The challan serial list is rebuilt only when another combo raised the event, so
-                ' the list the user just picked from is not refilled under them.
-                If sender.name <> "cmbChlnSerial" Then
+                ' The challan serial list is rebuilt only when another combo raised the event and the
+                ' deductee's form code differs from the list's, so the challan the user picked stays.
+                If sender.name <> "cmbChlnSerial" AndAlso formChanged Then
                     FillChlnSerial()
                 End If
                 ' Called directly because ToggleStateChanged does not fire when Checked is set to
