@@ -1117,17 +1117,17 @@ Partial Class TaxChallan
         Me.Label38.SetBounds(10, 2200, 240, 24)
         Me.Label38.Text = "Amount (in words)"
         Me.Label39.SetBounds(260, 2200, 240, 24)
-        Me.Label39.Text = "Label39"
+        Me.Label39.Text = ""
         Me.Label40.SetBounds(510, 2200, 240, 24)
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = ""
         Me.Label41.SetBounds(760, 2200, 240, 24)
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = ""
         Me.Label42.SetBounds(10, 2230, 240, 24)
-        Me.Label42.Text = "Label42"
+        Me.Label42.Text = ""
         Me.Label43.SetBounds(260, 2230, 240, 24)
-        Me.Label43.Text = "Label43"
+        Me.Label43.Text = ""
         Me.Label44.SetBounds(510, 2230, 240, 24)
-        Me.Label44.Text = "Label44"
+        Me.Label44.Text = ""
         Me.t10.SetBounds(760, 2230, 240, 24)
         Me.TextBox1.SetBounds(10, 2260, 240, 24)
         Me.TextBox2.SetBounds(260, 2260, 240, 24)
