@@ -433,7 +433,7 @@ Public Class FTests
         ' The payment date is picked beside its caption, inside the workspace and clear of the description box.
         Dim picker As Control = c("DateTimePicker1"), caption As Control = c("Lbl3"), desc As Control = c("txtOtherDescPayment")
         Dim shown = Function(x As Control) entry.RectangleToClient(x.RectangleToScreen(x.ClientRectangle))
-        Assert.That({picker.Parent Is caption.Parent, entry.ClientRectangle.Contains(shown(picker)), shown(caption).IntersectsWith(shown(desc)), shown(picker).Left >= shown(caption).Right}, [Is].EqualTo({True, True, False, True}))
+        Assert.That({picker.Parent Is caption.Parent, entry.ClientRectangle.Contains(shown(picker)) AndAlso picker.Parent.ClientRectangle.Contains(picker.Bounds), shown(caption).IntersectsWith(shown(desc)), shown(picker).Left >= shown(caption).Right}, [Is].EqualTo({True, True, False, True}))
         Dialogs.Answer(Sub() CType(picker, DateTimePicker).Value = New Date(2026, 5, 15))
         Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
         Assert.That(rows(), [Is].EqualTo("A:2000:200 O:5000:500 U:8000:800"))

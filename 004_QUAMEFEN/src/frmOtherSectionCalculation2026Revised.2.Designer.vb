@@ -1449,10 +1449,17 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.Label12.Location = New System.Drawing.Point(330, 72)
         Me.TxtChallanAmount.Location = New System.Drawing.Point(580, 70)
         ' The payment date is picked beside its caption Lbl3 on Panel3's second row, clear of the description, as on
-        ' the regular form (the code then places the picker by the caption's width).
+        ' the regular form. The code places the picker 150 right of the caption, by the caption's width: the caption
+        ' keeps its designed width (its text wraps) and the panel is wide enough to hold the picker.
         Me.Lbl3.Location = New System.Drawing.Point(216, 31)
+        Me.Lbl3.AutoSize = False
+        Me.Lbl3.Size = New System.Drawing.Size(147, 27)
+        Me.Panel3.Width = 940
         Me.Panel3.Controls.Add(Me.DateTimePicker1)
         Me.DateTimePicker1.Location = New System.Drawing.Point(686, 29)
+        Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.LblDesc.Location = New System.Drawing.Point(7, 33)
+        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmOtherSectionCalculation2026Revised"
