@@ -97,7 +97,7 @@ Public Class CTests
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
         Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
-        ' Report in the challan list opens the report dialog; the user picks the year, then double-clicks the
+        ' Report in the challan list opens the report dialog listing the year's challans; the user double-clicks the
         ' current challan, printed on the ITNS 281 form, filled from the organisation and the challan.
         Dim info As Form = ProgramForm("frmTaxChallanInfo"), itns As Form = ProgramForm("TaxChallan")
         Dim tan As String = "", companies As String = "", listed As New List(Of String), started As Boolean
@@ -112,7 +112,6 @@ Public Class CTests
                                   started = True
                                   info.BeginInvoke(Sub()
                                                        Try
-                                                           CType(Member(info, "_TSAssyr"), Object).SelectedIndex = 1
                                                            Dim grid = CType(Member(info, "_DataGridViewChallan"), Telerik.WinControls.UI.RadGridView)
                                                            For i As Integer = 0 To grid.Rows.Count - 1
                                                                listed.Add(Convert.ToString(grid.Rows(i).Cells("Challan No").Value))
@@ -140,7 +139,7 @@ Public Class CTests
         For Each c In {({"00077", "3"}), ({"00078", "4"})}
             Dim challan As New ClsDLChallan(from, 2026, CInt(c(1)))
             challan.FormCode = "26Q" : challan.Ch_Qtr = 1 : challan.ChallanNo = c(0) : challan.BSRCode = "0510002"
-            challan.DateDeposit = New Date(2026, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500
+            challan.DateDeposit = New Date(2026, 6, 6) : challan.IncomeTax = 2500 : challan.TotalAmount = 2500 : challan.SectionCode = "1027"
             Assert.That(challan.saveChallan("admin", ""), [Is].True)
             ' The challan form numbers each saved challan in ChallanSerial (SaveAndNext).
             ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan.ChallanID & "', " & (ids.Count + 1) & ")", False)
@@ -194,7 +193,7 @@ Public Class CTests
         CType(Member(parameter, "_ToolStripMenuItem4"), ToolStripItem).PerformClick()
         user.Stop()
         Assert.That(errors, [Is].EqualTo({"Total Error(s) : 1"}), String.Join(" | ", told))
-        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from HeadEntryTaxDeposit2013 where OrgId = '" & into & "' and ChallanMonth = 3 and ChallanNo in ('00077', '00078')"), [Is].EqualTo("2"), String.Join(" | ", told))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from HeadEntryTaxDeposit2013 where OrgId = '" & into & "' and ChallanMonth = 3 and ChallanNo in ('00077', '00078') and SectionCode = '1027'"), [Is].EqualTo("2"), String.Join(" | ", told))
         regular.Dispose()
     End Sub
 

@@ -288,7 +288,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.LblDesc = New Telerik.WinControls.UI.RadLabel()
         Me.txtOtherDescPayment = New Telerik.WinControls.UI.RadTextBox()
         Me.Chkbookentry2 = New Telerik.WinControls.UI.RadCheckBox()
-        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker1 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl3 = New Telerik.WinControls.UI.RadLabel()
         Me.Lbl25 = New Telerik.WinControls.UI.RadLabel()
         Me.TxtTotalValueofPurchase = New Telerik.WinControls.UI.RadTextBox()
@@ -505,7 +505,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.txtEmpRefPPO.Name = "txtEmpRefPPO"
         Me.Panel11.Name = "Panel11"
         Me.SplitContainer1.Name = "SplitContainer1" : Me.SplitContainer1.Text = ""
-        Me.grpOtherRateTaxDeduction.Name = "grpOtherRateTaxDeduction" : Me.grpOtherRateTaxDeduction.Text = "Grp Other Rate Tax Deduction"
+        Me.grpOtherRateTaxDeduction.Name = "grpOtherRateTaxDeduction" : Me.grpOtherRateTaxDeduction.Text = ""
         Me.Label9.Name = "Label9" : Me.Label9.Text = "Tax deducted at Source (Prescribed/Normal Rate)"
         Me.Lbl31.Name = "Lbl31" : Me.Lbl31.Text = "Total"
         Me.TextBox12.Name = "TextBox12"
@@ -1430,6 +1430,36 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.GroupBox4.Controls.Add(Me.txtUniqueIdForm121)
         Me.GroupBox4.Controls.Add(Me.lblUniqueIdForm121)
         Me.Panel3.Controls.Add(Me.Lbl3)
+        ' Challan Information as on the regular form: the code lines the challan's boxes up from txtChallan's Left across
+        ' the group's width, so the Challan No. starts the row, each caption above its box; the total and the balance below.
+        Me.Label36.Location = New System.Drawing.Point(8, 18)
+        Me.txtChallan.Location = New System.Drawing.Point(8, 36)
+        For Each caption As Control In {Me.Label17, Me.Label14, Me.Label15}
+            caption.Top = 18
+        Next
+        For Each caption As Control In {Me.Label34, Me.Label16}
+            CType(caption, Telerik.WinControls.UI.RadLabel).AutoSize = False
+            caption.Bounds = New System.Drawing.Rectangle(0, 4, 135, 32)
+        Next
+        For Each box As Control In {Me.txtBSR, Me.txtDateDeposit, Me.txtTDSDetails, Me.txtOthers, Me.txtInerest, Me.txtFees}
+            box.Top = 36
+        Next
+        Me.Label13.Location = New System.Drawing.Point(8, 72)
+        Me.txtTotChlnAmount.Location = New System.Drawing.Point(150, 70)
+        Me.Label12.Location = New System.Drawing.Point(330, 72)
+        Me.TxtChallanAmount.Location = New System.Drawing.Point(580, 70)
+        ' The payment date is picked beside its caption Lbl3 on Panel3's second row, clear of the description, as on
+        ' the regular form. The code places the picker 150 right of the caption, by the caption's width: the caption
+        ' keeps its designed width (its text wraps) and the panel is wide enough to hold the picker.
+        Me.Lbl3.Location = New System.Drawing.Point(216, 31)
+        Me.Lbl3.AutoSize = False
+        Me.Lbl3.Size = New System.Drawing.Size(147, 27)
+        Me.Panel3.Width = 940
+        Me.Panel3.Controls.Add(Me.DateTimePicker1)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(686, 29)
+        Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.LblDesc.Location = New System.Drawing.Point(7, 33)
+        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmOtherSectionCalculation2026Revised"
