@@ -1018,7 +1018,7 @@ Public Class FrmNsdlPdfFiles
                 If .Item(0, i).Value = True And Val(.Item(6, i).Value) > 0 And Len(.Item(10, i).Value.ToString.Trim) > 0 Then
                     Abrt = False
                     sendMail(.Item(10, i).Value.ToString, txtFolder.Text.Trim & "\" & .Item(3, i).Value.ToString, DgvInfo(0, 0).Value.ToString, Abrt)
-                    ' sendMail sets Abrt through ByRef. True stops the remaining sends.
+                    ' sendMail sets Abrt through ByRef: True when this send failed, which stops the remaining sends.
                     If Abrt Then Exit For
 
                     iPrint += 1

@@ -497,18 +497,18 @@ Module modCommon
     End Function
 
     ''' <summary>
-    ''' PopMsg is True after a successful send and after an exception (a message was already shown).
-    ''' It is False only when blnSendMail_Mapi returns False.
+    ''' PopMsg is True when the send failed (blnSendMail_Mapi returned False, or an exception whose
+    ''' message was shown), so a caller sending several mails stops; it is False after a successful send.
     ''' </summary>
     Public Function sendMail(ByVal sMailID As String, ByVal path As String, ByVal msgSubject As String, Optional ByRef PopMsg As Boolean = False) As Boolean
         Try
             Dim msgText As String = "Please find the attachment"
 
             If blnSendMail_Mapi(sMailID, msgSubject, msgText, path) = False Then
-                PopMsg = False
+                PopMsg = True
                 Return False
             End If
-            PopMsg = True
+            PopMsg = False
             Return True
         Catch ex As Exception
             ShowMessage(ex.Message & " Try again Later", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)

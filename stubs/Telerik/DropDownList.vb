@@ -271,9 +271,16 @@ Namespace Telerik.WinControls.UI
                 Return MyBase.SelectedIndex
             End Get
             Set(value As Integer)
-                If value = MyBase.SelectedIndex Then Return
+                ' The item being asked about is not asked about again from inside the asking.
+                If value = MyBase.SelectedIndex OrElse value = _asking Then Return
                 Dim args As New PositionChangingCancelEventArgs(value)
-                RaiseEvent SelectedIndexChanging(Me, args)
+                Dim was = _asking
+                _asking = value
+                Try
+                    RaiseEvent SelectedIndexChanging(Me, args)
+                Finally
+                    _asking = was
+                End Try
                 If args.Cancel Then Return
                 _setting = True
                 Try
@@ -321,20 +328,34 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
-        ' A change made by the user or by binding is offered to SelectedIndexChanging afterwards;
-        ' a cancel puts the old item back.
-        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+        ' A choice by mouse or keyboard has moved the ComboBox before it tells of it (SelectedValueChanged comes first);
+        ' Telerik asks SelectedIndexChanging before the move, so the old item is put back unseen and the choice made
+        ' as from code: asked first, a cancel keeps the old item.
+        Protected Overrides Sub OnSelectedValueChanged(e As EventArgs)
+            If _quiet Then Return
             Dim now = MyBase.SelectedIndex
-            If Not _setting AndAlso now <> _last AndAlso _last >= 0 AndAlso _last < MyBase.Items.Count AndAlso Focused Then
-                Dim args As New PositionChangingCancelEventArgs(now)
-                RaiseEvent SelectedIndexChanging(Me, args)
-                If args.Cancel Then
-                    _setting = True
-                    MyBase.SelectedIndex = _last
-                    _setting = False
-                    Return
-                End If
+            If _setting OrElse now = _last OrElse _last >= MyBase.Items.Count OrElse SelectedIndexChangingEvent Is Nothing OrElse Not (Focused OrElse DroppedDown) Then
+                MyBase.OnSelectedValueChanged(e)
+                Return
             End If
+            _quiet = True
+            Try
+                MyBase.SelectedIndex = _last
+            Finally
+                _quiet = False
+            End Try
+            SelectedIndex = now
+            _told = True
+        End Sub
+        Private _quiet As Boolean
+        Private _told As Boolean
+        Private _asking As Integer = -2
+
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            If _quiet Then Return
+            ' The ComboBox's own telling of a choice made above.
+            If _told Then _told = False : Return
+            Dim now = MyBase.SelectedIndex
             _last = now
             ' Lists bound to one data source share its position (CurrencyManager), which the base moves here: a handler
             ' sees every such list on the new row, so their own changes are told after this one.
