@@ -80,6 +80,12 @@ Namespace Telerik.WinControls.UI
             MyBase.New(New ToolStripItem() {})
             GripStyle = ToolStripGripStyle.Hidden
         End Sub
+        ' Mono's layout moves an item back from the overflow onto the strip at the place it had in the overflow
+        ' (drawn over the strip's first item, and clicked there in vain); a second pass places it.
+        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
+            MyBase.OnLayout(e)
+            MyBase.OnLayout(e)
+        End Sub
         Public Property DesiredLocation As PointF
         Public Property DisplayName As String
         Public Property Visibility As ElementVisibility
@@ -229,15 +235,17 @@ Namespace Telerik.WinControls.UI
                 Return ItemVisibility.Get(Me)
             End Get
             Set(value As ElementVisibility)
-                Available = (value = ElementVisibility.Visible)
+                VisibleInStrip = (value = ElementVisibility.Visible)
             End Set
         End Property
+        ' Mono leaves the list of a hidden item shown where it stood, over the items after it; it is hidden with it.
         Public Property VisibleInStrip As Boolean
             Get
                 Return Available
             End Get
             Set(value As Boolean)
                 Available = value
+                List.Visible = value
             End Set
         End Property
         Public Property DataSource As Object
