@@ -202,12 +202,14 @@ Public Class GTests
     <Test>
     Public Sub Job45_TracesCertificatesAreMatchedToPayeesAndMailed()
         Dim org As String = OpenOrganisation("Traces Mail Co")
-        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN, EmailID) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 7, 1, 'MEERA NAIR', 'ABCPN1234M', 'meera@example.in')", False)
+        For Each d In {({"7", "MEERA NAIR", "ABCPN1234M", "meera@example.in"}), ({"8", "ZUBIN ZAVERI", "ABCPZ9999Z", "zubin@example.in"})}
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN, EmailID) values ('" & org & "', '" & Guid.NewGuid.ToString & "', " & d(0) & ", 1, '" & d(1) & "', '" & d(2) & "', '" & d(3) & "')", False)
+        Next
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Traces45")
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         ' The TRACES download: one PDF per PAN and the text file that lists them.
-        For Each pan In {"ABCPN1234M", "ABCPZ9999Z"}
+        For Each pan In {"ABCPN1234M", "ABCPZ9999Z", "ABCPK4444K"}
             IO.File.WriteAllText(IO.Path.Combine(folder, pan & "_Q1_2026-27.pdf"), "%PDF-1.4 " & pan)
         Next
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
@@ -216,31 +218,33 @@ Public Class GTests
             rec(30, New Dictionary(Of Integer, String) From {{0, "FH"}, {2, "16A"}, {15, "2026"}, {26, "20260531"}}),
             rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPN1234M"}, {2, "MEERA NAIR"}, {3, "12 MG ROAD"}, {30, "REF001"}}),
             rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPZ9999Z"}, {2, "ZUBIN ZAVERI"}, {3, "4 LINK ROAD"}, {30, "REF002"}}),
-            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPQ5555Q"}, {2, "QADIR KHAN"}, {3, "9 FORT"}, {30, "REF003"}})})
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPQ5555Q"}, {2, "QADIR KHAN"}, {3, "9 FORT"}, {30, "REF003"}}),
+            rec(31, New Dictionary(Of Integer, String) From {{0, "SP"}, {1, "ABCPK4444K"}, {2, "KIRAN KAPOOR"}, {3, "2 HILL ROAD"}, {30, "REF004"}})})
         Dim f As New QUAMEFEN.FrmNsdlPdfFiles
         Dialogs.Answer(Sub() f.Show())
         CType(Member(f, "txtFolder"), Control).Text = folder
         CType(Member(f, "txtTextFile"), Control).Text = textFile
         Dim told = Dialogs.Answer(Sub() CType(Member(f, "Button1"), Button).PerformClick())
         Dim grid = CType(Member(f, "DGV"), DataGridView)
-        ' Both PANs with a certificate in the folder are listed (the third has none); the grid draws its rows.
-        Assert.That(grid.RowCount, [Is].EqualTo(2))
+        ' The PANs with a certificate in the folder are listed (QADIR has none); the grid draws its rows.
+        Assert.That(grid.RowCount, [Is].EqualTo(3))
         Assert.That(grid.Item(4, 0).Value.ToString.Trim, [Is].EqualTo("MEERA NAIR"))
         Using bmp As New Bitmap(grid.Width, grid.Height)
             grid.DrawToBitmap(bmp, New Rectangle(Point.Empty, grid.Size))
         End Using
-        grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True
+        grid.Item(0, 0).Value = True : grid.Item(0, 1).Value = True : grid.Item(0, 2).Value = True
         Dim outbox As String = If(Configuration.ConfigurationManager.AppSettings("MailOutFolder"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox"))
         Dim before As String() = If(IO.Directory.Exists(outbox), IO.Directory.GetDirectories(outbox), New String() {})
         ' Print, then E-Mail, answered Yes, on the shown window.
         told.AddRange(Dialogs.Answer(Sub() CType(Member(f, "Button3"), Button).PerformClick(), DialogResult.Yes))
         told.AddRange(Dialogs.Answer(Sub() CType(Member(f, "Button6"), Button).PerformClick(), DialogResult.Yes))
         Assert.That(told, Has.None.Contains("Close the Application"))
-        ' Only the payee found in the deductee master, with an e-mail address, is mailed.
-        Dim sent = IO.Directory.GetDirectories(outbox).Except(before).ToList
-        Assert.That(sent.Count, [Is].EqualTo(1))
+        ' Every ticked payee found in the deductee master, with an e-mail address, is mailed (KIRAN is not in it).
+        Dim sent = IO.Directory.GetDirectories(outbox).Except(before).OrderBy(Function(d) IO.Directory.GetFiles(d, "*.pdf")(0)).ToList
+        Assert.That(sent.Count, [Is].EqualTo(2))
         Assert.That(IO.File.ReadAllText(IO.Path.Combine(sent(0), "message.txt")), Does.Contain("To: meera@example.in"))
         Assert.That(IO.File.Exists(IO.Path.Combine(sent(0), "ABCPN1234M_Q1_2026-27.pdf")), [Is].True)
+        Assert.That(IO.File.ReadAllText(IO.Path.Combine(sent(1), "message.txt")), Does.Contain("To: zubin@example.in"))
         f.Close()
     End Sub
 
