@@ -66,6 +66,24 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job34_TheOldRegimeChosenFromTheListIsTaxedOnItsSlabs()
+        Dim emp As String = NewEmployee("KAVITA IYER", "ABMPI2468L")
+        Dim f As New QUAMEFEN.FrmSalaryDetails2026
+        f.Show()
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "1500000"
+        ' The regime list opened and "Yes" (old regime) clicked: Mono's list moves the box before it tells of it.
+        Dim regime = CType(f.Controls.Find("CmbIsNewResimeNoYes", True)(0), ComboBox)
+        regime.DroppedDown = True
+        Dim said = Dialogs.Answer(Sub() regime.SelectedIndex = regime.FindStringExact("Yes"))
+        said.AddRange(Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty})))
+        f.Close()
+        ' 15,00,000 less 50,000: 12,500 + 1,00,000 + 30% of 4,50,000 = 2,47,500, and 4% cess.
+        Dim row As DataRow = ClsDLDataManager.ReturnDT("select * from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").Rows(0)
+        Assert.That({CDbl(row("fld12")), CDbl(row("fld15")), row("regime115BAC")}, [Is].EqualTo({247500.0, 257400.0, "N"}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job34_SuperannuationFundRepaymentIsSavedWithTheSalary()
         Dim emp As String = NewEmployee("USHA MENON", "ABMPM1357R")
         ' Annexure II > New: the salary list hosts the salary screen (its default instance) in the workspace.

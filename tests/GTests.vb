@@ -83,6 +83,25 @@ Public Class GTests
     End Sub
 
     <Test>
+    Public Sub Job44_QuarterTwoChosenFromTheForm27DListBringsTheDemoNotice()
+        OpenOrganisation("Quarter Pick Co")
+        Dim workspace As Form = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dialogs.Answer(Sub() CType(Member(workspace, "RadMenuItem30"), Telerik.WinControls.UI.RadMenuItem).PerformClick())
+        Dim f As Form = DefaultForm("frmAnnualQuarterReturns")
+        Dim quarter = CType(Member(f, "TlsCmbQuarter"), Telerik.WinControls.UI.CommandBarDropDownList).List
+        ' The section list has the focus; the quarter list opened and Quarter-2 clicked: Mono's list moves the box
+        ' before it tells of it.
+        CType(Member(f, "tlscmbAnnualOtherSection"), Telerik.WinControls.UI.CommandBarDropDownList).List.Focus()
+        quarter.DroppedDown = True
+        Dim told = Dialogs.Answer(Sub() CType(quarter, ComboBox).SelectedIndex = quarter.FindStringExact("Quarter-2"))
+        Dim shown As String = quarter.Text
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That(told, Has.Exactly(1).Contains("demo version"))
+        Assert.That(shown, [Is].EqualTo("Quarter-1"))
+    End Sub
+
+    <Test>
     Public Sub Job42_AcknowledgementNumbersAreSavedForTheReturn()
         Dim org As String = OpenOrganisation("Token Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
