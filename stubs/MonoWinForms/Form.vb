@@ -1,5 +1,5 @@
-' Stands in for three members of System.Windows.Forms.Form that fail under Mono: Close, ShowDialog and
-' ValidateChildren as a closing form calls it. Mono's
+' Stands in for four members of System.Windows.Forms.Form that fail under Mono: Close, ShowDialog,
+' ValidateChildren as a closing form calls it, and the owning of message boxes. Mono's
 ' ShowDialog disables every open form, forms hosted in a panel too, and its Close then ignores a
 ' disabled form, and any other form while a modal dialog is active; the .NET Framework closes it.
 ' Such a form is closed here as the .NET Framework closes it: the closing events (which may
@@ -8,7 +8,11 @@
 ' which ends ShowDialog on both) leaves them disabled; the .NET Framework re-enables them whenever
 ' the dialog's loop ends. A form that closes (WM_CLOSE) validates under Mono every control it holds, its
 ' hosted forms' too; the .NET Framework validates only the focused control (Validate(True)), which is
-' done here through Mono's own ValidateControl. Everything else is Mono's own Form.
+' done here through Mono's own ValidateControl. Mono's message box is a Form owned by the form given,
+' else by the modal form of the moment, and is never disposed; a closed form that is never disposed is
+' finalized together with its boxes, and a box's finalizer takes itself off that form after the form's
+' fonts are finalized (GDI+ InvalidParameter ends the program). A form hidden or closed here lets go of
+' the closed forms it owns. Everything else is Mono's own Form.
 Namespace WinFormsStandIn
 
     Public Class Form
@@ -65,6 +69,15 @@ Namespace WinFormsStandIn
             If focused Is Nothing OrElse Not focused.Focused OrElse Not focused.CausesValidation Then Return True
             Return CBool(GetType(ContainerControl).GetMethod("ValidateControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me, New Object() {focused}))
         End Function
+
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            If Not Visible Then
+                For Each box In OwnedForms
+                    If Not box.Visible Then box.Owner = Nothing
+                Next
+            End If
+            MyBase.OnVisibleChanged(e)
+        End Sub
 
     End Class
 

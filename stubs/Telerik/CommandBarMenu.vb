@@ -80,6 +80,12 @@ Namespace Telerik.WinControls.UI
             MyBase.New(New ToolStripItem() {})
             GripStyle = ToolStripGripStyle.Hidden
         End Sub
+        ' Mono's layout moves an item back from the overflow onto the strip at the place it had in the overflow
+        ' (drawn over the strip's first item, and clicked there in vain); a second pass places it.
+        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
+            MyBase.OnLayout(e)
+            MyBase.OnLayout(e)
+        End Sub
         Public Property DesiredLocation As PointF
         Public Property DisplayName As String
         Public Property Visibility As ElementVisibility
