@@ -17,7 +17,9 @@ Public Class ClsDLSalaryDetails
         DSSalary = New DataSet
         If Revised = False Then
 
-            DtSalary = ClsDLDataManager.ReturnDT("Select * from EmployeesalaryDetails where Empid='" & Empid & "' and FinYear=" & finyear & " and fld1a > 0")
+            ' A salary whose 17(1) the salary screen has just set to 0 (no monthly breakdown entered yet) is still the employee's
+            ' salary of the year: the gratuity and other forms opened from that screen work on it, not on a new, unsaved one.
+            DtSalary = ClsDLDataManager.ReturnDT("Select * from EmployeesalaryDetails where Empid='" & Empid & "' and FinYear=" & finyear & " ORDER BY fld1a DESC")
             DtSalary.TableName = "EmployeesalaryDetails"
             If DtSalary.Rows.Count = 0 Then
                 DtSalary.Rows.Add()
