@@ -338,7 +338,8 @@ Public Class ETests
     Public Sub Job35_GratuityUnderTheActCountsTheYearsOfServiceTypedLast()
         Dim emp As String = NewEmployee("KIRAN RAO", "ABMPR1122K")
         Settings("G_DeducteeID") = emp
-        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 600000)", False)
+        ' 17(1) at 0, as Salary Details leaves it while no monthly breakdown is entered: the form still works on this salary.
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 0)", False)
         Dim f As New QUAMEFEN.frmGratuity
         Dialogs.Answer(Sub() f.Show())
         ' Covered by the Gratuity Act: 15 days' wages of 60,000 (26 to a month) for each of 11 years, 3,80,769 of the 5,00,000 received.
