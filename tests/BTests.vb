@@ -154,6 +154,8 @@ Public Class BTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54321B'")
         Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("IMPORTED TRADERS"))
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "'"), [Is].EqualTo("RAMESH KUMAR"))
+        ' Known by its Sr. No. as its employee code too, which the Annexure II import matches (job 36).
+        Assert.That(ClsDLDataManager.GetScalarValue("select EMPCODE from DeducteeMaster where OrgId = '" & org & "'"), [Is].EqualTo(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "'")))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
     End Sub
 

@@ -216,6 +216,8 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMaster").Rows(lngcounter)("FirstName") = ReplaceExtraSpaces((emitems(12)).Replace("'", "''").Replace("   ", "  ").Replace("  ", " "))
                     DatasetFVU.Tables("DeducteeMaster").Rows(lngcounter)("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMaster").Rows(lngcounter)("DeducteeCode") = DeducteeCode
+                    ' No employee code of its own in the file: known by its Sr. No. (EMPCODE), as on the deductee form, for the Annexure II import.
+                    DatasetFVU.Tables("DeducteeMaster").Rows(lngcounter)("EMPCODE") = DeducteeCode
                     ' Any error here is ignored, and Panvalidflag and PanCountUpdate keep their
                     ' defaults. Field 30 "Y" gives "True"; anything else gives "False".
                     Try

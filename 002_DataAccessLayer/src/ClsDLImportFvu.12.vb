@@ -429,6 +429,8 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("FirstName") = ReplaceExtraSpaces(emitems(12))
                     DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("DeducteeCode") = DeducteeCode
+                    ' No employee code of its own in the file: known by its Sr. No. (EMPCODE), as on the deductee form, for the Annexure II import.
+                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("EMPCODE") = DeducteeCode
                     Try
                         ' The PAN-valid flag is stored as the text "True" or "False", with "True"
                         ' only when field 30 is exactly "Y".

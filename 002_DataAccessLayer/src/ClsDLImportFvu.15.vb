@@ -218,6 +218,8 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("FirstName") = ReplaceExtraSpaces(emitems(8).Replace("'", "''").Replace("   ", "  ").Replace("  ", " "))
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Orgid") = Orgid
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DeducteeCode") = DeducteeCode
+                        ' No employee code of its own in the file: known by its Sr. No. (EMPCODE), as on the deductee form, for the Annexure II import.
+                        DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("EMPCODE") = DeducteeCode
                         ' The flag is stored as the text "True" when item 30 is "Y" or empty, and
                         ' as "False" otherwise.
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Panvalidflag") = IIf((emitems(30) = "Y" Or emitems(30) = ""), "True", "False")

@@ -176,6 +176,8 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("FirstName") = ReplaceExtraSpaces(emitems(8).Replace("'", "''").Replace("   ", "  ").Replace("  ", " "))
                     DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("DeducteeCode") = DeducteeCode
+                    ' No employee code of its own in the file: known by its Sr. No. (EMPCODE), as on the deductee form, for the Annexure II import.
+                    DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("EMPCODE") = DeducteeCode
                     DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("Recordflag") = "O"
                     DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("PanUpdateflag") = ""
                     DatasetFVU.Tables("DeducteeMaster").Rows(introw).Item("DNameflag") = ""
