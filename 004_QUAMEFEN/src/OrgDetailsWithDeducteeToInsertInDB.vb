@@ -394,7 +394,9 @@ Public Class OrgDetailsWithDeducteeToInsertInDB
                     sQry += String.Format("VALUES ('{0}', '{1}', {2}, '', '{3}', '', '', '', '', '', '', '', '', '{4}', '{5}', '{6}', ", sPRetTokenNo, obDeductee.sDeducteeID, lngDeducteeCount, sDeducteeName, sPanNumber, ConvertDateForSQL("01-04-" & Convert.ToString(CInt(sqlOrg.TaxYear / 100))), ConvertDateForSQL("31-03-" & Convert.ToString(CInt(sqlOrg.AssessmentYear / 100))))
                     sQry += String.Format("'{0}', '0', '', '{1}', '', '', '{2}', '{3}', '{4}', '{5}', '{6}', '0', '{7}', '{8}', '{9}', ", ConvertDateForSQL("01-04-" & Convert.ToString(CInt(sqlOrg.AssessmentYear / 100) - 30)), sEMPCODE, ReceiptType, My.MySettings.Default.gCurrentUserID, ConvertDateForSQL(Date.Now), My.MySettings.Default.gCurrentUserID, ConvertDateForSQL(Date.Now), EmployeeCategory, sPanRefNumber, intMaxPanSeqNumber)
                     'new fields
-                    sQry += String.Format("'{0}', '1', 1, '{1}', 0, '', '{2}', '{3}', '{4}', '{5}', '{6}', '', '', '', '')", sDedRecordFlag, sDedISDCode, sContact, sAddress, sEmail, svalid, sResident)
+                    ' The file gives no employee code (EMPCODE): the deductee is known by its Sr. No., as one entered on the deductee form,
+                    ' so that the Annexure II import finds it by the exported EMP CODE.
+                    sQry += String.Format("'{0}', '1', 1, '{1}', 0, '', '{2}', '{3}', '{4}', '{5}', '{6}', '', '{7}', '', '')", sDedRecordFlag, sDedISDCode, sContact, sAddress, sEmail, svalid, sResident, lngDeducteeCount)
 
                     QueriesToInsert.Add(sQry)
 
