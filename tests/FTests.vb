@@ -361,6 +361,9 @@ Public Class FTests
     <Test>
     Public Sub Job63_SalaryAddedAndCorrectedInC4()
         Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO", "24Q")
+        ' The statement's employees are known by their Sr. No. as their employee codes, which the Annexure II import matches (job 36).
+        Dim codes = ClsDLDataManager.ReturnDT("select d.DeducteeCode, d.EMPCODE from DeducteeMaster d inner join OrganizationMaster o on o.OrgId = d.OrgID where o.OrgName = 'SALARY CO'").Rows.Cast(Of DataRow).ToList
+        Assert.That(codes.Select(Function(r) r(1).ToString).ToArray, [Is].EqualTo(codes.Select(Function(r) r(0).ToString).ToArray).And.Not.Empty)
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
         Dim list As Form = DefaultForm("ShowDeductee")
         Dim grid = CType(Member(list, "DgvEmpSalary"), Telerik.WinControls.UI.RadGridView)
