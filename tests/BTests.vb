@@ -27,6 +27,7 @@ Public Class BTests
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'MASTER TEST', 0)", False)
         ProgramSetting("gCurrentOrgID") = org
         ProgramSetting("G_DeducteeID") = ""
+        GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear").SetValue(Nothing, 2026)
         Dim f As New QUAMEFEN.FrmDeducteeMaster
         f.Show()
         For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
@@ -35,6 +36,8 @@ Public Class BTests
         ' "Do you wish to save another record" -> Yes: the next deductee is saved with the dates left as they were.
         Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.Yes)
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'"), [Is].EqualTo("MEENA IYER"))
+        ' The date of birth is stored as the screen shows it (02/04/1967 in the box over the picker, left as it came).
+        Assert.That(CDate(ClsDLDataManager.GetScalarValue("select DateofBirth from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'")), [Is].EqualTo(CDate(f.Controls.Find("TextBox1", True)(0).Text)))
         For Each field In New Dictionary(Of String, String) From {{"txtName", "RAJ IYER"}, {"TextBoxPANNo", "ABCPI5678N"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600002"}, {"txtDesigOfEmp", "PEON"}}
             f.Controls.Find(field.Key, True)(0).Text = field.Value
         Next

@@ -272,12 +272,12 @@ Partial Public Class FrmDeducteeMaster
         If RadioButton1.Checked = True And (FirstTimeLoad = False Or My.Settings.G_DeducteeID = "") Then
             ' Birth year is the financial year minus 59. For 2025 that gives 1966, and for 2015 it
             ' gives 1956, where the day moves from 02-04 to 01-04. Joining year is the financial
-            ' year minus 30, as in 2025 to 1995. Years above 2025 or below 2012 fall to Case Else
-            ' and get the 1952/1981 pair.
+            ' year minus 30, as in 2025 to 1995; from 2025 on both are worked out (2026: 1967, the
+            ' date the load shows, and 1996). Years below 2012 fall to Case Else (1952/1981).
             Select Case gCurrentFinyear
-                Case 2025
-                    DTP_DOB.Text = "02-04-1966"
-                    DTP_WithCurrentEmplr.Text = "24-12-1995"
+                Case Is > 2024
+                    DTP_DOB.Text = "02-04-" & Convert.ToString(gCurrentFinyear - 59)
+                    DTP_WithCurrentEmplr.Text = "24-12-" & Convert.ToString(gCurrentFinyear - 30)
                 Case 2024
                     DTP_DOB.Text = "02-04-1965"
                     DTP_WithCurrentEmplr.Text = "24-12-1994"
