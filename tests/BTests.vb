@@ -41,8 +41,12 @@ Public Class BTests
         For Each field In New Dictionary(Of String, String) From {{"txtName", "RAJ IYER"}, {"TextBoxPANNo", "ABCPI5678N"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600002"}, {"txtDesigOfEmp", "PEON"}}
             f.Controls.Find(field.Key, True)(0).Text = field.Value
         Next
+        ' Senior citizen, then General again: the picker shows; a birth date picked on it is kept when the joining date is left.
+        CType(f.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True : CType(f.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+        CType(f.Controls.Find("DTP_DOB", True)(0), DateTimePicker).Value = #5/19/1967#
+        f.Controls.Find("DTP_WithCurrentEmplr", True)(0).Focus() : f.Controls.Find("BtnSave", True)(0).Focus()
         Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
-        Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI5678N'"), [Is].EqualTo("2"))
+        Assert.That(CDate(ClsDLDataManager.GetScalarValue("select DateofBirth from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI5678N' and DeducteeCode = 2")), [Is].EqualTo(#5/19/1967#))
     End Sub
 
     <Test>

@@ -361,8 +361,8 @@ Partial Public Class FrmDeducteeMaster
     End Sub
 
     Private Sub DTP_WithCurrentEmplr_Validated(sender As Object, e As EventArgs) Handles DTP_WithCurrentEmplr.Validated
-        If TextBox1.Text <> "" Then
-            ' Non-empty TextBox1 text replaces the birth date before the comparison.
+        If TextBox1.Visible AndAlso TextBox1.Text <> "" Then
+            ' TextBox1's text, while it covers the picker, replaces the birth date before the comparison.
             DTP_DOB.Value = CDate(TextBox1.Text)
         End If
 
