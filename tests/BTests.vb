@@ -27,6 +27,7 @@ Public Class BTests
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'MASTER TEST', 0)", False)
         ProgramSetting("gCurrentOrgID") = org
         ProgramSetting("G_DeducteeID") = ""
+        GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear").SetValue(Nothing, 2026)
         Dim f As New QUAMEFEN.FrmDeducteeMaster
         f.Show()
         For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
@@ -35,11 +36,17 @@ Public Class BTests
         ' "Do you wish to save another record" -> Yes: the next deductee is saved with the dates left as they were.
         Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.Yes)
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'"), [Is].EqualTo("MEENA IYER"))
+        ' The date of birth is stored as the screen shows it (02/04/1967 in the box over the picker, left as it came).
+        Assert.That(CDate(ClsDLDataManager.GetScalarValue("select DateofBirth from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI4321M'")), [Is].EqualTo(CDate(f.Controls.Find("TextBox1", True)(0).Text)))
         For Each field In New Dictionary(Of String, String) From {{"txtName", "RAJ IYER"}, {"TextBoxPANNo", "ABCPI5678N"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600002"}, {"txtDesigOfEmp", "PEON"}}
             f.Controls.Find(field.Key, True)(0).Text = field.Value
         Next
+        ' Senior citizen, then General again: the picker shows; a birth date picked on it is kept when the joining date is left.
+        CType(f.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True : CType(f.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+        CType(f.Controls.Find("DTP_DOB", True)(0), DateTimePicker).Value = #5/19/1967#
+        f.Controls.Find("DTP_WithCurrentEmplr", True)(0).Focus() : f.Controls.Find("BtnSave", True)(0).Focus()
         Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
-        Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI5678N'"), [Is].EqualTo("2"))
+        Assert.That(CDate(ClsDLDataManager.GetScalarValue("select DateofBirth from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPI5678N' and DeducteeCode = 2")), [Is].EqualTo(#5/19/1967#))
     End Sub
 
     <Test>
