@@ -721,22 +721,22 @@ INSERT INTO [NewSections2025] ([Sec2025], [SecCode], [Sl No], [Nature], [Form]) 
 GO
 
 -- TDS rates the 2026 deduction screen reads (MasterOtherTaxRate by Section1 = the section's shown
--- code, [Option] = SelectOption2, "1" for these 26Q sections, 2 also for 393(1)-3(iii) of 50 lakh and
--- more, FinancialYear = the year): one row for each 26Q section the screen lists, at the rate the
--- Income-tax Act, 2025 fixes in its Tables (section 393(1): Sl. No. 1 commission 2%; 2(ii) rent 2% on
--- machinery, 10% otherwise; 3 10%; 4 and 5 (units, interest) 10%; 6(i) contract work 1% if the
--- contractor is an individual or HUF, else 2%; 6(ii) 2%; 6(iii) 2% for fees for technical services,
--- film royalty or call centre, 10% for the other fees (professional services, director's fees);
--- 7 dividends 10%; 8(i) 2%; 8(ii) and 8(v) 0.1%; 8(iv) 10%; 8(vi) 1%; section 393(3): winnings 30%,
--- lottery ticket commission and cash withdrawals 2%, 6 and 7 10%). Sections at "rates in force"
--- (Finance Act of the year) and the accumulated balance of 392(7), which the screen fixes in code,
--- get no row.
+-- code, [Option] = SelectOption2, "1" for these 26Q sections, 2 also for 393(1)-3(iii) of 50 lakh
+-- and more and 4(i) of more than 50 lakh, "2B" for 393(1)-6(ii), which reads a rate only above 50 lakh and from
+-- 01-Oct-2024 on, FinancialYear = the year): one row for each 26Q section the screen lists whose
+-- rate the Income-tax Act, 2025 fixes in its Tables (section 393(1): Sl. No. 1(ii) commission 2%;
+-- 2(ii) rent 2% on machinery, 10% otherwise; 3 10%; 4 and 5 (units, interest) 10%; 6(i) contract
+-- work 1% if the contractor is an individual or HUF, else 2%; 6(ii) 2%; 6(iii) 2% for fees for
+-- technical services, film royalty or call centre, 10% for the other fees (professional services,
+-- director's fees); 7 dividends 10%; 8(i) 2%; 8(ii) and 8(v) 0.1%; 8(iv) 10%; 8(vi) 1%; section
+-- 393(3): lottery ticket commission and cash withdrawals 2%, 6 and 7 10%). Sections at "rates in
+-- force" (393(1) Sl. No. 1(i) insurance commission, 393(3) Sl. No. 1 to 3 winnings; the user types
+-- the rate) and the accumulated balance of 392(7), which the screen fixes in code, get no row.
 INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surcharge], [EducationCess], [SHEC], [Option]) VALUES
     (N'2026', N'393(1)-6(i).D(a)', 1, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-6(i).D(b)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-6(iii).D(a)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-6(iii).D(b)', 10, 0, 0, 0, N'1'),
-    (N'2026', N'393(1)-1(i)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-1(ii)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-2(ii).D(a)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-2(ii).D(b)', 10, 0, 0, 0, N'1'),
@@ -750,7 +750,7 @@ INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surch
     (N'2026', N'393(1)-5(ii).D(a)', 10, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-5(ii).D(b)', 10, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-5(iii)', 10, 0, 0, 0, N'1'),
-    (N'2026', N'393(1)-6(ii)', 2, 0, 0, 0, N'1'),
+    (N'2026', N'393(1)-6(ii)', 2, 0, 0, 0, N'2B'),
     (N'2026', N'393(1)-7', 10, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-8(i)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-8(ii)', 0.1, 0, 0, 0, N'1'),
@@ -759,17 +759,13 @@ INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surch
     (N'2026', N'393(1)-8(v)', 0.1, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-8(vi)', 1, 0, 0, 0, N'1'),
     (N'2026', N'393(1)-8(vi)-Note 6', 1, 0, 0, 0, N'1'),
-    (N'2026', N'393(3)-1', 30, 0, 0, 0, N'1'),
-    (N'2026', N'393(3)-1-Note 2', 30, 0, 0, 0, N'1'),
-    (N'2026', N'393(3)-2', 30, 0, 0, 0, N'1'),
-    (N'2026', N'393(3)-2-Note 2', 30, 0, 0, 0, N'1'),
-    (N'2026', N'393(3)-3', 30, 0, 0, 0, N'1'),
     (N'2026', N'393(3)-4', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(3)-5.D(a)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(3)-5.D(b)', 2, 0, 0, 0, N'1'),
     (N'2026', N'393(3)-6', 10, 0, 0, 0, N'1'),
     (N'2026', N'393(3)-7', 10, 0, 0, 0, N'1'),
-    (N'2026', N'393(1)-3(iii)', 10, 0, 0, 0, N'2')
+    (N'2026', N'393(1)-3(iii)', 10, 0, 0, 0, N'2'),
+    (N'2026', N'393(1)-4(i)', 10, 0, 0, 0, N'2')
 GO
 
 -- Option captions of the deduction screens' option panels (btnOtherSelOption: pnl193OptionSelect),
