@@ -267,5 +267,21 @@ Public Class DTests
         Assert.That({c("cmbChlnSerial").Text, c("txtTotChlnAmount").Text, c("TxtChallanAmount").Text}, [Is].EqualTo({"1", "50000", "43000"}))
         Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum || ' ' || InterestPayablePeriod from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778 7,000.00"))
+        ' A second FD saved from the list that comes back: the list shows both.
+        list = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
+        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewChln", BF).GetValue(list).PerformClick())
+        fd = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+        Dialogs.Answer(Sub()
+                           c("txtName").Text = "MEERA IYER" : c("TextBoxPANNo").Text = "ABCPI1234M"
+                           c("txtFDRNumDeductee").Text = "FD779" : c("txtCustNumb").Text = "C1001"
+                           c("cmbTDSApplicable").SelectedIndex = 1
+                           c("dtOpening").Value = New Date(2026, 4, 1) : c("dtMaturity").Value = New Date(2027, 3, 31) : c("cmbGLHeadID").Text = "475"
+                           c("txtFDAmount").Text = "50000" : c("txtROIn").Text = "7"
+                           c("cmbChlnSerial").SelectedIndex = 1
+                       End Sub)
+        Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
+        list = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
+        Dim shown = CType(list.Controls.Find("DgvOrgList", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("FDRNum").Value)
+        Assert.That(shown, [Is].EquivalentTo({"FD778", "FD779"}))
     End Sub
 End Class

@@ -668,8 +668,11 @@ Namespace Telerik.WinControls.UI
             End If
         End Sub
 
+        ' Mono binds the rows again when the first of the columns made from a new source is added,
+        ' and tells that binding complete; Telerik tells it once, when all the columns stand.
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
             _childRows = Nothing
+            If _generatingColumns Then Return
             WatchBoundList()
             MyBase.OnDataBindingComplete(e)
             Dim a As New GridViewBindingCompleteEventArgs(e.ListChangedType)
