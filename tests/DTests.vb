@@ -265,6 +265,10 @@ Public Class DTests
         Dialogs.Answer(Sub() c("cmbChlnSerial").SelectedIndex = 1)
         Dialogs.Answer(Sub() c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact("MEERA IYER"))
         Assert.That({c("cmbChlnSerial").Text, c("txtTotChlnAmount").Text, c("TxtChallanAmount").Text}, [Is].EqualTo({"1", "50000", "43000"}))
+        ' The screen fits the workspace's width (no side scroll); the Challan No. box lies across inside it, wide enough for its number.
+        Dim box As Rectangle = CType(c("txtChallan"), Control).RectangleToScreen(CType(c("txtChallan"), Control).ClientRectangle)
+        Dim inside As Boolean = box.Left >= fd.RectangleToScreen(fd.ClientRectangle).Left AndAlso box.Right <= fd.RectangleToScreen(fd.DisplayRectangle).Right
+        Assert.That({fd.HorizontalScroll.Visible, inside, c("txtChallan").Text, box.Width > TextRenderer.MeasureText(c("txtChallan").Text, c("txtChallan").Font).Width}, [Is].EqualTo(New Object() {False, True, "00021", True}))
         Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum || ' ' || InterestPayablePeriod from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778 7,000.00"))
         ' A second FD saved from the list that comes back: the list shows both.

@@ -360,7 +360,7 @@ Partial Class frmFDICalculation
         Me.GroupBox2.HeaderText = "Challan Information"
         Me.GroupBox2.Location = New System.Drawing.Point(4, 44)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(872, 105)
+        Me.GroupBox2.Size = New System.Drawing.Size(862, 105)
         Me.GroupBox2.TabIndex = 0
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Challan Information"
@@ -567,7 +567,7 @@ Partial Class frmFDICalculation
         Me.Lbl15.TabIndex = 4
         Me.Lbl15.Text = "315-PAN"
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoScroll = True
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(246, Byte), Integer), CType(CType(241, Byte), Integer), CType(CType(241, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(899, 710)
@@ -745,7 +745,7 @@ Partial Class frmFDICalculation
         Me.cmbModOfInt.SetBounds(565, 815, 160, 22)
         Me.Controls.Add(Me.lblNotApplicable)
         Me.lblNotApplicable.Text = "Not Applicable"
-        Me.lblNotApplicable.SetBounds(10, 1095, 345, 22)
+        Me.lblNotApplicable.SetBounds(10, 1095, 715, 22)
         Me.Controls.Add(Me.txtROIn)
         Me.txtROIn.SetBounds(195, 983, 160, 22)
         Me.Controls.Add(Me.pnlAttachedItems)
@@ -806,6 +806,25 @@ Partial Class frmFDICalculation
         CType(Me.Lbl14, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Lbl13, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Lbl15, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Challan Information: the code lines the challan's boxes up from txtChallan's Left across the group's width
+        ' (BSR code, date of deposit, tax, others, interest, fees), so the Challan No. starts the row, each caption
+        ' above its box; the total and the balance on the row below.
+        Me.Label36.Location = New System.Drawing.Point(8, 18)
+        Me.txtChallan.Location = New System.Drawing.Point(8, 36)
+        For Each caption As Control In {Me.Label17, Me.Label14, Me.Label15, Me.Label1}
+            caption.Top = 18
+        Next
+        For Each caption As Control In {Me.Label34, Me.Label16}
+            CType(caption, Telerik.WinControls.UI.RadLabel).AutoSize = False
+            caption.Bounds = New System.Drawing.Rectangle(0, 4, 135, 32)
+        Next
+        For Each box As Control In {Me.txtBSR, Me.txtDateDeposit, Me.txtTDSDetails, Me.txtOthers, Me.txtInerest, Me.txtFees}
+            box.Top = 36
+        Next
+        Me.Label13.Location = New System.Drawing.Point(8, 72)
+        Me.txtTotChlnAmount.Location = New System.Drawing.Point(150, 70)
+        Me.Label12.Location = New System.Drawing.Point(330, 72)
+        Me.TxtChallanAmount.Location = New System.Drawing.Point(580, 70)
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
