@@ -627,7 +627,7 @@ Partial Class frmFDICalculation
         Me.Panel9.Controls.Add(Me.Panel6)
         Me.Panel6.SetBounds(10, 971, 740, 120)
         Me.Controls.Add(Me.Panel9)
-        Me.Panel9.SetBounds(10, 1099, 740, 120)
+        Me.Panel9.SetBounds(10, 1123, 740, 120)
         Me.Panel9.Controls.Add(Me.Panel7)
         Me.Panel7.SetBounds(10, 1227, 740, 120)
         Me.Controls.Add(Me.Label4)
@@ -637,7 +637,7 @@ Partial Class frmFDICalculation
         Me.txtFDPeriod.SetBounds(565, 955, 160, 22)
         Me.Controls.Add(Me.Label5)
         Me.Label5.Text = "(Month/Days)"
-        Me.Label5.SetBounds(470, 955, 90, 22)
+        Me.Label5.SetBounds(470, 955, 90, 28)
         Me.Controls.Add(Me.dtMaturity)
         Me.dtMaturity.SetBounds(565, 927, 160, 22)
         Me.dtMaturity.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
@@ -773,6 +773,7 @@ Partial Class frmFDICalculation
         ' the fee column's caption, placed over txtFees by the load code
         Me.GroupBox2.Controls.Add(Me.Label1)
         Me.Label1.Text = "Fee"
+        Me.Label1.Visible = True
         Me.Label1.SetBounds(540, 49, 80, 18)
         CType(Me.Label1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Label3, System.ComponentModel.ISupportInitialize).EndInit()
