@@ -298,17 +298,35 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    <Test>
-    Public Sub Job66_GenerationSummarisesTheCorrections()
-        Dim revised As Form = OpenCorrection("PNEC66661A", "CORRECTION CO")
+    <TestCase("C2", "PNEC66661A")>
+    <TestCase("C5", "PNEC66662A")>
+    Public Sub Job66_GenerationSummarisesTheCorrections(batch As String, tan As String)
+        Dim revised As Form = OpenCorrection(tan, "CORRECTION " & batch & " CO")
         Dim generate = Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
         ' Nothing corrected yet: the program says there is no correction data.
         Assert.That(Dialogs.Answer(generate).Count, [Is].EqualTo(1))
         CorrectDeductorEmail(revised, "tds@correction.in", "TELANGANA")
+        If batch = "C2" Then
+            ' C2: the challan's interest corrected (Enter on the list, Modify, Save), as in job 61.
+            OpenStep(revised, "RadToggleButton2")
+            Dim c2 As Form = DefaultForm("frmChallaninfo")
+            c2.GetType().GetMethod("ModifyChallan", BF).Invoke(c2, Nothing)
+            CType(Member(c2, "btnModify"), Object).PerformClick()
+            CType(Member(c2, "txtInstrest"), Control).Text = "10"
+            Dialogs.Answer(Sub() CType(Member(c2, "btnSave"), Object).PerformClick())
+        End If
         ' Generated with C5 open on its second deductee (job 65): the PAN screen closes first.
         OpenStep(revised, "RadToggleButton5")
-        Dim pans = CType(Member(DefaultForm("frmPaninfo"), "DGDeducteePan"), Telerik.WinControls.UI.RadGridView)
+        Dim c5 As Form = DefaultForm("frmPaninfo")
+        Dim pans = CType(Member(c5, "DGDeducteePan"), Telerik.WinControls.UI.RadGridView)
         pans.CurrentRow = pans.Rows(1)
+        If batch = "C5" Then
+            ' C5: its PAN updated (Modify, the new PAN typed and Enter, Save).
+            CType(Member(c5, "btnModify"), Object).PerformClick()
+            CType(Member(c5, "TextBox4"), Control).Text = "ABCPL5679G"
+            GetType(Control).GetMethod("OnKeyPress", BF).Invoke(Member(c5, "TextBox4"), New Object() {New KeyPressEventArgs(ChrW(13))})
+            Dialogs.Answer(Sub() CType(Member(c5, "btnSave"), Object).PerformClick())
+        End If
         Assert.That(Dialogs.Answer(generate), [Is].Empty)
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
         Assert.That(summary.Visible, [Is].True)
@@ -321,7 +339,7 @@ Public Class FTests
         Dim seen = Dialogs.Answer(Sub() CType(Member(summary, "btnOK"), Object).PerformClick(), DialogResult.No,
                                   work:=Function(f As Form)
                                             If f.Name <> "FrmAcknowledgementNo" Then Return False
-                                            f.Controls.Find("txtFilePath", True)(0).Text = IO.Path.Combine(IO.Path.GetTempPath(), "PNEC66661A.tds")
+                                            f.Controls.Find("txtFilePath", True)(0).Text = IO.Path.Combine(IO.Path.GetTempPath(), tan & ".tds")
                                             ' Clicked after this tick, so that the watcher answers the dialogs it opens.
                                             f.BeginInvoke(New MethodInvoker(Sub() CType(Member(f, "Button1"), Object).PerformClick()))
                                             Return True
@@ -330,9 +348,12 @@ Public Class FTests
         Dim shown As Form = DefaultForm("FrmFileShow")
         Assert.That(shown.Visible, [Is].True, String.Join(" | ", seen))
         Assert.That(CType(Member(shown, "LblValidIndicator"), Control).Text, [Is].EqualTo("Valid File Generated"))
-        ' The deductor's state is written as the code that the program's own .tds import reads as TELANGANA.
-        Dim bh As String() = IO.File.ReadAllLines(CStr(Member(shown, "sCreatedtextfile")) & "\140CQ1.txt").First(Function(l) l.Contains("^BH^")).Split("^"c)
-        Assert.That(ClsDLDataManager.GetScalarValue("select Text from PickCode where PickCode = 4 and SysCode = " & New GenricClass.StateRevised().GetSysCode(bh(25))), [Is].EqualTo("TELANGANA"), String.Join("^", bh))
+        ' Every batch header (here the corrected batch's) writes the deductor's state as the code that the program's own .tds import reads as TELANGANA.
+        Dim bhs = IO.File.ReadAllLines(CStr(Member(shown, "sCreatedtextfile")) & "\140CQ1.txt").Where(Function(l) l.Contains("^BH^")).Select(Function(l) l.Split("^"c)).ToList()
+        Assert.That(bhs.Select(Function(bh) bh(5)), Has.Member(batch))
+        For Each bh In bhs
+            Assert.That(ClsDLDataManager.GetScalarValue("select Text from PickCode where PickCode = 4 and SysCode = " & New GenricClass.StateRevised().GetSysCode(bh(25))), [Is].EqualTo("TELANGANA"), String.Join("^", bh))
+        Next
         shown.Close()
         Dialogs.Answer(Sub() revised.Close())
     End Sub

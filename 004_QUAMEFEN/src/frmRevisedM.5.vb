@@ -162,8 +162,8 @@ StartLoop:
                         ' Fields are separated by carets, and an empty field is two adjacent
                         ' carets. Each field is identified only by its position, so adding or
                         ' dropping a single caret shifts every later field. PadLeft keeps the
-                        ' state at two digits, so "9" becomes "09".
-                        stbC5.Append(ilno & "^BH^" & iBHno & "^" & ChallanCount & "^" & uploadingoption & "^C5^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^^^^" & (FormatedAssessmentYearRevised()) & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^^^^^^^" & dtOrg.Rows(0)("State").ToString().ToString.PadLeft(2, "0") & "^^^^^^" & Trim(orgTypeRev) & "^^^^^^^^^^^^^^^")
+                        ' official state code (getstatecode) at two digits, so 9 becomes "09".
+                        stbC5.Append(ilno & "^BH^" & iBHno & "^" & ChallanCount & "^" & uploadingoption & "^C5^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^^^^" & (FormatedAssessmentYearRevised()) & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^^^^^^^" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^^^^^^" & Trim(orgTypeRev) & "^^^^^^^^^^^^^^^")
                         If gCurrentFormCode = "24Q" Then
                             If Not (gCurrentFinyear < 2026) Then
                                 ' A positive SalaryCount takes precedence over the number of
@@ -203,7 +203,7 @@ StartLoop:
                         sStr = stbC5.ToString
 
                     Else
-                        stbC5.Append(ilno & "^BH^" & iBHno & "^" & ChallanCount & "^" & gCurrentFormCode & "^C5^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^^^^" & (FormatedAssessmentYearRevised()) & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^^^^^^^" & dtOrg.Rows(0)("State").ToString().ToString.PadLeft(2, "0") & "^^^^^^" & Trim(orgTypeRev) & "^^^^^^^^^^^^^^^")
+                        stbC5.Append(ilno & "^BH^" & iBHno & "^" & ChallanCount & "^" & gCurrentFormCode & "^C5^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^^^^" & (FormatedAssessmentYearRevised()) & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^^^^^^^" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^^^^^^" & Trim(orgTypeRev) & "^^^^^^^^^^^^^^^")
                         If gCurrentFormCode = "24Q" Then
                             If SalaryCount > 0 Then
                                 stbC5.Append("^^" & SalaryCount & "^^N^^^^^^^^^^^" & gsttin & "^")

@@ -183,7 +183,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("PostOffice").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Area").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("City").ToString())), "") & "^" &
-                            dtOrg.Rows(0)("State").ToString() & "^" &
+                            stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("EmailId").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())), "") & "^" &
@@ -196,7 +196,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRRoad").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRArea").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRCity").ToString()), "") & "^" &
-                            IIf(orgupdate <> 0, dtOrg.Rows(0)("PRState").ToString(), "") & "^" &
+                            IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("PRState").ToString()))).ToString.PadLeft(2, "0"), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPin").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PREmail").ToString()), "") & "^" &
                             Convert.ToString(dtOrg.Rows(0)("PRCountryName").ToString()) & "^" &
@@ -229,7 +229,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("PostOffice").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Area").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("City").ToString())), "") & "^" &
-                            dtOrg.Rows(0)("State").ToString() & "^" &
+                            stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("EmailId").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())), "") & "^" &
@@ -243,7 +243,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRRoad").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRArea").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRCity").ToString()), "") & "^" &
-                            IIf(orgupdate <> 0, dtOrg.Rows(0)("PRState").ToString(), "") & "^" &
+                            IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("PRState").ToString()))).ToString.PadLeft(2, "0"), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPin").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PREmail").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(mobilienumb), "") & "^" &
@@ -293,7 +293,7 @@ Partial Public Class frmRevisedM
                     End If
 
 
-                    sr.WriteLine(ilno & "^BH^ " & iBHno & " ^" & ChallanCount & "^" & gCurrentFormCode & "^C2^" & orgupdate & "^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^^" & pan & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString()) & "^^^" & Trim(Convert.ToString(dtOrg.Rows(0)("FlatNo").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("Premises").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("PostOffice").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("Area").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("City").ToString())) & "^" & dtOrg.Rows(0)("State").ToString() & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString())) & "^" & Trim(dtOrg.Rows(0)("EmailId").ToString()) & "^" & Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())) & "^" & Trim(dtOrg.Rows(0)("OPhno").ToString()) & "^" & IIf(Trim(dtOrg.Rows(0)("ChangedAddLastRet").ToString()).ToUpper = "TRUE", "Y", "N") & "^" & EmplrType & "^" & Trim(dtOrg.Rows(0)("ResponPerson").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRDesignation").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRFlatNo").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRPremises").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRRoad").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRArea").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRCity").ToString()) & "^" & dtOrg.Rows(0)("PRState").ToString() & "^" & Trim(dtOrg.Rows(0)("PRPin").ToString()) & "^" & Trim(dtOrg.Rows(0)("PREmail").ToString()) & "^" & Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) Or dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString())) & "^" & Trim(dtOrg.Rows(0)("PRPhone").ToString()) & "^" & IIf(Trim(dtOrg.Rows(0)("ChanAddResPerson").ToString()).ToUpper = "TRUE", "Y", "N") & "^" & Format(Val(totamount), "0.00") & "^^^^N^^^^^^^^" & dtOrg.Rows(0)("PRPan").ToString() & "^^^^^^^^^^" & gstNo & "^^^")
+                    sr.WriteLine(ilno & "^BH^ " & iBHno & " ^" & ChallanCount & "^" & gCurrentFormCode & "^C2^" & orgupdate & "^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^^" & pan & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString()) & "^^^" & Trim(Convert.ToString(dtOrg.Rows(0)("FlatNo").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("Premises").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("PostOffice").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("Area").ToString())) & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("City").ToString())) & "^" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^" & Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString())) & "^" & Trim(dtOrg.Rows(0)("EmailId").ToString()) & "^" & Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())) & "^" & Trim(dtOrg.Rows(0)("OPhno").ToString()) & "^" & IIf(Trim(dtOrg.Rows(0)("ChangedAddLastRet").ToString()).ToUpper = "TRUE", "Y", "N") & "^" & EmplrType & "^" & Trim(dtOrg.Rows(0)("ResponPerson").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRDesignation").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRFlatNo").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRPremises").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRRoad").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRArea").ToString()) & "^" & Trim(dtOrg.Rows(0)("PRCity").ToString()) & "^" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("PRState").ToString()))).ToString.PadLeft(2, "0") & "^" & Trim(dtOrg.Rows(0)("PRPin").ToString()) & "^" & Trim(dtOrg.Rows(0)("PREmail").ToString()) & "^" & Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) Or dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString())) & "^" & Trim(dtOrg.Rows(0)("PRPhone").ToString()) & "^" & IIf(Trim(dtOrg.Rows(0)("ChanAddResPerson").ToString()).ToUpper = "TRUE", "Y", "N") & "^" & Format(Val(totamount), "0.00") & "^^^^N^^^^^^^^" & dtOrg.Rows(0)("PRPan").ToString() & "^^^^^^^^^^" & gstNo & "^^^")
                 Case Else
             End Select
 
