@@ -538,10 +538,20 @@ Public Class FTests
         box("txtTotaltaxDeposited").Text = "800"
         Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick())
         Assert.That(rows(), [Is].EqualTo("O:5000:500 U:8000:800"))
-        ' A new deduction of 2000 for LATA SINGH against challan 1 (TDS worked out as 200).
+        ' A new deduction of 2000 for LATA SINGH against challan 1 under 393(1) 6(i).D(b) (TDS worked out at 2%, 40).
         Assert.That(Dialogs.Answer(Sub() CType(Member(info, "AddTranMenu"), Object).PerformClick()), [Is].Empty)
         Dim entry As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026Revised)().First()
         Dim c = Function(n As String) CObj(entry.Controls.Find(n, True)(0))
+        ' A click on the section box opens "Select New Section"; a click on the row of code 1024 chooses it.
+        Dialogs.Answer(Sub() GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)}),
+                       work:=Function(f As Form)
+                                 If f.Name <> "popup" Then Return False
+                                 Dim g = f.Controls.OfType(Of Telerik.WinControls.UI.RadGridView)().First()
+                                 Dim row As Integer = g.Rows.First(Function(r) Convert.ToString(r.Cells("SecCode").Value) = "1024").Index
+                                 f.BeginInvoke(New MethodInvoker(Sub() GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, New Object() {New DataGridViewCellEventArgs(1, row)})))
+                                 Return True
+                             End Function)
+        Assert.That(c("cmbOtherSectionCode26").Text, [Is].EqualTo("393(1)-6(i).D(b)"))
         Dialogs.Answer(Sub()
                            c("CboDeDeducteeName").DroppedDown = True
                            c("CboDeDeducteeName").SelectedIndex = 1
@@ -550,13 +560,16 @@ Public Class FTests
                            c("TxtPaymentAmt").Text = "2000"
                        End Sub)
         Assert.That(c("CboDeducteePAN").Text, [Is].EqualTo("ABCPL5678G"))
+        ' The name's caption ends before its box.
+        Assert.That(c("Lbl14").Right, [Is].LessThanOrEqualTo(c("CboDeDeducteeName").Left))
         ' The payment date is picked beside its caption, inside the workspace and clear of the description box.
         Dim picker As Control = c("DateTimePicker1"), caption As Control = c("Lbl3"), desc As Control = c("txtOtherDescPayment")
         Dim shown = Function(x As Control) entry.RectangleToClient(x.RectangleToScreen(x.ClientRectangle))
         Assert.That({picker.Parent Is caption.Parent, entry.ClientRectangle.Contains(shown(picker)) AndAlso picker.Parent.ClientRectangle.Contains(picker.Bounds), shown(caption).IntersectsWith(shown(desc)), shown(picker).Left >= shown(caption).Right}, [Is].EqualTo({True, True, False, True}))
         Dialogs.Answer(Sub() CType(picker, DateTimePicker).Value = New Date(2026, 5, 15))
         Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
-        Assert.That(rows(), [Is].EqualTo("A:2000:200 O:5000:500 U:8000:800"))
+        Assert.That(rows(), [Is].EqualTo("A:2000:40 O:5000:500 U:8000:800"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select SectionCode from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Is].EqualTo("1024"))
         Assert.That(ClsDLDataManager.GetScalarValue("select DateAmountPaid from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Does].StartWith("15/05/2026"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub

@@ -113,14 +113,14 @@ Partial Public Class frmOtherSectionCalculation2026Revised
         Label31.Text = dt1("SectionText6")
 
     End Sub
-    ''' <summary>Section code of a row of the new-section pop-up grid (column "2025", else the first data column).</summary>
+    ''' <summary>Section of a row of the new-section pop-up grid as the section list shows it: column "2025" (else the first data column), "-", "Sl No".</summary>
     Private Function PopupSectionOf(ByVal row As Telerik.WinControls.UI.GridViewRowInfo) As String
         If row.Cells.Count < 2 Then Return ""
         Dim col As Integer = 1
         For i As Integer = 0 To row.Cells.Count - 1
             If row.Cells(i).ColumnInfo.Name = "2025" Then col = i
         Next
-        Return Convert.ToString(row.Cells(col).Value)
+        Return Convert.ToString(row.Cells(col).Value) & "-" & Convert.ToString(row.Cells("Sl No").Value)
     End Function
     ''' <summary>Ticks the pop-up row of the section already chosen.</summary>
     Private Sub PopupBound(ByVal sender As Object, ByVal e As EventArgs)
@@ -142,6 +142,11 @@ Partial Public Class frmOtherSectionCalculation2026Revised
         If e.Row Is Nothing OrElse e.RowIndex < 0 Then Return
         Dim sec As String = PopupSectionOf(e.Row)
         If sec = "" Then Return
+        ' As the regular screen's pop-up: the row's SecCode and "Sec2025-Sl No" select the section list's item (the code saved and written).
+        SecCode2026 = Convert.ToString(e.Row.Cells("SecCode").Value) : Sectioncode = SecCode2026 : CmbSelectedText = sec : ObjTransactionRevised.posted = sec
+        For t = 0 To cmbOtherSectionCode.Items.Count - 1
+            If cmbOtherSectionCode.Items(t).Value.ToString() = SecCode2026 AndAlso cmbOtherSectionCode.Items(t).Text = sec Then cmbOtherSectionCode.SelectedIndex = t
+        Next
         cmbOtherSectionCode26.Text = sec
         Dim f = TryCast(sender, Control)?.FindForm()
         If f IsNot Nothing AndAlso f IsNot Me Then f.Close()
