@@ -32,6 +32,11 @@ Public Class DTests
         Return forms.GetType().GetProperty(name).GetValue(forms)
     End Function
 
+    ' The shown radio buttons and check boxes of a screen that have no caption.
+    Private Function Captionless(c As Control) As String()
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) If((TypeOf x Is CheckBox OrElse TypeOf x Is RadioButton) AndAlso x.Visible AndAlso x.Text.Trim = "", {x.Name}, Captionless(x))).ToArray()
+    End Function
+
     <Test>
     Public Sub Job30_NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
         Dim org As String = NewOrganisation("Deduction Co")
@@ -99,7 +104,12 @@ Public Class DTests
                               pick.Start()
                               GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
                           End Sub
-        pickSection("1026")
+        ' No option shows without its caption, on opening nor for sections 4(ii), 6(i).D(a) and 6(iii).D(a).
+        Assert.That(Captionless(editor), [Is].Empty)
+        For Each code In {"1014", "1023", "1026"}
+            pickSection(code)
+            Assert.That(Captionless(editor), [Is].Empty, code)
+        Next
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
         Assert.That({c("txtOtherRateTDSAct").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"2", "400"}))
         ' Paid on the 15th, picked in the date box; the challan's number shows whole within its group.

@@ -1563,22 +1563,25 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.CheckBox4)
         Me.CheckBox4.Text = "Check Box 4"
         Me.CheckBox4.SetBounds(565, 776, 160, 22)
-        Me.Controls.Add(Me.Label37)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label37)
         Me.Label37.Text = ""
         Me.Label37.SetBounds(10, 804, 160, 22)
-        Me.Controls.Add(Me.RadioButton37)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton37)
+        Me.RadioButton37.Visible = False
         Me.RadioButton37.Text = ""
         Me.RadioButton37.SetBounds(195, 804, 160, 22)
-        Me.Controls.Add(Me.RadioButton38)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton38)
+        Me.RadioButton38.Visible = False
         Me.RadioButton38.Text = ""
         Me.RadioButton38.SetBounds(380, 804, 160, 22)
-        Me.Controls.Add(Me.Label38)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label38)
         Me.Label38.Text = ""
         Me.Label38.SetBounds(565, 804, 160, 22)
-        Me.Controls.Add(Me.RadioButton39)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton39)
+        Me.RadioButton39.Visible = False
         Me.RadioButton39.Text = ""
         Me.RadioButton39.SetBounds(10, 832, 160, 22)
-        Me.Controls.Add(Me.Label39)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label39)
         Me.Label39.Text = ""
         Me.Label39.SetBounds(195, 832, 160, 22)
         Me.Controls.Add(Me.RadLabel1)
@@ -1611,10 +1614,12 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.btnInfo)
         Me.btnInfo.Text = "Info"
         Me.btnInfo.SetBounds(565, 888, 100, 22)
-        Me.Controls.Add(Me.RadioButton41)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton41)
+        Me.RadioButton41.Visible = False
         Me.RadioButton41.Text = ""
         Me.RadioButton41.SetBounds(10, 916, 160, 22)
-        Me.Controls.Add(Me.RadioButton42)
+        Me.pnl193OptionSelect.Controls.Add(Me.RadioButton42)
+        Me.RadioButton42.Visible = False
         Me.RadioButton42.Text = ""
         Me.RadioButton42.SetBounds(195, 916, 160, 22)
         Me.Controls.Add(Me.chkIsGrossedUp)
@@ -1747,18 +1752,20 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl171.Text = ""
         Me.Lbl171.SetBounds(565, 2292, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
-        Me.PnlSurch201327Q.SetBounds(10, 2320, 740, 120)
-        Me.Controls.Add(Me.CheckBox3)
+        Me.PnlSurch201327Q.SetBounds(10, 804, 300, 50)
+        Me.PnlSurch201327Q.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox3)
         Me.CheckBox3.Text = ""
-        Me.CheckBox3.SetBounds(10, 2448, 160, 22)
-        Me.Controls.Add(Me.CheckBox2)
+        Me.CheckBox3.SetBounds(0, 26, 300, 22)
+        Me.CheckBox3.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox2)
         Me.CheckBox2.Text = ""
-        Me.CheckBox2.SetBounds(195, 2448, 160, 22)
+        Me.CheckBox2.SetBounds(0, 0, 300, 22)
         Me.Controls.Add(Me.Panel11)
         Me.Panel11.SetBounds(10, 2476, 740, 120)
         Me.Controls.Add(Me.Panel2)
         Me.Panel2.SetBounds(10, 2604, 740, 120)
-        Me.Controls.Add(Me.Label41)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label41)
         Me.Label41.SetBounds(10, 2732, 160, 22)
         Me.Controls.Add(Me.Chkbookentry2)
         Me.Chkbookentry2.SetBounds(195, 2732, 160, 22)
@@ -1767,9 +1774,9 @@ Partial Class frmOtherSectionCalculation2026
         Me.DateTimePicker1.SetBounds(686, 29, 140, 22)
         Me.Controls.Add(Me.TxtTotalValueofPurchase)
         Me.TxtTotalValueofPurchase.SetBounds(565, 2732, 160, 22)
-        Me.Controls.Add(Me.Label40)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label40)
         Me.Label40.SetBounds(10, 2760, 160, 22)
-        Me.Controls.Add(Me.Label42)
+        Me.pnl193OptionSelect.Controls.Add(Me.Label42)
         Me.Label42.SetBounds(195, 2760, 160, 22)
         Me.Controls.Add(Me.Label3)
         Me.Label3.SetBounds(380, 2760, 160, 22)
