@@ -74,6 +74,9 @@ Public Class ETests
         f.Controls.Find("TxtFld1a", True)(0).Text = "1500000"
         ' The regime list opened and "Yes" (old regime) clicked: Mono's list moves the box before it tells of it.
         Dim regime = CType(f.Controls.Find("CmbIsNewResimeNoYes", True)(0), ComboBox)
+        ' Beside the list its question, whether the employee opts out of the new regime ("Yes": the old one); the Retirement Benefits tab keeps its caption.
+        Dim beside As Control = regime.Parent.Controls.OfType(Of Telerik.WinControls.UI.RadLabel)().First(Function(l) Math.Abs(l.Top - regime.Top) < 10 AndAlso l.Right <= regime.Left)
+        Assert.That({beside.Text.Contains("opting out from taxation u/s 115BAC(1A)"), TextsOf(f.Controls.Find("Panel11", True)(0)).Contains("Retirement Benfits")}, [Is].EqualTo({True, True}), beside.Text)
         regime.DroppedDown = True
         Dim said = Dialogs.Answer(Sub() regime.SelectedIndex = regime.FindStringExact("Yes"))
         said.AddRange(Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty})))

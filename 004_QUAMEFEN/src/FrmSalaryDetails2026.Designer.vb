@@ -1502,7 +1502,7 @@ Partial Class FrmSalaryDetails2026
         Me.DGVGratuity.TabIndex = 6
         Me.DGVGratuity.Text = "RadGridView1"
         Me.Panel11.BackColor = System.Drawing.Color.FromArgb(CType(CType(61, Byte), Integer), CType(CType(86, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.Panel11.Controls.Add(Me.RadLabel13)
+        Me.Panel11.Controls.Add(Me.RadLabel12)
         Me.Panel11.Controls.Add(Me.RadLabel15)
         Me.Panel11.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel11.ForeColor = System.Drawing.Color.Black
@@ -1510,15 +1510,15 @@ Partial Class FrmSalaryDetails2026
         Me.Panel11.Name = "Panel11"
         Me.Panel11.Size = New System.Drawing.Size(231, 23)
         Me.Panel11.TabIndex = 3
-        Me.RadLabel13.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.RadLabel13.Font = New System.Drawing.Font("Verdana", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RadLabel13.ForeColor = System.Drawing.Color.White
-        Me.RadLabel13.Location = New System.Drawing.Point(3, 2)
-        Me.RadLabel13.Name = "RadLabel13"
-        Me.RadLabel13.Size = New System.Drawing.Size(152, 20)
-        Me.RadLabel13.TabIndex = 1
-        Me.RadLabel13.Text = "Retirement Benfits"
-        Me.RadLabel13.TextAlignment = System.Drawing.ContentAlignment.MiddleLeft
+        Me.RadLabel12.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.RadLabel12.Font = New System.Drawing.Font("Verdana", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.RadLabel12.ForeColor = System.Drawing.Color.White
+        Me.RadLabel12.Location = New System.Drawing.Point(3, 2)
+        Me.RadLabel12.Name = "RadLabel12"
+        Me.RadLabel12.Size = New System.Drawing.Size(152, 20)
+        Me.RadLabel12.TabIndex = 1
+        Me.RadLabel12.Text = "Retirement Benfits"
+        Me.RadLabel12.TextAlignment = System.Drawing.ContentAlignment.MiddleLeft
         Me.RadLabel15.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.RadLabel15.BackColor = System.Drawing.Color.FromArgb(CType(CType(253, Byte), Integer), CType(CType(251, Byte), Integer), CType(CType(251, Byte), Integer))
         Me.RadLabel15.Location = New System.Drawing.Point(214, 1)
@@ -1932,7 +1932,7 @@ Partial Class FrmSalaryDetails2026
         Me.btnLandlordSave.Text = "Save"
         Me.btnLandlordSave.ThemeName = "ValrelixETDS"
         Me.Panel3.Controls.Add(Me.CmbIsNewResimeYesNo)
-        Me.Panel3.Controls.Add(Me.RadLabel12)
+        Me.Panel3.Controls.Add(Me.RadLabel13)
         Me.Panel3.Controls.Add(Me.LblName)
         Me.Panel3.Controls.Add(Me.Label40)
         Me.Panel3.Controls.Add(Me.txtName)
@@ -1955,13 +1955,13 @@ Partial Class FrmSalaryDetails2026
         Me.CmbIsNewResimeYesNo.Name = "CmbIsNewResimeYesNo"
         Me.CmbIsNewResimeYesNo.Size = New System.Drawing.Size(142, 20)
         Me.CmbIsNewResimeYesNo.TabIndex = 126
-        Me.RadLabel12.BackColor = System.Drawing.Color.Transparent
-        Me.RadLabel12.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RadLabel12.Location = New System.Drawing.Point(6, 58)
-        Me.RadLabel12.Name = "RadLabel12"
-        Me.RadLabel12.Size = New System.Drawing.Size(406, 18)
-        Me.RadLabel12.TabIndex = 125
-        Me.RadLabel12.Text = "Whether employee wants to opt for new tax regime u/s 115BAC"
+        Me.RadLabel13.BackColor = System.Drawing.Color.Transparent
+        Me.RadLabel13.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.RadLabel13.Location = New System.Drawing.Point(6, 58)
+        Me.RadLabel13.Name = "RadLabel13"
+        Me.RadLabel13.Size = New System.Drawing.Size(406, 18)
+        Me.RadLabel13.TabIndex = 125
+        Me.RadLabel13.Text = "Whether employee wants to opt for new tax regime u/s 115BAC"
         Me.CmbIsNewResimeNoYes.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         RadListDataItem3.Text = "No"
         RadListDataItem3.TextWrap = True
