@@ -32,6 +32,15 @@ Public Class DTests
         Return forms.GetType().GetProperty(name).GetValue(forms)
     End Function
 
+    ' A date typed into a date box as the user does: a click on its day, then the keys.
+    Private Sub TypeDate(p As Control, text As String)
+        p.Refresh()
+        GetType(Control).GetMethod("OnMouseDown", BF).Invoke(p, {New MouseEventArgs(MouseButtons.Left, 1, 6, p.Height \ 2, 0)})
+        For Each ch As Char In text
+            GetType(Control).GetMethod("OnKeyPress", BF).Invoke(p, {New KeyPressEventArgs(ch)})
+        Next
+    End Sub
+
     <Test>
     Public Sub Job30_NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
         Dim org As String = NewOrganisation("Deduction Co")
@@ -102,8 +111,9 @@ Public Class DTests
         pickSection("1026")
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
         Assert.That({c("txtOtherRateTDSAct").Text, c("TxtTDSPres").Text}, [Is].EqualTo({"2", "400"}))
-        ' Paid on the 15th, picked in the date box; the challan's number shows whole within its group.
-        Dialogs.Answer(Sub() c("DateTimePicker1").Value = New Date(2026, 5, 15))
+        ' Paid on the 15th, typed in the date box (each separator moves on to the next part); the challan's number shows whole within its group.
+        Dialogs.Answer(Sub() TypeDate(c("DateTimePicker1"), "15/05/2026"))
+        Assert.That(c("DateTimePicker1").Value, [Is].EqualTo(New Date(2026, 5, 15)))
         Dim chNo As Control = c("txtChallan")
         Assert.That(chNo.Parent.ClientRectangle.Contains(chNo.Bounds), [Is].True)
         save()

@@ -402,19 +402,20 @@ Public Class FTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
         Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag, S.fld16 from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
         Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2) & ":" & CDbl(r(3)))), [Is].EqualTo("LATA SINGH:450000:A:500 RAMESH KUMAR:600000:A:1000"))
-        ' RAMESH's gratuity and allowance rows, each typed and left by Tab past its last cell, are saved alone.
+        ' RAMESH's gratuity and allowance rows, each typed and left by Enter twice past its last cell (the second in the blank row), are saved alone.
         Dim typed = ClsDLDataManager.getTable("select AllDesc, [Section], AllAmt from GratuityAllowancesRevised where Orgid = '" & org & "' union all select AllDesc, [Section], AllAmt from EmployeeAllowancesRevised where Orgid = '" & org & "'", True, False)
         Assert.That(typed.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1) & "/" & CDbl(r(2))), [Is].EqualTo({"Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/150000", "Other special allowances under section 10(14)/Section 10(14)/20000"}))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
     ' In the gratuity and allowance grids of the C4 salary screen, as the user does: the exemption picked in the
-    ' new row, Tab to the amount, the amount typed, Tab past the last cell; then the panel's Save.
+    ' new row, Tab to the amount, the amount typed, Enter twice past the last cell; then the panel's Save.
     Private Sub TypeRows(f As Form)
-        Dim tab = Sub(g As DataGridView)
-                      GetType(DataGridView).GetMethod("ProcessDialogKey", BF).Invoke(g, New Object() {Keys.Tab})
+        Dim key = Sub(g As DataGridView, k As Keys)
+                      GetType(DataGridView).GetMethod("ProcessDialogKey", BF).Invoke(g, New Object() {k})
                       Application.DoEvents()
                   End Sub
+        Dim tab = Sub(g As DataGridView) key(g, Keys.Tab)
         For Each row In {({"btnOpenGratuity", "DGVGratuity", "Gratuity under section 19(1)", "150000", "btnSaveGrauity"}), ({"BtnOpenAllowances", "DGVAllowances", "Other special allowances under section 10(14)", "20000", "Button6"})}
             CType(f.Controls.Find(row(0), True)(0), Button).PerformClick()
             Dim g = CType(f.Controls.Find(row(1), True)(0), DataGridView)
@@ -425,7 +426,7 @@ Public Class FTests
             tab(g) : tab(g) : tab(g)
             g.BeginEdit(True)
             g.EditingControl.Text = row(3)
-            tab(g)
+            key(g, Keys.Enter) : key(g, Keys.Enter)
             Dialogs.Answer(Sub() CType(f.Controls.Find(row(4), True)(0), Button).PerformClick())
         Next
     End Sub
@@ -488,6 +489,15 @@ Public Class FTests
         Return CType(Member(f, name), Telerik.WinControls.UI.RadGridView)
     End Function
 
+    ' A date typed into a date box as the user does: a click on its day, then the keys.
+    Private Sub TypeDate(p As Control, text As String)
+        p.Refresh()
+        GetType(Control).GetMethod("OnMouseDown", BF).Invoke(p, {New MouseEventArgs(MouseButtons.Left, 1, 6, p.Height \ 2, 0)})
+        For Each ch As Char In text
+            GetType(Control).GetMethod("OnKeyPress", BF).Invoke(p, {New KeyPressEventArgs(ch)})
+        Next
+    End Sub
+
     ' C3 (job 62): bulk update picks the statement's challan and one deduction; that deduction is
     ' corrected (first refused: deposited differs from deducted) and a new one is added.
     <Test>
@@ -533,10 +543,25 @@ Public Class FTests
         Dim picker As Control = c("DateTimePicker1"), caption As Control = c("Lbl3"), desc As Control = c("txtOtherDescPayment")
         Dim shown = Function(x As Control) entry.RectangleToClient(x.RectangleToScreen(x.ClientRectangle))
         Assert.That({picker.Parent Is caption.Parent, entry.ClientRectangle.Contains(shown(picker)) AndAlso picker.Parent.ClientRectangle.Contains(picker.Bounds), shown(caption).IntersectsWith(shown(desc)), shown(picker).Left >= shown(caption).Right}, [Is].EqualTo({True, True, False, True}))
-        Dialogs.Answer(Sub() CType(picker, DateTimePicker).Value = New Date(2026, 5, 15))
+        ' Its calendar first: each click on the next-month arrow moves one month, a month past the quarter (July) is not taken.
+        Dim cal = CType(GetType(DateTimePicker).GetField("month_calendar", BF).GetValue(picker), MonthCalendar)
+        Dim click = Sub(target As Control, pt As Point)
+                        GetType(Control).GetMethod("OnMouseDown", BF).Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0)})
+                        GetType(Control).GetMethod("OnMouseUp", BF).Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0)})
+                    End Sub
+        click(picker, New Point(picker.Width - 8, picker.Height \ 2))
+        Dim arrow = (From y In Enumerable.Range(0, 40) From x In Enumerable.Range(0, cal.Width) Select New Point(x, y)).First(Function(pt) cal.HitTest(pt).HitArea = MonthCalendar.HitArea.NextMonthButton)
+        Dim months As New List(Of Integer)
+        For i = 1 To 3
+            Dialogs.Answer(Sub() click(cal, arrow))
+            months.Add(CType(picker, DateTimePicker).Value.Month)
+        Next
+        Assert.That(months, [Is].EqualTo({5, 6, 6}))
+        click(picker, New Point(picker.Width - 8, picker.Height \ 2))
+        Dialogs.Answer(Sub() TypeDate(picker, "20/06/2026"))
         Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
         Assert.That(rows(), [Is].EqualTo("A:2000:200 O:5000:500 U:8000:800"))
-        Assert.That(ClsDLDataManager.GetScalarValue("select DateAmountPaid from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Does].StartWith("15/05/2026"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select DateAmountPaid from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Does].StartWith("20/06/2026"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 End Class

@@ -751,7 +751,10 @@ Namespace Telerik.WinControls.UI
             If Not _adding.Cells.Cast(Of DataGridViewCell)().Any(Function(c) c.OwningColumn.Visible AndAlso Convert.ToString(c.Value) <> "") Then
                 Dim item = TryCast(_adding.DataBoundItem, DataRowView)
                 _adding = Nothing
-                If item IsNot Nothing AndAlso item.IsNew Then item.CancelEdit()
+                ' Telerik drops the blank new row once the move off it is done: taken back while Mono still moves the current
+                ' cell (Enter in the blank row), its row went from under that move (MoveCurrentCell: index out of range).
+                Dim drop As MethodInvoker = Sub() If item IsNot Nothing AndAlso item.IsNew Then item.CancelEdit()
+                If _moveTarget <> -2 Then BeginInvoke(drop) Else drop()
                 Return True
             End If
             Dim r = CType(_adding, GridViewRowInfo)
