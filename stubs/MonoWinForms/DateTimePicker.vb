@@ -5,9 +5,10 @@
 ' which Mono's text drawing then leaves empty, so no day is drawn to pick; here that calendar's format
 ' lays the line out as the .NET Framework's calendar draws it. And a new value (typed, picked or set by code) raises
 ' TextChanged after ValueChanged, as the .NET Framework's does; Mono's raises ValueChanged only. And a click on the
-' calendar's month arrow moves one month and a picked day closes it (Mono handled the click's release too early), a day or month of the calendar
-' beyond MinDate/MaxDate is not set on the picker (Mono's Value setter threw), and a typed date separator or complete
-' two-digit day or month moves on to the next part, as Windows' picker does. Everything else is Mono's own DateTimePicker.
+' calendar's month arrow moves one month and a picked day closes it (Mono handled the click's release too early), a date
+' of the calendar beyond MinDate/MaxDate is not set on the picker (Mono's Value setter threw), and a typed date separator
+' or complete two-digit day or month moves on to the next part, as Windows' picker does. Everything else is Mono's own
+' DateTimePicker.
 Namespace WinFormsStandIn
 
     Public Class DateTimePicker
