@@ -32,9 +32,11 @@ Public Class DTests
         Return forms.GetType().GetProperty(name).GetValue(forms)
     End Function
 
-    ' The shown radio buttons and check boxes of a screen that have no caption.
+    ' The shown radio buttons and check boxes of a screen (within their container's area, scrolled to or not) that have no caption, and
+    ' the shown controls whose caption is their own name ("Check Box 4", "Amt Payment B").
     Private Function Captionless(c As Control) As String()
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) If((TypeOf x Is CheckBox OrElse TypeOf x Is RadioButton) AndAlso x.Visible AndAlso x.Text.Trim = "", {x.Name}, Captionless(x))).ToArray()
+        Dim words = Function(x As Control) Text.RegularExpressions.Regex.Replace(x.Text, "[^A-Za-z0-9]", "").ToLower
+        Return c.Controls.Cast(Of Control)().Where(Function(x) x.Visible AndAlso If(TryCast(c, ScrollableControl)?.DisplayRectangle, c.ClientRectangle).IntersectsWith(x.Bounds) AndAlso TypeOf x IsNot ToolStrip).SelectMany(Function(x) If((TypeOf x Is CheckBox OrElse TypeOf x Is RadioButton) AndAlso x.Text.Trim = "" OrElse words(x) <> "" AndAlso x.Name.ToLower.EndsWith(words(x)), {x.Name}, Captionless(x))).ToArray()
     End Function
 
     <Test>

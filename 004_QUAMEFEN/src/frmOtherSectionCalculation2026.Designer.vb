@@ -696,7 +696,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(39, 18)
         Me.Label1.TabIndex = 78
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = ""
         Me.Label1.Visible = False
         Me.Label9.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label9.Location = New System.Drawing.Point(6, 8)
@@ -732,9 +732,10 @@ Partial Class frmOtherSectionCalculation2026
         Me.txtOtherRateTotalOth.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
-        Me.Panel1.Location = New System.Drawing.Point(4, 30)
+        ' the rates' header band below the non-filers box's two lines (the code puts the box at the group's top right)
+        Me.Panel1.Location = New System.Drawing.Point(4, 43)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(834, 33)
+        Me.Panel1.Size = New System.Drawing.Size(834, 28)
         Me.Panel1.TabIndex = 115
         Me.TxtSHECPres.Location = New System.Drawing.Point(586, 169)
         Me.TxtSHECPres.MaxLength = 15
@@ -788,31 +789,31 @@ Partial Class frmOtherSectionCalculation2026
         Me.txtOtherRateECOth.TabIndex = 2
         Me.txtOtherRateECOth.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtOtherRateSHECAct.BackColor = System.Drawing.SystemColors.Control
-        Me.txtOtherRateSHECAct.Location = New System.Drawing.Point(148, 169)
+        Me.txtOtherRateSHECAct.Location = New System.Drawing.Point(200, 169)
         Me.txtOtherRateSHECAct.Name = "txtOtherRateSHECAct"
         Me.txtOtherRateSHECAct.ReadOnly = True
-        Me.txtOtherRateSHECAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSHECAct.Size = New System.Drawing.Size(150, 20)
         Me.txtOtherRateSHECAct.TabIndex = 53
         Me.txtOtherRateSHECAct.TabStop = False
         Me.txtOtherRateTDSAct.BackColor = System.Drawing.SystemColors.Control
-        Me.txtOtherRateTDSAct.Location = New System.Drawing.Point(148, 73)
+        Me.txtOtherRateTDSAct.Location = New System.Drawing.Point(200, 73)
         Me.txtOtherRateTDSAct.Name = "txtOtherRateTDSAct"
         Me.txtOtherRateTDSAct.ReadOnly = True
-        Me.txtOtherRateTDSAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateTDSAct.Size = New System.Drawing.Size(150, 20)
         Me.txtOtherRateTDSAct.TabIndex = 50
         Me.txtOtherRateTDSAct.TabStop = False
         Me.txtOtherRateSurchargeAct.BackColor = System.Drawing.SystemColors.Control
-        Me.txtOtherRateSurchargeAct.Location = New System.Drawing.Point(148, 105)
+        Me.txtOtherRateSurchargeAct.Location = New System.Drawing.Point(200, 105)
         Me.txtOtherRateSurchargeAct.Name = "txtOtherRateSurchargeAct"
         Me.txtOtherRateSurchargeAct.ReadOnly = True
-        Me.txtOtherRateSurchargeAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSurchargeAct.Size = New System.Drawing.Size(150, 20)
         Me.txtOtherRateSurchargeAct.TabIndex = 51
         Me.txtOtherRateSurchargeAct.TabStop = False
         Me.txtOtherRateECAct.BackColor = System.Drawing.SystemColors.Control
-        Me.txtOtherRateECAct.Location = New System.Drawing.Point(148, 132)
+        Me.txtOtherRateECAct.Location = New System.Drawing.Point(200, 132)
         Me.txtOtherRateECAct.Name = "txtOtherRateECAct"
         Me.txtOtherRateECAct.ReadOnly = True
-        Me.txtOtherRateECAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateECAct.Size = New System.Drawing.Size(150, 20)
         Me.txtOtherRateECAct.TabIndex = 52
         Me.txtOtherRateECAct.TabStop = False
         Me.Lbl7.Location = New System.Drawing.Point(11, 173)
@@ -882,7 +883,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton21.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton21.TabIndex = 96
         Me.RadioButton21.TabStop = True
-        Me.RadioButton21.Text = "RadioButton21"
+        Me.RadioButton21.Text = ""
         Me.RadioButton21.UseVisualStyleBackColor = True
         Me.RadioButton22.AutoSize = True
         Me.RadioButton22.Location = New System.Drawing.Point(239, 230)
@@ -890,7 +891,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton22.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton22.TabIndex = 95
         Me.RadioButton22.TabStop = True
-        Me.RadioButton22.Text = "RadioButton22"
+        Me.RadioButton22.Text = ""
         Me.RadioButton22.UseVisualStyleBackColor = True
         Me.RadioButton23.AutoSize = True
         Me.RadioButton23.Location = New System.Drawing.Point(131, 230)
@@ -898,7 +899,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton23.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton23.TabIndex = 94
         Me.RadioButton23.TabStop = True
-        Me.RadioButton23.Text = "RadioButton23"
+        Me.RadioButton23.Text = ""
         Me.RadioButton23.UseVisualStyleBackColor = True
         Me.RadioButton24.AutoSize = True
         Me.RadioButton24.Location = New System.Drawing.Point(12, 230)
@@ -906,7 +907,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton24.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton24.TabIndex = 93
         Me.RadioButton24.TabStop = True
-        Me.RadioButton24.Text = "RadioButton24"
+        Me.RadioButton24.Text = ""
         Me.RadioButton24.UseVisualStyleBackColor = True
         Me.RadioButton25.AutoSize = True
         Me.RadioButton25.Location = New System.Drawing.Point(245, 187)
@@ -914,7 +915,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton25.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton25.TabIndex = 92
         Me.RadioButton25.TabStop = True
-        Me.RadioButton25.Text = "RadioButton25"
+        Me.RadioButton25.Text = ""
         Me.RadioButton25.UseVisualStyleBackColor = True
         Me.RadioButton26.AutoSize = True
         Me.RadioButton26.Location = New System.Drawing.Point(17, 182)
@@ -922,7 +923,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton26.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton26.TabIndex = 91
         Me.RadioButton26.TabStop = True
-        Me.RadioButton26.Text = "RadioButton26"
+        Me.RadioButton26.Text = ""
         Me.RadioButton26.UseVisualStyleBackColor = True
         Me.RadioButton27.AutoSize = True
         Me.RadioButton27.Location = New System.Drawing.Point(16, 197)
@@ -930,7 +931,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton27.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton27.TabIndex = 90
         Me.RadioButton27.TabStop = True
-        Me.RadioButton27.Text = "RadioButton27"
+        Me.RadioButton27.Text = ""
         Me.RadioButton27.UseVisualStyleBackColor = True
         Me.RadioButton28.AutoSize = True
         Me.RadioButton28.Location = New System.Drawing.Point(245, 207)
@@ -938,7 +939,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton28.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton28.TabIndex = 89
         Me.RadioButton28.TabStop = True
-        Me.RadioButton28.Text = "RadioButton28"
+        Me.RadioButton28.Text = ""
         Me.RadioButton28.UseVisualStyleBackColor = True
         Me.RadioButton29.AutoSize = True
         Me.RadioButton29.Location = New System.Drawing.Point(131, 174)
@@ -946,7 +947,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton29.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton29.TabIndex = 88
         Me.RadioButton29.TabStop = True
-        Me.RadioButton29.Text = "RadioButton29"
+        Me.RadioButton29.Text = ""
         Me.RadioButton29.UseVisualStyleBackColor = True
         Me.RadioButton30.AutoSize = True
         Me.RadioButton30.Location = New System.Drawing.Point(245, 164)
@@ -954,7 +955,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton30.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton30.TabIndex = 87
         Me.RadioButton30.TabStop = True
-        Me.RadioButton30.Text = "RadioButton30"
+        Me.RadioButton30.Text = ""
         Me.RadioButton30.UseVisualStyleBackColor = True
         Me.btnDecrease.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnDecrease.Location = New System.Drawing.Point(39, 153)
@@ -974,7 +975,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton10.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton10.TabIndex = 84
         Me.RadioButton10.TabStop = True
-        Me.RadioButton10.Text = "RadioButton10"
+        Me.RadioButton10.Text = ""
         Me.RadioButton10.UseVisualStyleBackColor = True
         Me.RadioButton9.AutoSize = True
         Me.RadioButton9.Location = New System.Drawing.Point(291, 118)
@@ -982,7 +983,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton9.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton9.TabIndex = 83
         Me.RadioButton9.TabStop = True
-        Me.RadioButton9.Text = "RadioButton9"
+        Me.RadioButton9.Text = ""
         Me.RadioButton9.UseVisualStyleBackColor = True
         Me.RadioButton8.AutoSize = True
         Me.RadioButton8.Location = New System.Drawing.Point(291, 141)
@@ -990,7 +991,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton8.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton8.TabIndex = 82
         Me.RadioButton8.TabStop = True
-        Me.RadioButton8.Text = "RadioButton8"
+        Me.RadioButton8.Text = ""
         Me.RadioButton8.UseVisualStyleBackColor = True
         Me.RadioButton7.AutoSize = True
         Me.RadioButton7.Location = New System.Drawing.Point(175, 141)
@@ -998,7 +999,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton7.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton7.TabIndex = 81
         Me.RadioButton7.TabStop = True
-        Me.RadioButton7.Text = "RadioButton7"
+        Me.RadioButton7.Text = ""
         Me.RadioButton7.UseVisualStyleBackColor = True
         Me.RadioButton6.AutoSize = True
         Me.RadioButton6.Location = New System.Drawing.Point(175, 110)
@@ -1006,45 +1007,45 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton6.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton6.TabIndex = 80
         Me.RadioButton6.TabStop = True
-        Me.RadioButton6.Text = "RadioButton6"
+        Me.RadioButton6.Text = ""
         Me.RadioButton6.UseVisualStyleBackColor = True
         Me.Label31.Location = New System.Drawing.Point(95, 106)
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(45, 18)
         Me.Label31.TabIndex = 79
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = ""
         Me.Label30.Location = New System.Drawing.Point(95, 122)
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(45, 18)
         Me.Label30.TabIndex = 78
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = ""
         Me.Label29.Location = New System.Drawing.Point(95, 135)
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(45, 18)
         Me.Label29.TabIndex = 77
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = ""
         Me.Label28.Location = New System.Drawing.Point(39, 60)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(45, 18)
         Me.Label28.TabIndex = 76
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = ""
         Me.Label27.Location = New System.Drawing.Point(32, 122)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(45, 18)
         Me.Label27.TabIndex = 75
-        Me.Label27.Text = "Label27"
+        Me.Label27.Text = ""
         Me.Label26.Location = New System.Drawing.Point(32, 137)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(45, 18)
         Me.Label26.TabIndex = 74
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = ""
         Me.RadioButton5.AutoSize = True
         Me.RadioButton5.Location = New System.Drawing.Point(298, 65)
         Me.RadioButton5.Name = "RadioButton5"
         Me.RadioButton5.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton5.TabIndex = 73
         Me.RadioButton5.TabStop = True
-        Me.RadioButton5.Text = "RadioButton5"
+        Me.RadioButton5.Text = ""
         Me.RadioButton5.UseVisualStyleBackColor = True
         Me.RadioButton4.AutoSize = True
         Me.RadioButton4.Location = New System.Drawing.Point(183, 66)
@@ -1052,30 +1053,30 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton4.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton4.TabIndex = 72
         Me.RadioButton4.TabStop = True
-        Me.RadioButton4.Text = "RadioButton4"
+        Me.RadioButton4.Text = ""
         Me.RadioButton4.UseVisualStyleBackColor = True
         Me.Label25.Location = New System.Drawing.Point(32, 106)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(45, 18)
         Me.Label25.TabIndex = 71
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = ""
         Me.Label24.Location = New System.Drawing.Point(69, 73)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(45, 18)
         Me.Label24.TabIndex = 70
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = ""
         Me.Label23.Location = New System.Drawing.Point(12, 73)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(45, 18)
         Me.Label23.TabIndex = 69
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = ""
         Me.RadioButton3.AutoSize = True
         Me.RadioButton3.Location = New System.Drawing.Point(298, 36)
         Me.RadioButton3.Name = "RadioButton3"
         Me.RadioButton3.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton3.TabIndex = 68
         Me.RadioButton3.TabStop = True
-        Me.RadioButton3.Text = "RadioButton3"
+        Me.RadioButton3.Text = ""
         Me.RadioButton3.UseVisualStyleBackColor = True
         Me.RadioButton2.AutoSize = True
         Me.RadioButton2.Location = New System.Drawing.Point(191, 42)
@@ -1083,7 +1084,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton2.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton2.TabIndex = 67
         Me.RadioButton2.TabStop = True
-        Me.RadioButton2.Text = "RadioButton2"
+        Me.RadioButton2.Text = ""
         Me.RadioButton2.UseVisualStyleBackColor = True
         Me.RadioButton1.AutoSize = True
         Me.RadioButton1.Location = New System.Drawing.Point(175, 27)
@@ -1091,7 +1092,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton1.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton1.TabIndex = 66
         Me.RadioButton1.TabStop = True
-        Me.RadioButton1.Text = "RadioButton1"
+        Me.RadioButton1.Text = ""
         Me.RadioButton1.UseVisualStyleBackColor = True
         Me.ToolStrip2.BackColor = System.Drawing.Color.CornflowerBlue
         Me.ToolStrip2.Font = New System.Drawing.Font("Verdana", 8.25!)
@@ -1125,27 +1126,27 @@ Partial Class frmOtherSectionCalculation2026
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(45, 18)
         Me.Label21.TabIndex = 3
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = ""
         Me.Label20.Location = New System.Drawing.Point(86, 48)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(45, 18)
         Me.Label20.TabIndex = 2
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = ""
         Me.Label19.Location = New System.Drawing.Point(18, 48)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(45, 18)
         Me.Label19.TabIndex = 1
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = ""
         Me.Label18.Location = New System.Drawing.Point(18, 32)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(45, 18)
         Me.Label18.TabIndex = 0
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = ""
         Me.Label2.Location = New System.Drawing.Point(95, 135)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(39, 18)
         Me.Label2.TabIndex = 77
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = ""
         Me.Label3.Location = New System.Drawing.Point(39, 60)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(39, 18)
@@ -1362,7 +1363,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.GroupBox1.HeaderText = ""
         Me.GroupBox1.Location = New System.Drawing.Point(4, 182)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(862, 127)
+        Me.GroupBox1.Size = New System.Drawing.Size(862, 165)
         Me.GroupBox1.TabIndex = 1
         Me.GroupBox1.TabStop = False
         Me.BtnCreateEmp.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
@@ -1440,7 +1441,8 @@ Partial Class frmOtherSectionCalculation2026
         Me.GroupBox4.HeaderText = ""
         Me.GroupBox4.Location = New System.Drawing.Point(4, 659)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(847, 79)
+        ' three rows: the code puts the Form 121 row 35 below the reason's
+        Me.GroupBox4.Size = New System.Drawing.Size(847, 110)
         Me.GroupBox4.TabIndex = 5
         Me.GroupBox4.TabStop = False
         Me.HLP1.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
@@ -1508,22 +1510,27 @@ Partial Class frmOtherSectionCalculation2026
         Me.TxtPaymentAmtA.SetBounds(216, 31, 160, 22)
         Me.TxtPaymentAmtA.Visible = False
         Me.GroupBox1.Controls.Add(Me.chkBox194N3Preceeding)
-        Me.chkBox194N3Preceeding.Text = "Box 194N3Preceeding"
-        Me.chkBox194N3Preceeding.SetBounds(13, 125, 160, 22)
+        Me.chkBox194N3Preceeding.Text = ""
+        Me.chkBox194N3Preceeding.SetBounds(13, 125, 300, 22)
+        Me.chkBox194N3Preceeding.Visible = False
         Me.Controls.Add(Me.lblTCSDropCap)
-        Me.lblTCSDropCap.Text = "TCSDrop Cap"
+        Me.lblTCSDropCap.Text = ""
         Me.lblTCSDropCap.SetBounds(151, 181, 160, 22)
         Me.GroupBox4.Controls.Add(Me.lblDateOfChallan)
-        Me.lblDateOfChallan.Text = "Date Of Challan"
+        Me.lblDateOfChallan.Text = ""
         Me.lblDateOfChallan.SetBounds(477, 67, 160, 22)
         Me.GroupBox4.Controls.Add(Me.txtDateOfChallan)
         Me.txtDateOfChallan.SetBounds(725, 67, 160, 22)
         Me.GroupBox1.Controls.Add(Me.IsNewRegime27Q)
-        Me.IsNewRegime27Q.Text = "Is New Regime 27Q"
-        Me.IsNewRegime27Q.SetBounds(237, 120, 160, 22)
+        ' The regime question (captioned and shown by the code for 27Q/27EQ, 25 below the deductee's name) and, at its
+        ' right end, the grossed-up box the code places by it: both in GroupBox1, which holds their row
+        Me.IsNewRegime27Q.Text = ""
+        Me.IsNewRegime27Q.SetBounds(110, 119, 430, 22)
+        Me.IsNewRegime27Q.Visible = False
         Me.Panel3.Controls.Add(Me.threshLimit)
-        Me.threshLimit.Text = "thresh Limit"
-        Me.threshLimit.SetBounds(216, 31, 160, 22)
+        Me.threshLimit.Text = ""
+        Me.threshLimit.SetBounds(216, 31, 300, 22)
+        Me.threshLimit.Visible = False
         Me.GroupBox1.Controls.Add(Me.txtEmpRefPPO)
         Me.txtEmpRefPPO.SetBounds(237, 63, 160, 22)
         Me.GroupBox2.Controls.Add(Me.txtFees)
@@ -1531,38 +1538,49 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.cmbOtherSectionCode26)
         Me.cmbOtherSectionCode26.SetBounds(151, 181, 160, 22)
         Me.GroupBox1.Controls.Add(Me.RadTextBox1)
-        Me.RadTextBox1.SetBounds(13, 125, 160, 22)
+        ' the deductee search box: on the name's row, the code puts it right of the name's caption (Lbl14)
+        Me.RadTextBox1.SetBounds(13, 94, 160, 22)
         Me.GroupBox4.Controls.Add(Me.txtUniqueIdForm121)
         Me.txtUniqueIdForm121.SetBounds(725, 67, 160, 22)
+        Me.txtUniqueIdForm121.Visible = False
         Me.GroupBox4.Controls.Add(Me.lblUniqueIdForm121)
-        Me.lblUniqueIdForm121.Text = "Unique Id Form 121"
+        ' the Form 121 row: captioned and shown by the code (26Q), hidden until then
+        Me.lblUniqueIdForm121.Text = ""
         Me.lblUniqueIdForm121.SetBounds(477, 67, 160, 22)
+        Me.lblUniqueIdForm121.Visible = False
         Me.Panel3.Controls.Add(Me.Lbl3)
         Me.Lbl3.SetBounds(216, 31, 160, 22)
         Me.Controls.Add(Me.lblstarnature)
-        Me.lblstarnature.Text = "starnature"
+        Me.lblstarnature.Text = ""
         Me.lblstarnature.SetBounds(10, 748, 160, 22)
         Me.Controls.Add(Me.lblMsg26Q194I194A)
-        Me.lblMsg26Q194I194A.Text = "Msg 26Q194I194A"
+        Me.lblMsg26Q194I194A.Text = ""
         Me.lblMsg26Q194I194A.SetBounds(195, 748, 160, 22)
         Me.Controls.Add(Me.LblAmtPaymentA)
-        Me.LblAmtPaymentA.Text = "Amt Payment A"
+        Me.LblAmtPaymentA.Text = ""
         Me.LblAmtPaymentA.SetBounds(380, 748, 160, 22)
         Me.LblAmtPaymentA.Visible = False
         Me.Controls.Add(Me.chkLRSRemittance)
         Me.chkLRSRemittance.Text = "LRSRemittance"
         Me.chkLRSRemittance.SetBounds(565, 748, 160, 22)
         Me.Controls.Add(Me.LblAmtPaymentB)
-        Me.LblAmtPaymentB.Text = "Amt Payment B"
+        ' the second cash-withdrawal amount and its caption: the code never captions nor shows them
+        Me.LblAmtPaymentB.Text = ""
         Me.LblAmtPaymentB.SetBounds(10, 776, 160, 22)
+        Me.LblAmtPaymentB.Visible = False
         Me.Controls.Add(Me.TxtPaymentAmtB)
         Me.TxtPaymentAmtB.SetBounds(195, 776, 160, 22)
-        Me.Controls.Add(Me.CheckBox5)
-        Me.CheckBox5.Text = "Check Box 5"
-        Me.CheckBox5.SetBounds(380, 776, 160, 22)
-        Me.Controls.Add(Me.CheckBox4)
-        Me.CheckBox4.Text = "Check Box 4"
-        Me.CheckBox4.SetBounds(565, 776, 160, 22)
+        Me.TxtPaymentAmtB.Visible = False
+        ' The 25% and 37% surcharge boxes lie in the surcharge panel beneath the 10%/15% ones (CheckBox2/3): the code
+        ' shows them with the panel and captions them ('25% If payment exceeds Rs. 2 Cr.'), hidden until then
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox5)
+        Me.CheckBox5.Text = ""
+        Me.CheckBox5.SetBounds(0, 78, 300, 22)
+        Me.CheckBox5.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox4)
+        Me.CheckBox4.Text = ""
+        Me.CheckBox4.SetBounds(0, 52, 300, 22)
+        Me.CheckBox4.Visible = False
         Me.pnl193OptionSelect.Controls.Add(Me.Label37)
         Me.Label37.Text = ""
         Me.Label37.SetBounds(10, 804, 160, 22)
@@ -1588,26 +1606,30 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadLabel1.Text = ""
         Me.RadLabel1.SetBounds(380, 832, 160, 22)
         Me.Controls.Add(Me.lblChallanDeposited)
-        Me.lblChallanDeposited.Text = "Challan Deposited"
+        Me.lblChallanDeposited.Text = ""
         Me.lblChallanDeposited.SetBounds(565, 832, 160, 22)
         Me.Controls.Add(Me.txtChallanDeposited)
         Me.txtChallanDeposited.SetBounds(10, 860, 160, 22)
         Me.Controls.Add(Me.chkWhetherLibleTDS)
-        Me.chkWhetherLibleTDS.Text = "Whether Lible TDS"
+        Me.chkWhetherLibleTDS.Text = ""
         Me.chkWhetherLibleTDS.SetBounds(195, 860, 160, 22)
         Me.Controls.Add(Me.lblWhetherLiableTDS)
-        Me.lblWhetherLiableTDS.Text = "Whether Liable TDS"
+        Me.lblWhetherLiableTDS.Text = ""
         Me.lblWhetherLiableTDS.SetBounds(380, 860, 160, 22)
         Me.Controls.Add(Me.TaxCollectible206C)
-        Me.TaxCollectible206C.Text = "Tax Collectible 206C"
-        Me.TaxCollectible206C.SetBounds(565, 860, 160, 22)
+        ' the two 206C boxes (captions as the 2013 screen's code gives them): shown by the code for 27EQ's section R
+        Me.TaxCollectible206C.Text = "Tax not collectible under any other provision of sec. 206C."
+        Me.TaxCollectible206C.SetBounds(565, 860, 300, 22)
+        Me.TaxCollectible206C.Visible = False
         Me.Controls.Add(Me.TaxDeductible206C)
-        Me.TaxDeductible206C.Text = "Tax Deductible 206C"
-        Me.TaxDeductible206C.SetBounds(10, 888, 160, 22)
+        Me.TaxDeductible206C.Text = "Tax not deductible or deducted under any provision of the act."
+        Me.TaxDeductible206C.SetBounds(10, 888, 300, 22)
+        Me.TaxDeductible206C.Visible = False
         ' with the rate it raises (M. Rate at which tax deducted), whose top row is free where the code puts it (Lbl3's Left, Top 11)
         Me.grpOtherRateTaxDeduction.Controls.Add(Me.NonFiler206AB_CCA)
-        Me.NonFiler206AB_CCA.Text = "Non Filer 206AB_CCA"
-        Me.NonFiler206AB_CCA.SetBounds(480, 11, 160, 22)
+        Me.NonFiler206AB_CCA.Text = ""
+        ' two lines: the code's caption is wider than the group's right part, where the code places it (Lbl3's Left)
+        Me.NonFiler206AB_CCA.SetBounds(480, 11, 290, 30)
         Me.Controls.Add(Me.btn194NApplicability)
         Me.btn194NApplicability.Text = "194NApplicability"
         Me.btn194NApplicability.SetBounds(380, 888, 100, 22)
@@ -1622,16 +1644,19 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadioButton42.Visible = False
         Me.RadioButton42.Text = ""
         Me.RadioButton42.SetBounds(195, 916, 160, 22)
-        Me.Controls.Add(Me.chkIsGrossedUp)
-        Me.chkIsGrossedUp.Text = "Is Grossed Up"
-        Me.chkIsGrossedUp.SetBounds(380, 916, 160, 22)
+        Me.GroupBox1.Controls.Add(Me.chkIsGrossedUp)
+        Me.chkIsGrossedUp.Text = ""
+        Me.chkIsGrossedUp.SetBounds(490, 117, 250, 34)
         Me.Controls.Add(Me.cmbTotalAmountDeposited)
         Me.cmbTotalAmountDeposited.SetBounds(565, 916, 160, 22)
         Me.Controls.Add(Me.RadLabel2)
-        Me.RadLabel2.Text = "Rad Label 2"
-        Me.RadLabel2.SetBounds(10, 944, 160, 22)
+        ' the caption of the deposited Yes/No list (T./K. Total amount of tax deducted ... deposited), which the code puts
+        ' on the list's row, left of it: wrapped within the room before the list
+        Me.RadLabel2.Text = ""
+        Me.RadLabel2.AutoSize = False
+        Me.RadLabel2.SetBounds(10, 944, 188, 46)
         Me.Controls.Add(Me.RadLabel3)
-        Me.RadLabel3.Text = "Rad Label 3"
+        Me.RadLabel3.Text = ""
         Me.RadLabel3.SetBounds(195, 944, 160, 22)
         Me.Controls.Add(Me.Panel4)
         Me.Panel4.SetBounds(10, 972, 740, 120)
@@ -1690,27 +1715,27 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.PanelTAX)
         Me.PanelTAX.SetBounds(10, 1896, 740, 120)
         Me.Controls.Add(Me.lblDedTIN)
-        Me.lblDedTIN.Text = "Ded TIN"
+        Me.lblDedTIN.Text = ""
         Me.lblDedTIN.SetBounds(10, 2024, 160, 22)
         Me.Controls.Add(Me.txtDedTIN)
         Me.txtDedTIN.SetBounds(195, 2024, 160, 22)
         Me.Controls.Add(Me.lblDedAddress)
-        Me.lblDedAddress.Text = "Ded Address"
+        Me.lblDedAddress.Text = ""
         Me.lblDedAddress.SetBounds(380, 2024, 160, 22)
         Me.Controls.Add(Me.txtDedAddress)
         Me.txtDedAddress.SetBounds(565, 2024, 160, 22)
         Me.Controls.Add(Me.lblDedContactNo)
-        Me.lblDedContactNo.Text = "Ded Contact No"
+        Me.lblDedContactNo.Text = ""
         Me.lblDedContactNo.SetBounds(10, 2052, 160, 22)
         Me.Controls.Add(Me.txtDedContactNo)
         Me.txtDedContactNo.SetBounds(195, 2052, 160, 22)
         Me.Controls.Add(Me.lblDedEmailId)
-        Me.lblDedEmailId.Text = "Ded Email Id"
+        Me.lblDedEmailId.Text = ""
         Me.lblDedEmailId.SetBounds(380, 2052, 160, 22)
         Me.Controls.Add(Me.txtDedEmailId)
         Me.txtDedEmailId.SetBounds(565, 2052, 160, 22)
         Me.Controls.Add(Me.LblCountryRemittance)
-        Me.LblCountryRemittance.Text = "Country Remittance"
+        Me.LblCountryRemittance.Text = ""
         Me.LblCountryRemittance.SetBounds(10, 2080, 160, 22)
         Me.Controls.Add(Me.HLP2)
         Me.HLP2.Text = ""
@@ -1724,18 +1749,18 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.txtUniqAck15CA)
         Me.txtUniqAck15CA.SetBounds(195, 2108, 160, 22)
         Me.Controls.Add(Me.LblUniqueAck15CA)
-        Me.LblUniqueAck15CA.Text = "Unique Ack 15CA"
+        Me.LblUniqueAck15CA.Text = ""
         Me.LblUniqueAck15CA.SetBounds(380, 2108, 160, 22)
         Me.Controls.Add(Me.LblNatureRemittance)
-        Me.LblNatureRemittance.Text = "Nature Remittance"
+        Me.LblNatureRemittance.Text = ""
         Me.LblNatureRemittance.SetBounds(565, 2108, 160, 22)
         Me.Controls.Add(Me.LblTDSrateITACT)
-        Me.LblTDSrateITACT.Text = "TDSrate ITACT"
+        Me.LblTDSrateITACT.Text = ""
         Me.LblTDSrateITACT.SetBounds(10, 2136, 160, 22)
         Me.Controls.Add(Me.txtCertificateno197)
         Me.txtCertificateno197.SetBounds(195, 2136, 160, 22)
         Me.Controls.Add(Me.LblCertificateno)
-        Me.LblCertificateno.Text = "Certificateno"
+        Me.LblCertificateno.Text = ""
         Me.LblCertificateno.SetBounds(380, 2136, 160, 22)
         Me.Controls.Add(Me.SplitContainer1)
         Me.SplitContainer1.SetBounds(10, 2164, 740, 120)
@@ -1752,7 +1777,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl171.Text = ""
         Me.Lbl171.SetBounds(565, 2292, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
-        Me.PnlSurch201327Q.SetBounds(10, 804, 300, 50)
+        Me.PnlSurch201327Q.SetBounds(10, 804, 300, 104)
         Me.PnlSurch201327Q.Visible = False
         Me.PnlSurch201327Q.Controls.Add(Me.CheckBox3)
         Me.CheckBox3.Text = ""

@@ -449,7 +449,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.LblReason.Name = "LblReason" : Me.LblReason.Text = "Reason"
         Me.Lbl24.Name = "Lbl24" : Me.Lbl24.Text = ""
-        Me.lblstarnature.Name = "lblstarnature" : Me.lblstarnature.Text = "starnature"
+        Me.lblstarnature.Name = "lblstarnature" : Me.lblstarnature.Text = ""
         Me.lblMsg26Q194I194A.Name = "lblMsg26Q194I194A" : Me.lblMsg26Q194I194A.Text = ""
         Me.LblAmtPaymentA.Name = "LblAmtPaymentA" : Me.LblAmtPaymentA.Text = "Amt Payment A"
         Me.chkLRSRemittance.Name = "chkLRSRemittance" : Me.chkLRSRemittance.Text = "LRSRemittance"
@@ -477,7 +477,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.lblChallanDeposited.Name = "lblChallanDeposited" : Me.lblChallanDeposited.Text = "Challan Deposited"
         Me.txtDateOfChallan.Name = "txtDateOfChallan"
         Me.txtChallanDeposited.Name = "txtChallanDeposited"
-        Me.chkWhetherLibleTDS.Name = "chkWhetherLibleTDS" : Me.chkWhetherLibleTDS.Text = "Whether Lible TDS"
+        Me.chkWhetherLibleTDS.Name = "chkWhetherLibleTDS" : Me.chkWhetherLibleTDS.Text = ""
         Me.lblWhetherLiableTDS.Name = "lblWhetherLiableTDS" : Me.lblWhetherLiableTDS.Text = "Whether Liable TDS"
         Me.TaxCollectible206C.Name = "TaxCollectible206C" : Me.TaxCollectible206C.Text = ""
         Me.TaxDeductible206C.Name = "TaxDeductible206C" : Me.TaxDeductible206C.Text = ""
@@ -496,8 +496,8 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.RadioButton41.Name = "RadioButton41" : Me.RadioButton41.Text = ""
         Me.RadioButton42.Name = "RadioButton42" : Me.RadioButton42.Text = ""
         Me.Label42.Name = "Label42" : Me.Label42.Text = ""
-        Me.threshLimit.Name = "threshLimit" : Me.threshLimit.Text = "Thresh Limit"
-        Me.chkIsGrossedUp.Name = "chkIsGrossedUp" : Me.chkIsGrossedUp.Text = "Is Grossed Up"
+        Me.threshLimit.Name = "threshLimit" : Me.threshLimit.Text = "Payment/Credit exceed threshold limit"
+        Me.chkIsGrossedUp.Name = "chkIsGrossedUp" : Me.chkIsGrossedUp.Text = ""
         Me.cmbTotalAmountDeposited.Name = "cmbTotalAmountDeposited"
         Me.cmbTotalAmountDeposited.Items.AddRange(New String() {"", "Yes", "No"})
         Me.RadLabel2.Name = "RadLabel2" : Me.RadLabel2.Text = ""
@@ -1142,8 +1142,9 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.TextBox12.Size = New System.Drawing.Size(170, 20)
         Me.txtOtherRateTotalOth.Location = New System.Drawing.Point(366, 204)
         Me.txtOtherRateTotalOth.Size = New System.Drawing.Size(170, 20)
-        Me.Panel1.Location = New System.Drawing.Point(4, 30)
-        Me.Panel1.Size = New System.Drawing.Size(834, 33)
+        ' the rates' header band below the non-filers box's two lines (the code puts the box at the group's top right)
+        Me.Panel1.Location = New System.Drawing.Point(4, 43)
+        Me.Panel1.Size = New System.Drawing.Size(834, 28)
         Me.TxtSHECPres.Location = New System.Drawing.Point(586, 169)
         Me.TxtSHECPres.Size = New System.Drawing.Size(170, 20)
         Me.TxtTDSPres.Location = New System.Drawing.Point(586, 73)
@@ -1160,14 +1161,14 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.txtOtherRateSurchargeOth.Size = New System.Drawing.Size(170, 20)
         Me.txtOtherRateECOth.Location = New System.Drawing.Point(366, 137)
         Me.txtOtherRateECOth.Size = New System.Drawing.Size(170, 20)
-        Me.txtOtherRateSHECAct.Location = New System.Drawing.Point(148, 169)
-        Me.txtOtherRateSHECAct.Size = New System.Drawing.Size(170, 20)
-        Me.txtOtherRateTDSAct.Location = New System.Drawing.Point(148, 73)
-        Me.txtOtherRateTDSAct.Size = New System.Drawing.Size(170, 20)
-        Me.txtOtherRateSurchargeAct.Location = New System.Drawing.Point(148, 105)
-        Me.txtOtherRateSurchargeAct.Size = New System.Drawing.Size(170, 20)
-        Me.txtOtherRateECAct.Location = New System.Drawing.Point(148, 132)
-        Me.txtOtherRateECAct.Size = New System.Drawing.Size(170, 20)
+        Me.txtOtherRateSHECAct.Location = New System.Drawing.Point(200, 169)
+        Me.txtOtherRateSHECAct.Size = New System.Drawing.Size(150, 20)
+        Me.txtOtherRateTDSAct.Location = New System.Drawing.Point(200, 73)
+        Me.txtOtherRateTDSAct.Size = New System.Drawing.Size(150, 20)
+        Me.txtOtherRateSurchargeAct.Location = New System.Drawing.Point(200, 105)
+        Me.txtOtherRateSurchargeAct.Size = New System.Drawing.Size(150, 20)
+        Me.txtOtherRateECAct.Location = New System.Drawing.Point(200, 132)
+        Me.txtOtherRateECAct.Size = New System.Drawing.Size(150, 20)
         Me.Lbl7.Location = New System.Drawing.Point(11, 173)
         Me.Lbl7.Size = New System.Drawing.Size(56, 18)
         Me.Lbl6.Location = New System.Drawing.Point(11, 141)
@@ -1460,6 +1461,33 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.LblDesc.Location = New System.Drawing.Point(7, 33)
         Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
+        ' As on the regular form: the surcharge boxes (10%/15%, 25%/37%) in their panel, the panel and the boxes the
+        ' code shows itself hidden until then; the regime question and the grossed-up box in GroupBox1 on the row the
+        ' code gives them (25 below the deductee's name), the group tall enough for it; the non-filers box in the rate
+        ' group, where the code places it (two lines: its caption is wider than the group's right part); the option
+        ' radios the code never shows hidden; the rates' Act column clear of the captions (' Health and Education cess').
+        Me.Controls.Add(Me.PnlSurch201327Q)
+        Me.PnlSurch201327Q.SetBounds(550, 748, 300, 104)
+        Me.PnlSurch201327Q.Visible = False
+        Dim surcharge = {Me.CheckBox2, Me.CheckBox3, Me.CheckBox4, Me.CheckBox5}
+        For i As Integer = 0 To 3
+            Me.PnlSurch201327Q.Controls.Add(surcharge(i))
+            surcharge(i).SetBounds(0, 26 * i, 300, 22)
+            surcharge(i).Visible = (i = 0)
+        Next
+        For Each radio In {Me.RadioButton37, Me.RadioButton38, Me.RadioButton39, Me.RadioButton41, Me.RadioButton42}
+            radio.Visible = False
+        Next
+        Me.GroupBox1.Height = 165
+        Me.GroupBox1.Controls.Add(Me.IsNewRegime27Q)
+        Me.IsNewRegime27Q.SetBounds(110, 119, 430, 22)
+        Me.IsNewRegime27Q.Visible = False
+        Me.GroupBox1.Controls.Add(Me.chkIsGrossedUp)
+        Me.chkIsGrossedUp.SetBounds(540, 117, 250, 34)
+        Me.grpOtherRateTaxDeduction.Controls.Add(Me.NonFiler206AB_CCA)
+        Me.NonFiler206AB_CCA.SetBounds(480, 11, 290, 30)
+        Me.threshLimit.Width = 300
+        Me.Chkbookentry2.Width = 170
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmOtherSectionCalculation2026Revised"

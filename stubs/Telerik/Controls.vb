@@ -161,6 +161,15 @@ Namespace Telerik.WinControls.UI
         Inherits CheckBox
         Public Event ToggleStateChanged As StateChangedEventHandler
         Public Property TextWrap As Boolean
+        ' Telerik renders a text in its "<html>" markup (bold, coloured spans) beside the box, never the tags.
+        Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
+            If Not HtmlText.IsHtml(Text) Then Return MyBase.GetPreferredSize(proposedSize)
+            Return HtmlText.Measure(Text, Font) + New Size(HtmlText.GlyphWidth, 4) + Padding.Size
+        End Function
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            If Not HtmlText.IsHtml(Text) Then MyBase.OnPaint(e) : Return
+            HtmlText.PaintButton(Me, e, Sub(g, r, s) ControlPaint.DrawCheckBox(g, r, s), Checked)
+        End Sub
         Public Property ToggleState As ToggleState
             Get
                 Return CType(CheckState, ToggleState)
@@ -193,6 +202,15 @@ Namespace Telerik.WinControls.UI
         Inherits RadioButton
         Public Event ToggleStateChanged As StateChangedEventHandler
         Public Property TextWrap As Boolean
+        ' As the check box: a text in Telerik's "<html>" markup is rendered, not shown as its tags.
+        Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
+            If Not HtmlText.IsHtml(Text) Then Return MyBase.GetPreferredSize(proposedSize)
+            Return HtmlText.Measure(Text, Font) + New Size(HtmlText.GlyphWidth, 4) + Padding.Size
+        End Function
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            If Not HtmlText.IsHtml(Text) Then MyBase.OnPaint(e) : Return
+            HtmlText.PaintButton(Me, e, Sub(g, r, s) ControlPaint.DrawRadioButton(g, r, s), Checked)
+        End Sub
         Public Property ToggleState As ToggleState
             Get
                 Return If(Checked, ToggleState.On, ToggleState.Off)
@@ -214,6 +232,59 @@ Namespace Telerik.WinControls.UI
             RaiseEvent ToggleStateChanged(Me, New StateChangedEventArgs(ToggleState))
         End Sub
     End Class
+
+    ' Telerik's HTML-like text formatting ("<html>" text with <b>, <i>, <u>, <span style='color:…'>, <br>): the words
+    ' are drawn run after run, each run in its weight and colour, the tags are not shown.
+    Friend Module HtmlText
+        Friend Const GlyphWidth As Integer = 17
+        Private ReadOnly Tokens As New System.Text.RegularExpressions.Regex("<[^>]*>|[^<]+")
+        Friend Function IsHtml(text As String) As Boolean
+            Return text IsNot Nothing AndAlso text.StartsWith("<html>", StringComparison.OrdinalIgnoreCase)
+        End Function
+        ' Draws the runs from the bounds' top left corner (or only measures them) and returns the size they take.
+        Friend Function Render(g As Graphics, text As String, font As Font, fore As Color, origin As Point) As Size
+            Dim x = origin.X, y = origin.Y, width = 0, style = FontStyle.Regular, colours As New Stack(Of Color)
+            Dim line = TextRenderer.MeasureText("X", font).Height
+            For Each m As System.Text.RegularExpressions.Match In Tokens.Matches(text)
+                Dim t = m.Value.ToLowerInvariant()
+                If t.StartsWith("<") Then
+                    Dim colour = System.Text.RegularExpressions.Regex.Match(t, "color\s*[:=]\s*['""]?\s*(#[0-9a-f]{6}|[a-z]+)")
+                    Select Case System.Text.RegularExpressions.Regex.Match(t, "^</?\s*([a-z]+)").Groups(1).Value
+                        Case "b" : style = If(t.StartsWith("</"), style And Not FontStyle.Bold, style Or FontStyle.Bold)
+                        Case "i" : style = If(t.StartsWith("</"), style And Not FontStyle.Italic, style Or FontStyle.Italic)
+                        Case "u" : style = If(t.StartsWith("</"), style And Not FontStyle.Underline, style Or FontStyle.Underline)
+                        Case "br" : x = origin.X : y += line
+                        Case "span", "color", "font"
+                            If t.StartsWith("</") Then
+                                If colours.Count > 0 Then colours.Pop()
+                            Else
+                                colours.Push(If(colour.Success, ColorTranslator.FromHtml(colour.Groups(1).Value), If(colours.Count > 0, colours.Peek(), fore)))
+                            End If
+                    End Select
+                    Continue For
+                End If
+                Dim words = System.Net.WebUtility.HtmlDecode(m.Value)
+                Using f As New Font(font, style)
+                    Dim size = TextRenderer.MeasureText(words, f, New Size(Integer.MaxValue, Integer.MaxValue), TextFormatFlags.NoPadding)
+                    If g IsNot Nothing Then TextRenderer.DrawText(g, words, f, New Point(x, y), If(colours.Count > 0, colours.Peek(), fore), TextFormatFlags.NoPadding)
+                    x += size.Width
+                End Using
+                width = Math.Max(width, x - origin.X)
+            Next
+            Return New Size(width, y - origin.Y + line)
+        End Function
+        Friend Function Measure(text As String, font As Font) As Size
+            Return Render(Nothing, text, font, Color.Empty, Point.Empty)
+        End Function
+        ' A check box or radio button with such a text: its glyph at the left, the runs beside it, both centred
+        ' on the control's height (a disabled one greyed).
+        Friend Sub PaintButton(c As ButtonBase, e As PaintEventArgs, glyph As Action(Of Graphics, Rectangle, ButtonState), checked As Boolean)
+            Dim state = If(checked, ButtonState.Checked, ButtonState.Normal) Or If(c.Enabled, ButtonState.Normal, ButtonState.Inactive)
+            glyph(e.Graphics, New Rectangle(0, (c.Height - 13) \ 2, 13, 13), state)
+            Dim size = Measure(c.Text, c.Font)
+            Render(e.Graphics, c.Text, c.Font, If(c.Enabled, c.ForeColor, SystemColors.GrayText), New Point(GlyphWidth, Math.Max(0, (c.Height - size.Height) \ 2)))
+        End Sub
+    End Module
 
     Partial Public Class RadLabel
         Inherits Label
@@ -238,7 +309,8 @@ Namespace Telerik.WinControls.UI
         End Function
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             If Not IsHtml Then MyBase.OnPaint(e) : Return
-            TextRenderer.DrawText(e.Graphics, Shown, Font, ClientRectangle, ForeColor, TextFormatFlags.Left)
+            ' A label not sized to its text wraps it at its width (Telerik's TextWrap, on by default), as a Label does.
+            TextRenderer.DrawText(e.Graphics, Shown, Font, ClientRectangle, ForeColor, TextFormatFlags.Left Or If(TextWrap AndAlso Not AutoSize, TextFormatFlags.WordBreak, TextFormatFlags.Left))
         End Sub
         Public Property TextAlignment As ContentAlignment
             Get
