@@ -263,13 +263,17 @@ Namespace Telerik.WinControls.UI
                     End Select
                     Continue For
                 End If
-                Dim words = System.Net.WebUtility.HtmlDecode(m.Value)
-                Using f As New Font(font, style)
-                    Dim size = TextRenderer.MeasureText(words, f, New Size(Integer.MaxValue, Integer.MaxValue), TextFormatFlags.NoPadding)
-                    If g IsNot Nothing Then TextRenderer.DrawText(g, words, f, New Point(x, y), If(colours.Count > 0, colours.Peek(), fore), TextFormatFlags.NoPadding)
-                    x += size.Width
-                End Using
-                width = Math.Max(width, x - origin.X)
+                ' A line break in the words starts a new line, as <br> does.
+                Dim lines = System.Net.WebUtility.HtmlDecode(m.Value).Replace(vbCrLf, vbLf).Split(ControlChars.Lf)
+                For i As Integer = 0 To lines.Length - 1
+                    If i > 0 Then x = origin.X : y += line
+                    Using f As New Font(font, style)
+                        Dim size = TextRenderer.MeasureText(lines(i), f, New Size(Integer.MaxValue, Integer.MaxValue), TextFormatFlags.NoPadding)
+                        If g IsNot Nothing Then TextRenderer.DrawText(g, lines(i), f, New Point(x, y), If(colours.Count > 0, colours.Peek(), fore), TextFormatFlags.NoPadding)
+                        x += size.Width
+                    End Using
+                    width = Math.Max(width, x - origin.X)
+                Next
             Next
             Return New Size(width, y - origin.Y + line)
         End Function
