@@ -1441,8 +1441,8 @@ Partial Class frmOtherSectionCalculation2026
         Me.GroupBox4.HeaderText = ""
         Me.GroupBox4.Location = New System.Drawing.Point(4, 659)
         Me.GroupBox4.Name = "GroupBox4"
-        ' three rows: the code puts the Form 121 row 35 below the reason's
-        Me.GroupBox4.Size = New System.Drawing.Size(847, 110)
+        ' three rows: the code puts the Form 121 row 35 below the reason's (its caption wraps before its box)
+        Me.GroupBox4.Size = New System.Drawing.Size(847, 115)
         Me.GroupBox4.TabIndex = 5
         Me.GroupBox4.TabStop = False
         Me.HLP1.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
@@ -1546,7 +1546,8 @@ Partial Class frmOtherSectionCalculation2026
         Me.GroupBox4.Controls.Add(Me.lblUniqueIdForm121)
         ' the Form 121 row: captioned and shown by the code (26Q), hidden until then
         Me.lblUniqueIdForm121.Text = ""
-        Me.lblUniqueIdForm121.SetBounds(477, 67, 160, 22)
+        Me.lblUniqueIdForm121.AutoSize = False
+        Me.lblUniqueIdForm121.SetBounds(477, 67, 225, 30)
         Me.lblUniqueIdForm121.Visible = False
         Me.Panel3.Controls.Add(Me.Lbl3)
         Me.Lbl3.SetBounds(216, 31, 160, 22)

@@ -1467,7 +1467,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         ' group, where the code places it (two lines: its caption is wider than the group's right part); the option
         ' radios the code never shows hidden; the rates' Act column clear of the captions (' Health and Education cess').
         Me.Controls.Add(Me.PnlSurch201327Q)
-        Me.PnlSurch201327Q.SetBounds(550, 748, 300, 104)
+        Me.PnlSurch201327Q.SetBounds(550, 775, 300, 104)
         Me.PnlSurch201327Q.Visible = False
         Dim surcharge = {Me.CheckBox2, Me.CheckBox3, Me.CheckBox4, Me.CheckBox5}
         For i As Integer = 0 To 3
@@ -1487,6 +1487,18 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.grpOtherRateTaxDeduction.Controls.Add(Me.NonFiler206AB_CCA)
         Me.NonFiler206AB_CCA.SetBounds(480, 11, 290, 30)
         Me.threshLimit.Width = 300
+        ' The Form 121 row (35 below the reason's, the code's) inside GroupBox4, its caption wrapped before its box; below it the certificate row and, 25
+        ' below that (the code's), the deposited Yes/No row, which lay under the rate group: each caption wrapped left
+        ' of its box (the code puts the boxes left of the group's middle).
+        Me.GroupBox4.Height = 115
+        Me.lblUniqueIdForm121.AutoSize = False
+        Me.lblUniqueIdForm121.Size = New System.Drawing.Size(225, 30)
+        Me.LblCertificateno.AutoSize = False
+        Me.LblCertificateno.SetBounds(10, 775, 215, 44)
+        Me.txtCertificateno197.Location = New System.Drawing.Point(233, 795)
+        Me.RadLabel2.AutoSize = False
+        Me.RadLabel2.SetBounds(10, 825, 215, 46)
+        Me.cmbTotalAmountDeposited.Location = New System.Drawing.Point(233, 820)
         Me.Chkbookentry2.Width = 170
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(899, 710)
