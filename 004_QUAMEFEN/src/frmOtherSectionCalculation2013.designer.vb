@@ -674,7 +674,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(39, 18)
         Me.Label1.TabIndex = 78
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = ""
         Me.Label1.Visible = False
         Me.Label9.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label9.Location = New System.Drawing.Point(6, 8)
@@ -860,7 +860,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton21.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton21.TabIndex = 96
         Me.RadioButton21.TabStop = True
-        Me.RadioButton21.Text = "RadioButton21"
+        Me.RadioButton21.Text = ""
         Me.RadioButton21.UseVisualStyleBackColor = True
         Me.RadioButton22.AutoSize = True
         Me.RadioButton22.Location = New System.Drawing.Point(239, 230)
@@ -868,7 +868,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton22.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton22.TabIndex = 95
         Me.RadioButton22.TabStop = True
-        Me.RadioButton22.Text = "RadioButton22"
+        Me.RadioButton22.Text = ""
         Me.RadioButton22.UseVisualStyleBackColor = True
         Me.RadioButton23.AutoSize = True
         Me.RadioButton23.Location = New System.Drawing.Point(131, 230)
@@ -876,7 +876,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton23.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton23.TabIndex = 94
         Me.RadioButton23.TabStop = True
-        Me.RadioButton23.Text = "RadioButton23"
+        Me.RadioButton23.Text = ""
         Me.RadioButton23.UseVisualStyleBackColor = True
         Me.RadioButton24.AutoSize = True
         Me.RadioButton24.Location = New System.Drawing.Point(12, 230)
@@ -884,7 +884,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton24.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton24.TabIndex = 93
         Me.RadioButton24.TabStop = True
-        Me.RadioButton24.Text = "RadioButton24"
+        Me.RadioButton24.Text = ""
         Me.RadioButton24.UseVisualStyleBackColor = True
         Me.RadioButton25.AutoSize = True
         Me.RadioButton25.Location = New System.Drawing.Point(245, 187)
@@ -892,7 +892,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton25.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton25.TabIndex = 92
         Me.RadioButton25.TabStop = True
-        Me.RadioButton25.Text = "RadioButton25"
+        Me.RadioButton25.Text = ""
         Me.RadioButton25.UseVisualStyleBackColor = True
         Me.RadioButton26.AutoSize = True
         Me.RadioButton26.Location = New System.Drawing.Point(17, 182)
@@ -900,7 +900,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton26.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton26.TabIndex = 91
         Me.RadioButton26.TabStop = True
-        Me.RadioButton26.Text = "RadioButton26"
+        Me.RadioButton26.Text = ""
         Me.RadioButton26.UseVisualStyleBackColor = True
         Me.RadioButton27.AutoSize = True
         Me.RadioButton27.Location = New System.Drawing.Point(16, 197)
@@ -908,7 +908,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton27.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton27.TabIndex = 90
         Me.RadioButton27.TabStop = True
-        Me.RadioButton27.Text = "RadioButton27"
+        Me.RadioButton27.Text = ""
         Me.RadioButton27.UseVisualStyleBackColor = True
         Me.RadioButton28.AutoSize = True
         Me.RadioButton28.Location = New System.Drawing.Point(245, 207)
@@ -916,7 +916,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton28.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton28.TabIndex = 89
         Me.RadioButton28.TabStop = True
-        Me.RadioButton28.Text = "RadioButton28"
+        Me.RadioButton28.Text = ""
         Me.RadioButton28.UseVisualStyleBackColor = True
         Me.RadioButton29.AutoSize = True
         Me.RadioButton29.Location = New System.Drawing.Point(131, 174)
@@ -924,7 +924,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton29.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton29.TabIndex = 88
         Me.RadioButton29.TabStop = True
-        Me.RadioButton29.Text = "RadioButton29"
+        Me.RadioButton29.Text = ""
         Me.RadioButton29.UseVisualStyleBackColor = True
         Me.RadioButton30.AutoSize = True
         Me.RadioButton30.Location = New System.Drawing.Point(245, 164)
@@ -932,7 +932,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton30.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton30.TabIndex = 87
         Me.RadioButton30.TabStop = True
-        Me.RadioButton30.Text = "RadioButton30"
+        Me.RadioButton30.Text = ""
         Me.RadioButton30.UseVisualStyleBackColor = True
         Me.btnDecrease.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnDecrease.Location = New System.Drawing.Point(39, 153)
@@ -952,7 +952,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton10.Size = New System.Drawing.Size(108, 17)
         Me.RadioButton10.TabIndex = 84
         Me.RadioButton10.TabStop = True
-        Me.RadioButton10.Text = "RadioButton10"
+        Me.RadioButton10.Text = ""
         Me.RadioButton10.UseVisualStyleBackColor = True
         Me.RadioButton9.AutoSize = True
         Me.RadioButton9.Location = New System.Drawing.Point(291, 118)
@@ -960,7 +960,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton9.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton9.TabIndex = 83
         Me.RadioButton9.TabStop = True
-        Me.RadioButton9.Text = "RadioButton9"
+        Me.RadioButton9.Text = ""
         Me.RadioButton9.UseVisualStyleBackColor = True
         Me.RadioButton8.AutoSize = True
         Me.RadioButton8.Location = New System.Drawing.Point(291, 141)
@@ -968,7 +968,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton8.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton8.TabIndex = 82
         Me.RadioButton8.TabStop = True
-        Me.RadioButton8.Text = "RadioButton8"
+        Me.RadioButton8.Text = ""
         Me.RadioButton8.UseVisualStyleBackColor = True
         Me.RadioButton7.AutoSize = True
         Me.RadioButton7.Location = New System.Drawing.Point(175, 141)
@@ -976,7 +976,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton7.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton7.TabIndex = 81
         Me.RadioButton7.TabStop = True
-        Me.RadioButton7.Text = "RadioButton7"
+        Me.RadioButton7.Text = ""
         Me.RadioButton7.UseVisualStyleBackColor = True
         Me.RadioButton6.AutoSize = True
         Me.RadioButton6.Location = New System.Drawing.Point(175, 110)
@@ -984,45 +984,45 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton6.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton6.TabIndex = 80
         Me.RadioButton6.TabStop = True
-        Me.RadioButton6.Text = "RadioButton6"
+        Me.RadioButton6.Text = ""
         Me.RadioButton6.UseVisualStyleBackColor = True
         Me.Label31.Location = New System.Drawing.Point(95, 106)
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(45, 18)
         Me.Label31.TabIndex = 79
-        Me.Label31.Text = "Label31"
+        Me.Label31.Text = ""
         Me.Label30.Location = New System.Drawing.Point(95, 122)
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(45, 18)
         Me.Label30.TabIndex = 78
-        Me.Label30.Text = "Label30"
+        Me.Label30.Text = ""
         Me.Label29.Location = New System.Drawing.Point(95, 135)
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(45, 18)
         Me.Label29.TabIndex = 77
-        Me.Label29.Text = "Label29"
+        Me.Label29.Text = ""
         Me.Label28.Location = New System.Drawing.Point(39, 60)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(45, 18)
         Me.Label28.TabIndex = 76
-        Me.Label28.Text = "Label28"
+        Me.Label28.Text = ""
         Me.Label27.Location = New System.Drawing.Point(32, 122)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(45, 18)
         Me.Label27.TabIndex = 75
-        Me.Label27.Text = "Label27"
+        Me.Label27.Text = ""
         Me.Label26.Location = New System.Drawing.Point(32, 137)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(45, 18)
         Me.Label26.TabIndex = 74
-        Me.Label26.Text = "Label26"
+        Me.Label26.Text = ""
         Me.RadioButton5.AutoSize = True
         Me.RadioButton5.Location = New System.Drawing.Point(298, 65)
         Me.RadioButton5.Name = "RadioButton5"
         Me.RadioButton5.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton5.TabIndex = 73
         Me.RadioButton5.TabStop = True
-        Me.RadioButton5.Text = "RadioButton5"
+        Me.RadioButton5.Text = ""
         Me.RadioButton5.UseVisualStyleBackColor = True
         Me.RadioButton4.AutoSize = True
         Me.RadioButton4.Location = New System.Drawing.Point(183, 66)
@@ -1030,30 +1030,30 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton4.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton4.TabIndex = 72
         Me.RadioButton4.TabStop = True
-        Me.RadioButton4.Text = "RadioButton4"
+        Me.RadioButton4.Text = ""
         Me.RadioButton4.UseVisualStyleBackColor = True
         Me.Label25.Location = New System.Drawing.Point(32, 106)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(45, 18)
         Me.Label25.TabIndex = 71
-        Me.Label25.Text = "Label25"
+        Me.Label25.Text = ""
         Me.Label24.Location = New System.Drawing.Point(69, 73)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(45, 18)
         Me.Label24.TabIndex = 70
-        Me.Label24.Text = "Label24"
+        Me.Label24.Text = ""
         Me.Label23.Location = New System.Drawing.Point(12, 73)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(45, 18)
         Me.Label23.TabIndex = 69
-        Me.Label23.Text = "Label23"
+        Me.Label23.Text = ""
         Me.RadioButton3.AutoSize = True
         Me.RadioButton3.Location = New System.Drawing.Point(298, 36)
         Me.RadioButton3.Name = "RadioButton3"
         Me.RadioButton3.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton3.TabIndex = 68
         Me.RadioButton3.TabStop = True
-        Me.RadioButton3.Text = "RadioButton3"
+        Me.RadioButton3.Text = ""
         Me.RadioButton3.UseVisualStyleBackColor = True
         Me.RadioButton2.AutoSize = True
         Me.RadioButton2.Location = New System.Drawing.Point(191, 42)
@@ -1061,7 +1061,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton2.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton2.TabIndex = 67
         Me.RadioButton2.TabStop = True
-        Me.RadioButton2.Text = "RadioButton2"
+        Me.RadioButton2.Text = ""
         Me.RadioButton2.UseVisualStyleBackColor = True
         Me.RadioButton1.AutoSize = True
         Me.RadioButton1.Location = New System.Drawing.Point(175, 27)
@@ -1069,7 +1069,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton1.Size = New System.Drawing.Size(101, 17)
         Me.RadioButton1.TabIndex = 66
         Me.RadioButton1.TabStop = True
-        Me.RadioButton1.Text = "RadioButton1"
+        Me.RadioButton1.Text = ""
         Me.RadioButton1.UseVisualStyleBackColor = True
         Me.ToolStrip2.BackColor = System.Drawing.Color.CornflowerBlue
         Me.ToolStrip2.Font = New System.Drawing.Font("Verdana", 8.25!)
@@ -1103,47 +1103,47 @@ Partial Class frmOtherSectionCalculation2013
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(45, 18)
         Me.Label21.TabIndex = 3
-        Me.Label21.Text = "Label21"
+        Me.Label21.Text = ""
         Me.Label20.Location = New System.Drawing.Point(86, 48)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(45, 18)
         Me.Label20.TabIndex = 2
-        Me.Label20.Text = "Label20"
+        Me.Label20.Text = ""
         Me.Label19.Location = New System.Drawing.Point(18, 48)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(45, 18)
         Me.Label19.TabIndex = 1
-        Me.Label19.Text = "Label19"
+        Me.Label19.Text = ""
         Me.Label18.Location = New System.Drawing.Point(18, 32)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(45, 18)
         Me.Label18.TabIndex = 0
-        Me.Label18.Text = "Label18"
+        Me.Label18.Text = ""
         Me.Label2.Location = New System.Drawing.Point(95, 135)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(39, 18)
         Me.Label2.TabIndex = 77
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = ""
         Me.Label3.Location = New System.Drawing.Point(39, 60)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(39, 18)
         Me.Label3.TabIndex = 76
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = ""
         Me.Label40.Location = New System.Drawing.Point(116, 29)
         Me.Label40.Name = "Label40"
         Me.Label40.Size = New System.Drawing.Size(45, 18)
         Me.Label40.TabIndex = 3
-        Me.Label40.Text = "Label40"
+        Me.Label40.Text = ""
         Me.Label41.Location = New System.Drawing.Point(86, 48)
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(45, 18)
         Me.Label41.TabIndex = 2
-        Me.Label41.Text = "Label41"
+        Me.Label41.Text = ""
         Me.Label42.Location = New System.Drawing.Point(18, 48)
         Me.Label42.Name = "Label42"
         Me.Label42.Size = New System.Drawing.Size(45, 18)
         Me.Label42.TabIndex = 1
-        Me.Label42.Text = "Label42"
+        Me.Label42.Text = ""
         Me.btnOtherSelOption.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
         Me.btnOtherSelOption.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnOtherSelOption.ForeColor = System.Drawing.Color.Black
@@ -1610,94 +1610,114 @@ Partial Class frmOtherSectionCalculation2013
         Me.Controls.Add(Me.SplitContainer1)
         Me.SplitContainer1.SetBounds(10, 1940, 740, 120)
         Me.Controls.Add(Me.Lbl261)
-        Me.Lbl261.Text = "261"
+        Me.Lbl261.Text = ""
         Me.Lbl261.SetBounds(10, 2068, 160, 22)
         Me.Controls.Add(Me.Lbl231)
-        Me.Lbl231.Text = "231"
+        Me.Lbl231.Text = ""
         Me.Lbl231.SetBounds(195, 2068, 160, 22)
         Me.Controls.Add(Me.Lbl201)
-        Me.Lbl201.Text = "201"
+        Me.Lbl201.Text = ""
         Me.Lbl201.SetBounds(380, 2068, 160, 22)
         Me.Controls.Add(Me.Lbl171)
-        Me.Lbl171.Text = "171"
+        Me.Lbl171.Text = ""
         Me.Lbl171.SetBounds(565, 2068, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
-        Me.PnlSurch201327Q.SetBounds(10, 2096, 740, 120)
-        Me.Controls.Add(Me.CheckBox3)
-        Me.CheckBox3.Text = "Check Box 3"
-        Me.CheckBox3.SetBounds(10, 2224, 160, 22)
-        Me.Controls.Add(Me.CheckBox2)
-        Me.CheckBox2.Text = "Check Box 2"
-        Me.CheckBox2.SetBounds(195, 2224, 160, 22)
+        ' the surcharge boxes (10%/15%, 25%/37%) in their panel, one a row, wide enough for the captions the code gives
+        ' them; the panel and the boxes the code shows itself hidden until then
+        Me.PnlSurch201327Q.SetBounds(10, 2096, 300, 104)
+        Me.PnlSurch201327Q.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox3)
+        Me.CheckBox3.Text = ""
+        Me.CheckBox3.SetBounds(0, 26, 300, 22)
+        Me.CheckBox3.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox2)
+        Me.CheckBox2.Text = ""
+        Me.CheckBox2.SetBounds(0, 0, 300, 22)
         Me.Controls.Add(Me.lblMsg26Q194I194A)
-        Me.lblMsg26Q194I194A.Text = "Msg 26Q194I194A"
+        Me.lblMsg26Q194I194A.Text = ""
         Me.lblMsg26Q194I194A.SetBounds(380, 2224, 160, 22)
+        Me.lblMsg26Q194I194A.Visible = False
         Me.Controls.Add(Me.LblAmtPaymentA)
-        Me.LblAmtPaymentA.Text = "Amt Payment A"
+        Me.LblAmtPaymentA.Text = ""
         Me.LblAmtPaymentA.SetBounds(565, 2224, 160, 22)
+        Me.LblAmtPaymentA.Visible = False
         Me.Controls.Add(Me.chkLRSRemittance)
         Me.chkLRSRemittance.Text = "LRSRemittance"
         Me.chkLRSRemittance.SetBounds(10, 2252, 160, 22)
         Me.Controls.Add(Me.LblAmtPaymentB)
-        Me.LblAmtPaymentB.Text = "Amt Payment B"
+        Me.LblAmtPaymentB.Text = ""
         Me.LblAmtPaymentB.SetBounds(195, 2252, 160, 22)
+        Me.LblAmtPaymentB.Visible = False
         Me.Controls.Add(Me.TxtPaymentAmtB)
         Me.TxtPaymentAmtB.SetBounds(380, 2252, 160, 22)
-        Me.Controls.Add(Me.CheckBox5)
-        Me.CheckBox5.Text = "Check Box 5"
-        Me.CheckBox5.SetBounds(565, 2252, 160, 22)
-        Me.Controls.Add(Me.CheckBox4)
-        Me.CheckBox4.Text = "Check Box 4"
-        Me.CheckBox4.SetBounds(10, 2280, 160, 22)
+        Me.TxtPaymentAmtB.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox5)
+        Me.CheckBox5.Text = ""
+        Me.CheckBox5.SetBounds(0, 78, 300, 22)
+        Me.CheckBox5.Visible = False
+        Me.PnlSurch201327Q.Controls.Add(Me.CheckBox4)
+        Me.CheckBox4.Text = ""
+        Me.CheckBox4.SetBounds(0, 52, 300, 22)
+        Me.CheckBox4.Visible = False
         Me.Controls.Add(Me.Label37)
-        Me.Label37.Text = "Label 37"
+        Me.Label37.Text = ""
         Me.Label37.SetBounds(195, 2280, 160, 22)
         Me.Controls.Add(Me.RadioButton37)
-        Me.RadioButton37.Text = "Radio Button 37"
+        Me.RadioButton37.Text = ""
+        Me.RadioButton37.Visible = False
         Me.RadioButton37.SetBounds(380, 2280, 160, 22)
         Me.Controls.Add(Me.RadLabel1)
-        Me.RadLabel1.Text = "Rad Label 1"
+        Me.RadLabel1.Text = ""
         Me.RadLabel1.SetBounds(565, 2280, 160, 22)
         Me.Controls.Add(Me.lblChallanDeposited)
-        Me.lblChallanDeposited.Text = "Challan Deposited"
+        Me.lblChallanDeposited.Text = ""
         Me.lblChallanDeposited.SetBounds(10, 2308, 160, 22)
+        Me.lblChallanDeposited.Visible = False
         Me.Controls.Add(Me.txtChallanDeposited)
         Me.txtChallanDeposited.SetBounds(195, 2308, 160, 22)
         Me.Controls.Add(Me.chkWhetherLibleTDS)
-        Me.chkWhetherLibleTDS.Text = "Whether Lible TDS"
+        Me.chkWhetherLibleTDS.Text = ""
         Me.chkWhetherLibleTDS.SetBounds(380, 2308, 160, 22)
+        Me.chkWhetherLibleTDS.Visible = False
         Me.Controls.Add(Me.lblWhetherLiableTDS)
-        Me.lblWhetherLiableTDS.Text = "Whether Liable TDS"
+        Me.lblWhetherLiableTDS.Text = ""
         Me.lblWhetherLiableTDS.SetBounds(565, 2308, 160, 22)
+        Me.lblWhetherLiableTDS.Visible = False
         Me.Controls.Add(Me.TaxCollectible206C)
-        Me.TaxCollectible206C.Text = "Tax Collectible 206C"
+        Me.TaxCollectible206C.Text = ""
         Me.TaxCollectible206C.SetBounds(10, 2336, 160, 22)
+        Me.TaxCollectible206C.Visible = False
         Me.Controls.Add(Me.TaxDeductible206C)
-        Me.TaxDeductible206C.Text = "Tax Deductible 206C"
+        Me.TaxDeductible206C.Text = ""
         Me.TaxDeductible206C.SetBounds(195, 2336, 160, 22)
+        Me.TaxDeductible206C.Visible = False
         Me.Controls.Add(Me.NonFiler206AB_CCA)
-        Me.NonFiler206AB_CCA.Text = "Non Filer 206AB_CCA"
+        Me.NonFiler206AB_CCA.Text = ""
         Me.NonFiler206AB_CCA.SetBounds(380, 2336, 160, 22)
         Me.Controls.Add(Me.btnInfo)
         Me.btnInfo.Text = "Info"
         Me.btnInfo.SetBounds(565, 2336, 100, 22)
         Me.Controls.Add(Me.RadioButton38)
-        Me.RadioButton38.Text = "Radio Button 38"
+        Me.RadioButton38.Text = ""
+        Me.RadioButton38.Visible = False
         Me.RadioButton38.SetBounds(10, 2364, 160, 22)
         Me.Controls.Add(Me.Label38)
-        Me.Label38.Text = "Label 38"
+        Me.Label38.Text = ""
         Me.Label38.SetBounds(195, 2364, 160, 22)
         Me.Controls.Add(Me.RadioButton39)
-        Me.RadioButton39.Text = "Radio Button 39"
+        Me.RadioButton39.Text = ""
+        Me.RadioButton39.Visible = False
         Me.RadioButton39.SetBounds(380, 2364, 160, 22)
         Me.Controls.Add(Me.Label39)
-        Me.Label39.Text = "Label 39"
+        Me.Label39.Text = ""
         Me.Label39.SetBounds(565, 2364, 160, 22)
         Me.Controls.Add(Me.RadioButton41)
-        Me.RadioButton41.Text = "Radio Button 41"
+        Me.RadioButton41.Text = ""
+        Me.RadioButton41.Visible = False
         Me.RadioButton41.SetBounds(10, 2392, 160, 22)
         Me.Controls.Add(Me.RadioButton42)
-        Me.RadioButton42.Text = "Radio Button 42"
+        Me.RadioButton42.Text = ""
+        Me.RadioButton42.Visible = False
         Me.RadioButton42.SetBounds(195, 2392, 160, 22)
         Me.Controls.Add(Me.Panel2)
         Me.Panel2.SetBounds(10, 2420, 740, 120)
