@@ -94,6 +94,9 @@ Public Class DTests
         Assert.That({amount.Parent.GetChildAtPoint(amount.Location + New Size(5, 5), GetChildAtPointSkip.Invisible) Is amount, CType(c("TxtPaymentAmtA"), Control).Visible}, [Is].EqualTo({True, False}))
         ' The payment date is picked beside its caption; the Non filers box is not drawn over the toolbar.
         Assert.That({CType(c("DateTimePicker1"), Control).Parent Is CType(c("Lbl3"), Control).Parent, CType(c("NonFiler206AB_CCA"), Control).Parent Is editor}, [Is].EqualTo({True, False}))
+        ' No shown caption lies over a shown box, on the form (certificate, deposited rows) nor in GroupBox4 (the reason's list).
+        Dim covered = Function(p As Control) p.Controls.Cast(Of Control)().Where(Function(l) l.Visible AndAlso TypeOf l Is Telerik.WinControls.UI.RadLabel).SelectMany(Function(l) p.Controls.Cast(Of Control)().Where(Function(b) b.Visible AndAlso (TypeOf b Is Telerik.WinControls.UI.RadTextBox OrElse TypeOf b Is Telerik.WinControls.UI.RadDropDownList OrElse TypeOf b Is DateTimePicker) AndAlso b.Bounds.IntersectsWith(l.Bounds)).Select(Function(b) l.Name & "/" & b.Name))
+        Assert.That(covered(editor).Concat(covered(c("GroupBox4"))), [Is].Empty)
         ' The first section, 392(7), deducts a fixed 10%: 6000 on 60000 is more than the 5000
         ' challan holds, and the save is refused.
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "60000")

@@ -605,9 +605,12 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl24.TabIndex = 103
         Me.Lbl24.Text = "324-Date of Deduction"
         Me.Lbl24.TextAlignment = System.Drawing.ContentAlignment.MiddleLeft
-        Me.LblReason.Location = New System.Drawing.Point(477, 41)
+        Me.LblReason.Location = New System.Drawing.Point(477, 34)
         Me.LblReason.Name = "LblReason"
-        Me.LblReason.Size = New System.Drawing.Size(135, 33)
+        ' wrapped before its list (CmbRemarks, 231 right of the caption's Left, the code's), above the Form 121 row
+        ' (35 below the caption's Top, the code's): 26Q's caption takes three lines
+        Me.LblReason.AutoSize = False
+        Me.LblReason.Size = New System.Drawing.Size(225, 42)
         Me.LblReason.TabIndex = 100
         Me.LblReason.Text = "428 Reasons (A/B/C/T/Y)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Details in help file" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
         Me.CmbRemarks.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
@@ -1553,7 +1556,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl3.SetBounds(216, 31, 160, 22)
         Me.Controls.Add(Me.lblstarnature)
         Me.lblstarnature.Text = ""
-        Me.lblstarnature.SetBounds(10, 748, 160, 22)
+        Me.lblstarnature.SetBounds(432, 816, 8, 16)
         Me.Controls.Add(Me.lblMsg26Q194I194A)
         Me.lblMsg26Q194I194A.Text = ""
         Me.lblMsg26Q194I194A.SetBounds(195, 748, 160, 22)
@@ -1608,7 +1611,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadLabel1.SetBounds(380, 832, 160, 22)
         Me.Controls.Add(Me.lblChallanDeposited)
         Me.lblChallanDeposited.Text = ""
-        Me.lblChallanDeposited.SetBounds(565, 832, 160, 22)
+        Me.lblChallanDeposited.SetBounds(10, 948, 235, 22)
         Me.Controls.Add(Me.txtChallanDeposited)
         Me.txtChallanDeposited.SetBounds(10, 860, 160, 22)
         Me.Controls.Add(Me.chkWhetherLibleTDS)
@@ -1649,30 +1652,36 @@ Partial Class frmOtherSectionCalculation2026
         Me.chkIsGrossedUp.Text = ""
         Me.chkIsGrossedUp.SetBounds(490, 117, 250, 34)
         Me.Controls.Add(Me.cmbTotalAmountDeposited)
-        Me.cmbTotalAmountDeposited.SetBounds(565, 916, 160, 22)
+        Me.cmbTotalAmountDeposited.SetBounds(252, 807, 160, 21)
         Me.Controls.Add(Me.RadLabel2)
         ' the caption of the deposited Yes/No list (T./K. Total amount of tax deducted ... deposited), which the code puts
         ' on the list's row, left of it: wrapped within the room before the list
         Me.RadLabel2.Text = ""
         Me.RadLabel2.AutoSize = False
-        Me.RadLabel2.SetBounds(10, 944, 188, 46)
+        Me.RadLabel2.SetBounds(10, 812, 235, 46)
         Me.Controls.Add(Me.RadLabel3)
         Me.RadLabel3.Text = ""
-        Me.RadLabel3.SetBounds(195, 944, 160, 22)
+        Me.RadLabel3.SetBounds(432, 884, 8, 16)
         Me.Controls.Add(Me.Panel4)
         Me.Panel4.SetBounds(10, 972, 740, 120)
         Me.Controls.Add(Me.Panel5)
         Me.Panel5.SetBounds(10, 1100, 740, 120)
         Me.Controls.Add(Me.Panel6)
         Me.Panel6.SetBounds(10, 1228, 740, 120)
-        Me.Controls.Add(Me.Panel8)
-        Me.Panel8.SetBounds(10, 1356, 740, 120)
-        Me.Controls.Add(Me.Panel7)
-        Me.Panel7.SetBounds(10, 1484, 740, 120)
-        Me.Controls.Add(Me.Panel9)
-        Me.Panel9.SetBounds(10, 1612, 740, 120)
-        Me.Controls.Add(Me.Panel10)
-        Me.Panel10.SetBounds(10, 1740, 740, 120)
+        ' The rate group's four columns under its header band (Panel1), a quarter of the group each (the code's widths):
+        ' the captions (Panel7), the Act rates (Panel8), the edited rates (Panel10), the amounts (Panel9); the code centres
+        ' each header over its column's box, measured inside the column (Panel8.Left + the box's centre)
+        Dim columns = {Me.Panel7, Me.Panel8, Me.Panel10, Me.Panel9}
+        Dim columnBoxes = {New Control() {Me.Lbl4, Me.Lbl5, Me.Lbl6, Me.Lbl7, Me.Lbl31}, New Control() {Me.txtOtherRateTDSAct, Me.txtOtherRateSurchargeAct, Me.txtOtherRateECAct, Me.txtOtherRateSHECAct},
+            New Control() {Me.txtOtherRateTDSOth, Me.txtOtherRateSurchargeOth, Me.txtOtherRateECOth, Me.txtOtherRateSHECOth, Me.txtOtherRateTotalOth}, New Control() {Me.TxtTDSPres, Me.TxtSurPres, Me.TxtECessPres, Me.TxtSHECPres, Me.TextBox12}}
+        For i As Integer = 0 To 3
+            Me.grpOtherRateTaxDeduction.Controls.Add(columns(i))
+            columns(i).SetBounds(211 * i, 71, 211, 157)
+            For Each box As Control In columnBoxes(i)
+                columns(i).Controls.Add(box)
+                box.Location = New System.Drawing.Point(If(i = 0, 11, (211 - box.Width) \ 2), box.Top - 71)
+            Next
+        Next
         Me.CommandBarStripElement1.Items.Add(Me.tlsBtnSaveNext)
         Me.tlsBtnSaveNext.Text = "Save and &Next"
         Me.CommandBarStripElement1.Items.Add(Me.TlsBtnSaveNew)
@@ -1696,18 +1705,23 @@ Partial Class frmOtherSectionCalculation2026
         Me.tlsBtnOtherCalcCancel.Text = "C&ancel"
         Me.CommandBarStripElement1.Items.Add(Me.ToolStripButton6)
         Me.ToolStripButton6.Text = "&Close"
-        Me.Controls.Add(Me.Lbl26)
+        ' The rate headers on the group's header band (Panel1), white (the code's); the code centres Lbl20/23/26 over their columns
+        Me.Panel1.Controls.Add(Me.Lbl26)
         Me.Lbl26.Text = "Amount (Rs.)"
-        Me.Lbl26.SetBounds(10, 1868, 160, 22)
-        Me.Controls.Add(Me.Lbl23)
+        Me.Lbl26.AutoSize = True
+        Me.Lbl26.Location = New System.Drawing.Point(0, 7)
+        Me.Panel1.Controls.Add(Me.Lbl23)
         Me.Lbl23.Text = "TDS Rate (if Edit)"
-        Me.Lbl23.SetBounds(195, 1868, 160, 22)
-        Me.Controls.Add(Me.Lbl20)
+        Me.Lbl23.AutoSize = True
+        Me.Lbl23.Location = New System.Drawing.Point(0, 7)
+        Me.Panel1.Controls.Add(Me.Lbl20)
         Me.Lbl20.Text = "TDS Rate"
-        Me.Lbl20.SetBounds(380, 1868, 160, 22)
-        Me.Controls.Add(Me.Lbl17)
+        Me.Lbl20.AutoSize = True
+        Me.Lbl20.Location = New System.Drawing.Point(0, 7)
+        Me.Panel1.Controls.Add(Me.Lbl17)
         Me.Lbl17.Text = "Particulars"
-        Me.Lbl17.SetBounds(565, 1868, 160, 22)
+        Me.Lbl17.AutoSize = True
+        Me.Lbl17.Location = New System.Drawing.Point(7, 7)
         Me.CommandBarStripElement1.Items.Add(Me.CommandBarButton1)
         Me.CommandBarButton1.Text = "Attach Files"
         Me.CommandBarStripElement1.Items.Add(Me.CommandBarSeparator4)
@@ -1715,54 +1729,67 @@ Partial Class frmOtherSectionCalculation2026
         Me.CommandBarStripElement1.Items.Add(Me.CommandBarSeparator2)
         Me.Controls.Add(Me.PanelTAX)
         Me.PanelTAX.SetBounds(10, 1896, 740, 120)
+        ' The 27Q rows below the certificate row (the deposited list follows them, on lblChallanDeposited's row, the code's):
+        ' each caption left of its box, which the code right-aligns 10 left of GroupBox4's middle, the right column's caption
+        ' after that box (the code's) and its box 50 left of 725 (the code's), as in GroupBox4; captions wrapped within their room
         Me.Controls.Add(Me.lblDedTIN)
         Me.lblDedTIN.Text = ""
-        Me.lblDedTIN.SetBounds(10, 2024, 160, 22)
+        Me.lblDedTIN.AutoSize = False
+        Me.lblDedTIN.SetBounds(432, 914, 240, 30)
         Me.Controls.Add(Me.txtDedTIN)
-        Me.txtDedTIN.SetBounds(195, 2024, 160, 22)
+        Me.txtDedTIN.SetBounds(725, 916, 93, 20)
         Me.Controls.Add(Me.lblDedAddress)
         Me.lblDedAddress.Text = ""
-        Me.lblDedAddress.SetBounds(380, 2024, 160, 22)
+        Me.lblDedAddress.AutoSize = False
+        Me.lblDedAddress.SetBounds(10, 914, 235, 30)
         Me.Controls.Add(Me.txtDedAddress)
-        Me.txtDedAddress.SetBounds(565, 2024, 160, 22)
+        Me.txtDedAddress.SetBounds(302, 916, 112, 20)
         Me.Controls.Add(Me.lblDedContactNo)
         Me.lblDedContactNo.Text = ""
-        Me.lblDedContactNo.SetBounds(10, 2052, 160, 22)
+        Me.lblDedContactNo.AutoSize = False
+        Me.lblDedContactNo.SetBounds(432, 880, 240, 30)
         Me.Controls.Add(Me.txtDedContactNo)
-        Me.txtDedContactNo.SetBounds(195, 2052, 160, 22)
+        Me.txtDedContactNo.SetBounds(725, 882, 93, 20)
         Me.Controls.Add(Me.lblDedEmailId)
         Me.lblDedEmailId.Text = ""
-        Me.lblDedEmailId.SetBounds(380, 2052, 160, 22)
+        Me.lblDedEmailId.AutoSize = False
+        Me.lblDedEmailId.SetBounds(10, 880, 235, 30)
         Me.Controls.Add(Me.txtDedEmailId)
-        Me.txtDedEmailId.SetBounds(565, 2052, 160, 22)
+        Me.txtDedEmailId.SetBounds(302, 882, 112, 20)
         Me.Controls.Add(Me.LblCountryRemittance)
         Me.LblCountryRemittance.Text = ""
-        Me.LblCountryRemittance.SetBounds(10, 2080, 160, 22)
+        Me.LblCountryRemittance.AutoSize = False
+        Me.LblCountryRemittance.SetBounds(432, 846, 240, 30)
         Me.Controls.Add(Me.HLP2)
-        Me.HLP2.Text = ""
-        Me.HLP2.SetBounds(195, 2080, 100, 22)
+        Me.HLP2.Text = "!"
+        Me.HLP2.Visible = False
+        Me.HLP2.SetBounds(823, 813, 18, 22)
         Me.Controls.Add(Me.CmbtxtCountryremittance)
-        Me.CmbtxtCountryremittance.SetBounds(380, 2080, 160, 22)
+        Me.CmbtxtCountryremittance.SetBounds(725, 848, 93, 21)
         Me.Controls.Add(Me.CmbtxtNatureRemittance)
-        Me.CmbtxtNatureRemittance.SetBounds(565, 2080, 160, 22)
+        Me.CmbtxtNatureRemittance.SetBounds(725, 814, 93, 21)
         Me.Controls.Add(Me.CmbtxtTdsDTaa)
-        Me.CmbtxtTdsDTaa.SetBounds(10, 2108, 160, 22)
+        Me.CmbtxtTdsDTaa.SetBounds(302, 814, 112, 21)
         Me.Controls.Add(Me.txtUniqAck15CA)
-        Me.txtUniqAck15CA.SetBounds(195, 2108, 160, 22)
+        Me.txtUniqAck15CA.SetBounds(302, 848, 112, 20)
         Me.Controls.Add(Me.LblUniqueAck15CA)
         Me.LblUniqueAck15CA.Text = ""
-        Me.LblUniqueAck15CA.SetBounds(380, 2108, 160, 22)
+        Me.LblUniqueAck15CA.AutoSize = False
+        Me.LblUniqueAck15CA.SetBounds(10, 846, 235, 30)
         Me.Controls.Add(Me.LblNatureRemittance)
         Me.LblNatureRemittance.Text = ""
-        Me.LblNatureRemittance.SetBounds(565, 2108, 160, 22)
+        Me.LblNatureRemittance.AutoSize = False
+        Me.LblNatureRemittance.SetBounds(432, 812, 240, 30)
         Me.Controls.Add(Me.LblTDSrateITACT)
         Me.LblTDSrateITACT.Text = ""
-        Me.LblTDSrateITACT.SetBounds(10, 2136, 160, 22)
+        Me.LblTDSrateITACT.AutoSize = False
+        Me.LblTDSrateITACT.SetBounds(10, 812, 235, 30)
         Me.Controls.Add(Me.txtCertificateno197)
-        Me.txtCertificateno197.SetBounds(195, 2136, 160, 22)
+        Me.txtCertificateno197.SetBounds(302, 782, 112, 20)
         Me.Controls.Add(Me.LblCertificateno)
         Me.LblCertificateno.Text = ""
-        Me.LblCertificateno.SetBounds(380, 2136, 160, 22)
+        Me.LblCertificateno.AutoSize = False
+        Me.LblCertificateno.SetBounds(10, 778, 235, 30)
         Me.Controls.Add(Me.SplitContainer1)
         Me.SplitContainer1.SetBounds(10, 2164, 740, 120)
         Me.Controls.Add(Me.Lbl261)
@@ -1778,7 +1805,8 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl171.Text = ""
         Me.Lbl171.SetBounds(565, 2292, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
-        Me.PnlSurch201327Q.SetBounds(10, 804, 300, 104)
+        ' in the book-entry box's column (Lbl3's, the code's), below the rows under GroupBox4
+        Me.PnlSurch201327Q.SetBounds(546, 950, 300, 104)
         Me.PnlSurch201327Q.Visible = False
         Me.PnlSurch201327Q.Controls.Add(Me.CheckBox3)
         Me.CheckBox3.Text = ""
@@ -1794,7 +1822,8 @@ Partial Class frmOtherSectionCalculation2026
         Me.pnl193OptionSelect.Controls.Add(Me.Label41)
         Me.Label41.SetBounds(10, 2732, 160, 22)
         Me.Controls.Add(Me.Chkbookentry2)
-        Me.Chkbookentry2.SetBounds(195, 2732, 160, 22)
+        ' in Lbl3's column (the code's), on the certificate row below GroupBox4
+        Me.Chkbookentry2.SetBounds(546, 780, 170, 22)
         ' right of its caption Lbl3 (F. Date of payment/credit) in Panel3
         Me.Panel3.Controls.Add(Me.DateTimePicker1)
         Me.DateTimePicker1.SetBounds(686, 29, 140, 22)
@@ -1809,7 +1838,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.Lbl25)
         Me.Lbl25.SetBounds(565, 2760, 160, 22)
         Me.Controls.Add(Me.Label2)
-        Me.Label2.SetBounds(10, 2788, 160, 22)
+        Me.Label2.SetBounds(432, 850, 8, 16)
         Me.cmbTotalAmountDeposited.Items.AddRange(New String() {"", "Yes", "No"})
         Me.cmbTotalAmountDeposited.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.CmbtxtTdsDTaa.Items.AddRange(New String() {"", "A", "B"})
@@ -1932,6 +1961,11 @@ Partial Class frmOtherSectionCalculation2026
         Me.DateTimePicker1.Bounds = New System.Drawing.Rectangle(774, 29, 94, 20)
         Me.LblDesc.Location = New System.Drawing.Point(7, 33)
         Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
+        ' Empty panels and captionless labels the code never fills nor shows (Panel4 and Panel2 only lend their widths to
+        ' the code's sums): hidden, as they lay far below the form, a long empty scroll under the last row
+        For Each unused As Control In {Me.Panel4, Me.Panel5, Me.Panel6, Me.PanelTAX, Me.SplitContainer1, Me.Panel11, Me.Panel2, Me.Lbl261, Me.Lbl231, Me.Lbl201, Me.Lbl171, Me.Label3}
+            unused.Visible = False
+        Next
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub
