@@ -1611,7 +1611,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadLabel1.SetBounds(380, 832, 160, 22)
         Me.Controls.Add(Me.lblChallanDeposited)
         Me.lblChallanDeposited.Text = ""
-        Me.lblChallanDeposited.SetBounds(10, 948, 235, 22)
+        Me.lblChallanDeposited.SetBounds(10, 958, 235, 22)
         Me.Controls.Add(Me.txtChallanDeposited)
         Me.txtChallanDeposited.SetBounds(10, 860, 160, 22)
         Me.Controls.Add(Me.chkWhetherLibleTDS)
@@ -1661,7 +1661,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadLabel2.SetBounds(10, 812, 235, 46)
         Me.Controls.Add(Me.RadLabel3)
         Me.RadLabel3.Text = ""
-        Me.RadLabel3.SetBounds(432, 884, 8, 16)
+        Me.RadLabel3.SetBounds(432, 894, 8, 16)
         Me.Controls.Add(Me.Panel4)
         Me.Panel4.SetBounds(10, 972, 740, 120)
         Me.Controls.Add(Me.Panel5)
@@ -1735,27 +1735,27 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.lblDedTIN)
         Me.lblDedTIN.Text = ""
         Me.lblDedTIN.AutoSize = False
-        Me.lblDedTIN.SetBounds(432, 914, 240, 30)
+        Me.lblDedTIN.SetBounds(432, 924, 240, 30)
         Me.Controls.Add(Me.txtDedTIN)
-        Me.txtDedTIN.SetBounds(725, 916, 93, 20)
+        Me.txtDedTIN.SetBounds(725, 926, 93, 20)
         Me.Controls.Add(Me.lblDedAddress)
         Me.lblDedAddress.Text = ""
         Me.lblDedAddress.AutoSize = False
-        Me.lblDedAddress.SetBounds(10, 914, 235, 30)
+        Me.lblDedAddress.SetBounds(10, 924, 235, 30)
         Me.Controls.Add(Me.txtDedAddress)
-        Me.txtDedAddress.SetBounds(302, 916, 112, 20)
+        Me.txtDedAddress.SetBounds(302, 926, 112, 20)
         Me.Controls.Add(Me.lblDedContactNo)
         Me.lblDedContactNo.Text = ""
         Me.lblDedContactNo.AutoSize = False
-        Me.lblDedContactNo.SetBounds(432, 880, 240, 30)
+        Me.lblDedContactNo.SetBounds(432, 890, 240, 30)
         Me.Controls.Add(Me.txtDedContactNo)
-        Me.txtDedContactNo.SetBounds(725, 882, 93, 20)
+        Me.txtDedContactNo.SetBounds(725, 892, 93, 20)
         Me.Controls.Add(Me.lblDedEmailId)
         Me.lblDedEmailId.Text = ""
         Me.lblDedEmailId.AutoSize = False
-        Me.lblDedEmailId.SetBounds(10, 880, 235, 30)
+        Me.lblDedEmailId.SetBounds(10, 890, 235, 30)
         Me.Controls.Add(Me.txtDedEmailId)
-        Me.txtDedEmailId.SetBounds(302, 882, 112, 20)
+        Me.txtDedEmailId.SetBounds(302, 892, 112, 20)
         Me.Controls.Add(Me.LblCountryRemittance)
         Me.LblCountryRemittance.Text = ""
         Me.LblCountryRemittance.AutoSize = False
@@ -1775,7 +1775,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.LblUniqueAck15CA)
         Me.LblUniqueAck15CA.Text = ""
         Me.LblUniqueAck15CA.AutoSize = False
-        Me.LblUniqueAck15CA.SetBounds(10, 846, 235, 30)
+        Me.LblUniqueAck15CA.SetBounds(10, 846, 235, 42)
         Me.Controls.Add(Me.LblNatureRemittance)
         Me.LblNatureRemittance.Text = ""
         Me.LblNatureRemittance.AutoSize = False
@@ -1806,7 +1806,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl171.SetBounds(565, 2292, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
         ' in the book-entry box's column (Lbl3's, the code's), below the rows under GroupBox4
-        Me.PnlSurch201327Q.SetBounds(546, 950, 300, 104)
+        Me.PnlSurch201327Q.SetBounds(546, 960, 300, 104)
         Me.PnlSurch201327Q.Visible = False
         Me.PnlSurch201327Q.Controls.Add(Me.CheckBox3)
         Me.CheckBox3.Text = ""
