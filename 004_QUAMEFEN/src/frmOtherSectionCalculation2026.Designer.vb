@@ -607,10 +607,10 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl24.TextAlignment = System.Drawing.ContentAlignment.MiddleLeft
         Me.LblReason.Location = New System.Drawing.Point(477, 34)
         Me.LblReason.Name = "LblReason"
-        ' wrapped before its list (CmbRemarks, 231 right of the caption's Left, the code's), above the Form 121 row
-        ' (35 below the caption's Top, the code's): 26Q's caption takes three lines
+        ' wrapped before its list (CmbRemarks, 231 right of the caption's Left, the code's), down to the Form 121 row
+        ' (35 below the caption's Top, the code's)
         Me.LblReason.AutoSize = False
-        Me.LblReason.Size = New System.Drawing.Size(225, 42)
+        Me.LblReason.Size = New System.Drawing.Size(225, 35)
         Me.LblReason.TabIndex = 100
         Me.LblReason.Text = "428 Reasons (A/B/C/T/Y)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Details in help file" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
         Me.CmbRemarks.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
@@ -1556,7 +1556,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl3.SetBounds(216, 31, 160, 22)
         Me.Controls.Add(Me.lblstarnature)
         Me.lblstarnature.Text = ""
-        Me.lblstarnature.SetBounds(432, 816, 8, 16)
+        Me.lblstarnature.SetBounds(432, 822, 8, 16)
         Me.Controls.Add(Me.lblMsg26Q194I194A)
         Me.lblMsg26Q194I194A.Text = ""
         Me.lblMsg26Q194I194A.SetBounds(195, 748, 160, 22)
@@ -1611,7 +1611,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.RadLabel1.SetBounds(380, 832, 160, 22)
         Me.Controls.Add(Me.lblChallanDeposited)
         Me.lblChallanDeposited.Text = ""
-        Me.lblChallanDeposited.SetBounds(10, 958, 235, 22)
+        Me.lblChallanDeposited.SetBounds(10, 964, 235, 22)
         Me.Controls.Add(Me.txtChallanDeposited)
         Me.txtChallanDeposited.SetBounds(10, 860, 160, 22)
         Me.Controls.Add(Me.chkWhetherLibleTDS)
@@ -1652,16 +1652,16 @@ Partial Class frmOtherSectionCalculation2026
         Me.chkIsGrossedUp.Text = ""
         Me.chkIsGrossedUp.SetBounds(490, 117, 250, 34)
         Me.Controls.Add(Me.cmbTotalAmountDeposited)
-        Me.cmbTotalAmountDeposited.SetBounds(252, 807, 160, 21)
+        Me.cmbTotalAmountDeposited.SetBounds(252, 815, 160, 21)
         Me.Controls.Add(Me.RadLabel2)
         ' the caption of the deposited Yes/No list (T./K. Total amount of tax deducted ... deposited), which the code puts
         ' on the list's row, left of it: wrapped within the room before the list
         Me.RadLabel2.Text = ""
         Me.RadLabel2.AutoSize = False
-        Me.RadLabel2.SetBounds(10, 812, 235, 46)
+        Me.RadLabel2.SetBounds(10, 820, 235, 46)
         Me.Controls.Add(Me.RadLabel3)
         Me.RadLabel3.Text = ""
-        Me.RadLabel3.SetBounds(432, 894, 8, 16)
+        Me.RadLabel3.SetBounds(432, 900, 8, 16)
         Me.Controls.Add(Me.Panel4)
         Me.Panel4.SetBounds(10, 972, 740, 120)
         Me.Controls.Add(Me.Panel5)
@@ -1735,61 +1735,61 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.lblDedTIN)
         Me.lblDedTIN.Text = ""
         Me.lblDedTIN.AutoSize = False
-        Me.lblDedTIN.SetBounds(432, 924, 240, 30)
+        Me.lblDedTIN.SetBounds(432, 930, 240, 30)
         Me.Controls.Add(Me.txtDedTIN)
-        Me.txtDedTIN.SetBounds(725, 926, 93, 20)
+        Me.txtDedTIN.SetBounds(725, 932, 93, 20)
         Me.Controls.Add(Me.lblDedAddress)
         Me.lblDedAddress.Text = ""
         Me.lblDedAddress.AutoSize = False
-        Me.lblDedAddress.SetBounds(10, 924, 235, 30)
+        Me.lblDedAddress.SetBounds(10, 930, 235, 30)
         Me.Controls.Add(Me.txtDedAddress)
-        Me.txtDedAddress.SetBounds(302, 926, 112, 20)
+        Me.txtDedAddress.SetBounds(302, 932, 112, 20)
         Me.Controls.Add(Me.lblDedContactNo)
         Me.lblDedContactNo.Text = ""
         Me.lblDedContactNo.AutoSize = False
-        Me.lblDedContactNo.SetBounds(432, 890, 240, 30)
+        Me.lblDedContactNo.SetBounds(432, 896, 240, 30)
         Me.Controls.Add(Me.txtDedContactNo)
-        Me.txtDedContactNo.SetBounds(725, 892, 93, 20)
+        Me.txtDedContactNo.SetBounds(725, 898, 93, 20)
         Me.Controls.Add(Me.lblDedEmailId)
         Me.lblDedEmailId.Text = ""
         Me.lblDedEmailId.AutoSize = False
-        Me.lblDedEmailId.SetBounds(10, 890, 235, 30)
+        Me.lblDedEmailId.SetBounds(10, 896, 235, 30)
         Me.Controls.Add(Me.txtDedEmailId)
-        Me.txtDedEmailId.SetBounds(302, 892, 112, 20)
+        Me.txtDedEmailId.SetBounds(302, 898, 112, 20)
         Me.Controls.Add(Me.LblCountryRemittance)
         Me.LblCountryRemittance.Text = ""
         Me.LblCountryRemittance.AutoSize = False
-        Me.LblCountryRemittance.SetBounds(432, 846, 240, 30)
+        Me.LblCountryRemittance.SetBounds(432, 852, 240, 30)
         Me.Controls.Add(Me.HLP2)
         Me.HLP2.Text = "!"
         Me.HLP2.Visible = False
-        Me.HLP2.SetBounds(823, 813, 18, 22)
+        Me.HLP2.SetBounds(823, 819, 18, 22)
         Me.Controls.Add(Me.CmbtxtCountryremittance)
-        Me.CmbtxtCountryremittance.SetBounds(725, 848, 93, 21)
+        Me.CmbtxtCountryremittance.SetBounds(725, 854, 93, 21)
         Me.Controls.Add(Me.CmbtxtNatureRemittance)
-        Me.CmbtxtNatureRemittance.SetBounds(725, 814, 93, 21)
+        Me.CmbtxtNatureRemittance.SetBounds(725, 820, 93, 21)
         Me.Controls.Add(Me.CmbtxtTdsDTaa)
-        Me.CmbtxtTdsDTaa.SetBounds(302, 814, 112, 21)
+        Me.CmbtxtTdsDTaa.SetBounds(302, 820, 112, 21)
         Me.Controls.Add(Me.txtUniqAck15CA)
-        Me.txtUniqAck15CA.SetBounds(302, 848, 112, 20)
+        Me.txtUniqAck15CA.SetBounds(302, 854, 112, 20)
         Me.Controls.Add(Me.LblUniqueAck15CA)
         Me.LblUniqueAck15CA.Text = ""
         Me.LblUniqueAck15CA.AutoSize = False
-        Me.LblUniqueAck15CA.SetBounds(10, 846, 235, 42)
+        Me.LblUniqueAck15CA.SetBounds(10, 852, 235, 42)
         Me.Controls.Add(Me.LblNatureRemittance)
         Me.LblNatureRemittance.Text = ""
         Me.LblNatureRemittance.AutoSize = False
-        Me.LblNatureRemittance.SetBounds(432, 812, 240, 30)
+        Me.LblNatureRemittance.SetBounds(432, 818, 240, 30)
         Me.Controls.Add(Me.LblTDSrateITACT)
         Me.LblTDSrateITACT.Text = ""
         Me.LblTDSrateITACT.AutoSize = False
-        Me.LblTDSrateITACT.SetBounds(10, 812, 235, 30)
+        Me.LblTDSrateITACT.SetBounds(10, 818, 235, 30)
         Me.Controls.Add(Me.txtCertificateno197)
-        Me.txtCertificateno197.SetBounds(302, 782, 112, 20)
+        Me.txtCertificateno197.SetBounds(302, 790, 112, 20)
         Me.Controls.Add(Me.LblCertificateno)
         Me.LblCertificateno.Text = ""
         Me.LblCertificateno.AutoSize = False
-        Me.LblCertificateno.SetBounds(10, 778, 235, 30)
+        Me.LblCertificateno.SetBounds(10, 776, 235, 44)
         Me.Controls.Add(Me.SplitContainer1)
         Me.SplitContainer1.SetBounds(10, 2164, 740, 120)
         Me.Controls.Add(Me.Lbl261)
@@ -1806,7 +1806,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Lbl171.SetBounds(565, 2292, 160, 22)
         Me.Controls.Add(Me.PnlSurch201327Q)
         ' in the book-entry box's column (Lbl3's, the code's), below the rows under GroupBox4
-        Me.PnlSurch201327Q.SetBounds(546, 960, 300, 104)
+        Me.PnlSurch201327Q.SetBounds(546, 966, 300, 104)
         Me.PnlSurch201327Q.Visible = False
         Me.PnlSurch201327Q.Controls.Add(Me.CheckBox3)
         Me.CheckBox3.Text = ""
@@ -1823,7 +1823,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Label41.SetBounds(10, 2732, 160, 22)
         Me.Controls.Add(Me.Chkbookentry2)
         ' in Lbl3's column (the code's), on the certificate row below GroupBox4
-        Me.Chkbookentry2.SetBounds(546, 780, 170, 22)
+        Me.Chkbookentry2.SetBounds(546, 788, 170, 22)
         ' right of its caption Lbl3 (F. Date of payment/credit) in Panel3
         Me.Panel3.Controls.Add(Me.DateTimePicker1)
         Me.DateTimePicker1.SetBounds(686, 29, 140, 22)
@@ -1838,7 +1838,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.Lbl25)
         Me.Lbl25.SetBounds(565, 2760, 160, 22)
         Me.Controls.Add(Me.Label2)
-        Me.Label2.SetBounds(432, 850, 8, 16)
+        Me.Label2.SetBounds(432, 856, 8, 16)
         Me.cmbTotalAmountDeposited.Items.AddRange(New String() {"", "Yes", "No"})
         Me.cmbTotalAmountDeposited.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
         Me.CmbtxtTdsDTaa.Items.AddRange(New String() {"", "A", "B"})
@@ -1963,7 +1963,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
         ' Empty panels and captionless labels the code never fills nor shows (Panel4 and Panel2 only lend their widths to
         ' the code's sums): hidden, as they lay far below the form, a long empty scroll under the last row
-        For Each unused As Control In {Me.Panel4, Me.Panel5, Me.Panel6, Me.PanelTAX, Me.SplitContainer1, Me.Panel11, Me.Panel2, Me.Lbl261, Me.Lbl231, Me.Lbl201, Me.Lbl171, Me.Label3}
+        For Each unused As Control In {Me.Panel4, Me.Panel5, Me.Panel6, Me.PanelTAX, Me.SplitContainer1, Me.Panel11, Me.Panel2, Me.Lbl261, Me.Lbl231, Me.Lbl201, Me.Lbl171, Me.Label3, Me.RadLabel1}
             unused.Visible = False
         Next
         Me.ResumeLayout(False)
