@@ -149,6 +149,37 @@ Public Class DTests
         Assert.That(saved(), [Is].EqualTo("2"))
         Dim shown As Form = DefaultForm("FrmTransactionParameter")
         Assert.That(CObj(shown.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(2))
+        ' 27Q and 27EQ (Form No. 144 / 143): no caption over a box in the amount panel, nothing of the form over the toolbar
+        ' and the amount panel's shown fields within it, for 393(2)-2 and for 394(1)-4 (scrap) and 394(1)-8.D(a) (overseas tour).
+        Dim panel3 = Function() CType(c("Panel3"), Control)
+        Dim laidOut = Function(code As String) As String()
+                          Dim bar As Control = c("RadCommandBar1"), p As Control = panel3()
+                          Dim overBar = editor.Controls.Cast(Of Control)().Where(Function(x) x.Visible AndAlso x IsNot bar AndAlso x.Bounds.IntersectsWith(bar.Bounds)).Select(Function(x) "bar/" & x.Name)
+                          Dim outside = p.Controls.Cast(Of Control)().Where(Function(x) x.Visible AndAlso Not p.ClientRectangle.Contains(x.Bounds)).Select(Function(x) "Panel3/" & x.Name)
+                          Dim below = editor.Controls.Cast(Of Control)().Where(Function(x) x.Visible AndAlso x IsNot p AndAlso x.Bounds.IntersectsWith(p.Bounds)).Select(Function(x) "over Panel3/" & x.Name)
+                          Return covered(editor).Concat(covered(c("GroupBox4"))).Concat(covered(p)).Concat(overBar).Concat(outside).Concat(below).Select(Function(x) code & ": " & x).ToArray()
+                      End Function
+        For Each form In {"27Q", "27EQ"}
+            Dim ch As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & ch & "', 2026, 5, '" & form & "', 1, 0, 50000, 50000, '00041', '0510002', '2026-06-06')", False)
+            ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & ch & "', 1)", False)
+            Dialogs.Answer(Sub() regular.OpenTransaction(form))
+            openNew("ASHA RAO")
+            For Each code In If(form = "27Q", {"1040"}, {"1073", "1088"})
+                pickSection(code)
+                Assert.That(laidOut(code), [Is].Empty)
+            Next
+        Next
+        ' A scrap collection (394(1)-4) typed in the panel, at a rate of 1% typed by the user, is saved with the tax collected.
+        pickSection("1073")
+        Dialogs.Answer(Sub()
+                           c("TxtTotalValueofPurchase").Text = "100000"
+                           c("TxtPaymentAmt").Text = "100000"
+                           c("txtOtherRateTDSOth").Text = "1"
+                       End Sub)
+        Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("1000"))
+        save()
+        Assert.That(ClsDLDataManager.GetScalarValue("select SectionCode || ' ' || PaymentAmount || ' ' || TDSAmtUser from DeducteeTransactions2013 where Orgid = '" & org & "' and FormCode = '27EQ'"), [Is].EqualTo("1073 100000.0 1000.0"))
     End Sub
 
     <Test>

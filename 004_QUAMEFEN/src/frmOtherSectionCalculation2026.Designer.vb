@@ -1557,23 +1557,25 @@ Partial Class frmOtherSectionCalculation2026
         Me.Controls.Add(Me.lblstarnature)
         Me.lblstarnature.Text = ""
         Me.lblstarnature.SetBounds(432, 822, 8, 16)
-        Me.Controls.Add(Me.lblMsg26Q194I194A)
+        ' In the amount panel, in the rows the code gives them (ShowHide26QSectionMsg194I194A): the note (26Q) under the
+        ' amount; 27EQ's LRS box at the left of its note, which captions it
+        Me.Panel3.Controls.Add(Me.lblMsg26Q194I194A)
         Me.lblMsg26Q194I194A.Text = ""
-        Me.lblMsg26Q194I194A.SetBounds(195, 748, 160, 22)
-        Me.Controls.Add(Me.LblAmtPaymentA)
+        Me.lblMsg26Q194I194A.SetBounds(11, 32, 160, 22)
+        Me.Panel3.Controls.Add(Me.LblAmtPaymentA)
         Me.LblAmtPaymentA.Text = ""
-        Me.LblAmtPaymentA.SetBounds(380, 748, 160, 22)
+        Me.LblAmtPaymentA.SetBounds(11, 75, 160, 22)
         Me.LblAmtPaymentA.Visible = False
-        Me.Controls.Add(Me.chkLRSRemittance)
-        Me.chkLRSRemittance.Text = "LRSRemittance"
-        Me.chkLRSRemittance.SetBounds(565, 748, 160, 22)
-        Me.Controls.Add(Me.LblAmtPaymentB)
+        Me.Panel3.Controls.Add(Me.chkLRSRemittance)
+        Me.chkLRSRemittance.Text = ""
+        Me.chkLRSRemittance.SetBounds(11, 76, 36, 18)
+        Me.Panel3.Controls.Add(Me.LblAmtPaymentB)
         ' the second cash-withdrawal amount and its caption: the code never captions nor shows them
         Me.LblAmtPaymentB.Text = ""
-        Me.LblAmtPaymentB.SetBounds(10, 776, 160, 22)
+        Me.LblAmtPaymentB.SetBounds(11, 52, 160, 22)
         Me.LblAmtPaymentB.Visible = False
-        Me.Controls.Add(Me.TxtPaymentAmtB)
-        Me.TxtPaymentAmtB.SetBounds(195, 776, 160, 22)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmtB)
+        Me.TxtPaymentAmtB.SetBounds(318, 52, 98, 20)
         Me.TxtPaymentAmtB.Visible = False
         ' The 25% and 37% surcharge boxes lie in the surcharge panel beneath the 10%/15% ones (CheckBox2/3): the code
         ' shows them with the panel and captions them ('25% If payment exceeds Rs. 2 Cr.'), hidden until then
@@ -1827,16 +1829,17 @@ Partial Class frmOtherSectionCalculation2026
         ' right of its caption Lbl3 (F. Date of payment/credit) in Panel3
         Me.Panel3.Controls.Add(Me.DateTimePicker1)
         Me.DateTimePicker1.SetBounds(686, 29, 140, 22)
-        Me.Controls.Add(Me.TxtTotalValueofPurchase)
-        Me.TxtTotalValueofPurchase.SetBounds(565, 2732, 160, 22)
+        ' 27EQ's total value of transactions: the amount panel's first row (the code's), its box as wide as the amount's
+        Me.Panel3.Controls.Add(Me.TxtTotalValueofPurchase)
+        Me.TxtTotalValueofPurchase.SetBounds(218, 11, 98, 20)
         Me.pnl193OptionSelect.Controls.Add(Me.Label40)
         Me.Label40.SetBounds(10, 2760, 160, 22)
         Me.pnl193OptionSelect.Controls.Add(Me.Label42)
         Me.Label42.SetBounds(195, 2760, 160, 22)
         Me.Controls.Add(Me.Label3)
         Me.Label3.SetBounds(380, 2760, 160, 22)
-        Me.Controls.Add(Me.Lbl25)
-        Me.Lbl25.SetBounds(565, 2760, 160, 22)
+        Me.Panel3.Controls.Add(Me.Lbl25)
+        Me.Lbl25.SetBounds(11, 11, 160, 22)
         Me.Controls.Add(Me.Label2)
         Me.Label2.SetBounds(432, 856, 8, 16)
         Me.cmbTotalAmountDeposited.Items.AddRange(New String() {"", "Yes", "No"})
@@ -1955,12 +1958,21 @@ Partial Class frmOtherSectionCalculation2026
         Me.txtTotChlnAmount.Location = New System.Drawing.Point(150, 70)
         Me.Label12.Location = New System.Drawing.Point(330, 72)
         Me.TxtChallanAmount.Location = New System.Drawing.Point(580, 70)
-        ' Amount row: the amount and the threshold tick (both placed by the code); below it the description, then
-        ' the date of payment's caption (placed after the amount by the code) and its picker.
-        Me.Panel3.Size = New System.Drawing.Size(868, 58)
-        Me.DateTimePicker1.Bounds = New System.Drawing.Rectangle(774, 29, 94, 20)
-        Me.LblDesc.Location = New System.Drawing.Point(7, 33)
-        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(318, 30, 218, 20)
+        ' Amount panel: the code's rows (the amount, or 27EQ's total value, and the threshold tick at 11; 26Q's note at 32;
+        ' the cash-withdrawal amounts at 52 and 75; 27EQ's amount at 56, its LRS box and note at 76); below them the
+        ' description, then the date of payment's caption (placed after the amount by the code) and its picker.
+        Me.Panel3.Size = New System.Drawing.Size(884, 126)
+        Me.DateTimePicker1.Bounds = New System.Drawing.Rectangle(786, 100, 94, 20)
+        Me.LblDesc.Location = New System.Drawing.Point(7, 103)
+        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(218, 100, 218, 20)
+        Me.Lbl3.Location = New System.Drawing.Point(446, 103)
+        ' The deductee code's caption wraps before its box, which the code widens leftwards (to 137 on wide screens)
+        Me.Lbl13.AutoSize = False
+        Me.Lbl13.Size = New System.Drawing.Size(122, 30)
+        ' The rows below the amount panel, 68 lower as the panel is higher
+        For Each below As Control In Me.Controls
+            If below IsNot Me.Panel3 AndAlso below.Top >= 421 Then below.Top += 68
+        Next
         ' Empty panels and captionless labels the code never fills nor shows (Panel4 and Panel2 only lend their widths to
         ' the code's sums): hidden, as they lay far below the form, a long empty scroll under the last row
         For Each unused As Control In {Me.Panel4, Me.Panel5, Me.Panel6, Me.PanelTAX, Me.SplitContainer1, Me.Panel11, Me.Panel2, Me.Lbl261, Me.Lbl231, Me.Lbl201, Me.Lbl171, Me.Label3, Me.RadLabel1}
