@@ -608,9 +608,10 @@ Partial Class frmOtherSectionCalculation2026
         Me.LblReason.Location = New System.Drawing.Point(477, 34)
         Me.LblReason.Name = "LblReason"
         ' wrapped before its list (CmbRemarks, 231 right of the caption's Left, the code's), down to the Form 121 row
-        ' (35 below the caption's Top, the code's)
+        ' (35 below the caption's Top, the code's): 26Q's three lines fit there at 7 points
         Me.LblReason.AutoSize = False
         Me.LblReason.Size = New System.Drawing.Size(225, 35)
+        Me.LblReason.Font = New System.Drawing.Font("Verdana", 7.0!)
         Me.LblReason.TabIndex = 100
         Me.LblReason.Text = "428 Reasons (A/B/C/T/Y)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Details in help file" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
         Me.CmbRemarks.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
