@@ -572,9 +572,16 @@ Public Class FTests
         Assert.That(c("CboDeducteePAN").Text, [Is].EqualTo("ABCPL5678G"))
         ' The name's caption ends before its box.
         Assert.That(c("Lbl14").Right, [Is].LessThanOrEqualTo(c("CboDeDeducteeName").Left))
+        Dim shown = Function(x As Control) entry.RectangleToClient(x.RectangleToScreen(x.ClientRectangle))
+        ' No shown caption lies over a shown box (on the form, the challan group, the amount panel, GroupBox4); the rate group's
+        ' headers lie on it; the Challan No. and its box within the screen's width; the section box holds its longest code.
+        Dim covered = Function(p As Control) p.Controls.Cast(Of Control)().Where(Function(l) l.Visible AndAlso TypeOf l Is Telerik.WinControls.UI.RadLabel).SelectMany(Function(l) p.Controls.Cast(Of Control)().Where(Function(b) b.Visible AndAlso (TypeOf b Is Telerik.WinControls.UI.RadTextBox OrElse TypeOf b Is Telerik.WinControls.UI.RadDropDownList OrElse TypeOf b Is DateTimePicker) AndAlso b.Bounds.IntersectsWith(l.Bounds)).Select(Function(b) l.Name & "/" & b.Name))
+        Assert.That({"GroupBox2", "Panel3", "GroupBox4"}.SelectMany(Function(n) covered(c(n))).Concat(covered(entry)), [Is].Empty)
+        Dim group As Control = c("grpOtherRateTaxDeduction"), section As Control = c("cmbOtherSectionCode26")
+        Assert.That({"Lbl17", "Lbl20", "Lbl23", "Lbl26"}.Where(Function(n) Not shown(group).Contains(shown(c(n)))), [Is].Empty)
+        Assert.That({entry.HorizontalScroll.Visible, {"Label36", "txtChallan"}.All(Function(n) shown(c(n)).Left >= 0), TextRenderer.MeasureText("393(1)-6(iii).D(b)", section.Font).Width + 20 <= section.Width}, [Is].EqualTo({False, True, True}))
         ' The payment date is picked beside its caption, inside the workspace and clear of the description box.
         Dim picker As Control = c("DateTimePicker1"), caption As Control = c("Lbl3"), desc As Control = c("txtOtherDescPayment")
-        Dim shown = Function(x As Control) entry.RectangleToClient(x.RectangleToScreen(x.ClientRectangle))
         Assert.That({picker.Parent Is caption.Parent, entry.ClientRectangle.Contains(shown(picker)) AndAlso picker.Parent.ClientRectangle.Contains(picker.Bounds), shown(caption).IntersectsWith(shown(desc)), shown(picker).Left >= shown(caption).Right}, [Is].EqualTo({True, True, False, True}))
         ' Its calendar first: each click on the next-month arrow moves one month, a month past the quarter (July) is not taken.
         Dim cal = CType(GetType(DateTimePicker).GetField("month_calendar", BF).GetValue(picker), MonthCalendar)

@@ -1500,6 +1500,72 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.RadLabel2.SetBounds(10, 825, 215, 46)
         Me.cmbTotalAmountDeposited.Location = New System.Drawing.Point(233, 820)
         Me.Chkbookentry2.Width = 170
+        ' As on the regular form: the amount panel holds 27EQ's total value, the note, the LRS box (captioned by the note at
+        ' its right) and the cash-withdrawal rows in the code's rows (ShowHide26QSectionMsg194I194A: 11, 32, 52, 56, 75, 76);
+        ' below them the description and the date of payment's caption (placed after the amount by the code, which puts
+        ' the picker 150 right of the caption's end); the rows below the panel 68 lower
+        Dim amountRows = {Me.Lbl25, Me.TxtTotalValueofPurchase, Me.lblMsg26Q194I194A, Me.chkLRSRemittance, Me.LblAmtPaymentB, Me.TxtPaymentAmtB, Me.LblAmtPaymentA}
+        Dim amountBounds = {New Rectangle(11, 11, 160, 22), New Rectangle(218, 11, 98, 20), New Rectangle(11, 32, 160, 22), New Rectangle(11, 76, 36, 18), New Rectangle(11, 52, 160, 22), New Rectangle(318, 52, 98, 20), New Rectangle(11, 75, 160, 22)}
+        For i As Integer = 0 To amountRows.Length - 1
+            Me.Panel3.Controls.Add(amountRows(i))
+            amountRows(i).Bounds = amountBounds(i)
+        Next
+        Me.chkLRSRemittance.Text = ""
+        Me.LblAmtPaymentA.Text = ""
+        Me.LblAmtPaymentB.Text = ""
+        Me.Panel3.Height = 126
+        Me.Lbl3.Location = New System.Drawing.Point(446, 97)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(743, 100)
+        Me.LblDesc.Location = New System.Drawing.Point(7, 103)
+        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(218, 100, 218, 20)
+        ' 'Payment by Book Entry' in Lbl3's column (the code's) on the certificate row, as on the regular form
+        Me.Chkbookentry2.Location = New System.Drawing.Point(546, 795)
+        ' The nature list's help button ('!', its caption on the regular form) beside the list, hidden until 27Q shows it
+        Me.HLP2.Text = "!"
+        Me.HLP2.Bounds = New System.Drawing.Rectangle(Me.CmbtxtNatureRemittance.Right + 5, Me.CmbtxtNatureRemittance.Top, 18, 22)
+        Me.HLP2.Visible = False
+        For Each below As Control In Me.Controls
+            If below IsNot Me.Panel3 AndAlso below.Top >= 421 Then below.Top += 68
+        Next
+        ' The deductee code's caption wraps before its box, which the code widens leftwards (to 137 on wide screens)
+        Me.Lbl13.AutoSize = False
+        Me.Lbl13.Size = New System.Drawing.Size(122, 30)
+        ' The rate group as on the regular form: four columns under its header band (Panel1), a quarter of the group each
+        ' (the code's widths), holding the captions (Panel7), the Act rates (Panel8), the edited rates (Panel10) and the
+        ' amounts (Panel9); the headers on the band, which the code centres over their columns' boxes (Panel8.Left + the
+        ' box's centre)
+        Dim columns = {Me.Panel7, Me.Panel8, Me.Panel10, Me.Panel9}
+        Dim columnBoxes = {New Control() {Me.Lbl4, Me.Lbl5, Me.Lbl6, Me.Lbl7, Me.Lbl31}, New Control() {Me.txtOtherRateTDSAct, Me.txtOtherRateSurchargeAct, Me.txtOtherRateECAct, Me.txtOtherRateSHECAct},
+            New Control() {Me.txtOtherRateTDSOth, Me.txtOtherRateSurchargeOth, Me.txtOtherRateECOth, Me.txtOtherRateSHECOth, Me.txtOtherRateTotalOth}, New Control() {Me.TxtTDSPres, Me.TxtSurPres, Me.TxtECessPres, Me.TxtSHECPres, Me.TextBox12}}
+        For i As Integer = 0 To 3
+            Me.grpOtherRateTaxDeduction.Controls.Add(columns(i))
+            columns(i).SetBounds(211 * i, 71, 211, 157)
+            For Each box As Control In columnBoxes(i)
+                columns(i).Controls.Add(box)
+                box.Location = New System.Drawing.Point(If(i = 0, 11, (211 - box.Width) \ 2), box.Top - 71)
+            Next
+        Next
+        For Each header As Label In {Me.Lbl17, Me.Lbl20, Me.Lbl23, Me.Lbl26}
+            Me.Panel1.Controls.Add(header)
+            header.AutoSize = True
+            header.Location = New System.Drawing.Point(7, 7)
+        Next
+        ' The section box wide enough for the longest code ('393(1)-6(iii).D(b)'; the code adds 20), the option button and the
+        ' section's info button (shown by the code when the box is clicked, its tip on it) after it on its row
+        Me.cmbOtherSectionCode.Width = 130
+        Me.btnOtherSelOption.Location = New System.Drawing.Point(306, 153)
+        Me.btnInfo.Bounds = New System.Drawing.Rectangle(418, 153, 60, 22)
+        Me.btnInfo.Visible = False
+        ' The reason's caption as on the regular form: wrapped before its list (the code puts it 30 right of the deposited
+        ' box), down to the Form 121 row 35 below it (the code's), its lines at 7 points to fit there
+        Me.LblReason.AutoSize = False
+        Me.LblReason.Bounds = New System.Drawing.Rectangle(477, 34, 225, 35)
+        Me.LblReason.Font = New System.Drawing.Font("Verdana", 7.0!)
+        ' Empty panels and captionless labels the code never fills nor shows (Panel4 and Panel2 only lend their widths to
+        ' the code's sums), as on the regular form: hidden
+        For Each unused As Control In {Me.Panel4, Me.Panel5, Me.Panel6, Me.PanelTAX, Me.SplitContainer1, Me.Panel11, Me.Panel2, Me.Lbl261, Me.Lbl231, Me.Lbl201, Me.Lbl171, Me.Label3, Me.RadLabel1}
+            unused.Visible = False
+        Next
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(899, 710)
         Me.Name = "frmOtherSectionCalculation2026Revised"
