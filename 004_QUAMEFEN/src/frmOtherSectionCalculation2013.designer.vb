@@ -1504,8 +1504,10 @@ Partial Class frmOtherSectionCalculation2013
         Me.IsNewRegime27Q.Text = "Is New Regime 27Q"
         Me.IsNewRegime27Q.SetBounds(237, 120, 160, 22)
         Me.Panel3.Controls.Add(Me.threshLimit)
-        Me.threshLimit.Text = "thresh Limit"
-        Me.threshLimit.SetBounds(216, 31, 160, 22)
+        ' the threshold tick: captioned, placed on the amount's row and shown by the code (26Q from 2025), hidden until then
+        Me.threshLimit.Text = ""
+        Me.threshLimit.SetBounds(216, 31, 300, 22)
+        Me.threshLimit.Visible = False
         Me.Panel3.Controls.Add(Me.Lbl3)
         Me.Lbl3.SetBounds(216, 31, 160, 22)
         Me.Controls.Add(Me.Panel4)
@@ -1633,23 +1635,25 @@ Partial Class frmOtherSectionCalculation2013
         Me.PnlSurch201327Q.Controls.Add(Me.CheckBox2)
         Me.CheckBox2.Text = ""
         Me.CheckBox2.SetBounds(0, 0, 300, 22)
-        Me.Controls.Add(Me.lblMsg26Q194I194A)
+        ' In the amount panel, in the rows the code gives them (ShowHide26QSectionMsg194I194A): the note under the amount,
+        ' 27EQ's LRS box at the left of its note, which captions it, and the cash-withdrawal rows
+        Me.Panel3.Controls.Add(Me.lblMsg26Q194I194A)
         Me.lblMsg26Q194I194A.Text = ""
-        Me.lblMsg26Q194I194A.SetBounds(380, 2224, 160, 22)
+        Me.lblMsg26Q194I194A.SetBounds(11, 32, 160, 22)
         Me.lblMsg26Q194I194A.Visible = False
-        Me.Controls.Add(Me.LblAmtPaymentA)
+        Me.Panel3.Controls.Add(Me.LblAmtPaymentA)
         Me.LblAmtPaymentA.Text = ""
-        Me.LblAmtPaymentA.SetBounds(565, 2224, 160, 22)
+        Me.LblAmtPaymentA.SetBounds(11, 75, 160, 22)
         Me.LblAmtPaymentA.Visible = False
-        Me.Controls.Add(Me.chkLRSRemittance)
-        Me.chkLRSRemittance.Text = "LRSRemittance"
-        Me.chkLRSRemittance.SetBounds(10, 2252, 160, 22)
-        Me.Controls.Add(Me.LblAmtPaymentB)
+        Me.Panel3.Controls.Add(Me.chkLRSRemittance)
+        Me.chkLRSRemittance.Text = ""
+        Me.chkLRSRemittance.SetBounds(11, 76, 36, 18)
+        Me.Panel3.Controls.Add(Me.LblAmtPaymentB)
         Me.LblAmtPaymentB.Text = ""
-        Me.LblAmtPaymentB.SetBounds(195, 2252, 160, 22)
+        Me.LblAmtPaymentB.SetBounds(11, 52, 160, 22)
         Me.LblAmtPaymentB.Visible = False
-        Me.Controls.Add(Me.TxtPaymentAmtB)
-        Me.TxtPaymentAmtB.SetBounds(380, 2252, 160, 22)
+        Me.Panel3.Controls.Add(Me.TxtPaymentAmtB)
+        Me.TxtPaymentAmtB.SetBounds(318, 52, 98, 20)
         Me.TxtPaymentAmtB.Visible = False
         Me.PnlSurch201327Q.Controls.Add(Me.CheckBox5)
         Me.CheckBox5.Text = ""
@@ -1725,18 +1729,20 @@ Partial Class frmOtherSectionCalculation2013
         Me.Label41.SetBounds(10, 2548, 160, 22)
         Me.Controls.Add(Me.Chkbookentry2)
         Me.Chkbookentry2.SetBounds(195, 2548, 160, 22)
-        Me.Controls.Add(Me.DateTimePicker1)
-        Me.DateTimePicker1.SetBounds(380, 2548, 160, 22)
-        Me.Controls.Add(Me.TxtTotalValueofPurchase)
-        Me.TxtTotalValueofPurchase.SetBounds(565, 2548, 160, 22)
+        ' The payment date beside its caption Lbl3 in the amount panel (the code puts it 150 right of the caption's end); 27EQ's
+        ' total value of transactions on the panel's first row (the code's), its box as wide as the amount's
+        Me.Panel3.Controls.Add(Me.DateTimePicker1)
+        Me.DateTimePicker1.SetBounds(743, 100, 94, 20)
+        Me.Panel3.Controls.Add(Me.TxtTotalValueofPurchase)
+        Me.TxtTotalValueofPurchase.SetBounds(218, 11, 98, 20)
         Me.Controls.Add(Me.Label40)
         Me.Label40.SetBounds(10, 2576, 160, 22)
         Me.Controls.Add(Me.Label42)
         Me.Label42.SetBounds(195, 2576, 160, 22)
         Me.Controls.Add(Me.Label3)
         Me.Label3.SetBounds(380, 2576, 160, 22)
-        Me.Controls.Add(Me.Lbl25)
-        Me.Lbl25.SetBounds(565, 2576, 160, 22)
+        Me.Panel3.Controls.Add(Me.Lbl25)
+        Me.Lbl25.SetBounds(11, 11, 160, 22)
         Me.Controls.Add(Me.Label2)
         Me.Label2.SetBounds(10, 2604, 160, 22)
         Me.CmbtxtTdsDTaa.Items.AddRange(New String() {"", "A", "B"})
@@ -1834,6 +1840,18 @@ Partial Class frmOtherSectionCalculation2013
         CType(Me.Lbl15, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.GroupBox4, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.HLP1, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Amount panel: the code's rows (the amount, or 27EQ's total value, and the threshold tick at 11; the note at 32; the
+        ' cash-withdrawal amounts at 52 and 75; 27EQ's amount at 56, its LRS box and note at 76); below them the description
+        ' and the date of payment's caption (placed after the amount by the code; two lines, the picker 150 after it); the
+        ' rows below the panel 68 lower
+        Me.Panel3.Size = New System.Drawing.Size(940, 126)
+        Me.Lbl3.AutoSize = False
+        Me.Lbl3.Bounds = New System.Drawing.Rectangle(446, 97, 147, 27)
+        Me.LblDesc.Location = New System.Drawing.Point(7, 103)
+        Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(218, 100, 218, 20)
+        For Each below As Control In Me.Controls
+            If below IsNot Me.Panel3 AndAlso below.Top >= 421 Then below.Top += 68
+        Next
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

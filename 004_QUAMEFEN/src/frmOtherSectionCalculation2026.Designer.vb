@@ -1967,6 +1967,10 @@ Partial Class frmOtherSectionCalculation2026
         Me.LblDesc.Location = New System.Drawing.Point(7, 103)
         Me.txtOtherDescPayment.Bounds = New System.Drawing.Rectangle(218, 100, 218, 20)
         Me.Lbl3.Location = New System.Drawing.Point(446, 103)
+        ' The section box wide enough for the longest code ('393(1)-6(iii).D(b)'; the code adds 20 and puts it at the challan
+        ' serial's Left), the option button after it
+        Me.cmbOtherSectionCode.Width = 130
+        Me.btnOtherSelOption.Location = New System.Drawing.Point(372, 153)
         ' The deductee code's caption wraps before its box, which the code widens leftwards (to 137 on wide screens)
         Me.Lbl13.AutoSize = False
         Me.Lbl13.Size = New System.Drawing.Size(122, 30)
