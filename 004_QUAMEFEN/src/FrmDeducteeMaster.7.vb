@@ -102,7 +102,7 @@ Partial Public Class FrmDeducteeMaster
             End Select
         End If
         lblDedAddress.Visible = bShow : lblDedContactNo.Visible = bShow : lblDedTIN.Visible = bShow
-        txtDedContactNo.Visible = bShow : txtDedAddress.Visible = bShow : txtDedTIN.Visible = bShow
+        txtDedContactNo.Visible = bShow : txtISDCode.Visible = bShow : txtDedAddress.Visible = bShow : txtDedTIN.Visible = bShow
         chkSameAddress.Visible = bShow
     End Sub
 

@@ -768,6 +768,50 @@ INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surch
     (N'2026', N'393(1)-4(i)', 10, 0, 0, 0, N'2')
 GO
 
+-- TCS rates of the 2026 collection screen (27EQ) and TDS rates of its 27Q sections, keyed as the
+-- 26Q rows above. 27EQ passes [Option] "1", "1A" for 394(1)-1 to -4 and -9 once the surcharge box
+-- is ticked, and "2" for 394(1)-8.D(b) and for 8.D(a) with the LRS box ticked; 27Q passes "1".
+-- Section 394(1) Table: Sl. No. 1 liquor 1%; 2 tendu leaves 5%; 3 timber and forest produce 2%;
+-- 4 scrap 1%; 5 coal, lignite, iron ore 1%; 6 motor vehicle and notified goods 1%; 7 LRS 5% for
+-- education or medical treatment, 20% otherwise; 8 overseas tour package 5% up to ten lakh rupees,
+-- 20% above; 9 parking lot, toll plaza, mine or quarry 2%. Section 393(2) Table: Sl. No. 1
+-- (section 211) 20%; 2 and 3 (foreign currency borrowing, rupee bond) 5%; 4 IFSC bonds 4% before
+-- 1 July 2023, 9% after; 5 infrastructure debt fund 5%; 6 business trust 5% and 10%; 11 and 13
+-- (offshore fund units, bonds and GDRs) 10%; 12 and 14 (their long-term capital gains) 12.5%.
+-- Sl. Nos. 7 to 9 and 17 ("rates in force") and 10, 15 and 16 (Note 2, treaty rate) get no row.
+INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surcharge], [EducationCess], [SHEC], [Option]) VALUES
+    (N'2026', N'394(1)-1', 1, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-2', 5, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-3', 2, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-4', 1, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-5', 1, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-6.D(a)', 1, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-6.D(b)', 1, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-7.D(a)', 5, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-7.D(b)', 20, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-8.D(a)', 5, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-8.D(a)', 20, 0, 0, 0, N'2'),
+    (N'2026', N'394(1)-8.D(b)', 20, 0, 0, 0, N'2'),
+    (N'2026', N'394(1)-9', 2, 0, 0, 0, N'1'),
+    (N'2026', N'394(1)-1', 1, 0, 0, 0, N'1A'),
+    (N'2026', N'394(1)-2', 5, 0, 0, 0, N'1A'),
+    (N'2026', N'394(1)-3', 2, 0, 0, 0, N'1A'),
+    (N'2026', N'394(1)-4', 1, 0, 0, 0, N'1A'),
+    (N'2026', N'394(1)-9', 2, 0, 0, 0, N'1A'),
+    (N'2026', N'393(2)-1', 20, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-2', 5, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-3', 5, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-4.E(a)', 4, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-4.E(b)', 9, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-5', 5, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-6.E(a)', 5, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-6.E(b)', 10, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-11', 10, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-12', 12.5, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-13', 10, 0, 0, 0, N'1'),
+    (N'2026', N'393(2)-14', 12.5, 0, 0, 0, N'1')
+GO
+
 -- Option captions of the deduction screens' option panels (btnOtherSelOption: pnl193OptionSelect),
 -- read by Section1 = the section's code. SectionTextN is the caption of option N of the rate the
 -- panel picks (MasterOtherTaxRate.[Option]): 193 options 1 and 4; 194C 1 to 3; 194I 6 and 7 in
