@@ -30,6 +30,11 @@ Public Class BTests
         GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear").SetValue(Nothing, 2026)
         Dim f As New QUAMEFEN.FrmDeducteeMaster
         f.Show()
+        ' Without a PAN the contact number shows with its ISD code; once a PAN is typed both hide with their caption.
+        Dim shown = Function() {"lblDedContactNo", "txtISDCode", "txtDedContactNo"}.Select(Function(n) f.Controls.Find(n, True)(0).Visible)
+        Assert.That(shown(), [Is].All.True)
+        f.Controls.Find("TextBoxPANNo", True)(0).Focus() : f.Controls.Find("TextBoxPANNo", True)(0).Text = "ABCPI4321M" : f.Controls.Find("txtName", True)(0).Focus()
+        Assert.That(shown(), [Is].All.False)
         For Each field In New Dictionary(Of String, String) From {{"txtName", "MEENA IYER"}, {"TextBoxPANNo", "ABCPI4321M"}, {"txt_Town_City_Dist", "CHENNAI"}, {"TextBoxPIN", "600001"}, {"txtDesigOfEmp", "CLERK"}}
             f.Controls.Find(field.Key, True)(0).Text = field.Value
         Next

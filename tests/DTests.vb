@@ -149,6 +149,19 @@ Public Class DTests
         Assert.That(saved(), [Is].EqualTo("2"))
         Dim shown As Form = DefaultForm("FrmTransactionParameter")
         Assert.That(CObj(shown.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(2))
+        ' 27Q: interest on a foreign currency loan, 393(2)-2 (1040), at the table's 5%; 27EQ: scrap, 394(1)-4 (1073), at the
+        ' Act's 1%, also above 50 lakh where the surcharge box is ticked.
+        For Each f In {({"27Q", "1040", "5"}), ({"27EQ", "1073", "1"})}
+            Dim ch As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & ch & "', 2026, 5, '" & f(0) & "', 1, 0, 5000, 5000, '00012', '0510002', '2026-06-06')", False)
+            ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & ch & "', 1)", False)
+            Dialogs.Answer(Sub() regular.OpenTransaction(f(0)))
+            openNew("ASHA RAO")
+            pickSection(f(1))
+            Assert.That(c("txtOtherRateTDSAct").Text, [Is].EqualTo(f(2)), f(0))
+        Next
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "6000000")
+        Assert.That({c("chkSurchargeCheck").Checked, c("txtOtherRateTDSAct").Text}, [Is].EqualTo(New Object() {True, "1"}))
     End Sub
 
     <Test>
