@@ -778,7 +778,7 @@ GO
 -- (section 211) 20%; 2 and 3 (foreign currency borrowing, rupee bond) 5%; 4 IFSC bonds 4% before
 -- 1 July 2023, 9% after; 5 infrastructure debt fund 5%; 6 business trust 5% and 10%; 11 and 13
 -- (offshore fund units, bonds and GDRs) 10%; 12 and 14 (their long-term capital gains) 12.5%.
--- Sl. Nos. 7 to 9 and 17 ("rates in force") and 10, 15 and 16 (Note 2, treaty rate) get no row.
+-- Sl. Nos. 7 to 9 and 17 ("rates in force") and 10, 15 and 16 (rate as per the Table's Note 2) get no row.
 INSERT INTO [MasterOtherTaxRate] ([FinancialYear], [Section1], [TaxRate], [Surcharge], [EducationCess], [SHEC], [Option]) VALUES
     (N'2026', N'394(1)-1', 1, 0, 0, 0, N'1'),
     (N'2026', N'394(1)-2', 5, 0, 0, 0, N'1'),
