@@ -150,7 +150,8 @@ Public Class DTests
         Dim shown As Form = DefaultForm("FrmTransactionParameter")
         Assert.That(CObj(shown.Controls.Find("Dgv_Deductee", True)(0)).RowCount, [Is].EqualTo(2))
         ' 27Q and 27EQ (Form No. 144 / 143): no caption over a box in the amount panel, nothing of the form over the toolbar
-        ' and the amount panel's shown fields within it, for 393(2)-2 and for 394(1)-4 (scrap) and 394(1)-8.D(a) (overseas tour).
+        ' and the amount panel's shown fields within it, for 393(2)-2 and for 394(1)-4 (scrap) and 394(1)-8.D(a) (overseas tour);
+        ' their rates from the table: 393(2)-2 (1040) at 5%, 394(1)-4 (1073) at the Act's 1%, 394(1)-8.D(a) (1088) at 5%.
         Dim panel3 = Function() CType(c("Panel3"), Control)
         Dim laidOut = Function(code As String) As String()
                           Dim bar As Control = c("RadCommandBar1"), p As Control = panel3()
@@ -165,17 +166,19 @@ Public Class DTests
             ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & ch & "', 1)", False)
             Dialogs.Answer(Sub() regular.OpenTransaction(form))
             openNew("ASHA RAO")
-            For Each code In If(form = "27Q", {"1040"}, {"1073", "1088"})
+            For Each code In If(form = "27Q", {"1040"}, {"1088", "1073"})
                 pickSection(code)
                 Assert.That(laidOut(code), [Is].Empty)
+                Assert.That(c("txtOtherRateTDSAct").Text, [Is].EqualTo(If(code = "1073", "1", "5")), code)
             Next
         Next
-        ' A scrap collection (394(1)-4) typed in the panel, at a rate of 1% typed by the user, is saved with the tax collected.
-        pickSection("1073")
+        ' Above 50 lakh the surcharge box is ticked and the rate stays the Act's.
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "6000000")
+        Assert.That({c("chkSurchargeCheck").Checked, c("txtOtherRateTDSAct").Text}, [Is].EqualTo(New Object() {True, "1"}))
+        ' A scrap collection (394(1)-4) typed in the panel is saved with the tax collected at the Act's rate.
         Dialogs.Answer(Sub()
                            c("TxtTotalValueofPurchase").Text = "100000"
                            c("TxtPaymentAmt").Text = "100000"
-                           c("txtOtherRateTDSOth").Text = "1"
                        End Sub)
         Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("1000"))
         save()
