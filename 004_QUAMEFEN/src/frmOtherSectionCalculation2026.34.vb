@@ -84,11 +84,11 @@ Partial Public Class frmOtherSectionCalculation2026
             LblAmtPayment.Location = New Point(11, 56)
             Lbl3.BringToFront()
             Select Case sSection
-                Case "1088", "1089", "1086"
+                Case "1088", "1089", "1086", "394(1)-8.D(a)", "394(1)-8.D(b)", "394(1)-7.D(a)"
                     ' The LRS checkbox is offered only for section "1088" with a date on or after
                     ' 01-Oct-2023. In that case the note shifts right to x=50 to make room for the
                     ' box.
-                    If gCurrentFinyear >= 2023 And ((DateTimePicker1.Value >= "01-Oct-2023") = True) And sSection = "1088" Then
+                    If gCurrentFinyear >= 2023 And ((DateTimePicker1.Value >= "01-Oct-2023") = True) And (sSection = "1088" Or sSection = "394(1)-8.D(a)") Then
                         lblMsg26Q194I194A.Text = "Note: Remittance under LRS is in excess of Rs. 7 lakh"
                         lblMsg26Q194I194A.Location = New Point(50, 76)
                         chkLRSRemittance.Location = New Point(11, 76)
@@ -108,7 +108,7 @@ Partial Public Class frmOtherSectionCalculation2026
 
                     ' Must run after the If/Else above. For 2025 onward it replaces whichever 7
                     ' lakh text was set, for both "1088" and "1086".
-                    If gCurrentFinyear >= 2025 And (sSection = "1088" Or sSection = "1086") Then
+                    If gCurrentFinyear >= 2025 And (sSection = "1088" Or sSection = "1086" Or sSection = "394(1)-8.D(a)" Or sSection = "394(1)-7.D(a)") Then
                         lblMsg26Q194I194A.Text = "Note: Remittance under LRS is in excess of Rs. 10 lakh"
                     End If
                     Application.DoEvents()

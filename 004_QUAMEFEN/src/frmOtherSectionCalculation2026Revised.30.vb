@@ -95,11 +95,11 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             Lbl3.BringToFront()
 
             Select Case sSection
-                Case "1088", "1089", "1086"
+                Case "1088", "1089", "1086", "394(1)-8.D(a)", "394(1)-8.D(b)", "394(1)-7.D(a)"
                     ' Only 1088 from FY 2023 on, with the picker date on or after 1 Oct 2023, gets
                     ' the LRS checkbox. The label moves to x=50 to sit beside it. The string is
                     ' converted to a Date for this comparison.
-                    If (gCurrentFinyear >= 2023 And DateTimePicker1.Value >= "01-Oct-2023") And sSection = "1088" Then
+                    If (gCurrentFinyear >= 2023 And DateTimePicker1.Value >= "01-Oct-2023") And (sSection = "1088" Or sSection = "394(1)-8.D(a)") Then
                         lblMsg26Q194I194A.Text = "Note: Remittance under LRS is in excess of Rs. 7 lakh"
                         lblMsg26Q194I194A.Location = New Point(50, 76)
                         chkLRSRemittance.Location = New Point(11, 76)
@@ -118,7 +118,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     ' This runs after either branch, so for 1088 and 1086 from FY 2025 the 10 lakh
                     ' text replaces the 7 lakh text. Layout and checkbox visibility stay as set
                     ' above. 1089 keeps the 7 lakh text.
-                    If gCurrentFinyear >= 2025 And (sSection = "1088" Or sSection = "1086") Then 'changes done on 3 feb 2025
+                    If gCurrentFinyear >= 2025 And (sSection = "1088" Or sSection = "1086" Or sSection = "394(1)-8.D(a)" Or sSection = "394(1)-7.D(a)") Then 'changes done on 3 feb 2025
                         lblMsg26Q194I194A.Text = "Note: Remittance under LRS is in excess of Rs. 10 lakh"
                     End If
                     ' Pending window messages are processed here, so other event handlers may run
