@@ -180,6 +180,20 @@ Public Class DTests
         Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("1000"))
         save()
         Assert.That(ClsDLDataManager.GetScalarValue("select SectionCode || ' ' || PaymentAmount || ' ' || TDSAmtUser from DeducteeTransactions2013 where Orgid = '" & org & "' and FormCode = '27EQ'"), [Is].EqualTo("1073 100000.0 1000.0"))
+        ' An overseas tour package (394(1)-8.D(a)) shows the LRS box and its note in the panel; ticked by a click, it is saved.
+        openNew("ASHA RAO")
+        pickSection("1088")
+        Dim lrs As CheckBox = c("chkLRSRemittance")
+        Assert.That({lrs.Visible, lrs.Parent Is panel3(), CType(c("lblMsg26Q194I194A"), Control).Visible}, [Is].EqualTo({True, True, True}))
+        Dialogs.Answer(Sub()
+                           c("TxtTotalValueofPurchase").Text = "200000"
+                           c("TxtPaymentAmt").Text = "200000"
+                           GetType(Control).GetMethod("OnClick", BF).Invoke(lrs, {EventArgs.Empty})
+                       End Sub)
+        Assert.That(lrs.Checked, [Is].True)
+        Dialogs.Answer(Sub() c("txtOtherRateTDSOth").Text = "20")
+        save()
+        Assert.That(ClsDLDataManager.GetScalarValue("select LRSRemittance || ' ' || TDSAmtUser from DeducteeTransactions2013 where Orgid = '" & org & "' and SectionCode = '1088'"), [Is].EqualTo("1 40000.0"))
     End Sub
 
     <Test>
