@@ -170,8 +170,10 @@ Public Class DTests
                 Assert.That(laidOut(code), [Is].Empty)
             Next
         Next
-        ' A scrap collection (394(1)-4) typed in the panel, at a rate of 1% typed by the user, is saved with the tax collected.
+        ' A scrap collection (394(1)-4) typed in the panel, at a rate of 1% typed by the user, is saved with the tax collected;
+        ' the LRS box shown for 394(1)-8.D(a) just before is gone.
         pickSection("1073")
+        Assert.That(CType(c("chkLRSRemittance"), Control).Visible, [Is].False)
         Dialogs.Answer(Sub()
                            c("TxtTotalValueofPurchase").Text = "100000"
                            c("TxtPaymentAmt").Text = "100000"

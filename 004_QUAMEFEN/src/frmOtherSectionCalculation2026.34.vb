@@ -10,8 +10,9 @@ Partial Public Class frmOtherSectionCalculation2026
     ''' </summary>
     Private Sub ShowHide26QSectionMsg194I194A(ByVal sSection As String)
         ' Hidden first so that any branch that never sets Visible, such as "393(1)-3(iii)", leaves
-        ' the note hidden.
+        ' the note and the LRS box hidden.
         lblMsg26Q194I194A.Visible = False
+        chkLRSRemittance.Visible = False
 
         ' 26Q layout applies only from financial year 2019 onward. Earlier years fall through to
         ' the default layout at the end.

@@ -8,12 +8,12 @@ Partial Public Class frmOtherSectionCalculation2026Revised
     Inherits Telerik.WinControls.UI.RadForm
 
     ''' <summary>
-    ''' The note label is hidden first, and each branch decides whether to show it. Controls a
-    ''' branch does not move keep the positions an earlier call gave them. chkLRSRemittance is
-    ''' hidden only in the LRS Else branch.
+    ''' The note label and chkLRSRemittance are hidden first, and each branch decides whether to
+    ''' show them. Controls a branch does not move keep the positions an earlier call gave them.
     ''' </summary>
     Private Sub ShowHide26QSectionMsg194I194A(ByVal sSection As String)
         lblMsg26Q194I194A.Visible = False
+        chkLRSRemittance.Visible = False
         If gCurrentFormCode = "26Q" And gCurrentFinyear >= 2019 Then
             Select Case sSection
                 Case "393(1)-5(ii).D(a)"
