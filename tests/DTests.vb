@@ -172,7 +172,9 @@ Public Class DTests
                 Assert.That(c("txtOtherRateTDSAct").Text, [Is].EqualTo(If(code = "1073", "1", "5")), code)
             Next
         Next
-        ' Above 50 lakh the surcharge box is ticked and the rate stays the Act's.
+        ' The LRS box shown for 394(1)-8.D(a) just before is gone for 394(1)-4; above 50 lakh the surcharge box is ticked and
+        ' the rate stays the Act's.
+        Assert.That(CType(c("chkLRSRemittance"), Control).Visible, [Is].False)
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "6000000")
         Assert.That({c("chkSurchargeCheck").Checked, c("txtOtherRateTDSAct").Text}, [Is].EqualTo(New Object() {True, "1"}))
         ' A scrap collection (394(1)-4) typed in the panel is saved with the tax collected at the Act's rate.
@@ -183,6 +185,20 @@ Public Class DTests
         Assert.That(c("TxtTDSPres").Text, [Is].EqualTo("1000"))
         save()
         Assert.That(ClsDLDataManager.GetScalarValue("select SectionCode || ' ' || PaymentAmount || ' ' || TDSAmtUser from DeducteeTransactions2013 where Orgid = '" & org & "' and FormCode = '27EQ'"), [Is].EqualTo("1073 100000.0 1000.0"))
+        ' An overseas tour package (394(1)-8.D(a)) shows the LRS box and its note in the panel; ticked by a click, it is saved.
+        openNew("ASHA RAO")
+        pickSection("1088")
+        Dim lrs As CheckBox = c("chkLRSRemittance")
+        Assert.That({lrs.Visible, lrs.Parent Is panel3(), CType(c("lblMsg26Q194I194A"), Control).Visible}, [Is].EqualTo({True, True, True}))
+        Dialogs.Answer(Sub()
+                           c("TxtTotalValueofPurchase").Text = "200000"
+                           c("TxtPaymentAmt").Text = "200000"
+                           GetType(Control).GetMethod("OnClick", BF).Invoke(lrs, {EventArgs.Empty})
+                       End Sub)
+        ' Ticked, the package above ten lakh rupees is collected at the Act's 20%.
+        Assert.That({lrs.Checked, c("txtOtherRateTDSAct").Text}, [Is].EqualTo(New Object() {True, "20"}))
+        save()
+        Assert.That(ClsDLDataManager.GetScalarValue("select LRSRemittance || ' ' || TDSAmtUser from DeducteeTransactions2013 where Orgid = '" & org & "' and SectionCode = '1088'"), [Is].EqualTo("1 40000.0"))
     End Sub
 
     <Test>
