@@ -172,6 +172,30 @@ Namespace Telerik.WinControls.UI
 
         Private _changing As Boolean, _shown As TabPage
 
+        ' A multi-line strip (Telerik's, as Windows' multi-line tab control) begins a new row with the tab that no longer fits
+        ' in its row. Mono's left that tab at the end of the full row, past the strip's edge, where it was cut off or not seen
+        ' at all (the main window's Import). Mono reads DisplayRectangle right after laying out the tabs: the rows are laid out
+        ' again there, each tab measured as Mono measures it (all in one row), the selected tab's row next to the page as before.
+        Public Overrides ReadOnly Property DisplayRectangle As Rectangle
+            Get
+                If Multiline AndAlso IsHandleCreated AndAlso TabCount > 0 Then
+                    Dim f = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, t = GetType(TabControl)
+                    Dim rowOf = GetType(TabPage).GetProperty("Row", f)
+                    t.GetMethod("CalcTabRows", f, Nothing, {GetType(Integer)}, Nothing).Invoke(Me, {Integer.MaxValue \ 2})
+                    Dim row = 1, start = 0
+                    For i = 0 To TabCount - 1
+                        Dim r = GetTabRect(i)
+                        If r.X > start AndAlso r.Right - start > Width Then row += 1 : start = r.X
+                        rowOf.SetValue(TabPages(i), row)
+                    Next
+                    t.GetField("row_count", f).SetValue(Me, row)
+                    If SelectedTab IsNot Nothing AndAlso rowOf.GetValue(SelectedTab) <> 1 Then t.GetMethod("DropRow", f).Invoke(Me, {rowOf.GetValue(SelectedTab)})
+                    t.GetMethod("SizeTabs", f, Nothing, Type.EmptyTypes, Nothing).Invoke(Me, Nothing)
+                End If
+                Return MyBase.DisplayRectangle
+            End Get
+        End Property
+
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             ShowOnlySelected()
             MyBase.OnSelectedIndexChanged(e)
