@@ -159,6 +159,26 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job67_TheImportTabIsInTheMainWindowsStripAndItsNodeOpensTheImportScreen()
+        Dim BF = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        QUAMEFEN.My.MySettings.Default.App_Single_User = True ' as the start sets it for a single-user licence
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim strip = CType(mdi.Controls.Find("RadPageView1", True)(0), TabControl)
+        Dim tab = strip.GetTabRect(strip.TabPages.IndexOfKey("PageImport"))
+        Assert.That(strip.ClientRectangle.Contains(tab), [Is].True, "the Import tab lies in the strip")
+        ' The tab is clicked where it is drawn (Mono's tab control selects on the press), then the node.
+        GetType(Control).GetMethod("OnMouseDown", BF).Invoke(strip, {New MouseEventArgs(MouseButtons.Left, 1, tab.X + tab.Width \ 2, tab.Y + tab.Height \ 2, 0)})
+        Assert.That(strip.SelectedTab.Name, [Is].EqualTo("PageImport"))
+        Dim tree = CType(strip.SelectedTab.Controls.Find("RadTreeView1", False)(0), TreeView)
+        Dim node = tree.Nodes("NodeImport")
+        Assert.That(node.Text, [Is].EqualTo("Import FVU / TDS file"))
+        Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, node.Bounds.X + 5, node.Bounds.Y + 5)}))
+        Assert.That(mdi.Controls.Find("FrmFVUImport", True).Single().Visible, [Is].True)
+        mdi.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job67_AReturnFileCreatesTheOrganisationWithItsData()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q.txt")
