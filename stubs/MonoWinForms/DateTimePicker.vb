@@ -6,7 +6,7 @@
 ' lays the line out as the .NET Framework's calendar draws it. And a new value (typed, picked or set by code) raises
 ' TextChanged after ValueChanged, as the .NET Framework's does; Mono's raises ValueChanged only. And a click on the
 ' calendar's month arrow moves one month and a picked day closes it (Mono handled the click's release too early), a date
-' of the calendar beyond MinDate/MaxDate is not set on the picker (Mono's Value setter threw), and a typed date separator
+' of the calendar or typed beyond MinDate/MaxDate is not set on the picker (Mono's Value setter threw), and a typed date separator
 ' or complete two-digit day or month moves on to the next part, as Windows' picker does. Everything else is Mono's own
 ' DateTimePicker.
 Namespace WinFormsStandIn
@@ -60,13 +60,20 @@ Namespace WinFormsStandIn
             Dim parts = CType(t.GetField("part_data", flags).GetValue(Me), Array)
             Dim selected = CInt(t.GetMethod("GetSelectedPartIndex", flags).Invoke(Me, Nothing))
             Dim part = If(selected < 0, "", CStr(parts.GetValue(selected).GetType().GetField("value", flags).GetValue(parts.GetValue(selected))))
-            MyBase.OnKeyPress(e)
-            If Not Char.IsLetterOrDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsWhiteSpace(e.KeyChar) Then
-                If wasEditing Then t.GetMethod("EndDateEdit", flags).Invoke(Me, New Object() {True})
-                If wasEditing Then t.GetMethod("SelectNextPart", flags).Invoke(Me, Nothing)
-            ElseIf Char.IsDigit(e.KeyChar) AndAlso editing() < 0 AndAlso {"d", "dd", "M", "MM"}.Contains(part) Then
-                t.GetMethod("SelectNextPart", flags).Invoke(Me, Nothing)
-            End If
+            ' Windows' picker takes no typed date beyond MinDate/MaxDate (it keeps its value); Mono's Value setter throws
+            ' from the ended part's edit: that edit is dropped.
+            Try
+                MyBase.OnKeyPress(e)
+                If Not Char.IsLetterOrDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsWhiteSpace(e.KeyChar) Then
+                    If wasEditing Then t.GetMethod("EndDateEdit", flags).Invoke(Me, New Object() {True})
+                    If wasEditing Then t.GetMethod("SelectNextPart", flags).Invoke(Me, Nothing)
+                ElseIf Char.IsDigit(e.KeyChar) AndAlso editing() < 0 AndAlso {"d", "dd", "M", "MM"}.Contains(part) Then
+                    t.GetMethod("SelectNextPart", flags).Invoke(Me, Nothing)
+                End If
+            Catch ex As Exception When TypeOf If(ex.InnerException, ex) Is ArgumentOutOfRangeException
+                t.GetField("editing_part_index", flags).SetValue(Me, -1)
+                Invalidate()
+            End Try
         End Sub
 
         Protected Overrides Sub OnValueChanged(eventargs As EventArgs)

@@ -722,6 +722,19 @@ Namespace Telerik.WinControls.UI
             End Try
         End Function
 
+        ' A click moves to the cell clicked: Mono's press first ends the edit of a new-row cell, which steps onto the next
+        ' line on its own (an empty row was added below the row typed, and kept); Telerik's click leaves the row being added
+        ' only when the cell clicked lies outside it.
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            Dim outer As Boolean = _moveTarget = -2
+            If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
+            Try
+                MyBase.OnMouseDown(e)
+            Finally
+                If outer Then _moveTarget = -2
+            End Try
+        End Sub
+
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             If MyBase.DataSource IsNot Nothing Then
                 If _moveTarget <> -2 AndAlso e.Row IsNot Nothing AndAlso e.Row.Index <> _moveTarget Then Return
