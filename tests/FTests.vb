@@ -614,6 +614,16 @@ Public Class FTests
         ' A date typed past the quarter (July) is not taken: the day typed stays, the month keeps June.
         Dialogs.Answer(Sub() TypeDate(picker, "15/07/2026"))
         Assert.That(CType(picker, DateTimePicker).Value.Date, [Is].EqualTo(New Date(2026, 6, 15)))
+        ' One digit past the quarter (7) typed in the month part, then a click on the amount box: the month is not taken.
+        Dim parts = CType(GetType(DateTimePicker).GetField("part_data", BF).GetValue(picker), Array)
+        Dim monthAt = CType(parts.GetValue(2).GetType().GetField("drawing_rectangle", BF).GetValue(parts.GetValue(2)), RectangleF)
+        Dim pending = Dialogs.Answer(Sub()
+                                         picker.Focus()
+                                         GetType(Control).GetMethod("OnMouseDown", BF).Invoke(picker, {New MouseEventArgs(MouseButtons.Left, 1, CInt(monthAt.X + 3), picker.Height \ 2, 0)})
+                                         GetType(Control).GetMethod("OnKeyPress", BF).Invoke(picker, {New KeyPressEventArgs("7"c)})
+                                         CType(c("TxtPaymentAmt"), Control).Focus()
+                                     End Sub)
+        Assert.That({CType(picker, DateTimePicker).Value.Date, pending.Count}, [Is].EqualTo({New Date(2026, 6, 15), 0}), String.Join(" | ", pending))
         Dialogs.Answer(Sub() TypeDate(picker, "20/06/2026"))
         Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
         Assert.That(rows(), [Is].EqualTo("A:2000:40 O:5000:500 U:8000:800"))

@@ -76,6 +76,19 @@ Namespace WinFormsStandIn
             End Try
         End Sub
 
+        ' Windows' picker takes no date beyond MinDate/MaxDate from a part left half typed when it loses focus (it keeps its
+        ' value); Mono's LostFocus handler ends the part's edit (PartData.Selected) and its Value setter throws: that edit is dropped.
+        Protected Overrides Sub OnLostFocus(e As EventArgs)
+            Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim t = GetType(Windows.Forms.DateTimePicker)
+            Try
+                t.GetMethod("EndDateEdit", flags).Invoke(Me, New Object() {True})
+            Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is ArgumentOutOfRangeException
+                t.GetField("editing_part_index", flags).SetValue(Me, -1)
+            End Try
+            MyBase.OnLostFocus(e)
+        End Sub
+
         Protected Overrides Sub OnValueChanged(eventargs As EventArgs)
             MyBase.OnValueChanged(eventargs)
             OnTextChanged(EventArgs.Empty)
