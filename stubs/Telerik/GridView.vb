@@ -777,10 +777,9 @@ Namespace Telerik.WinControls.UI
             _adding = Nothing
             RaiseEvent UserAddedRow(Me, New GridViewRowEventArgs(r))
             ' Telerik's row added is in its data source: the list's new item is ended once the event is handled (a row left by
-            ' a click in it, not by a move onto the new-row line, stayed outside the bound table); after Mono's move, when in one.
+            ' a click in it, not by a move onto the new-row line, stayed outside the bound table).
             Dim added = TryCast(CType(r, DataGridViewRow).DataBoundItem, DataRowView)
-            Dim endAdded As MethodInvoker = Sub() If added.IsNew Then added.EndEdit()
-            If added IsNot Nothing AndAlso added.IsNew Then If _moveTarget <> -2 Then BeginInvoke(endAdded) Else endAdded()
+            If added IsNot Nothing AndAlso added.IsNew Then BeginInvoke(New MethodInvoker(Sub() If added.IsNew Then added.EndEdit()))
             If _footer IsNot Nothing Then _footer.Invalidate()
             Return True
         End Function
