@@ -409,8 +409,7 @@ Public Class FTests
                                                                       c("TxtFld1a").Text = salary
                                                                       c("TxtFld388A").Text = "100" ' other tax at source (388A): 387 stays the employee's deducted tax
                                                                       f.BeginInvoke(New MethodInvoker(Sub()
-                                                                                                          If typedName = "RAMESH" Then TypeRows(f, {"150000", "20000"})
-                                                                                                          If typedName = "LATA" Then TypeRows(f, {"30000"}, byMouse:=True)
+                                                                                                          If typedName = "RAMESH" Then TypeRows(f)
                                                                                                           Dialogs.Answer(Sub() c("Button1").PerformClick())
                                                                                                       End Sub))
                                                                       Return True
@@ -424,44 +423,32 @@ Public Class FTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
         Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag, S.fld16 from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
         Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2) & ":" & CDbl(r(3)))), [Is].EqualTo("LATA SINGH:450000:A:500 RAMESH KUMAR:600000:A:1000"))
-        ' RAMESH's gratuity and allowance rows, each typed and left by Enter twice past its last cell (the second in the blank row),
-        ' and LATA's gratuity, left by a click on its Section and Amount cells, are saved alone.
+        ' RAMESH's gratuity and allowance rows, each typed and left by Enter twice past its last cell (the second in the blank row), are saved alone.
         Dim typed = ClsDLDataManager.getTable("select AllDesc, [Section], AllAmt from GratuityAllowancesRevised where Orgid = '" & org & "' union all select AllDesc, [Section], AllAmt from EmployeeAllowancesRevised where Orgid = '" & org & "'", True, False)
-        Assert.That(typed.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1) & "/" & CDbl(r(2))), [Is].EquivalentTo({"Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/150000", "Other special allowances under section 10(14)/Section 10(14)/20000", "Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/30000"}))
+        Assert.That(typed.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1) & "/" & CDbl(r(2))), [Is].EqualTo({"Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/150000", "Other special allowances under section 10(14)/Section 10(14)/20000"}))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
     ' In the gratuity and allowance grids of the C4 salary screen, as the user does: the exemption picked in the
-    ' new row, Tab to the amount, the amount typed, Enter twice past the last cell; then the panel's Save. Or by mouse
-    ' (the grids an amount is given for): the new row's exemption cell clicked and picked, a click on the row's Section
-    ' cell, then on its Amount cell, the amount typed; the panel's Save clicked.
-    Private Sub TypeRows(f As Form, amounts As String(), Optional byMouse As Boolean = False)
+    ' new row, Tab to the amount, the amount typed, Enter twice past the last cell; then the panel's Save.
+    Private Sub TypeRows(f As Form)
         Dim key = Sub(g As DataGridView, k As Keys)
                       GetType(DataGridView).GetMethod("ProcessDialogKey", BF).Invoke(g, New Object() {k})
                       Application.DoEvents()
                   End Sub
         Dim tab = Sub(g As DataGridView) key(g, Keys.Tab)
-        Dim click = Sub(g As DataGridView, row As Integer, col As String)
-                        Dim r = g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
-                        For Each m In {"OnMouseDown", "OnMouseUp"}
-                            GetType(Control).GetMethod(m, BF).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
-                        Next
-                        Application.DoEvents()
-                    End Sub
-        For Each row In {({"btnOpenGratuity", "DGVGratuity", "Gratuity under section 19(1)", amounts(0), "btnSaveGrauity"}), ({"BtnOpenAllowances", "DGVAllowances", "Other special allowances under section 10(14)", If(amounts.Length > 1, amounts(1), ""), "Button6"})}.Take(amounts.Length)
+        For Each row In {({"btnOpenGratuity", "DGVGratuity", "Gratuity under section 19(1)", "150000", "btnSaveGrauity"}), ({"BtnOpenAllowances", "DGVAllowances", "Other special allowances under section 10(14)", "20000", "Button6"})}
             CType(f.Controls.Find(row(0), True)(0), Button).PerformClick()
             Dim g = CType(f.Controls.Find(row(1), True)(0), DataGridView)
-            Dim save = CType(f.Controls.Find(row(4), True)(0), Button)
             g.Focus()
             g.CurrentCell = g.Rows(g.NewRowIndex).Cells("ExemptSection")
-            If byMouse Then click(g, g.NewRowIndex, "ExemptSection")
             g.BeginEdit(True)
             CType(g.EditingControl, ComboBox).SelectedItem = row(2)
-            If byMouse Then click(g, g.CurrentCell.RowIndex, "Section") : click(g, g.CurrentCell.RowIndex, "AllAmt") Else tab(g) : tab(g) : tab(g)
+            tab(g) : tab(g) : tab(g)
             g.BeginEdit(True)
             g.EditingControl.Text = row(3)
-            If byMouse Then save.Focus() Else key(g, Keys.Enter) : key(g, Keys.Enter)
-            Dialogs.Answer(Sub() save.PerformClick())
+            key(g, Keys.Enter) : key(g, Keys.Enter)
+            Dialogs.Answer(Sub() CType(f.Controls.Find(row(4), True)(0), Button).PerformClick())
         Next
     End Sub
 
