@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Deductors (jobs 9, 11, 12, 13 and 15), through the code the main window and the return workspace
+' Deductors (jobs 9, 11, 12, 13, 14 and 15), through the code the main window and the return workspace
 ' run: the organisation form, the group master screen, the deletion FrmRegular.RemoveOrg calls and
 ' the workspace's Home.
 <TestFixture>
@@ -91,7 +91,7 @@ Public Class ATests
     End Sub
 
     <Test>
-    Public Sub Job15_HomeClosesTheWorkspaceAndListsTheDeductorsAgain()
+    Public Sub Job14_15_ATabOfAnotherRowLeavesTheStripWholeAndHomeClosesTheWorkspace()
         Dim add = Sub(name As String, tan As String)
                       Dim id As String = Guid.NewGuid.ToString
                       ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & id & "', '" & name & "', 0)", False)
@@ -120,6 +120,27 @@ Public Class ATests
         pick.Dispose()
         Dim ws = Application.OpenForms.OfType(Of QUAMEFEN.FrmRegular)().Single()
         Assert.That(mdi.Visible, [Is].False)
+        ' Job 14: a tab of another row of the workspace strip is clicked where it is drawn; the strip on the screen is then as drawn whole.
+        Dim strip = CType(ws.Controls.Find("RadPageView1", True)(0), TabControl)
+        Dim tab = strip.GetTabRect(strip.TabPages.IndexOfKey("PageHelp"))
+        Assert.That(tab.Y, [Is].LessThan(strip.GetTabRect(strip.SelectedIndex).Y), "Help lies in another row")
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(strip, {New MouseEventArgs(MouseButtons.Left, 1, tab.X + tab.Width \ 2, tab.Y + tab.Height \ 2, 0)})
+        ' The strip as the screen shows it after the click, then after a full redraw.
+        Dim screen = Function()
+                         Application.DoEvents() : strip.Update()
+                         Dim b As New Bitmap(strip.Width, strip.DisplayRectangle.Top)
+                         Using g = Graphics.FromImage(b)
+                             g.CopyFromScreen(strip.PointToScreen(Point.Empty), Point.Empty, b.Size)
+                         End Using
+                         Return b
+                     End Function
+        Using shown = screen()
+            strip.Refresh()
+            Using whole = screen()
+                Dim stale = Enumerable.Range(0, shown.Width * shown.Height).Count(Function(i) shown.GetPixel(i Mod shown.Width, i \ shown.Width) <> whole.GetPixel(i Mod shown.Width, i \ shown.Width))
+                Assert.That(stale, [Is].EqualTo(0), "pixels of the strip left from before")
+            End Using
+        End Using
         add("HOME TEST TWO", "PNEH22222B")
         Dim tree = CType(ws.Controls.Find("RadTreeView4", True)(0), Telerik.WinControls.UI.RadTreeView)
         Dim home = tree.Find("Home (Switch Organisation)")

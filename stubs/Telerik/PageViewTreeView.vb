@@ -167,10 +167,12 @@ Namespace Telerik.WinControls.UI
         Protected Overrides Sub OnSelecting(e As TabControlCancelEventArgs)
             MyBase.OnSelecting(e)
             If e.Cancel OrElse e.TabPage Is Nothing OrElse e.TabPage Is _asked Then Return
-            If e.Action = TabControlAction.Selecting AndAlso Not Ask(e.TabPage) Then e.Cancel = True
+            ' Windows asks before the strip changes; Mono has the new tab drawn selected while the handler runs (a message box) and
+            ' draws nothing again on a cancel: the strip is drawn again with the tab kept.
+            If e.Action = TabControlAction.Selecting AndAlso Not Ask(e.TabPage) Then e.Cancel = True : Invalidate()
         End Sub
 
-        Private _changing As Boolean, _shown As TabPage
+        Private _changing As Boolean, _shown As TabPage, _laid As Rectangle()
 
         ' A multi-line strip (Telerik's, as Windows' multi-line tab control) begins a new row with the tab that no longer fits
         ' in its row. Mono's left that tab at the end of the full row, past the strip's edge, where it was cut off or not seen
@@ -191,6 +193,11 @@ Namespace Telerik.WinControls.UI
                     t.GetField("row_count", f).SetValue(Me, row)
                     If SelectedTab IsNot Nothing AndAlso rowOf.GetValue(SelectedTab) <> 1 Then t.GetMethod("DropRow", f).Invoke(Me, {rowOf.GetValue(SelectedTab)})
                     t.GetMethod("SizeTabs", f, Nothing, Type.EmptyTypes, Nothing).Invoke(Me, Nothing)
+                    ' Windows' tab control draws its whole strip again when its rows move (a tab of another row chosen). Mono, finding
+                    ' the row already dropped here, drew only the two tabs' old places: other tabs kept old pixels.
+                    Dim laid = Enumerable.Range(0, TabCount).Select(Function(i) GetTabRect(i)).ToArray()
+                    If _laid IsNot Nothing AndAlso Not laid.SequenceEqual(_laid) Then Invalidate()
+                    _laid = laid
                 End If
                 Return MyBase.DisplayRectangle
             End Get
