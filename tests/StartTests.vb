@@ -214,8 +214,19 @@ Public Class StartTests
     Public Sub Job8_ClosingAsksForABackupAndToCloseAndStaysOpenOnNo()
         QUAMEFEN.My.MySettings.Default.GsBackupRem = True
         Dim mdi = ShownMainWindow()
-        Dim told = Dialogs.Answer(Sub() mdi.Close(), DialogResult.No)
-        Assert.That(told.Count, [Is].EqualTo(2))
+        ' "i" and "I" typed into the first box name none of its buttons: it stays up, and "n" then answers No.
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), wmChar = [Enum].ToObject(xplat.Assembly.GetType("System.Windows.Forms.Msg"), &H102)
+        Dim post = xplat.GetMethod("PostMessage", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(IntPtr), wmChar.GetType(), GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim typed As Boolean
+        Dim told = Dialogs.Answer(Sub() mdi.Close(), DialogResult.No, work:=Function(box)
+                                                                                 If typed Then Return False
+                                                                                 typed = True
+                                                                                 For Each c In "iIn"
+                                                                                     post.Invoke(Nothing, {If(box.ActiveControl, box).Handle, wmChar, New IntPtr(AscW(c)), IntPtr.Zero})
+                                                                                 Next
+                                                                                 Return True
+                                                                             End Function)
+        Assert.That(told.Count, [Is].EqualTo(2), String.Join(" | ", told))
         Assert.That(mdi.Visible, [Is].True)
         QUAMEFEN.My.MySettings.Default.GsBackupRem = False
         mdi.Dispose()

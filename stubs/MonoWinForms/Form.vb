@@ -18,6 +18,11 @@ Namespace WinFormsStandIn
     Public Class Form
         Inherits System.Windows.Forms.Form
 
+        ' The letters Mono's message boxes fail on (MessageBox.vb), for every box from here on.
+        Shared Sub New()
+            MessageBoxLetters.Add()
+        End Sub
+
         Public Shadows Sub Close()
             Dim active As System.Windows.Forms.Form = ActiveForm
             If Modal OrElse Not IsHandleCreated OrElse (Enabled AndAlso (active Is Nothing OrElse active Is Me OrElse Not active.Modal)) Then

@@ -219,6 +219,11 @@ Namespace Telerik.WinControls
     Partial Public Class RadMessageBox
         Private Shared _instance As RadMessageBoxForm
 
+        ' The letters Mono's message boxes fail on (MonoWinForms' MessageBox.vb), from the program's first box on.
+        Shared Sub New()
+            WinFormsStandIn.MessageBoxLetters.Add()
+        End Sub
+
         Public Shared ReadOnly Property Instance As RadMessageBoxForm
             Get
                 If _instance Is Nothing OrElse _instance.IsDisposed Then _instance = New RadMessageBoxForm()
