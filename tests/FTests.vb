@@ -612,6 +612,31 @@ Public Class FTests
                                      End Sub)
         Assert.That({CType(picker, DateTimePicker).Value.Date, pending.Count}, [Is].EqualTo({New Date(2026, 6, 15), 0}), String.Join(" | ", pending))
         Dialogs.Answer(Sub() TypeDate(picker, "20/06/2026"))
+        ' N. Date of deduction shows the short date; the rate headers, painted white by the code, lie on the regular screen's band.
+        Assert.That({CType(c("DateTimePicker2"), DateTimePicker).Format.ToString(), CType(c("Lbl17"), Control).Parent.BackColor.ToArgb().ToString()}, [Is].EqualTo({"Short", Color.FromArgb(214, 188, 188).ToArgb().ToString()}))
+        ' Tab runs through the deductee's boxes to the section list the code keeps behind the shown box; ten wheel notches there
+        ' (to the focused control, as Mono sends them) with the pointer on the form's blank right side leave the section shown.
+        Dim focused = Function() As Control
+                          Dim f As Control = entry
+                          Do While TypeOf f Is ContainerControl AndAlso CType(f, ContainerControl).ActiveControl IsNot Nothing
+                              f = CType(f, ContainerControl).ActiveControl
+                          Loop
+                          Return f
+                      End Function
+        Dialogs.Answer(Sub()
+                           For i = 1 To 15
+                               If focused() Is c("cmbOtherSectionCode") Then Exit For
+                               GetType(Control).GetMethod("ProcessDialogKey", BF).Invoke(focused(), {Keys.Tab})
+                           Next
+                       End Sub)
+        Assert.That(focused(), [Is].SameAs(c("cmbOtherSectionCode")))
+        Cursor.Position = entry.PointToScreen(New Point(entry.ClientSize.Width - 40, entry.ClientSize.Height \ 2))
+        Dialogs.Answer(Sub()
+                           For i = 1 To 10
+                               GetType(Control).GetMethod("WndProc", BF).Invoke(focused(), {Message.Create(focused().Handle, &H20A, New IntPtr(-120 * 65536), IntPtr.Zero)})
+                           Next
+                       End Sub)
+        Assert.That(c("cmbOtherSectionCode26").Text, [Is].EqualTo("393(1)-6(i).D(b)"))
         Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
         Assert.That(rows(), [Is].EqualTo("A:2000:40 O:5000:500 U:8000:800"))
         Assert.That(ClsDLDataManager.GetScalarValue("select SectionCode from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Is].EqualTo("1024"))

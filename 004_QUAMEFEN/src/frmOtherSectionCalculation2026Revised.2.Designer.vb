@@ -1120,6 +1120,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.TextBox6.Size = New System.Drawing.Size(112, 20)
         Me.CmbRemarks.Location = New System.Drawing.Point(725, 41)
         Me.CmbRemarks.Size = New System.Drawing.Size(93, 20)
+        Me.DateTimePicker2.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.DateTimePicker2.Location = New System.Drawing.Point(725, 17)
         Me.DateTimePicker2.Size = New System.Drawing.Size(93, 20)
         Me.LblReason.Location = New System.Drawing.Point(477, 41)
@@ -1143,6 +1144,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.txtOtherRateTotalOth.Location = New System.Drawing.Point(366, 204)
         Me.txtOtherRateTotalOth.Size = New System.Drawing.Size(170, 20)
         ' the rates' header band below the non-filers box's two lines (the code puts the box at the group's top right)
+        Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(214, Byte), Integer), CType(CType(188, Byte), Integer), CType(CType(188, Byte), Integer))
         Me.Panel1.Location = New System.Drawing.Point(4, 43)
         Me.Panel1.Size = New System.Drawing.Size(834, 28)
         Me.TxtSHECPres.Location = New System.Drawing.Point(586, 169)

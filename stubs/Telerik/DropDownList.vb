@@ -408,6 +408,13 @@ Namespace Telerik.WinControls.UI
             Return Nothing
         End Function
 
+        ' Windows (10 on) gives the wheel to the window under the pointer: a closed list changes its item only with the pointer
+        ' over it, not focused under another box or elsewhere, where the wheel only scrolls the form (Mono's DefWndProc did).
+        Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
+            If Not DroppedDown AndAlso Parent IsNot Nothing AndAlso Parent.GetChildAtPoint(Parent.PointToClient(MousePosition), GetChildAtPointSkip.Invisible) IsNot Me Then Return
+            MyBase.OnMouseWheel(e)
+        End Sub
+
         Public Sub CloseDropDown()
             DroppedDown = False
         End Sub
