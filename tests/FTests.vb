@@ -426,7 +426,7 @@ Public Class FTests
         ' RAMESH's gratuity and allowance rows, each typed and left by Enter twice past its last cell (the second in the blank row), are saved alone.
         Dim typed = ClsDLDataManager.getTable("select AllDesc, [Section], AllAmt from GratuityAllowancesRevised where Orgid = '" & org & "' union all select AllDesc, [Section], AllAmt from EmployeeAllowancesRevised where Orgid = '" & org & "'", True, False)
         Assert.That(typed.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1) & "/" & CDbl(r(2))), [Is].EqualTo({"Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/150000", "Other special allowances under section 10(14)/Section 10(14)/20000"}))
-        ' LATA's salary stored with a superannuation row (LIC FUND): reopened with Edit, its panel shows the row and Update keeps it.
+        ' LATA's salary stored with a superannuation row (LIC FUND): reopened with Edit, it shows her salary, its panel the row, and Update keeps it.
         Dim lata As String = ClsDLDataManager.GetScalarValue("select S.Salaryid from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' and D.FirstName = 'LATA SINGH'")
         ClsDLDataManager.executequery("insert into EmployeeSuperAnnuationAdditionalRevised (Orgid, SalaryID, RowID, Finyear, NameSuperannuationFund, Datefrom, DateTo, AmtPrincipalSuper, AvgRateTaxProceedingThreeYrs, AmtDeductionSuper, GrossTotIncome) values ('" & org & "', '" & lata & "', '" & Guid.NewGuid.ToString & "', 2026, 'LIC FUND', '01-Apr-2010', '31-Mar-2026', 50000, 10, 5000, 500000)", False)
         Dim funds As New List(Of String)
@@ -436,6 +436,7 @@ Public Class FTests
                                  If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
                                  Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
                                  f.BeginInvoke(New MethodInvoker(Sub()
+                                                                     funds.Add(c("TxtFld1a").Text)
                                                                      c("btnSuperAnnuation").PerformClick()
                                                                      funds.AddRange(CType(c("DgvSuperannuation"), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("NameSuperannuationFund").Value)))
                                                                      c("btnSuperannuationSave").PerformClick()
@@ -443,7 +444,7 @@ Public Class FTests
                                                                  End Sub))
                                  Return True
                              End Function)
-        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'")}, [Is].EqualTo({"LIC FUND", "LIC FUND"}))
+        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'")}, [Is].EqualTo({"450000,LIC FUND", "LIC FUND"}))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
