@@ -435,13 +435,18 @@ Public Class FTests
                        work:=Function(f As Form)
                                  If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
                                  Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
-                                 f.BeginInvoke(New MethodInvoker(Sub()
-                                                                     funds.Add(c("TxtFld1a").Text)
-                                                                     c("btnSuperAnnuation").PerformClick()
-                                                                     funds.AddRange(CType(c("DgvSuperannuation"), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("NameSuperannuationFund").Value)))
-                                                                     c("btnSuperannuationSave").PerformClick()
-                                                                     Dialogs.Answer(Sub() c("Button1").PerformClick())
-                                                                 End Sub))
+                                 ' Clicked once the screen has loaded: its Load lets messages run midway (DoEvents in SetBackColorField).
+                                 Dim ready As New Timer With {.Interval = 100}
+                                 AddHandler ready.Tick, Sub()
+                                                            If CBool(f.GetType().GetField("LoadType", BF).GetValue(f)) Then Return
+                                                            ready.Dispose()
+                                                            funds.Add(c("TxtFld1a").Text)
+                                                            c("btnSuperAnnuation").PerformClick()
+                                                            funds.AddRange(CType(c("DgvSuperannuation"), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("NameSuperannuationFund").Value)))
+                                                            c("btnSuperannuationSave").PerformClick()
+                                                            Dialogs.Answer(Sub() c("Button1").PerformClick())
+                                                        End Sub
+                                 ready.Start()
                                  Return True
                              End Function)
         Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'")}, [Is].EqualTo({"450000,LIC FUND", "LIC FUND"}))
