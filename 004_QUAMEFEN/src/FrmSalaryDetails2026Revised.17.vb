@@ -269,7 +269,7 @@ Partial Public Class FrmSalaryDetails2026Revised
             PanelSuperAnnuation.Size = New System.Drawing.Size(820, 200)
             PanelSuperAnnuation.Left = 0
             DgvSuperannuation.AutoGenerateColumns = False
-            DgvSuperannuation.DataSource = ObjSalaryRevised.DSSalary.Tables("EmployeeSuperAnnuationAdditional")
+            DgvSuperannuation.DataSource = DTSuperAnn
             DgvSuperannuation.Columns("Orgid").IsVisible = False
             DgvSuperannuation.Columns("Salaryid").IsVisible = False
             DgvSuperannuation.Columns("Rowid").IsVisible = False
