@@ -418,7 +418,7 @@ Public Class FTests
         Dialogs.Answer(Sub() CType(Member(list, "btnNew"), Object).PerformClick(), work:=fill("LATA", "400000"))
         Assert.That(grid.Rows.Count, [Is].EqualTo(2))
         grid.CurrentRow = grid.Rows.First(Function(r) CStr(r.Cells("Name").Value) = "LATA SINGH")
-        Dialogs.Answer(Sub() list.GetType().GetMethod("DgvEmpSalary_CellDoubleClick", BF).Invoke(list, New Object() {grid, New Telerik.WinControls.UI.GridViewCellEventArgs(grid.CurrentRow, grid.Columns(0), Nothing)}), work:=fill("", "450000"))
+        Dialogs.Answer(Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BF).Invoke(grid, {New DataGridViewCellEventArgs(0, grid.CurrentRow.Index)}), work:=fill("", "450000"))
         Assert.That(shown, [Is].EqualTo({"|Save", "|Save", "LATA SINGH|Update"}))
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
         Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag, S.fld16 from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
@@ -431,7 +431,7 @@ Public Class FTests
         ClsDLDataManager.executequery("insert into EmployeeSuperAnnuationAdditionalRevised (Orgid, SalaryID, RowID, Finyear, NameSuperannuationFund, Datefrom, DateTo, AmtPrincipalSuper, AvgRateTaxProceedingThreeYrs, AmtDeductionSuper, GrossTotIncome) values ('" & org & "', '" & lata & "', '" & Guid.NewGuid.ToString & "', 2026, 'LIC FUND', '01-Apr-2010', '31-Mar-2026', 50000, 10, 5000, 500000)", False)
         Dim funds As New List(Of String)
         grid.CurrentRow = grid.Rows.First(Function(r) CStr(r.Cells("Name").Value) = "LATA SINGH")
-        Dialogs.Answer(Sub() list.GetType().GetMethod("DgvEmpSalary_CellDoubleClick", BF).Invoke(list, New Object() {grid, New Telerik.WinControls.UI.GridViewCellEventArgs(grid.CurrentRow, grid.Columns(0), Nothing)}),
+        Dialogs.Answer(Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BF).Invoke(grid, {New DataGridViewCellEventArgs(0, grid.CurrentRow.Index)}),
                        work:=Function(f As Form)
                                  If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
                                  Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
