@@ -59,6 +59,7 @@ Namespace Telerik.WinControls.UI
             BackgroundColor = SystemColors.Window
             AllowUserToResizeRows = False
             RowHeadersWidth = 24
+            AddHandler HorizontalScrollBar.Scroll, AddressOf HorizontalBarScroll
         End Sub
 
         '------------------------------------------------------------ rows, columns, current row
@@ -885,6 +886,20 @@ Namespace Telerik.WinControls.UI
         Protected Overrides Sub OnScroll(e As ScrollEventArgs)
             MyBase.OnScroll(e)
             If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' Telerik's grid scrolls its columns with its horizontal bar. Mono's grid (whole columns) takes the bar's value over
+        ' every column, hidden ones too (the program's key columns come first), so the bar moved and the columns stayed put.
+        Private Sub HorizontalBarScroll(sender As Object, e As ScrollEventArgs)
+            Dim left = 0
+            For Each c In MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible).OrderBy(Function(x) x.DisplayIndex)
+                If left >= e.NewValue Then
+                    GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.SetValue(Me, c.DisplayIndex)
+                    Invalidate(True)
+                    Return
+                End If
+                left += c.Width
+            Next
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
