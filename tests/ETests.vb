@@ -263,6 +263,15 @@ Public Class ETests
         Dim main = workspace.Controls.Find("PnlMain", True)(0), screen = main.RectangleToScreen(main.ClientRectangle)
         Dim boxes = {"TxtFld1a", "CmbYesNo", "TxtFld17"}.Select(Function(n) f.Controls.Find(n, True)(0)).Select(Function(c) c.RectangleToScreen(c.ClientRectangle)).ToList
         Dim inside = boxes.All(Function(r) screen.Left <= r.Left AndAlso r.Right <= screen.Right)
+        ' The allowance grid's Amount lies right of its view: a click on its scroll bar's track right of the thumb brings it in.
+        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
+        Application.DoEvents()
+        Dim allowances = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView), bar = allowances.Controls.OfType(Of HScrollBar)().First()
+        For Each press In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(press, BF).Invoke(bar, {New MouseEventArgs(MouseButtons.Left, 1, bar.Width - 20, bar.Height \ 2, 0)})
+        Next
+        Dim amount = allowances.GetColumnDisplayRectangle(allowances.Columns("AllAmt").Index, False)
+        Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick())
         f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
         Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
         ' Each row form of the Perquisite tab, opened by its button: its first row lies inside its row panel; two keys pressed while its rows are empty.
@@ -308,6 +317,7 @@ Public Class ETests
         CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
         watcher.Stop() : watcher.Dispose()
         Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That(amount.Width > 0 AndAlso amount.Right <= allowances.ClientSize.Width, [Is].True, amount.ToString & " in " & allowances.ClientSize.ToString)
         Assert.That(inside, [Is].True, screen.ToString & " " & String.Join(" ", boxes))
         Assert.That(failed, [Is].Empty)
         Assert.That(pressed, [Is].EqualTo(rows.Length))
