@@ -729,10 +729,12 @@ Namespace Telerik.WinControls.UI
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
+            _pressedView = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me)}
             Try
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
+                _pressedView = Nothing
             End Try
         End Sub
 
@@ -883,18 +885,25 @@ Namespace Telerik.WinControls.UI
             Next
         End Sub
 
+        ' Telerik's click goes to the cell under the pointer: Mono's press ends the edit first, and a new row so ended was
+        ' scrolled back to its first cell (the hidden columns counted) before the cell pressed was looked up.
+        Private _pressedView As Object()
+
         Protected Overrides Sub OnScroll(e As ScrollEventArgs)
+            If _pressedView IsNot Nothing AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(_pressedView(0)) : FirstColumn.SetValue(Me, _pressedView(1))
             MyBase.OnScroll(e)
             If _footer IsNot Nothing Then _footer.Invalidate()
         End Sub
 
         ' Telerik's grid scrolls its columns with its horizontal bar. Mono's grid (whole columns) takes the bar's value over
         ' every column, hidden ones too (the program's key columns come first), so the bar moved and the columns stayed put.
+        Private Shared ReadOnly FirstColumn As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
         Private Sub HorizontalBarScroll(sender As Object, e As ScrollEventArgs)
             Dim left = 0
             For Each c In MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible).OrderBy(Function(x) x.DisplayIndex)
                 If left >= e.NewValue Then
-                    GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.SetValue(Me, c.DisplayIndex)
+                    FirstColumn?.SetValue(Me, c.DisplayIndex)
                     Invalidate(True)
                     Return
                 End If
