@@ -726,15 +726,17 @@ Namespace Telerik.WinControls.UI
         ' A click moves to the cell clicked: Mono's press first ends the edit of a new-row cell, which steps onto the next
         ' line on its own (an empty row was added below the row typed, and kept); Telerik's click leaves the row being added
         ' only when the cell clicked lies outside it.
+        ' Telerik's click goes to the cell under the pointer: Mono's press ends the edit before it looks the cell up, and a new
+        ' row so ended was scrolled back to its first cell (the hidden columns counted): the columns seen are kept.
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
-            _pressedView = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me)}
             Try
+                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me)}
+                If IsCurrentCellInEditMode AndAlso EndEdit() AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1))
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
-                _pressedView = Nothing
             End Try
         End Sub
 
@@ -885,12 +887,7 @@ Namespace Telerik.WinControls.UI
             Next
         End Sub
 
-        ' Telerik's click goes to the cell under the pointer: Mono's press ends the edit first, and a new row so ended was
-        ' scrolled back to its first cell (the hidden columns counted) before the cell pressed was looked up.
-        Private _pressedView As Object()
-
         Protected Overrides Sub OnScroll(e As ScrollEventArgs)
-            If _pressedView IsNot Nothing AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(_pressedView(0)) : FirstColumn.SetValue(Me, _pressedView(1))
             MyBase.OnScroll(e)
             If _footer IsNot Nothing Then _footer.Invalidate()
         End Sub
