@@ -59,6 +59,7 @@ Namespace Telerik.WinControls.UI
             BackgroundColor = SystemColors.Window
             AllowUserToResizeRows = False
             RowHeadersWidth = 24
+            AddHandler HorizontalScrollBar.Scroll, AddressOf HorizontalBarScroll
         End Sub
 
         '------------------------------------------------------------ rows, columns, current row
@@ -725,10 +726,14 @@ Namespace Telerik.WinControls.UI
         ' A click moves to the cell clicked: Mono's press first ends the edit of a new-row cell, which steps onto the next
         ' line on its own (an empty row was added below the row typed, and kept); Telerik's click leaves the row being added
         ' only when the cell clicked lies outside it.
+        ' Telerik's click goes to the cell under the pointer: Mono's press ends the edit before it looks the cell up, and a new
+        ' row so ended was scrolled back to its first cell (the hidden columns counted): the columns seen are kept.
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
             Try
+                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me)}
+                If IsCurrentCellInEditMode AndAlso EndEdit() AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1))
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
@@ -885,6 +890,22 @@ Namespace Telerik.WinControls.UI
         Protected Overrides Sub OnScroll(e As ScrollEventArgs)
             MyBase.OnScroll(e)
             If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' Telerik's grid scrolls its columns with its horizontal bar. Mono's grid (whole columns) takes the bar's value over
+        ' every column, hidden ones too (the program's key columns come first), so the bar moved and the columns stayed put.
+        Private Shared ReadOnly FirstColumn As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+        Private Sub HorizontalBarScroll(sender As Object, e As ScrollEventArgs)
+            Dim left = 0
+            For Each c In MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible).OrderBy(Function(x) x.DisplayIndex)
+                If left >= e.NewValue Then
+                    FirstColumn?.SetValue(Me, c.DisplayIndex)
+                    Invalidate(True)
+                    Return
+                End If
+                left += c.Width
+            Next
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
