@@ -27,7 +27,7 @@ Partial Public Class FrmSalaryDetails2026Revised
         ' This local object shadows the ObjSalaryRevised declared outside this method, so delete
         ' and Lstvalue do not see what is loaded here; the form's object only takes the employee
         ' and organisation, whose tax deducted (387) it recomputes when 388A or the edit box changes.
-        ' The grids and the superannuation panel show the tables read here.
+        ' The grids and the HRA, housing-loan and superannuation panels show the tables read here.
         Dim ObjSalaryRevised As New ClsDLSalaryDetails(DeducteeID, gCurrentFinyear, True)
         GetDeducteeData(DeducteeID)
         ObjSalaryRevised.Orgid = My.Settings.gCurrentOrgID

@@ -287,11 +287,11 @@ Partial Public Class FrmSalaryDetails2026Revised
 
             'Load grid data
             DgvLandLord.AutoGenerateColumns = False
-            ' The grid binds directly to the DataSet table, so edits go straight into
-            ' ObjSalaryRevised.DSSalary. With AutoGenerateColumns off, each column named below
+            ' The grid binds directly to the table FillSalaryTextBox loaded, so edits go straight
+            ' into DtLand. With AutoGenerateColumns off, each column named below
             ' must already exist. A missing one raises an exception, which shows the generic load
             ' error.
-            DgvLandLord.DataSource = ObjSalaryRevised.DSSalary.Tables("EmployeeHRAWithLandLordPAN")
+            DgvLandLord.DataSource = DtLand
             DgvLandLord.Columns("Orgid").IsVisible = False
             DgvLandLord.Columns("Salaryid").IsVisible = False
             DgvLandLord.Columns("Rowid").IsVisible = False

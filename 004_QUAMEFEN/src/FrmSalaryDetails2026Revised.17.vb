@@ -55,9 +55,9 @@ Partial Public Class FrmSalaryDetails2026Revised
             ' With AutoGenerateColumns off, only the designer-defined columns appear, and each
             ' column name used below must exist or the catch fires.
             DgvLender.AutoGenerateColumns = False
-            ' The grid edits the shared DataTable in place, so changes are already in DSSalary
+            ' The grid edits the loaded DataTable in place, so changes are already in DtLender
             ' when the panel closes.
-            DgvLender.DataSource = ObjSalaryRevised.DSSalary.Tables("EmployeeHousePropertyLenderPAN")
+            DgvLender.DataSource = DtLender
             DgvLender.Columns("Orgid").IsVisible = False
             DgvLender.Columns("Salaryid").IsVisible = False
             DgvLender.Columns("Rowid").IsVisible = False

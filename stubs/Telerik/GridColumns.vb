@@ -57,8 +57,11 @@ Namespace Telerik.WinControls.UI
                 Dim g = TryCast(DataGridView, RadGridView)
                 If changed AndAlso g IsNot Nothing AndAlso g.DataSource IsNot Nothing Then
                     Dim source = g.DataSource
+                    ' Telerik removes none of the grid's columns for it, the ones it made from the source included.
+                    g.KeepingColumns = True
                     g.DataSource = Nothing
                     g.DataSource = source
+                    g.KeepingColumns = False
                 End If
             End Set
         End Property

@@ -42,6 +42,7 @@ Namespace Telerik.WinControls.UI
         Private _rebinding As Boolean
         Private _windowRebinding As Boolean
         Private _generatingColumns As Boolean
+        Friend KeepingColumns As Boolean
         Private _adding As DataGridViewRow
         Private _endingNewLine As Boolean
         Private _autoGenerate As Boolean = True
@@ -477,6 +478,7 @@ Namespace Telerik.WinControls.UI
         End Sub
 
         Private Sub GenerateColumns()
+            If KeepingColumns Then Return
             For Each c In _autoColumns
                 If MyBase.Columns.Contains(c) Then MyBase.Columns.Remove(c)
             Next
