@@ -429,6 +429,10 @@ Public Class FTests
         ' LATA's salary stored with a superannuation row (LIC FUND): reopened with Edit, it shows her salary, its panel the row, and Update keeps it.
         Dim lata As String = ClsDLDataManager.GetScalarValue("select S.Salaryid from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' and D.FirstName = 'LATA SINGH'")
         ClsDLDataManager.executequery("insert into EmployeeSuperAnnuationAdditionalRevised (Orgid, SalaryID, RowID, Finyear, NameSuperannuationFund, Datefrom, DateTo, AmtPrincipalSuper, AvgRateTaxProceedingThreeYrs, AmtDeductionSuper, GrossTotIncome) values ('" & org & "', '" & lata & "', '" & Guid.NewGuid.ToString & "', 2026, 'LIC FUND', '01-Apr-2010', '31-Mar-2026', 50000, 10, 5000, 500000)", False)
+        ' Her landlord and lender rows too: the HRA and housing-loan panels show them and Update keeps them.
+        For Each t In {"EmployeeHRAWithLandLordPANRevised (Orgid, SalaryID, RowID, Finyear, LandLordName, LandLordPAN", "EmployeeHousePropertyLenderPANRevised (Orgid, SalaryID, RowID, Finyear, LenderName, LenderPAN"}
+            ClsDLDataManager.executequery("insert into " & t & ") values ('" & org & "', '" & lata & "', '" & Guid.NewGuid.ToString & "', 2026, '" & If(t.Contains("LandLord"), "SHYAM LAL', 'ABCPL1234K')", "SBI HOME LOANS', 'AAACS1234B')"), False)
+        Next
         Dim funds As New List(Of String)
         grid.CurrentRow = grid.Rows.First(Function(r) CStr(r.Cells("Name").Value) = "LATA SINGH")
         Dialogs.Answer(Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BF).Invoke(grid, {New DataGridViewCellEventArgs(0, grid.CurrentRow.Index)}),
@@ -444,12 +448,17 @@ Public Class FTests
                                                             c("btnSuperAnnuation").PerformClick()
                                                             funds.AddRange(CType(c("DgvSuperannuation"), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("NameSuperannuationFund").Value)))
                                                             c("btnSuperannuationSave").PerformClick()
+                                                            For Each p In {({"btnHRADetails", "DgvLandLord", "LandLordName", "btnLandlordSave"}), ({"btnHousingLoan", "DgvLender", "LenderName", "btnLenderSave"})}
+                                                                c(p(0)).PerformClick()
+                                                                funds.AddRange(CType(c(p(1)), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(p(2)).Value)))
+                                                                c(p(3)).PerformClick()
+                                                            Next
                                                             Dialogs.Answer(Sub() c("Button1").PerformClick())
                                                         End Sub
                                  ready.Start()
                                  Return True
                              End Function)
-        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'")}, [Is].EqualTo({"450000,LIC FUND", "LIC FUND"}))
+        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'") & "," & ClsDLDataManager.GetScalarValue("select LandLordName from EmployeeHRAWithLandLordPANRevised where SalaryID = '" & lata & "'") & "," & ClsDLDataManager.GetScalarValue("select LenderName from EmployeeHousePropertyLenderPANRevised where SalaryID = '" & lata & "'")}, [Is].EqualTo({"450000,LIC FUND,SHYAM LAL,SBI HOME LOANS", "LIC FUND,SHYAM LAL,SBI HOME LOANS"}))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
