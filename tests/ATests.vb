@@ -47,6 +47,23 @@ Public Class ATests
         Next
         Dim orgType = CType(f.Controls.Find("cmbOrgType", True)(0), Telerik.WinControls.UI.RadDropDownList)
         orgType.SelectedIndex = orgType.Items.Count - 1
+        ' Wheel notches (to the focused control, as Mono sends them) over the focused, closed State list at the top of the
+        ' scrolling page: down then up, one state a notch, the page unscrolled; one more with the pointer on the page's
+        ' blank right side scrolls the page and leaves the state.
+        Dim state = CType(f.Controls.Find("cmbState", True)(0), Telerik.WinControls.UI.RadDropDownList)
+        Dim page = CType(f.Controls.Find("PageFiling", True)(0), ScrollableControl)
+        state.Focus()
+        Dim notch = Sub(delta As Integer) Dialogs.Answer(Sub() GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(state, {Message.Create(state.Handle, &H20A, New IntPtr(delta * 65536), IntPtr.Zero)}))
+        Cursor.Position = state.PointToScreen(New Point(state.Width \ 2, state.Height \ 2))
+        Dim seen As New List(Of Object) From {state.Focused, page.VerticalScroll.Visible, page.AutoScrollPosition.Y, state.SelectedIndex}
+        notch(-120)
+        seen.AddRange({state.SelectedIndex, page.AutoScrollPosition.Y})
+        notch(120)
+        seen.AddRange({state.SelectedIndex, page.AutoScrollPosition.Y})
+        Cursor.Position = page.PointToScreen(New Point(page.ClientSize.Width - 5, page.ClientSize.Height \ 2))
+        notch(-120)
+        seen.AddRange({state.SelectedIndex, page.AutoScrollPosition.Y < 0})
+        Assert.That(seen, [Is].EqualTo({True, True, 0, 0, 1, 0, 0, 0, 0, True}))
         CType(f.Controls.Find("dgvAuthorised", True)(0), Telerik.WinControls.UI.RadGridView).Rows.Add(Nothing, Nothing, "ANIL SHARMA", "ANIL SHARMA",
             "ABCPS1234A", "DIRECTOR", "12", "A WING", "MG ROAD", "CAMP", "PUNE", "MAHARASHTRA", "411001", "R SHARMA", "020", "24567890", "9876543210",
             "anil@narmada.in", "", "", "", "", "INDIA")

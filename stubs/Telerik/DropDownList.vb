@@ -409,9 +409,21 @@ Namespace Telerik.WinControls.UI
         End Function
 
         ' Windows (10 on) gives the wheel to the window under the pointer: a closed list changes its item only with the pointer
-        ' over it, not focused under another box or elsewhere, where the wheel only scrolls the form (Mono's DefWndProc did).
+        ' over it (one item a notch) and keeps the wheel, so the form under it does not scroll; focused under another box or
+        ' elsewhere the wheel only scrolls the form. Mono sends the wheel to the focused control, whose DefWndProc hands it up
+        ' to the form (which scrolls, taking the list from under the pointer) before OnMouseWheel: so the list settles as the
+        ' wheel comes whether it takes it, and then keeps it from the form.
+        Private _wheelTaken As Boolean
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg = &H20A Then _wheelTaken = DroppedDown OrElse Parent Is Nothing OrElse Parent.GetChildAtPoint(Parent.PointToClient(MousePosition), GetChildAtPointSkip.Invisible) Is Me
+            MyBase.WndProc(m)
+        End Sub
+        Protected Overrides Sub DefWndProc(ByRef m As Message)
+            If m.Msg = &H20A AndAlso _wheelTaken Then Return
+            MyBase.DefWndProc(m)
+        End Sub
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
-            If Not DroppedDown AndAlso Parent IsNot Nothing AndAlso Parent.GetChildAtPoint(Parent.PointToClient(MousePosition), GetChildAtPointSkip.Invisible) IsNot Me Then Return
+            If Not _wheelTaken Then Return
             MyBase.OnMouseWheel(e)
         End Sub
 
