@@ -120,6 +120,61 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job34_LandlordLenderAndSuperannuationRowsAreSavedWithTheSalaryByUpdate()
+        Dim emp As String = NewEmployee("MEERA PILLAI", "ABMPP3579M")
+        Dim org As String = CStr(Settings("gCurrentOrgID"))
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        ' Annexure II of the 24Q tree, then New on its list.
+        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
+        Dim list As Form = defaultForm("FrmEditSalary")
+        Dim listButton = Function(name As String) CType(list.GetType().GetField(name, BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton)
+        Dialogs.Answer(Sub() listButton("_ToolStripButton3").PerformClick())
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "1400000"
+        ' Each item ticked, its Add Details pressed, the row typed cell after cell, and the panel's Save pressed.
+        Dim said As New List(Of String)
+        For Each p In {({"chkHRACheck", "btnHRADetails", "DgvLandLord", "btnLandlordSave", "LandLordName", "GOPALA KRISHNA MURTHY", "LandLordPAN", "ANKPM6284C"}),
+                       ({"chkHousingLoanCheck", "btnHousingLoan", "DgvLender", "btnLenderSave", "LenderName", "VIZAG HOUSING FINANCE LTD", "LenderPAN", "AABCV2468R"}),
+                       ({"chkSuperAnnuationCheck", "btnSuperAnnuation", "DgvSuperannuation", "btnSuperannuationSave", "NameSuperannuationFund", "KERALA STAFF FUND", "AmtPrincipalSuper", "250000"})}
+            ' The box clicked (its click ticks it and shows Add Details).
+            GetType(Control).GetMethod("OnClick", BF).Invoke(f.Controls.Find(p(0), True)(0), {EventArgs.Empty})
+            said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find(p(1), True)(0), Button).PerformClick()))
+            Dim grid = CType(f.Controls.Find(p(2), True)(0), DataGridView)
+            For c As Integer = 4 To 6 Step 2
+                grid.CurrentCell = grid.Rows(0).Cells(p(c))
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = p(c + 1)
+            Next
+            grid.CurrentCell = grid.Rows(1).Cells(p(4))
+            said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find(p(3), True)(0), Button).PerformClick()))
+        Next
+        ' The salary saved with the Update button at its foot, then reopened with Edit and updated again.
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button1", True)(0), Button).PerformClick()))
+        ' Each typed row is stored once, with the salary's Orgid, Salaryid and FinYear and a Rowid of its own.
+        Dim stored = Function() String.Join(" ", {({"EmployeeHRAWithLandLordPAN", "LandLordName", "GOPALA KRISHNA MURTHY"}), ({"EmployeeHousePropertyLenderPAN", "LenderName", "VIZAG HOUSING FINANCE LTD"}), ({"EmployeeSuperAnnuationAdditional", "NameSuperannuationFund", "KERALA STAFF FUND"})}.Select(
+            Function(t) ClsDLDataManager.GetScalarValue("select count(*) from " & t(0) & " where " & t(1) & " = '" & t(2) & "'").ToString & "/" &
+                        ClsDLDataManager.GetScalarValue("select count(*) from " & t(0) & " r inner join EmployeeSalaryDetails s on s.Salaryid = r.Salaryid and s.Orgid = r.Orgid and s.FinYear = r.Finyear where s.EmpId = '" & emp & "' and r.Orgid = '" & org & "' and r.Rowid <> '' and r." & t(1) & " = '" & t(2) & "'").ToString))
+        Dim first As String = stored()
+        said.AddRange(Dialogs.Answer(Sub() listButton("_TlsEditChln").PerformClick()))
+        Dim g As Form = defaultForm("FrmSalaryDetails2026")
+        Dim ticked = {"chkHRACheck", "chkHousingLoanCheck", "chkSuperAnnuationCheck"}.Select(Function(n) CType(g.Controls.Find(n, True)(0), CheckBox).Checked).ToArray
+        Dim shown = {({"DgvLandLord", "LandLordName"}), ({"DgvLender", "LenderName"}), ({"DgvSuperannuation", "NameSuperannuationFund"})}.Select(
+            Function(p) String.Join(",", CType(g.Controls.Find(p(0), True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(p(1)).Value)))).ToArray
+        said.AddRange(Dialogs.Answer(Sub() CType(g.Controls.Find("Button1", True)(0), Button).PerformClick()))
+        Dim second As String = stored()
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That({first, second}, [Is].EqualTo({"1/1 1/1 1/1", "1/1 1/1 1/1"}), String.Join(" | ", said))
+        Assert.That(ticked, [Is].EqualTo({True, True, True}))
+        Assert.That(shown, [Is].EqualTo({"GOPALA KRISHNA MURTHY", "VIZAG HOUSING FINANCE LTD", "KERALA STAFF FUND"}))
+    End Sub
+
+    <Test>
     Public Sub EntertainmentAllowanceIsSplitAndSavedForItsSummary()
         Dim summaryId As String = Guid.NewGuid.ToString
         Dim details As New ClsClientAllowanceEntertainmentDetails2021(summaryId, 0, False, "admin", False)

@@ -67,6 +67,16 @@ Partial Public Class FrmSalaryDetails2026
                 ' A row with no section is saved under the "Others" section.
                 If Convert.ToString(DgvChapterVIAOthers.Rows(i).Cells("ColumnSectionOther").Value) = "" Then DgvChapterVIAOthers.Rows(i).Cells("ColumnSectionOther").Value = "Others"
             Next
+            ' Landlord, lender and superannuation rows get the salary's ids as the toolbar Save gives them;
+            ' Savesalary deletes and reloads these rows by salary id.
+            For Each Dgv In {DgvLandLord, DgvLender, DgvSuperannuation}
+                For i = 0 To Dgv.RowCount - 1
+                    If Convert.ToString(Dgv.Rows(i).Cells("Orgid").Value) = "" Then Dgv.Rows(i).Cells("Orgid").Value = Orgid
+                    If Convert.ToString(Dgv.Rows(i).Cells("Salaryid").Value) = "" Then Dgv.Rows(i).Cells("Salaryid").Value = SalaryObject.Salaryid
+                    If Convert.ToString(Dgv.Rows(i).Cells("Rowid").Value) = "" Then Dgv.Rows(i).Cells("Rowid").Value = Guid.NewGuid.ToString
+                    If Convert.ToString(Dgv.Rows(i).Cells("FinYear").Value) = "" Then Dgv.Rows(i).Cells("FinYear").Value = finy
+                Next
+            Next
             ' The checkbox is copied onto SalaryObject before saving, so the saved record holds
             ' its current state.
             SalaryObject.IsStandardDeduction = ChkStandarddeduction.Checked
