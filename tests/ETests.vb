@@ -192,6 +192,60 @@ Public Class ETests
     End Sub
 
 
+    ' A salary held with one allowance row, opened by Edit: on the allowance grid's new-row line a type is picked and its
+    ' Section cell clicked; the row's header clicked and Delete pressed (mouse and keys posted to the grid's window, as the
+    ' user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the row held stays.
+    <Test>
+    Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean()
+        Dim emp As String = NewEmployee("SUNIL RAO", "ABMPR8642S")
+        Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
+        ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
+        Dim list As Form = defaultForm("FrmEditSalary")
+        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
+        Dim g = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView)
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim send = Sub(m As Integer, w As Integer, l As Integer) post.Invoke(Nothing, {g.Handle, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)})
+        Dim said As New List(Of String)
+        Dim settle = Sub() said.AddRange(Dialogs.Answer(Sub()
+                                                             For i = 1 To 10
+                                                                 Threading.Thread.Sleep(20) : Application.DoEvents()
+                                                             Next
+                                                         End Sub))
+        Dim click = Sub(col As String, row As Integer)
+                        Dim r = g.GetCellDisplayRectangle(If(col Is Nothing, -1, g.Columns(col).Index), row, False)
+                        Dim at = (r.Y + r.Height \ 2) * 65536 + r.X + r.Width \ 2
+                        send(&H201, 1, at) : send(&H202, 0, at)
+                        settle()
+                    End Sub
+        ' The type cell of the new-row line clicked, its type taken from the list (as a click on the item does).
+        click("ExemptSection", g.NewRowIndex)
+        If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
+        CType(g.EditingControl, ComboBox).SelectedItem = "Death cum retirement gratuity under section 10(10)"
+        Dim added As Integer = g.CurrentCell.RowIndex
+        click("Section", added)
+        click(Nothing, added)
+        send(&H100, &H2E, 0) : send(&H101, &H2E, 0)
+        settle()
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
+        said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
+        Dim closed As Boolean = f.IsDisposed
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from EmployeeAllowances where Salaryid = '" & salaryId & "'")
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Other special allowances under section 10(14):20000"}), String.Join(" | ", said))
+        Assert.That({said.Count, If(closed, 1, 0)}, [Is].EqualTo({0, 1}), String.Join(" | ", said))
+    End Sub
+
     <Test>
     Public Sub Job35_GasElectricityRowIsTypedAndSavedIntoThePerquisites()
         Dim emp As String = NewEmployee("ARJUN MENON", "ABMPM2468N")

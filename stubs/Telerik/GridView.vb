@@ -742,7 +742,24 @@ Namespace Telerik.WinControls.UI
             End Try
         End Sub
 
+        ' Delete removes the selected rows; Mono moves the current cell off a removed row onto the next one, and when that is
+        ' the new-row line it begins a new row there (the list's AddNew), whose position change puts the current cell back
+        ' on the row being removed: left on a cell of a row the grid no longer has, the next move (unbinding) failed in
+        ' CellLeave. Telerik's deleting a row never begins the new row.
+        Private _deletingRows As Boolean
+
+        Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+            If e.KeyCode <> Keys.Delete Then Return MyBase.ProcessDataGridViewKey(e)
+            _deletingRows = True
+            Try
+                Return MyBase.ProcessDataGridViewKey(e)
+            Finally
+                _deletingRows = False
+            End Try
+        End Function
+
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            If _deletingRows Then Return
             If MyBase.DataSource IsNot Nothing Then
                 If _moveTarget <> -2 AndAlso e.Row IsNot Nothing AndAlso e.Row.Index <> _moveTarget Then Return
                 If MyBase.CurrentCell IsNot Nothing Then MyBase.CurrentCell = Nothing
