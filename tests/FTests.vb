@@ -435,7 +435,7 @@ Public Class FTests
         Next
         Dim funds As New List(Of String)
         grid.CurrentRow = grid.Rows.First(Function(r) CStr(r.Cells("Name").Value) = "LATA SINGH")
-        Dialogs.Answer(Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BF).Invoke(grid, {New DataGridViewCellEventArgs(0, grid.CurrentRow.Index)}),
+        Dim seen = Dialogs.Answer(Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BF).Invoke(grid, {New DataGridViewCellEventArgs(0, grid.CurrentRow.Index)}),
                        work:=Function(f As Form)
                                  If f.Name <> "FrmSalaryDetails2026Revised" Then Return False
                                  Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
@@ -448,18 +448,62 @@ Public Class FTests
                                                             c("btnSuperAnnuation").PerformClick()
                                                             funds.AddRange(CType(c("DgvSuperannuation"), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("NameSuperannuationFund").Value)))
                                                             c("btnSuperannuationSave").PerformClick()
-                                                            For Each p In {({"btnHRADetails", "DgvLandLord", "LandLordName", "btnLandlordSave"}), ({"btnHousingLoan", "DgvLender", "LenderName", "btnLenderSave"})}
-                                                                c(p(0)).PerformClick()
-                                                                funds.AddRange(CType(c(p(1)), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(p(2)).Value)))
-                                                                c(p(3)).PerformClick()
-                                                            Next
-                                                            Dialogs.Answer(Sub() c("Button1").PerformClick())
+                                                            ' A second landlord and lender typed in each panel's new-row line and ended with Enter: stored once, no blank row.
+                                                            Dim panels = {({"btnHRADetails", "DgvLandLord", "LandLordName", "btnLandlordSave", "MOHAN DAS", "ABCPM1234L"}), ({"btnHousingLoan", "DgvLender", "LenderName", "btnLenderSave", "HDFC LTD", "AAACH1234C"})}
+                                                            Dim panel As Action(Of Integer) = Nothing
+                                                            panel = Sub(i)
+                                                                        If i = panels.Length Then
+                                                                            Try
+                                                                                c("Button1").PerformClick()
+                                                                            Finally
+                                                                                If f.Visible Then f.Close() ' Update closes it; not after a failure either
+                                                                            End Try
+                                                                            Return
+                                                                        End If
+                                                                        Dim p = panels(i)
+                                                                        c(p(0)).PerformClick()
+                                                                        TypeNewRow(CType(c(p(1)), DataGridView), p(2), p(4) & vbTab & p(5) & vbCr,
+                                                                                   Sub()
+                                                                                       funds.AddRange(CType(c(p(1)), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(p(2)).Value)))
+                                                                                       c(p(3)).PerformClick()
+                                                                                       panel(i + 1)
+                                                                                   End Sub)
+                                                                    End Sub
+                                                            panel(0)
                                                         End Sub
                                  ready.Start()
                                  Return True
                              End Function)
-        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'") & "," & ClsDLDataManager.GetScalarValue("select LandLordName from EmployeeHRAWithLandLordPANRevised where SalaryID = '" & lata & "'") & "," & ClsDLDataManager.GetScalarValue("select LenderName from EmployeeHousePropertyLenderPANRevised where SalaryID = '" & lata & "'")}, [Is].EqualTo({"450000,LIC FUND,SHYAM LAL,SBI HOME LOANS", "LIC FUND,SHYAM LAL,SBI HOME LOANS"}))
+        Dim stored = Function(sql As String) String.Join(",", ClsDLDataManager.getTable(sql & " where SalaryID = '" & lata & "' order by 1", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1)))
+        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'"), stored("select LandLordName, LandLordPAN from EmployeeHRAWithLandLordPANRevised"), stored("select LenderName, LenderPAN from EmployeeHousePropertyLenderPANRevised")},
+                    [Is].EqualTo({"450000,LIC FUND,SHYAM LAL,MOHAN DAS,SBI HOME LOANS,HDFC LTD", "LIC FUND", "MOHAN DAS/ABCPM1234L,SHYAM LAL/ABCPL1234K", "HDFC LTD/AAACH1234C,SBI HOME LOANS/AAACS1234B"}))
+        ' The screen and one message (Update's): none from the panels' Save.
+        Assert.That(seen.Count, [Is].EqualTo(2), String.Join(" | ", seen.Skip(1)))
         Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    ' A row typed as the user does: a click on the new-row line's cell, then the keys (characters as WM_CHAR; Tab and Enter,
+    ' written vbTab and vbCr, as WM_KEYDOWN), each posted to the focused control once the one before is handled by the
+    ' form's message loop; then goes on when what those keys queued has run.
+    Private Sub TypeNewRow(g As DataGridView, column As String, keys As String, [then] As Action)
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post = Sub(hwnd As IntPtr, m As Integer, w As Integer, l As Integer) xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing).Invoke(Nothing, {hwnd, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)})
+        Dim cell = g.GetCellDisplayRectangle(g.Columns(column).Index, g.NewRowIndex, False)
+        Dim at = (cell.Top + cell.Height \ 2) << 16 Or (cell.Left + 5)
+        post(g.Handle, &H201, 1, at) : post(g.Handle, &H202, 0, at)
+        Dim nextKey As Action(Of Integer) = Nothing
+        nextKey = Sub(k)
+                      If k = keys.Length Then
+                          Dim settle As Action(Of Integer) = Nothing
+                          settle = Sub(n) If n = 0 Then [then]() Else g.BeginInvoke(Sub() settle(n - 1))
+                          settle(5)
+                          Return
+                      End If
+                      Dim focused = CType(xplat.GetMethod("GetFocus", BF).Invoke(Nothing, Nothing), IntPtr)
+                      If keys(k) = vbTab OrElse keys(k) = vbCr Then post(focused, &H100, AscW(keys(k)), 0) Else post(focused, &H102, AscW(keys(k)), 0)
+                      g.BeginInvoke(Sub() nextKey(k + 1))
+                  End Sub
+        g.BeginInvoke(Sub() nextKey(0))
     End Sub
 
     ' In the gratuity and allowance grids of the C4 salary screen, as the user does: the exemption picked in the

@@ -742,10 +742,22 @@ Namespace Telerik.WinControls.UI
             End Try
         End Sub
 
+        ' Telerik adds the row typed when Enter (or Tab) passes its last cell, into its data source, and then keeps only its
+        ' add-new line below (not one of its rows). The list's item of that row, whose end CommitAdding queued, is ended
+        ' here, before Mono adds the list's new item for the new-row line: ended by that AddNew, after Mono had taken its
+        ' new-row line away, the DataView's second word of it (see DropSurplusRows) made a row at the end that Mono took
+        ' for its new-row line, and the new item stood above it as a blank row of the grid.
+        Private _added As DataRowView
+
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             If MyBase.DataSource IsNot Nothing Then
                 If _moveTarget <> -2 AndAlso e.Row IsNot Nothing AndAlso e.Row.Index <> _moveTarget Then Return
                 If MyBase.CurrentCell IsNot Nothing Then MyBase.CurrentCell = Nothing
+                If _added IsNot Nothing AndAlso _added.IsNew Then
+                    _added.EndEdit()
+                    DropSurplusRows()
+                End If
+                _added = Nothing
             End If
             MyBase.OnUserAddedRow(e)
         End Sub
@@ -786,6 +798,7 @@ Namespace Telerik.WinControls.UI
             ' Telerik's row added is in its data source: the list's new item is ended once the event is handled (a row left by
             ' a click in it, not by a move onto the new-row line, stayed outside the bound table).
             Dim added = TryCast(CType(r, DataGridViewRow).DataBoundItem, DataRowView)
+            _added = added
             If added IsNot Nothing AndAlso added.IsNew Then BeginInvoke(New MethodInvoker(Sub() If added.IsNew Then added.EndEdit()))
             If _footer IsNot Nothing Then _footer.Invalidate()
             Return True
