@@ -432,8 +432,9 @@ Public Class HTests
         Dim seen = Dialogs.Answer(Sub() f.ShowDialog(), work:=Function(d As Form)
                                                                    If d IsNot f Then Return False
                                                                    CType(Find(f, "CmbRequest"), Object).Text = "Bulk Form 16 File"
-                                                                   ' the files asked for the statement filed earlier, 2025-26 Q4, a year of the list
+                                                                   ' the files asked for the 24Q statement filed earlier, 2025-26 Q4, a year of the list (the form chosen: the box shows the one saved last)
                                                                    CType(Find(f, "CmbFinYear"), Object).Text = "2025-26"
+                                                                   CType(Find(f, "CmbForm"), Object).Text = "24Q"
                                                                    CType(Find(f, "CmbQtr"), Object).Text = "Q4"
                                                                    Find(f, "txtUid").Text = "PNEA12345B"
                                                                    Find(f, "txtPwd").Text = "Tr@ces1"
