@@ -17,8 +17,15 @@ out="$(mktemp)"
 # form waiting on it closed. Each run gets its own process list (PID namespace with its own /proc) where unshare can
 # (under bash: xvfb-run as the namespace's first process never hears Xvfb is ready).
 pidns=(); unshare --pid --fork --mount-proc true 2>/dev/null && pidns=(unshare --pid --fork --mount-proc bash -c '"$@"; exit $?' bash)
-"${pidns[@]}" xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
-rc=${PIPESTATUS[0]}
+# Mono's Windows Forms or libgdiplus now and then aborts natively (double free in GdipDeleteRegion or GdipDeleteFont, from
+# Mono's own code), and its crash reporter can then hang for good: a run is ended after 30 minutes (a whole run takes a
+# few), and one that printed no count is run once more. MONO_DEBUG=no-gdb-backtrace: no debugger is attached to dump it.
+export MONO_DEBUG=no-gdb-backtrace
+for try in 1 2; do
+  timeout -k 30 1800 "${pidns[@]}" xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
+  rc=${PIPESTATUS[0]}
+  grep -q "Test Count:" "$out" && break
+done
 line="$(grep -m1 "Test Count:" "$out")"
 passed="$(sed -E 's/.*Passed: ([0-9]+).*/\1/' <<<"$line")"
 failed="$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line")"
