@@ -231,6 +231,52 @@ Public Class DTests
     End Sub
 
     <Test>
+    Public Sub Job30_TheListScrolledSidewaysIsDrawnAgainAfterRefreshAndDelete()
+        Dim org As String = NewOrganisation("Scrolled List Co")
+        Dim dedId As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '26Q', 1, 0, 5000, 5000, '00011', '0510002', '2026-06-06')", False)
+        For Each amount In {30000, 20000}
+            Dim tran As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1027', 2026, '26Q', 1, " & amount & ", 100, 100, 100, 100, '2026-05-10', '2026-05-10')", False)
+            ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        Next
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction("26Q")
+                       End Sub)
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dim grid As Telerik.WinControls.UI.RadGridView = list.Controls.Find("Dgv_Deductee", True)(0)
+        ' One click on the horizontal bar's track, right of its thumb, then Refresh; again, then Delete > Yes.
+        Dim bar As HScrollBar = grid.Controls.OfType(Of HScrollBar)().First()
+        Dim said As New List(Of String)
+        For Each button In {"_TlsRefresh", "_ToolStripMenuItem3"}
+            grid.Refresh()
+            For Each m In {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(m, BF).Invoke(bar, {New MouseEventArgs(MouseButtons.Left, 1, bar.Width - 30, bar.Height \ 2, 0)})
+            Next
+            Assert.That(bar.Value, [Is].GreaterThan(0), button)
+            ' Yes to "Do you wish to delete the selected Transaction", No to any later question.
+            Dim asked = 0
+            said.AddRange(Dialogs.Answer(Sub()
+                                             list.GetType().GetField(button, BF).GetValue(list).PerformClick()
+                                             grid.Refresh()
+                                         End Sub, work:=Function(f)
+                                                            asked += 1
+                                                            f.DialogResult = If(asked = 1 AndAlso button.EndsWith("3"), DialogResult.Yes, DialogResult.No)
+                                                            Return True
+                                                        End Function))
+        Next
+        ' The list is drawn with the rows left, and nothing but the delete question is asked.
+        Dim rows = {grid.RowCount, said.Count, CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"))}
+        Dialogs.Answer(Sub() regular.Dispose())
+        Assert.That(rows, [Is].EqualTo({rows(2), 1, rows(2)}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
         Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString

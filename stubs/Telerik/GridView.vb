@@ -61,6 +61,7 @@ Namespace Telerik.WinControls.UI
             AllowUserToResizeRows = False
             RowHeadersWidth = 24
             AddHandler HorizontalScrollBar.Scroll, AddressOf HorizontalBarScroll
+            AddHandler MyBase.Columns.CollectionChanged, AddressOf ColumnsChanged
         End Sub
 
         '------------------------------------------------------------ rows, columns, current row
@@ -938,6 +939,16 @@ Namespace Telerik.WinControls.UI
                 End If
                 left += c.Width
             Next
+        End Sub
+
+        ' Telerik's grid (and .NET's) keeps its sideways scroll within the columns it has: a grid whose columns are taken away
+        ' (a rebind: DataSource set to Nothing, Columns.Clear) and given new ones draws from its first column. Mono kept the first
+        ' shown column past the columns left, and its paint read a column that was gone (red X, the program's close question).
+        Private Sub ColumnsChanged(sender As Object, e As CollectionChangeEventArgs)
+            Dim first = CInt(If(FirstColumn?.GetValue(Me), 0))
+            If first = 0 OrElse first > 0 AndAlso first < MyBase.Columns.Count Then Return
+            FirstColumn.SetValue(Me, 0)
+            HorizontalScrollBar.Value = 0
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
