@@ -253,7 +253,7 @@ Public Class DTests
         ' One click on the horizontal bar's track, right of its thumb, then Refresh; again, then Delete > Yes.
         Dim bar As HScrollBar = grid.Controls.OfType(Of HScrollBar)().First()
         Dim said As New List(Of String)
-        For Each button In {"_TlsRefresh", "_ToolStripMenuItem3"}
+        For Each button In {"_TlsRefresh", "_TlsDeleteTrns"}
             grid.Refresh()
             For Each m In {"OnMouseDown", "OnMouseUp"}
                 GetType(Control).GetMethod(m, BF).Invoke(bar, {New MouseEventArgs(MouseButtons.Left, 1, bar.Width - 30, bar.Height \ 2, 0)})
@@ -266,14 +266,14 @@ Public Class DTests
                                              grid.Refresh()
                                          End Sub, work:=Function(f)
                                                             asked += 1
-                                                            f.DialogResult = If(asked = 1 AndAlso button.EndsWith("3"), DialogResult.Yes, DialogResult.No)
+                                                            f.DialogResult = If(asked = 1 AndAlso button = "_TlsDeleteTrns", DialogResult.Yes, DialogResult.No)
                                                             Return True
                                                         End Function))
         Next
-        ' The list is drawn with the rows left, and nothing but the delete question is asked.
+        ' The list is drawn with the row left, and nothing but the delete question is asked.
         Dim rows = {grid.RowCount, said.Count, CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"))}
         Dialogs.Answer(Sub() regular.Dispose())
-        Assert.That(rows, [Is].EqualTo({rows(2), 1, rows(2)}), String.Join(" | ", said))
+        Assert.That(rows, [Is].EqualTo({1, 1, 1}), String.Join(" | ", said))
     End Sub
 
     <Test>
