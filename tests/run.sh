@@ -19,12 +19,12 @@ out="$(mktemp)"
 pidns=(); unshare --pid --fork --mount-proc true 2>/dev/null && pidns=(unshare --pid --fork --mount-proc bash -c '"$@"; exit $?' bash)
 # Mono's Windows Forms or libgdiplus now and then aborts natively (double free in GdipDeleteRegion or GdipDeleteFont, from
 # Mono's own code), and its crash reporter can then hang for good: a run is ended after 30 minutes (a whole run takes a
-# few), and one that printed no count is run once more. MONO_DEBUG=no-gdb-backtrace: no debugger is attached to dump it.
+# few), and one that counted no test (a crash prints "Test Count: 0") is run once more. MONO_DEBUG=no-gdb-backtrace: no debugger is attached to dump it.
 export MONO_DEBUG=no-gdb-backtrace
 for try in 1 2; do
   timeout -k 30 1800 "${pidns[@]}" xvfb-run -a mono "$runner" bin/Debug/Tests.dll --noresult --labels=Off "$@" | tee "$out"
   rc=${PIPESTATUS[0]}
-  grep -q "Test Count:" "$out" && break
+  grep -q "Test Count: [1-9]" "$out" && break
 done
 line="$(grep -m1 "Test Count:" "$out")"
 passed="$(sed -E 's/.*Passed: ([0-9]+).*/\1/' <<<"$line")"
