@@ -55,7 +55,7 @@ Partial Class FrmDeducteeMaster
         Me.TextBox2 = New Telerik.WinControls.UI.RadTextBox()
         Me.TextBox1 = New Telerik.WinControls.UI.RadTextBox()
         Me.Label27 = New Telerik.WinControls.UI.RadLabel()
-        Me.DTP_Retirement = New System.Windows.Forms.DateTimePicker()
+        Me.DTP_Retirement = New WinFormsStandIn.DateTimePicker()
         Me.GroupBox1 = New Telerik.WinControls.UI.RadGroupBox()
         Me.RadioButton3 = New System.Windows.Forms.RadioButton()
         Me.RadioButton2 = New System.Windows.Forms.RadioButton()

@@ -69,7 +69,7 @@ Partial Class FrmDeducteeMaster15GH
         Me.txtFatherName = New Telerik.WinControls.UI.RadTextBox()
         Me.txtDesigOfEmp = New Telerik.WinControls.UI.RadTextBox()
         Me.cmbGenderOfDeductee = New Telerik.WinControls.UI.RadDropDownList()
-        Me.DTP_DOB = New System.Windows.Forms.DateTimePicker()
+        Me.DTP_DOB = New WinFormsStandIn.DateTimePicker()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.RadLabel10 = New Telerik.WinControls.UI.RadLabel()
         Me.RadLabel9 = New Telerik.WinControls.UI.RadLabel()

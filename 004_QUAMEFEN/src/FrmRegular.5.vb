@@ -122,7 +122,7 @@ Partial Public Class FrmRegular
         ' was clicked and before the re-entry check.
         Dim p As Process
         For Each p In Process.GetProcesses
-            If UCase(p.ProcessName) = UCase("chromedriver") Then p.Kill()
+            If UCase(WinFormsStandIn.ProcessName(p)) = UCase("chromedriver") Then p.Kill()
         Next
         ' The flag blocks a nested click while a handler is still running, for example one
         ' delivered through the message loop of a modal dialog. It is cleared after the Select

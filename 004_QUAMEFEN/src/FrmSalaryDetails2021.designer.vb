@@ -175,7 +175,7 @@ Partial Public Class FrmSalaryDetails2021
         Me.Button11 = New Telerik.WinControls.UI.RadButton()
         Me.LblName = New Telerik.WinControls.UI.RadLabel()
         Me.txtName = New Telerik.WinControls.UI.RadTextBox()
-        Me.DateTimePickerDOB = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePickerDOB = New WinFormsStandIn.DateTimePicker()
         Me.Label40 = New Telerik.WinControls.UI.RadLabel()
         Me.Label48 = New Telerik.WinControls.UI.RadLabel()
         Me.CmbGender = New Telerik.WinControls.UI.RadDropDownList()

@@ -88,7 +88,7 @@ Partial Class FrmSalaryDetailsRevised
         Me.Label46 = New Telerik.WinControls.UI.RadLabel()
         Me.Label47 = New Telerik.WinControls.UI.RadLabel()
         Me.Button11 = New Telerik.WinControls.UI.RadButton()
-        Me.DateTimePickerDOB = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePickerDOB = New WinFormsStandIn.DateTimePicker()
         Me.Label40 = New Telerik.WinControls.UI.RadLabel()
         Me.Label48 = New Telerik.WinControls.UI.RadLabel()
         Me.CmbGender = New Telerik.WinControls.UI.RadDropDownList()

@@ -110,7 +110,7 @@ Partial Class frmOtherSectionCalculation
         Me.RadScrollablePanel1.Name = "RadScrollablePanel1"
         Me.grpOtherSectionCalc = New Telerik.WinControls.UI.RadGroupBox()
         Me.Chkbookentry2 = New Telerik.WinControls.UI.RadCheckBox()
-        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker1 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl3 = New Telerik.WinControls.UI.RadLabel()
         Me.Lbl25 = New Telerik.WinControls.UI.RadLabel()
         Me.TxtTotalValueofPurchase = New Telerik.WinControls.UI.RadTextBox()
@@ -124,7 +124,7 @@ Partial Class frmOtherSectionCalculation
         Me.TextBox7 = New Telerik.WinControls.UI.RadTextBox()
         Me.LblDesc = New Telerik.WinControls.UI.RadLabel()
         Me.txtOtherDescPayment = New Telerik.WinControls.UI.RadTextBox()
-        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker2 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl24 = New Telerik.WinControls.UI.RadLabel()
         Me.LblReason = New Telerik.WinControls.UI.RadLabel()
         Me.CmbRemarks = New Telerik.WinControls.UI.RadDropDownList()

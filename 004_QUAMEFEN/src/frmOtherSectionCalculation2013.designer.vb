@@ -271,7 +271,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.RadioButton42 = New System.Windows.Forms.RadioButton()
         Me.RadioButton42.Name = "RadioButton42"
         Me.Chkbookentry2 = New Telerik.WinControls.UI.RadCheckBox()
-        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker1 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl3 = New Telerik.WinControls.UI.RadLabel()
         Me.Lbl25 = New Telerik.WinControls.UI.RadLabel()
         Me.TxtTotalValueofPurchase = New Telerik.WinControls.UI.RadTextBox()
@@ -281,7 +281,7 @@ Partial Class frmOtherSectionCalculation2013
         Me.TxtPaymentAmt = New Telerik.WinControls.UI.RadTextBox()
         Me.LblDesc = New Telerik.WinControls.UI.RadLabel()
         Me.txtOtherDescPayment = New Telerik.WinControls.UI.RadTextBox()
-        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker2 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl24 = New Telerik.WinControls.UI.RadLabel()
         Me.LblReason = New Telerik.WinControls.UI.RadLabel()
         Me.CmbRemarks = New Telerik.WinControls.UI.RadDropDownList()

@@ -303,7 +303,7 @@ Partial Class frmOtherSectionCalculation2026
         Me.TxtPaymentAmt = New Telerik.WinControls.UI.RadTextBox()
         Me.LblDesc = New Telerik.WinControls.UI.RadLabel()
         Me.txtOtherDescPayment = New Telerik.WinControls.UI.RadTextBox()
-        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker2 = New WinFormsStandIn.DateTimePicker()
         Me.Lbl24 = New Telerik.WinControls.UI.RadLabel()
         Me.LblReason = New Telerik.WinControls.UI.RadLabel()
         Me.CmbRemarks = New Telerik.WinControls.UI.RadDropDownList()

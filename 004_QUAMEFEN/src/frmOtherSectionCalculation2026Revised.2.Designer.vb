@@ -200,7 +200,7 @@ Partial Class frmOtherSectionCalculation2026Revised
         Me.TextBox5 = New Telerik.WinControls.UI.RadTextBox()
         Me.TextBox6 = New Telerik.WinControls.UI.RadTextBox()
         Me.CmbRemarks = New Telerik.WinControls.UI.RadDropDownList()
-        Me.DateTimePicker2 = New DateTimePicker()
+        Me.DateTimePicker2 = New WinFormsStandIn.DateTimePicker()
         Me.LblReason = New Telerik.WinControls.UI.RadLabel()
         Me.Lbl24 = New Telerik.WinControls.UI.RadLabel()
         Me.lblstarnature = New Telerik.WinControls.UI.RadLabel()
