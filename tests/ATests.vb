@@ -158,6 +158,21 @@ Public Class ATests
                 Assert.That(stale, [Is].EqualTo(0), "pixels of the strip left from before")
             End Using
         End Using
+        ' Jobs 14/15: the 26Q tree's Challan Details and Annexure nodes, clicked while short processes start and end, open their pages
+        ' with no message (each click reads the name of every process listed, some ended by then).
+        Dim tree6 = CType(ws.Controls.Find("RadTreeView6", True)(0), TreeView), opened As New List(Of String)
+        Dim sleeps = Process.Start("sh", "-c ""while :; do sleep 0.01; done""")
+        Try
+            For i = 1 To 5
+                For Each node In {tree6.Nodes.Find("ChlDet26Q", True)(0), tree6.Nodes.Find("NodeAnnI", True)(0)}
+                    Assert.That(Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree6, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, node.Bounds.X + 5, node.Bounds.Y + 5)})), [Is].Empty, node.Name)
+                    opened.Add(CType(ws.Controls.Find("PnlMain", True)(0), Control).Controls.OfType(Of Form)().Last(Function(f) f.Visible).GetType().Name)
+                Next
+            Next
+        Finally
+            sleeps.Kill()
+        End Try
+        Assert.That(opened.Distinct(), [Is].EqualTo({"FrmChallanParameter", "FrmTransactionParameter"}))
         add("HOME TEST TWO", "PNEH22222B")
         Dim tree = CType(ws.Controls.Find("RadTreeView4", True)(0), Telerik.WinControls.UI.RadTreeView)
         Dim home = tree.Find("Home (Switch Organisation)")

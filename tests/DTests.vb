@@ -128,12 +128,14 @@ Public Class DTests
         ' Paid on the 15th, typed in the date box (each separator moves on to the next part); the challan's number shows whole within its group.
         Dialogs.Answer(Sub() TypeDate(c("DateTimePicker1"), "15/05/2026"))
         Assert.That(c("DateTimePicker1").Value, [Is].EqualTo(New Date(2026, 5, 15)))
+        ' N. Date of deduction typed without separators: each complete day and month moves on to the next part.
+        Dialogs.Answer(Sub() TypeDate(c("DateTimePicker2"), "18052026"))
         Dim chNo As Control = c("txtChallan")
         Assert.That(chNo.Parent.ClientRectangle.Contains(chNo.Bounds), [Is].True)
         save()
         Assert.That(saved(), [Is].EqualTo("1"))
         Dim row As DataRow = ClsDLDataManager.getTable("select * from DeducteeTransactions2013 where Orgid = '" & org & "'", True, False).Rows(0)
-        Assert.That({row("DeducteeId"), row("SectionCode"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid"), row("DateAmountPaid")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR1234A'"), "1026", 20000.0, 400.0, challan, New Date(2026, 5, 15)}))
+        Assert.That({row("DeducteeId"), row("SectionCode"), row("PaymentAmount"), row("TDSAmtUser"), row("Challanid"), row("DateAmountPaid"), row("DateTaxDeducted")}, [Is].EqualTo(New Object() {ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR1234A'"), "1026", 20000.0, 400.0, challan, New Date(2026, 5, 15), New Date(2026, 5, 18)}))
         Assert.That(ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where TransactionID = '" & row("Transactionid").ToString & "'"), [Is].EqualTo("1"))
         ' A deductee with no PAN is deducted at 20% (section 206AA) under the same section.
         openNew("VIKRAM SINGH")
