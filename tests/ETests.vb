@@ -301,6 +301,57 @@ Public Class ETests
         Assert.That({said.Count, If(closed, 1, 0)}, [Is].EqualTo({0, 1}), String.Join(" | ", said))
     End Sub
 
+    ' A salary held with a 10(14) allowance row, opened by Edit: a click on the row's type arrow (posted to the grid's
+    ' window) opens the list on the row's type; the arrow clicked again (posted to the open list, which holds the mouse)
+    ' closes it with no pick; another row clicked, the panel's Save and the salary's Save: the row keeps its type,
+    ' Section and Description.
+    <Test>
+    Public Sub Job35_AllowanceTypeListClosedWithoutAPickKeepsTheRowsType()
+        Dim emp As String = NewEmployee("MEERA JOSHI", "ABMPJ1357M")
+        Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID")), kind As String = "Other special allowances under section 10(14)"
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
+        ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, '" & kind & "', 'Section 10(14)', '" & kind & "', 20000)", False)
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
+        Dim list As Form = defaultForm("FrmEditSalary")
+        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
+        Dim g = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView)
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim said As New List(Of String)
+        Dim click = Sub(target As Control, x As Integer, y As Integer)
+                        Dim at = New IntPtr(y * 65536 + x)
+                        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), at}) : post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, at})
+                        said.AddRange(Dialogs.Answer(Sub()
+                                                         For i = 1 To 10
+                                                             Threading.Thread.Sleep(20) : Application.DoEvents()
+                                                         Next
+                                                     End Sub))
+                    End Sub
+        Dim cell = Function(col As String, row As Integer) g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
+        ' The arrow clicked (once more if the first click only made the cell current), then the arrow of the box shown.
+        click(g, cell("ExemptSection", 0).Right - 8, cell("ExemptSection", 0).Y + 10)
+        If Not (TypeOf g.EditingControl Is ComboBox AndAlso CType(g.EditingControl, ComboBox).DroppedDown) Then click(g, cell("ExemptSection", 0).Right - 8, cell("ExemptSection", 0).Y + 10)
+        Dim box = CType(g.EditingControl, ComboBox), shown As String = box.Text
+        Dim shownList = CType(GetType(ComboBox).GetField("listbox_ctrl", BF).GetValue(box), Control), arrow = shownList.PointToClient(box.PointToScreen(New Point(box.Width - 8, box.Height \ 2)))
+        click(shownList, arrow.X, arrow.Y)
+        Dim closed As Boolean = Not box.DroppedDown
+        click(g, cell("Section", g.NewRowIndex).X + 10, cell("Section", g.NewRowIndex).Y + 10)
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
+        said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Section, AllDesc from EmployeeAllowances where Salaryid = '" & salaryId & "'")
+        Assert.That(closed, [Is].True)
+        Assert.That({shown}.Concat(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", r.ItemArray))), [Is].EqualTo({kind, kind & "/Section 10(14)/" & kind}), String.Join(" | ", said))
+    End Sub
+
     <Test>
     Public Sub Job35_GasElectricityRowIsTypedAndSavedIntoThePerquisites()
         Dim emp As String = NewEmployee("ARJUN MENON", "ABMPM2468N")

@@ -577,9 +577,13 @@ Namespace Telerik.WinControls.UI
             If tb IsNot Nothing AndAlso col IsNot Nothing Then tb.MaxLength = If(col.MaxLength > 0, col.MaxLength, 32767)
             ' Telerik's drop-down editor opens on the cell's value (none picked on an empty cell), so a list closed
             ' without a pick leaves the cell as it was; Mono binds the box to the column's list and leaves on it the
-            ' list's current item (the first, or the one picked last), which it then writes into the cell.
+            ' list's current item (the first, or the one picked last), which it then writes into the cell. Set to none,
+            ' Mono's bound box moves the list to its first item and shows it: none is set once more.
             Dim cb = TryCast(e.Control, ComboBox)
-            If cb IsNot Nothing AndAlso MyBase.CurrentCell IsNot Nothing Then cb.SelectedIndex = cb.FindStringExact(Convert.ToString(MyBase.CurrentCell.FormattedValue))
+            If cb IsNot Nothing AndAlso MyBase.CurrentCell IsNot Nothing Then
+                Dim i = cb.FindStringExact(Convert.ToString(MyBase.CurrentCell.FormattedValue))
+                cb.SelectedIndex = i : cb.SelectedIndex = i
+            End If
             If ed IsNot Nothing Then RaiseEvent CellEditorInitialized(Me, New GridViewCellEventArgs(CurrentRow, col, ed))
         End Sub
 
