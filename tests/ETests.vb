@@ -248,10 +248,12 @@ Public Class ETests
 
 
     ' A salary held with one allowance row, opened by Edit: on the allowance grid's new-row line a type is picked and its
-    ' Section cell clicked; the row's header clicked and Delete pressed (mouse and keys posted to the grid's window, as the
-    ' user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the row held stays.
-    <Test>
-    Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean()
+    ' Section cell clicked, and the row left there or ended by Enter or by Tab past its last cell; the row's header clicked
+    ' and Delete pressed, then another type picked on the new-row line and the held row clicked (mouse and keys posted to
+    ' the grid's window, as the user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the row held and the
+    ' one picked after the Delete are stored.
+    <TestCase(0, 0), TestCase(&HD, 1), TestCase(&H9, 3)>
+    Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer)
         Dim emp As String = NewEmployee("SUNIL RAO", "ABMPR8642S")
         Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
@@ -289,15 +291,23 @@ Public Class ETests
         CType(g.EditingControl, ComboBox).SelectedItem = "Death cum retirement gratuity under section 10(10)"
         Dim added As Integer = g.CurrentCell.RowIndex
         click("Section", added)
+        For i = 1 To times
+            send(&H100, key, 0) : send(&H101, key, 0)
+        Next
         click(Nothing, added)
         send(&H100, &H2E, 0) : send(&H101, &H2E, 0)
         settle()
+        click("ExemptSection", g.NewRowIndex)
+        If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
+        CType(g.EditingControl, ComboBox).SelectedItem = "Amount of any other exemption under section 10"
+        click("Section", g.CurrentCell.RowIndex)
+        click("Section", 0)
         said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
         said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
         Dim closed As Boolean = f.IsDisposed
         Dialogs.Answer(Sub() workspace.Dispose())
-        Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from EmployeeAllowances where Salaryid = '" & salaryId & "'")
-        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Other special allowances under section 10(14):20000"}), String.Join(" | ", said))
+        Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from EmployeeAllowances where Salaryid = '" & salaryId & "' order by AllAmt")
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Amount of any other exemption under section 10:0", "Other special allowances under section 10(14):20000"}), String.Join(" | ", said))
         Assert.That({said.Count, If(closed, 1, 0)}, [Is].EqualTo({0, 1}), String.Join(" | ", said))
     End Sub
 

@@ -746,13 +746,29 @@ Namespace Telerik.WinControls.UI
         ' the new-row line it begins a new row there (the list's AddNew), whose position change puts the current cell back
         ' on the row being removed: left on a cell of a row the grid no longer has, the next move (unbinding) failed in
         ' CellLeave. Telerik's deleting a row never begins the new row.
+        ' Nor does its add-new line hold a row of the source before a value is typed in it: the list's new item Mono began for
+        ' that line, current and empty after a row ended by Enter or Tab past its last cell, is taken back before the rows are
+        ' removed. Left, the removal's position change moved Mono off the line, which cancelled that item amid the removal: the
+        ' grid dropped the row deleted for it and kept a blank row with no item, and the next click failed in CellLeave.
+        ' Telerik's current row after a delete is a row of the grid (the next one, else the one before), not its add-new line:
+        ' left current there with no new row begun, a value picked in that very cell was not taken into a new row.
         Private _deletingRows As Boolean
 
         Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
             If e.KeyCode <> Keys.Delete Then Return MyBase.ProcessDataGridViewKey(e)
             _deletingRows = True
             Try
-                Return MyBase.ProcessDataGridViewKey(e)
+                Dim selected = MyBase.SelectedRows.Cast(Of DataGridViewRow)().Where(Function(x) Not x.IsNewRow).ToList()
+                Dim c = MyBase.CurrentCell
+                Dim item = If(c Is Nothing OrElse c.RowIndex <> NewRowIndex OrElse AddingRowIndex >= 0 OrElse selected.Count = 0, Nothing, TryCast(MyBase.Rows(c.RowIndex).DataBoundItem, DataRowView))
+                If item IsNot Nothing AndAlso item.IsNew Then
+                    CancelEdit()
+                    For Each r In selected.Where(Function(x) x.Index >= 0) : r.Selected = True : Next
+                End If
+                Dim done = MyBase.ProcessDataGridViewKey(e)
+                c = MyBase.CurrentCell
+                If selected.Count > 0 AndAlso MyBase.DataSource IsNot Nothing AndAlso c IsNot Nothing AndAlso c.RowIndex = NewRowIndex AndAlso c.OwningRow.DataBoundItem Is Nothing Then MyBase.CurrentCell = If(c.RowIndex > 0, MyBase.Rows(c.RowIndex - 1).Cells(c.ColumnIndex), Nothing)
+                Return done
             Finally
                 _deletingRows = False
             End Try
