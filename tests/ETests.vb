@@ -314,9 +314,9 @@ Public Class ETests
     ' A salary held with a 10(14) allowance row, opened by Edit: a click on the row's type arrow (posted to the grid's
     ' window) opens the list on the row's type; the arrow clicked again (posted to the open list, which holds the mouse)
     ' closes it with no pick; another row clicked, the panel's Save and the salary's Save: the row keeps its type,
-    ' Section and Description.
-    <Test>
-    Public Sub Job35_AllowanceTypeListClosedWithoutAPickKeepsTheRowsType()
+    ' Section and Description. The same on the new-row line (then the held row clicked): no row is added.
+    <TestCase(False), TestCase(True)>
+    Public Sub Job35_AllowanceTypeListClosedWithoutAPickKeepsTheRowsType(newLine As Boolean)
         Dim emp As String = NewEmployee("MEERA JOSHI", "ABMPJ1357M")
         Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID")), kind As String = "Other special allowances under section 10(14)"
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
@@ -347,19 +347,21 @@ Public Class ETests
                     End Sub
         Dim cell = Function(col As String, row As Integer) g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
         ' The arrow clicked (once more if the first click only made the cell current), then the arrow of the box shown.
-        click(g, cell("ExemptSection", 0).Right - 8, cell("ExemptSection", 0).Y + 10)
-        If Not (TypeOf g.EditingControl Is ComboBox AndAlso CType(g.EditingControl, ComboBox).DroppedDown) Then click(g, cell("ExemptSection", 0).Right - 8, cell("ExemptSection", 0).Y + 10)
+        Dim which As Integer = If(newLine, g.NewRowIndex, 0), other As Integer = If(newLine, 0, g.NewRowIndex)
+        click(g, cell("ExemptSection", which).Right - 8, cell("ExemptSection", which).Y + 10)
+        If Not (TypeOf g.EditingControl Is ComboBox AndAlso CType(g.EditingControl, ComboBox).DroppedDown) Then click(g, cell("ExemptSection", which).Right - 8, cell("ExemptSection", which).Y + 10)
         Dim box = CType(g.EditingControl, ComboBox), shown As String = box.Text
         Dim shownList = CType(GetType(ComboBox).GetField("listbox_ctrl", BF).GetValue(box), Control), arrow = shownList.PointToClient(box.PointToScreen(New Point(box.Width - 8, box.Height \ 2)))
         click(shownList, arrow.X, arrow.Y)
         Dim closed As Boolean = Not box.DroppedDown
-        click(g, cell("Section", g.NewRowIndex).X + 10, cell("Section", g.NewRowIndex).Y + 10)
+        click(g, cell("Section", other).X + 10, cell("Section", other).Y + 10)
+        Dim moved As Boolean = g.CurrentCell.RowIndex = other
         said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
         said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
         Dialogs.Answer(Sub() workspace.Dispose())
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Section, AllDesc from EmployeeAllowances where Salaryid = '" & salaryId & "'")
-        Assert.That(closed, [Is].True)
-        Assert.That({shown}.Concat(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", r.ItemArray))), [Is].EqualTo({kind, kind & "/Section 10(14)/" & kind}), String.Join(" | ", said))
+        Assert.That({closed, moved}, [Is].EqualTo({True, True}))
+        Assert.That({shown}.Concat(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", r.ItemArray))), [Is].EqualTo({If(newLine, "", kind), kind & "/Section 10(14)/" & kind}), String.Join(" | ", said))
     End Sub
 
     <Test>

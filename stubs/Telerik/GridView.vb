@@ -593,10 +593,13 @@ Namespace Telerik.WinControls.UI
             ' Mono moves on to a fresh new-row line once a cell of the new line is ended; that move
             ' does not leave the row being added.
             _endingNewLine = e.RowIndex = AddingRowIndex AndAlso e.RowIndex = NewRowIndex
-            _editor = Nothing
             ' On a bound grid Mono puts that cell's value into the row only after this event, and then steps onto the
             ' fresh line; Telerik tells of the end with the value in the new row, which stays current.
-            If _endingNewLine AndAlso MyBase.DataSource IsNot Nothing Then
+            ' Telerik's add-new line whose editor closes with nothing picked or typed (its other shown cells empty) stays the
+            ' add-new line, and a click elsewhere goes there: no move back to it, the row Mono makes of it is dropped (CommitAdding).
+            Dim blank = _endingNewLine AndAlso _editor IsNot Nothing AndAlso _editor.Control.Text = "" AndAlso Not _adding.Cells.Cast(Of DataGridViewCell)().Any(Function(x) x.OwningColumn.Visible AndAlso Convert.ToString(x.Value) <> "")
+            _editor = Nothing
+            If _endingNewLine AndAlso MyBase.DataSource IsNot Nothing AndAlso Not blank Then
                 Dim r = _adding, c = e.ColumnIndex
                 BeginInvoke(New MethodInvoker(Sub()
                                                   If r.DataGridView IsNot Me OrElse r.Index < 0 Then Return
@@ -739,13 +742,14 @@ Namespace Telerik.WinControls.UI
         ' line on its own (an empty row was added below the row typed, and kept); Telerik's click leaves the row being added
         ' only when the cell clicked lies outside it.
         ' Telerik's click goes to the cell under the pointer: Mono's press ends the edit before it looks the cell up, and a new
-        ' row so ended was scrolled back to its first cell (the hidden columns counted): the columns seen are kept.
+        ' row so ended was scrolled back to its first cell (the hidden columns counted): the columns seen are kept. So are the
+        ' rows seen: the step onto the fresh new-row line scrolled the rows by one, and the click took the row below.
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
             Try
-                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me)}
-                If IsCurrentCellInEditMode AndAlso EndEdit() AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1))
+                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me), VerticalScrollBar.Value, FirstRow?.GetValue(Me)}
+                If IsCurrentCellInEditMode AndAlso EndEdit() AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
@@ -828,7 +832,9 @@ Namespace Telerik.WinControls.UI
                 _adding = Nothing
                 ' Telerik drops the blank new row once the move off it is done: taken back while Mono still moves the current
                 ' cell (Enter in the blank row), its row went from under that move (MoveCurrentCell: index out of range).
-                Dim drop As MethodInvoker = Sub() If item IsNot Nothing AndAlso item.IsNew Then item.CancelEdit()
+                ' An edit ended in the line (its list closed with no pick) made Mono end the item too (its editing row became a
+                ' real row of the list): that row, added and blank, is deleted.
+                Dim drop As MethodInvoker = Sub() If item IsNot Nothing AndAlso item.IsNew Then item.CancelEdit() Else If item IsNot Nothing AndAlso item.Row.RowState = DataRowState.Added Then item.Delete()
                 If _moveTarget <> -2 Then BeginInvoke(drop) Else drop()
                 Return True
             End If
@@ -953,6 +959,7 @@ Namespace Telerik.WinControls.UI
         ' Telerik's grid scrolls its columns with its horizontal bar. Mono's grid (whole columns) takes the bar's value over
         ' every column, hidden ones too (the program's key columns come first), so the bar moved and the columns stayed put.
         Private Shared ReadOnly FirstColumn As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Private Shared ReadOnly FirstRow As Reflection.FieldInfo = GetType(DataGridView).GetField("first_row_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
 
         Private Sub HorizontalBarScroll(sender As Object, e As ScrollEventArgs)
             Dim left = 0
