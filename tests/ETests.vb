@@ -314,7 +314,8 @@ Public Class ETests
     ' A salary held with a 10(14) allowance row, opened by Edit: a click on the row's type arrow (posted to the grid's
     ' window) opens the list on the row's type; the arrow clicked again (posted to the open list, which holds the mouse)
     ' closes it with no pick; another row clicked, the panel's Save and the salary's Save: the row keeps its type,
-    ' Section and Description. The same on the new-row line (then the held row clicked): no row is added.
+    ' Section and Description. The same on the new-row line, its Section cell clicked twice first (the first click makes its
+    ' type cell current: the second and the arrow's move within the line), then the held row clicked: no message, no row added.
     <TestCase(False), TestCase(True)>
     Public Sub Job35_AllowanceTypeListClosedWithoutAPickKeepsTheRowsType(newLine As Boolean)
         Dim emp As String = NewEmployee("MEERA JOSHI", "ABMPJ1357M")
@@ -348,6 +349,7 @@ Public Class ETests
         Dim cell = Function(col As String, row As Integer) g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
         ' The arrow clicked (once more if the first click only made the cell current), then the arrow of the box shown.
         Dim which As Integer = If(newLine, g.NewRowIndex, 0), other As Integer = If(newLine, 0, g.NewRowIndex)
+        If newLine Then click(g, cell("Section", which).X + 10, cell("Section", which).Y + 10) : click(g, cell("Section", which).X + 10, cell("Section", which).Y + 10)
         click(g, cell("ExemptSection", which).Right - 8, cell("ExemptSection", which).Y + 10)
         If Not (TypeOf g.EditingControl Is ComboBox AndAlso CType(g.EditingControl, ComboBox).DroppedDown) Then click(g, cell("ExemptSection", which).Right - 8, cell("ExemptSection", which).Y + 10)
         Dim box = CType(g.EditingControl, ComboBox), shown As String = box.Text
@@ -360,7 +362,7 @@ Public Class ETests
         said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
         Dialogs.Answer(Sub() workspace.Dispose())
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Section, AllDesc from EmployeeAllowances where Salaryid = '" & salaryId & "'")
-        Assert.That({closed, moved}, [Is].EqualTo({True, True}))
+        Assert.That({closed, moved, said.Count = 0}, [Is].EqualTo({True, True, True}), String.Join(" | ", said))
         Assert.That({shown}.Concat(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", r.ItemArray))), [Is].EqualTo({If(newLine, "", kind), kind & "/Section 10(14)/" & kind}), String.Join(" | ", said))
     End Sub
 

@@ -728,13 +728,25 @@ Namespace Telerik.WinControls.UI
         ' that the user made targets the new-row line, from no current cell.
         Private _moveTarget As Integer = -2
 
+        ' Telerik moves the current cell within its add-new line and keeps the row being added there. Mono, moving off a cell
+        ' of the new-row line not being edited while it adds the list's new item for that line (new_row_editing), cancels
+        ' that row under the move (CancelEdit puts a fresh one in its place): the cell moved to was of the row taken away, and
+        ' CellEnter failed (ArrayList index; the program's close question). Within that line the move is made as on any row:
+        ' Mono's cancel is not reached, nor its new begin of the row (OnUserAddedRow).
+        Private Shared ReadOnly NewRowEditing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Private _withinNewLine As Boolean
+
         Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = rowIndex
+            Dim c = MyBase.CurrentCell
+            Dim within = NewRowEditing IsNot Nothing AndAlso c IsNot Nothing AndAlso rowIndex = NewRowIndex AndAlso c.RowIndex = rowIndex AndAlso c.ColumnIndex <> columnIndex AndAlso Not IsCurrentCellInEditMode AndAlso CBool(NewRowEditing.GetValue(Me))
+            If within Then _withinNewLine = True : NewRowEditing.SetValue(Me, False)
             Try
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             Finally
                 If outer Then _moveTarget = -2
+                If within Then _withinNewLine = False : NewRowEditing.SetValue(Me, True)
             End Try
         End Function
 
@@ -796,7 +808,7 @@ Namespace Telerik.WinControls.UI
         Private _added As DataRowView
 
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            If _deletingRows Then Return
+            If _deletingRows OrElse _withinNewLine Then Return
             If MyBase.DataSource IsNot Nothing Then
                 If _moveTarget <> -2 AndAlso e.Row IsNot Nothing AndAlso e.Row.Index <> _moveTarget Then Return
                 If MyBase.CurrentCell IsNot Nothing Then MyBase.CurrentCell = Nothing
