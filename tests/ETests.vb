@@ -24,6 +24,27 @@ Public Class ETests
         Return emp
     End Function
 
+    ''' <summary>A salary of the new employee held with one 10(14) allowance row of 20000, opened by Edit from the Annexure II list of the 24Q workspace, its allowance panel shown.</summary>
+    Private Function OpenHeldAllowance(ByVal name As String, ByVal pan As String) As (SalaryId As String, Workspace As Form, Salary As Form, Grid As DataGridView)
+        Dim emp As String = NewEmployee(name, pan)
+        Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
+        ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
+        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
+        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
+        Dim list As Form = defaultForm("FrmEditSalary")
+        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
+        Dim g = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView)
+        Return (salaryId, workspace, f, g)
+    End Function
+
     ''' <summary>Picks the first employee that the salary screen's search (FrmSearchDeductee) lists.</summary>
     Private Shared Function TextsOf(ByVal c As Control) As String
         Return c.Text & " " & String.Join(" ", c.Controls.Cast(Of Control).Select(Function(x) TextsOf(x)))
@@ -254,22 +275,8 @@ Public Class ETests
     ' one picked after the Delete are stored.
     <TestCase(0, 0), TestCase(&HD, 1), TestCase(&H9, 3)>
     Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer)
-        Dim emp As String = NewEmployee("SUNIL RAO", "ABMPR8642S")
-        Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
-        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
-        ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
-        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
-        Dim workspace As Form = defaultForm("FrmRegular")
-        Dialogs.Answer(Sub() workspace.Show())
-        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
-        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
-        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
-        Dim list As Form = defaultForm("FrmEditSalary")
-        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
-        Dim f As Form = defaultForm("FrmSalaryDetails2026")
-        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
-        Dim g = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView)
+        Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S")
+        Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
         Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
         Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
         Dim send = Sub(m As Integer, w As Integer, l As Integer) post.Invoke(Nothing, {g.Handle, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)})
@@ -318,22 +325,9 @@ Public Class ETests
     ' type cell current: the second and the arrow's move within the line), then the held row clicked: no message, no row added.
     <TestCase(False), TestCase(True)>
     Public Sub Job35_AllowanceTypeListClosedWithoutAPickKeepsTheRowsType(newLine As Boolean)
-        Dim emp As String = NewEmployee("MEERA JOSHI", "ABMPJ1357M")
-        Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID")), kind As String = "Other special allowances under section 10(14)"
-        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
-        ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, '" & kind & "', 'Section 10(14)', '" & kind & "', 20000)", False)
-        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
-        Dim workspace As Form = defaultForm("FrmRegular")
-        Dialogs.Answer(Sub() workspace.Show())
-        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
-        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
-        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
-        Dim list As Form = defaultForm("FrmEditSalary")
-        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
-        Dim f As Form = defaultForm("FrmSalaryDetails2026")
-        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
-        Dim g = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView)
+        Dim held = OpenHeldAllowance("MEERA JOSHI", "ABMPJ1357M")
+        Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
+        Dim kind As String = "Other special allowances under section 10(14)"
         Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
         Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
         Dim said As New List(Of String)
