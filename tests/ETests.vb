@@ -24,12 +24,13 @@ Public Class ETests
         Return emp
     End Function
 
-    ''' <summary>A salary of the new employee held with one 10(14) allowance row of 20000, opened by Edit from the Annexure II list of the 24Q workspace, its allowance panel shown.</summary>
-    Private Function OpenHeldAllowance(ByVal name As String, ByVal pan As String) As (SalaryId As String, Workspace As Form, Salary As Form, Grid As DataGridView)
+    ''' <summary>A salary of the new employee held with one 10(14) allowance row of 20000 (and a 10(10A) row of 5000 when pension), opened by Edit from the Annexure II list of the 24Q workspace, its allowance panel shown.</summary>
+    Private Function OpenHeldAllowance(ByVal name As String, ByVal pan As String, Optional ByVal pension As Boolean = False) As (SalaryId As String, Workspace As Form, Salary As Form, Grid As DataGridView)
         Dim emp As String = NewEmployee(name, pan)
         Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
         ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
+        If pension Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Commuted value of pension under section 10(10A)', 'Section 10(10A)', 'Commuted value of pension under section 10(10A)', 5000)", False)
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
         Dim workspace As Form = defaultForm("FrmRegular")
@@ -268,14 +269,14 @@ Public Class ETests
     End Sub
 
 
-    ' A salary held with one allowance row, opened by Edit: on the allowance grid's new-row line a type is picked and its
+    ' A salary held with two allowance rows, opened by Edit: on the allowance grid's new-row line a type is picked and its
     ' Section cell clicked, and the row left there or ended by Enter or by Tab past its last cell; the row's header clicked
-    ' and Delete pressed, then another type picked on the new-row line and the held row clicked (mouse and keys posted to
-    ' the grid's window, as the user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the row held and the
+    ' and Delete pressed (the rows left are shown from the first), then another type picked on the new-row line and the first held row clicked (mouse and keys posted to
+    ' the grid's window, as the user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the rows held and the
     ' one picked after the Delete are stored.
     <TestCase(0, 0), TestCase(&HD, 1), TestCase(&H9, 3)>
     Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer)
-        Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S")
+        Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S", True)
         Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
         Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
         Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
@@ -304,6 +305,7 @@ Public Class ETests
         click(Nothing, added)
         send(&H100, &H2E, 0) : send(&H101, &H2E, 0)
         settle()
+        Dim firstShown As Boolean = g.GetRowDisplayRectangle(0, True).Height > 0
         click("ExemptSection", g.NewRowIndex)
         If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
         CType(g.EditingControl, ComboBox).SelectedItem = "Amount of any other exemption under section 10"
@@ -314,8 +316,8 @@ Public Class ETests
         Dim closed As Boolean = f.IsDisposed
         Dialogs.Answer(Sub() workspace.Dispose())
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from EmployeeAllowances where Salaryid = '" & salaryId & "' order by AllAmt")
-        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Amount of any other exemption under section 10:0", "Other special allowances under section 10(14):20000"}), String.Join(" | ", said))
-        Assert.That({said.Count, If(closed, 1, 0)}, [Is].EqualTo({0, 1}), String.Join(" | ", said))
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Amount of any other exemption under section 10:0", "Commuted value of pension under section 10(10A):5000", "Other special allowances under section 10(14):20000"}), String.Join(" | ", said))
+        Assert.That({said.Count, If(closed, 1, 0), If(firstShown, 1, 0)}, [Is].EqualTo({0, 1, 1}), String.Join(" | ", said))
     End Sub
 
     ' A salary held with a 10(14) allowance row, opened by Edit: a click on the row's type arrow (posted to the grid's

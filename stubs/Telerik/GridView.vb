@@ -151,8 +151,13 @@ Namespace Telerik.WinControls.UI
             Next
         End Sub
 
+        ' Telerik's grid (as .NET's) shows the rows left from the first once they fit in it after rows are taken away. Mono,
+        ' moving the current cell off a row being removed, scrolled the rows to show the row it moved to, and kept that first
+        ' shown row when the rows left fitted (no vertical bar): the rows were drawn from the second or third, the first ones
+        ' hidden above the grid's top.
         Protected Overrides Sub OnRowsRemoved(e As DataGridViewRowsRemovedEventArgs)
             _childRows = Nothing
+            If CInt(If(FirstRow?.GetValue(Me), 0)) > 0 AndAlso MyBase.Rows.GetRowsHeight(DataGridViewElementStates.Visible) + If(ColumnHeadersVisible, ColumnHeadersHeight, 0) + If(HorizontalScrollBar.Visible, HorizontalScrollBar.Height, 0) <= Height Then FirstRow.SetValue(Me, 0) : VerticalScrollBar.Value = 0
             MyBase.OnRowsRemoved(e)
         End Sub
 
