@@ -25,11 +25,11 @@ Public Class ETests
     End Function
 
     ''' <summary>A salary of the new employee held with one 10(14) allowance row of 20000, opened by Edit from the Annexure II list of the 24Q workspace, its allowance panel shown.</summary>
-    Private Function OpenHeldAllowance(ByVal name As String, ByVal pan As String) As (SalaryId As String, Workspace As Form, Salary As Form, Grid As DataGridView)
+    Private Function OpenHeldAllowance(ByVal name As String, ByVal pan As String, Optional ByVal held As Boolean = True) As (SalaryId As String, Workspace As Form, Salary As Form, Grid As DataGridView)
         Dim emp As String = NewEmployee(name, pan)
         Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
-        ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
+        If held Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
         Dim workspace As Form = defaultForm("FrmRegular")
@@ -358,6 +358,54 @@ Public Class ETests
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Section, AllDesc from EmployeeAllowances where Salaryid = '" & salaryId & "'")
         Assert.That({closed, moved, said.Count = 0}, [Is].EqualTo({True, True, True}), String.Join(" | ", said))
         Assert.That({shown}.Concat(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", r.ItemArray))), [Is].EqualTo({If(newLine, "", kind), kind & "/Section 10(14)/" & kind}), String.Join(" | ", said))
+    End Sub
+
+    ' A salary opened by Edit, its allowance grid empty or holding a row; mouse and keys posted to the grid's window. Empty: the
+    ' add-new line's Section cell clicked twice, its Description cell twice (its editor open), Escape. With a row: the line's
+    ' Amount cell clicked till its editor opens, nothing typed, then its Description cell. Then a type picked on the line and its
+    ' Section cell clicked; the panel's Save and the salary's Save: no message, no blank row; the rows held and picked are stored
+    ' with the salary's ids.
+    <TestCase(False), TestCase(True)>
+    Public Sub Job35_AllowanceAddNewLineLeftEmptyAddsNoRow(held As Boolean)
+        Dim opened = OpenHeldAllowance("NEHA PILLAI", "ABMPP9753Q", held)
+        Dim salaryId As String = opened.SalaryId, workspace As Form = opened.Workspace, f As Form = opened.Salary, g As DataGridView = opened.Grid
+        Dim blank = Function() ClsDLDataManager.GetScalarValue("select count(*) from EmployeeAllowances where Salaryid = '' or Salaryid is null").ToString
+        Dim blankBefore As String = blank(), ids As String = ":" & CStr(Settings("gCurrentOrgID")) & ":2026"
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim send = Sub(m As Integer, w As Integer, l As Integer) post.Invoke(Nothing, {g.Handle, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)})
+        Dim said As New List(Of String)
+        Dim settle = Sub() said.AddRange(Dialogs.Answer(Sub()
+                                                             For i = 1 To 10
+                                                                 Threading.Thread.Sleep(20) : Application.DoEvents()
+                                                             Next
+                                                         End Sub))
+        Dim click = Sub(col As String, row As Integer)
+                        Dim r = g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
+                        Dim at = (r.Y + r.Height \ 2) * 65536 + r.X + Math.Min(10, r.Width \ 2)
+                        send(&H201, 1, at) : send(&H202, 0, at)
+                        settle()
+                    End Sub
+        If held Then
+            click("AllAmt", g.NewRowIndex) : click("AllAmt", g.NewRowIndex)
+            If Not g.IsCurrentCellInEditMode Then click("AllAmt", g.NewRowIndex)
+            click("AllDesc", g.NewRowIndex)
+        Else
+            click("Section", g.NewRowIndex) : click("Section", g.NewRowIndex) : click("AllDesc", g.NewRowIndex) : click("AllDesc", g.NewRowIndex)
+            send(&H100, &H1B, 0) : send(&H101, &H1B, 0)
+            settle()
+        End If
+        click("ExemptSection", g.NewRowIndex)
+        If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
+        CType(g.EditingControl, ComboBox).SelectedItem = "Amount of any other exemption under section 10"
+        click("Section", g.CurrentCell.RowIndex)
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
+        said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Orgid, FinYear from EmployeeAllowances where Salaryid = '" & salaryId & "' order by ExemptSection")
+        Dim expected As New List(Of String) From {"Amount of any other exemption under section 10" & ids}
+        If held Then expected.Add("Other special allowances under section 10(14)" & ids)
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString}), [Is].EqualTo(expected.Concat({blankBefore, "0"})), String.Join(" | ", said))
     End Sub
 
     <Test>

@@ -728,25 +728,107 @@ Namespace Telerik.WinControls.UI
         ' that the user made targets the new-row line, from no current cell.
         Private _moveTarget As Integer = -2
 
-        ' Telerik moves the current cell within its add-new line and keeps the row being added there. Mono, moving off a cell
-        ' of the new-row line not being edited while it adds the list's new item for that line (new_row_editing), cancels
-        ' that row under the move (CancelEdit puts a fresh one in its place): the cell moved to was of the row taken away, and
-        ' CellEnter failed (ArrayList index; the program's close question). Within that line the move is made as on any row:
-        ' Mono's cancel is not reached, nor its new begin of the row (OnUserAddedRow).
+        ' Telerik's add-new line is one row until the current row leaves it: a move between its cells, and an edit ended or cancelled
+        ' in it, are as on any row, and the row being added stays current and being added. Mono takes each of them for the end of
+        ' its new row (new_row_editing, NewRowIndex): a move cancels the row under the move (its cell then entered was of a row
+        ' taken away), an ended edit commits the row and steps onto a fresh line (a click into another of its cells left a blank row,
+        ' which Save stored), and Escape cancels it and moves back to the list's position, which an emptied list no longer has
+        ' (CancelEdit: no current cell, the program's close question). For those steps Mono's new-row line is held off: its
+        ' AllowUserToAddRows reads False (NewRowIndex -1) while the step is made.
         Private Shared ReadOnly NewRowEditing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        Private _withinNewLine As Boolean
+        Private Shared ReadOnly AllowAdding As Reflection.FieldInfo = GetType(DataGridView).GetField("allowUserToAddRows", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Private Shared ReadOnly PrepareLine As Reflection.MethodInfo = GetType(DataGridView).GetMethod("PrepareEditingRow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+        ' The current cell is on the row Mono adds (the list's new item) for the add-new line of a bound grid.
+        Private Function InLine() As Boolean
+            Dim c = MyBase.CurrentCell
+            Return NewRowEditing IsNot Nothing AndAlso AllowAdding IsNot Nothing AndAlso PrepareLine IsNot Nothing AndAlso MyBase.DataSource IsNot Nothing AndAlso c IsNot Nothing AndAlso c.RowIndex = NewRowIndex AndAlso CBool(NewRowEditing.GetValue(Me))
+        End Function
+
+        Private Function WithinLine(Of T)(stepTaken As Func(Of T)) As T
+            AllowAdding.SetValue(Me, False)
+            Try
+                Return stepTaken()
+            Finally
+                AllowAdding.SetValue(Me, True)
+            End Try
+        End Function
+
+        ' Nothing typed or picked in the line: no shown cell holds a value (the cell being edited: its editor shows none). Mono reads
+        ' every cell of its new-row line as empty: they are read with the line held off.
+        Private Function LineBlank() As Boolean
+            Dim c = MyBase.CurrentCell
+            Return WithinLine(Function() Not c.OwningRow.Cells.Cast(Of DataGridViewCell)().Any(Function(x) x.OwningColumn.Visible AndAlso Convert.ToString(If(x Is c AndAlso IsCurrentCellInEditMode, x.EditedFormattedValue, x.Value)) <> ""))
+        End Function
+
+        ' An edit in the line ends as on any row; one with nothing typed or picked is cancelled: Telerik writes no value the user did
+        ' not give, and Mono wrote the empty text, which an amount cell refused (DataError; Mono then ended the list's new item).
+        Private Sub EndLineEdit()
+            If Not IsCurrentCellInEditMode Then Return
+            Dim typed = Convert.ToString(MyBase.CurrentCell.EditedFormattedValue) <> ""
+            WithinLine(Function() If(typed, EndEdit(), MyBase.CancelEdit()))
+        End Sub
+
+        ' A value typed or picked in the line, its edit ended, makes it a row added to the source (UserAddingRow may refuse it, then
+        ' UserAddedRow; the add-new line below it), as Mono's end of an edit in its new row did; the current cell stays where the step
+        ' put it (Mono stepped onto the fresh line, and a move back followed). The list's item is ended while Mono still holds the
+        ' row as its new row, before its fresh line is made: the DataView's second word of it (see DropSurplusRows) then makes a
+        ' row above that line, which is dropped.
+        Private Sub LineTaken()
+            If IsCurrentCellInEditMode OrElse Not InLine() OrElse LineBlank() Then Return
+            Dim r = CType(MyBase.CurrentRow, GridViewRowInfo)
+            Dim a As New GridViewRowCancelEventArgs(r)
+            If WithinLine(Function()
+                              RaiseEvent UserAddingRow(Me, a)
+                              Return a.Cancel
+                          End Function) Then Return
+            Dim item = TryCast(MyBase.CurrentRow.DataBoundItem, DataRowView)
+            If item IsNot Nothing AndAlso item.IsNew Then item.EndEdit()
+            NewRowEditing.SetValue(Me, False)
+            PrepareLine.Invoke(Me, {False, False})
+            DropSurplusRows()
+            _adding = Nothing
+            RaiseEvent UserAddedRow(Me, New GridViewRowEventArgs(r))
+            If _footer IsNot Nothing Then _footer.Invalidate()
+        End Sub
+
+        ' The current row leaves the add-new line: Telerik drops a line with nothing typed or picked (its source gets no row): the
+        ' list's item Mono began for it is taken back once the current cell has left it as from any row, and Mono's line is made
+        ' again below the rows.
+        Private Sub LeaveLine()
+            EndLineEdit()
+            If IsCurrentCellInEditMode Then Return
+            If Not LineBlank() Then
+                LineTaken()
+                Return
+            End If
+            Dim item = TryCast(MyBase.CurrentRow.DataBoundItem, DataRowView)
+            _adding = Nothing
+            NewRowEditing.SetValue(Me, False)
+            Try
+                MyBase.CurrentCell = Nothing
+            Finally
+                NewRowEditing.SetValue(Me, True)
+            End Try
+            If item IsNot Nothing AndAlso item.IsNew Then item.CancelEdit()
+            NewRowEditing.SetValue(Me, False)
+            PrepareLine.Invoke(Me, {False, False})
+        End Sub
 
         Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = rowIndex
-            Dim c = MyBase.CurrentCell
-            Dim within = NewRowEditing IsNot Nothing AndAlso c IsNot Nothing AndAlso rowIndex = NewRowIndex AndAlso c.RowIndex = rowIndex AndAlso c.ColumnIndex <> columnIndex AndAlso Not IsCurrentCellInEditMode AndAlso CBool(NewRowEditing.GetValue(Me))
-            If within Then _withinNewLine = True : NewRowEditing.SetValue(Me, False)
             Try
+                If InLine() AndAlso rowIndex = MyBase.CurrentCell.RowIndex AndAlso columnIndex <> MyBase.CurrentCell.ColumnIndex Then
+                    EndLineEdit()
+                    If IsCurrentCellInEditMode Then Return False
+                    LineTaken()
+                End If
+                If InLine() AndAlso rowIndex = MyBase.CurrentCell.RowIndex Then Return WithinLine(Function() MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick))
+                If InLine() Then LeaveLine()
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             Finally
                 If outer Then _moveTarget = -2
-                If within Then _withinNewLine = False : NewRowEditing.SetValue(Me, True)
             End Try
         End Function
 
@@ -760,6 +842,20 @@ Namespace Telerik.WinControls.UI
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
             Try
+                ' A click on a cell of the add-new line is a step within it; a click off it, or on its row header (which selects it as a
+                ' row, for Delete), leaves it.
+                Dim hit = HitTest(e.X, e.Y)
+                If InLine() AndAlso hit.RowIndex = MyBase.CurrentCell.RowIndex AndAlso hit.ColumnIndex >= 0 Then
+                    If hit.ColumnIndex <> MyBase.CurrentCell.ColumnIndex Then EndLineEdit() : LineTaken()
+                    If InLine() Then
+                        WithinLine(Function()
+                                       MyBase.OnMouseDown(e)
+                                       Return True
+                                   End Function)
+                        Return
+                    End If
+                End If
+                If InLine() Then LeaveLine()
                 Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me), VerticalScrollBar.Value, FirstRow?.GetValue(Me)}
                 If IsCurrentCellInEditMode AndAlso EndEdit() AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
                 MyBase.OnMouseDown(e)
@@ -780,7 +876,18 @@ Namespace Telerik.WinControls.UI
         ' left current there with no new row begun, a value picked in that very cell was not taken into a new row.
         Private _deletingRows As Boolean
 
+        ' Escape in an edit of the add-new line cancels that edit as on any row; a line so left with nothing typed or picked is dropped.
+        ' Enter in a blank line only ends its edit (Telerik adds no empty row).
         Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+            If e.KeyCode = Keys.Escape AndAlso IsCurrentCellInEditMode AndAlso InLine() Then
+                WithinLine(Function() MyBase.CancelEdit())
+                If LineBlank() Then LeaveLine()
+                Return True
+            End If
+            If e.KeyCode = Keys.Enter AndAlso InLine() AndAlso LineBlank() Then
+                EndLineEdit()
+                Return True
+            End If
             If e.KeyCode <> Keys.Delete Then Return MyBase.ProcessDataGridViewKey(e)
             _deletingRows = True
             Try
@@ -808,7 +915,7 @@ Namespace Telerik.WinControls.UI
         Private _added As DataRowView
 
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
-            If _deletingRows OrElse _withinNewLine Then Return
+            If _deletingRows Then Return
             If MyBase.DataSource IsNot Nothing Then
                 If _moveTarget <> -2 AndAlso e.Row IsNot Nothing AndAlso e.Row.Index <> _moveTarget Then Return
                 If MyBase.CurrentCell IsNot Nothing Then MyBase.CurrentCell = Nothing
@@ -877,7 +984,9 @@ Namespace Telerik.WinControls.UI
                                           End Sub))
         End Sub
 
+        ' The grid left with its add-new line blank: its edit ends as on any row, no row is added.
         Protected Overrides Sub OnLeave(e As EventArgs)
+            If InLine() AndAlso LineBlank() Then EndLineEdit()
             If Not IsCurrentCellInEditMode OrElse EndEdit() Then CommitAdding()
             MyBase.OnLeave(e)
         End Sub
