@@ -46,6 +46,18 @@ Public Class ETests
         Return (salaryId, workspace, f, g)
     End Function
 
+    ''' <summary>Posts a message to the control's window (as the user's mouse and keys reach it), and lets it run, the messages shown gathered in said.</summary>
+    Private Shared Function PostTo(ByVal target As Control, ByVal said As List(Of String)) As (Send As Action(Of Integer, Integer, Integer), Settle As Action)
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Return (Sub(m As Integer, w As Integer, l As Integer) post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)}),
+                Sub() said.AddRange(Dialogs.Answer(Sub()
+                                                       For i = 1 To 10
+                                                           Threading.Thread.Sleep(20) : Application.DoEvents()
+                                                       Next
+                                                   End Sub)))
+    End Function
+
     ''' <summary>Picks the first employee that the salary screen's search (FrmSearchDeductee) lists.</summary>
     Private Shared Function TextsOf(ByVal c As Control) As String
         Return c.Text & " " & String.Join(" ", c.Controls.Cast(Of Control).Select(Function(x) TextsOf(x)))
@@ -278,15 +290,8 @@ Public Class ETests
     Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer)
         Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S", 2)
         Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
-        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
-        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
-        Dim send = Sub(m As Integer, w As Integer, l As Integer) post.Invoke(Nothing, {g.Handle, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)})
         Dim said As New List(Of String)
-        Dim settle = Sub() said.AddRange(Dialogs.Answer(Sub()
-                                                             For i = 1 To 10
-                                                                 Threading.Thread.Sleep(20) : Application.DoEvents()
-                                                             Next
-                                                         End Sub))
+        Dim posted = PostTo(g, said), send = posted.Send, settle = posted.Settle
         Dim click = Sub(col As String, row As Integer)
                         Dim r = g.GetCellDisplayRectangle(If(col Is Nothing, -1, g.Columns(col).Index), row, False)
                         Dim at = (r.Y + r.Height \ 2) * 65536 + r.X + r.Width \ 2
@@ -373,15 +378,8 @@ Public Class ETests
         Dim salaryId As String = opened.SalaryId, workspace As Form = opened.Workspace, f As Form = opened.Salary, g As DataGridView = opened.Grid
         Dim blank = Function() ClsDLDataManager.GetScalarValue("select count(*) from EmployeeAllowances where Salaryid = '' or Salaryid is null").ToString
         Dim blankBefore As String = blank(), ids As String = ":" & CStr(Settings("gCurrentOrgID")) & ":2026"
-        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
-        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
-        Dim send = Sub(m As Integer, w As Integer, l As Integer) post.Invoke(Nothing, {g.Handle, [Enum].ToObject(msg, m), New IntPtr(w), New IntPtr(l)})
         Dim said As New List(Of String)
-        Dim settle = Sub() said.AddRange(Dialogs.Answer(Sub()
-                                                             For i = 1 To 10
-                                                                 Threading.Thread.Sleep(20) : Application.DoEvents()
-                                                             Next
-                                                         End Sub))
+        Dim posted = PostTo(g, said), send = posted.Send, settle = posted.Settle
         Dim click = Sub(col As String, row As Integer)
                         Dim r = g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
                         Dim at = (r.Y + r.Height \ 2) * 65536 + r.X + Math.Min(10, r.Width \ 2)
