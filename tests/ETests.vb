@@ -368,7 +368,7 @@ Public Class ETests
     End Sub
 
     ' A salary opened by Edit, its allowance grid empty or holding a row; mouse and keys posted to the grid's window. Empty: the
-    ' add-new line's Section cell clicked twice, its Description cell twice (its editor open), Escape. With a row: the line's
+    ' add-new line's Section cell clicked twice, its Description cell twice (its editor open), Escape (the line stays current and the grid keeps the keys). With a row: the line's
     ' Amount cell clicked till its editor opens, nothing typed, then its Description cell. Then a type picked on the line and its
     ' Section cell clicked; the panel's Save and the salary's Save: no message, no blank row; the rows held and picked are stored
     ' with the salary's ids.
@@ -386,6 +386,7 @@ Public Class ETests
                         send(&H201, 1, at) : send(&H202, 0, at)
                         settle()
                     End Sub
+        Dim keysKept As Boolean = True
         If held Then
             click("AllAmt", g.NewRowIndex) : click("AllAmt", g.NewRowIndex)
             If Not g.IsCurrentCellInEditMode Then click("AllAmt", g.NewRowIndex)
@@ -394,6 +395,7 @@ Public Class ETests
             click("Section", g.NewRowIndex) : click("Section", g.NewRowIndex) : click("AllDesc", g.NewRowIndex) : click("AllDesc", g.NewRowIndex)
             send(&H100, &H1B, 0) : send(&H101, &H1B, 0)
             settle()
+            keysKept = g.Focused AndAlso g.CurrentCell IsNot Nothing AndAlso g.CurrentCell.RowIndex = g.NewRowIndex
         End If
         click("ExemptSection", g.NewRowIndex)
         If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
@@ -405,7 +407,7 @@ Public Class ETests
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Orgid, FinYear from EmployeeAllowances where Salaryid = '" & salaryId & "' order by ExemptSection")
         Dim expected As New List(Of String) From {"Amount of any other exemption under section 10" & ids}
         If held Then expected.Add("Other special allowances under section 10(14)" & ids)
-        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString}), [Is].EqualTo(expected.Concat({blankBefore, "0"})), String.Join(" | ", said))
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString, keysKept.ToString}), [Is].EqualTo(expected.Concat({blankBefore, "0", "True"})), String.Join(" | ", said))
     End Sub
 
     <Test>

@@ -881,12 +881,14 @@ Namespace Telerik.WinControls.UI
         ' left current there with no new row begun, a value picked in that very cell was not taken into a new row.
         Private _deletingRows As Boolean
 
-        ' Escape in an edit of the add-new line cancels that edit as on any row; a line so left with nothing typed or picked is dropped.
+        ' Escape in an edit of the add-new line cancels that edit as on any row, and the line stays current; a line with nothing typed or
+        ' picked is dropped once the current row leaves it. Telerik's grid keeps the keys after Escape: Mono's cancel of an edit (unlike
+        ' its end) left the focus on the editor it took away, and keys went nowhere until another control was clicked.
         ' Enter in a blank line only ends its edit (Telerik adds no empty row).
         Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
-            If e.KeyCode = Keys.Escape AndAlso IsCurrentCellInEditMode AndAlso InLine() Then
-                WithinLine(Function() MyBase.CancelEdit())
-                If LineBlank() Then LeaveLine()
+            If e.KeyCode = Keys.Escape AndAlso IsCurrentCellInEditMode Then
+                If InLine() Then WithinLine(Function() MyBase.CancelEdit()) Else MyBase.ProcessDataGridViewKey(e)
+                Focus()
                 Return True
             End If
             If e.KeyCode = Keys.Enter AndAlso InLine() AndAlso LineBlank() Then
