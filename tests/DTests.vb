@@ -47,6 +47,16 @@ Public Class DTests
         Next
     End Sub
 
+    ' The workspace shown with the 26Q list of deductions (Annexure I) of the return set.
+    Private Function OpenDeductionList() As Object
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction("26Q")
+                       End Sub)
+        Return regular
+    End Function
+
     <Test>
     Public Sub Job30_NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
         Dim org As String = NewOrganisation("Deduction Co")
@@ -63,11 +73,7 @@ Public Class DTests
         QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
         ' Node "NodeAnnI" of the 26Q tree, then New on the list.
-        Dim regular As Object = DefaultForm("FrmRegular")
-        Dialogs.Answer(Sub()
-                           regular.Show()
-                           regular.OpenTransaction("26Q")
-                       End Sub)
+        Dim regular As Object = OpenDeductionList()
         Dim saved = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")
         Dim editor As Form = Nothing
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
@@ -213,11 +219,7 @@ Public Class DTests
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         SetGlobal("gCurrentFinyear", 2024) : SetGlobal("gCurrentQuarter", 1)
         ' A 2024-25 return (the 2013 deduction screen): 26Q > Annexure I > New, section 194I.
-        Dim regular As Object = DefaultForm("FrmRegular")
-        Dialogs.Answer(Sub()
-                           regular.Show()
-                           regular.OpenTransaction("26Q")
-                       End Sub)
+        Dim regular As Object = OpenDeductionList()
         Dim list As Form = DefaultForm("FrmTransactionParameter")
         Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
         Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2013)().Last()
@@ -245,11 +247,7 @@ Public Class DTests
         Next
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
-        Dim regular As Object = DefaultForm("FrmRegular")
-        Dialogs.Answer(Sub()
-                           regular.Show()
-                           regular.OpenTransaction("26Q")
-                       End Sub)
+        Dim regular As Object = OpenDeductionList()
         Dim list As Form = DefaultForm("FrmTransactionParameter")
         Dim grid As Telerik.WinControls.UI.RadGridView = list.Controls.Find("Dgv_Deductee", True)(0)
         ' One click on the horizontal bar's track, right of its thumb, then Refresh; again, then Delete > Yes.

@@ -31,6 +31,13 @@ Public Class ETests
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
         If held > 0 Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
         If held > 1 Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Commuted value of pension under section 10(10A)', 'Section 10(10A)', 'Commuted value of pension under section 10(10A)', 5000)", False)
+        Dim opened = EditHeldSalary()
+        CType(opened.Salary.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
+        Return (salaryId, opened.Workspace, opened.Salary, CType(opened.Salary.Controls.Find("DGVAllowances", True)(0), DataGridView))
+    End Function
+
+    ''' <summary>The salary held, opened by Edit from the Annexure II list of the 24Q workspace.</summary>
+    Private Function EditHeldSalary() As (Workspace As Form, Salary As Form)
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
         Dim workspace As Form = defaultForm("FrmRegular")
@@ -40,10 +47,7 @@ Public Class ETests
         Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
         Dim list As Form = defaultForm("FrmEditSalary")
         Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
-        Dim f As Form = defaultForm("FrmSalaryDetails2026")
-        CType(f.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
-        Dim g = CType(f.Controls.Find("DGVAllowances", True)(0), DataGridView)
-        Return (salaryId, workspace, f, g)
+        Return (workspace, defaultForm("FrmSalaryDetails2026"))
     End Function
 
     ''' <summary>Posts a message to the control's window (as the user's mouse and keys reach it), and lets it run, the messages shown gathered in said.</summary>
@@ -546,17 +550,9 @@ Public Class ETests
         Dim emp As String = NewEmployee("MEERA IYER", "ABMPI5678M")
         ' As the sub-forms leave it: 17(1) raised to 13,27,000, the standard deduction and taxable salary of the first save of 1.
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 1327000, 0, 0, 0, 1, 0, 0, 0, 1, 'Y')", False)
-        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
-        Dim workspace As Form = defaultForm("FrmRegular")
-        Dialogs.Answer(Sub() workspace.Show())
         ' Annexure II of the 24Q tree lists the salary; Edit opens it.
-        Dim tree = CType(workspace.Controls.Find("RadTreeView5", True)(0), Telerik.WinControls.UI.RadTreeView)
-        Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeAnnII", True)(0), Telerik.WinControls.UI.RadTreeNode)
-        Dialogs.Answer(Sub() workspace.GetType().GetMethod("RadTreeView5_NodeMouseClick", BF).Invoke(workspace, {tree, New Telerik.WinControls.UI.RadTreeViewEventArgs(node, TreeViewAction.ByMouse)}))
-        Dim list As Form = defaultForm("FrmEditSalary")
-        Dialogs.Answer(Sub() CType(list.GetType().GetField("_TlsEditChln", BF).GetValue(list), Telerik.WinControls.UI.CommandBarButton).PerformClick())
-        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        Dim opened = EditHeldSalary()
+        Dim workspace As Form = opened.Workspace, f As Form = opened.Salary
         Dim shown = {"TxtFld337A", "TxtFld11"}.Select(Function(n) CDbl(f.Controls.Find(n, True)(0).Text)).ToArray
         Dialogs.Answer(Sub() workspace.Dispose())
         Assert.That(shown, [Is].EqualTo({75000.0, 1252000.0}))
