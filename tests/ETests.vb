@@ -373,7 +373,7 @@ Public Class ETests
 
     ' A salary opened by Edit, its allowance grid empty or holding a row; mouse and keys posted to the grid's window. Empty: the
     ' add-new line's Section cell clicked twice, its Description cell twice (its editor open), Escape (the line stays current and the grid keeps the keys). With a row: the line's
-    ' Amount cell clicked till its editor opens, nothing typed, then its Description cell. Then a type picked on the line and its
+    ' Amount cell clicked (one click, the held row current, makes it current) till its editor opens, nothing typed, then its Description cell. Then a type picked on the line and its
     ' Section cell clicked; the panel's Save and the salary's Save: no message, no blank row; the rows held and picked are stored
     ' with the salary's ids.
     <TestCase(False), TestCase(True)>
@@ -392,7 +392,11 @@ Public Class ETests
                     End Sub
         Dim keysKept As Boolean = True
         If held Then
-            click("AllAmt", g.NewRowIndex) : click("AllAmt", g.NewRowIndex)
+            ' One click on the line's Amount cell, the held row current, makes that cell current.
+            Dim savedCurrent As Boolean = g.CurrentCell IsNot Nothing AndAlso g.CurrentCell.RowIndex <> g.NewRowIndex
+            click("AllAmt", g.NewRowIndex)
+            keysKept = savedCurrent AndAlso g.CurrentCell IsNot Nothing AndAlso g.CurrentCell.RowIndex = g.NewRowIndex AndAlso g.CurrentCell.OwningColumn.Name = "AllAmt"
+            click("AllAmt", g.NewRowIndex)
             If Not g.IsCurrentCellInEditMode Then click("AllAmt", g.NewRowIndex)
             click("AllDesc", g.NewRowIndex)
         Else

@@ -831,7 +831,16 @@ Namespace Telerik.WinControls.UI
                 End If
                 If InLine() AndAlso rowIndex = MyBase.CurrentCell.RowIndex Then Return WithinLine(Function() MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick))
                 If InLine() Then LeaveLine()
-                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+                ' Telerik's click on a cell of the add-new line makes that cell current, the columns seen kept. Mono, moving onto its
+                ' new-row line, adds the list's new item, whose position change (the current cell let go: see OnUserAddedRow) put
+                ' the current cell on the line's first cell and scrolled the columns back to it: keys typed went there.
+                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me)}
+                If Not MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick) Then Return False
+                If throughMouseClick AndAlso InLine() AndAlso MyBase.CurrentCell.ColumnIndex <> columnIndex AndAlso FirstColumn IsNot Nothing Then
+                    WithinLine(Function() MyBase.SetCurrentCellAddressCore(columnIndex, MyBase.CurrentCell.RowIndex, setAnchorCellAddress, validateCurrentCell, False))
+                    HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1))
+                End If
+                Return True
             Finally
                 If outer Then _moveTarget = -2
             End Try
