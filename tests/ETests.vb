@@ -24,13 +24,15 @@ Public Class ETests
         Return emp
     End Function
 
-    ''' <summary>A salary of the new employee held with as many allowance rows as asked (none; a 10(14) row of 20000; and a 10(10A) row of 5000), opened by Edit from the Annexure II list of the 24Q workspace, its allowance panel shown.</summary>
+    ''' <summary>A salary of the new employee held with as many allowance rows as asked (none; a 10(14) row of 20000; a 10(10A) row of 5000; a 10(10AA) row of 4000; and a section 10 row of 1000), opened by Edit from the Annexure II list of the 24Q workspace, its allowance panel shown.</summary>
     Private Function OpenHeldAllowance(ByVal name As String, ByVal pan As String, Optional ByVal held As Integer = 1) As (SalaryId As String, Workspace As Form, Salary As Form, Grid As DataGridView)
         Dim emp As String = NewEmployee(name, pan)
         Dim salaryId As String = Guid.NewGuid.ToString, org As String = CStr(Settings("gCurrentOrgID"))
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & salaryId & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 20000, 0, 0, 0, 0, 1, 'Y')", False)
         If held > 0 Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Other special allowances under section 10(14)', 'Section 10(14)', 'Other special allowances under section 10(14)', 20000)", False)
         If held > 1 Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Commuted value of pension under section 10(10A)', 'Section 10(10A)', 'Commuted value of pension under section 10(10A)', 5000)", False)
+        If held > 2 Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Cash equivalent of leave salary encashment under section 10(10AA)', 'Section 10(10AA)', 'Cash equivalent of leave salary encashment under section 10(10AA)', 4000)", False)
+        If held > 3 Then ClsDLDataManager.executequery("insert into EmployeeAllowances (Orgid, Salaryid, Rowid, FinYear, ExemptSection, Section, AllDesc, AllAmt) values ('" & org & "', '" & salaryId & "', '" & Guid.NewGuid.ToString & "', 2026, 'Amount of any other exemption under section 10', 'Section 10', 'Amount of any other exemption under section 10', 1000)", False)
         Dim opened = EditHeldSalary()
         CType(opened.Salary.Controls.Find("BtnOpenAllowances", True)(0), Button).PerformClick()
         Return (salaryId, opened.Workspace, opened.Salary, CType(opened.Salary.Controls.Find("DGVAllowances", True)(0), DataGridView))
@@ -285,17 +287,17 @@ Public Class ETests
     End Sub
 
 
-    ' A salary held with two allowance rows, opened by Edit: on the allowance grid's new-row line a type is picked and its
-    ' Section cell clicked, and the row left there or ended by Enter or by Tab past its last cell; the row's header clicked
-    ' and Delete pressed (the rows left are shown from the first), then another type picked on the new-row line and the first held row clicked (mouse and keys posted to
+    ' A salary held with three or four allowance rows (with the row added, more rows than the grid shows), opened by Edit: on the allowance grid's new-row line a type is picked and its
+    ' Section cell clicked, and the row left there or ended by Enter or by Tab past its last cell (the rows scroll up by one); the row's header clicked
+    ' and Delete pressed (that row goes; the rows left are shown from the first, or down to the grid's bottom), then another type picked on the new-row line and a held row clicked (mouse and keys posted to
     ' the grid's window, as the user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the rows held and the
     ' one picked after the Delete are stored.
-    <TestCase(0, 0), TestCase(&HD, 1), TestCase(&H9, 3)>
-    Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer)
-        Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S", 2)
+    <TestCase(0, 0, 4), TestCase(&HD, 1, 3), TestCase(&H9, 3, 4)>
+    Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer, rows As Integer)
+        Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S", rows)
         Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
         Dim said As New List(Of String)
-        Dim posted = PostTo(g, said), send = posted.Send, settle = posted.Settle
+        Dim posted = PostTo(g, said), send = posted.Send, settle = posted.Settle, fit As Integer = g.DisplayedRowCount(False)
         Dim click = Sub(col As String, row As Integer)
                         Dim r = g.GetCellDisplayRectangle(If(col Is Nothing, -1, g.Columns(col).Index), row, False)
                         Dim at = (r.Y + r.Height \ 2) * 65536 + r.X + r.Width \ 2
@@ -311,22 +313,24 @@ Public Class ETests
         For i = 1 To times
             send(&H100, key, 0) : send(&H101, key, 0)
         Next
+        settle()
         click(Nothing, added)
         send(&H100, &H2E, 0) : send(&H101, &H2E, 0)
         settle()
-        Dim firstShown As Boolean = g.GetRowDisplayRectangle(0, True).Height > 0
+        Dim shown = Enumerable.Range(0, g.RowCount).Where(Function(i) g.GetRowDisplayRectangle(i, True).Height > 0).ToList()
+        Dim filled As Boolean = shown.Last() = g.NewRowIndex AndAlso (shown(0) = 0 OrElse shown.Count >= fit)
         click("ExemptSection", g.NewRowIndex)
         If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
         CType(g.EditingControl, ComboBox).SelectedItem = "Amount of any other exemption under section 10"
         click("Section", g.CurrentCell.RowIndex)
-        click("Section", 0)
+        click("Section", g.NewRowIndex - 2)
         said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
         said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
         Dim closed As Boolean = f.IsDisposed
         Dialogs.Answer(Sub() workspace.Dispose())
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from EmployeeAllowances where Salaryid = '" & salaryId & "' order by AllAmt")
-        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Amount of any other exemption under section 10:0", "Commuted value of pension under section 10(10A):5000", "Other special allowances under section 10(14):20000"}), String.Join(" | ", said))
-        Assert.That({said.Count, If(closed, 1, 0), If(firstShown, 1, 0)}, [Is].EqualTo({0, 1, 1}), String.Join(" | ", said))
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Amount of any other exemption under section 10:0", "Amount of any other exemption under section 10:1000", "Cash equivalent of leave salary encashment under section 10(10AA):4000", "Commuted value of pension under section 10(10A):5000", "Other special allowances under section 10(14):20000"}.Where(Function(r, i) i <> 1 OrElse rows > 3)), String.Join(" | ", said))
+        Assert.That({said.Count, If(closed, 1, 0), If(filled, 1, 0)}, [Is].EqualTo({0, 1, 1}), String.Join(" | ", said))
     End Sub
 
     ' A salary held with a 10(14) allowance row, opened by Edit: a click on the row's type arrow (posted to the grid's

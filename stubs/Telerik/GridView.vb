@@ -154,10 +154,17 @@ Namespace Telerik.WinControls.UI
         ' Telerik's grid (as .NET's) shows the rows left from the first once they fit in it after rows are taken away. Mono,
         ' moving the current cell off a row being removed, scrolled the rows to show the row it moved to, and kept that first
         ' shown row when the rows left fitted (no vertical bar): the rows were drawn from the second or third, the first ones
-        ' hidden above the grid's top.
+        ' hidden above the grid's top. When they do not fit, Telerik's grid shows as many as fit, with no empty space below while
+        ' rows are hidden above: Mono kept its first shown row, and after a Delete of one of four rows only the last row and the
+        ' add-new line were shown. The first shown row is brought up while the rows from it to the last fit.
         Protected Overrides Sub OnRowsRemoved(e As DataGridViewRowsRemovedEventArgs)
             _childRows = Nothing
-            If CInt(If(FirstRow?.GetValue(Me), 0)) > 0 AndAlso MyBase.Rows.GetRowsHeight(DataGridViewElementStates.Visible) + If(ColumnHeadersVisible, ColumnHeadersHeight, 0) + If(HorizontalScrollBar.Visible, HorizontalScrollBar.Height, 0) <= Height Then FirstRow.SetValue(Me, 0) : VerticalScrollBar.Value = 0
+            Dim below = Function(k As Integer) Enumerable.Range(k, MyBase.Rows.Count - k).Where(Function(i) (MyBase.Rows.GetRowState(i) And DataGridViewElementStates.Visible) <> 0).Sum(Function(i) MyBase.Rows.SharedRow(i).Height)
+            Dim first = CInt(If(FirstRow?.GetValue(Me), 0)), shown = first
+            While shown > 0 AndAlso below(shown - 1) + If(ColumnHeadersVisible, ColumnHeadersHeight, 0) + If(HorizontalScrollBar.Visible, HorizontalScrollBar.Height, 0) <= Height
+                shown -= 1
+            End While
+            If shown < first Then FirstRow.SetValue(Me, shown) : VerticalScrollBar.Value = below(0) - below(shown)
             MyBase.OnRowsRemoved(e)
         End Sub
 
@@ -860,9 +867,9 @@ Namespace Telerik.WinControls.UI
                         Return
                     End If
                 End If
-                If InLine() Then LeaveLine()
-                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me), VerticalScrollBar.Value, FirstRow?.GetValue(Me)}
-                If IsCurrentCellInEditMode AndAlso EndEdit() AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
+                Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me), VerticalScrollBar.Value, FirstRow?.GetValue(Me)}, left = InLine()
+                If left Then LeaveLine()
+                If (IsCurrentCellInEditMode AndAlso EndEdit() OrElse left) AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
