@@ -453,11 +453,18 @@ Public Class FTests
                                                             Dim panel As Action(Of Integer) = Nothing
                                                             panel = Sub(i)
                                                                         If i = panels.Length Then
-                                                                            Try
-                                                                                c("Button1").PerformClick()
-                                                                            Finally
-                                                                                If f.Visible Then f.Close() ' Update closes it; not after a failure either
-                                                                            End Try
+                                                                            ' Her VI-A ("any other") row: A picks the 80CCD(2) section in the line, then a click on its Gross, 5000 typed, Enter.
+                                                                            c("BtnOpenSectionOthers").PerformClick()
+                                                                            Dim via = CType(c("DgvChapterVIAOthers"), DataGridView)
+                                                                            TypeNewRow(via, "ColumnDescriptionOther", "A", Sub() TypeNewRow(via, "ColumnGrossAmtOther", "5000" & vbCr,
+                                                                                Sub()
+                                                                                    c("Button11").PerformClick()
+                                                                                    Try
+                                                                                        c("Button1").PerformClick()
+                                                                                    Finally
+                                                                                        If f.Visible Then f.Close() ' Update closes it; not after a failure either
+                                                                                    End Try
+                                                                                End Sub))
                                                                             Return
                                                                         End If
                                                                         Dim p = panels(i)
@@ -475,9 +482,9 @@ Public Class FTests
                                  Return True
                              End Function)
         Dim stored = Function(sql As String) String.Join(",", ClsDLDataManager.getTable(sql & " where SalaryID = '" & lata & "' order by 1", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1)))
-        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'"), stored("select LandLordName, LandLordPAN from EmployeeHRAWithLandLordPANRevised"), stored("select LenderName, LenderPAN from EmployeeHousePropertyLenderPANRevised")},
-                    [Is].EqualTo({"450000,LIC FUND,SHYAM LAL,MOHAN DAS,SBI HOME LOANS,HDFC LTD", "LIC FUND", "MOHAN DAS/ABCPM1234L,SHYAM LAL/ABCPL1234K", "HDFC LTD/AAACH1234C,SBI HOME LOANS/AAACS1234B"}))
-        ' The screen and one message (Update's): none from the panels' Save.
+        Assert.That({String.Join(",", funds), ClsDLDataManager.GetScalarValue("select NameSuperannuationFund from EmployeeSuperAnnuationAdditionalRevised where SalaryID = '" & lata & "'"), stored("select LandLordName, LandLordPAN from EmployeeHRAWithLandLordPANRevised"), stored("select LenderName, LenderPAN from EmployeeHousePropertyLenderPANRevised"), stored("select Description, GrossAmt from EmployeeChapVIADetailsRevised")},
+                    [Is].EqualTo({"450000,LIC FUND,SHYAM LAL,MOHAN DAS,SBI HOME LOANS,HDFC LTD", "LIC FUND", "MOHAN DAS/ABCPM1234L,SHYAM LAL/ABCPL1234K", "HDFC LTD/AAACH1234C,SBI HOME LOANS/AAACS1234B", "Any other including 80CCD(2) [Employer's cont. to NPS]/5000"}))
+        ' The screen and one message (Update's): none from the panels' Save, nor from the VI-A line's section picked (DBNull).
         Assert.That(seen.Count, [Is].EqualTo(2), String.Join(" | ", seen.Skip(1)))
         Dialogs.Answer(Sub() revised.Close())
     End Sub

@@ -135,7 +135,10 @@ Namespace Telerik.WinControls.UI
                 Dim c = Cell
                 If c Is Nothing Then Return Nothing
                 Dim v = CellValue(c)
-                If TypeOf _row Is GridViewNewRowInfo AndAlso IsDBNull(v) Then Return Nothing
+                ' Telerik's current row on the add-new line is that line (TableAddNewRow): the row Mono makes of the list's new item for
+                ' it (CurrentRow, as CellEndEdit there reads it) reads the same until it is added.
+                Dim item = TryCast(c.OwningRow?.DataBoundItem, DataRowView)
+                If (TypeOf _row Is GridViewNewRowInfo OrElse (item IsNot Nothing AndAlso item.IsNew)) AndAlso IsDBNull(v) Then Return Nothing
                 Return v
             End Get
             Set(value As Object)
