@@ -853,6 +853,9 @@ Namespace Telerik.WinControls.UI
         ' row so ended was scrolled back to its first cell (the hidden columns counted): the columns seen are kept. So are the
         ' rows seen: the step onto the fresh new-row line scrolled the rows by one, and the click took the row below.
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            ' Telerik's grid takes the focus when pressed, and keys typed next reach the cell clicked. Mono's press left it where it was:
+            ' nowhere once a message shown from a key typed in the grid's editor had closed (the form still counting the grid active).
+            If Not ContainsFocus AndAlso CanFocus Then Focus()
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
             Try
