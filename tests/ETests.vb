@@ -19,6 +19,7 @@ Public Class ETests
         Settings("gCurrentOrgID") = org
         Settings("G_DeducteeID") = ""
         Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2026)
+        ClsDLDataManager.gCurrentFinyear = 2026 ' as FrmMDI sets it with the year
         ' Salary is entered in the 24Q workspace, where the search lists employees (deductee type 2).
         Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFormCode", BF).SetValue(Nothing, "24Q")
         Return emp
@@ -374,8 +375,10 @@ Public Class ETests
     ' A salary opened by Edit, its allowance grid empty or holding a row; mouse and keys posted to the grid's window. Empty: the
     ' add-new line's Section cell clicked twice, its Description cell twice (its editor open), Escape (the line stays current and the grid keeps the keys). With a row: the line's
     ' Amount cell clicked (one click, the held row current, makes it current) till its editor opens, nothing typed, then its Description cell. Then a type picked on the line and its
-    ' Section cell clicked; the panel's Save and the salary's Save: no message, no blank row; the rows held and picked are stored
-    ' with the salary's ids.
+    ' Section cell clicked; the panel's Save. The gratuity grid, its scroll bar's track clicked right of the thumb: a key typed in its line's
+    ' Description cell (the program's own message: its key handler knows no grid by the name that cell's editor gives), then one click
+    ' on the line's Amount cell and 5000 typed (to the window focused) show there; Enter, the track clicked left, a type picked on the row,
+    ' the panel's Save. The salary's Save: no message, no blank row; the rows held and picked, and the gratuity row, are stored.
     <TestCase(False), TestCase(True)>
     Public Sub Job35_AllowanceAddNewLineLeftEmptyAddsNoRow(held As Boolean)
         Dim opened = OpenHeldAllowance("NEHA PILLAI", "ABMPP9753Q", If(held, 1, 0))
@@ -385,11 +388,18 @@ Public Class ETests
         Dim said As New List(Of String)
         Dim posted = PostTo(g, said), send = posted.Send, settle = posted.Settle
         Dim click = Sub(col As String, row As Integer)
-                        Dim r = g.GetCellDisplayRectangle(g.Columns(col).Index, row, False)
+                        Dim r = g.GetCellDisplayRectangle(g.Columns(col).Index, row, True)
                         Dim at = (r.Y + r.Height \ 2) * 65536 + r.X + Math.Min(10, r.Width \ 2)
                         send(&H201, 1, at) : send(&H202, 0, at)
                         settle()
                     End Sub
+        Dim typeKeys = Sub(keys As String)
+                           For Each k As Char In keys
+                               Dim focus = Control.FromHandle(CType(GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("GetFocus", BF).Invoke(Nothing, Nothing), IntPtr))
+                               If focus IsNot Nothing Then PostTo(focus, said).Send(&H102, AscW(k), 0)
+                               settle()
+                           Next
+                       End Sub
         Dim keysKept As Boolean = True
         If held Then
             ' One click on the line's Amount cell, the held row current, makes that cell current.
@@ -410,12 +420,33 @@ Public Class ETests
         CType(g.EditingControl, ComboBox).SelectedItem = "Amount of any other exemption under section 10"
         click("Section", g.CurrentCell.RowIndex)
         said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button6", True)(0), Button).PerformClick()))
+        CType(f.Controls.Find("btnOpenGratuity", True)(0), Button).PerformClick()
+        g = CType(f.Controls.Find("DGVGratuity", True)(0), DataGridView)
+        Dim bar = g.Controls.OfType(Of HScrollBar)().First(), own As New List(Of String)
+        posted = PostTo(bar, said) : posted.Send(&H201, 1, (bar.Height \ 2) * 65536 + bar.Width - 30) : posted.Send(&H202, 0, (bar.Height \ 2) * 65536 + bar.Width - 30) : posted.Settle()
+        posted = PostTo(g, own) : send = posted.Send : settle = posted.Settle
+        click("AllDesc", g.NewRowIndex)
+        typeKeys("A")
+        posted = PostTo(g, said) : send = posted.Send : settle = posted.Settle
+        click("AllAmt", g.NewRowIndex)
+        typeKeys("5000")
+        Dim amount As String = If(g.IsCurrentCellInEditMode, g.EditingControl.Text, "")
+        send(&H100, &HD, 0) : send(&H101, &HD, 0) : settle()
+        For i = 1 To 2
+            posted = PostTo(bar, said) : posted.Send(&H201, 1, (bar.Height \ 2) * 65536 + 30) : posted.Send(&H202, 0, (bar.Height \ 2) * 65536 + 30) : posted.Settle()
+        Next
+        click("ExemptSection", 0)
+        If Not g.IsCurrentCellInEditMode Then g.BeginEdit(True)
+        CType(g.EditingControl, ComboBox).SelectedItem = "Gratuity under section 19(1)"
+        click("Section", 0)
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("btnSaveGrauity", True)(0), Button).PerformClick()))
         said.AddRange(Dialogs.Answer(Sub() CType(f.GetType().GetField("_ToolStripButton3", BF).GetValue(f), Telerik.WinControls.UI.CommandBarButton).PerformClick()))
         Dialogs.Answer(Sub() workspace.Dispose())
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, Orgid, FinYear from EmployeeAllowances where Salaryid = '" & salaryId & "' order by ExemptSection")
+        Dim gratuity = String.Join(",", ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from GratuityAllowances where Salaryid = '" & salaryId & "'").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))))
         Dim expected As New List(Of String) From {"Amount of any other exemption under section 10" & ids}
         If held Then expected.Add("Other special allowances under section 10(14)" & ids)
-        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString, keysKept.ToString}), [Is].EqualTo(expected.Concat({blankBefore, "0", "True"})), String.Join(" | ", said))
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString, keysKept.ToString, amount, gratuity}), [Is].EqualTo(expected.Concat({blankBefore, "0", "True", "5000", "Gratuity under section 19(1):5000"})), String.Join(" | ", said))
     End Sub
 
     <Test>
