@@ -379,8 +379,9 @@ Public Class ETests
     ' A salary opened by Edit, its allowance grid empty or holding a row; mouse and keys posted to the grid's window. Empty: the
     ' add-new line's Section cell clicked twice, its Description cell twice (its editor open), Escape (the line stays current and the grid keeps the keys). With a row: the line's
     ' Amount cell clicked (one click, the held row current, makes it current) till its editor opens, nothing typed, then its Description cell. Then a type picked on the line and its
-    ' Section cell clicked; the panel's Save. The gratuity grid, its scroll bar's track clicked right of the thumb: a key typed in its line's
-    ' Description cell (the program's own message: its key handler knows no grid by the name that cell's editor gives), then one click
+    ' Section cell clicked; the panel's Save. The gratuity grid: a key typed in its line's Description cell (the program's own message:
+    ' its key handler knows no grid by the name that cell's editor gives), its scroll bar's track clicked right of the thumb (the editor
+    ' left open moves with its cell, off the line's Amount cell), then one click
     ' on the line's Amount cell and 5000 typed (to the window focused) show there; Enter, the track clicked left, a type picked on the row,
     ' the panel's Save. The salary's Save: no message, no blank row; the rows held and picked, and the gratuity row, are stored.
     <TestCase(False), TestCase(True)>
@@ -427,10 +428,11 @@ Public Class ETests
         CType(f.Controls.Find("btnOpenGratuity", True)(0), Button).PerformClick()
         g = CType(f.Controls.Find("DGVGratuity", True)(0), DataGridView)
         Dim bar = g.Controls.OfType(Of HScrollBar)().First(), own As New List(Of String)
-        posted = PostTo(bar, said) : posted.Send(&H201, 1, (bar.Height \ 2) * 65536 + bar.Width - 30) : posted.Send(&H202, 0, (bar.Height \ 2) * 65536 + bar.Width - 30) : posted.Settle()
         posted = PostTo(g, own) : send = posted.Send : settle = posted.Settle
         click("AllDesc", g.NewRowIndex)
         typeKeys("A")
+        posted = PostTo(bar, said) : posted.Send(&H201, 1, (bar.Height \ 2) * 65536 + bar.Width - 30) : posted.Send(&H202, 0, (bar.Height \ 2) * 65536 + bar.Width - 30) : posted.Settle()
+        Dim overAmount As Boolean = g.IsCurrentCellInEditMode AndAlso g.EditingControl.Bounds.IntersectsWith(g.GetCellDisplayRectangle(g.Columns("AllAmt").Index, g.NewRowIndex, False))
         posted = PostTo(g, said) : send = posted.Send : settle = posted.Settle
         click("AllAmt", g.NewRowIndex)
         typeKeys("5000")
@@ -450,7 +452,7 @@ Public Class ETests
         Dim gratuity = String.Join(",", ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from GratuityAllowances where Salaryid = '" & salaryId & "'").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))))
         Dim expected As New List(Of String) From {"Amount of any other exemption under section 10" & ids}
         If held Then expected.Add("Other special allowances under section 10(14)" & ids)
-        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString, keysKept.ToString, amount, gratuity}), [Is].EqualTo(expected.Concat({blankBefore, "0", "True", "5000", "Gratuity under section 19(1):5000"})), String.Join(" | ", said))
+        Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(":", r.ItemArray)).Concat({blank(), said.Count.ToString, keysKept.ToString, amount, gratuity, overAmount.ToString}), [Is].EqualTo(expected.Concat({blankBefore, "0", "True", "5000", "Gratuity under section 19(1):5000", "False"})), String.Join(" | ", said))
     End Sub
 
     <Test>

@@ -1105,6 +1105,8 @@ Namespace Telerik.WinControls.UI
 
         ' Telerik's grid scrolls its columns with its horizontal bar. Mono's grid (whole columns) takes the bar's value over
         ' every column, hidden ones too (the program's key columns come first), so the bar moved and the columns stayed put.
+        ' An editor open moves with its cell, as Telerik's does: Mono left it where the cell had been, over another cell, and a
+        ' click there went into the editor.
         Private Shared ReadOnly FirstColumn As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         Private Shared ReadOnly FirstRow As Reflection.FieldInfo = GetType(DataGridView).GetField("first_row_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
 
@@ -1113,6 +1115,8 @@ Namespace Telerik.WinControls.UI
             For Each c In MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible).OrderBy(Function(x) x.DisplayIndex)
                 If left >= e.NewValue Then
                     FirstColumn?.SetValue(Me, c.DisplayIndex)
+                    Dim cell = MyBase.CurrentCell
+                    If IsCurrentCellInEditMode Then cell.PositionEditingControl(True, True, GetCellDisplayRectangle(cell.ColumnIndex, cell.RowIndex, False), GetCellDisplayRectangle(cell.ColumnIndex, cell.RowIndex, False), cell.InheritedStyle, False, False, False, False)
                     Invalidate(True)
                     Return
                 End If
