@@ -290,7 +290,7 @@ Public Class ETests
 
     ' A salary held with three or four allowance rows (with the row added, more rows than the grid shows), opened by Edit: on the allowance grid's new-row line a type is picked and its
     ' Section cell clicked, and the row left there or ended by Enter or by Tab past its last cell (the rows scroll up by one); the row's header clicked
-    ' and Delete pressed (that row goes; the rows left are shown from the first, or down to the grid's bottom), then another type picked on the new-row line and a held row clicked (mouse and keys posted to
+    ' (that row is current) and Delete pressed (that row goes; the rows left are shown from the first, or down to the grid's bottom), then another type picked on the new-row line and a held row clicked (mouse and keys posted to
     ' the grid's window, as the user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the rows held and the
     ' one picked after the Delete are stored.
     <TestCase(0, 0, 4), TestCase(&HD, 1, 3), TestCase(&H9, 3, 4)>
@@ -316,6 +316,7 @@ Public Class ETests
         Next
         settle()
         click(Nothing, added)
+        Dim current As Boolean = g.CurrentCell IsNot Nothing AndAlso g.CurrentCell.RowIndex = added
         send(&H100, &H2E, 0) : send(&H101, &H2E, 0)
         settle()
         Dim shown = Enumerable.Range(0, g.RowCount).Where(Function(i) g.GetRowDisplayRectangle(i, True).Height > 0).ToList()
@@ -331,7 +332,7 @@ Public Class ETests
         Dialogs.Answer(Sub() workspace.Dispose())
         Dim stored = ClsDLDataManager.ReturnDT("select ExemptSection, AllAmt from EmployeeAllowances where Salaryid = '" & salaryId & "' order by AllAmt")
         Assert.That(stored.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1))), [Is].EqualTo({"Amount of any other exemption under section 10:0", "Amount of any other exemption under section 10:1000", "Cash equivalent of leave salary encashment under section 10(10AA):4000", "Commuted value of pension under section 10(10A):5000", "Other special allowances under section 10(14):20000"}.Where(Function(r, i) i <> 1 OrElse rows > 3)), String.Join(" | ", said))
-        Assert.That({said.Count, If(closed, 1, 0), If(filled, 1, 0)}, [Is].EqualTo({0, 1, 1}), String.Join(" | ", said))
+        Assert.That({said.Count, If(closed, 1, 0), If(filled, 1, 0), If(current, 1, 0)}, [Is].EqualTo({0, 1, 1, 1}), String.Join(" | ", said))
     End Sub
 
     ' A salary held with a 10(14) allowance row, opened by Edit: a click on the row's type arrow (posted to the grid's

@@ -880,8 +880,13 @@ Namespace Telerik.WinControls.UI
                     End If
                 End If
                 Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me), VerticalScrollBar.Value, FirstRow?.GetValue(Me)}, left = InLine()
+                Dim col As Integer = If(MyBase.CurrentCell?.ColumnIndex, FirstDisplayedScrollingColumnIndex)
                 If left Then LeaveLine()
                 If (IsCurrentCellInEditMode AndAlso EndEdit() OrElse left) AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
+                ' Telerik's click on a row header makes that row current (its column kept), and Delete then leaves the next row current.
+                ' Mono's press on a row header only selects the row: once the add-new line had been left (its current cell let go), no row
+                ' was current, and keys went nowhere.
+                If hit.Type = DataGridViewHitTestType.RowHeader AndAlso hit.RowIndex >= 0 AndAlso hit.RowIndex <> NewRowIndex AndAlso col >= 0 Then SetCurrentCellAddressCore(col, hit.RowIndex, True, True, True)
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
