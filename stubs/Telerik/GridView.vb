@@ -1120,8 +1120,10 @@ Namespace Telerik.WinControls.UI
             For Each c In MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible).OrderBy(Function(x) x.DisplayIndex)
                 If left >= e.NewValue Then
                     FirstColumn?.SetValue(Me, c.DisplayIndex)
-                    Dim cell = MyBase.CurrentCell
-                    If IsCurrentCellInEditMode Then cell.PositionEditingControl(True, True, GetCellDisplayRectangle(cell.ColumnIndex, cell.RowIndex, False), GetCellDisplayRectangle(cell.ColumnIndex, cell.RowIndex, False), cell.InheritedStyle, False, False, False, False)
+                    If IsCurrentCellInEditMode Then
+                        Dim cell = MyBase.CurrentCell, bounds = GetCellDisplayRectangle(cell.ColumnIndex, cell.RowIndex, False)
+                        cell.PositionEditingControl(True, True, bounds, bounds, cell.InheritedStyle, False, False, False, False)
+                    End If
                     Invalidate(True)
                     Return
                 End If
