@@ -250,9 +250,9 @@ Public Class DTests
         Dim regular As Object = OpenDeductionList()
         Dim list As Form = DefaultForm("FrmTransactionParameter")
         Dim grid As Telerik.WinControls.UI.RadGridView = list.Controls.Find("Dgv_Deductee", True)(0)
-        ' One click on the horizontal bar's track, right of its thumb, then Refresh; again, then Delete > Yes.
+        ' One click on the horizontal bar's track, right of its thumb, then Refresh; again, a row header, then Delete > Yes.
         Dim bar As HScrollBar = grid.Controls.OfType(Of HScrollBar)().First()
-        Dim said As New List(Of String)
+        Dim said As New List(Of String), kept As Integer
         For Each button In {"_TlsRefresh", "_TlsDeleteTrns"}
             grid.Refresh()
             For Each m In {"OnMouseDown", "OnMouseUp"}
@@ -269,11 +269,20 @@ Public Class DTests
                                                             f.DialogResult = If(asked = 1 AndAlso button = "_TlsDeleteTrns", DialogResult.Yes, DialogResult.No)
                                                             Return True
                                                         End Function))
+            If button = "_TlsDeleteTrns" Then Exit For
+            ' After Refresh, a press on the second row's header makes that row current (no exception); Delete removes that row.
+            Dim header = grid.GetCellDisplayRectangle(-1, 1, False)
+            For Each m In {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(m, BF).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, header.X + 5, header.Y + header.Height \ 2, 0)})
+            Next
+            Dim current As DataGridViewRow = CType(grid, DataGridView).CurrentRow
+            Assert.That(current.Index, [Is].EqualTo(1))
+            kept = 50000 - CInt(current.Cells("Amount Paid").Value)
         Next
         ' The list is drawn with the row left, and nothing but the delete question is asked.
-        Dim rows = {grid.RowCount, said.Count, CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"))}
+        Dim rows = {grid.RowCount, said.Count, CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")), CInt(ClsDLDataManager.GetScalarValue("select PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "'"))}
         Dialogs.Answer(Sub() regular.Dispose())
-        Assert.That(rows, [Is].EqualTo({1, 1, 1}), String.Join(" | ", said))
+        Assert.That(rows, [Is].EqualTo({1, 1, 1, kept}), String.Join(" | ", said))
     End Sub
 
     <Test>

@@ -881,6 +881,9 @@ Namespace Telerik.WinControls.UI
                 End If
                 Dim view = {HorizontalScrollBar.Value, FirstColumn?.GetValue(Me), VerticalScrollBar.Value, FirstRow?.GetValue(Me)}, left = InLine()
                 Dim col As Integer = If(MyBase.CurrentCell?.ColumnIndex, FirstDisplayedScrollingColumnIndex)
+                ' Telerik's current column is one shown: Mono left the current cell on a column hidden once the list was filled (the
+                ' program's key columns come first), and refused it for the row clicked ("cell is not visible"); the first column seen is taken.
+                If col >= 0 AndAlso Not MyBase.Columns(col).Visible Then col = MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible AndAlso x.DisplayIndex >= CInt(If(view(1), 0))).OrderBy(Function(x) x.DisplayIndex).First().Index
                 If left Then LeaveLine()
                 If (IsCurrentCellInEditMode AndAlso EndEdit() OrElse left) AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
                 ' Telerik's click on a row header makes that row current (its column kept), and Delete then leaves the next row current.
