@@ -253,6 +253,15 @@ Public Class DTests
         ' One click on the horizontal bar's track, right of its thumb, then Refresh; again, a row header, then Delete > Yes.
         Dim bar As HScrollBar = grid.Controls.OfType(Of HScrollBar)().First()
         Dim said As New List(Of String), kept As Integer
+        Dim press = Sub(x As Integer, y As Integer)
+                        For Each m In {"OnMouseDown", "OnMouseUp"}
+                            GetType(Control).GetMethod(m, BF).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                        Next
+                    End Sub
+        Dim header = Sub(row As Integer)
+                         Dim r = grid.GetCellDisplayRectangle(-1, row, False)
+                         press(r.X + 5, r.Y + r.Height \ 2)
+                     End Sub
         For Each button In {"_TlsRefresh", "_TlsDeleteTrns"}
             grid.Refresh()
             For Each m In {"OnMouseDown", "OnMouseUp"}
@@ -271,18 +280,26 @@ Public Class DTests
                                                         End Function))
             If button = "_TlsDeleteTrns" Then Exit For
             ' After Refresh, a press on the second row's header makes that row current (no exception); Delete removes that row.
-            Dim header = grid.GetCellDisplayRectangle(-1, 1, False)
-            For Each m In {"OnMouseDown", "OnMouseUp"}
-                GetType(Control).GetMethod(m, BF).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, header.X + 5, header.Y + header.Height \ 2, 0)})
-            Next
+            header(1)
             Dim current As DataGridViewRow = CType(grid, DataGridView).CurrentRow
             Assert.That(current.Index, [Is].EqualTo(1))
             kept = 50000 - CInt(current.Cells("Amount Paid").Value)
         Next
         ' The list is drawn with the row left, and nothing but the delete question is asked.
-        Dim rows = {grid.RowCount, said.Count, CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'")), CInt(ClsDLDataManager.GetScalarValue("select PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "'"))}
+        Dim stored = Function() CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"))
+        Dim rows = {grid.RowCount, said.Count, stored(), CInt(ClsDLDataManager.GetScalarValue("select PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "'"))}
+        ' The add-new line's header, then Delete (Yes if asked): no saved row goes. The row's header, then Delete > Yes: the list is
+        ' left empty as FillDGV leaves it (no columns), and a press at its row header place and in its middle raises nothing.
+        Dim deleted As New List(Of Integer)
+        For Each row In {CType(grid, DataGridView).NewRowIndex, 0}
+            header(row)
+            Dialogs.Answer(Sub() list.GetType().GetField("_TlsDeleteTrns", BF).GetValue(list).PerformClick(), DialogResult.Yes)
+            deleted.Add(stored())
+        Next
+        press(5, 40) : press(grid.Width \ 2, grid.Height \ 2)
         Dialogs.Answer(Sub() regular.Dispose())
         Assert.That(rows, [Is].EqualTo({1, 1, 1, kept}), String.Join(" | ", said))
+        Assert.That(deleted, [Is].EqualTo({1, 0}))
     End Sub
 
     <Test>

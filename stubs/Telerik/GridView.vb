@@ -866,8 +866,8 @@ Namespace Telerik.WinControls.UI
             Dim outer As Boolean = _moveTarget = -2
             If outer Then _moveTarget = HitTest(e.X, e.Y).RowIndex
             Try
-                ' A click on a cell of the add-new line is a step within it; a click off it, or on its row header (which selects it as a
-                ' row, for Delete), leaves it.
+                ' A click on a cell of the add-new line is a step within it; a click off it, or on its row header, leaves it (the header's
+                ' row is then made current below: the row the line became, or the line again when it was dropped blank).
                 Dim hit = HitTest(e.X, e.Y)
                 If InLine() AndAlso hit.RowIndex = MyBase.CurrentCell.RowIndex AndAlso hit.ColumnIndex >= 0 Then
                     If hit.ColumnIndex <> MyBase.CurrentCell.ColumnIndex Then EndLineEdit() : LineTaken()
@@ -883,13 +883,15 @@ Namespace Telerik.WinControls.UI
                 Dim col As Integer = If(MyBase.CurrentCell?.ColumnIndex, FirstDisplayedScrollingColumnIndex)
                 ' Telerik's current column is one shown: Mono left the current cell on a column hidden once the list was filled (the
                 ' program's key columns come first), and refused it for the row clicked ("cell is not visible"); the first column seen is taken.
-                If col >= 0 AndAlso Not MyBase.Columns(col).Visible Then col = MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible AndAlso x.DisplayIndex >= CInt(If(view(1), 0))).OrderBy(Function(x) x.DisplayIndex).First().Index
+                ' A list with no columns (the program leaves an empty one unbound) has none: Mono still gave 0 as its first column seen.
+                If col >= 0 AndAlso (col >= MyBase.Columns.Count OrElse Not MyBase.Columns(col).Visible) Then col = If(MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible AndAlso x.DisplayIndex >= CInt(If(view(1), 0))).OrderBy(Function(x) x.DisplayIndex).FirstOrDefault()?.Index, -1)
                 If left Then LeaveLine()
                 If (IsCurrentCellInEditMode AndAlso EndEdit() OrElse left) AndAlso FirstColumn IsNot Nothing Then HorizontalScrollBar.Value = CInt(view(0)) : FirstColumn.SetValue(Me, view(1)) : VerticalScrollBar.Value = CInt(view(2)) : FirstRow.SetValue(Me, view(3))
                 ' Telerik's click on a row header makes that row current (its column kept), and Delete then leaves the next row current.
                 ' Mono's press on a row header only selects the row: once the add-new line had been left (its current cell let go), no row
-                ' was current, and keys went nowhere.
-                If hit.Type = DataGridViewHitTestType.RowHeader AndAlso hit.RowIndex >= 0 AndAlso hit.RowIndex <> NewRowIndex AndAlso col >= 0 Then SetCurrentCellAddressCore(col, hit.RowIndex, True, True, True)
+                ' was current, and keys went nowhere. So for the add-new line's header, as a click on one of its cells (it is begun as
+                ' there): the row Mono left current stayed so, and the program's Delete (of Telerik's selected, the current, row) took it.
+                If hit.Type = DataGridViewHitTestType.RowHeader AndAlso hit.RowIndex >= 0 AndAlso col >= 0 Then SetCurrentCellAddressCore(col, hit.RowIndex, True, True, True)
                 MyBase.OnMouseDown(e)
             Finally
                 If outer Then _moveTarget = -2
