@@ -110,12 +110,14 @@ Public Class DTests
         Assert.That(saved(), [Is].EqualTo("0"))
         ' Section 1026 (fees for technical services) ticked in the section popup: its rate is read
         ' from the rate table.
+        Dim popupHeight As Integer
         Dim pickSection = Sub(code As String)
                               Dim pick As New Timer With {.Interval = 100}
                               AddHandler pick.Tick, Sub()
                                                         Dim popup As Form = Application.OpenForms("popup")
                                                         If popup Is Nothing Then Return
                                                         pick.Stop()
+                                                        popupHeight = popup.Height
                                                         Dim g = CType(popup.Controls(0), Telerik.WinControls.UI.RadGridView)
                                                         Dim r As Integer = Enumerable.Range(0, g.Rows.Count).First(Function(i) g.Rows(i).Cells("SecCode").Value.ToString = code)
                                                         GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, {New DataGridViewCellEventArgs(0, r)})
@@ -207,6 +209,15 @@ Public Class DTests
         Assert.That({lrs.Checked, c("txtOtherRateTDSAct").Text}, [Is].EqualTo(New Object() {True, "20"}))
         save()
         Assert.That(ClsDLDataManager.GetScalarValue("select LRSRemittance || ' ' || TDSAmtUser from DeducteeTransactions2013 where Orgid = '" & org & "' and SectionCode = '1088'"), [Is].EqualTo("1 40000.0"))
+        ' 24Q (Form No. 138): the popup of its four sections is the 150 the program sets for a grid under 20 high, not a title bar.
+        Dim ch24 As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 3, 'SUNIL ROY', 'ABCPR1234C', 2, 0)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & ch24 & "', 2026, 5, '24Q', 1, 0, 4000, 4000, '00021', '0510002', '2026-06-06')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & ch24 & "', 1)", False)
+        Dialogs.Answer(Sub() regular.OpenTransaction("24Q"))
+        openNew("SUNIL ROY")
+        pickSection("1002")
+        Assert.That({popupHeight, c("cmbOtherSectionCode").Text}, [Is].EqualTo(New Object() {150, "392-B"}))
     End Sub
 
     <Test>

@@ -416,7 +416,7 @@ Partial Public Class frmOtherSectionCalculation2026
             g.Columns(i).ReadOnly = True
         Next
         '--- 3) put it into a small Form instead of an Overlay ────
-        Dim f As New Form With {
+        Dim f As New WinFormsStandIn.Form With {
         .Name = "popup",
         .Text = "Select New Section",
         .TopMost = False,

@@ -1,5 +1,5 @@
-' Stands in for four members of System.Windows.Forms.Form that fail under Mono: Close, ShowDialog,
-' ValidateChildren as a closing form calls it, and the owning of message boxes. Mono's
+' Stands in for five members of System.Windows.Forms.Form that fail under Mono: Close, ShowDialog,
+' ValidateChildren as a closing form calls it, the owning of message boxes, and the size set on a tool window. Mono's
 ' ShowDialog disables every open form, forms hosted in a panel too, and its Close then ignores a
 ' disabled form, and any other form while a modal dialog is active; the .NET Framework closes it.
 ' Such a form is closed here as the .NET Framework closes it: the closing events (which may
@@ -74,6 +74,15 @@ Namespace WinFormsStandIn
             If focused Is Nothing OrElse Not focused.Focused OrElse Not focused.CausesValidation Then Return True
             Return CBool(GetType(ContainerControl).GetMethod("ValidateControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me, New Object() {focused}))
         End Function
+
+        ' Mono raises the size asked of a tool window to at least 37 x 22 (27 x 22 fixed), a title bar; the .NET
+        ' Framework keeps it (its minimum track size holds only for the other borders), so a program that sizes
+        ' such a form before showing it reads back the size it set.
+        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
+            MyBase.SetBoundsCore(x, y, width, height, specified)
+            If IsHandleCreated OrElse (FormBorderStyle <> FormBorderStyle.SizableToolWindow AndAlso FormBorderStyle <> FormBorderStyle.FixedToolWindow) Then Return
+            UpdateBounds(Left, Top, If((specified And BoundsSpecified.Width) <> 0, width, Me.Width), If((specified And BoundsSpecified.Height) <> 0, height, Me.Height))
+        End Sub
 
         Protected Overrides Sub OnVisibleChanged(e As EventArgs)
             If Not Visible Then
