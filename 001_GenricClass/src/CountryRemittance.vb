@@ -309,10 +309,10 @@ Public Class CountryRemittance
                        {"27Q", "WEST INDIES", "285"}, _
                          {"27Q", "BRITISH VIRGIN ISLANDS", "286"}}
 
-            ' The bound 286 must equal the last row index of CountrySec (287 rows, 0 to 286). If a
+            ' The bound 285 must equal the last row index of CountrySec (286 rows, 0 to 285). If a
             ' row is added without raising the bound, that row is silently dropped. If the bound
             ' is raised past the array, the loop throws an index error partway through.
-            For i = 0 To 286
+            For i = 0 To 285
 
                 dr = DTSection.NewRow
 
