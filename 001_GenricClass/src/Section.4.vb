@@ -329,7 +329,7 @@ Partial Public Class Section
             For I As Integer = 0 To ArrDeductionType.GetUpperBound(0)
                 Row = DTSection.NewRow()
                 For J As Integer = 0 To DTSection.Columns.Count - 1
-                    Row(J) = ArrDeductionType(I, J)
+                    Row(J) = If(J = 4, gCurrentFinyear1, ArrDeductionType(I, J))
                 Next
                 DTSection.Rows.Add(Row)
             Next I
