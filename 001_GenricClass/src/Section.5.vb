@@ -8,7 +8,7 @@ Partial Public Class Section
 
         Dim strIgnore As String = ""
         Dim arrSection(,) As String = {{"27EQ", "A", "A", "A", strIgnore}, {"27EQ", "B", "B", "B", strIgnore}, {"27EQ", "C", "C", "C", strIgnore},
-                                     {"27EQ", "D", "D", "C", strIgnore}, {"27EQ", "E", "E", "E", strIgnore}, {"27EQ", "F", "F", "F", strIgnore},
+                                     {"27EQ", "D", "D", "D", strIgnore}, {"27EQ", "E", "E", "E", strIgnore}, {"27EQ", "F", "F", "F", strIgnore},
                                      {"27EQ", "G", "G", "G", strIgnore}, {"27EQ", "H", "H", "H", strIgnore}, {"27EQ", "I", "I", "I", strIgnore},
                                      {"27EQ", "J", "J", "J", strIgnore}, {"27EQ", "K", "K", "K", strIgnore}, {"27EQ", "L", "L", "L", strIgnore},
                                      {"27EQ", "M", "M", "M", strIgnore}, {"27EQ", "N", "N", "N", strIgnore}, {"27EQ", "O", "O", "O", strIgnore},
@@ -108,7 +108,7 @@ Partial Public Class Section
         Try
 
             If formcode = "" Then
-                ComboSection.DataSource = DTSection
+                ComboSection.ComboBox.DataSource = DTSection
             Else
                 Dim dtnew As New DataTable
                 dtnew.Columns.Add("FormNo")
@@ -120,7 +120,7 @@ Partial Public Class Section
 
                     dtnew.ImportRow(DRnewType)
                 Next
-                ' The filtered table is bound through the control's ComboBox member, unlike the
+                ' The filtered table is bound through the control's ComboBox member, as in the
                 ' unfiltered branch.
                 ComboSection.ComboBox.DataSource = dtnew
 
@@ -128,8 +128,8 @@ Partial Public Class Section
 
 
             ' Here the drop-down displays SectionCode1 rather than SectionCode.
-            ComboSection.DisplayMember = "SectionCode1"
-            ComboSection.ValueMember = "Value"
+            ComboSection.ComboBox.DisplayMember = "SectionCode1"
+            ComboSection.ComboBox.ValueMember = "Value"
 
             fillstatus = True
         Catch ex As Exception
