@@ -12,7 +12,7 @@ Partial Public Class Section
         ' AndAlso means the "ClearLog" comparison only runs when the log file already exists.
         ' After the delete, File.Exists is false below, so the Else branch recreates the file and
         ' writes "ClearLog" as its first line.
-        If File.Exists(LogFilePath) AndAlso info = "ClearLog" Then
+        If File.Exists(LogFilePath) AndAlso "ClearLog".Equals(info) Then
             Try
                 File.Delete(LogFilePath)
             Catch ex As FileNotFoundException
@@ -29,13 +29,14 @@ Partial Public Class Section
             Try
                 ' FileMode.Append only works together with FileAccess.Write. Append positions the
                 ' stream at the end, so earlier entries stay in place.
-                Dim fs1 As New FileStream(LogFilePath, FileMode.Append, FileAccess.Write)
-                Dim sw As StreamWriter = New StreamWriter(fs1)
-                ' DateTime.Now is concatenated using the current culture's date format, so the
-                ' timestamp layout depends on the machine's regional settings.
-                sw.WriteLine(DateTime.Now & " " & info.ToString())
-                sw.Close()
-                fs1.Close()
+                Using fs1 As New FileStream(LogFilePath, FileMode.Append, FileAccess.Write)
+                    Dim sw As StreamWriter = New StreamWriter(fs1)
+                    ' DateTime.Now is concatenated using the current culture's date format, so the
+                    ' timestamp layout depends on the machine's regional settings.
+                    sw.WriteLine(DateTime.Now & " " & info.ToString())
+                    sw.Close()
+                    fs1.Close()
+                End Using
             Catch e As DirectoryNotFoundException
                 LogInfo(e)
             Catch ex As FileNotFoundException
@@ -48,17 +49,18 @@ Partial Public Class Section
                 ' CreateDirectory makes the Errorlog folder when it is missing and does nothing
                 ' when it exists. File.Create needs the folder to exist first.
                 dirInfo = Directory.CreateDirectory(dirInfo.FullName)
-                Dim fs As FileStream = File.Create(LogFilePath)
-                Dim sw As StreamWriter = New StreamWriter(fs)
-                sw.WriteLine(DateTime.Now & info.ToString())
-                sw.Close()
-                fs.Close()
+                Using fs As FileStream = File.Create(LogFilePath)
+                    Dim sw As StreamWriter = New StreamWriter(fs)
+                    sw.WriteLine(DateTime.Now & " " & info.ToString())
+                    sw.Close()
+                    fs.Close()
+                End Using
             Catch ex As FileNotFoundException
-                LogInfo(ex)
+                System.Diagnostics.Trace.WriteLine(ex)
             Catch e As DirectoryNotFoundException
-                LogInfo(e)
+                System.Diagnostics.Trace.WriteLine(e)
             Catch ex2 As Exception
-                LogInfo(ex2)
+                System.Diagnostics.Trace.WriteLine(ex2)
             End Try
         End If
 
@@ -85,7 +87,7 @@ Public Class SectionOld
             If Not dgvComboCol Is Nothing Then
                 ' This fixed list is separate from DTSection, so rows added in New do not appear
                 ' here unless they are added to the list too.
-                dgvComboCol.DataSource = New Object() {"A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "92A", "92B", "92C", "94P", "192A", "193", "194", "194A", "194B", "194B", "194BA", "194BB", "194C", "194D", "194DA", "194EE", "194F", "194G", "194H", "194I", "194J", "194LA", "194LB", "194LBA(1)", "194LBA(2)", "194LBA(3)", "194LBA(a)", "194LBA(b)", "194LBA(c)", "194LBB", "194LBC", "194LBC(2)", "194LC", "194LC(2)(i)", "194LC(2)(ib)", "194LC(2)(ic)", "194LD", "194E", "195", "196B", "196C", "196D", "196D(1A)", "194IA", "194IC"}
+                dgvComboCol.DataSource = New Object() {"A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "92A", "92B", "92C", "94P", "192A", "193", "194", "194A", "194B", "194BA", "194BB", "194C", "194D", "194DA", "194EE", "194F", "194G", "194H", "194I", "194J", "194LA", "194LB", "194LBA(1)", "194LBA(2)", "194LBA(3)", "194LBA(a)", "194LBA(b)", "194LBA(c)", "194LBB", "194LBC", "194LBC(2)", "194LC", "194LC(2)(i)", "194LC(2)(ib)", "194LC(2)(ic)", "194LD", "194E", "195", "196B", "196C", "196D", "196D(1A)", "194IA", "194IC"}
             End If
             GetSectionObject = True
         Catch ex As Exception
@@ -93,7 +95,7 @@ Public Class SectionOld
     End Function
     Public Function GetSectionObject() As Object
         Try
-            GetSectionObject = New Object() {"A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "92A", "92B", "92C", "94P", "192A", "193", "194", "194A", "194B", "194BA", "194BB", "194C", "194D", "194D", "194DA", "194EE", "194F", "194G", "194H", "194I", "194J", "194LA", "194LB", "194LBA(1)", "194LBA(2)", "194LBA(3)", "194LBA(a)", "194LBA(b)", "194LBA(c)", "194LBB", "194LBC", "194LBC(2)", "194LC", "194LC(2)(i)", "194LC(2)(ib)", "194LC(2)(ic)", "194LD", "194E", "195", "196B", "196C", "196D", "196D(1A)", "194IA", "194IC"}
+            GetSectionObject = New Object() {"A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "92A", "92B", "92C", "94P", "192A", "193", "194", "194A", "194B", "194BA", "194BB", "194C", "194D", "194DA", "194EE", "194F", "194G", "194H", "194I", "194J", "194LA", "194LB", "194LBA(1)", "194LBA(2)", "194LBA(3)", "194LBA(a)", "194LBA(b)", "194LBA(c)", "194LBB", "194LBC", "194LBC(2)", "194LC", "194LC(2)(i)", "194LC(2)(ib)", "194LC(2)(ic)", "194LD", "194E", "195", "196B", "196C", "196D", "196D(1A)", "194IA", "194IC"}
 
         Catch ex As Exception
             GetSectionObject = Nothing
@@ -182,7 +184,7 @@ Public Class SectionOld
         FillSectionTlsCombo = False
         Try
             If formcode = "" Then
-                ComboSection.DataSource = DTSection
+                ComboSection.ComboBox.DataSource = DTSection
             Else
                 Dim DtSecNew As New DataTable
                 DtSecNew.Columns.Add("FormNo")
@@ -195,14 +197,14 @@ Public Class SectionOld
                     DtSecNew.ImportRow((row))
                 Next
                 ' The filtered table is bound through the control's ComboBox property, so the
-                ' passed control must expose one. The unfiltered branch sets DataSource on the
-                ' passed object itself.
+                ' passed control must expose one. The unfiltered branch binds through it as
+                ' well.
                 ComboSection.ComboBox.DataSource = DtSecNew
 
             End If
 
-            ComboSection.DisplayMember = "SectionCode1"
-            ComboSection.ValueMember = "Value"
+            ComboSection.ComboBox.DisplayMember = "SectionCode1"
+            ComboSection.ComboBox.ValueMember = "Value"
             FillSectionTlsCombo = True
         Catch ex As Exception
         End Try
