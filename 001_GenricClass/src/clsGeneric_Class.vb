@@ -55,7 +55,7 @@ Public Class State
 
             ' Positions are 1-based, and a name not in the list gives 0.
             ret = ((cmbstate.Items).IndexOf(Stname)) + 1
-            If ret = 38 Then ret = 99
+            If ret = 37 Then ret = 99
         Catch ex As Exception
 
         End Try
@@ -71,7 +71,7 @@ Public Class State
             ' Stname is uppercased first, so its case does not matter here. The combo-box overload
             ' compares the name as given.
             ret = (StateArray.IndexOf(UCase(Stname))) + 1
-            If ret = 38 Then ret = 99
+            If ret = 37 Then ret = 99
         Catch ex As Exception
 
         End Try
@@ -289,7 +289,7 @@ Public Class Numeric
             ' For example, Lengthnum 6 gives "^[0-9]{6}$", which needs exactly six digits.
             Spatternname = Spatternname + "{" + Convert.ToString(Lengthnum) + "}$"
         Else
-            Spatternname = "^[0-9]*"
+            Spatternname = "^[0-9]*$"
         End If
         If Not System.Text.RegularExpressions.Regex.IsMatch(Numericval, Spatternname) Then
             Return False
