@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class ClsClientAnyOtherPerquisiteDetails2021
     Public Shared dtGasWaterElectricityPerquisiteAnnually As DataTable
-    Public Shared dtGasWaterElectricityPerquisiteMView As DataTable
+    Public dtGasWaterElectricityPerquisiteMView As DataTable
     ''' <summary>
     ''' Shared and reloaded by each constructor, so the last instance created decides what every
     ''' instance returns.
