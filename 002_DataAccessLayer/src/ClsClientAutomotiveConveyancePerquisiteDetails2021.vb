@@ -18,7 +18,7 @@ Public Class ClsClientAutomotiveConveyancePerquisiteDetails2021
     Public Shared Function GetParentRefIDBySalaryID(ByVal ParentRefId As String) As String
         Try
             Return ClsDLDataManager.ReturnDT("Select ID from PerquisiteAutomativeConveyanceSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             Return System.Guid.NewGuid.ToString
         End Try
     End Function
@@ -37,9 +37,9 @@ Public Class ClsClientAutomotiveConveyancePerquisiteDetails2021
     End Function
     Public Sub New(ByVal ParentRefId As String, ByVal strUsr As String, Optional ByVal Revised As Boolean = False)
 
-        ' Unlike IsYearly, there is no PeriodType join or ORDER BY here, so row positions follow
-        ' the order the query returns.
-        dtAutomotiveConveyancePerquisiteMView = ClsDLDataManager.ReturnDT("Select * from PerquisiteAutomativeConveyance where PerquisiteAutomativeConveyanceSummaryId='" & Replace(ParentRefId, "'", "''") & "'")
+        ' Unlike IsYearly, there is no PeriodType join here; rows are ordered by PeriodTypeID so
+        ' row positions follow the period.
+        dtAutomotiveConveyancePerquisiteMView = ClsDLDataManager.ReturnDT("Select * from PerquisiteAutomativeConveyance where PerquisiteAutomativeConveyanceSummaryId='" & Replace(ParentRefId, "'", "''") & "' Order by PeriodTypeID")
         dtAutomotiveConveyancePerquisiteMView.TableName = "PerquisiteAutomativeConveyance"
         ' Reset first, so a False left by an earlier instance does not carry over when rows are
         ' found.
