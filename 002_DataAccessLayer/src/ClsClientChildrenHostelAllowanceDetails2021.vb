@@ -13,14 +13,16 @@ Public Class ClsClientChildrenHostelAllowanceDetails2021
     Public DSChildrenHostelAllowance As New DataSet()
 
     ''' <summary>
-    ''' Looks up AllowanceChildrenHostelSummary by ParentRefId and returns its ID. With no match or
-    ''' any error, it returns a new GUID that is not stored yet.
+    ''' Looks up AllowanceChildrenHostelSummary by ParentRefId and returns its ID. With no match,
+    ''' it returns a new GUID that is not stored yet. Errors are passed to the caller.
     ''' </summary>
     Public Shared Function GetParentRefIDBySalaryID(ByVal ParentRefId As String) As String
         Try
-            Return ClsDLDataManager.ReturnDT("Select ID from AllowanceChildrenHostelSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0)("ID").ToString
+            Dim dtSummary As DataTable = ClsDLDataManager.ReturnDT("Select ID from AllowanceChildrenHostelSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
+            If dtSummary.Rows.Count = 0 Then Return Guid.NewGuid.ToString
+            Return dtSummary.Rows(0)("ID").ToString
         Catch ex As Exception
-            Return Guid.NewGuid.ToString
+            Throw
         End Try
     End Function
 
