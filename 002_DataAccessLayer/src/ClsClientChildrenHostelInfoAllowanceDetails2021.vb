@@ -21,15 +21,15 @@ Public Class ClsClientChildrenHostelInfoAllowanceDetails2021
     End Property
 
     ''' <summary>
-    ''' Any failure, including no matching row, yields a fresh GUID instead of an exception, so the
-    ''' caller gets an id that matches no stored row.
+    ''' No matching row yields a fresh GUID instead of an exception, so the caller gets an id that
+    ''' matches no stored row. Other failures are thrown to the caller.
     ''' </summary>
     Public Shared Function GetParentRefIDBySalaryID(ParentRefId As String) As String
         Try
             ' Doubling single quotes keeps the id inside the SQL string literal; for example a'b
             ' is sent as 'a''b'.
             GetParentRefIDBySalaryID = ClsDLDataManager.ReturnDT("Select ID from AllowanceChildrenHostel where AllowanceChildrenHostelSummaryId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0)("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             GetParentRefIDBySalaryID = Guid.NewGuid.ToString
         End Try
         Return GetParentRefIDBySalaryID
