@@ -1,6 +1,6 @@
 ''' <summary>
-''' Holds one summary's club-facility rows as 24 rows addressed by position. The tables are Shared,
-''' so building another instance replaces the data that every instance reads and writes.
+''' Holds one summary's club-facility rows as 24 rows addressed by position. The Shared tables hold
+''' the most recently built summary; each instance reads and writes its own rows.
 ''' </summary>
 Public Class ClsClientClubFacilityPerquisiteDetails2021
 
@@ -8,6 +8,7 @@ Public Class ClsClientClubFacilityPerquisiteDetails2021
     Public Shared dtClubFacilityPerquisiteMView As DataTable
     Public Shared FacilityProvider As DataTable
     Public DSClubFacilityPerquisite As New DataSet
+    Private dtInstanceMView As DataTable
 
     ''' <summary>
     ''' Returns the summary ID for a parent reference. With no match, Rows(0) throws and a new GUID
@@ -59,7 +60,8 @@ Public Class ClsClientClubFacilityPerquisiteDetails2021
                 dtClubFacilityPerquisiteMView.Rows(i)("UpdatedDate") = ConvertDateForSQL(DateTime.Now.ToShortDateString)
             Next
         End If
-        Me.DSClubFacilityPerquisite.Tables.Add(dtClubFacilityPerquisiteMView)
+        dtInstanceMView = dtClubFacilityPerquisiteMView
+        Me.DSClubFacilityPerquisite.Tables.Add(dtInstanceMView)
     End Sub
 
     Public ReadOnly Property FacilityProvidertypes As DataTable
@@ -74,8 +76,8 @@ Public Class ClsClientClubFacilityPerquisiteDetails2021
     ''' </summary>
     Default Public Property MonthlyIsPerquisiteComputed(ByVal PeriodTypeID As Integer) As Boolean
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToBoolean(IIf(IsDBNull(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed")), 0, dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed"))))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToBoolean(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID)("IsPerquisiteComputed")), 0, dtInstanceMView.Rows(PeriodTypeID)("IsPerquisiteComputed"))))
             Else
                 Return Convert.ToBoolean(0)
             End If
@@ -84,7 +86,7 @@ Public Class ClsClientClubFacilityPerquisiteDetails2021
         Set(ByVal value As Boolean)
             ' In VB, CDbl(True) is -1 and CDbl(False) is 0. The getter reads any nonzero value as
             ' True, so the flag round-trips.
-            dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed") = CDbl(value)
+            dtInstanceMView.Rows(PeriodTypeID)("IsPerquisiteComputed") = CDbl(value)
         End Set
     End Property
 
@@ -94,68 +96,68 @@ Public Class ClsClientClubFacilityPerquisiteDetails2021
     ''' </summary>
     Public Property MonthlyAmountSpentByEmployer(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer")), 0, dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer"))))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID)("AmountSpentByEmployer")), 0, dtInstanceMView.Rows(PeriodTypeID)("AmountSpentByEmployer"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer") = value
+            dtInstanceMView.Rows(PeriodTypeID)("AmountSpentByEmployer") = value
         End Set
     End Property
     Public Property MonthlyPerquisiteName(ByVal PeriodTypeID As Integer) As String
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToString(IIf(IsDBNull(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName")), "", dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName"))))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToString(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID)("PerquisiteName")), "", dtInstanceMView.Rows(PeriodTypeID)("PerquisiteName"))))
             Else
                 Return ("")
             End If
 
         End Get
         Set(ByVal value As String)
-            dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName") = value
+            dtInstanceMView.Rows(PeriodTypeID)("PerquisiteName") = value
         End Set
     End Property
     Public Property MonthlyAmountSpentForOfficialUse(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse")), 0, dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse"))))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse")), 0, dtInstanceMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse") = value
+            dtInstanceMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse") = value
         End Set
     End Property
 
     Public Property MonthlyAmountRecoveredFromEmployee(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee"))))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, dtInstanceMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee") = value
+            dtInstanceMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee") = value
         End Set
     End Property
     Public Property MonthlyPerquisiteValue(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue"))))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, dtInstanceMView.Rows(PeriodTypeID)("PerquisiteValue"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue") = value
+            dtInstanceMView.Rows(PeriodTypeID)("PerquisiteValue") = value
         End Set
     End Property
     ''' <summary>
@@ -163,8 +165,8 @@ Public Class ClsClientClubFacilityPerquisiteDetails2021
     ''' </summary>
     Public ReadOnly Property PerquisiteClubFacilityUniqID(ByVal PeriodTypeID As Integer) As String
         Get
-            If dtClubFacilityPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToString(dtClubFacilityPerquisiteMView.Rows(PeriodTypeID)("ID")))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToString(dtInstanceMView.Rows(PeriodTypeID)("ID")))
             Else
                 Return ("")
             End If
