@@ -15,6 +15,9 @@ Public Class ClsClientCounterInsurgencyAllowanceDetails2021
     ''' </summary>
     Public Shared dtCounterInsurgencyAllowanceAnnually As DataTable
     Public Shared dtCounterInsurgencyAllowanceMView As DataTable
+    ' The tables built by this instance, read and written by its properties.
+    Private dtAnnually As DataTable
+    Private dtMView As DataTable
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent() As Boolean
         Get
@@ -107,6 +110,8 @@ Public Class ClsClientCounterInsurgencyAllowanceDetails2021
         ' adding them succeeds.
         DSCounterInsurgencyAllow.Tables.Add(dtCounterInsurgencyAllowanceAnnually)
         DSCounterInsurgencyAllow.Tables.Add(dtCounterInsurgencyAllowanceMView)
+        dtAnnually = dtCounterInsurgencyAllowanceAnnually
+        dtMView = dtCounterInsurgencyAllowanceMView
     End Sub
     ''' <summary>
     ''' A stored NULL reads as 0. The setter needs the annual row that the constructor always
@@ -114,38 +119,38 @@ Public Class ClsClientCounterInsurgencyAllowanceDetails2021
     ''' </summary>
     Public Property YearlyHRAReceived() As Double
         Get
-            If dtCounterInsurgencyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("AllowanceReceived")), 0, dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("AllowanceReceived")))
+            If dtAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtAnnually.Rows(0).Item("AllowanceReceived")), 0, dtAnnually.Rows(0).Item("AllowanceReceived")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("AllowanceReceived") = value
+            dtAnnually.Rows(0).Item("AllowanceReceived") = value
         End Set
     End Property
     Public Property YearlyExemptedAllowance() As Double
         Get
-            If dtCounterInsurgencyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("ExemptedAllowance")), 0, dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("ExemptedAllowance")))
+            If dtAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtAnnually.Rows(0).Item("ExemptedAllowance")), 0, dtAnnually.Rows(0).Item("ExemptedAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("ExemptedAllowance") = value
+            dtAnnually.Rows(0).Item("ExemptedAllowance") = value
         End Set
     End Property
     Public Property YearlyTaxableAllowance() As Double
         Get
-            If dtCounterInsurgencyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("TaxableAllowance")), 0, dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("TaxableAllowance")))
+            If dtAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtAnnually.Rows(0).Item("TaxableAllowance")), 0, dtAnnually.Rows(0).Item("TaxableAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCounterInsurgencyAllowanceAnnually.Rows(0).Item("TaxableAllowance") = value
+            dtAnnually.Rows(0).Item("TaxableAllowance") = value
         End Set
     End Property
 
@@ -156,38 +161,38 @@ Public Class ClsClientCounterInsurgencyAllowanceDetails2021
     ''' </summary>
     Default Public Property MonthlyHRAReceived(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCounterInsurgencyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("AllowanceReceived")), 0, dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("AllowanceReceived")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("AllowanceReceived")), 0, dtMView.Rows(PeriodTypeID).Item("AllowanceReceived")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("AllowanceReceived") = value
+            dtMView.Rows(PeriodTypeID).Item("AllowanceReceived") = value
         End Set
     End Property
     Public Property MonthlyExemptedAllowance(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCounterInsurgencyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance")), 0, dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("ExemptedAllowance")), 0, dtMView.Rows(PeriodTypeID).Item("ExemptedAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance") = value
+            dtMView.Rows(PeriodTypeID).Item("ExemptedAllowance") = value
         End Set
     End Property
     Public Property MonthlyTaxableAllowance(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCounterInsurgencyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("TaxableAllowance")), 0, dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("TaxableAllowance")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("TaxableAllowance")), 0, dtMView.Rows(PeriodTypeID).Item("TaxableAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCounterInsurgencyAllowanceMView.Rows(PeriodTypeID).Item("TaxableAllowance") = value
+            dtMView.Rows(PeriodTypeID).Item("TaxableAllowance") = value
         End Set
     End Property
 End Class
