@@ -1,11 +1,12 @@
 ''' <summary>
-''' Holds one credit-card summary's monthly rows. The table is Shared, so the latest constructor
-''' that gets past its checks decides what every instance sees.
+''' Holds one credit-card summary's monthly rows. The Shared table holds the rows loaded by the
+''' latest constructor that gets past its checks; each instance reads and writes its own rows.
 ''' </summary>
 Public Class ClsClientCreditCardInfoPerquisiteDetails2021
 
     Public Shared dtCreditCardInfoPerquisiteMView As DataTable
     Public DSCreditCardInfoPerquisite As New DataSet
+    Dim mCreditCardInfoView As New DataTable
     Dim mParentRefID As String
     Dim strUsr As String
     Dim PerquisiteName As String
@@ -53,6 +54,7 @@ Public Class ClsClientCreditCardInfoPerquisiteDetails2021
             Next
         End If
         Me.DSCreditCardInfoPerquisite.Tables.Add(dtCreditCardInfoPerquisiteMView)
+        mCreditCardInfoView = dtCreditCardInfoPerquisiteMView
     End Sub
 
     ''' <summary>
@@ -62,56 +64,56 @@ Public Class ClsClientCreditCardInfoPerquisiteDetails2021
     ''' </summary>
     Default Public Property MonthlyAmountSpentByEmployer(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer")), 0, dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer"))))
+            If mCreditCardInfoView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(mCreditCardInfoView.Rows(PeriodTypeID)("AmountSpentByEmployer")), 0, mCreditCardInfoView.Rows(PeriodTypeID)("AmountSpentByEmployer"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer") = value
+            mCreditCardInfoView.Rows(PeriodTypeID)("AmountSpentByEmployer") = value
         End Set
     End Property
     Public Property MonthlyAmountSpentForOfficialUse(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse")), 0, dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse"))))
+            If mCreditCardInfoView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(mCreditCardInfoView.Rows(PeriodTypeID)("AmountSpentForOfficialUse")), 0, mCreditCardInfoView.Rows(PeriodTypeID)("AmountSpentForOfficialUse"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse") = value
+            mCreditCardInfoView.Rows(PeriodTypeID)("AmountSpentForOfficialUse") = value
         End Set
     End Property
 
     Public Property MonthlyAmountRecoveredFromEmployee(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee"))))
+            If mCreditCardInfoView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(mCreditCardInfoView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, mCreditCardInfoView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee") = value
+            mCreditCardInfoView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee") = value
         End Set
     End Property
 
     Public Property MonthlyPerquisiteValue(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (Convert.ToDouble(IIf(IsDBNull(dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue"))))
+            If mCreditCardInfoView.Rows.Count > PeriodTypeID Then
+                Return (Convert.ToDouble(IIf(IsDBNull(mCreditCardInfoView.Rows(PeriodTypeID)("PerquisiteValue")), 0, mCreditCardInfoView.Rows(PeriodTypeID)("PerquisiteValue"))))
             Else
                 Return 0
             End If
 
         End Get
         Set(ByVal value As Double)
-            dtCreditCardInfoPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue") = value
+            mCreditCardInfoView.Rows(PeriodTypeID)("PerquisiteValue") = value
         End Set
     End Property
 End Class
