@@ -12,6 +12,7 @@ Public Class ClsClientCreditCardPerquisiteDetails2021
     Public Shared dtCreditCardPerquisiteMView As DataTable
     Public Shared FacilityProvider As DataTable
     Public DSCreditCardPerquisite As New DataSet
+    Private dtMView As DataTable
 
     ''' <summary>
     ''' Returns the summary ID for the given parent. Any failure, including no matching row, yields
@@ -70,6 +71,7 @@ Public Class ClsClientCreditCardPerquisiteDetails2021
         ' Only the detail table goes into the DataSet; the provider list is reached through
         ' FacilityProvidertypes.
         DSCreditCardPerquisite.Tables.Add(dtCreditCardPerquisiteMView)
+        dtMView = dtCreditCardPerquisiteMView
 
     End Sub
     Public ReadOnly Property FacilityProvidertypes() As DataTable
@@ -84,8 +86,8 @@ Public Class ClsClientCreditCardPerquisiteDetails2021
     ''' </summary>
     Default Public Property MonthlyIsPerquisiteComputed(PeriodTypeID As Integer) As Boolean
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed")), 0, dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed"))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("IsPerquisiteComputed")), 0, dtMView.Rows(PeriodTypeID)("IsPerquisiteComputed"))
             Else
                 Return False
             End If
@@ -93,7 +95,7 @@ Public Class ClsClientCreditCardPerquisiteDetails2021
         End Get
         Set(value As Boolean)
             ' CDbl(True) is -1 in Visual Basic, so the column holds -1 or 0, not 1 or 0.
-            dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed") = CDbl(value)
+            dtMView.Rows(PeriodTypeID)("IsPerquisiteComputed") = CDbl(value)
         End Set
     End Property
 
@@ -103,62 +105,62 @@ Public Class ClsClientCreditCardPerquisiteDetails2021
     ''' </summary>
     Public Property MonthlyAmountSpentByEmployer(PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer")), 0, dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer"))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("AmountSpentByEmployer")), 0, dtMView.Rows(PeriodTypeID)("AmountSpentByEmployer"))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountSpentByEmployer") = value
+            dtMView.Rows(PeriodTypeID)("AmountSpentByEmployer") = value
         End Set
     End Property
     Public Property MonthlyPerquisiteName(PeriodTypeID As Integer) As String
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return CStr(IIf(IsDBNull(dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName")), "", dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return CStr(IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("PerquisiteName")), "", dtMView.Rows(PeriodTypeID)("PerquisiteName")))
             Else
                 Return ""
             End If
         End Get
         Set(value As String)
-            dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName") = value
+            dtMView.Rows(PeriodTypeID)("PerquisiteName") = value
         End Set
     End Property
     Public Property MonthlyAmountSpentForOfficialUse(PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse")), 0, dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse"))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse")), 0, dtMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse"))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse") = value
+            dtMView.Rows(PeriodTypeID)("AmountSpentForOfficialUse") = value
         End Set
     End Property
     Public Property MonthlyAmountRecoveredFromEmployee(PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee"))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, dtMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee"))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee") = value
+            dtMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee") = value
         End Set
     End Property
     Public Property MonthlyPerquisiteValue(PeriodTypeID As Integer) As Double
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue"))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, dtMView.Rows(PeriodTypeID)("PerquisiteValue"))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue") = value
+            dtMView.Rows(PeriodTypeID)("PerquisiteValue") = value
         End Set
     End Property
     ''' <summary>
@@ -167,8 +169,8 @@ Public Class ClsClientCreditCardPerquisiteDetails2021
     ''' </summary>
     Public ReadOnly Property PerquisiteCreditCardUniqID(PeriodTypeID As Integer) As String
         Get
-            If dtCreditCardPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return dtCreditCardPerquisiteMView.Rows(PeriodTypeID)("ID")
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return dtMView.Rows(PeriodTypeID)("ID")
             Else
                 Return ""
             End If
