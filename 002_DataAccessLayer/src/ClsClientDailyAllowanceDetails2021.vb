@@ -10,11 +10,13 @@ Imports System.Data
 Public Class ClsClientDailyAllowanceDetails2021
     Public DSDailyAllow As DataSet
     ''' <summary>
-    ''' These tables are Shared, so each new instance replaces them for every instance, while each
-    ''' DataSet keeps the tables that were current when it was built.
+    ''' These tables are Shared, so each new instance replaces them, while each instance's
+    ''' properties and DataSet keep the tables that were built for it.
     ''' </summary>
     Public Shared dtDailyAllowanceAnnually As DataTable
     Public Shared dtDailyAllowanceMView As DataTable
+    Private dtInstanceAnnually As DataTable
+    Private dtInstanceMView As DataTable
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent() As Boolean
         Get
@@ -55,6 +57,8 @@ Public Class ClsClientDailyAllowanceDetails2021
     ''' </summary>
     Public Sub New(ParentRefId As String, Yearly As Boolean, strUsr As String, Optional ByVal Revised As Boolean = False)
         DSDailyAllow = New DataSet()
+        Dim dtDailyAllowanceAnnually As DataTable
+        Dim dtDailyAllowanceMView As DataTable
         dtDailyAllowanceAnnually = ClsDLDataManager.ReturnDT("Select aco.* from AllowanceDaily aco Inner Join PeriodType pt on aco.PeriodTypeID=pt.ID where AllowanceDailySummaryId='" & Replace(ParentRefId, "'", "''") & "' And PeriodTypeID=0 order by PeriodTypeID")
         dtDailyAllowanceAnnually.TableName = "AllowanceDailyAnnually"
         DataPresent = True
@@ -107,6 +111,10 @@ Public Class ClsClientDailyAllowanceDetails2021
         ' adding them succeeds.
         DSDailyAllow.Tables.Add(dtDailyAllowanceAnnually)
         DSDailyAllow.Tables.Add(dtDailyAllowanceMView)
+        dtInstanceAnnually = dtDailyAllowanceAnnually
+        dtInstanceMView = dtDailyAllowanceMView
+        ClsClientDailyAllowanceDetails2021.dtDailyAllowanceAnnually = dtDailyAllowanceAnnually
+        ClsClientDailyAllowanceDetails2021.dtDailyAllowanceMView = dtDailyAllowanceMView
     End Sub
     ''' <summary>
     ''' A stored NULL reads as 0. The setter needs the annual row that the constructor always
@@ -114,14 +122,14 @@ Public Class ClsClientDailyAllowanceDetails2021
     ''' </summary>
     Public Property YearlyHRAReceived() As Double
         Get
-            If dtDailyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceAnnually.Rows(0).Item("AllowanceReceived")), 0, dtDailyAllowanceAnnually.Rows(0).Item("AllowanceReceived")))
+            If dtInstanceAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceAnnually.Rows(0).Item("AllowanceReceived")), 0, dtInstanceAnnually.Rows(0).Item("AllowanceReceived")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceAnnually.Rows(0).Item("AllowanceReceived") = value
+            dtInstanceAnnually.Rows(0).Item("AllowanceReceived") = value
         End Set
     End Property
     ''' <summary>
@@ -129,38 +137,38 @@ Public Class ClsClientDailyAllowanceDetails2021
     ''' </summary>
     Public Property YearlyAmountSpentAllow() As Double
         Get
-            If dtDailyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceAnnually.Rows(0).Item("AmountSpentForAllowancePurpose")), 0, dtDailyAllowanceAnnually.Rows(0).Item("AmountSpentForAllowancePurpose")))
+            If dtInstanceAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceAnnually.Rows(0).Item("AmountSpentForAllowancePurpose")), 0, dtInstanceAnnually.Rows(0).Item("AmountSpentForAllowancePurpose")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceAnnually.Rows(0).Item("AmountSpentForAllowancePurpose") = value
+            dtInstanceAnnually.Rows(0).Item("AmountSpentForAllowancePurpose") = value
         End Set
     End Property
     Public Property YearlyExemptedAllowance() As Double
         Get
-            If dtDailyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceAnnually.Rows(0).Item("ExemptedAllowance")), 0, dtDailyAllowanceAnnually.Rows(0).Item("ExemptedAllowance")))
+            If dtInstanceAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceAnnually.Rows(0).Item("ExemptedAllowance")), 0, dtInstanceAnnually.Rows(0).Item("ExemptedAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceAnnually.Rows(0).Item("ExemptedAllowance") = value
+            dtInstanceAnnually.Rows(0).Item("ExemptedAllowance") = value
         End Set
     End Property
     Public Property YearlyTaxableAllowance() As Double
         Get
-            If dtDailyAllowanceAnnually.Rows.Count > 0 Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceAnnually.Rows(0).Item("TaxableAllowance")), 0, dtDailyAllowanceAnnually.Rows(0).Item("TaxableAllowance")))
+            If dtInstanceAnnually.Rows.Count > 0 Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceAnnually.Rows(0).Item("TaxableAllowance")), 0, dtInstanceAnnually.Rows(0).Item("TaxableAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceAnnually.Rows(0).Item("TaxableAllowance") = value
+            dtInstanceAnnually.Rows(0).Item("TaxableAllowance") = value
         End Set
     End Property
 
@@ -171,14 +179,14 @@ Public Class ClsClientDailyAllowanceDetails2021
     ''' </summary>
     Default Public Property MonthlyHRAReceived(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtDailyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceMView.Rows(PeriodTypeID).Item("AllowanceReceived")), 0, dtDailyAllowanceMView.Rows(PeriodTypeID).Item("AllowanceReceived")))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID).Item("AllowanceReceived")), 0, dtInstanceMView.Rows(PeriodTypeID).Item("AllowanceReceived")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceMView.Rows(PeriodTypeID).Item("AllowanceReceived") = value
+            dtInstanceMView.Rows(PeriodTypeID).Item("AllowanceReceived") = value
         End Set
     End Property
     ''' <summary>
@@ -187,38 +195,38 @@ Public Class ClsClientDailyAllowanceDetails2021
     ''' </summary>
     Public Property MonthlyAmountSpentAllow(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtDailyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceMView.Rows(PeriodTypeID).Item("AmountSpentForAllowancePurpose")), 0, dtDailyAllowanceMView.Rows(PeriodTypeID).Item("AmountSpentForAllowancePurpose")))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID).Item("AmountSpentForAllowancePurpose")), 0, dtInstanceMView.Rows(PeriodTypeID).Item("AmountSpentForAllowancePurpose")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceMView.Rows(PeriodTypeID).Item("AmountSpentForAllowancePurpose") = value
+            dtInstanceMView.Rows(PeriodTypeID).Item("AmountSpentForAllowancePurpose") = value
         End Set
     End Property
     Public Property MonthlyExemptedAllowance(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtDailyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance")), 0, dtDailyAllowanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance")))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance")), 0, dtInstanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance") = value
+            dtInstanceMView.Rows(PeriodTypeID).Item("ExemptedAllowance") = value
         End Set
     End Property
     Public Property MonthlyTaxableAllowance(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtDailyAllowanceMView.Rows.Count > PeriodTypeID Then
-                Return Convert.ToDouble(IIf(IsDBNull(dtDailyAllowanceMView.Rows(PeriodTypeID).Item("TaxableAllowance")), 0, dtDailyAllowanceMView.Rows(PeriodTypeID).Item("TaxableAllowance")))
+            If dtInstanceMView.Rows.Count > PeriodTypeID Then
+                Return Convert.ToDouble(IIf(IsDBNull(dtInstanceMView.Rows(PeriodTypeID).Item("TaxableAllowance")), 0, dtInstanceMView.Rows(PeriodTypeID).Item("TaxableAllowance")))
             Else
                 Return 0
             End If
         End Get
         Set(value As Double)
-            dtDailyAllowanceMView.Rows(PeriodTypeID).Item("TaxableAllowance") = value
+            dtInstanceMView.Rows(PeriodTypeID).Item("TaxableAllowance") = value
         End Set
     End Property
 End Class
