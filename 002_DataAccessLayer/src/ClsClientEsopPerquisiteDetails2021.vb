@@ -6,20 +6,21 @@ Public Class ClsClientEsopPerquisiteDetails2021
     Public Shared dtEsopPerquisiteAnnually As DataTable
     Public Shared dtEsopPerquisiteMView As DataTable
     Public DSEsopPerquisite As New DataSet
+    Private dtMView As DataTable
     ''' <summary>
-    ''' Looks up the summary ID for ParentRefId. Any failure, including no matching row, is caught
-    ''' and a new GUID is returned. That GUID differs on every call and is not saved here.
+    ''' Looks up the summary ID for ParentRefId. When no row matches, a new GUID is returned; other
+    ''' failures propagate. That GUID differs on every call and is not saved here.
     ''' </summary>
     Public Shared Function GetParentRefIDBySalaryID(ParentRefId As String) As String
         Try
             Return ClsDLDataManager.ReturnDT("Select ID from PerquisiteEsopSummary where ParentRefId='" & If(ParentRefId, "").Replace("'", "''") & "'").Rows(0)("ID").ToString()
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             Return System.Guid.NewGuid.ToString 'ID
         End Try
     End Function
     Sub New(ParentRefId As String, strUsr As String, Optional Revised As Boolean = False)
-        ' This is a Shared field, so a second instance overwrites the table all instances use. The
-        ' earlier instance's DataSet still holds the old table.
+        ' This Shared field holds the most recently loaded table; each instance keeps its own table
+        ' in dtMView, which its properties use.
         dtEsopPerquisiteMView = ClsDLDataManager.ReturnDT("Select * from PerquisiteEsop where PerquisiteEsopSummaryId='" & If(ParentRefId, "").Replace("'", "''") & "'")
         dtEsopPerquisiteMView.TableName = "PerquisiteEsop"
         ' An empty result becomes 24 fresh rows linked to ParentRefId, each with its own GUID and
@@ -51,14 +52,15 @@ Public Class ClsClientEsopPerquisiteDetails2021
                 dtEsopPerquisiteMView.Rows(i)("UpdatedDate") = ConvertDateForSQL(Date.Now.ToShortDateString)
             Next
         End If
+        dtMView = dtEsopPerquisiteMView
         DSEsopPerquisite.Tables.Add(dtEsopPerquisiteMView)
     End Sub
     Default Public Property MonthlyIsPerquisiteComputed(ByVal PeriodTypeID As Integer) As Boolean
         Get
             ' Out-of-range positions give False rather than an error. Negative positions pass the
             ' check and throw on the lookup.
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtEsopPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed")) = True, 0, dtEsopPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("IsPerquisiteComputed")) = True, 0, dtMView.Rows(PeriodTypeID)("IsPerquisiteComputed")))
             Else
                 Return (0)
             End If
@@ -66,55 +68,55 @@ Public Class ClsClientEsopPerquisiteDetails2021
         Set(ByVal Value As Boolean)
             ' VB's CDbl(True) is -1, so a True value reaches the column as -1. There is no bounds
             ' check here, so a position at or past the row count throws.
-            dtEsopPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed") = CDbl(Value)
+            dtMView.Rows(PeriodTypeID)("IsPerquisiteComputed") = CDbl(Value)
         End Set
     End Property
     Public Property MonthlyNumberOfShareIssuedByEmployer(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtEsopPerquisiteMView.Rows(PeriodTypeID)("NumberOfShareIssuedByEmployer")) = True, 0, dtEsopPerquisiteMView.Rows(PeriodTypeID)("NumberOfShareIssuedByEmployer")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("NumberOfShareIssuedByEmployer")) = True, 0, dtMView.Rows(PeriodTypeID)("NumberOfShareIssuedByEmployer")))
             Else
                 Return (0)
             End If
         End Get
         Set(ByVal Value As Double)
-            dtEsopPerquisiteMView.Rows(PeriodTypeID)("NumberOfShareIssuedByEmployer") = Value
+            dtMView.Rows(PeriodTypeID)("NumberOfShareIssuedByEmployer") = Value
         End Set
     End Property
     Public Property MonthlyPerquisiteName(ByVal PeriodTypeID As Integer) As String
         Get
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtEsopPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName")) = True, "", dtEsopPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("PerquisiteName")) = True, "", dtMView.Rows(PeriodTypeID)("PerquisiteName")))
             Else
                 Return ("")
             End If
         End Get
         Set(ByVal Value As String)
-            dtEsopPerquisiteMView.Rows(PeriodTypeID)("PerquisiteName") = Value
+            dtMView.Rows(PeriodTypeID)("PerquisiteName") = Value
         End Set
     End Property
     Public Property MonthlyPricePerShareGivenToEmployee(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtEsopPerquisiteMView.Rows(PeriodTypeID)("PricePerShareGivenToEmployee")) = True, 0, dtEsopPerquisiteMView.Rows(PeriodTypeID)("PricePerShareGivenToEmployee")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("PricePerShareGivenToEmployee")) = True, 0, dtMView.Rows(PeriodTypeID)("PricePerShareGivenToEmployee")))
             Else
                 Return (0)
             End If
         End Get
         Set(ByVal Value As Double)
-            dtEsopPerquisiteMView.Rows(PeriodTypeID)("PricePerShareGivenToEmployee") = Value
+            dtMView.Rows(PeriodTypeID)("PricePerShareGivenToEmployee") = Value
         End Set
     End Property
     Public Property MonthlyFairMarketValuePerShare(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtEsopPerquisiteMView.Rows(PeriodTypeID)("FairMarketValuePerShare")) = True, 0, dtEsopPerquisiteMView.Rows(PeriodTypeID)("FairMarketValuePerShare")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("FairMarketValuePerShare")) = True, 0, dtMView.Rows(PeriodTypeID)("FairMarketValuePerShare")))
             Else
                 Return (0)
             End If
         End Get
         Set(ByVal Value As Double)
-            dtEsopPerquisiteMView.Rows(PeriodTypeID)("FairMarketValuePerShare") = Value
+            dtMView.Rows(PeriodTypeID)("FairMarketValuePerShare") = Value
         End Set
     End Property
     ''' <summary>
@@ -123,22 +125,22 @@ Public Class ClsClientEsopPerquisiteDetails2021
     ''' </summary>
     Public Property MonthlyPerquisiteValue(ByVal PeriodTypeID As Integer) As Double
         Get
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtEsopPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")) = True, 0, dtEsopPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID)("PerquisiteValue")) = True, 0, dtMView.Rows(PeriodTypeID)("PerquisiteValue")))
             Else
                 Return (0)
             End If
         End Get
         Set(ByVal Value As Double)
-            dtEsopPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue") = Value
+            dtMView.Rows(PeriodTypeID)("PerquisiteValue") = Value
         End Set
     End Property
     Public ReadOnly Property PerquisiteEsopUniqID(ByVal PeriodTypeID As Integer) As String
         Get
-            If dtEsopPerquisiteMView.Rows.Count > PeriodTypeID Then
+            If dtMView.Rows.Count > PeriodTypeID Then
                 ' A DBNull ID on a loaded row cannot convert to String and throws. Rows created in
                 ' the constructor always have one.
-                Return dtEsopPerquisiteMView.Rows(PeriodTypeID)("ID")
+                Return dtMView.Rows(PeriodTypeID)("ID")
             Else
                 Return ("")
             End If
