@@ -6,10 +6,11 @@ Imports System.Data
 Public Class ClsClientGasWaterElectricityInfoPerquisiteDetails2021
 
     ''' <summary>
-    ''' Shared, so every instance reads the table loaded by the most recent constructor call that
-    ''' passed the blank checks.
+    ''' Shared, so it holds the table loaded by the most recent constructor call that
+    ''' passed the blank checks. Each instance reads its own table.
     ''' </summary>
     Public Shared dtGasWaterElectricityInfoPerquisiteMView As DataTable
+    Private dtInfoView As DataTable
     Public Shared FacilityProvider As DataTable
 
     Public DSGasWaterElectricityInfoPerquisite As DataSet
@@ -91,6 +92,7 @@ Public Class ClsClientGasWaterElectricityInfoPerquisiteDetails2021
         End If
 
         DSGasWaterElectricityInfoPerquisite.Tables.Add(dtGasWaterElectricityInfoPerquisiteMView)
+        dtInfoView = dtGasWaterElectricityInfoPerquisiteMView
     End Sub
 
     ''' <summary>
@@ -115,16 +117,16 @@ Public Class ClsClientGasWaterElectricityInfoPerquisiteDetails2021
         Get
             ' Positions past the last row read as 0, and a negative position throws. The setter
             ' has no check and throws for any position without a row.
-            If dtGasWaterElectricityInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
+            If dtInfoView.Rows.Count > PeriodTypeID Then
                 ' IIf evaluates both branches. DBNull maps to 0, and the stored value is converted
                 ' to Double on return.
-                Return IIf(IsDBNull(dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("FacilityProviderId")), 0, dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("FacilityProviderId"))
+                Return IIf(IsDBNull(dtInfoView.Rows(PeriodTypeID).Item("FacilityProviderId")), 0, dtInfoView.Rows(PeriodTypeID).Item("FacilityProviderId"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("FacilityProviderId") = value
+            dtInfoView.Rows(PeriodTypeID).Item("FacilityProviderId") = value
         End Set
     End Property
 
@@ -136,14 +138,14 @@ Public Class ClsClientGasWaterElectricityInfoPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property MonthlyAmountPaidOrManufacturingCost(PeriodTypeID As Integer) As Double
         Get
-            If dtGasWaterElectricityInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountPaidOrManufacturingCost")), 0, dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountPaidOrManufacturingCost"))
+            If dtInfoView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtInfoView.Rows(PeriodTypeID).Item("AmountPaidOrManufacturingCost")), 0, dtInfoView.Rows(PeriodTypeID).Item("AmountPaidOrManufacturingCost"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountPaidOrManufacturingCost") = value
+            dtInfoView.Rows(PeriodTypeID).Item("AmountPaidOrManufacturingCost") = value
         End Set
     End Property
 
@@ -155,14 +157,14 @@ Public Class ClsClientGasWaterElectricityInfoPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property MonthlyAmountRecoveredFromEmployee(PeriodTypeID As Integer) As Double
         Get
-            If dtGasWaterElectricityInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")), 0, dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee"))
+            If dtInfoView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtInfoView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")), 0, dtInfoView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee") = value
+            dtInfoView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee") = value
         End Set
     End Property
 
@@ -174,14 +176,14 @@ Public Class ClsClientGasWaterElectricityInfoPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property MonthlyPerquisiteValue(PeriodTypeID As Integer) As Double
         Get
-            If dtGasWaterElectricityInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue")), 0, dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue"))
+            If dtInfoView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(dtInfoView.Rows(PeriodTypeID).Item("PerquisiteValue")), 0, dtInfoView.Rows(PeriodTypeID).Item("PerquisiteValue"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtGasWaterElectricityInfoPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue") = value
+            dtInfoView.Rows(PeriodTypeID).Item("PerquisiteValue") = value
         End Set
     End Property
 
