@@ -1,20 +1,20 @@
 ''' <summary>
-''' Holds a single gratuity row per client. The table and the DataPresent flag are Shared, so
-''' constructing a new instance replaces the row that every existing instance reads and writes.
+''' Holds a single gratuity row per client. Each instance keeps its own table and DataPresent flag,
+''' so constructing a new instance leaves the rows of existing instances untouched.
 ''' </summary>
 Public Class ClsClientGratuityDetails2021
     ''' <summary>
-    ''' True when a stored row was found for the last ParentRefId loaded. False when the constructor
+    ''' True when a stored row was found for this instance's ParentRefId. False when the constructor
     ''' had to create a default row.
     ''' </summary>
-    Public Shared DataPresent As Boolean = True
-    Public Shared ReadOnly Property IsDataPresent() As Boolean
+    Public DataPresent As Boolean = True
+    Public ReadOnly Property IsDataPresent() As Boolean
         Get
             Return DataPresent
         End Get
     End Property
     Public DSGratuity As DataSet
-    Public Shared dtGratuityDetails As DataTable
+    Public dtGratuityDetails As DataTable
     ''' <summary>
     ''' Returns the ID of the RetirementBenefitGratuitySummary row for ParentRefId. Any failure,
     ''' including no matching row (Rows(0) throws), yields a fresh GUID, so two calls for an unsaved
@@ -38,8 +38,7 @@ Public Class ClsClientGratuityDetails2021
         dtGratuityDetails = ClsDLDataManager.ReturnDT("Select * from RetirementBenefitGratuity WHERE ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
         ' Named so the table can be found under this name once it is added to DSGratuity.
         dtGratuityDetails.TableName = "RetirementBenefitGratuity"
-        ' Reset on every load, because the Shared flag may still hold False from an earlier
-        ' client.
+        ' Set on every load; cleared below when no stored row is found.
         DataPresent = True
         If dtGratuityDetails.Rows.Count = 0 Then
             dtGratuityDetails.Clear()

@@ -74,7 +74,7 @@ Public Class frmGratuity
             GratuityBenefitsFill()
         End If
 
-        If ClsClientGratuityDetails2021.IsDataPresent Then
+        If GratuityBenefitsDetails.IsDataPresent Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
@@ -321,7 +321,7 @@ Public Class frmGratuity
             End If
             ' Reloaded so later edits and the Delete button reflect what is now stored.
             GratuityBenefitsDetails = New ClsClientGratuityDetails2021(ParentRefID, False, My.Settings.gCurrentUserID, False)
-            If ClsClientGratuityDetails2021.IsDataPresent Then
+            If GratuityBenefitsDetails.IsDataPresent Then
                 resetButton.Enabled = True
             Else
                 resetButton.Enabled = False
