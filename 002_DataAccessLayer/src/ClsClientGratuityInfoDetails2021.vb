@@ -5,10 +5,10 @@
 ''' </summary>
 Public Class ClsClientGratuityInfoDetails2021
     ''' <summary>
-    ''' This is Shared, so every instance uses the same table. Constructing a new instance replaces
-    ''' the table that all existing instances read and write through their properties.
+    ''' This belongs to each instance, so every instance reads and writes only the table its own
+    ''' constructor loaded or created.
     ''' </summary>
-    Public Shared dtGratuityInfoDetails As DataTable
+    Public dtGratuityInfoDetails As DataTable
     ''' <summary>
     ''' This belongs to each instance and holds the table loaded or created by this instance's
     ''' constructor.
@@ -88,7 +88,7 @@ Public Class ClsClientGratuityInfoDetails2021
         End Get
         Set(ByVal Value As Double)
             ' Setters write to row 0 without the row-count check the getter makes. They rely on
-            ' the constructor having left at least one row in the shared table.
+            ' the constructor having left at least one row in this instance's table.
             dtGratuityInfoDetails.Rows(0)("BasicSalaryMonth1") = Value
         End Set
     End Property
