@@ -7,14 +7,14 @@ Public Class ClsClientHelperAllowanceDetails2021
 
     Public DSHelperAllow As DataSet
     ''' <summary>
-    ''' Shared fields, so all instances read whichever tables the last constructor loaded.
+    ''' Instance fields, so each instance reads the tables its own constructor loaded.
     ''' </summary>
-    Public Shared dtHelperAllowanceAnnually As DataTable
-    Public Shared dtHelperAllowanceMView As DataTable
+    Public dtHelperAllowanceAnnually As DataTable
+    Public dtHelperAllowanceMView As DataTable
 
     ''' <summary>
-    ''' Looks up the AllowanceHelperSummary ID for ParentRefId. Every exception, not only an empty
-    ''' result, returns a fresh GUID, so the caller receives an ID that may not exist in the
+    ''' Looks up the AllowanceHelperSummary ID for ParentRefId. An empty result returns a fresh
+    ''' GUID, so the caller receives an ID that may not exist in the
     ''' database yet.
     ''' </summary>
     Public Shared function GetParentRefIDBySalaryID(ParentRefId as String) as String
@@ -24,7 +24,7 @@ Public Class ClsClientHelperAllowanceDetails2021
             ' Doubling single quotes keeps ParentRefId inside the quoted SQL literal.
             Return ClsDLDataManager.ReturnDT("Select ID from AllowanceHelperSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0)("ID").ToString
 
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
 
             Return System.Guid.NewGuid.ToString
 

@@ -141,7 +141,7 @@ Public Class frmAllowanceDetail2021
 
     ''' <summary>
     ''' Builds the kind's ClsClient*Details2021 object, which loads (or creates in memory) the annual
-    ''' row and the twelve monthly rows; the form works on its two Shared tables.
+    ''' row and the twelve monthly rows; the form works on its two tables.
     ''' </summary>
     Private Sub LoadDetails()
         Dim sal As String = SalaryObject.Salaryid
@@ -163,7 +163,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.Helper
                 If first Then ParentRefID = ClsClientHelperAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientHelperAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientHelperAllowanceDetails2021.dtHelperAllowanceAnnually : dtMonth = ClsClientHelperAllowanceDetails2021.dtHelperAllowanceMView
+                dtYear = o.dtHelperAllowanceAnnually : dtMonth = o.dtHelperAllowanceMView
             Case ItemKind.Uniform
                 If first Then ParentRefID = ClsClientUniformAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientUniformAllowanceDetails2021(ParentRefID, IsYearly, usr)
