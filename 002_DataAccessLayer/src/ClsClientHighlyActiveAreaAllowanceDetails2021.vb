@@ -7,9 +7,9 @@ Imports System.Data.SqlClient
 Public Class ClsClientHighlyActiveAreaAllowanceDetails2021
 
     ''' <summary>
-    ''' Shared, so each constructor call replaces the rows seen by every instance.
+    ''' Per instance, so each constructor call fills only the rows of its own instance.
     ''' </summary>
-    Public Shared dtHighlyActiveAreaAllowanceAnnually, dtHighlyActiveAreaAllowanceMView As DataTable
+    Public dtHighlyActiveAreaAllowanceAnnually, dtHighlyActiveAreaAllowanceMView As DataTable
     Public DSHighlyActiveAreaAllow As DataSet
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent() As Boolean

@@ -205,7 +205,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.HighlyActiveArea
                 If first Then ParentRefID = ClsClientHighlyActiveAreaAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientHighlyActiveAreaAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientHighlyActiveAreaAllowanceDetails2021.dtHighlyActiveAreaAllowanceAnnually : dtMonth = ClsClientHighlyActiveAreaAllowanceDetails2021.dtHighlyActiveAreaAllowanceMView
+                dtYear = o.dtHighlyActiveAreaAllowanceAnnually : dtMonth = o.dtHighlyActiveAreaAllowanceMView
             Case ItemKind.IslandDuty
                 If first Then ParentRefID = ClsClientAllowanceIslandDutyAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientAllowanceIslandDutyAllowanceDetails2021(ParentRefID, IsYearly, usr)
