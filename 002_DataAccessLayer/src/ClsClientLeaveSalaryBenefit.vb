@@ -4,10 +4,10 @@
 ''' </summary>
 Public Class ClsClientLeaveSalaryBenefit
     ''' <summary>
-    ''' This table is Shared, so each new instance replaces the table that every existing instance
-    ''' reads and writes through its properties.
+    ''' Each instance holds its own table, which its properties read and write and which its
+    ''' DataSet contains.
     ''' </summary>
-    Public Shared dtLeaveSalaryBenefitInfo As DataTable
+    Public dtLeaveSalaryBenefitInfo As DataTable
     Public DSLeaveSalaryGratuity As New DataSet
     ''' <summary>
     ''' Shared flag that each constructor call resets. It reflects only the most recently built
