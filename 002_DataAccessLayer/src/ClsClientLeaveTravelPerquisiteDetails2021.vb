@@ -7,12 +7,13 @@ Imports System.Data
 Public Class ClsClientLeaveTravelPerquisiteDetails2021
 
     ''' <summary>
-    ''' Shared, so the yearly properties of all instances read the table from the most recent
-    ''' constructor call.
+    ''' Shared, so it holds the table from the most recent constructor call. The yearly
+    ''' properties of each instance read that instance's own table.
     ''' </summary>
     Public Shared dtPerquisitesLTCAnnually As DataTable
     Public Shared JourneyType As DataTable
     Public DSLTCPerquisites As DataSet
+    Private dtLTCAnnual As DataTable
 
 
     ''' <summary>
@@ -101,6 +102,7 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
             DataPresent = False
         End If
         DSLTCPerquisites.Tables.Add(dtPerquisitesLTCAnnually)
+        dtLTCAnnual = dtPerquisitesLTCAnnually
     End Sub
 
     ''' <summary>
@@ -125,14 +127,14 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
         Get
             ' If several yearly rows load, only the first is used. An empty table reads as 0, but
             ' the setter has no check and throws on an empty table.
-            If dtPerquisitesLTCAnnually.Rows.Count > 0 Then
-                Return IIf(IsDBNull(dtPerquisitesLTCAnnually.Rows(0).Item("AmountSpentByEmployer")), 0, dtPerquisitesLTCAnnually.Rows(0).Item("AmountSpentByEmployer"))
+            If dtLTCAnnual.Rows.Count > 0 Then
+                Return IIf(IsDBNull(dtLTCAnnual.Rows(0).Item("AmountSpentByEmployer")), 0, dtLTCAnnual.Rows(0).Item("AmountSpentByEmployer"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtPerquisitesLTCAnnually.Rows(0).Item("AmountSpentByEmployer") = value
+            dtLTCAnnual.Rows(0).Item("AmountSpentByEmployer") = value
         End Set
     End Property
 
@@ -145,14 +147,14 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property YearlyTransportType() As Double
         Get
-            If dtPerquisitesLTCAnnually.Rows.Count > 0 Then
-                Return IIf(IsDBNull(dtPerquisitesLTCAnnually.Rows(0).Item("TransportTypeId")), 0, dtPerquisitesLTCAnnually.Rows(0).Item("TransportTypeId"))
+            If dtLTCAnnual.Rows.Count > 0 Then
+                Return IIf(IsDBNull(dtLTCAnnual.Rows(0).Item("TransportTypeId")), 0, dtLTCAnnual.Rows(0).Item("TransportTypeId"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtPerquisitesLTCAnnually.Rows(0).Item("TransportTypeId") = value
+            dtLTCAnnual.Rows(0).Item("TransportTypeId") = value
         End Set
     End Property
 
@@ -165,14 +167,14 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property YearlyPerquisiteValue() As Double
         Get
-            If dtPerquisitesLTCAnnually.Rows.Count > 0 Then
-                Return IIf(IsDBNull(dtPerquisitesLTCAnnually.Rows(0).Item("PerquisiteValue")), 0, dtPerquisitesLTCAnnually.Rows(0).Item("PerquisiteValue"))
+            If dtLTCAnnual.Rows.Count > 0 Then
+                Return IIf(IsDBNull(dtLTCAnnual.Rows(0).Item("PerquisiteValue")), 0, dtLTCAnnual.Rows(0).Item("PerquisiteValue"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtPerquisitesLTCAnnually.Rows(0).Item("PerquisiteValue") = value
+            dtLTCAnnual.Rows(0).Item("PerquisiteValue") = value
         End Set
     End Property
 
@@ -185,14 +187,14 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property YearlyFareAmountByShortestRoute() As Double
         Get
-            If dtPerquisitesLTCAnnually.Rows.Count > 0 Then
-                Return IIf(IsDBNull(dtPerquisitesLTCAnnually.Rows(0).Item("FareAmountByShortestRoute")), 0, dtPerquisitesLTCAnnually.Rows(0).Item("FareAmountByShortestRoute"))
+            If dtLTCAnnual.Rows.Count > 0 Then
+                Return IIf(IsDBNull(dtLTCAnnual.Rows(0).Item("FareAmountByShortestRoute")), 0, dtLTCAnnual.Rows(0).Item("FareAmountByShortestRoute"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtPerquisitesLTCAnnually.Rows(0).Item("FareAmountByShortestRoute") = value
+            dtLTCAnnual.Rows(0).Item("FareAmountByShortestRoute") = value
         End Set
     End Property
 
@@ -206,14 +208,14 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
     Public Property YearlyIsPlaceOfJourneyConnectedByTrain() As Double
         Get
             ' Stored and returned as a Double like the other fields, and DBNull reads as 0.
-            If dtPerquisitesLTCAnnually.Rows.Count > 0 Then
-                Return IIf(IsDBNull(dtPerquisitesLTCAnnually.Rows(0).Item("IsPlaceOfJourneyConnectedByTrain")), 0, dtPerquisitesLTCAnnually.Rows(0).Item("IsPlaceOfJourneyConnectedByTrain"))
+            If dtLTCAnnual.Rows.Count > 0 Then
+                Return IIf(IsDBNull(dtLTCAnnual.Rows(0).Item("IsPlaceOfJourneyConnectedByTrain")), 0, dtLTCAnnual.Rows(0).Item("IsPlaceOfJourneyConnectedByTrain"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtPerquisitesLTCAnnually.Rows(0).Item("IsPlaceOfJourneyConnectedByTrain") = value
+            dtLTCAnnual.Rows(0).Item("IsPlaceOfJourneyConnectedByTrain") = value
         End Set
     End Property
 
@@ -226,14 +228,14 @@ Public Class ClsClientLeaveTravelPerquisiteDetails2021
     ''' <remarks></remarks>
     Public Property YearlyIsPlaceOfJourneyConnectedByPublicTransport() As Double
         Get
-            If dtPerquisitesLTCAnnually.Rows.Count > 0 Then
-                Return IIf(IsDBNull(dtPerquisitesLTCAnnually.Rows(0).Item("IsPlaceOfJourneyConnectedByPublicTransport")), 0, dtPerquisitesLTCAnnually.Rows(0).Item("IsPlaceOfJourneyConnectedByPublicTransport"))
+            If dtLTCAnnual.Rows.Count > 0 Then
+                Return IIf(IsDBNull(dtLTCAnnual.Rows(0).Item("IsPlaceOfJourneyConnectedByPublicTransport")), 0, dtLTCAnnual.Rows(0).Item("IsPlaceOfJourneyConnectedByPublicTransport"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtPerquisitesLTCAnnually.Rows(0).Item("IsPlaceOfJourneyConnectedByPublicTransport") = value
+            dtLTCAnnual.Rows(0).Item("IsPlaceOfJourneyConnectedByPublicTransport") = value
         End Set
     End Property
 
