@@ -18,6 +18,7 @@ Public Class ClsClientLunchRefreshmentInfoPerquisiteDetails2021
 #Region "Education Perquisite Details"
     Public Shared dtLunchRefreshmentInfoPerquisiteMView As DataTable
     Public DSLunchRefreshmentInfoPerquisite As New DataSet
+    Private dtMView As DataTable
 #End Region
 
 #Region "Education Perquisite Data View Details"
@@ -69,6 +70,7 @@ Public Class ClsClientLunchRefreshmentInfoPerquisiteDetails2021
         ' A DataTable can belong to only one DataSet. This works because the shared field was just
         ' replaced with a new table. The DataSet holds that same object, so values set through the
         ' properties show up in it.
+        dtMView = dtLunchRefreshmentInfoPerquisiteMView
         DSLunchRefreshmentInfoPerquisite.Tables.Add(dtLunchRefreshmentInfoPerquisiteMView)
     End Sub
 #End Region
@@ -91,14 +93,14 @@ Public Class ClsClientLunchRefreshmentInfoPerquisiteDetails2021
     ''' </summary>
     Default Property MonthlyLunchRefreshmentFacilityTypeId(PeriodTypeID As Integer) As Double
         Get	'Monthly
-            If dtLunchRefreshmentInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")), 0, dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")), 0, dtMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId") = Value
+            dtMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId") = Value
         End Set
     End Property
 
@@ -111,14 +113,14 @@ Public Class ClsClientLunchRefreshmentInfoPerquisiteDetails2021
     ''' </summary>
     Property MonthlyAmountSpentByEmployer(PeriodTypeID As Integer) As Double
         Get	'Monthly
-            If dtLunchRefreshmentInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer")), 0, dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer")), 0, dtMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer") = Value
+            dtMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer") = Value
         End Set
     End Property
 
@@ -128,14 +130,14 @@ Public Class ClsClientLunchRefreshmentInfoPerquisiteDetails2021
 
     Property MonthlyAmountRecoveredFromEmployee(PeriodTypeID As Integer) As Double
         Get	'Monthly
-            If dtLunchRefreshmentInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")), 0, dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")), 0, dtMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee") = Value
+            dtMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee") = Value
         End Set
     End Property
 
@@ -145,14 +147,14 @@ Public Class ClsClientLunchRefreshmentInfoPerquisiteDetails2021
 
     Property MonthlyPerquisiteValue(PeriodTypeID As Integer) As Double
         Get	'Monthly
-            If dtLunchRefreshmentInfoPerquisiteMView.Rows.Count > PeriodTypeID Then
-                Return (IIf(IsDBNull(dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue")), 0, dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue")))
+            If dtMView.Rows.Count > PeriodTypeID Then
+                Return (IIf(IsDBNull(dtMView.Rows(PeriodTypeID).Item("PerquisiteValue")), 0, dtMView.Rows(PeriodTypeID).Item("PerquisiteValue")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtLunchRefreshmentInfoPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue") = Value
+            dtMView.Rows(PeriodTypeID).Item("PerquisiteValue") = Value
         End Set
     End Property
 
