@@ -20,6 +20,7 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
 #Region "Education Perquisite Details"
   Public Shared dtEducationPerquisiteAnnually As DataTable
   Public Shared dtEducationPerquisiteMView As DataTable
+  Private dtLunchRefreshmentRows As DataTable
   Public DSEducationPerquisite As New DataSet
 #End Region
 
@@ -71,6 +72,7 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
     ' The table must not already belong to a DataSet. The shared field was just replaced, so this
     ' instance's DataSet holds the current table.
     DSEducationPerquisite.Tables.Add(dtEducationPerquisiteMView)
+    dtLunchRefreshmentRows = dtEducationPerquisiteMView
   End Sub
 #End Region
 
@@ -91,14 +93,14 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
   ''' </summary>
   Default Property MonthlyIsPerquisiteComputed(PeriodTypeID As Integer) As Boolean
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
-        Return CBool(IIf(IsDBNull(dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("IsPerquisiteComputed")), 0, dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("IsPerquisiteComputed")))
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
+        Return CBool(IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("IsPerquisiteComputed")), 0, dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("IsPerquisiteComputed")))
       Else
         Return CBool(0)
       End If
     End Get
     Set(ByVal Value As Boolean)
-      dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("IsPerquisiteComputed") = CDbl(Value)
+      dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("IsPerquisiteComputed") = CDbl(Value)
     End Set
   End Property
 
@@ -108,14 +110,14 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
 
   Property MonthlyAmountSpentByEmployer(PeriodTypeID As Integer) As Double
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
-        Return (IIf(IsDBNull(dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer")), 0, dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer")))
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
+        Return (IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("AmountSpentByEmployer")), 0, dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("AmountSpentByEmployer")))
       Else
         Return 0
       End If
     End Get
     Set(ByVal Value As Double)
-      dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("AmountSpentByEmployer") = Value
+      dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("AmountSpentByEmployer") = Value
     End Set
   End Property
 
@@ -124,15 +126,15 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
 
   Property MonthlyPerquisiteName(PeriodTypeID As Integer) As String
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
         ' DBNull and positions past the end both read as an empty string.
-        Return (IIf(IsDBNull(dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteName")), "", dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteName")))
+        Return (IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("PerquisiteName")), "", dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("PerquisiteName")))
       Else
         Return ""
       End If
     End Get
     Set(ByVal Value As String)
-      dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteName") = Value
+      dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("PerquisiteName") = Value
     End Set
   End Property
 
@@ -142,14 +144,14 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
 
   Property MonthlyLunchRefreshmentFacilityTypeId(PeriodTypeID As Integer) As Double
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
-        Return (IIf(IsDBNull(dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")), 0, dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")))
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
+        Return (IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")), 0, dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId")))
       Else
         Return 0
       End If
     End Get
     Set(ByVal Value As Double)
-      dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId") = Value
+      dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("LunchRefreshmentFacilityTypeId") = Value
     End Set
   End Property
 
@@ -158,14 +160,14 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
 
   Property MonthlyAmountRecoveredFromEmployee(PeriodTypeID As Integer) As Double
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
-        Return (IIf(IsDBNull(dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")), 0, dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")))
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
+        Return (IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")), 0, dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee")))
       Else
         Return 0
       End If
     End Get
     Set(ByVal Value As Double)
-      dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee") = Value
+      dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("AmountRecoveredFromEmployee") = Value
     End Set
   End Property
 
@@ -175,14 +177,14 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
 
   Property MonthlyPerquisiteValue(PeriodTypeID As Integer) As Double
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
-        Return (IIf(IsDBNull(dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue")), 0, dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue")))
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
+        Return (IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("PerquisiteValue")), 0, dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("PerquisiteValue")))
       Else
         Return 0
       End If
     End Get
     Set(ByVal Value As Double)
-      dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("PerquisiteValue") = Value
+      dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("PerquisiteValue") = Value
     End Set
   End Property
 
@@ -194,8 +196,8 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
   ''' </summary>
   ReadOnly Property PerquisiteLunchRefreshmentUniqID(PeriodTypeID As Integer) As String
     Get	'Monthly
-      If dtEducationPerquisiteMView.Rows.Count > PeriodTypeID Then
-        Return (dtEducationPerquisiteMView.Rows(PeriodTypeID).Item("ID"))
+      If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
+        Return (dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("ID"))
       Else
         Return ""
       End If
