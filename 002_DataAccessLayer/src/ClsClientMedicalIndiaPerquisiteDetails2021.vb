@@ -10,6 +10,7 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
     Public Shared dtPerquisiteMedicalIndiaAnnually As DataTable
     Public Shared dtPerquisiteMedicalIndiaMView As DataTable
     Public DSMedicalIndiaPerqui As New DataSet
+    Private dtMedicalIndiaAnnually As DataTable
     ''' <summary>
     ''' Shared, so it reflects the most recently constructed instance, not this one.
     ''' </summary>
@@ -74,6 +75,7 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
         ' The freshly loaded table is added here, and edits through the properties land in this
         ' same object.
         DSMedicalIndiaPerqui.Tables.Add(dtPerquisiteMedicalIndiaAnnually)
+        dtMedicalIndiaAnnually = dtPerquisiteMedicalIndiaAnnually
 
     End Sub
 #End Region
@@ -85,14 +87,14 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
     ''' </summary>
     Property YearlyAmountEmployerHospital() As Double
         Get	'Yearly
-            If dtPerquisiteMedicalIndiaAnnually.Rows.Count > 0 Then
-                Return (IIf(IsDBNull(dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountEmployerHospital")), 0, dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountEmployerHospital")))
+            If dtMedicalIndiaAnnually.Rows.Count > 0 Then
+                Return (IIf(IsDBNull(dtMedicalIndiaAnnually.Rows(0).Item("AmountEmployerHospital")), 0, dtMedicalIndiaAnnually.Rows(0).Item("AmountEmployerHospital")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountEmployerHospital") = Value
+            dtMedicalIndiaAnnually.Rows(0).Item("AmountEmployerHospital") = Value
         End Set
     End Property
 
@@ -102,14 +104,14 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
 
     Property YearlyAmountGovtHospital() As Double
         Get	'Yearly
-            If dtPerquisiteMedicalIndiaAnnually.Rows.Count > 0 Then
-                Return (IIf(IsDBNull(dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountGovtHospital")), 0, dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountGovtHospital")))
+            If dtMedicalIndiaAnnually.Rows.Count > 0 Then
+                Return (IIf(IsDBNull(dtMedicalIndiaAnnually.Rows(0).Item("AmountGovtHospital")), 0, dtMedicalIndiaAnnually.Rows(0).Item("AmountGovtHospital")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountGovtHospital") = Value
+            dtMedicalIndiaAnnually.Rows(0).Item("AmountGovtHospital") = Value
         End Set
     End Property
 
@@ -118,14 +120,14 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
 
     Property YearlyAmountTreatmentSpecifiedDiseases() As Double
         Get	'Yearly
-            If dtPerquisiteMedicalIndiaAnnually.Rows.Count > 0 Then
-                Return (IIf(IsDBNull(dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentSpecifiedDiseases")), 0, dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentSpecifiedDiseases")))
+            If dtMedicalIndiaAnnually.Rows.Count > 0 Then
+                Return (IIf(IsDBNull(dtMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentSpecifiedDiseases")), 0, dtMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentSpecifiedDiseases")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentSpecifiedDiseases") = Value
+            dtMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentSpecifiedDiseases") = Value
         End Set
     End Property
 
@@ -134,14 +136,14 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
 
     Property YearlyAmountTreatmentOther() As Double
         Get	'Yearly
-            If dtPerquisiteMedicalIndiaAnnually.Rows.Count > 0 Then
-                Return (IIf(IsDBNull(dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentOther")), 0, dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentOther")))
+            If dtMedicalIndiaAnnually.Rows.Count > 0 Then
+                Return (IIf(IsDBNull(dtMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentOther")), 0, dtMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentOther")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentOther") = Value
+            dtMedicalIndiaAnnually.Rows(0).Item("AmountTreatmentOther") = Value
         End Set
     End Property
 
@@ -150,14 +152,14 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
 
     Property YearlyExpenditureOnGroupMedicalInsurance() As Double
         Get	'Yearly
-            If dtPerquisiteMedicalIndiaAnnually.Rows.Count > 0 Then
-                Return (IIf(IsDBNull(dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("ExpenditureOnGroupMedicalInsurance")), 0, dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("ExpenditureOnGroupMedicalInsurance")))
+            If dtMedicalIndiaAnnually.Rows.Count > 0 Then
+                Return (IIf(IsDBNull(dtMedicalIndiaAnnually.Rows(0).Item("ExpenditureOnGroupMedicalInsurance")), 0, dtMedicalIndiaAnnually.Rows(0).Item("ExpenditureOnGroupMedicalInsurance")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("ExpenditureOnGroupMedicalInsurance") = Value
+            dtMedicalIndiaAnnually.Rows(0).Item("ExpenditureOnGroupMedicalInsurance") = Value
         End Set
     End Property
 
@@ -167,14 +169,14 @@ Public Class ClsClientMedicalIndiaPerquisiteDetails2021
 
     Property YearlyPerquisiteValue() As Double
         Get	'Yearly
-            If dtPerquisiteMedicalIndiaAnnually.Rows.Count > 0 Then
-                Return (IIf(IsDBNull(dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("PerquisiteValue")), 0, dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("PerquisiteValue")))
+            If dtMedicalIndiaAnnually.Rows.Count > 0 Then
+                Return (IIf(IsDBNull(dtMedicalIndiaAnnually.Rows(0).Item("PerquisiteValue")), 0, dtMedicalIndiaAnnually.Rows(0).Item("PerquisiteValue")))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal Value As Double)
-            dtPerquisiteMedicalIndiaAnnually.Rows(0).Item("PerquisiteValue") = Value
+            dtMedicalIndiaAnnually.Rows(0).Item("PerquisiteValue") = Value
         End Set
     End Property
 
