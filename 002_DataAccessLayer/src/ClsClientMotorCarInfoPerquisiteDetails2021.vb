@@ -1,11 +1,11 @@
 Imports System.Data.SqlClient
 ''' <summary>
-''' The two Shared tables are common to every instance: constructing a new instance replaces them
-''' for all existing instances, and any property write lands in whichever record was loaded last.
+''' Each instance holds its own two tables, loaded by its constructor, so reads and writes stay
+''' with the record that instance was built for.
 ''' </summary>
 Public Class ClsClientMotorCarInfoPerquisiteDetails2021
-    Public Shared dtMotorCarPerquisiteMValues As DataTable
-    Public Shared dtMotorCarInfoPerquisiteMView As DataTable
+    Public dtMotorCarPerquisiteMValues As DataTable
+    Public dtMotorCarInfoPerquisiteMView As DataTable
     Public DSMotorCarInfoPerquisite As New DataSet
     Private strParentRefID As String
     Private strUsr As String

@@ -304,9 +304,9 @@ Partial Public Class frmMotarCarInfoPerquisite
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles NameOfPerquisitetxt.TextChanged
         ClearAllErrors()
         PerquisiteName = NameOfPerquisitetxt.Text
-        ' dtMotorCarInfoPerquisiteMView is reached through the class, not this instance. Every row
-        ' in it receives the new name.
-        For Each row As DataRow In DataAccessLayer.ClsClientMotorCarInfoPerquisiteDetails2021.dtMotorCarInfoPerquisiteMView.Rows
+        ' dtMotorCarInfoPerquisiteMView is reached through the current instance, whose table SaveData
+        ' writes out. Every row in it receives the new name.
+        For Each row As DataRow In CarInfoPerquisiteDetails.dtMotorCarInfoPerquisiteMView.Rows
             row("PerquisiteName") = PerquisiteName
         Next
     End Sub
