@@ -5,10 +5,9 @@ Imports System.Data.SqlTypes
 Public Class ClsClientMotorCarPerquisiteDetails2021
     Public Shared dtMotorCarPerquisiteAnnually As DataTable
     ''' <summary>
-    ''' Shared: every instance reads and writes the table loaded by the most recent constructor
-    ''' call, not a table of its own.
+    ''' Per instance: each instance reads and writes the table loaded by its own constructor call.
     ''' </summary>
-    Public Shared dtMotorCarPerquisiteMView As DataTable
+    Public dtMotorCarPerquisiteMView As DataTable
     Public DSMotorCarPerquisite As DataSet
 
 
@@ -19,11 +18,16 @@ Public Class ClsClientMotorCarPerquisiteDetails2021
     Public Shared Function GetParentRefIDBySalaryID(ByVal ParentRefId As String) As String
         Dim strRefID As String
         Try
-            strRefID = ClsDLDataManager.ReturnDT("Select ID from PerquisiteCarSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0)("ID").ToString
+            Dim dtRef As DataTable = ClsDLDataManager.ReturnDT("Select ID from PerquisiteCarSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
+            If dtRef.Rows.Count > 0 Then
+                strRefID = dtRef.Rows(0)("ID").ToString
+            Else
+                ' No matching row yields a fresh GUID that is not stored here, so repeated calls
+                ' return different IDs.
+                strRefID = System.Guid.NewGuid.ToString
+            End If
         Catch ex As Exception
-            ' Any failure, including no matching row where Rows(0) throws, yields a fresh GUID
-            ' that is not stored here, so repeated calls return different IDs.
-            strRefID = System.Guid.NewGuid.ToString
+            Throw
         End Try
         Return strRefID
     End Function
