@@ -18,7 +18,7 @@ Public Class ClsClientOtherTaxableInfoAllowanceDetails2021
             Dim dt As DataTable
             dt = ClsDLDataManager.ReturnDT("Select ID from AllowanceOtherTaxableSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
             Return dt.Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             Return System.Guid.NewGuid().ToString()
         End Try
     End Function
