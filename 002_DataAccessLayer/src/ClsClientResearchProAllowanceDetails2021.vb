@@ -13,14 +13,14 @@ Public Class ClsClientResearchProAllowanceDetails2021
 
     ''' <summary>
     ''' Single quotes are doubled before the ID goes into the SQL literal. The first matching
-    ''' row is used. When there is no match, or the lookup fails, a fresh GUID is returned.
+    ''' row is used. When there is no match, a fresh GUID is returned.
     ''' </summary>
     Public Shared Function GetParentRefIDBySalaryID(ByVal ParentRefId As String) As String
         Try
             Dim dt As DataTable
             dt = ClsDLDataManager.ReturnDT("Select ID from AllowanceResearchSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
             Return dt.Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             Return System.Guid.NewGuid().ToString()
         End Try
     End Function
