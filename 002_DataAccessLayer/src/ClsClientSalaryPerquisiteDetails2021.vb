@@ -9,49 +9,48 @@ Public Class ClsClientSalaryPerquisiteDetails2021
     
     ''' <summary>
     ''' Holds the 26 summary tables for one salary id, added in the constructor in declaration
-    ''' order. The properties below do not go through this DataSet; they go straight to the Shared
-    ''' fields.
+    ''' order. The properties below do not go through this DataSet; they go straight to the
+    ''' instance fields.
     ''' </summary>
     Public DSSalaryPerquisite As New DataSet
     ''' <summary>
-    ''' These tables are Shared, but DSSalaryPerquisite belongs to each instance. Every constructor
-    ''' call replaces all 26 tables. After that, every existing instance's properties read and write
-    ''' the tables of the salary id loaded last, while an earlier instance's DataSet still holds its
-    ''' own earlier tables.
+    ''' These tables belong to each instance, like DSSalaryPerquisite, and are the same tables added
+    ''' to it. A constructor call fills only the new instance's 26 tables, so an earlier instance's
+    ''' properties keep reading and writing the tables of its own salary id.
     ''' </summary>
-    Public Shared DtPerquisiteAccomodationHotelSummary As DataTable
-    Public Shared DtPerquisiteAccomodationOtherThanHotelSummary As DataTable
-    Public Shared DtPerquisiteDomesticServantSummary As DataTable
-    Public Shared DtPerquisiteGasWaterElectricitySummary As DataTable
-    Public Shared DtPerquisiteEducationSummary As DataTable
-    Public Shared DtPerquisiteLeaveTravelConcessionSummary As DataTable
-    Public Shared DtPerquisiteEmployerObligationSummary As DataTable
-    Public Shared DtPerquisiteEmployeeAssuranceSummary As DataTable
-    Public Shared DtPerquisiteInterestFreeConcessionalLoanSummary As DataTable
-    Public Shared DtPerquisiteUseOfMovableAssetSummary As DataTable
-    Public Shared DtPerquisiteMovableAssetSummary As DataTable
-    Public Shared DtPerquisiteMedicalIndiaSummary As DataTable
-    Public Shared DtPerquisiteMedicalOutsideIndiaSummary As DataTable
-    Public Shared DtPerquisiteCarSummary As DataTable
-    Public Shared DtPerquisiteAutomativeConveyanceSummary As DataTable
-    Public Shared DtPerquisiteFreeTransportSummary As DataTable
-    Public Shared DtPerquisiteLunchRefreshmentSummary As DataTable
-    Public Shared DtPerquisiteTravelTourAccomodationSummary As DataTable
-    Public Shared DtPerquisiteGiftInKindSummary As DataTable
-    Public Shared DtPerquisiteCreditCardSummary As DataTable
-    Public Shared DtPerquisiteClubFacilitySummary As DataTable
-    Public Shared DtPerquisiteTaxOnPerquisitePaidByEmployerSummary As DataTable
-    Public Shared DtPerquisiteEsopSummary As DataTable
-    Public Shared DtPerquisiteOtherSummary As DataTable
-    Public Shared DtPerquisiteProfitInLieuOfSalarySummary As DataTable
-    Public Shared DtPerquisiteAnnualAccretionSalarySummary As DataTable
+    Public DtPerquisiteAccomodationHotelSummary As DataTable
+    Public DtPerquisiteAccomodationOtherThanHotelSummary As DataTable
+    Public DtPerquisiteDomesticServantSummary As DataTable
+    Public DtPerquisiteGasWaterElectricitySummary As DataTable
+    Public DtPerquisiteEducationSummary As DataTable
+    Public DtPerquisiteLeaveTravelConcessionSummary As DataTable
+    Public DtPerquisiteEmployerObligationSummary As DataTable
+    Public DtPerquisiteEmployeeAssuranceSummary As DataTable
+    Public DtPerquisiteInterestFreeConcessionalLoanSummary As DataTable
+    Public DtPerquisiteUseOfMovableAssetSummary As DataTable
+    Public DtPerquisiteMovableAssetSummary As DataTable
+    Public DtPerquisiteMedicalIndiaSummary As DataTable
+    Public DtPerquisiteMedicalOutsideIndiaSummary As DataTable
+    Public DtPerquisiteCarSummary As DataTable
+    Public DtPerquisiteAutomativeConveyanceSummary As DataTable
+    Public DtPerquisiteFreeTransportSummary As DataTable
+    Public DtPerquisiteLunchRefreshmentSummary As DataTable
+    Public DtPerquisiteTravelTourAccomodationSummary As DataTable
+    Public DtPerquisiteGiftInKindSummary As DataTable
+    Public DtPerquisiteCreditCardSummary As DataTable
+    Public DtPerquisiteClubFacilitySummary As DataTable
+    Public DtPerquisiteTaxOnPerquisitePaidByEmployerSummary As DataTable
+    Public DtPerquisiteEsopSummary As DataTable
+    Public DtPerquisiteOtherSummary As DataTable
+    Public DtPerquisiteProfitInLieuOfSalarySummary As DataTable
+    Public DtPerquisiteAnnualAccretionSalarySummary As DataTable
 
 
     ''' <summary>
-    ''' Runs 26 queries, one per category, in the order the Shared fields are declared. A category
+    ''' Runs 26 queries, one per category, in the order the fields are declared. A category
     ''' with no saved row gets one new row that exists only in memory in Added state. If a query or
     ''' a column assignment throws, the constructor stops, and the tables already assigned in the
-    ''' earlier blocks stay in the Shared fields.
+    ''' earlier blocks stay in the fields.
     ''' </summary>
     Sub New(ByVal SalaryId As String, ByVal strUser As String)
 
@@ -590,8 +589,8 @@ Public Class ClsClientSalaryPerquisiteDetails2021
     End Sub
 
     ''' <summary>
-    ''' Reads the Shared table, so the value reflects the salary id of the most recent construction,
-    ''' not necessarily this instance's. DBNull in IsPerquisiteComputed reads as False.
+    ''' Reads this instance's table, so the value reflects the salary id passed to this instance's
+    ''' constructor. DBNull in IsPerquisiteComputed reads as False.
     ''' </summary>
     Public Property IsCompPerquisiteAccomodationHotelSummary() As Boolean
         Get
@@ -606,7 +605,7 @@ Public Class ClsClientSalaryPerquisiteDetails2021
         Set(ByVal value As Boolean)
             ' Needs a row 0: on an empty table this indexer throws IndexOutOfRangeException,
             ' because unlike the getter there is no row check. The constructor always leaves one
-            ' row, so this holds unless the Shared table is emptied afterwards.
+            ' row, so this holds unless the table is emptied afterwards.
             DtPerquisiteAccomodationHotelSummary.Rows(0)("IsPerquisiteComputed") = value
         End Set
     End Property
