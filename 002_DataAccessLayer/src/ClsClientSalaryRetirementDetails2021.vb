@@ -12,26 +12,26 @@ Public Class ClsClientSalaryRetirementDetails2021
 #Region "Declaration"
     ''' <summary>
     ''' Per-instance container for the eight tables, each added under its own TableName. The tables
-    ''' themselves are the Shared fields below, so this DataSet and those fields point to the same
-    ''' objects until another instance is constructed.
+    ''' themselves are the instance fields below, so this DataSet and those fields point to the same
+    ''' objects.
     ''' </summary>
     Public DSSalaryRetirement As New DataSet
 #End Region
 
 #Region "Property"
     ''' <summary>
-    ''' These tables are Shared, so every new instance replaces all eight. The properties of every
-    ''' instance then read and write the tables of whichever instance was constructed last. The
-    ''' DSSalaryRetirement of an earlier instance still holds its own, older table objects.
+    ''' Each instance holds its own eight tables, loaded by its constructor. The properties of an
+    ''' instance read and write only these tables, the same objects held in its
+    ''' DSSalaryRetirement.
     ''' </summary>
-    Public Shared DtRetirementBenefitGratuitySummary As DataTable
-    Public Shared DtRetirementBenefitUncommutedPensionSummary As DataTable
-    Public Shared DtRetirementBenefitCommutedPensionSummary As DataTable
-    Public Shared DtRetirementBenefitLeaveSalarySummary As DataTable
-    Public Shared DtRetirementBenefitVoluntarySummary As DataTable
-    Public Shared DtRetirementBenefitRetrenchmentCompensionSummary As DataTable
-    Public Shared DtRetirementBenefitProvidentFundSummary As DataTable
-    Public Shared DtRetirementBenefitSuperannuationSummary As DataTable
+    Public DtRetirementBenefitGratuitySummary As DataTable
+    Public DtRetirementBenefitUncommutedPensionSummary As DataTable
+    Public DtRetirementBenefitCommutedPensionSummary As DataTable
+    Public DtRetirementBenefitLeaveSalarySummary As DataTable
+    Public DtRetirementBenefitVoluntarySummary As DataTable
+    Public DtRetirementBenefitRetrenchmentCompensionSummary As DataTable
+    Public DtRetirementBenefitProvidentFundSummary As DataTable
+    Public DtRetirementBenefitSuperannuationSummary As DataTable
 #End Region
 
 #Region "Constructor"
