@@ -15,10 +15,10 @@ Public Class ClsClientTaxOnPerquisitePaidByEmployerPerquisiteDetails2021
     Public Shared dtPerquisiteTaxOnPerquisitePaidByEmployerMView As DataTable
     Public Shared Function GetParentRefIDBySalaryID(ByVal ParentRefId As String) As String
         Try
-            ' Rows(0) throws when no summary matches, so the Catch below runs. Any other failure
-            ' also lands there.
+            ' Rows(0) throws when no summary matches, so the Catch below runs. Other failures
+            ' pass to the caller.
             Return ClsDLDataManager.ReturnDT("Select ID from PerquisiteTaxOnPerquisitePaidByEmployerSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             ' Returns a new GUID that is not stored anywhere. The caller gets a usable ID even
             ' when no summary exists yet.
             Return System.Guid.NewGuid.ToString()
