@@ -29,7 +29,7 @@ Public Class ClsClientTransportAllowanceDetailsU2021
         Try
             Dim dtAllowanceTransportParentId As DataTable = ClsDLDataManager.ReturnDT("Select ID from AllowanceTransportSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
             str = dtAllowanceTransportParentId.Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             str = Guid.NewGuid().ToString
         End Try
         Return str
