@@ -8,15 +8,16 @@ Public Class ClsClientTravellingTouringPerquisiteDetails2021
 
     Public DSTravelTourAccomodationPerquisite As DataSet
     ''' <summary>
-    ''' Shared, so constructing another instance replaces the table every instance reads.
+    ''' The annual table is Shared and no constructor loads it. The monthly table belongs to each
+    ''' instance, so constructing another instance leaves the rows this one reads alone.
     ''' </summary>
     Public Shared dtPerquisiteTravelTourAccomodationAnnually As DataTable
-    Public Shared dtPerquisiteTravelTourAccomodationMView As DataTable
+    Public dtPerquisiteTravelTourAccomodationMView As DataTable
 
     Public Shared Function GetParentRefIDBySalaryID(ByVal ParentRefId As String) As String
         Try
             Return ClsDLDataManager.ReturnDT("Select ID from PerquisiteTravelTourAccomodationSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             Return System.Guid.NewGuid.ToString()
         End Try
     End Function
