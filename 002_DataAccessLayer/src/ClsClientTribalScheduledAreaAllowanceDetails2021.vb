@@ -28,7 +28,7 @@ Public Class ClsClientTribalScheduledAreaAllowanceDetails2021
         Try
             Dim dtAllowanceSpecialCompensatoryParentId As DataTable = ClsDLDataManager.ReturnDT("Select ID from AllowanceSpecialCompensatorySummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
             str = dtAllowanceSpecialCompensatoryParentId.Rows(0).Item("ID").ToString
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             str = Guid.NewGuid().ToString
         End Try
         Return str
