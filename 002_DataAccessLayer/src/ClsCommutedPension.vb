@@ -1,17 +1,17 @@
 Imports System.Data
 Imports System.Data.SqlClient
 ''' <summary>
-''' Holds the single commuted pension row for one parent reference. The table and the presence flag
-''' are Shared, so each new instance replaces what every existing instance reads and writes.
+''' Holds the single commuted pension row for one parent reference. Each instance keeps its own table;
+''' the presence flag is Shared, so each new instance replaces what every existing instance reads.
 ''' </summary>
 Public Class ClsCommutedPension
 
 
     ''' <summary>
-    ''' Every constructor call reassigns this table. All properties work on row 0 of whichever table
-    ''' was loaded last.
+    ''' The constructor loads this instance's own table. All properties work on row 0 of the table
+    ''' loaded for this instance.
     ''' </summary>
-    Public Shared dtCommutedPension As DataTable
+    Public dtCommutedPension As DataTable
     Public DSCommutedPension As DataSet
 
     ''' <summary>
