@@ -68,20 +68,22 @@ Partial Public Class ClsDLDataManager
     End Function
     Public Shared Function getSqlDataReader(ByVal qry As String) As SqlDataReader
         Dim sSql As String = ""
+        Dim sqlconn As SqlConnection = Nothing
         Try
             ' SqlConnection rejects the OLE DB Provider keyword, so every "Provider...;" segment
             ' is removed: "Provider=X;Data Source=S;" becomes "Data Source=S;".
             sSql = Regex.Replace(sqlConnstr, "Provider.*?;", "", RegexOptions.IgnoreCase)
 
-            Dim sqlconn As New SqlConnection(sSql)
+            sqlconn = New SqlConnection(sSql)
             ' Using disposes only the command. The connection stays open because the returned
-            ' reader reads through it.
+            ' reader reads through it, and closing the reader closes the connection.
             Using cmdSql As New SqlCommand(qry, sqlconn)
                 sqlconn.Open()
                 clsloggerDAL.Clslogger.LogInfo(sqlconn.DataSource)
-                getSqlDataReader = cmdSql.ExecuteReader
+                getSqlDataReader = cmdSql.ExecuteReader(CommandBehavior.CloseConnection)
             End Using
         Catch ex As Exception
+            If sqlconn IsNot Nothing Then sqlconn.Close()
             clsloggerDAL.Clslogger.LogInfo(MaskConnectionPassword(sqlConnstr))
             clsloggerDAL.Clslogger.LogInfo(MaskConnectionPassword(sSql))
             clsloggerDAL.getErrorMsg("9 " & ex.Message)
@@ -115,6 +117,7 @@ Partial Public Class ClsDLDataManager
                 End If
             Catch ex As Exception
                 If i = 3 Then
+                    clsloggerDAL.Clslogger.LogInfo("Error Message :- " & ex.Message)
                     Return ""
                 Else
                     Thread.Sleep(200)
@@ -138,11 +141,12 @@ Partial Public Class ClsDLDataManager
                 Catch ex As Exception
                     ' Now use sql server direct connection if it fails.
                     Dim sSql As String = Regex.Replace(sqlConnstr, "Provider.*?;", "", RegexOptions.IgnoreCase)
-                    Dim sqlconn As New SqlConnection(sSql)
-                    Using cmdSql As New SqlCommand(qry, sqlconn)
-                        sqlconn.Open()
-                        clsloggerDAL.Clslogger.LogInfo(sqlconn.DataSource)
-                        GetScalarValueOld = Convert.ToString(cmdSql.ExecuteScalar())
+                    Using sqlconn As New SqlConnection(sSql)
+                        Using cmdSql As New SqlCommand(qry, sqlconn)
+                            sqlconn.Open()
+                            clsloggerDAL.Clslogger.LogInfo(sqlconn.DataSource)
+                            GetScalarValueOld = Convert.ToString(cmdSql.ExecuteScalar())
+                        End Using
                     End Using
                 End Try
             Catch ex As Exception
@@ -211,7 +215,7 @@ Partial Public Class ClsDLDataManager
             Return True
         Catch ex As Exception
             executeTransaction = False
-            rtrdb.Rollback()
+            If rtrdb IsNot Nothing Then rtrdb.Rollback()
             clsloggerDAL.getErrorMsg("1 " & ex.Message)
         Finally
             close_connect(False)
@@ -241,7 +245,7 @@ Partial Public Class ClsDLDataManager
         Catch ex As Exception
             clsloggerDAL.Clslogger.LogInfo(ex)
             executeTransaction = False
-            rtrdb.Rollback()
+            If rtrdb IsNot Nothing Then rtrdb.Rollback()
             clsloggerDAL.getErrorMsg("2 " & ex.Message)
         Finally
             close_connect(False)
@@ -316,6 +320,7 @@ Partial Public Class ClsDLDataManager
                 table.Clear()
                 table.Dispose()
             Next
+            Return True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg("6 " & ex.Message)
         End Try
@@ -348,8 +353,11 @@ Partial Public Class ClsDLDataManager
             conn.Close()
             DTInsert.Clear()
             DTInsert.Dispose()
+            Return True
         Catch ex As Exception
-
+            clsloggerDAL.getErrorMsg(ex)
+            conn.Close()
+            Return False
         End Try
     End Function
     Public Shared Function UpdateDT(ByVal DTInsert As DataTable, ByVal STRQuery As String, ByVal NGuid As String, Optional ByVal ForDelete As Boolean = False) As Boolean
@@ -370,6 +378,7 @@ Partial Public Class ClsDLDataManager
                     dataadp.Update(DTInsert)
                     DTInsert.AcceptChanges()
                 Next
+                Return True
             Else
                 Dim iResult As Integer = dataadp.Update(DTInsert)
                 ' Update returns the number of rows changed, so zero means nothing was written.
