@@ -52,8 +52,9 @@ Partial Public Class ClsDLDataManager
         ' Holds the detected Excel version as a year, used only in the format error message. It
         ' stays 0 for the Case Else branch.
         Dim FSchedule As Integer
+        Dim con As OleDbConnection = Nothing
+        Dim da As OleDbDataAdapter = Nothing
         Try
-            Dim con As OleDbConnection
             Select Case OfficeCheck.getAppVersion(MSApplications.Excel)
                 Case OfficeVersion.OfficeOld, OfficeVersion.Office2003, OfficeVersion.OfficeNI 'Office 2003
                     FSchedule = 2003
@@ -104,7 +105,6 @@ Partial Public Class ClsDLDataManager
                     con = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Extended Properties=""Excel 8.0;HDR=YES;IMEX=1;""")
             End Select
 
-            Dim da As OleDbDataAdapter
             If SheetName = "DeducteeMaster" Then
                 ' IndexOf is case-sensitive and must be above 0, so "Others" at the very start of
                 ' the path does not count. A match selects the column set that has resident status
@@ -291,6 +291,8 @@ Partial Public Class ClsDLDataManager
                 ShowMessage($"Selected File is not in correct format.Please select correct file{vbCrLf}Please ensure that file is to be imported is closed", , sProdName)
                 clsloggerDAL.Clslogger.LogInfo("Error Message :- " + ex.Message)
             End If
+            If da IsNot Nothing Then da.Dispose()
+            If con IsNot Nothing Then con.Dispose()
             ' Every failure returns Nothing after a message, so callers must test for Nothing
             ' before using the data set.
             Return Nothing
@@ -353,11 +355,14 @@ Partial Public Class ClsDLDataManager
                     SheetsCount = SheetsCount + 1
                 Next
 
-                ' Rows equal the number of known sheets found, yet each sheet is written at its
-                ' fixed slot. Every slot used must therefore be below that count, e.g. SALARY and
-                ' ALLOWANCES alone fill slots 0 and 1 of two rows. No known sheets gives an array
-                ' with zero rows, not Nothing.
-                Dim arySheetNames(htExcelSheets.Count - 1, 0) As String
+                ' Rows run up to the highest fixed slot found, so each sheet fits at its slot,
+                ' e.g. SALARY and ALLOWANCES alone fill slots 0 and 1 of two rows. Slots with no
+                ' sheet stay Nothing. No known sheets gives an array with zero rows, not Nothing.
+                Dim iMaxSlot As Integer = -1
+                For Each oKey As Object In htExcelSheets.Keys
+                    iMaxSlot = Math.Max(iMaxSlot, CInt(oKey))
+                Next
+                Dim arySheetNames(iMaxSlot, 0) As String
                 SheetsCount = 0
 
                 For Each dEntry As DictionaryEntry In htExcelSheets

@@ -88,6 +88,8 @@ Partial Public Class ClsDLDataManager
 
                 _exportParameters = New DataSet()
                 For Each itemSheet As String In GetSheetNamesFromExcel(conEXCEL)
+                    ' A fixed slot whose sheet the workbook lacks holds Nothing.
+                    If itemSheet Is Nothing Then Continue For
                     ' OLE DB sheet names end in "$", so "SALARY$" becomes table "SALARY".
                     Dim FullTable As New DataTable(itemSheet.ToString.Replace("$", String.Empty))
                     Dim SerialColumnNo As New DataColumn("Sr.No.", GetType(Integer))
