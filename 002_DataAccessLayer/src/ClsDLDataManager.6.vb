@@ -78,6 +78,7 @@ Partial Public Class ClsDLDataManager
 
             If conEXCEL Is Nothing Then
                 ShowMessage("No compatible Excel OLEDB provider found on this system." & Environment.NewLine & If(conException IsNot Nothing, conException.Message, ""), MessageBoxButtons.OK, "", MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
+                Return Nothing
             End If
 
 
@@ -105,7 +106,7 @@ Partial Public Class ClsDLDataManager
                         Dim columnName As String = FullTable.Columns(1).ColumnName
 
                         ' This drops rows whose first sheet column is blank or null.
-                        FullTable.DefaultView.RowFilter = "[" & columnName & "]" + "<>''"
+                        FullTable.DefaultView.RowFilter = "Convert([" & columnName & "], 'System.String')" + "<>''"
                         FullTable = FullTable.DefaultView.ToTable()
                         If itemSheet = "SALARY$" Then
                             ' On SALARY, the third sheet column holds the repeated "PAN [331]"
@@ -116,7 +117,7 @@ Partial Public Class ClsDLDataManager
                         Else
                             ' On other sheets, a row whose first cell equals its own column name
                             ' is a repeated header line.
-                            FullTable.DefaultView.RowFilter = "[" & columnName & "]" + "<>'" & columnName & "'"
+                            FullTable.DefaultView.RowFilter = "Convert([" & columnName & "], 'System.String')" + "<>'" & columnName.Replace("'", "''") & "'"
                             FullTable = FullTable.DefaultView.ToTable()
                         End If
 
@@ -146,6 +147,8 @@ Partial Public Class ClsDLDataManager
                 Return _exportParameters
             Catch ex As Exception
                 Throw ex
+            Finally
+                conEXCEL.Dispose()
             End Try
         Catch ex As Exception
             ' These branches match the provider's English message text, so other wording falls
