@@ -83,7 +83,7 @@ Partial Public Class ClsDLDataManager
                     Else
                         ShowMessage($"No compatible Excel OLEDB provider found on this system.{Environment.NewLine}{lastError?.Message}")
                     End If
-
+                    Return Nothing
                 End If
 
                 Select Case financialyear
@@ -135,10 +135,15 @@ Partial Public Class ClsDLDataManager
                     da.Fill(dsNew)
                 Catch ex As Exception
                     ' Errors whose message contains "Object " are not shown, and processing
-                    ' continues with whatever dsNew holds.
+                    ' continues when dsNew holds a table.
                     If Not ex.Message.Contains("Object ") Then
                         MsgBox(ex.Message)
                     End If 'for  Blank rows Is  selected In notepad And copied To Excel
+                    If dsNew Is Nothing OrElse dsNew.Tables.Count = 0 Then
+                        da.Dispose()
+                        If oCon.State = ConnectionState.Open Then oCon.Close()
+                        Return Nothing
+                    End If
                 End Try
 
                 'code to remove blank rows from dataset
@@ -164,6 +169,8 @@ Partial Public Class ClsDLDataManager
                             Dim invoiceNoFieldValue As String = dsNew.Tables(0).Rows(1)("SectionCode").ToString()
                             If gCurrentFinyear >= 2026 And Not Regex.IsMatch(invoiceNoFieldValue, "^\d{4}") Then
                                 ShowMessage("Selected template is old, Please use latest template.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
+                                da.Dispose()
+                                If oCon.State = ConnectionState.Open Then oCon.Close()
                                 Return Nothing
                             End If
                         Catch ex As Exception
@@ -179,6 +186,8 @@ Partial Public Class ClsDLDataManager
                 ' the AmtPaidExeedOneCrore column, or they are refused as an old template.
                 If (dsNew.Tables(0).Columns.Contains("AmtPaidExeedOneCrore") = False And (tmpFileName.Contains("TRANSACTIONSHEET26Q") Or tmpFileName.Contains("TRANSACTIONSHEET27Q"))) Then
                     ShowMessage("Selected template is old, Please use latest template.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
+                    da.Dispose()
+                    If oCon.State = ConnectionState.Open Then oCon.Close()
                     Return Nothing
                 End If
                 'code to remove empty rows from excel
@@ -226,9 +235,7 @@ Partial Public Class ClsDLDataManager
                                     If dsNew.Tables(0).Columns.Contains("IsNewRegime") Then
                                         If Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsNewRegime")).Length < 2 Then
                                             dsNew.Tables(0).Rows(intCnt)("IsNewRegime") = IIf(Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsNewRegime")) = "Y", "True", "False")
-                                        End If
-
-                                        If Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsNewRegime")).Length > 1 Then
+                                        ElseIf Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsNewRegime")).Length > 1 Then
                                             dsNew.Tables(0).Rows(intCnt)("IsNewRegime") = IIf(Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsNewRegime")) = "Yes", "True", "False")
                                         End If
                                     End If
@@ -240,9 +247,7 @@ Partial Public Class ClsDLDataManager
                                     If dsNew.Tables(0).Columns.Contains("IsGrossedUp") Then
                                         If Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsGrossedUp")).Length < 2 Then
                                             dsNew.Tables(0).Rows(intCnt)("IsGrossedUp") = IIf(Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsGrossedUp")) = "Y", "True", "False")
-                                        End If
-
-                                        If Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsGrossedUp")).Length > 1 Then
+                                        ElseIf Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsGrossedUp")).Length > 1 Then
                                             dsNew.Tables(0).Rows(intCnt)("IsGrossedUp") = IIf(Convert.ToString(dsNew.Tables(0).Rows(intCnt)("IsGrossedUp")) = "Yes", "True", "False")
                                         End If
                                     End If
@@ -335,6 +340,7 @@ Partial Public Class ClsDLDataManager
             Catch ex As Exception
                 ' The errors are matched by the text of the driver message. Any other wording
                 ' falls through to the generic message below.
+                If oCon IsNot Nothing AndAlso oCon.State = ConnectionState.Open Then oCon.Close()
                 If ex.Message.Contains("Not a legal OleAut date.") Then
                     ShowMessage("Unable to open file becuase it contains invalid data in date column", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
 
