@@ -56,7 +56,7 @@ Partial Public Class ClsDLDataManager
                 ' names. IMEX=1 reads mixed-type columns as text.
                 For Each ole In oleCols
                     selectedOle = ole
-                    If path.EndsWith(".xls") Then
+                    If path.EndsWith(".xls", StringComparison.OrdinalIgnoreCase) Then
                         strCon = "Excel 8.0;HDR=YES;IMEX=1;"
                     Else
                         strCon = "Excel 12.0 Xml;HDR=YES;IMEX=1;"
@@ -249,6 +249,11 @@ Partial Public Class ClsDLDataManager
                 End If
 
                 Return Nothing
+            Finally
+                custDataAdapter.Dispose()
+                If MyConnection IsNot Nothing Then
+                    MyConnection.Dispose()
+                End If
             End Try
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -279,7 +284,7 @@ Partial Public Class ClsDLDataManager
         ' count. On 10000 that is 1.5% x 3 x 10000 = 450.
         strDue = CalculateDueDate(FormatDate_ddmmyyyy(DDeduction), Qtr)
 
-        Dduedate = Convert.ToDateTime(String.Format("{0}/{1}/{2}", Mid(strDue, 1, 2), Mid(strDue, 3, 2), Mid(strDue, 5, 4)))
+        Dduedate = DateTime.ParseExact(String.Format("{0}/{1}/{2}", Mid(strDue, 1, 2), Mid(strDue, 3, 2), Mid(strDue, 5, 4)), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
         If (DDeposite > Dduedate) Then
             ymonths = DateDiff(DateInterval.Month, DDeduction, DDeposite)
@@ -425,7 +430,7 @@ Partial Public Class ClsDLDataManager
         If dt.Rows.Count > 0 Then
             dt.Rows.Clear()
         End If
-        For ExemptSection As Integer = 0 To 5
+        For ExemptSection As Integer = 0 To 6
             dt.Rows.Add()
             dt.Rows(ExemptSection)(0) = Exempt(ExemptSection, 0).ToString
             dt.Rows(ExemptSection)(1) = Exempt(ExemptSection, 1).ToString
@@ -591,6 +596,13 @@ Partial Public Class ClsDLDataManager
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, sProdName)
             Return False
+        Finally
+            If cmdStoredProcedure IsNot Nothing Then
+                cmdStoredProcedure.Dispose()
+            End If
+            If myConnection IsNot Nothing Then
+                myConnection.Dispose()
+            End If
         End Try
 
 
