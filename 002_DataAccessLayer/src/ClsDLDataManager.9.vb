@@ -22,7 +22,7 @@ Partial Public Class ClsDLDataManager
     Public Shared Sub UpdateTracesUserIdPwdToDB(ByVal Glpath As String)
         Dim strColv As String = GetScalarValue("SELECT count(*) FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'OrganizationMaster' AND COLUMN_NAME = 'TracesUserName'")
         If (Convert.ToInt32(strColv) > 0) Then
-            Glpath = My.Application.Info.DirectoryPath
+            If String.IsNullOrEmpty(Glpath) Then Glpath = My.Application.Info.DirectoryPath
             If (System.IO.File.Exists(Glpath & "\TrcDetails.Xml")) Then
                 Dim xmlDoc As New System.Xml.XmlDocument()
                 xmlDoc.Load(Glpath & "\TrcDetails.Xml")
