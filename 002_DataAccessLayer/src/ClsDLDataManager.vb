@@ -35,6 +35,7 @@ Retry:
             End If
         Catch ex As Exception
             If _attemptCount < 3 Then GoTo Retry
+            Throw
         End Try
     End Sub
 
@@ -82,7 +83,7 @@ Retry:
     Public Shared Function UpdateSalaryData(ByVal Orgid As String, SalaryId As String, ByVal finyear As Integer, ByVal ddqtr As Integer, formcode As String, flag As Integer) As Boolean
         ReclaimMemory()
         Try
-            Dim argConn As OleDbConnection = New OleDbConnection(filepath)
+            Using argConn As OleDbConnection = New OleDbConnection(filepath)
 
             Dim argCMD = New OleDbCommand()
             argCMD.CommandText = "usp_UpdateSalaryData"
@@ -98,6 +99,7 @@ Retry:
             argCMD.ExecuteNonQuery()
             argCMD.Dispose() : argConn.Dispose()
             Return True
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message, vbOKOnly, sProdName)
@@ -108,7 +110,7 @@ Retry:
     Public Shared Function GetSalaryData(SalaryId As String, flag As Integer) As DataTable
         ReclaimMemory()
         Try
-            Dim argConn As OleDbConnection = New OleDbConnection(filepath)
+            Using argConn As OleDbConnection = New OleDbConnection(filepath)
 
             Dim argCMD = New OleDbCommand()
             argCMD.CommandText = "usp_GetSalaryData"
@@ -126,6 +128,7 @@ Retry:
             da.Fill(dtTemp)
             da.Dispose() : cb.Dispose() : argCMD.Dispose() : argConn.Dispose()
             Return dtTemp
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message, vbOKOnly, sProdName)
             Return Nothing
@@ -229,7 +232,7 @@ Retry:
             daTemp.Dispose() : cbTemp.Dispose() : argCMD.Dispose()
             argConn.Dispose()
         Catch ex As Exception
-
+            Throw
         End Try
 
         Return argDset.Tables(0)
@@ -253,7 +256,7 @@ Retry:
             daTemp.Dispose() : cbTemp.Dispose() : argCMD.Dispose()
             argConn.Dispose()
         Catch ex As Exception
-
+            Throw
         End Try
         Try
             Return Convert.ToDouble(argDset.Tables(0).Rows(0)(0))
@@ -417,13 +420,14 @@ Retry:
                 DtTemp.Load(cmd.ExecuteReader)
             Catch ex As Exception
                 Dim cleanedConnStr As String = System.Text.RegularExpressions.Regex.Replace(sqlConnstr, "Provider.*?;", "", RegexOptions.IgnoreCase)
-                Dim con As New SqlConnection(cleanedConnStr)
+                Using con As New SqlConnection(cleanedConnStr)
 
                 Using sqlCmd = New SqlClient.SqlCommand(qry, con)
 
                     con.Open()
                     clsloggerDAL.Clslogger.LogInfo(con.DataSource)
                     DtTemp.Load(sqlCmd.ExecuteReader)
+                End Using
                 End Using
             End Try
             iCheck = True
