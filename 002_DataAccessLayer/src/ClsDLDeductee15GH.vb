@@ -531,6 +531,9 @@ Public Class ClsDLDeductee15GH
             ClsDLDataManager.SaveDT(DTDeductee, "select * from DeducteeMaster15GH where deducteeID = ''")
         Else
             For i = 0 To DTDeductee.Rows.Count - 1
+                If DTDeductee.Rows(0)("PAN").ToString.Length < i + 5 Then
+                    Exit Function
+                End If
                 Dim PanShort As String = DTDeductee.Rows(0)("PAN").ToString.Substring(i, 5)
                 Dim AutNum As String
                 AutNum = ClsDLDataManager.GetScalarValue("select max(autonumber) from deducteemaster")
@@ -661,7 +664,6 @@ Public Class ClsDLDeductee15GH
 
             If DTDeductee.Rows.Count > 0 Then
                 DTDeductee.Rows(0)("State") = stt.GetSysCode(DTDeductee.Rows(0)("State"))
-            End If
 
             'For New Changes on Date 05-05-2020
             DTDeductee.Rows(0)("FirstName") = Left(DTDeductee.Rows(0)("FirstName"), 75)
@@ -674,9 +676,13 @@ Public Class ClsDLDeductee15GH
             DTDeductee.Rows(0)("CreatedOn") = Now
             DTDeductee.Rows(0)("LastUpdatedBy") = CurrentUser
             DTDeductee.Rows(0)("LastUpdatedOn") = Now
-            Me.saveDeductee("")
+            If Not Me.saveDeductee("") Then
+                Throw New ApplicationException("Deductee could not be saved.")
+            End If
+            End If
         Catch ex As Exception
             clsloggerDAL.Clslogger.LogInfo(ex)
+            Throw
         End Try
     End Sub
 
@@ -828,6 +834,7 @@ Public Class ClsDLDeductee15GH
                         ResidentialStatus = drDist.Select("text = '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("Status")) & "'")(0).ItemArray(0)
 
                         '**************************change on 14-Jul-2020
+                        ResidentialStatusDataType = 0
 
                         If Convert.ToString(DTDeductee.Tables(0).Rows(i)("Residential Status")).ToUpper = "Resident".ToUpper Then
                             ResidentialStatusDataType = 0
@@ -954,6 +961,7 @@ Public Class ClsDLDeductee15GH
 
                     Select Case RecepientType
                         Case 1, 2, 3
+                            Address = "" : Phone = "" : TIN = ""
 
                         Case Else
 
