@@ -525,7 +525,7 @@ Partial Public Class ClsDLFilling
             End If
 
             F.Close()
-            Status = False
+            Status = True
 
 
         Catch ex As Exception
