@@ -22,65 +22,65 @@ Partial Public Class ClsDLFilling
             ' birth date.
             Select Case FinYear
                 Case 2011
-                    fromDate = CDate("01/04/1932")
-                    toDate = CDate("31/03/1952")
+                    fromDate = New DateTime(1932, 4, 1)
+                    toDate = New DateTime(1952, 3, 31)
                 Case 2012
-                    fromDate = CDate("01/04/1933")
-                    toDate = CDate("31/03/1953")
+                    fromDate = New DateTime(1933, 4, 1)
+                    toDate = New DateTime(1953, 3, 31)
                 Case 2013
-                    fromDate = CDate("01/04/1934")
-                    toDate = CDate("31/03/1954")
+                    fromDate = New DateTime(1934, 4, 1)
+                    toDate = New DateTime(1954, 3, 31)
                 Case 2014
-                    fromDate = CDate("01/04/1935")
-                    toDate = CDate("31/03/1955")
+                    fromDate = New DateTime(1935, 4, 1)
+                    toDate = New DateTime(1955, 3, 31)
                 Case 2015
-                    fromDate = CDate("01/04/1936")
-                    toDate = CDate("31/03/1956")
+                    fromDate = New DateTime(1936, 4, 1)
+                    toDate = New DateTime(1956, 3, 31)
                 Case 2016
-                    fromDate = CDate("02/04/1937")
-                    toDate = CDate("01/04/1957")
+                    fromDate = New DateTime(1937, 4, 2)
+                    toDate = New DateTime(1957, 4, 1)
                 Case 2017
-                    fromDate = CDate("02/04/1938")
-                    toDate = CDate("01/04/1958")
+                    fromDate = New DateTime(1938, 4, 2)
+                    toDate = New DateTime(1958, 4, 1)
                 Case 2018
-                    fromDate = CDate("02/04/1939")
-                    toDate = CDate("01/04/1959")
+                    fromDate = New DateTime(1939, 4, 2)
+                    toDate = New DateTime(1959, 4, 1)
                 Case 2019
-                    fromDate = CDate("02/04/1940")
-                    toDate = CDate("01/04/1960")
+                    fromDate = New DateTime(1940, 4, 2)
+                    toDate = New DateTime(1960, 4, 1)
                 Case 2020
-                    fromDate = CDate("02/04/1941")
-                    toDate = CDate("01/04/1961")
+                    fromDate = New DateTime(1941, 4, 2)
+                    toDate = New DateTime(1961, 4, 1)
                 Case 2021
-                    fromDate = CDate("02/04/1942")
-                    toDate = CDate("01/04/1962")
+                    fromDate = New DateTime(1942, 4, 2)
+                    toDate = New DateTime(1962, 4, 1)
                 Case 2022
-                    fromDate = CDate("02/04/1943")
-                    toDate = CDate("01/04/1963")
+                    fromDate = New DateTime(1943, 4, 2)
+                    toDate = New DateTime(1963, 4, 1)
                 Case 2023
-                    fromDate = CDate("02/04/1944")
-                    toDate = CDate("01/04/1964")
+                    fromDate = New DateTime(1944, 4, 2)
+                    toDate = New DateTime(1964, 4, 1)
                 Case 2024
-                    fromDate = CDate("02/04/1945")
-                    toDate = CDate("01/04/1965")
+                    fromDate = New DateTime(1945, 4, 2)
+                    toDate = New DateTime(1965, 4, 1)
                 Case 2025
-                    fromDate = CDate("02/04/1946")
-                    toDate = CDate("01/04/1966")
+                    fromDate = New DateTime(1946, 4, 2)
+                    toDate = New DateTime(1966, 4, 1)
                 Case 2026
-                    fromDate = CDate("02/04/1947")
-                    toDate = CDate("01/04/1967")
+                    fromDate = New DateTime(1947, 4, 2)
+                    toDate = New DateTime(1967, 4, 1)
                 Case 2027
-                    fromDate = CDate("02/04/1948")
-                    toDate = CDate("01/04/1968")
+                    fromDate = New DateTime(1948, 4, 2)
+                    toDate = New DateTime(1968, 4, 1)
                 Case 2028
-                    fromDate = CDate("02/04/1949")
-                    toDate = CDate("01/04/1969")
+                    fromDate = New DateTime(1949, 4, 2)
+                    toDate = New DateTime(1969, 4, 1)
                 Case 2029
-                    fromDate = CDate("02/04/1950")
-                    toDate = CDate("01/04/1970")
+                    fromDate = New DateTime(1950, 4, 2)
+                    toDate = New DateTime(1970, 4, 1)
                 Case 2030
-                    fromDate = CDate("02/04/1951")
-                    toDate = CDate("01/04/1971")
+                    fromDate = New DateTime(1951, 4, 2)
+                    toDate = New DateTime(1971, 4, 1)
             End Select
             If FinYear > 2010 Then
                 ' At age 64 (FinYear minus birth year), a birth in January to March counts as
