@@ -67,7 +67,7 @@ Partial Public Class ClsDLFilling
             Dim outputfilepath As String = sOutPutPath
             Dim validate As New Process()
             Dim dwnloadFile As String = String.Empty
-            Dim subKey As RegistryKey
+            Dim subKey As RegistryKey = Nothing
             Dim keyValue As RegistryKey = Registry.CurrentUser
             Try
                 ' Per-user .jar association: UserChoice is removed and the default set to
@@ -90,6 +90,8 @@ Partial Public Class ClsDLFilling
                 End If
             Catch ex As Exception
 
+            Finally
+                If subKey IsNot Nothing Then subKey.Close()
             End Try
 
             Dim dirVal As New ProcessStartInfo
@@ -136,9 +138,9 @@ Partial Public Class ClsDLFilling
             End While
             timeOut = DateTime.Now
             limit = TimeSpan.FromMinutes(1)
-            ' Returns at once when the .txt file already exists; otherwise it polls for up to one
-            ' more minute.
-            While File.Exists(outputfilepath & "\" & sreturnform & ".txt") = False AndAlso DateTime.Now - timeOut < limit
+            ' Returns at once when the .fvu file or the error report already exists; otherwise it
+            ' polls for up to one more minute.
+            While File.Exists(outputfilepath & "\" & sreturnform & ".fvu") = False AndAlso File.Exists(outputfilepath & "\" & sreturnform & "err.html") = False AndAlso DateTime.Now - timeOut < limit
                 Thread.Sleep(100)
             End While
             If File.Exists(outputfilepath & "\" & sreturnform & ".fvu") Then
@@ -181,8 +183,8 @@ Partial Public Class ClsDLFilling
     Private Shared Function UpdateDataWithFVU(Importfilepath As String, Optional ByVal prodname As String = "") As DataTable
         'update FVU in data
         Dim dt As DataTable = Nothing
+        Dim ImportFile As IO.StreamReader = Nothing
         Try
-            Dim ImportFile As IO.StreamReader
             'Import records
             Dim line As String
             Dim MyArray() As String
@@ -196,10 +198,10 @@ Partial Public Class ClsDLFilling
             Dim countSD As Integer = 0
             Do While ImportFile.EndOfStream = False
                 line = ImportFile.ReadLine()
-                If Len(line) > 0 Or Not IsNothing(line) Then
+                If Not IsNothing(line) AndAlso Len(line) > 0 Then
                     MyArray = line.Split(New Char() {"^"c})
                 Else
-                    ' An empty line ends the import early, before the close and delete below.
+                    ' An empty line ends the import early, before the delete below.
                     Exit Try
                 End If
                 Select Case MyArray(1)
@@ -241,6 +243,8 @@ Partial Public Class ClsDLFilling
             File.Delete(Importfilepath)
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+        Finally
+            If ImportFile IsNot Nothing Then ImportFile.Dispose()
         End Try
         ' dt is never assigned, so this always returns Nothing.
         Return dt
