@@ -5,12 +5,12 @@ Partial Public Class ClsDLFilling
 #Region "Method to filling challan"
 
     Public Function filingChallan(ssourcefile As String, DtchallanR As DataTable, prindex As Integer, RegularAckNo As String, PreviousAckNo As String, gCurrentFormCode1 As String, gCurrentQuarter As String, Orgflag As String, OrgBatchIndicator As String, Optional version As String = "3.2") As Boolean
+        Dim FH As StreamWriter = Nothing
         Try
             filingChallan = False
             Dim Cfriveri As Boolean = False
 
             'declarations
-            Dim FH As StreamWriter
             Dim l_BACH As Integer = 0
             Dim l_line As Integer = 0
             Dim objChallan As ClsDLChallan
@@ -50,7 +50,7 @@ Partial Public Class ClsDLFilling
                 End If
 
                 Dim d_allat As String = ""
-                If Len(DtchallanR.Rows(l_i).Item(16)) > 0 Then
+                If Len(DtchallanR.Rows(l_i).Item(10)) > 0 Then
                     d_allat = FormatDate_ddmmyyyy(CDate(DtchallanR.Rows(l_i).Item(10)))
                 Else
                     d_allat = ""
@@ -74,6 +74,7 @@ Partial Public Class ClsDLFilling
             FH.Dispose()
             Return True
         Catch ex As Exception
+            If FH IsNot Nothing Then FH.Dispose()
             filingChallan = False
             clsloggerDAL.getErrorMsg(ex)
         End Try
