@@ -110,27 +110,28 @@ Partial Public Class ClsDLImportFvu
                     _retrow = DatasetFVU.Tables("DeducteeMasterRevised").Select("FirstName='" & emitems(8).Replace("'", "''").Replace("   ", "  ").Replace("  ", " ") & "' and PAN='" & emitems(6) & "' and Quarter=" & qtr & " ")
                 End If
                 If _retrow.Length > 0 Then
+                    DeducteeID = _retrow(0)("DeducteeID")
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("Empid") = _retrow(0)("DeducteeID")
                     ' Gender is 1 only when field 9 is exactly "W"; any other value gives 0.
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Gender") = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
+                    _retrow(0)("Gender") = IIf(emitems(9) = "W", 1, 0)
+                    _retrow(0)("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                     ' Dashes are inserted after the 2nd and 4th characters: "01042018" becomes
                     ' "01-04-2018" before CDate. CDate parses by the current culture and
                     ' throws on text it cannot read. The outer Catch then returns False, and
                     ' the salary row appended above stays in the table.
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    _retrow(0)("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    _retrow(0)("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("Recordflag") = "O"
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DNameflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DeducteeID") = DeducteeID
+                    _retrow(0)("Recordflag") = "O"
+                    _retrow(0)("PanUpdateflag") = ""
+                    _retrow(0)("DNameflag") = ""
+                    _retrow(0)("DeducteeID") = DeducteeID
                     ' A blank validity field counts as valid. The flag is stored as the text
                     ' "True" or "False".
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Panvalidflag") = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanCountUpdate") = Val(emitems(31))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Quarter") = qtr
+                    _retrow(0)("Panvalidflag") = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
+                    _retrow(0)("PanCountUpdate") = Val(emitems(31))
+                    _retrow(0)("Quarter") = qtr
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PanNoRv") = emitems(6)
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PanCountUpdate") = Val(emitems(31))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld6II") = Val(emitems(34))
@@ -152,10 +153,10 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PAN") = emitems(6)
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("FirstName") = ReplaceExtraSpaces(emitems(8))
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Orgid") = Orgid
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeCode") = FoundDeducteeCode
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DNameflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeCode") = DeducteeCode
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Recordflag") = "O"
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanUpdateflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DNameflag") = ""
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Panvalidflag") = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanCountUpdate") = Val(emitems(31))
                     ' DeducteeCode and DeducteeAutonumber are counters kept across calls. Each
@@ -175,10 +176,10 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("RecptType") = recipienttype
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanRefNumber") = emitems(7)
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("AutoNumber") = expenseid
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DNameflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Quarter") = qtr
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Recordflag") = "O"
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanUpdateflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DNameflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Quarter") = qtr
                     DeducteeAutonumber = DeducteeAutonumber + 1
                 End If
             Else
@@ -188,19 +189,19 @@ Partial Public Class ClsDLImportFvu
                 _retrow = DatasetFVU.Tables("DeducteeMasterRevised").Select("Deducteeid='" & DeducteeID & "'")
                 If _retrow.Length > 0 Then
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("Empid") = _retrow(0)("DeducteeID")
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Gender") = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    _retrow(0)("Gender") = IIf(emitems(9) = "W", 1, 0)
+                    _retrow(0)("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
+                    _retrow(0)("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    _retrow(0)("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PanNoRv") = emitems(6)
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("Recordflag") = "O"
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DNameflag") = ""
+                    _retrow(0)("Recordflag") = "O"
+                    _retrow(0)("PanUpdateflag") = ""
+                    _retrow(0)("DNameflag") = ""
 
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanCountUpdate") = Val(emitems(31))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Quarter") = qtr
+                    _retrow(0)("PanCountUpdate") = Val(emitems(31))
+                    _retrow(0)("Quarter") = qtr
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld6II") = Val(emitems(34))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PrvEmpAmt") = Val(emitems(35))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("PrvTaxDed") = Val(emitems(37))
@@ -217,9 +218,9 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("FirstName") = ReplaceExtraSpaces(emitems(8))
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeCode") = FoundDeducteeCode
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DNameflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Recordflag") = "O"
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanUpdateflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DNameflag") = ""
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Panvalidflag") = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanCountUpdate") = Val(emitems(31))
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Gender") = IIf(emitems(9) = "W", 1, 0)
@@ -236,10 +237,10 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("RecptType") = recipienttype
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanRefNumber") = emitems(7)
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("AutoNumber") = expenseid
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("PanUpdateflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("DNameflag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(Datarowno)("Quarter") = qtr
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Recordflag") = "O"
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PanUpdateflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DNameflag") = ""
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Quarter") = qtr
 
                 End If
             End If
@@ -286,9 +287,9 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld1a") = Val(emitems(12)) - IIf(FileFinYear >= 2013, Val(emitems(35)), 0)
             End If
             ' VB's IIf evaluates every argument before choosing, so fields 68, 69 and 76 are
-            ' read whatever the year. Any record with more than 66 fields must therefore reach
-            ' index 76, or the read throws and ends in the outer Catch.
-            If emitems.Length > 66 Then
+            ' read whatever the year. The guard therefore admits only records that reach
+            ' index 76.
+            If emitems.Length > 76 Then
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld1b") = IIf(FileFinYear >= 2018, Val(emitems(68)), 0)
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld1c") = IIf(FileFinYear >= 2018, Val(emitems(69)), 0)
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld2") = IIf(FileFinYear >= 2018, Val(emitems(76)), 0)
@@ -301,9 +302,9 @@ Partial Public Class ClsDLImportFvu
             DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld4c") = 0
             DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld6") = Val(emitems(16))
             If FileFinYear >= 2018 Then
-                ' This guard admits any record with more than 67 fields, but the next line
-                ' reads index 77. For 2018 onward the record must therefore reach index 77.
-                If emitems.Length > 67 Then
+                ' This guard admits only records that reach index 77, which the next line
+                ' reads.
+                If emitems.Length > 77 Then
                     ' From 2018, fld7 adds field 77 to field 17. For example, 40000 + 5000 =
                     ' 45000.
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld7") = Val(emitems(17)) + Val(emitems(77))
@@ -319,7 +320,7 @@ Partial Public Class ClsDLImportFvu
             If FileFinYear >= 2018 Then
                 ' The next line reads index 78, so a record passing this guard must reach
                 ' index 78.
-                If emitems.Length > 67 Then
+                If emitems.Length > 78 Then
                     ' From 2018, fld12 is field 23 less field 78. For example, 250000 - 12500
                     ' = 237500.
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("fld12") = Val(emitems(23)) - Val(emitems(78))
@@ -377,9 +378,9 @@ Partial Public Class ClsDLImportFvu
                 getSuperAnnuationDataRevised(emitems, Orgid, Salaryid)
             End If
             ' Exempt allowances are read only from 2018, and only for records with more than
-            ' 66 fields.
+            ' 78 fields.
             If FileFinYear >= 2018 Then
-                If emitems.Length > 66 Then
+                If emitems.Length > 78 Then
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("HPIncome") = Val(emitems(17))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("OtherSource1922B") = Val(emitems(77))
                     ' This field is stored as raw text, without Val. Its conversion is left to
