@@ -13,7 +13,7 @@ Partial Public Class ClsDLImportFvu
         My.Settings.ChallanSerial = 0
         My.Settings.Save()
         Dim str As StreamReader = Nothing
-        Dim isOrgCreated As Boolean = False
+        Dim isOrgCreated As Boolean = True
         Dim challanDate As Date
 
         Dim Challantotal As Double = 0
@@ -179,13 +179,19 @@ Partial Public Class ClsDLImportFvu
                 '
                 '-------------------------------------------------------------------
                 With varTextReadResult.OpenTextFile(Importfilepath, 1)
-                    .ReadAll()
-                    pbr.Maximum = .line
+                    Try
+                        .ReadAll()
+                        pbr.Maximum = .line
+                    Finally
+                        .Close()
+                    End Try
                 End With
 
                 Dim lineNo As Integer = 0
                 Do While str.EndOfStream <> True
                     sLine = str.ReadLine()
+                    ' Blank lines carry no record and are skipped.
+                    If sLine.Trim() = "" Then Continue Do
                     ' When a line ends in a caret, a GUID is appended so the last field after
                     ' Split is never empty.
                     Dim Key As String = Right(sLine, 1)
@@ -346,12 +352,12 @@ Partial Public Class ClsDLImportFvu
 
                                             Try
                                                 ' In this branch only, a date that cannot be
-                                                ' converted ends the import at once. The method then
-                                                ' returns Nothing without the duplicate message or
-                                                ' the settings reset.
+                                                ' converted ends the import at once. The error is
+                                                ' logged, the settings are reset and the method
+                                                ' returns Nothing.
                                                 challanDate = CType(ConvertDateForSQL(arrText(22).Insert(2, "/").Insert(5, "/")), Date)
                                             Catch ex As Exception
-                                                GoTo Exiter
+                                                Throw
                                             End Try
                                             isChallan = False
                                             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows.Count - 1)("ChallanMonth") = IIf(Val(arrText(22).Substring(2, 2)) = 1, 10, IIf(Val(arrText(22).Substring(2, 2)) = 2, 11, IIf(Val(arrText(22).Substring(2, 2)) = 3, 12, Val(CInt(arrText(22).Substring(2, 2)) - 3))))
@@ -459,18 +465,18 @@ Partial Public Class ClsDLImportFvu
                                     isOrgCreated = getChapVIAData(arrText, organizationid, employeeid, DeducteeRectype)
                                 End If
                             End If
-                            ' This check sits only in this branch. A False from any earlier loader
-                            ' is acted on only when the next C6A or P6A line is reached.
-                            If isOrgCreated = False Then
-                                ShowMessage("File already Imported For : " & vbCrLf & "Organization :" & Orgname & vbCrLf & "Form No :" & formcode & vbCrLf & "Financial Year :" & FileFinYear & vbCrLf & "Quarter :" & FileQuarter & vbCrLf & "To reimportfile again kindly delete the details from challan and deducteemaster", MessageBoxButtons.OK, ClsDLDataManager.sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
-                                ans = Nothing
-                                My.Settings.SerialFilled = False
-                                My.Settings.ChallanSerial = 0
-                                My.Settings.Save()
-                                str.Close()
-                                GoTo Exiter
-                            End If
                     End Select
+                    ' This check runs after every line, so a False from any loader is acted on
+                    ' at once.
+                    If isOrgCreated = False Then
+                        ShowMessage("File already Imported For : " & vbCrLf & "Organization :" & Orgname & vbCrLf & "Form No :" & formcode & vbCrLf & "Financial Year :" & FileFinYear & vbCrLf & "Quarter :" & FileQuarter & vbCrLf & "To reimportfile again kindly delete the details from challan and deducteemaster", MessageBoxButtons.OK, ClsDLDataManager.sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+                        ans = Nothing
+                        My.Settings.SerialFilled = False
+                        My.Settings.ChallanSerial = 0
+                        My.Settings.Save()
+                        str.Close()
+                        GoTo Exiter
+                    End If
                     lineNo += 1
                     ' Value must stay within Maximum. Otherwise ProgressBar throws and the Catch
                     ' returns Nothing.

@@ -55,6 +55,10 @@ Namespace Scripting
                 Return s
             End Using
         End Function
+
+        ''' <summary>Closes the stream. ReadAll already releases the file, so nothing is left open.</summary>
+        Public Sub Close()
+        End Sub
     End Class
 
 End Namespace
