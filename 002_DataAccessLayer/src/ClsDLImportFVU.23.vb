@@ -15,7 +15,7 @@ Partial Public Class ClsDLImportFvu
         Dim CurOrgId As String = ""
         Dim CurSalaryId As String = ""
         Dim CurSalary As String = ""
-        Dim sr As System.IO.StreamReader
+        Dim sr As System.IO.StreamReader = Nothing
         Dim fileImported As Boolean = False
 
         Try
@@ -88,6 +88,19 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables.Item(18).TableName = "ChallanSerialRevised"
                 DatasetFVU.Tables.Add(ClsDLDataManager.getTable("Select * from ChallanTranSerialRevised where TransactionID=''", True, False))
                 DatasetFVU.Tables.Item(19).TableName = "ChallanTranSerialRevised"
+                ' The transaction and challan pair not chosen above is added at 20-21, so files
+                ' of either year find their tables by name.
+                If Not DatasetFVU.Tables.Contains("DeducteeTransactions2013") Then
+                    DatasetFVU.Tables.Add(ClsDLDataManager.getTable("Select * from DeducteeTransactions2013 where TransactionID=''", True, False))
+                    DatasetFVU.Tables.Item(20).TableName = "DeducteeTransactions2013"
+                    DatasetFVU.Tables.Add(ClsDLDataManager.getTable("Select * from HeadEntryTaxDeposit2013 where ChallanID=''", True, False))
+                    DatasetFVU.Tables.Item(21).TableName = "HeadEntryTaxDeposit2013"
+                Else
+                    DatasetFVU.Tables.Add(ClsDLDataManager.getTable("Select * from DeducteeTransactions where TransactionID=''", True, False))
+                    DatasetFVU.Tables.Item(20).TableName = "DeducteeTransactions"
+                    DatasetFVU.Tables.Add(ClsDLDataManager.getTable("Select * from HeadEntryTaxDeposit where ChallanID=''", True, False))
+                    DatasetFVU.Tables.Item(21).TableName = "HeadEntryTaxDeposit"
+                End If
 
             Else
                 DatasetFVU.Tables.Add(ClsDLDataManager.getTable("Select * from OrganizationMasterRevised where Orgid=''", True, False))
@@ -212,6 +225,7 @@ Partial Public Class ClsDLImportFvu
 
 
                                 Case "CD"
+                                    blnFirstDeductee = True
                                     Select Case FileFinYear
                                         Case Is >= 2013
                                             If IsOrgExistRevised = True Then
@@ -275,10 +289,8 @@ Partial Public Class ClsDLImportFvu
                                     End Select
                                 Case "DD"
                                     If IsOrgExistRevised = True Then
-                                        ' The flag is set once before the file loop and never
-                                        ' reset, so only the first DD record of the whole call
-                                        ' rewrites ChallanMonth, not the first of each file or of
-                                        ' each challan.
+                                        ' The flag is set again at each CD record, so the first
+                                        ' DD record of each challan rewrites ChallanMonth.
                                         If blnFirstDeductee = True Then
                                             Try
                                                 deductionDate = ConvertDateForSQL(arr(22).Insert(2, "/").Insert(5, "/"))
@@ -469,6 +481,7 @@ Partial Public Class ClsDLImportFvu
 
         Catch ex As Exception
 
+            If sr IsNot Nothing Then sr.Close()
             dsimportData = Nothing
             clsloggerDAL.Clslogger.LogInfo(ex)
 
