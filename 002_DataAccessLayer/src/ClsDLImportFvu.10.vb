@@ -101,6 +101,7 @@ Partial Public Class ClsDLImportFvu
             CompareChallanData = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+            CompareChallanData = False
         End Try
     End Function
 #End Region
