@@ -159,10 +159,14 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeTransactions").Rows(intcounter)("DDTypeT") = IIf(formcode <> "24Q", emitems(7), EmployeeType)
                     DatasetFVU.Tables("DeducteeTransactions").Rows(intcounter)("DDNameT") = ReplaceExtraSpaces((emitems(12)).Replace("'", "''"))
                     DatasetFVU.Tables("DeducteeTransactions").Rows(intcounter)("PanCountUpdate") = IIf(emitems(31) = "", CInt("0"), emitems(31))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("RecordFlag") = emitems(5)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("PanUpdateFlag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("DNameFlag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("Quarter") = Tpart_line_no
+                    Dim drRev() As DataRow = DatasetFVU.Tables("DeducteeMasterRevised").Select("DeducteeID='" & Convert.ToString(dr(0)!DeducteeID) & "'")
+                    If drRev.Length > 0 Then
+                        lngcounter = DatasetFVU.Tables("DeducteeMasterRevised").Rows.IndexOf(drRev(0))
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("RecordFlag") = emitems(5)
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("PanUpdateFlag") = ""
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("DNameFlag") = ""
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(lngcounter)("Quarter") = Tpart_line_no
+                    End If
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("DeducteeID") = dr(0)!DeducteeID
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("RecordFlag") = emitems(5)
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("DDTypeT") = IIf(formcode <> "24Q", emitems(7), EmployeeType)
@@ -766,7 +770,7 @@ Partial Public Class ClsDLImportFvu
             End If
 
             If FileFinYear >= 2009 Then
-                If DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)!SectionCode.ToString = "92A" Or DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)!SectionCode.ToString = "92B" Or DatasetFVU.Tables("DeducteeTransactions").Rows(intcounter)!SectionCode.ToString = "92C" Then
+                If DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)!SectionCode.ToString = "92A" Or DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)!SectionCode.ToString = "92B" Or DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)!SectionCode.ToString = "92C" Then
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("TDSRateUser") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("SurchargeRateUser")))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)("SurchargeRateUser") = 0
                 ElseIf DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(intcounter)!SectionCode.ToString = "195" Then
