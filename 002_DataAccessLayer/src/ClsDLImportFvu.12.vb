@@ -282,6 +282,7 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("PanCountUpdate") = IIf(emitems(31) = "", CInt("0"), emitems(31))
                     Catch ex As Exception
                     End Try
+                    curBookIndex = DatasetFVU.Tables("DeducteeMasterRevised").Rows.IndexOf(DatasetFVU.Tables("DeducteeMasterRevised").Select("DeducteeID='" & alldr(0).Item("DeducteeID").ToString & "'")(0))
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(curBookIndex).Item("RecordFlag") = emitems(5)
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(curBookIndex).Item("PanUpdateFlag") = ""
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(curBookIndex).Item("DNameFlag") = ""
@@ -452,11 +453,11 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("DedContact") = emitems(39)
                             If formcode = "27EQ" And FileFinYear > 2016 Then
                                 If IsFVUImportFromTXT Then
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = Trim(emitems(29))
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(30))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = Trim(emitems(29))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(30))
                                 Else
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(30)) = "0", "Y", "N")
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(31))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(30)) = "0", "Y", "N")
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(31))
                                 End If
                             End If
                         Else
@@ -466,11 +467,11 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("DedContact") = emitems(42)
                             If formcode = "27EQ" And FileFinYear > 2016 Then
                                 If IsFVUImportFromTXT Then
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = Trim(emitems(30))
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(31))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = Trim(emitems(30))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(31))
                                 Else
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(32))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(32))
                                 End If
                             End If
                         End If
@@ -524,11 +525,11 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("DedContact") = emitems(39)
                             If formcode = "27EQ" And FileFinYear > 2016 Then
                                 If IsFVUImportFromTXT Then
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = Trim(emitems(30))
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(31))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = Trim(emitems(30))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(31))
                                 Else
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(32))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(32))
                                 End If
                             End If
                         Else
@@ -538,11 +539,11 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("DedContact") = emitems(42)
                             If formcode = "27EQ" And FileFinYear > 2016 Then
                                 If IsFVUImportFromTXT Then
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = Trim(emitems(30))
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(31))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = Trim(emitems(30))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(31))
                                 Else
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
-                                    DatasetFVU.Tables("DeducteeMaster").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(32))
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
+                                    DatasetFVU.Tables("DeducteeMaster").Rows(curBookIndex).Item("PermanentEstablishment") = Trim(emitems(32))
                                 End If
                             End If
                         End If
@@ -567,11 +568,11 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("DedContact") = emitems(42)
                         If formcode = "27EQ" And FileFinYear > 2016 Then
                             If IsFVUImportFromTXT Then
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("IsDeducteeResident") = Trim(emitems(30))
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(31))
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("IsDeducteeResident") = Trim(emitems(30))
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("PermanentEstablishment") = Trim(emitems(31))
                             Else
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(32))
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("PermanentEstablishment") = Trim(emitems(32))
                             End If
                         End If
                     Catch ex As Exception
@@ -649,11 +650,11 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("DedContact") = emitems(42)
                         If formcode = "27EQ" And FileFinYear > 2016 Then
                             If IsFVUImportFromTXT Then
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("IsDeducteeResident") = Trim(emitems(30))
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(31))
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("IsDeducteeResident") = Trim(emitems(30))
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("PermanentEstablishment") = Trim(emitems(31))
                             Else
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
-                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curIndex).Item("PermanentEstablishment") = Trim(emitems(32))
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("IsDeducteeResident") = IIf(Trim(emitems(31)) = "0", "Y", "N")
+                                DatasetFVU.Tables("DeducteeMasterRevised").Rows(curRevBookIndex).Item("PermanentEstablishment") = Trim(emitems(32))
                             End If
                         End If
                     Catch ex As Exception
@@ -847,7 +848,7 @@ Partial Public Class ClsDLImportFvu
             ' surcharge amount exceeds 1,000,000. Every other section copies the amounts and
             ' clears SurchargeCheck. SHEC amount is always stored as 0.
             If FileFinYear >= 2005 Then
-                If DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "92A" Or DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "92B" Or DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "92C " Then
+                If DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "92A" Or DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "92B" Or DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "92C" Then
                     ' MsgShown1 and MsgShown2 are not local, so each notice appears at most once
                     ' for the whole import rather than once per line, and only for financial year
                     ' 2007.
@@ -1057,7 +1058,7 @@ Partial Public Class ClsDLImportFvu
                 End Select
                 Select Case formcode
                     Case "24Q"
-                        DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode") = Trim(emitems(33))
+                        DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode") = Trim(emitems(32))
                         DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("CertificateNo") = ""
                         DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("FVUMode") = emitems(5)
                     Case Else
@@ -1155,7 +1156,7 @@ Partial Public Class ClsDLImportFvu
                     ' rate, with DBNull read as 0. For example, 2 + 0.5 + 0.1 + 0 gives 2.6. The
                     ' components are zeroed only after the sum, so this order must be kept.
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateUser") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECRateUser")))
-                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateOriginal") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECRateUser")))
+                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateOriginal") = CDbl(DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSRateUser"))
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeRateUser") = 0
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECRateUser") = 0
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECRateUser") = 0
@@ -1171,12 +1172,12 @@ Partial Public Class ClsDLImportFvu
             If FileFinYear >= 2009 Then
                 If DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode").ToString = "92A" Or DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode").ToString = "92B" Or DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode").ToString = "92C" Then
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser")))
-                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateOriginal") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser")))
+                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateOriginal") = CDbl(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser"))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser") = 0
                 ElseIf DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode").ToString = "195" Then
                 Else
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECRateUser")))
-                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateOriginal") = CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECRateUser"))) + CDbl(IIf(IsDBNull(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECRateUser")), 0, DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECRateUser")))
+                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateOriginal") = CDbl(DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSRateUser"))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeRateUser") = 0
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECRateUser") = 0
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECRateUser") = 0
