@@ -179,7 +179,7 @@ Partial Public Class ClsDLImportFvu
                 End If
                 If qtr_rows.Length > 0 Then
 
-                    With DatasetFVU.Tables("DeducteeMasterRevised").Rows(dedrowcount)
+                    With qtr_rows(0)
                         .Item("RecordFlag") = emitems(5)
                         .Item("PanUpdateFlag") = ""
                         .Item("DNameFlag") = ""
@@ -195,11 +195,11 @@ Partial Public Class ClsDLImportFvu
 
                             If formcode = "27EQ" And FileFinYear > 2016 Then
                                 If IsFVUImportFromTXT = True Then
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("IsDeducteeResident") = Trim(emitems(30))
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("PermanentEstablishment") = Trim(emitems(31))
+                                    .Item("IsDeducteeResident") = Trim(emitems(30))
+                                    .Item("PermanentEstablishment") = Trim(emitems(31))
                                 Else
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("IsDeducteeResident") = Trim(emitems(31))
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("PermanentEstablishment") = Trim(emitems(32))
+                                    .Item("IsDeducteeResident") = Trim(emitems(31))
+                                    .Item("PermanentEstablishment") = Trim(emitems(32))
                                 End If
                             End If
 
@@ -287,7 +287,7 @@ Partial Public Class ClsDLImportFvu
                         .Item("DeducteeID") = DeducteeID
                         .Item("PAN") = emitems(9)
                         .Item("Designation") = "Not available"
-                        .Item("FirstName") = ReplaceExtraSpaces(emitems(12).Replace("'", "''").Replace("   ", "  ").Replace("  ", " ")) 'import while confirming
+                        .Item("FirstName") = emitems(12).Replace("   ", "  ").Replace("  ", " ") 'import while confirming
                         .Item("Orgid") = Orgid
                         .Item("DeducteeCode") = dedCode
                         .Item("RecordFlag") = "O"
@@ -325,11 +325,11 @@ Partial Public Class ClsDLImportFvu
                             .Item("DedContact") = emitems(42)
                             If formcode = "27EQ" And FileFinYear > 2016 Then
                                 If IsFVUImportFromTXT = True Then
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("IsDeducteeResident") = Trim(emitems(30))
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("PermanentEstablishment") = Trim(emitems(31))
+                                    .Item("IsDeducteeResident") = Trim(emitems(30))
+                                    .Item("PermanentEstablishment") = Trim(emitems(31))
                                 Else
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("IsDeducteeResident") = Trim(emitems(31))
-                                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(ctr).Item("PermanentEstablishment") = Trim(emitems(32))
+                                    .Item("IsDeducteeResident") = Trim(emitems(31))
+                                    .Item("PermanentEstablishment") = Trim(emitems(32))
                                 End If
                             End If
 
@@ -518,17 +518,17 @@ Partial Public Class ClsDLImportFvu
             DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("TotalValueofPurchase") = Val(emitems(20))
             DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("PaymentAmount") = Val(emitems(21))
             ' Field 22 is an eight-digit date, made into "dd/mm/yyyy" by inserting two slashes,
-            ' for example "15062015" becomes "15/06/2015". CType reads that string by the current
-            ' culture, so the record only parses as day-first where the culture is day-first. An
+            ' for example "15062015" becomes "15/06/2015". That string is read as day-first
+            ' whatever the current culture. An
             ' empty or short field throws, and the whole record then ends in the outer Catch with
             ' False.
-            DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("DateAmountPaid") = CType(emitems(22).Insert(2, "/").Insert(5, "/"), Date)
+            DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("DateAmountPaid") = Date.ParseExact(emitems(22).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
             ' When field 23 is blank, the deduction date defaults to the payment date from field
             ' 22.
             If Len(Trim(emitems(23))) < 1 Then
-                DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("DateTaxDeducted") = CType((emitems(22).Insert(2, "/")).Insert(5, "/"), Date)
+                DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("DateTaxDeducted") = Date.ParseExact((emitems(22).Insert(2, "/")).Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
             Else
-                DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("DateTaxDeducted") = CType((emitems(23).Insert(2, "/")).Insert(5, "/"), Date)
+                DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("DateTaxDeducted") = Date.ParseExact((emitems(23).Insert(2, "/")).Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
             End If
 
             DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(ctr).Item("BookEntry") = IIf(emitems(27) = "Y", True, False)
