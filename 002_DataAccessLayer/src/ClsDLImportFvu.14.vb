@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports DataObjects.ClsProperties
 Imports DataObjects
 Imports ENV_DataObjects
@@ -48,12 +49,12 @@ Partial Public Class ClsDLImportFvu
                         Continue For
                     End If
                     ' Inserts at 2 then 5 because the first dash shifts later characters by one,
-                    ' e.g. "aabbcccc" becomes "aa-bb-cccc". CDate reads it in the current culture.
-                    If dt.Rows(i)("Date of Payment/Credit") <> CDate(emitems(22).Insert(2, "-").Insert(5, "-")) Then
+                    ' e.g. "aabbcccc" becomes "aa-bb-cccc". It is read as day-month-year.
+                    If dt.Rows(i)("Date of Payment/Credit") <> DateTime.ParseExact(emitems(22).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture) Then
                         Abool = False
                         Continue For
                     End If
-                    If dt.Rows(i)("Date of Deduction") <> CDate(emitems(23).Insert(2, "-").Insert(5, "-")) Then
+                    If dt.Rows(i)("Date of Deduction") <> DateTime.ParseExact(emitems(23).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture) Then
                         Abool = False
                         Continue For
                     End If
@@ -64,8 +65,6 @@ Partial Public Class ClsDLImportFvu
                 End If
                 dt.Rows(i)("Check") = 1
             Next
-
-            Abool = True
 
 
             dt.Rows(RowId)("Check") = 1
