@@ -42,7 +42,7 @@ Partial Public Class Section
             Catch ex As FileNotFoundException
                 LogInfo(ex)
             Catch ex1 As Exception
-                LogInfo(ex1)
+                System.Diagnostics.Trace.WriteLine(ex1)
             End Try
         Else
             Try
