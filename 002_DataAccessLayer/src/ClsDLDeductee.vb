@@ -655,6 +655,7 @@ LoopEnd:
 
                 Select Case RecipientId
                     Case 1, 2, 3
+                        deductionaddress = "" : deductioncontact = "" : deductionTin = ""
                     Case Else
                         deductionaddress = getText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("address")))
                         deductioncontact = getText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ContactNo")))
@@ -750,6 +751,7 @@ LoopEnd:
                 RecipientId = dtRecepient.Select("text = '" & SqlText(Convert.ToString(RecptTypeText)) & "'")(0).ItemArray(0)
                 Select Case RecipientId
                     Case 1, 2, 3
+                        deductionaddress = "" : deductioncontact = "" : deductionTin = ""
                     Case Else
                         deductionaddress = getText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("address")))
                         deductioncontact = getText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ContactNo")))
