@@ -113,10 +113,14 @@ Public Class BTests
         For Each c In "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,EmailId,RecptType,address,ContactNo,TIN,IsDeducteeResident,PermanentEstablishment".Split(","c) : others.Columns.Add(c) : Next
         others.Rows.Add("ARUN JOSHI", "", "", "", "", "DEHRADUN", "UTTARANCHAL", "248001", "ABCPJ1111J", "", "Individual", "", "", "", "N", "")
         others.Rows.Add("KAVITA BISHT", "", "", "", "", "DEHRADUN", "UTTARANCHAL", "248002", "ABCPB2222B", "", "Individual", "", "", "", "N", "")
+        ' A firm with its address, contact and TIN, then an individual with none of them.
+        others.Rows.Add("MEHTA TRADERS", "", "", "", "", "DEHRADUN", "UTTARANCHAL", "248003", "ABCFM3333M", "", "Firm", "12 MALL ROAD", "9876543210", "TIN3333", "N", "")
+        others.Rows.Add("NEHA RAWAT", "", "", "", "", "DEHRADUN", "UTTARANCHAL", "248004", "ABCPR4444R", "", "Individual", "", "", "", "N", "")
         Dim recipients As New DataSet
         recipients.Tables.Add(others)
         Assert.That(ClsDLDeductee.saveOtherDataToDB2017("admin", org, recipients, New ProgressBar), [Is].True)
         Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPB2222B'"), [Is].EqualTo("3"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeMaster where OrgId = '" & org & "' and PAN = 'ABCPR4444R' and DedAddress = '' and DedContact = '' and DedTIN = ''"), [Is].EqualTo("1"))
     End Sub
 
     <Test>
