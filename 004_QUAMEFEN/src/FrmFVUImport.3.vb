@@ -55,6 +55,7 @@ Partial Public Class FrmFVUImport
 
             Dim oFile = myFSO.OpenTextFile(str, 1)
             oFile.ReadAll()
+            oFile.Close()
             Dim DedFile As String = ""
             Dim OrgFinyear As String = ""
             stringHolder = i.ReadLine
