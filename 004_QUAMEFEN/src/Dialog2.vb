@@ -64,6 +64,7 @@ Public Class Dialog2
         fs = CreateObject("Scripting.FileSystemObject")
         a = fs.OpenTextFile(strFileName, 1)
         a.ReadAll()
+        a.Close()
 
         Dim ChildFile() As String
         Dim BatchFile() As String
