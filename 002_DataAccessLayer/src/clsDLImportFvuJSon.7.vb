@@ -57,6 +57,7 @@ Partial Public Class ClsDLImportFvuJson
             Return True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+            CompareChallanData = False
         End Try
     End Function
 #End Region
