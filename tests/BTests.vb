@@ -208,6 +208,16 @@ Public Class BTests
         ' Known by its Sr. No. as its employee code too, which the Annexure II import matches (job 36).
         Assert.That(ClsDLDataManager.GetScalarValue("select EMPCODE from DeducteeMaster where OrgId = '" & org & "'"), [Is].EqualTo(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "'")))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        ' The same return of another deductor, ending in a blank line as an editor may leave it, is imported all the same.
+        IO.File.WriteAllLines(file, IO.File.ReadAllLines(file).Select(Function(l) l.Replace("DELT54321B", "DELT54322B").Replace("IMPORTED TRADERS", "BLANK LINE TRADERS")).Concat({""}))
+        Dialogs.Answer(Sub()
+                                      ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                                      saved = imp.SaveData(user, New ProgressBar, 6)
+                                  End Sub)
+        Assert.That(ds, [Is].Not.Null)
+        org = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54322B'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("BLANK LINE TRADERS"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
     End Sub
 
 End Class
