@@ -51,9 +51,9 @@ Partial Public Class ClsDLDataManager
                 ' opened elsewhere, the loop stops, because any other provider would hit the same
                 ' lock.
                 For Each provider In strProviders
-                    ' The match is case-sensitive, so only a lower-case ".xls" extension selects
-                    ' the Excel 8.0 format. Every other extension is read as Excel 12.0 Xml.
-                    If path.EndsWith(".xls") Then
+                    ' The match ignores case, so ".xls" and ".XLS" select the Excel 8.0 format.
+                    ' Every other extension is read as Excel 12.0 Xml.
+                    If path.EndsWith(".xls", StringComparison.OrdinalIgnoreCase) Then
                         MyConString = "Excel 8.0;HDR=YES;IMEX=1;"
                     Else
                         MyConString = "Excel 12.0 Xml;HDR=YES;IMEX=1;"
