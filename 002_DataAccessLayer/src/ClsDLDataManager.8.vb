@@ -75,6 +75,7 @@ Partial Public Class ClsDLDataManager
                 ' If no provider opens, the message carries the last provider's error.
                 If MyConnection Is Nothing Then
                     ShowMessage("No compatible Excel OLEDB provider found on this system." & Environment.NewLine + If(_ex IsNot Nothing, _ex.Message, ""))
+                    Return Nothing
                 End If
                 ' A query is set only from year 2026 on, and only for the Deposit,
                 ' DeducteeTransactions and FDUSERSDATA sheets.
@@ -116,6 +117,7 @@ Partial Public Class ClsDLDataManager
                     custDataAdapter.Fill(mDS)
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    If mDS Is Nothing OrElse mDS.Tables.Count = 0 Then Return Nothing
                 End Try
 
                 ' A template counts as current only when the second row's SectionCode starts with
