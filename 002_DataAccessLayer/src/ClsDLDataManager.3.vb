@@ -113,7 +113,7 @@ Partial Public Class ClsDLDataManager
             saveCompleteTable = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            trdb.Rollback()
+            If trdb IsNot Nothing Then trdb.Rollback()
         End Try
 
     End Function
@@ -153,7 +153,7 @@ Partial Public Class ClsDLDataManager
             updateCompleteTable = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            trdb.Rollback()
+            If trdb IsNot Nothing Then trdb.Rollback()
         End Try
     End Function
     Public Shared Function UpdateObject(ByVal DTUpdate As DataTable, ByVal CurrentUser As String,
@@ -397,7 +397,7 @@ Partial Public Class ClsDLDataManager
             saveOrgBankDetails = insertTable(dt, "Rowid", "", tranDB, "OrgBankDetails")
             tranDB.Commit()
         Catch ex As Exception
-            tranDB.Rollback()
+            If tranDB IsNot Nothing Then tranDB.Rollback()
             clsloggerDAL.getErrorMsg(ex)
             saveOrgBankDetails = False
         End Try
