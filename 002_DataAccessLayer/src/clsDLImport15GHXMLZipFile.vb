@@ -1080,7 +1080,7 @@ PartDT:
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
             SaveData = False
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
         End Try
     End Function
 
