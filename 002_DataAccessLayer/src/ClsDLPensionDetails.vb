@@ -906,7 +906,7 @@ Public Class ClsDLPensionDetails
 		Catch ex As Exception
 			getErrorMsg(ex)
 			Savesalary = False
-			tnx.Rollback()
+			If tnx IsNot Nothing Then tnx.Rollback()
 		End Try
 	End Function
 	''' <summary>
