@@ -884,7 +884,7 @@ Public Class ClsDLSalaryDetails
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
             Savesalary = False
-            Trans.Rollback()
+            If Trans IsNot Nothing Then Trans.Rollback()
         End Try
     End Function
     Public Function calculateSalaryDetails(ByVal round As Boolean, Optional ByVal Recstate As String = "") As Double
