@@ -812,7 +812,7 @@ Partial Public Class ClsDLImportFvuJson
             'set the return value as False
             SaveData = False
             ' undo the attached transaction
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
         End Try
     End Function
 
