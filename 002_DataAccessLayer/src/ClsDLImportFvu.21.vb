@@ -946,7 +946,7 @@ Partial Public Class ClsDLImportFvu
             isrecsave = False
             ' Rows written before the failure are undone here, because all of them were saved
             ' under this one transaction.
-            transaction.Rollback()
+            If transaction IsNot Nothing Then transaction.Rollback()
         End Try
 
         Return isrecsave
