@@ -208,12 +208,12 @@ Public Class General
                 blnResult = False
                 Exit Function
             End If
-            objtrans.Rollback()
+            If objtrans IsNot Nothing Then objtrans.Rollback()
             blnResult = False
         Finally
             If dbconn.State = ConnectionState.Open Then dbconn.Close()
         End Try
-        dbcommand.Dispose()
+        If dbcommand IsNot Nothing Then dbcommand.Dispose()
         Return blnResult
     End Function
     Public Shared Function Get_UserInfo_Bf_Restore(ByVal dbPath As String, ByVal tblNames As String) As DataSet
