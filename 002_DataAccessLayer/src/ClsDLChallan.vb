@@ -821,7 +821,7 @@ Public Class ClsDLChallan
             saveChallan = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
 
         End Try
     End Function
@@ -845,7 +845,7 @@ Public Class ClsDLChallan
             saveChallanRevised = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
 
         End Try
     End Function
@@ -871,7 +871,7 @@ Public Class ClsDLChallan
             saveImportChallan = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
 
         End Try
     End Function
@@ -901,7 +901,7 @@ Public Class ClsDLChallan
             saveChallanForRevised = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
 
         End Try
     End Function
@@ -929,7 +929,7 @@ Public Class ClsDLChallan
             saveChallanForRevisedNew = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
 
         End Try
     End Function
@@ -988,7 +988,7 @@ Public Class ClsDLChallan
         Catch ex As Exception
             ' The rollback comes before logging, so the logger sees the exception after the
             ' database state has been restored.
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
             clsloggerDAL.getErrorMsg(ex)
         End Try
     End Function
