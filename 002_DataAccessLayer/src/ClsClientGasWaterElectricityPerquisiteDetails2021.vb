@@ -8,10 +8,10 @@ Public Class ClsClientGasWaterElectricityPerquisiteDetails2021
 
     Public Shared dtGasWaterElectricityPerquisiteAnnually As DataTable
     ''' <summary>
-    ''' Shared, so the properties of every instance read the table from the most recent constructor
+    ''' Per instance, so the properties of each instance read the table from its own constructor
     ''' call.
     ''' </summary>
-    Public Shared dtGasWaterElectricityPerquisiteMView As DataTable
+    Public dtGasWaterElectricityPerquisiteMView As DataTable
     Public Shared FacilityProvider As DataTable
 
     Public DSGasWaterElectricityPerquisite As DataSet
