@@ -5,10 +5,10 @@ Imports GenricClass
 ''' </summary>
 Public Class ClsClientBenefitLeaveSalaryEntitledDetail
     ''' <summary>
-    ''' Shared, so each construction replaces this table for every instance, and the indexed
-    ''' properties read the most recently loaded parent.
+    ''' Per instance, so each construction fills only its own table, and the indexed properties
+    ''' read the parent this instance loaded.
     ''' </summary>
-    Public Shared dtClientLeaveSalaryBenefitMView As DataTable
+    Public dtClientLeaveSalaryBenefitMView As DataTable
     Public DSClientLeaveSalaryBenefit As New DataSet
 
     ''' <summary>
