@@ -218,6 +218,37 @@ Public Class BTests
         org = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54322B'")
         Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("BLANK LINE TRADERS"))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        ' A 24Q return of the fourth quarter with an employee's salary, chosen a second time, is refused as already
+        ' imported: the Import screen gets no data to show and leaves its Import button off, so nothing is added twice.
+        file = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24Q.tds")
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01042025"}, {5, "1"}, {6, "D"}, {7, "DELT54323B"}, {8, "1"}, {9, "VALRELIX"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "24Q"}, {12, "DELT54323B"}, {14, "AAACT4323B"}, {16, "202425"}, {17, "Q4"}, {18, "SALARY TRADERS"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {58, "ABCPS1234A"}}),
+            rec(41, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "N"}, {11, "00001"}, {13, "0510001"}, {17, "07032025"}, {21, "5000"}, {26, "5000"}, {40, "01"}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "5000"}, {16, "5000"}, {18, "5000"}, {20, "50000"}, {22, "28022025"}, {23, "28022025"}, {33, "92A"}}),
+            rec(100, New Dictionary(Of Integer, String) From {{0, "5"}, {1, "SD"}, {2, "1"}, {3, "1"}, {4, "A"}, {6, "ABCPK1234F"}, {8, "RAMESH KUMAR"}, {9, "G"}, {10, "01042024"}, {11, "31032025"}, {12, "600000"}, {77, "0"}, {78, "0"}, {79, "N"}})})
+        ' (under Mono a message box keeps its text in msgbox_text)
+        Dim told As New List(Of String)
+        For Each time As Integer In {1, 2}
+            told.Clear()
+            Dialogs.Answer(Sub()
+                               ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                               If ds IsNot Nothing Then saved = imp.SaveData(user, New ProgressBar, 12)
+                           End Sub,
+                           work:=Function(d)
+                                     told.Add(Convert.ToString(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d)))
+                                     Return False
+                                 End Function)
+            If time = 1 Then Assert.That({ds IsNot Nothing, saved}, [Is].EqualTo({True, True}))
+        Next
+        org = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54323B'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from OrgTDSDetail where TAN = 'DELT54323B'"), [Is].EqualTo("1"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeMaster where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from EmployeesalaryDetails where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+        Assert.That(told, Has.Exactly(1).StartsWith("File already Imported For : " & vbCrLf & "Organization :SALARY TRADERS"), String.Join(" | ", told))
+        Assert.That(ds, [Is].Null)
     End Sub
 
 End Class
