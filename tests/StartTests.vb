@@ -296,6 +296,23 @@ Public Class StartTests
         f.Controls.Find("txtRePassword", True)(0).Text = "pass1"
         Dialogs.Answer(Sub() ok.PerformClick())
         Assert.That(level(), [Is].EqualTo("2"))
+        ' The clerk's row clicked, Delete User > Yes, its password twice, OK: the user goes and the screen says so.
+        Dim grid = CType(f.Controls.Find("DataGridView1", True)(0), DataGridView)
+        Dim cell = grid.GetCellDisplayRectangle(grid.Columns("UserName").Index, grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("UserName").Value) = "clerk").Index, False)
+        For Each m In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(m, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + cell.Height \ 2, 0)})
+        Next
+        Dialogs.Answer(Sub() CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("ToolStripButton3").PerformClick(), DialogResult.Yes)
+        f.Controls.Find("txtpassword", True)(0).Text = "pass1"
+        f.Controls.Find("txtRePassword", True)(0).Text = "pass1"
+        ' The message box's text, as Mono's message box keeps it.
+        Dim told As New List(Of String)
+        Dialogs.Answer(Sub() ok.PerformClick(), work:=Function(d As Form)
+                                                          told.Add(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(d)))
+                                                          Return False
+                                                      End Function)
+        Assert.That(told, Has.Some.Contains("Record has been successfully deleted"), String.Join(" | ", told))
+        Assert.That(level(), [Is].EqualTo(""))
         f.Dispose()
     End Sub
 
