@@ -375,6 +375,24 @@ Public Class DTests
         sheet.Rows(1)("DateAmountPaid") = paid
         validate()
         Assert.That(imported(), [Is].EqualTo("50000"), "the row paid on the 15th too")
+        ' A 27Q deduction under the new regime and grossed up goes out to its sheet as "Y" in both columns; read back, the import screen shows it so.
+        SetGlobal("gCurrentFormCode", "27Q") : ClsDLDataManager.gCurrentFinyear = 2026 ' as FrmMDI sets it with the year
+        Dim challan27 As String = Guid.NewGuid.ToString, tran27 As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit, SectionCode) values ('" & org & "', '" & challan27 & "', 2026, 2, '27Q', 1, 0, 4000, 4000, '00032', '0510002', '2026-06-07', '1040')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan27 & "', 1)", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, SurchargeAmtUser, ECAmtUser, SHECAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted, TDSDTAARate, Natureofremittance, CountryMade, IsNewRegime, IsGrossedUp) values ('" & org & "', '" & tran27 & "', '" & challan27 & "', '" & dedId & "', '1040', 2026, '27Q', 1, 40000, 4000, 0, 0, 0, 4000, 4000, 4000, '2026-05-12', '2026-05-12', 'A', '2', '1', 1, 1)", False)
+        ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan27 & "', 1, '" & tran27 & "')", False)
+        Dim list27 As New QUAMEFEN.FrmTransactionParameter
+        Dialogs.Answer(Sub() list27.Show())
+        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "27Q"}))
+        Dim sheet27 As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET27Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
+        sheet27.TableName = "DeducteeTransactions2013"
+        sheet27.DataSet.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '27Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
+        Dim import27 As New QUAMEFEN.FrmImportExcel With {.DSOrg = sheet27.DataSet, .sImpType = "TRANSACTION"}
+        Dialogs.Answer(Sub() import27.Show())
+        Dim shown As DataGridView = CType(import27.Controls.Find("dgv", True)(0), DataGridView)
+        Assert.That({shown.RowCount, shown.Rows(0).Cells("IsNewRegime").Value, shown.Rows(0).Cells("IsGrossedUp").Value}, [Is].EqualTo(New Object() {1, "True", "True"}))
+        import27.Dispose() : list27.Dispose()
         regular.Dispose()
     End Sub
 
