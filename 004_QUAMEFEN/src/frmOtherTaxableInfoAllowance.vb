@@ -77,6 +77,7 @@ Public Class frmOtherTaxableInfoAllowance
             If CurrentTextBoxArr.Length = 1 Then
                 currentControl = CurrentTextBoxArr(0)
             End If
+            If Not currentControl.ContainsFocus Then Exit Sub
             TextBoxCurrentValue = CheckNumericValue(currentControl.Text)
 
             ' SelectedTextBox only ever holds a RadTextBox name, so only this first branch is
@@ -251,9 +252,9 @@ Public Class frmOtherTaxableInfoAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived1_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived1.TextChanged, txtEA1.TextChanged
         If IsFormLoaded Then
-            ' Letters a to z and every non-word character are stripped. A minus sign or decimal
-            ' point goes with them, so "-300" becomes 300. Anything still not numeric becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' Every character other than a digit or decimal point is stripped. A minus sign goes
+            ' with them, so "-300" becomes 300. Anything still not numeric becomes 0.
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(0) = CheckNumericValue(txtAllowanceReceived1.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(0) = CheckNumericValue(txtEA1.Text)
             ' Taxable is received minus exempt, passed through NonNegativeValue. For example,
@@ -267,7 +268,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived2.TextChanged, txtEA2.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(1) = CheckNumericValue(txtAllowanceReceived2.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(1) = CheckNumericValue(txtEA2.Text)
             txtTA2.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived2.Text) - CheckNumericValue(txtEA2.Text))
@@ -277,7 +278,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived3.TextChanged, txtEA3.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(2) = CheckNumericValue(txtAllowanceReceived3.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(2) = CheckNumericValue(txtEA3.Text)
             txtTA3.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived3.Text) - CheckNumericValue(txtEA3.Text))
@@ -287,7 +288,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived4.TextChanged, txtEA4.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(3) = CheckNumericValue(txtAllowanceReceived4.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(3) = CheckNumericValue(txtEA4.Text)
             txtTA4.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived4.Text) - CheckNumericValue(txtEA4.Text))
@@ -297,7 +298,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived5.TextChanged, txtEA5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(4) = CheckNumericValue(txtAllowanceReceived5.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(4) = CheckNumericValue(txtEA5.Text)
             txtTA5.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived5.Text) - CheckNumericValue(txtEA5.Text))
@@ -307,7 +308,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived6.TextChanged, txtEA6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(5) = CheckNumericValue(txtAllowanceReceived6.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(5) = CheckNumericValue(txtEA6.Text)
             txtTA6.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived6.Text) - CheckNumericValue(txtEA6.Text))
@@ -317,7 +318,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived7.TextChanged, txtEA7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(6) = CheckNumericValue(txtAllowanceReceived7.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(6) = CheckNumericValue(txtEA7.Text)
             txtTA7.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived7.Text) - CheckNumericValue(txtEA7.Text))
@@ -327,7 +328,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived8_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived8.TextChanged, txtEA8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(7) = CheckNumericValue(txtAllowanceReceived8.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(7) = CheckNumericValue(txtEA8.Text)
             txtTA8.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived8.Text) - CheckNumericValue(txtEA8.Text))
@@ -337,7 +338,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived9_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived9.TextChanged, txtEA9.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(8) = CheckNumericValue(txtAllowanceReceived9.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(8) = CheckNumericValue(txtEA9.Text)
             txtTA9.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived9.Text) - CheckNumericValue(txtEA9.Text))
@@ -347,7 +348,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived10_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived10.TextChanged, txtEA10.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(9) = CheckNumericValue(txtAllowanceReceived10.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(9) = CheckNumericValue(txtEA10.Text)
             txtTA10.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived10.Text) - CheckNumericValue(txtEA10.Text))
@@ -357,7 +358,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived11_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived11.TextChanged, txtEA11.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(10) = CheckNumericValue(txtAllowanceReceived11.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(10) = CheckNumericValue(txtEA11.Text)
             txtTA11.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived11.Text) - CheckNumericValue(txtEA11.Text))
@@ -367,7 +368,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived12_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived12.TextChanged, txtEA12.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(11) = CheckNumericValue(txtAllowanceReceived12.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(11) = CheckNumericValue(txtEA12.Text)
             txtTA12.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived12.Text) - CheckNumericValue(txtEA12.Text))
@@ -404,10 +405,10 @@ Public Class frmOtherTaxableInfoAllowance
                 ' matches, the monthly rows are saved but no yearly totals are written.
                 Dim dt = ClsDLDataManager.ReturnDT("SELECT * FROM AllowanceOtherTaxable WHERE ID='" & Replace(ParentRefID, "'", "''") & "'")
                 If dt.Rows.Count > 0 Then
-                    ' The yearly totals come from the three total boxes. CreatedBy and CreatedDate
-                    ' are overwritten on every save along with the Updated columns.
+                    ' The yearly totals come from the three total boxes. The Updated columns are
+                    ' set on every save.
                     ' IsAllowanceComputed is set to 1.
-                    ClsDLDataManager.executequery("UPDATE AllowanceOtherTaxable SET AllowanceName='" & Replace(NameOfAllowancetxt.Text, "'", "''") & "', AllowanceReceived=" & CheckNumericValue(MonthlyDATotal.Text) & ", ExemptedAllowance=" & CheckNumericValue(MonthlyEATotal.Text) & ", TaxableAllowance=" & CheckNumericValue(MonthlyTATotal.Text) & ", CreatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', UpdatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsAllowanceComputed=1 WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("UPDATE AllowanceOtherTaxable SET AllowanceName='" & Replace(NameOfAllowancetxt.Text, "'", "''") & "', AllowanceReceived=" & CheckNumericValue(MonthlyDATotal.Text) & ", ExemptedAllowance=" & CheckNumericValue(MonthlyEATotal.Text) & ", TaxableAllowance=" & CheckNumericValue(MonthlyTATotal.Text) & ", UpdatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsAllowanceComputed=1 WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
                 End If
             End If
 
