@@ -195,7 +195,7 @@ Partial Public Class frmPan
                     noRecord = True
                     Exit For
                 Else
-                    If WBEL.InnerText.Contains("There are multiple records for this query") Then
+                    If WBEL.InnerText IsNot Nothing AndAlso WBEL.InnerText.Contains("There are multiple records for this query") Then
                         If WB.Document.Forms.Count = 0 Then
                             noRecord = True
                         End If
@@ -260,6 +260,7 @@ Partial Public Class frmPan
                 StartProgress()
                 If txtcaptcha.Text = "" Then
                     ShowMessage("Please enter Captcha code", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                    StopProgress()
                     Exit Sub
                 End If
                 If chkMultiRecord() = True Then
@@ -299,6 +300,7 @@ Partial Public Class frmPan
                 'fill father name
                 If chkMultiRecord() = True Then
                     Call validatefather()
+                    If txtfisrt.Text = "" Or txtLast.Text = "" Then Exit Sub
                     StartProgress()
                     LoadImgData()
                     FinalSubmit = True
