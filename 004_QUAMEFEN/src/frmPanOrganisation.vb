@@ -80,7 +80,7 @@ Public Class frmPanOrganisation
                 Dim cnt As String = dgvOrganization.SelectedRows(0).Cells(0).Value.ToString
                 ' The single quotes make the branch name a string literal inside the report
                 ' formula.
-                rptDoc.DataDefinition.FormulaFields("branch_name").Text = "'" & dgvOrganization.SelectedRows(0).Cells(1).Value.ToString & "'"
+                rptDoc.DataDefinition.FormulaFields("branch_name").Text = "'" & dgvOrganization.SelectedRows(0).Cells(1).Value.ToString.Replace("'", "''") & "'"
 
                 rptDoc = setReportConnection(rptDoc)
                 frm.crv1.ReportSource = rptDoc
@@ -102,6 +102,9 @@ Public Class frmPanOrganisation
                 getMessageBox("No Record Selected to Print")
             End If
         End If
+        frm.Dispose()
+        rptDoc.Close()
+        rptDoc.Dispose()
 
     End Sub
 
