@@ -237,7 +237,7 @@ Public Class frmPaninfo
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
         Dim strvalue As String
-        strvalue = ClsDLDataManager.GetScalarValue("SELECT RecordFlag from DeducteeMasterRevised WHERE Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "' and RecordFlag='U' and Quarter=" & RevisedQtr & " ")
+        strvalue = ClsDLDataManager.GetScalarValue("SELECT RecordFlag from DeducteeMasterRevised WHERE Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "' and Quarter=" & RevisedQtr & " ")
         If strvalue = "R" Then
             MsgBox("Your case has been identified for prosecution. Please contact your jurisdictional TDS Assessing Officer for further details.", MsgBoxStyle.OkOnly, ApplicationName)
         Else
@@ -304,8 +304,13 @@ Public Class frmPaninfo
 
                         Dim tempdt As New DataTable
 
-                        tempdt = ClsDLDataManager.getTable("SELECT Transactionid, DD_FVU_dd_sequenceno FROM DeducteeTransactionsRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "'", True, False)
+                        If Trim(DGUpdatePanGrid.Rows(iloop).Cells("SD_TDDetails").Value.ToString).ToUpper <> "SD" Then
+                            tempdt = ClsDLDataManager.getTable("SELECT DT.Transactionid, DT.DD_FVU_dd_sequenceno, H.FVu_ch_sequenceno AS ChNo FROM DeducteeTransactionsRevised AS DT INNER JOIN HeadEntryTaxDepositRevised AS H ON DT.Challanid = H.Challanid where DT.Orgid='" & My.Settings.gCurrentOrgID & "' and H.Orgid='" & My.Settings.gCurrentOrgID & "' and DT.DeducteeID='" & strCurrentDeductee.ToString & "' and DT.Finyear = " & gCurrentFinyear.ToString & " and DT.FormCode = '" & StrCmbFormCode & "'", True, False)
+                        Else
+                            tempdt = ClsDLDataManager.getTable("SELECT salaryId AS Transactionid, sd_fvu_lineno AS DD_FVU_dd_sequenceno, sd_fvu_sdno AS ChNo FROM EmployeesalaryDetailsRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and Empid='" & strCurrentDeductee.ToString & "' and Finyear = " & gCurrentFinyear.ToString & " ", True, False)
+                        End If
                         For Each dr As DataRow In tempdt.Rows
+                            If Convert.ToString(dr("ChNo")) <> Convert.ToString(DGUpdatePanGrid.Rows(iloop).Cells("Challan No / SD Record No").Value) Then Continue For
 
 
                             If Trim(DGUpdatePanGrid.Rows(iloop).Cells("SD_TDDetails").Value.ToString).ToUpper <> "SD" Then
@@ -1108,18 +1113,30 @@ Public Class frmPaninfo
 
     Private Sub btnRevert_Click(sender As Object, e As EventArgs) Handles btnRevert.Click
         Dim strvalue As String
-        strvalue = ClsDLDataManager.GetScalarValue("SELECT PAN FROM DeducteeMasterRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "' ")
+        strvalue = ClsDLDataManager.GetScalarValue("SELECT PAN FROM DeducteeMasterRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "' and Quarter=" & RevisedQtr & " ")
 
         Dim lststr As New ArrayList
         Dim strsql As String = ""
         strsql = "Update DeducteeMasterRevised Set "
         strsql = strsql + " RecordFlag = 'O' , "
         strsql = strsql + " PanUpdateFlag=''  "
-        strsql = strsql + " where Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "'  "
+        strsql = strsql + " where Orgid='" & My.Settings.gCurrentOrgID & "' and DeducteeID='" & strCurrentDeductee.ToString & "' and Quarter=" & RevisedQtr & " "
         lststr.Add(strsql)
 
         '================== For Update In DeducteeTransactionsRevised ↓↓↓ =======================
         strsql = String.Format("UPDATE DeducteeTransactionsRevised SET PanUpdateFlag='', PanNoRv='{0}' WHERE OrgID='{1}' AND DeducteeID='{2}' AND Finyear={3} AND FormCode='{4}' ", QReplace(Convert.ToString(strvalue)), My.Settings.gCurrentOrgID.ToString, strCurrentDeductee.ToString, gCurrentFinyear, StrCmbFormCode)
+        lststr.Add(strsql)
+        If gCurrentFinyear >= 2013 Then
+            strsql = String.Format("UPDATE DeducteeTransactions2013 SET PanUpdateFlag='' WHERE OrgID='{0}' AND DeducteeID='{1}' AND Finyear={2} AND FormCode='{3}' ", My.Settings.gCurrentOrgID.ToString, strCurrentDeductee.ToString, gCurrentFinyear, StrCmbFormCode)
+        Else
+            strsql = String.Format("UPDATE DeducteeTransactions SET PanUpdateFlag='' WHERE OrgID='{0}' AND DeducteeID='{1}' AND Finyear={2} AND FormCode='{3}' ", My.Settings.gCurrentOrgID.ToString, strCurrentDeductee.ToString, gCurrentFinyear, StrCmbFormCode)
+        End If
+        lststr.Add(strsql)
+        strsql = String.Format("UPDATE EmployeesalaryDetailsRevised SET PanUpdateFlag='', PanNoRv='{0}' WHERE OrgID='{1}' AND Empid='{2}' AND Finyear={3} ", QReplace(Convert.ToString(strvalue)), My.Settings.gCurrentOrgID.ToString, strCurrentDeductee.ToString, gCurrentFinyear)
+        lststr.Add(strsql)
+        strsql = String.Format("UPDATE EmployeesalaryDetails SET PanUpdateFlag='' WHERE OrgID='{0}' AND Empid='{1}' AND Finyear={2} ", My.Settings.gCurrentOrgID.ToString, strCurrentDeductee.ToString, gCurrentFinyear)
+        lststr.Add(strsql)
+        strsql = String.Format("UPDATE DeducteeMaster SET PanUpdateFlag='' WHERE OrgID='{0}' AND DeducteeID='{1}' ", My.Settings.gCurrentOrgID.ToString, strCurrentDeductee.ToString)
         lststr.Add(strsql)
         '============= ↑↑↑=======================================================
 
