@@ -131,13 +131,13 @@ Public Class frmPanverification
             GHForm = CType(pForm, FrmDeducteeMaster15GH)
         End If
 
-        ' A pForm of another type throws on the cast, which is swallowed, so the field keeps its
-        ' earlier value.
+        ' A pForm of another type leaves the field Nothing, so UpdateNameASDIT writes to the 15GH
+        ' form instead.
         Try
             If IsRev = True Then
-                nForm = CType(pForm, FrmDeducteeMasterRevised)
+                nForm = TryCast(pForm, FrmDeducteeMasterRevised)
             Else
-                mForm = CType(pForm, FrmDeducteeMaster)
+                mForm = TryCast(pForm, FrmDeducteeMaster)
             End If
         Catch ex As Exception
 
@@ -195,8 +195,12 @@ Public Class frmPanverification
                     ' stays a single argument.
                     psi.Arguments = Chr(34) & My.Settings.RequestType & Chr(34) & " " & Chr(34) & Replace(oParam.UserId, Chr(34), "") & Chr(34) & " " & Chr(34) & oParam.Pwd & Chr(34) & " " & Chr(34) & oParam.FormCode & Chr(34) & " " & Chr(34) & oParam.FinancialYear & Chr(34) & " " & Chr(34) & oParam.Quarter & Chr(34) & " " & Chr(34) & oParam.ReturnType & Chr(34) & " " & Chr(34) & oParam.fileUrl & Chr(34) & " " & Chr(34) & oParam.UploadArgument & Chr(34)
 
-                    Dim google As Process = Process.Start(psi)
+                    Using google As Process = Process.Start(psi)
+                    End Using
                     Timer2.Enabled = True
+                Else
+                    StopProgress()
+                    ShowMessage("GetCsiApp.exe was not found in the application folder", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             Else
                 If frmCSIDownload.CSIFileName <> "4.0" Then
