@@ -284,7 +284,7 @@ Public Class frmPrimtAllDG
                                 My.Computer.FileSystem.CopyDirectory(sspath, copyfile & "\Assyear_" & sQuarter & "\DgSign12BA", True)
 
 
-                            Case "Report 16", "Report 16A"
+                            Case "Report 16", "Report 16A", "Report 27D"
                                 If System.IO.Directory.Exists(copyfile & "\Assyear_" & sQuarter & "\DgSign") = True Then
                                     Directory.Delete(copyfile & "\Assyear_" & sQuarter & "\DgSign", True)
                                 End If
@@ -296,8 +296,7 @@ Public Class frmPrimtAllDG
                                 My.Computer.FileSystem.CopyDirectory(sspath, copyfile & "\Assyear_" & sQuarter & "\DgSign", True)
                         End Select
 
-                        ' Shown after the Select Case for every report type, even one that matched
-                        ' no Case and copied nothing.
+                        ' Shown after the Select Case for every report type.
                         ShowMessage("Save Data ", MessageBoxButtons.OK, "", Windows.Forms.MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                     End If
                 Catch ex As Exception
@@ -322,13 +321,14 @@ Public Class frmPrimtAllDG
         Try
 
             ' Single quotes are doubled so the id stays one SQL string literal.
-            Dim dr As OleDbDataReader = ClsDLDataManager.getDataReader("select orgname from Organizationmaster where Orgid ='" & Replace(orgBrabchid, "'", "''") & "' ")
+            Using dr As OleDbDataReader = ClsDLDataManager.getDataReader("select orgname from Organizationmaster where Orgid ='" & Replace(orgBrabchid, "'", "''") & "' ")
 
-            While dr.Read
+                While dr.Read
 
-                ' With several matching rows the last one read wins; no row or an error gives "".
-                GetOrgNameworksheet = dr.Item(0).ToString
-            End While
+                    ' With several matching rows the last one read wins; no row or an error gives "".
+                    GetOrgNameworksheet = dr.Item(0).ToString
+                End While
+            End Using
         Catch ex As Exception
             GetOrgNameworksheet = ""
         End Try
