@@ -63,9 +63,11 @@ Public Class frmRetrenchmentCompensation
 
     Private Sub txtInputRent1_TextChanged(sender As Object, e As EventArgs) Handles txtAmountReceived.TextChanged, txtAmountCalculatedAsPerAida.TextChanged
         If IsFormLoaded = True Then
-            ' Strips lowercase letters and non-word characters, then falls back to 0 if the rest
-            ' is not numeric. For example, "1,50,000" becomes "150000" and "abc" becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' Strips lowercase letters and non-word characters other than the decimal point, then
+            ' falls back to 0 if the rest is not numeric. For example, "1,50,000" becomes "150000"
+            ' and "abc" becomes 0.
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            CalculateGratuity()
             RetrenchmentCompensation = New ClsRetrenchmentCompensation(ParentRefID, False, My.Settings.gCurrentUserID, False)
             RetrenchmentCompensation.AmountReceived = CheckNumericValue(txtAmountReceived.Text)
             RetrenchmentCompensation.BenefitExempted = CheckNumericValue(txtExemptedAmt.Text)
