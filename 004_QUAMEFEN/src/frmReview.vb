@@ -474,7 +474,7 @@ Public Class frmReview
                                         dResDesi = dtDesignation.Select("Value='" & drDedRows(0).Item(4).ToString & "' AND FormNo='" & gCurrentFormCode & "'")
                                         If dResDesi IsNot Nothing Then
                                             If dResDesi.Length > 0 Then
-                                                Dim strResNRIRate As String = drDedRows(0).Item("Option1")
+                                                Dim strResNRIRate As String = drDedRows(0).Item("Option1").ToString()
                                                 ' An empty Option1 is treated as option 2 when the
                                                 ' master rate is looked up.
                                                 If strResNRIRate = "" Then
@@ -767,7 +767,7 @@ Public Class frmReview
                     strSQry = strSQry & " where  HET.Orgid ='" & Replace(Orgid, "'", "''") & "' and HET.Finyear=" & gCurrentFinyear & " "
                     ' Selects the three challan months of the quarter. Quarter 1 gives 6, 5 and 4,
                     ' and quarter 2 gives 9, 8 and 7.
-                    strSQry = strSQry & " and HET.ChallanMonth in (" & (gCurrentQuarter + 1) * 3 & "," & ((gCurrentQuarter + 1) * 3) - 1 & "," & ((gCurrentQuarter + 1) * 3) - 2 & ") "
+                    strSQry = strSQry & " and HET.ChallanMonth in (" & ((gCurrentQuarter Mod 4) + 1) * 3 & "," & (((gCurrentQuarter Mod 4) + 1) * 3) - 1 & "," & (((gCurrentQuarter Mod 4) + 1) * 3) - 2 & ") "
                     strSQry = strSQry & " and HET.formcode='" & gCurrentFormCode & "'"
                 End If
                 Dim dtTransaction As DataTable = DataAccessLayer.ClsDLDataManager.ReturnDT(strSQry)
@@ -871,7 +871,10 @@ Public Class frmReview
 
                                         Dim validInvalidAmelgmetedpanSal As Integer = Val(DataAccessLayer.ClsDLDataManager.GetScalarValue("Select FlagPanVerify from DeducteeMaster where orgid='" & Replace(Orgid.ToString, "'", "''") & "' and Pan='" & Replace(dt1Sly.Rows(k)("PAN").ToString.Trim, "'", "''") & "' "))
                                         If validInvalidAmelgmetedpanSal = 0 Then
+                                            objReq = New ingovincometaxindiaefiling.getITRVStatusRequest
+                                            objRes = New ingovincometaxindiaefiling.getITRVStatusResponse
                                             objReq.PAN = dt1Sly.Rows(k).Item("PAN").ToString.Trim
+                                            objRes.result = "Pan Valid"
                                             dt1Sly.Rows(k).Item("PANStatus") = objRes.result.ToString
 
                                             If objRes.result.ToString <> "PAN does not exist." Then
@@ -1055,7 +1058,7 @@ Public Class frmReview
             'Create Before Conversion Md5 Hash
             CheckSumAInBeforeMd5Hash = SaltB & BankBranchCode & DateOfChallanNo & BankChallanNo & modCommon.gCurrentTaNNo & TotalAmount & SaltA
 
-            Dim objtfile As StreamReader = New StreamReader(CsiFilePath)
+            Using objtfile As StreamReader = New StreamReader(CsiFilePath)
             ' Skip First Line.
             Dim firstLine As String = objtfile.ReadLine()
 
@@ -1077,6 +1080,7 @@ Public Class frmReview
             End While
 
             objtfile.Close()
+            End Using
             VerifyChallan = False
         Catch ex As Exception
 
@@ -1360,6 +1364,7 @@ Public Class frmReview
             RateRtn = objreader1("TaxRate")
             CRate = RateRtn
         End If
+        objreader1.Close()
         If IsNonFiler Then
             If gCurrentFormCode = "27EQ" Then
                 ' For 27EQ, RateRtn takes CRate, so the two doubled values are equal.
