@@ -102,7 +102,7 @@ Partial Public Class frmRevisedM
                             EmplrType = "O"
                     End Select
 
-                    sr.WriteLine(ilno & "^BH^ " & iBHno & "^" & IIf(ChallanCount = 0, "", ChallanCount) & "^" & gCurrentFormCode & "^C9^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^^" & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^" & "Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^" & "^^^^^^^^^^^^^" & EmplrType & "^^^^^^^^^^^^^^^" & Format(Val(totamount), "0.00") & "^^^^N^^" & "^^^^^^" & dtOrg.Rows(0)("PRPan").ToString & "^^^^^^^^^^" & GSTN & "^^^")
+                    sr.WriteLine(ilno & "^BH^" & iBHno & "^" & IIf(ChallanCount = 0, "", ChallanCount) & "^" & gCurrentFormCode & "^C9^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^^" & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^" & "Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^" & "^^^^^^^^^^^^^" & EmplrType & "^^^^^^^^^^^^^^^" & Format(Val(totamount), "0.00") & "^^^^N^^" & "^^^^^^" & dtOrg.Rows(0)("PRPan").ToString & "^^^^^^^^^^" & GSTN & "^^^")
 
             End Select
 
@@ -177,9 +177,9 @@ Partial Public Class frmRevisedM
 
                 Dim ietd As Integer = 0
 
-                ' This count is not filtered by RecordFlag or quarter, so it covers every
-                ' transaction of the challan for this org, year and form.
-                ietd = Val(GetScalarValue("Select count(Challanid) from DeducteeTransactionsRevised where Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and Challanid='" & Replace(DTC9.Rows(ik)("Challanid").ToString, "'", "''") & "'  and  finyear=" & gCurrentFinyear & " and formcode='" & Replace(gCurrentFormCode, "'", "''") & "' "))
+                ' This count is filtered by RecordFlag but not by quarter, so it covers every
+                ' active transaction of the challan for this org, year and form.
+                ietd = Val(GetScalarValue("Select count(Challanid) from DeducteeTransactionsRevised where Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and Challanid='" & Replace(DTC9.Rows(ik)("Challanid").ToString, "'", "''") & "'  and  finyear=" & gCurrentFinyear & " and formcode='" & Replace(gCurrentFormCode, "'", "''") & "' and RecordFlag='A' "))
 
 
                 ' EducationCess and Shec are reported together in one cess field.
