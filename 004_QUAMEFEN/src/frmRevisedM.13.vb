@@ -200,6 +200,10 @@ Partial Public Class frmRevisedM
                 Landlorddt = fillingLandlordRevised.Select("[Salaryid]='" & EmpsalID & "'")
                 Dim LandlordName(3) As String
                 Dim LandlordPan(3) As String
+                If Landlorddt.Length > 3 Then
+                    ReDim LandlordName(Landlorddt.Length - 1)
+                    ReDim LandlordPan(Landlorddt.Length - 1)
+                End If
 
                 LandlordName(0) = ""
                 LandlordName(1) = ""
@@ -348,6 +352,7 @@ Partial Public Class frmRevisedM
             uploadForm.IsRevisedReturn = True
             ChangeButtonThemeColor()
             uploadForm.ShowDialog(Me)
+            uploadForm.Dispose()
             RadToggleButtonUploadTdsReturn.ToggleState = Telerik.WinControls.Enumerations.ToggleState.Off
         End If
     End Sub
