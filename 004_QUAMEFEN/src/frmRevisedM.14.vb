@@ -90,6 +90,7 @@ Partial Public Class frmRevisedM
                 Try
                     Process.Start(Application.StartupPath & "\ValrelixSupport.exe")
                 Catch ex As Exception
+                    ShowMessage("Unable to start the online support application." & vbCrLf & ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
                 End Try
             Case "RadPageViewPage2"
                 ' This passes Nothing as the event args, so the called handler must not read them.
