@@ -127,7 +127,7 @@ Partial Public Class frmRevisedM
                         lForCntCode = "INDIA"
                         ' The address-country field is "INDIA" unless City reads "FOREIGN COUNTRY"
                         ' (in any case), in which case City's own text is written.
-                        lForCntCode = IIf(DTC1.Rows(0).Item("City") <> "FOREIGN COUNTRY", "INDIA", DTC1.Rows(0).Item("City"))
+                        lForCntCode = IIf(DTC1.Rows(0).Item("City").ToString <> "FOREIGN COUNTRY", "INDIA", DTC1.Rows(0).Item("City").ToString)
                         If lTokno.Trim = "" Then lTokno = "N"
                         iForCnt = ClsDLDataManager.GetScalarValue("Select TokenNo from PreviousTokenNo where Orgid='" & My.Settings.gCurrentOrgID & "' and FormCode='" & gCurrentFormCode & "' and Finyear=" & gCurrentFinyear & "  and Quarter='Q" & gCurrentQuarter & "' ")
                         ' Every field is placed by counting carets, so adding or dropping one "^"
