@@ -40,7 +40,7 @@ Partial Public Class frmRevisedM
             sStr = ""
 
             SectionCount = 0
-            sStr = "SELECT COUNT(*) FROM DeducteeTransactionsRevised WHERE SectionCode='92A' AND Orgid= '" & My.Settings.gCurrentOrgID.ToString & "' AND SectionCode='94P' AND "
+            sStr = "SELECT COUNT(*) FROM DeducteeTransactionsRevised WHERE (SectionCode='92A' OR SectionCode='94P') AND Orgid= '" & My.Settings.gCurrentOrgID.ToString & "' AND "
             'Current Qtr Records
             sStr = sStr & "Finyear=" & gCurrentFinyear & " and Formcode='" & gCurrentFormCode & "' AND DDqtr=" & gCurrentQuarter
             ' If the count query fails, SectionCount stays 0, and that value is what the quarter 4
@@ -364,7 +364,7 @@ StartLoop:
                                             Deduteeline = Deduteeline + 1
                                         End If
                                         Dim DeducteePAN As String = ClsDLDataManager.GetScalarValue("Select Pan from DeducteeMasterRevised where deducteeid='" & Convert.ToString(dtChaallannew.Rows(i)("Deducteeid")) & "' ")
-                                        Dim TypeofChallan As String = ClsDLDataManager.GetScalarValue("SELECT ChallanStatus FROM HeadEntryTaxDepositRevised WHERE Orgid='" & My.Settings.gCurrentOrgID & "' AND ChallanNo='" & lineNoBatch & "' AND RecordFlag='U'  AND FinYear='" & gCurrentFinyear & "'")
+                                        Dim TypeofChallan As String = ClsDLDataManager.GetScalarValue("SELECT ChallanStatus FROM HeadEntryTaxDepositRevised WHERE Orgid='" & My.Settings.gCurrentOrgID & "' AND Challanid='" & dtChaallan.Rows(d)("Challanid").ToString() & "' AND RecordFlag='U'  AND FinYear='" & gCurrentFinyear & "'")
                                         ' The PAN written is PanNoRv from the transaction row,
                                         ' replacing the value read from the master just above.
                                         DeducteePAN = ClsDLDataManager.GetScalarValue("Select PanNoRv from DeducteeTransactionsRevised where deducteeid='" & Convert.ToString(dtChaallannew.Rows(i)("Deducteeid")) & "' and Transactionid='" & Convert.ToString(dtChaallannew.Rows(i)("Transactionid")) & "' ")
@@ -383,7 +383,6 @@ StartLoop:
                                             ' without fixed decimals for 4NF.
                                             sr.WriteLine(ilno & "^DD^" & iBHno & "^" & lineNoBatch & "^" & Convert.ToString(Deduteeline) & "^^^^^" & DeducteePAN & "^^^^^^^^" & Format(CDbl(dtChaallannew.Rows(i)("TotalTaxDeductedorCollected")), "0.00") & "^^" & Format(CDbl(dtChaallannew.Rows(i)("TotalTaxdeposited")), "0.00") & "^^^^^^^^^^^^^^^^^^^^^^^" & IIf((CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")) > 0 And dtChaallannew.Rows(i)("SectionCode") = "94N"), Format(CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")), "0.00"), "") & "^" & IIf((CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")) > 0 And dtChaallannew.Rows(i)("SectionCode") = "4NF"), Format(CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")), ""), "") & "^" & IIf((CDbl(dtChaallannew.Rows(i)("AmtPaidExeedTwentyLakh")) > 0 And dtChaallannew.Rows(i)("SectionCode") = "4NF"), Format(CDbl(dtChaallannew.Rows(i)("AmtPaidExeedTwentyLakh")), ""), "") & "^^^" & "^^^^^^")
                                         End If
-                                        Deduteeline = Deduteeline + 1
                                     End If
                                 Next
                             Next
@@ -471,7 +470,6 @@ StartLoop:
                                             sr.WriteLine(ilno & "^DD^" & iBHno & "^" & lineNoBatch & "^" & Convert.ToString(Deduteeline) & "^^^^^" & DeducteePAN & "^^^^^^^^" & Format(CDbl(dtChaallannew.Rows(i)("TotalTaxDeductedorCollected")), "0.00") & "^^" & Format(CDbl(dtChaallannew.Rows(i)("TotalTaxdeposited")), "0.00") & "^^^^^^^^^^^^^^^^^^^^^^^" & IIf((CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")) > 0 And dtChaallannew.Rows(i)("SectionCode") = "94N"), Format(CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")), "0.00"), "") & "^" & IIf((CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")) > 0 And dtChaallannew.Rows(i)("SectionCode") = "4NF"), Format(CDbl(dtChaallannew.Rows(i)("AmtPaidExeedOneCrore")), ""), "") & "^" & IIf((CDbl(dtChaallannew.Rows(i)("AmtPaidExeedTwentyLakh")) > 0 And dtChaallannew.Rows(i)("SectionCode") = "4NF"), Format(CDbl(dtChaallannew.Rows(i)("AmtPaidExeedTwentyLakh")), ""), "") & "^^^" & "^^^^^^")
                                         End If
 
-                                        Deduteeline = Deduteeline + 1
                                     End If
                                 Next
                             Next
