@@ -233,7 +233,7 @@ Partial Public Class frmRevisedM
                                            Convert.ToString(DTC4P.Rows(iIndex)("Gender")).ToUpper, _
                                            CType(DTC4P.Rows(iIndex)("DateofBirth"), Date), gCurrentFinyear)
 
-                ilno += 1
+                If gCurrentFinyear >= 2020 Then ilno += 1
 
                 If Val(IIf(IsDBNull(DTC4P.Rows(iIndex)("sd_fvu_sdno")), 0, DTC4P.Rows(iIndex)("sd_fvu_sdno"))) > 0 Then
                     sChalanNo = sChalanNo + 1
