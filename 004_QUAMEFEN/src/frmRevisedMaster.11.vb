@@ -149,9 +149,9 @@ Partial Public Class frmRevisedMaster
                 ' CSI file, the same as answering No above.
                 If ofd.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     ' Any name without ".csi" after its first character is rejected and the method
-                    ' exits. IndexOf here is case-sensitive, unlike the Option Compare Text
+                    ' exits. IndexOf here ignores case, like the Option Compare Text
                     ' comparisons.
-                    If ofd.FileName.IndexOf(".csi") < 1 Then
+                    If ofd.FileName.IndexOf(".csi", StringComparison.OrdinalIgnoreCase) < 1 Then
                         If ofd.FileName = "" Then
                             Me.Cursor = Cursors.Default
                             Exit Sub
@@ -290,7 +290,7 @@ Partial Public Class frmRevisedMaster
                     End If
                 End If
             Catch ex As Exception
-
+                ShowMessage("Errorr in file genration....", MessageBoxButtons.OK, "", MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         Else
 
