@@ -215,9 +215,10 @@ Partial Public Class frmRevisedMaster
     End Sub
     Private Sub PrintFVUFileToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuPrintFVUFile.Click
         Try
-            ' Print errors are caught and ignored without a message.
+            ' Print errors are caught and reported with the standard error message.
             FrmFileShow.WebBrowser1.ShowPrintDialog()
         Catch ex As Exception
+            getErrorMsg()
 
         End Try
     End Sub
@@ -226,6 +227,7 @@ Partial Public Class frmRevisedMaster
         Try
             FrmFileShow.WBWarning.ShowPrintDialog()
         Catch ex As Exception
+            getErrorMsg()
 
         End Try
     End Sub
