@@ -213,7 +213,6 @@ Partial Public Class frmRevisedMaster
 
                                         sr.WriteLine(ilno & "^DD^" & iBHno & "^" & iBSCount & "^" & Convert.ToString(on1) & "^^^^^" & pannewt & "^^^^^^^^" & Format(CDbl(dtChallan.Rows(j)("TotalTaxDeductedorCollected")), "0.00") & "^^" & Format(CDbl(dtChallan.Rows(j)("TotalTaxdeposited")), "0.00") & "^^^^^^^^^^^^^^^^^^^")
 
-                                        on1 += 1
                                     End If
                                 Next
                             Next
@@ -278,7 +277,6 @@ Partial Public Class frmRevisedMaster
 
                                         sr.WriteLine(ilno & "^DD^" & iBHno & "^" & iBSCount & "^" & Convert.ToString(on1) & "^^^^^" & pannewt & "^^^^^^^^" & Format(CDbl(dtChallan.Rows(j)("TotalTaxDeductedorCollected")), "0.00") & "^^" & Format(CDbl(dtChallan.Rows(j)("TotalTaxdeposited")), "0.00") & "^^^^^^^^^^^^^^^^^^^")
 
-                                        on1 += 1
                                     End If
                                 Next
                             Next
