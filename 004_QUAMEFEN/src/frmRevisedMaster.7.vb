@@ -157,7 +157,7 @@ Partial Public Class frmRevisedMaster
                         IIf(orgupdate <> 0, IIf(Len(CStr(stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))))) = 1, "0" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))), stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString)))), "") & "^" &
                         IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString)), "") & "^" &
                         IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("EmailId").ToString), "") & "^" &
-                        IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) = True Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString)), "") & "^" &
+                        IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) = True OrElse dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString)), "") & "^" &
                         IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OPhno").ToString), "") & "^" &
                         IIf(orgupdate <> 0, IIf(Trim(dtOrg.Rows(0)("ChangedAddLastRet").ToString).ToUpper() = "TRUE", "Y", "N"), "") & "^" &
                         Trim(dtOrg.Rows(0)("OrgType").ToString) & "^" &
@@ -172,12 +172,12 @@ Partial Public Class frmRevisedMaster
                         IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPin").ToString), "") & "^" &
                         IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PREmail").ToString), "") & "^" &
                         IIf(orgupdate <> 0, Trim(prmobileno), "") & "^" &
-                        IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) = True Or dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString)), "") & "^" &
+                        IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) = True OrElse dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString)), "") & "^" &
                         IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPhone").ToString), "") & "^" &
                         IIf(orgupdate <> 0, IIf(Trim(dtOrg.Rows(0)("ChanAddResPerson").ToString).ToUpper() = "TRUE", "Y", "N"), "") & "^" &
                         Format(Val(totamount), "0.00") & "^^^^N" & "^^" &
                         IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OrgType").ToString), "") & "^" &
-                        IIf(UCase(instdcode) = "E" Or UCase(instdcode) = "S" Or UCase(instdcode) = "H" Or UCase(instdcode) = "N", IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))), ""), "") & "^" &
+                        IIf(UCase(instdcode) = "E" Or UCase(instdcode) = "S" Or UCase(instdcode) = "H" Or UCase(instdcode) = "N", IIf(orgupdate <> 0, IIf(Len(CStr(stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))))) = 1, "0" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))), stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString)))), ""), "") & "^" &
                         IIf(UCase(instdcode) = "A" Or UCase(instdcode) = "S" Or UCase(instdcode) = "D" Or UCase(instdcode) = "E" Or UCase(instdcode) = "G" Or UCase(instdcode) = "H" Or UCase(instdcode) = "L" Or UCase(instdcode) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PAOCode").ToString), ""), "") & "^" &
                         IIf(UCase(instdcode) = "A" Or UCase(instdcode) = "S" Or UCase(instdcode) = "D" Or UCase(instdcode) = "E" Or UCase(instdcode) = "G" Or UCase(instdcode) = "H" Or UCase(instdcode) = "L" Or UCase(instdcode) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("DDOCode").ToString), ""), "") & "^" &
                         IIf(UCase(instdcode) = "A" Or UCase(instdcode) = "D" Or UCase(instdcode) = "G" Or UCase(instdcode) = "E" Or UCase(instdcode) = "H" Or UCase(instdcode) = "L" Or UCase(instdcode) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("MinistryName").ToString), ""), "") & "^" &
@@ -228,7 +228,7 @@ Partial Public Class frmRevisedMaster
                         IIf(Len(CStr(stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))))) = 1, "0" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString))), stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString)))) & "^" &
                         Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString)) & "^" &
                         Trim(dtOrg.Rows(0)("EmailId").ToString) & "^" &
-                        Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) = True Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString)) & "^" &
+                        Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) = True OrElse dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString)) & "^" &
                         Trim(dtOrg.Rows(0)("OPhno").ToString) & "^" &
                         IIf(Trim(dtOrg.Rows(0)("ChangedAddLastRet").ToString).ToUpper() = "TRUE", "Y", "N") & "^" &
                         EmplrType & "^" &
