@@ -76,7 +76,7 @@ Partial Public Class frmRevisedMaster
                         EmplrType = "O"
                     End If
 
-                    sr.WriteLine(ilno & "^BH^ " & iBHno & "^" & IIf(ChallanCount = 0, "", ChallanCount) & "^" & gCurrentFormCode & "^C9^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^^" & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString()) & "^" & "^^^^^^^^^^^^^" & EmplrType & "^^^^^^^^^^^^^^^" & Format(Val(totamount), "0.00") & "^^^^N^^")
+                    sr.WriteLine(ilno & "^BH^" & iBHno & "^" & IIf(ChallanCount = 0, "", ChallanCount) & "^" & gCurrentFormCode & "^C9^^" & RegularAckNo & "^" & PreviousAckNo & "^^^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^^" & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString()) & "^" & "^^^^^^^^^^^^^" & EmplrType & "^^^^^^^^^^^^^^^" & Format(Val(totamount), "0.00") & "^^^^N^^")
             End Select
 
             Dim SrNo As Integer = 0
@@ -129,9 +129,9 @@ Partial Public Class frmRevisedMaster
                 ' 7, 8 for three challans. Later values of iChallanLineNo are ignored.
                 If SrNo > 0 Then SrNo += 1 Else SrNo = iChallanLineNo + 1
                 Dim countno As Integer = 0
-                ' This count has no RecordFlag or quarter filter, so it can differ from the number
-                ' of DD lines written under this challan.
-                countno = Val(ClsDLDataManager.GetScalarValue("Select count(Challanid) from DeducteeTransactionsRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and Challanid='" & DTC9.Rows(i).Item("Challanid").ToString() & "'  and  finyear=" & gCurrentFinyear & " and formcode='" & gCurrentFormCode & "' "))
+                ' This count covers only active rows, matching the number of DD lines written
+                ' under this challan.
+                countno = Val(ClsDLDataManager.GetScalarValue("Select count(Challanid) from DeducteeTransactionsRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and Challanid='" & DTC9.Rows(i).Item("Challanid").ToString() & "'  and  finyear=" & gCurrentFinyear & " and formcode='" & gCurrentFormCode & "' and RecordFlag='A' "))
                 Dim toteduandshemain As Double = 0
                 ' Education cess and SHEC are added into one amount, used both for the nil check
                 ' and for the CD cess column.
@@ -204,9 +204,10 @@ Partial Public Class frmRevisedMaster
                         nondeduction = ClsDLDataManager.GetScalarValue("Select ReasonforNonDeduction from DeducteeTransactionsRevised where challanid='" & Convert.ToString(dtDeducteeTrans.Rows(p)("Challanid")) & "'and Transactionid = '" & Convert.ToString(dtDeducteeTrans.Rows(p)("Transactionid")) & "'")
                         Dim tdsdepositdate1 As String
                         tdsdepositdate1 = ""
-                        ' CDate throws when the challan has no deposit date, ending generation.
+                        ' A challan with no deposit date leaves this value blank.
                         ' Only 24Q writes this value.
-                        tdsdepositdate1 = FormatDate_ddmmyyyyRevised(CDate(ClsDLDataManager.GetScalarValue("Select DateDeposit from HeadEntryTaxDepositRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and challanid='" & Convert.ToString(DTC9.Rows(i).Item("Challanid")) & "' and  finyear=" & gCurrentFinyear & " and formcode='" & gCurrentFormCode & "' and ChallanMonth in " & GetQtrMonth(RevisedQtr))))
+                        Dim depValue As Object = ClsDLDataManager.GetScalarValue("Select DateDeposit from HeadEntryTaxDepositRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and challanid='" & Convert.ToString(DTC9.Rows(i).Item("Challanid")) & "' and  finyear=" & gCurrentFinyear & " and formcode='" & gCurrentFormCode & "' and ChallanMonth in " & GetQtrMonth(RevisedQtr))
+                        If Len(Convert.ToString(depValue)) > 0 Then tdsdepositdate1 = FormatDate_ddmmyyyyRevised(CDate(depValue))
                         Dim sectionecode As String = ""
                         Dim IsplaceOfDeduction As String = ""
                         ' From 2013, 94I is split by Option1: 6 gives 4IA and 7 gives 4IB. Any
