@@ -20,7 +20,7 @@ Partial Public Class frmSalary2021
 
         ' Writing Text back raises TextChanged again whenever the value changes, so this handler
         ' re-enters once with the cleaned text before the lines below run for the first call.
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ' All three values of the row are copied on a change to any one of them. After this
         ' handler, ClientAllowanceDetails matches the whole row, not only the box that changed.
         ClientAllowanceDetails.txtAllowanceHighAltitudeReceived = CheckNumericValue(txtHAltitudeAllowanceReceived.Text)
@@ -34,7 +34,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceHighlyActiveAreaReceived = CheckNumericValue(txtHActiveAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceHighlyActiveAreaExempted = CheckNumericValue(txtHActiveExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceHighlyActiveAreaTaxableAllowance = CheckNumericValue(txtHActiveTaxableAllowance.Text)
@@ -45,7 +45,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceIslandDutyReceived = CheckNumericValue(txtIslandAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceIslandDutyExempted = CheckNumericValue(txtIslandExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceIslandDutyTaxableAllowance = CheckNumericValue(txtIslandTaxableAllowance.Text)
@@ -56,7 +56,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceDailyReceived = CheckNumericValue(txtDailyAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceDailyExempted = CheckNumericValue(txtDailyExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceDailyTaxableAllowance = CheckNumericValue(txtDailyTaxableAllowance.Text)
@@ -67,7 +67,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceBorderAreaReceived = CheckNumericValue(txtBorderAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceBorderAreaExempted = CheckNumericValue(txtBorderExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceBorderAreaTaxableAllowance = CheckNumericValue(txtBorderTaxableAllowance.Text)
@@ -78,7 +78,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceOtherTaxableReceived = CheckNumericValue(txtOtherAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceOtherTaxableExempted = CheckNumericValue(txtOtherExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceOtherTaxableTaxableAllowance = CheckNumericValue(txtOtherTaxableAllowance.Text)
@@ -90,15 +90,15 @@ Partial Public Class frmSalary2021
     End Sub
 
     Private Sub btnAllowanceSaveClose_Click(sender As Object, e As EventArgs) Handles btnAllowanceSaveClose.Click
-        ' Close runs whatever the save outcome, because SaveAllowanceData reports its own errors
-        ' and returns nothing.
+        ' SaveAllowanceData reports its own errors and sets IsFormDirty again when a save fails,
+        ' so the form stays open in that case.
         SaveAllowanceData()
-        Me.Close()
+        If IsFormDirty = False Then Me.Close()
     End Sub
 
     Public Sub SaveAllowanceData(Optional IsShowMessage As Boolean = True)
         Try
-            ' This is cleared before anything is written, and the Catch below leaves it False.
+            ' This is cleared before anything is written, and the Catch below sets it True again.
             IsFormDirty = False
             ClsDLDataManager.SaveDS(ClientAllowanceDetails.DSSalaryAllowances)
             'Setting for while form closed
@@ -113,7 +113,8 @@ Partial Public Class frmSalary2021
             End If
         Catch ex As Exception
             ' Errors from any step are shown even when IsShowMessage is False, and they are not
-            ' rethrown. Callers get no result to tell a failed save from a good one.
+            ' rethrown. Callers can read IsFormDirty to tell a failed save from a good one.
+            IsFormDirty = True
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
