@@ -30,6 +30,7 @@ Partial Public Class frmSalary2021
                 End If
             End If
         End If
+        If e.Cancel Then Exit Sub
         'Updating associated data after saving salary data
         Dim associatedDataObj As New SalaryAssociatedDataUpdateForNewRegime
         ' Linked data is refreshed with the regime flag before the tax is recalculated below.
