@@ -16,9 +16,9 @@ Partial Public Class frmSalary2021
 
     Private Sub txtOtherPerExp_TextChanged(sender As Object, e As EventArgs) Handles txtOtherPerExp.TextChanged, txtOtherPerAR.TextChanged, txtOtherPerTP.TextChanged
         If (IsFormLoaded) Then
-            ' Same cleanup as the retirement handlers: "[a-z]" and "\W+" strip lower-case letters,
-            ' "." and "-", so "1,200.75" becomes "120075".
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' Same cleanup as the retirement handlers: lower-case letters and non-word characters
+            ' other than "." are stripped, so "1,200.75" becomes "1200.75".
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three perquisite boxes are read on every change, whichever one raised the event.
             ClientPerquisiteDetails.EmpExpPerquisiteOtherSummary = CheckNumericValue(txtOtherPerExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteOtherSummary = CheckNumericValue(txtOtherPerAR.Text)
@@ -29,7 +29,7 @@ Partial Public Class frmSalary2021
 
     Private Sub txtFundExp_TextChanged(sender As Object, e As EventArgs) Handles txtFundExp.TextChanged, txtFundAR.TextChanged, txtFundTP.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteProfitInLieuOfSalarySummary = CheckNumericValue(txtFundExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteProfitInLieuOfSalarySummary = CheckNumericValue(txtFundAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteProfitInLieuOfSalarySummary = CheckNumericValue(txtFundTP.Text)
@@ -43,7 +43,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtAnnuAccExp_TextChanged(sender As Object, e As EventArgs) Handles txtAnnuAccExp.TextChanged, txtAnnuAccAR.TextChanged, txtAnnuAccTP.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteAnnualAccretionSalarySummary = CheckNumericValue(txtAnnuAccExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteAnnualAccretionSalarySummary = CheckNumericValue(txtAnnuAccAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteAnnualAccretionSalarySummary = CheckNumericValue(txtAnnuAccTP.Text)
@@ -64,8 +64,8 @@ Partial Public Class frmSalary2021
 
         Try
 
-            ' The dirty flag is cleared before saving, so it is False even when SaveDS or
-            ' UpdateSalaryData throws.
+            ' The dirty flag is cleared before saving, and the Catch below sets it True again
+            ' when SaveDS or UpdateSalaryData throws.
             IsFormDirty = False
             ' The dataset is written first, so the salary record update below works from the saved
             ' perquisites.
@@ -84,6 +84,7 @@ Partial Public Class frmSalary2021
             frmSalary2021_Load(Nothing, Nothing)
 
         Catch ex As Exception
+            IsFormDirty = True
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
@@ -92,10 +93,10 @@ Partial Public Class frmSalary2021
     End Sub
 
     Private Sub SavePerquisiteCloseBtn_Click(sender As Object, e As EventArgs) Handles SavePerquisiteCloseBtn.Click
-        ' The form closes even if saving failed, because SavePerquisiteData shows the error itself
-        ' and does not rethrow it.
+        ' SavePerquisiteData shows its own errors and sets IsFormDirty again when a save fails,
+        ' so the form stays open in that case.
         SavePerquisiteData(True)
-        Me.Close()
+        If IsFormDirty = False Then Me.Close()
     End Sub
 
     Private Sub PerquisiteCancelBtn_Click(sender As Object, e As EventArgs) Handles PerquisiteCancelBtn.Click
@@ -190,11 +191,11 @@ Partial Public Class frmSalary2021
         Call frmSalary2021_Load(sender, e)
     End Sub
     ''' <summary>
-    ''' SaveGratuityData catches its own errors, so Close runs even after a failed save.
+    ''' SaveGratuityData catches its own errors and sets IsFormDirty again, so a failed save leaves the form open.
     ''' </summary>
     Private Sub btnRetirementSaveClose_Click(sender As Object, e As EventArgs) Handles btnRetirementSaveClose.Click
         Call SaveGratuityData(True)
-        Me.Close()
+        If IsFormDirty = False Then Me.Close()
     End Sub
     Private Sub btnRetirementSave_Click(sender As Object, e As EventArgs) Handles btnRetirementSave.Click
         Call SaveGratuityData(True)
@@ -204,11 +205,11 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived1_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable1.TextChanged, txtRetirmentBenefitExempted1.TextChanged, txtRetirmentBenefitReceived1.TextChanged
         If (IsFormLoaded) Then
-            ' The pattern removes lower-case letters and every non-word character, including "."
-            ' and "-". So "12.50" becomes "1250" and "-300" becomes "300". Upper-case letters,
-            ' digits and "_" pass through to CheckNumericValue. Writing Text here raises this
+            ' The pattern removes lower-case letters and every non-word character except ".",
+            ' including "-". So "1,250.50" becomes "1250.50" and "-300" becomes "300". Upper-case letters,
+            ' digits, "_" and "." pass through to CheckNumericValue. Writing Text here raises this
             ' handler again for the same box.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three boxes are copied back, not just the sender, so the three summary values
             ' always match the screen after any one edit.
             ClientRetirementDetails.RetirementBenefitReceivedGratuitySummary = CheckNumericValue(txtRetirmentBenefitReceived1.Text)
@@ -221,7 +222,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable2.TextChanged, txtRetirmentBenefitExempted2.TextChanged, txtRetirmentBenefitReceived2.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedUncommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitReceived2.Text)
             ClientRetirementDetails.RetirementBenefitExemptedUncommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitExempted2.Text)
             ClientRetirementDetails.RetirementBenefitTaxableUncommutedPensionSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable2.Text)
@@ -230,7 +231,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable3.TextChanged, txtRetirmentBenefitExempted3.TextChanged, txtRetirmentBenefitReceived3.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedCommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitReceived3.Text)
             ClientRetirementDetails.RetirementBenefitExemptedCommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitExempted3.Text)
             ClientRetirementDetails.RetirementBenefitTaxableCommutedPensionSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable3.Text)
@@ -239,7 +240,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable4.TextChanged, txtRetirmentBenefitExempted4.TextChanged, txtRetirmentBenefitReceived4.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedLeaveSalarySummary = CheckNumericValue(txtRetirmentBenefitReceived4.Text)
             ClientRetirementDetails.RetirementBenefitExemptedLeaveSalarySummary = CheckNumericValue(txtRetirmentBenefitExempted4.Text)
             ClientRetirementDetails.RetirementBenefitTaxableLeaveSalarySummary = CheckNumericValue(txtRetirmentsBenefitsTaxable4.Text)
@@ -248,7 +249,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable5.TextChanged, txtRetirmentBenefitExempted5.TextChanged, txtRetirmentBenefitReceived5.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedVoluntarySummary = CheckNumericValue(txtRetirmentBenefitReceived5.Text)
             ClientRetirementDetails.RetirementBenefitExemptedVoluntarySummary = CheckNumericValue(txtRetirmentBenefitExempted5.Text)
             ClientRetirementDetails.RetirementBenefitTaxableVoluntarySummary = CheckNumericValue(txtRetirmentsBenefitsTaxable5.Text)
@@ -257,7 +258,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable6.TextChanged, txtRetirmentBenefitExempted6.TextChanged, txtRetirmentBenefitReceived6.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedRetrenchmentCompensionSummary = CheckNumericValue(txtRetirmentBenefitReceived6.Text)
             ClientRetirementDetails.RetirementBenefitExemptedRetrenchmentCompensionSummary = CheckNumericValue(txtRetirmentBenefitExempted6.Text)
             ClientRetirementDetails.RetirementBenefitTaxableRetrenchmentCompensionSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable6.Text)
@@ -266,7 +267,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable7.TextChanged, txtRetirmentBenefitExempted7.TextChanged, txtRetirmentBenefitReceived7.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedProvidentFundSummary = CheckNumericValue(txtRetirmentBenefitReceived7.Text)
             ClientRetirementDetails.RetirementBenefitExemptedProvidentFundSummary = CheckNumericValue(txtRetirmentBenefitExempted7.Text)
             ClientRetirementDetails.RetirementBenefitTaxableProvidentFundSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable7.Text)
@@ -322,6 +323,7 @@ Partial Public Class frmSalary2021
             ' argument.
             frmSalary2021_Load(Nothing, Nothing)
         Catch ex As Exception
+            IsFormDirty = True
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
