@@ -16,6 +16,7 @@ Partial Public Class frmSalary2021
         ' ShowDialog blocks until the dialog closes, so the reload runs only after the user is
         ' done.
         frmLeaveTravelConcession.ShowDialog()
+        frmLeaveTravelConcession.Dispose()
         ' The Load handler is rerun with this click's sender and arguments so the screen shows
         ' what the dialog changed.
         Call frmSalary2021_Load(sender, e)
@@ -25,6 +26,7 @@ Partial Public Class frmSalary2021
         Dim frmUseOfMovableAsset As New frmUseOfMovableAssetPerquisite
         frmUseOfMovableAsset.MaximizeBox = False
         frmUseOfMovableAsset.ShowDialog()
+        frmUseOfMovableAsset.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteMovableAsset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteMovableAsset.Click, Label72.Click
@@ -32,6 +34,7 @@ Partial Public Class frmSalary2021
         Dim frmMovableAssetSoldByEmployer As New frmMovableAssetSoldByEmployerPerquisite
         frmMovableAssetSoldByEmployer.MaximizeBox = False
         frmMovableAssetSoldByEmployer.ShowDialog()
+        frmMovableAssetSoldByEmployer.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteMedicalIndia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteMedicalIndia.Click, Label73.Click
@@ -39,6 +42,7 @@ Partial Public Class frmSalary2021
         Dim frmMedicalFacilityIndia As New frmMedicalFacilityIndiaPerquisite
         frmMedicalFacilityIndia.MaximizeBox = False
         frmMedicalFacilityIndia.ShowDialog()
+        frmMedicalFacilityIndia.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteCar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteCar.Click, Label75.Click
@@ -46,6 +50,7 @@ Partial Public Class frmSalary2021
         Dim frmMotorCar As New frmMotorCarPerquisite
         frmMotorCar.MaximizeBox = False
         frmMotorCar.ShowDialog()
+        frmMotorCar.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteMedicalOutsideIndia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteMedicalOutsideIndia.Click, Label74.Click
@@ -53,6 +58,7 @@ Partial Public Class frmSalary2021
         Dim frmMedicalFacilityOutsideIndia As New frmMedicalFacilityOutsideIndiaPerquisite
         frmMedicalFacilityOutsideIndia.MaximizeBox = False
         frmMedicalFacilityOutsideIndia.ShowDialog()
+        frmMedicalFacilityOutsideIndia.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteLunchRefreshment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteLunchRefreshment.Click, Label78.Click
@@ -60,6 +66,7 @@ Partial Public Class frmSalary2021
         Dim frmLunchRefreshment As New frmLunchRefreshmentPerquisite
         frmLunchRefreshment.MaximizeBox = False
         frmLunchRefreshment.ShowDialog()
+        frmLunchRefreshment.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteFreeTransport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteFreeTransport.Click, Label77.Click
@@ -67,6 +74,7 @@ Partial Public Class frmSalary2021
         Dim frmFreeTransport As New frmFreeTransportPerquisite
         frmFreeTransport.MaximizeBox = False
         frmFreeTransport.ShowDialog()
+        frmFreeTransport.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteTravelTourAccomodation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteTravelTourAccomodation.Click, Label79.Click
@@ -74,6 +82,7 @@ Partial Public Class frmSalary2021
         Dim frmTravellingTouring As New frmTravellingTouringPerquisite
         frmTravellingTouring.MaximizeBox = False
         frmTravellingTouring.ShowDialog()
+        frmTravellingTouring.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub pnlAllowances_MouseMove(sender As Object, e As MouseEventArgs) Handles pnlAllowances.MouseMove
@@ -81,10 +90,12 @@ Partial Public Class frmSalary2021
         ' Windows never starts the move. WM_NCLBUTTONDOWN with wParam 2 (HTCAPTION) then makes
         ' Windows treat the press as a click on the title bar, which is how this borderless form
         ' gets dragged.
-        ReleaseCapture()
-        ' Handle is the form's own handle, so the whole window moves even when the event comes
-        ' from a child control.
-        SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        If e.Button = MouseButtons.Left Then
+            ReleaseCapture()
+            ' Handle is the form's own handle, so the whole window moves even when the event comes
+            ' from a child control.
+            SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        End If
         pnlAllowances_MouseMove()
     End Sub
     ''' <summary>
@@ -112,6 +123,8 @@ Partial Public Class frmSalary2021
     Private Sub pnlAllowances_MouseMove()
         Control.MousePosition.Offset(mouse_offset.X, mouse_offset.Y)
         For Each c As Control In pnlAllowances.Controls
+            RemoveHandler c.MouseEnter, AddressOf Command1_MouseEnter
+            RemoveHandler c.MouseLeave, AddressOf Command1_MouseLeave
             AddHandler c.MouseEnter, AddressOf Command1_MouseEnter
             AddHandler c.MouseLeave, AddressOf Command1_MouseLeave
         Next
@@ -149,6 +162,8 @@ Partial Public Class frmSalary2021
                 If c.Name <> "Label80" And c.Name <> "Label86" And c.Name <> "Label103" Then
                     c.Cursor = Cursors.Hand
                 End If
+                RemoveHandler c.MouseEnter, AddressOf Command1_MouseEnter
+                RemoveHandler c.MouseLeave, AddressOf Command1_MouseLeave
                 AddHandler c.MouseEnter, AddressOf Command1_MouseEnter
                 AddHandler c.MouseLeave, AddressOf Command1_MouseLeave
             End If
@@ -162,19 +177,25 @@ Partial Public Class frmSalary2021
                 If c.Name <> "Label98" Then
                     c.Cursor = Cursors.Hand
                 End If
+                RemoveHandler c.MouseEnter, AddressOf Command1_MouseEnter
+                RemoveHandler c.MouseLeave, AddressOf Command1_MouseLeave
                 AddHandler c.MouseEnter, AddressOf Command1_MouseEnter
                 AddHandler c.MouseLeave, AddressOf Command1_MouseLeave
             End If
         Next
     End Sub
     Private Sub tabRetirement_MouseMove(sender As Object, e As MouseEventArgs) Handles tabRetirement.MouseMove
-        ReleaseCapture()
-        SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        If e.Button = MouseButtons.Left Then
+            ReleaseCapture()
+            SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        End If
         pnlRetirement_MouseMove()
     End Sub
     Private Sub PerquisitePanel_MouseMove(sender As Object, e As MouseEventArgs) Handles PerquisitePanel.MouseMove
-        ReleaseCapture()
-        SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        If e.Button = MouseButtons.Left Then
+            ReleaseCapture()
+            SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        End If
         pnlPerquisite_MouseMove()
     End Sub
     Private Sub btnPerquisiteClubFacility_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteClubFacility.Click, Label82.Click
@@ -182,6 +203,7 @@ Partial Public Class frmSalary2021
         Dim frmClubFacility As New frmClubFacilityPerquisite
         frmClubFacility.MaximizeBox = False
         frmClubFacility.ShowDialog()
+        frmClubFacility.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteTaxOnPerquisitePaidByEmployer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteTaxOnPerquisitePaidByEmployer.Click, Label83.Click
@@ -189,6 +211,7 @@ Partial Public Class frmSalary2021
         Dim frmTaxOnPerPaidByEmployer As New frmTaxOnPerPaidByEmployerPerquisite
         frmTaxOnPerPaidByEmployer.MaximizeBox = False
         frmTaxOnPerPaidByEmployer.ShowDialog()
+        frmTaxOnPerPaidByEmployer.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteEsop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteEsop.Click, Label84.Click
@@ -196,6 +219,7 @@ Partial Public Class frmSalary2021
         Dim frmESOP As New frmESOPPerquisite
         frmESOP.MaximizeBox = False
         frmESOP.ShowDialog()
+        frmESOP.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteAutomativeConveyance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteAutomativeConveyance.Click, Label76.Click
@@ -203,6 +227,7 @@ Partial Public Class frmSalary2021
         Dim frmAutomotiveConveyance As New frmAutomotiveConveyancePerquisite
         frmAutomotiveConveyance.MaximizeBox = False
         frmAutomotiveConveyance.ShowDialog()
+        frmAutomotiveConveyance.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteOther_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteOther.Click, Label85.Click
@@ -210,6 +235,7 @@ Partial Public Class frmSalary2021
         Dim frmAnyOtherPerquisite As New frmAnyOtherPerquisite
         frmAnyOtherPerquisite.MaximizeBox = False
         frmAnyOtherPerquisite.ShowDialog()
+        frmAnyOtherPerquisite.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPerquisiteInterestFreeConcessionalLoan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerquisiteInterestFreeConcessionalLoan.Click, Label70.Click
@@ -217,6 +243,7 @@ Partial Public Class frmSalary2021
         Dim frmInterestFreeConcession As New frmInterestFreeConcessionPerquisite
         frmInterestFreeConcession.MaximizeBox = False
         frmInterestFreeConcession.ShowDialog()
+        frmInterestFreeConcession.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
 #End Region
@@ -228,6 +255,7 @@ Partial Public Class frmSalary2021
         Dim frmVoluntaryRetirement As New frmVoluntaryRetirement
         frmVoluntaryRetirement.MaximizeBox = False
         frmVoluntaryRetirement.ShowDialog()
+        frmVoluntaryRetirement.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnGratuity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGratuity.Click, Label94.Click
@@ -235,6 +263,7 @@ Partial Public Class frmSalary2021
         Dim frmGratuity As New frmGratuity
         frmGratuity.MaximizeBox = False
         frmGratuity.ShowDialog()
+        frmGratuity.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnUncommutedPension_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUncommutedPension.Click, Label95.Click
@@ -242,6 +271,7 @@ Partial Public Class frmSalary2021
         Dim frmUncommutedPension As New frmUncommutedPension
         frmUncommutedPension.MaximizeBox = False
         frmUncommutedPension.ShowDialog()
+        frmUncommutedPension.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnCommutedPension_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommutedPension.Click, Label96.Click
@@ -249,6 +279,7 @@ Partial Public Class frmSalary2021
         Dim frmCommutedPension As New frmCommutedPension
         frmCommutedPension.MaximizeBox = False
         frmCommutedPension.ShowDialog()
+        frmCommutedPension.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
 #End Region
@@ -261,6 +292,7 @@ Partial Public Class frmSalary2021
         Dim frmCreditCard As New frmCreditCardPerquisite
         frmCreditCard.MaximizeBox = False
         frmCreditCard.ShowDialog()
+        frmCreditCard.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     ''' <summary>
@@ -272,6 +304,7 @@ Partial Public Class frmSalary2021
         Dim frmLeaveSalaryBenfits As New frmLeaveSalaryBenfits
         frmLeaveSalaryBenfits.MaximizeBox = False
         frmLeaveSalaryBenfits.ShowDialog()
+        frmLeaveSalaryBenfits.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnRetrenchmentCompensation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRetrenchmentCompensation.Click, Label100.Click
@@ -279,6 +312,7 @@ Partial Public Class frmSalary2021
         Dim frmRetrenchmentCompensation As New frmRetrenchmentCompensation
         frmRetrenchmentCompensation.MaximizeBox = False
         frmRetrenchmentCompensation.ShowDialog()
+        frmRetrenchmentCompensation.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnPFInterest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPFInterest.Click, Label101.Click
@@ -286,6 +320,7 @@ Partial Public Class frmSalary2021
         Dim frmPFInterest As New frmPFInterest
         frmPFInterest.MaximizeBox = False
         frmPFInterest.ShowDialog()
+        frmPFInterest.Dispose()
         Call frmSalary2021_Load(sender, e)
     End Sub
     Private Sub btnAllowanceDelete_Click(sender As Object, e As EventArgs) Handles btnAllowanceDelete.Click
