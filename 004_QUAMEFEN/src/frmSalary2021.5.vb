@@ -27,12 +27,13 @@ Partial Public Class frmSalary2021
                 ' answer cancels the switch and leaves the flag set.
                 If ShowMessage("Do you want to switching Tab, without save changes?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes Then
                     IsFormDirty = False
+                    Exit Sub
                 Else
                     e.Cancel = True
+                    Exit Sub
                 End If
             End If
-            ' These save calls run whether or not e.Cancel was set above, so they also run when
-            ' the user stays on the tab.
+            ' These save calls run only when there were no pending edits to prompt about.
             If IsSalaryFormShown Then
                 ' The case strings must match the page control Names exactly, including
                 ' "tabPerqiusite", or no branch runs.
@@ -176,12 +177,12 @@ Partial Public Class frmSalary2021
         ' This guard stops values filled in during loading from being stored or marking the form
         ' dirty.
         If IsFormLoaded Then
-            ' The pattern removes lowercase letters and every run of non-word characters, such as
-            ' commas, spaces, dots and minus signs. For example, "1,200" becomes "1200". Uppercase
+            ' The pattern removes lowercase letters and every run of non-word characters other
+            ' than dots, such as commas, spaces and minus signs. For example, "1,200" becomes "1200". Uppercase
             ' letters are not matched, because Option Compare Text does not affect Regex. Any text
             ' still non-numeric becomes 0. Assigning Text re-enters this handler. On the second
             ' pass the text is already clean, so it maps to the same value.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ClientSalaryObject.txtBasicSalary(0) = CheckNumericValue(txtBasicSalary1.Text)
             ClientSalaryObject.txtDearnessAllowance(0) = CheckNumericValue(txtDearnessAllowance1.Text)
@@ -210,7 +211,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(1) = CheckNumericValue(txtBasicSalary2.Text)
@@ -240,7 +241,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(2) = CheckNumericValue(txtBasicSalary3.Text)
@@ -268,7 +269,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(3) = CheckNumericValue(txtBasicSalary4.Text)
@@ -296,7 +297,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(4) = CheckNumericValue(txtBasicSalary5.Text)
@@ -324,7 +325,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(5) = CheckNumericValue(txtBasicSalary6.Text)
@@ -352,7 +353,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ClientSalaryObject.txtBasicSalary(6) = CheckNumericValue(txtBasicSalary7.Text)
             ClientSalaryObject.txtDearnessAllowance(6) = CheckNumericValue(txtDearnessAllowance7.Text)
@@ -379,7 +380,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ClientSalaryObject.txtBasicSalary(7) = CheckNumericValue(txtBasicSalary8.Text)
             ClientSalaryObject.txtDearnessAllowance(7) = CheckNumericValue(txtDearnessAllowance8.Text)
@@ -408,7 +409,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(8) = CheckNumericValue(txtBasicSalary9.Text)
