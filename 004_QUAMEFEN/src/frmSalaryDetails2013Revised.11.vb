@@ -152,11 +152,11 @@ Partial Public Class FrmSalaryDetails2013Revised
 
                         Case Else
                     End Select
-                ' Under 80CCG, above 25000 blank cells get 25000, and otherwise blank cells get
-                ' half the gross. Example: gross 20000 fills 10000, while gross 30000 fills 25000.
+                ' Under 80CCG, above 50000 blank cells get 25000, and otherwise blank cells get
+                ' half the gross. Example: gross 20000 fills 10000, while gross 60000 fills 25000.
                 ' Typed amounts are kept here and capped at 25000 in the later passes.
                 Case "Deduction under section 80CCG"
-                    If CDbl(DgvChapterVIAOthers.Rows(k).Cells(5).Value) > 25000 Then
+                    If CDbl(DgvChapterVIAOthers.Rows(k).Cells(5).Value) > 50000 Then
                         If IsDBNull(DgvChapterVIAOthers.Rows(k).Cells(6).Value) Then
                             DgvChapterVIAOthers.Rows(k).Cells(6).Value = 25000
                         End If
