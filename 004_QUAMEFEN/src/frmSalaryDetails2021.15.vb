@@ -47,6 +47,7 @@ Partial Public Class FrmSalaryDetails2021
 
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim DeducteeDetailsDR As OleDb.OleDbDataReader = Nothing
         Try
             ' The "24QE" code holds only while the modal search dialog is open, and the next line
             ' restores "24Q" after it closes.
@@ -57,7 +58,7 @@ Partial Public Class FrmSalaryDetails2021
             ' An empty ID, meaning nothing was picked, leaves the form unchanged.
             If My.Settings.G_DeducteeID <> "" Then
 ReadDeductee:
-                Dim DeducteeDetailsDR As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
+                DeducteeDetailsDR = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
                 If Not DeducteeDetailsDR Is Nothing Then
                     If DeducteeDetailsDR.HasRows Then
                         DeducteeDetailsDR.Read()
@@ -68,6 +69,7 @@ ReadDeductee:
                             ' the ID stays inside the SQL literal.
                             RecState = Convert.ToString(DeducteeDetailsDR.Item("RecState"))
                         Catch ex As Exception
+                            DeducteeDetailsDR.Close()
                             ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" + Replace(My.Settings.G_DeducteeID, "'", "''") + "'", True)
                             GoTo ReadDeductee
                         End Try
@@ -110,6 +112,10 @@ ReadDeductee:
             End If
         Catch ex As Exception
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If DeducteeDetailsDR IsNot Nothing AndAlso Not DeducteeDetailsDR.IsClosed Then
+                DeducteeDetailsDR.Close()
+            End If
         End Try
     End Sub
 
