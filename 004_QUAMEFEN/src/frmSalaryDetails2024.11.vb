@@ -176,7 +176,7 @@ Partial Public Class FrmSalaryDetails2024
                     If CType(gridview, Telerik.WinControls.UI.RadGridView).Name = "DGVAllowances" Then
 
                     Else
-                        If txtdgvsalarydetails.Text.Length > 49 Then
+                        If txtdgvsalarydetails.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     End If
