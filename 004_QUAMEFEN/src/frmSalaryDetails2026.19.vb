@@ -114,7 +114,14 @@ Partial Public Class FrmSalaryDetails2026
         If fetchingdata = False Then
 
             If gCurrentFinyear >= 2023 Then
-                CmbIsNewResimeYesNo.SelectedIndex = CmbIsNewResimeNoYes.SelectedIndex
+                ' LoadType is raised while mirroring so the shared Changing handler does not run again.
+                Dim prevLoadType As Boolean = LoadType
+                LoadType = True
+                Try
+                    CmbIsNewResimeYesNo.SelectedIndex = CmbIsNewResimeNoYes.SelectedIndex
+                Finally
+                    LoadType = prevLoadType
+                End Try
             End If
 
             ' After the change, index 1 means the old regime (regime115BAC False) and any other
