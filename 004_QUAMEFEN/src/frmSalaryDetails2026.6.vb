@@ -103,10 +103,6 @@ Partial Public Class FrmSalaryDetails2026
                 TxtFld337A.Text = "0"
         End Select
 
-        ' Taxable salary is gross salary plus the previous employer's salary, less exemptions, 4b,
-        ' 4c and the standard deduction, floored at 0.
-        Tmp = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
-        If Tmp < 0 Then Tmp = 0
         ' 4b is capped at 5000, and focus is moved there so the corrected figure is selected for
         ' the user.
         If Val(TxtFld4b.Text) > 5000 Then
@@ -114,6 +110,10 @@ Partial Public Class FrmSalaryDetails2026
             TxtFld4b.Focus()
             TxtFld4b.SelectAll()
         End If
+        ' Taxable salary is gross salary plus the previous employer's salary, less exemptions, 4b,
+        ' 4c and the standard deduction, floored at 0.
+        Tmp = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
+        If Tmp < 0 Then Tmp = 0
         TmpStr = Format(Tmp, "0.00")
         TxtFld6.Text = TmpStr
         If Val(TxtFld6.Text) < 0 Then TxtFld6.Text = "0"
