@@ -112,7 +112,8 @@ Public Class frmSelectEmployee
                 End If
             End If
         Catch ex As Exception
-
+            status = False
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
     End Sub
