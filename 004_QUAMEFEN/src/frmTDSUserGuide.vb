@@ -30,21 +30,29 @@ Public Class frmTDSUserGuide
         End Try
     End Sub
     Private Sub LinkLabelLaw_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelLaw.LinkClicked
-        ' When Option1 returns False, nothing happens and no message is shown. No Try guards this
-        ' Process.Start, unlike the other handlers.
-        If Option1() Then
-            ' Gapplicationpath is reassigned here before use, so any earlier value set elsewhere
-            ' does not matter.
-            Gapplicationpath = My.Application.Info.DirectoryPath
-            System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\tdsprovisions.pdf")
-        End If
+        ' When Option1 returns False, nothing happens and no message is shown. A Try guards this
+        ' Process.Start, as in the other handlers.
+        Try
+            If Option1() Then
+                ' Gapplicationpath is reassigned here before use, so any earlier value set elsewhere
+                ' does not matter.
+                Gapplicationpath = My.Application.Info.DirectoryPath
+                System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\tdsprovisions.pdf")
+            End If
+        Catch ex As Exception
+            getErrorMsg()
+        End Try
     End Sub
 
     Private Sub LinkLabelTaxRate_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelTaxRate.LinkClicked
-        If Option1() Then
-            Gapplicationpath = My.Application.Info.DirectoryPath
-            System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\Taxrates.pdf")
-        End If
+        Try
+            If Option1() Then
+                Gapplicationpath = My.Application.Info.DirectoryPath
+                System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\Taxrates.pdf")
+            End If
+        Catch ex As Exception
+            getErrorMsg()
+        End Try
     End Sub
 
     Private Sub LinkLabelTaxCalculator_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelTaxCalculator.LinkClicked
@@ -455,10 +463,14 @@ Public Class frmTDSUserGuide
     End Sub
 
     Private Sub LinkLabelWhatsNew_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelWhatsNew.LinkClicked
-        If Option1() Then
-            Gapplicationpath = My.Application.Info.DirectoryPath
-            System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\whatsnew.pdf")
-        End If
+        Try
+            If Option1() Then
+                Gapplicationpath = My.Application.Info.DirectoryPath
+                System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\whatsnew.pdf")
+            End If
+        Catch ex As Exception
+            getErrorMsg()
+        End Try
     End Sub
 
     Private Sub frmTDSUserGuide_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -479,6 +491,7 @@ Public Class frmTDSUserGuide
             ' The thread runs FlashLabel, which loops until Blinklabel turns False. Blinklabel
             ' must be True before this Start, or the loop exits at once.
             Dim NewThread As New Threading.Thread(AddressOf FlashLabel)
+            NewThread.IsBackground = True
             NewThread.Start()
             ' The log line repeats the label text and calls GetVersionDescription a second time.
             Clslogger.LogInfo("Version : " & sver & Space(1) & ", " & GetVersionDescription(CStr(sver)))
@@ -486,28 +499,38 @@ Public Class frmTDSUserGuide
             ' Clearing the flag here ends the flashing loop if the failure came after Blinklabel
             ' was set to True.
             Blinklabel = False
-            Clslogger.LogInfo("ABC")
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
     ''' <summary>
     ''' Runs on the worker thread started in the Shown handler and flips Label15 between dark green
     ''' and dark red every 500 ms. The loop checks Blinklabel only once per pass, so it stops up to
-    ''' half a second after the flag is cleared. The Escape key and the Close link are the only
-    ''' places here that clear the flag while the form is open.
+    ''' half a second after the flag is cleared. The Escape key, the Close link and closing the
+    ''' form clear the flag.
     ''' </summary>
     Private Sub FlashLabel()
-        Dim t As Color
-        t = Color.DarkGreen
         While Blinklabel
-            ' Label15 starts dark green in the designer, so the first pass turns it dark red.
-            If Label15.ForeColor.Equals(t) Then
-                Label15.ForeColor = Color.DarkRed
-            Else
-                Label15.ForeColor = Color.DarkGreen
-            End If
+            Try
+                Label15.Invoke(New MethodInvoker(AddressOf ToggleLabel15Color))
+            Catch ex As InvalidOperationException
+                Exit While
+            End Try
 
             System.Threading.Thread.Sleep(500)
         End While
+    End Sub
+    Private Sub ToggleLabel15Color()
+        Dim t As Color
+        t = Color.DarkGreen
+        ' Label15 starts dark green in the designer, so the first pass turns it dark red.
+        If Label15.ForeColor.Equals(t) Then
+            Label15.ForeColor = Color.DarkRed
+        Else
+            Label15.ForeColor = Color.DarkGreen
+        End If
+    End Sub
+    Private Sub frmTDSUserGuide_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Blinklabel = False
     End Sub
     Private Sub Label16_Click(sender As System.Object, e As System.EventArgs) Handles Label16.Click
     End Sub
