@@ -43,6 +43,7 @@ Partial Public Class frmTabParent
                 xfrm.BringToFront()
                 ' ShowDialog is modal, so the main window waits until the details form closes.
                 xfrm.ShowDialog()
+                xfrm.Dispose()
             Catch ex As Exception
                 getErrorMsg()
                 Clslogger.LogInfo(ex)
@@ -88,7 +89,7 @@ Partial Public Class frmTabParent
         closeOtherForm(FrmEdit12BADetails.Name)
         ' The key check keeps reopening this screen from adding the same name twice.
         If Not SCurrentFormList.ContainsKey(FrmEdit12BADetails.Name) Then
-            SCurrentFormList.Add(FrmEdit12BADetails.Name, frmEditSalary)
+            SCurrentFormList.Add(FrmEdit12BADetails.Name, FrmEdit12BADetails)
         End If
     End Sub
 
