@@ -185,7 +185,7 @@ Partial Public Class frmTabParent
             ClsDLDataManager.executequery("delete from EmployeesalaryDetails where fld1a = 0 and fld1b=0 and fld1c=0 and fld2=0 and fld4b=0 and fld4c=0 and fld6=0 and fld7=0 and fld8=0 and fld10=0 and fld11=0 and fld12=0 and surcharge=0 and Ecess=0 and fld13III=0 and fld15=0 and fld16=0 and fld17=0", True)
             ClsDLDataManager.executequery("delete from EmployeeChapVIADetails where [GrossAmt] = 0 and [DeductibleAmt]=0 and [QualifyingAmt]=0 and [Section]='' and [Description]=''", True)
             ClsDLDataManager.executequery("delete from EmployeeAllowances where AllDesc = '' and AllAmt=0", True)
-            ClsDLDataManager.executequery("Delete from OrgBankDetails where BSRCode='' or bsrcode=Null ", True)
+            ClsDLDataManager.executequery("Delete from OrgBankDetails where BSRCode='' or bsrcode is Null ", True)
             ClsDLDataManager.executequery("Update HeadEntryTaxDeposit Set ChequeDate ='01/01/1900' where ChequeDate is null  ", True)
             LatestVersion()
 
@@ -213,6 +213,10 @@ Partial Public Class frmTabParent
             Me.Panel1.Focus()
             SetAccesslevel()
             fillyear(Me.CmbFinYear)
+            If My.Settings.GFiancialYear = 0 Then
+                My.Settings.GFiancialYear = "2013"
+                My.Settings.Save()
+            End If
             If bRegisteredUser = True Then
                 Me.CmbFinYear.Text = My.Settings.GFiancialYear & "-" & (My.Settings.GFiancialYear + 1).ToString.Substring(2, 2)
             End If
@@ -228,11 +232,6 @@ Partial Public Class frmTabParent
             DgvOrg.Dock = DockStyle.Fill
             filldataGridView(DgvOrg, "", "", False, "")
             setColumnWidth()
-
-            If My.Settings.GFiancialYear = 0 Then
-                My.Settings.GFiancialYear = "2013"
-                My.Settings.Save()
-            End If
 
 
             gCurrentFinyear = Mid(CmbFinYear.Text, 1, 4)
@@ -282,7 +281,7 @@ Partial Public Class frmTabParent
             LblFinYearValue.Text = "Version: " & iVer & Space(1) & ", " & GetVersionDescription(iVer)
             Clslogger.LogInfo("Version : " & iVer)
         Catch ex As Exception
-            Clslogger.LogInfo("ABC")
+            Clslogger.LogInfo(ex)
         End Try
 
     End Sub
@@ -403,6 +402,7 @@ Partial Public Class frmTabParent
             objSubkey = objParent.OpenSubKey(Key)
             If Not objSubkey Is Nothing Then
                 sAns = CStr(objSubkey.GetValue(ValueName))
+                objSubkey.Close()
             End If
         Catch ex As Exception
             ErrInfo = ex.Message
@@ -416,6 +416,7 @@ Partial Public Class frmTabParent
             Dim objSubKey As Microsoft.Win32.RegistryKey = ParentKey.OpenSubKey(SubKey, True)
             If objSubKey Is Nothing Then objSubKey = ParentKey.CreateSubKey(SubKey)
             objSubKey.SetValue(ValueName, Value)
+            objSubKey.Close()
             blnResult = True
         Catch ex As Exception
             blnResult = False
