@@ -19,20 +19,21 @@ Partial Public Class frmTabParent
         ' appear.
         Me.pnlMain.Controls.Clear()
 
-        If Not Len(My.Settings.gCurrentOrgID.ToString) Then
+        If Len(My.Settings.gCurrentOrgID.ToString) > 0 Then
             If ShowMessage("Do you wish to delete Organization?", MessageBoxButtons.YesNo, sProdName) = Windows.Forms.DialogResult.Yes Then
                 ' A second confirmation is required because deleting the organization also deletes
                 ' its employees; answering No leaves everything unchanged.
                 If ShowMessage("Every employee will get Deleted", MessageBoxButtons.YesNo, sProdName) = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
-                ' The cursor is reset on both outcomes, and either outcome goes on to the update
+                ' The cursor is reset on both outcomes; only a successful delete goes on to the update
                 ' and the organization switch below.
                 If DataAccessLayer.General.Deleteorganization(Convert.ToString(My.Settings.gCurrentOrgID)) Then
                     Me.Cursor = Cursors.Default
                 Else
                     Me.Cursor = Cursors.Default
                     ShowMessage("Action Not completed Successfully", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
+                    Exit Sub
                 End If
                 Try
 
@@ -62,10 +63,11 @@ Partial Public Class frmTabParent
         path = Application.StartupPath & "\Reports\Employee.rpt"
 
 
-        ' Here a missing report file raises an exception, whereas the PAN report shows a message
+        ' As with the PAN report, a missing report file shows a message
         ' and returns.
         If System.IO.File.Exists(path) = False Then
-            Throw New System.Exception("Unable to locate report file:" & vbNewLine & path)
+            ShowMessage("Unable to locate report file:" & vbNewLine & path, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
+            Exit Sub
         End If
         rpt.Load(path)
         rpt.Refresh()
