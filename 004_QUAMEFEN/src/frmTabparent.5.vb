@@ -368,6 +368,7 @@ Partial Public Class frmTabParent
 
                     End If
 
+                    Cursor = Cursors.Default
                     filldataGridView(DgvOrg)
                 Else
                     Exit Sub
