@@ -75,9 +75,9 @@ Public Class frmTan
     Private Function SetCategoryId(ByVal sIndex As String) As String
         SetCategoryId = "0"
         Select Case sIndex
-            Case Is = "1", "2", "8"
+            Case Is = "1", "2"
                 SetCategoryId = "1,2"
-            Case Is = "3", "4", "7"
+            Case Is = "3", "4", "7", "8"
                 SetCategoryId = "3,4,7,8"
             Case Is = "5", "6"
                 SetCategoryId = "5,6"
@@ -200,6 +200,12 @@ Public Class frmTan
             Next
 
             StopProgress()
+            If ChkNoRecord() Then
+                ShowMessage("No record found", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                Me.Close()
+                Me.Dispose()
+                Exit Sub
+            End If
             Str = "Valid TAN No." + vbNewLine + vbNewLine + "TAN:- " + STAN + vbNewLine + "Name of TAN:- " + SName + vbNewLine + "Pan of TAN:- " + SPan + vbNewLine + "Address:- " + SAdd
             ShowMessage(Str, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             ' The name is always overwritten, even when it is empty. PAN is only copied when one
