@@ -125,15 +125,24 @@ Public Class frmTanverification
                     ' not match what they carry.
                     Dim ObjectParams = """" + My.Settings.RequestType + """ """ + T.UserId + """ """ + T.Pwd + """ """ + T.FormCode + """ """ + T.FinancialYear + """ """ + T.Quarter + """ """ + T.ReturnType + """ """ + T.fileUrl + """ """ + T.UploadArgument + """"
                     proc.Arguments = ObjectParams
-                    Dim p As Process = Process.Start(proc)
+                    Using p As Process = Process.Start(proc)
+                    End Using
                     Timer1.Enabled = True
                     Timer2.Enabled = True
                     pg1.Visible = True
                     plswait.Visible = True
                     lblMessage.Visible = True
-                    ' This sleep blocks the UI thread for 10 seconds, so neither timer ticks and
-                    ' the form does not repaint until it ends.
-                    Threading.Thread.Sleep(10000)
+                    ' This waits up to 10 seconds while still pumping messages, so both timers
+                    ' tick and the form repaints. The button stays disabled during the wait.
+                    btnSubmitOTP.Enabled = False
+                    Dim waitUntil As DateTime = DateTime.Now.AddMilliseconds(10000)
+                    While DateTime.Now < waitUntil AndAlso Timer2.Enabled AndAlso Not Me.IsDisposed
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(50)
+                    End While
+                    If Me.IsDisposed Then Return
+                    btnSubmitOTP.Enabled = True
+                    If Not Timer2.Enabled Then Return
                     Me.RadLabel8.Text = "Mobile OTP*"
                     Me.btnSubmitOTP.Text = "Submit OTP"
                     Me.txtMobileNo.Visible = True
@@ -263,13 +272,13 @@ Public Class frmTanverification
         ' The mobile number or OTP goes into the .csi file before StartProcess runs, so on
         ' "Proceed" the file already exists when the helper starts.
         WriteOptionsToCSIFile(Me.txtMobileNo.Text.Trim)
+        If File.Exists(Application.StartupPath & "\Error.txt") Then
+            File.Delete(Application.StartupPath & "\Error.txt")
+        End If
         ' The button caption doubles as the step marker. "Proceed" launches the helper, and after
         ' that the caption is "Submit OTP".
         If btnSubmitOTP.Text = "Proceed" Then
             StartProcess()
-        End If
-        If File.Exists(Application.StartupPath & "\Error.txt") Then
-            File.Delete(Application.StartupPath & "\Error.txt")
         End If
         Me.txtMobileNo.Text = ""
         Me.txtMobileNo.Visible = False
