@@ -137,7 +137,7 @@ Public Class frmTaxChallanInfo
 
 
             ''challan
-            tlscmbsection.Text = sec.getDisplayMemFromValue(sectioncode.ToString.Trim)
+            tlscmbsection.Text = sec.getDisplayMemFromValue(Trim(sectioncode))
             tlscmbChallanChallan.Items.Clear()
             tlscmbChallanChallan.Items.Add("ITNS-281")
             tlscmbChallanChallan.Text = "ITNS-281"
@@ -163,14 +163,16 @@ Public Class frmTaxChallanInfo
                 tlscmbsection.Visibility = Telerik.WinControls.ElementVisibility.Visible
             End If
             ' This runs only when a caller has set all three public fields. The form then opens on
-            ' that organisation, section and year.
+            ' that organisation and section; the year is replaced below by the current one.
             If orgname <> "" And fin <> "" And sectioncode <> "" Then
 
                 Dim rsorg As OleDb.OleDbDataReader
                 rsorg = rp.getOrganisationName(orgname)
-                If IsDBNull(rsorg) = False Then
-                    rsorg.Read()
-                    tlscmbChallanOrganisation.Text = rsorg("orgname")
+                If rsorg IsNot Nothing Then
+                    If rsorg.Read() Then
+                        tlscmbChallanOrganisation.Text = rsorg("Organization Name")
+                    End If
+                    rsorg.Close()
                 End If
 
                 tlscmbsection.Text = sectioncode.Trim
@@ -252,7 +254,7 @@ Public Class frmTaxChallanInfo
                                 dtc = rp.getChallanInfo(D_OrgCode, CInt(Trim(Strings.Left(TSAssyr.Text, 4))), sec.getValueFormCode(Trim(tlscmbsection.Text)), gCurrentQuarter, "")
                         End Select
                     ElseIf n = 4 Then
-                        dtc = rp.getChallanInfo(D_OrgCode, CInt(Trim(Strings.Left(TSAssyr.Text, 4))), gCurrentQuarter, "", "")
+                        dtc = rp.getChallanInfo(D_OrgCode, CInt(Trim(Strings.Left(TSAssyr.Text, 4))), "", gCurrentQuarter, "")
                     End If
                     ' When no rows come back, the grid is not rebound. Every caller except the
                     ' challan-type handler clears the columns first, so in those cases the grid is
@@ -441,7 +443,7 @@ Public Class frmTaxChallanInfo
                     My.Settings.gCurrentOrgID = Trim(tlscmbChallanOrganisation.SelectedValue.ToString)
                     If tlscmbChallanChallan.Text = "ITNS-281" Then
                         ' Cell 0 is the hidden id column from FetchData.
-                        TaxChallan.SelectedRowId = DataGridViewChallan.SelectedRows(0).Cells(0).Value.ToString
+                        TaxChallan.SelectedRowId = DataGridViewChallan.CurrentRow.Cells(0).Value.ToString
                         TaxChallan.section = tlscmbsection.Text
                         TaxChallan.assyr = TSAssyr.Text.Trim
                         TaxChallan.Text = sProdName
@@ -510,6 +512,9 @@ Public Class frmTaxChallanInfo
                         oForm.crv1.ReportSource = tmpReportDocument
                         oForm.WindowState = FormWindowState.Maximized
                         oForm.ShowDialog(Me)
+                        tmpReportDocument.Close()
+                        tmpReportDocument.Dispose()
+                        oForm.Dispose()
 
                     End If
                 End If
