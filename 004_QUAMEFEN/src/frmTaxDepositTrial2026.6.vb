@@ -478,6 +478,8 @@ Partial Public Class FrmTaxDepositTrial2026
         ' The value "4.0" in place of a path is treated as an outdated framework or browser.
         If Convert.ToString(objSplash.captchacodepath) = "4.0" Then
             ShowMessage(".Net framework is older than required or Internet Explorer need to update. " & vbCrLf & "Please update .net 4.5 or update latest version of internet explorer on this machine.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            objSplash.Dispose()
+            objverify.Dispose()
             Exit Sub
         End If
         ' An empty captcha path is treated as a timeout, and both dialogs are disposed before
@@ -495,6 +497,8 @@ Partial Public Class FrmTaxDepositTrial2026
         ' value means no code was entered, and verification stops.
         captchacode = frmGetCaptcha.captchacode
         If String.IsNullOrEmpty(captchacode) Then
+            objSplash.Dispose()
+            objverify.Dispose()
             Exit Sub
         End If
 
@@ -529,6 +533,8 @@ Partial Public Class FrmTaxDepositTrial2026
             End If
         End If
         objverify.ShowDialog(Me)
+        objSplash.Dispose()
+        objverify.Dispose()
 
     End Sub
 End Class
