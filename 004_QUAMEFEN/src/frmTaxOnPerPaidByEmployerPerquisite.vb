@@ -96,9 +96,9 @@ Partial Public Class frmTaxOnPerPaidByEmployerPerquisite
 
     Private Sub txtEmployerHospital_TextChanged(sender As Object, e As EventArgs) Handles txtEmployerTaxPaid.TextChanged, txtPerquisiteValue.TextChanged, txtExemption10CC.TextChanged
         If IsFormLoaded Then
-            ' Writing Text here raises TextChanged again. Stripping non-word characters removes a
-            ' minus sign, so entries cannot go negative.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' Writing Text here raises TextChanged again. Stripping non-word characters other than
+            ' the decimal point removes a minus sign, so entries cannot go negative.
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TaxOnPerquisitePaidByEmployerPerquisiteDetails.YearlyTaxPaidByEmployer = CheckNumericValue(txtEmployerTaxPaid.Text)
             TaxOnPerquisitePaidByEmployerPerquisiteDetails.YearlyExemptionUS10CC = CheckNumericValue(txtExemption10CC.Text)
             SUMFunc()
