@@ -368,11 +368,11 @@ Public Class FrmTracesNew
 
                     Dim GoElement As HtmlElement = Wb1.Document.GetElementById("clickfilecorrn")
                     GoElement.InvokeMember("click")
-                    If ErrorElement.InnerHtml.Contains("Financial Year is mandatory") _
+                    If ErrorElement.InnerHtml IsNot Nothing AndAlso (ErrorElement.InnerHtml.Contains("Financial Year is mandatory") _
                         Or ErrorElement.InnerHtml.Contains("Quarter is mandatory") _
                         Or ErrorElement.InnerHtml.Contains("Form Type is mandatory") _
                         Or ErrorElement.InnerHtml.Contains("Correction Category is mandatory") _
-                        Or ErrorElement.InnerHtml.Contains("Current quarter cannot be selected") Then
+                        Or ErrorElement.InnerHtml.Contains("Current quarter cannot be selected")) Then
                         ' Case 9 hid the browser. It is shown again only for these validation
                         ' messages, so the user can complete the form by hand.
                         Wb1.Show()
@@ -605,7 +605,7 @@ Public Class FrmTracesNew
                         Try
                             ' An INVALID status is shown in red and not saved, so the same PAN is
                             ' looked up again on the next run.
-                            If PanStatus = "INVALID" Then
+                            If PanStatus IsNot Nothing AndAlso PanStatus.Trim() = "INVALID" Then
 
                                 DgvPanList.MasterTemplate.Rows.Item(X).Cells(4).Style.BackColor = Color.DarkRed
                                 DgvPanList.MasterTemplate.Rows.Item(X).Cells(6).Value = "Invalid Pan not present in Traces database"
@@ -634,8 +634,9 @@ Public Class FrmTracesNew
                     Wb1.Navigate("https://www.tdscpc.gov.in/app/ded/panverify.xhtml")
                     Application.DoEvents()
                     ' Holds here until DocumentCompleted sees panverify.xhtml again and clears
-                    ' PanLoad, so the next PAN is entered on a freshly loaded form.
-                    While PanLoad = True
+                    ' PanLoad, the form is closing, or the browser settles on another page, so
+                    ' the next PAN is entered on a freshly loaded form.
+                    While PanLoad = True AndAlso Not IsNeedToCloseForm AndAlso Not (Wb1.ReadyState = WebBrowserReadyState.Complete AndAlso Wb1.Url IsNot Nothing AndAlso Wb1.Url.ToString() <> "https://www.tdscpc.gov.in/app/ded/panverify.xhtml")
                         Application.DoEvents()
                     End While
                 Catch ex As Exception
@@ -716,7 +717,8 @@ Public Class FrmTracesNew
                 End Try
             End If
         Catch ex As Exception
-
+            Clslogger.LogInfo(ex.Message.ToString())
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
@@ -776,5 +778,6 @@ Public Class FrmTracesNew
         RadButton1.Visible = True
         RadButton1.Enabled = True
         Call FillDGVPan()
+        btnPanvarify.Enabled = True
     End Sub
 End Class
