@@ -10,10 +10,10 @@ Partial Public Class frmTransactionCal
         My.Settings.G_DeducteeID = CStr(CboDeducteeCode.SelectedValue)
         My.Settings.Save()
         If Not IsNothing(cmbChlnSerial.SelectedValue) Then
-            ' The subquery picks the latest deduction date for this payee and form across every
-            ' challan, so a row comes back only when that latest date also falls under the
-            ' selected challan; otherwise the previous section and option are kept.
-            Dim str = "Select sectionCode,Option1 from Deducteetransactions where challanid = '" & Replace(CStr(cmbChlnSerial.SelectedValue), "'", "''") & "' and deducteeid='" & Replace(CStr(CboDeducteeCode.SelectedValue), "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' and dateTaxDeducted = (Select distinct top 1 dateTaxDeducted from Deducteetransactions where deducteeid='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' order by dateTaxDeducted desc) order by dateTaxDeducted desc"
+            ' The subquery picks the latest deduction date for this payee and form under the
+            ' selected challan; when the payee has no deduction there, the previous section and
+            ' option are kept.
+            Dim str = "Select sectionCode,Option1 from Deducteetransactions where challanid = '" & Replace(CStr(cmbChlnSerial.SelectedValue), "'", "''") & "' and deducteeid='" & Replace(CStr(CboDeducteeCode.SelectedValue), "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' and dateTaxDeducted = (Select distinct top 1 dateTaxDeducted from Deducteetransactions where challanid = '" & Replace(CStr(cmbChlnSerial.SelectedValue), "'", "''") & "' and deducteeid='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' order by dateTaxDeducted desc) order by dateTaxDeducted desc"
             dtSec = getTable(str, True, False)
         End If
         ' With no challan selected, dtSec stays an empty table and the earlier section and option
@@ -25,9 +25,12 @@ Partial Public Class frmTransactionCal
             If Len(Optioncode) < 1 Then
                 Optioncode = "0"
             End If
-            ' Only the section is overridden. Optioncode still comes from the recalled row, so it
-            ' may belong to a different section.
+            ' Only the section is overridden. When it differs from the recalled row's section,
+            ' the recalled option is dropped.
             If FromTransaction Then
+                If Convert.ToString(sectioncode) <> Convert.ToString(TrnSectionCode) Then
+                    Optioncode = "0"
+                End If
                 sectioncode = TrnSectionCode
             End If
             cmbOtherSectionCode.SelectedValue = sectioncode
@@ -210,7 +213,7 @@ Partial Public Class frmTransactionCal
             OldShec = txtOtherRateSHECOth.Text
             oldTotalRate = txtOtherRateTotalOth.Text
 
-            If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+            If CboDeDeducteeName.SelectedValue IsNot Nothing AndAlso CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
                 ' Val turns non-numeric text into 0, so CInt does not throw here.
                 txtRecptType.Text = RepientType.GetRecptType(CInt(Val(CboDeDeducteeName.SelectedValue.ToString)))
             End If
@@ -245,7 +248,7 @@ Partial Public Class frmTransactionCal
             txtOtherRateSHECOth.Text = OldShec
             txtOtherRateTotalOth.Text = oldTotalRate
         ElseIf gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ" Or gCurrentFormCode = "26Q" Then
-            If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+            If CboDeDeducteeName.SelectedValue IsNot Nothing AndAlso CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
                 txtRecptType.Text = RepientType.GetRecptType(CInt(Val(CboDeDeducteeName.SelectedValue.ToString)))
             End If
             CalcCheckbox()
