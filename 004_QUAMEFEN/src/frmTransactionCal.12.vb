@@ -133,12 +133,12 @@ Partial Public Class frmTransactionCal
                 Exit Sub
             End If
             ' FinY is the starting year of an April-to-March year. With FinY = 2023 the date is
-            ' held between 1 April 2023 and 31 March 2024. The strings are parsed with the current
-            ' culture, so they rely on a day-first date format.
-            If Convert.ToDateTime(DateTimePicker1.Value) > Convert.ToDateTime("31-03-" & FinY + 1) Then
-                DateTimePicker1.Value = Convert.ToDateTime("31-03-" & FinY + 1)
-            ElseIf DateTimePicker1.Value < Convert.ToDateTime("1-04-" & FinY) Then
-                DateTimePicker1.Value = Convert.ToDateTime("1-04-" & FinY)
+            ' held between 1 April 2023 and 31 March 2024. The bounds are built from year, month
+            ' and day, so they do not depend on the date format.
+            If Convert.ToDateTime(DateTimePicker1.Value) > New Date(FinY + 1, 3, 31) Then
+                DateTimePicker1.Value = New Date(FinY + 1, 3, 31)
+            ElseIf DateTimePicker1.Value < New Date(FinY, 4, 1) Then
+                DateTimePicker1.Value = New Date(FinY, 4, 1)
             End If
 
             ' MinDate is set before Value, so the deduction date can never be earlier than the
@@ -238,7 +238,7 @@ Partial Public Class frmTransactionCal
 
                         ' On a nonzero rate the remark stays on screen, focus moves to the rate
                         ' box, and nothing is stored.
-                        If txtOtherRateTDSOth.Text <> 0 Then
+                        If Val(txtOtherRateTDSOth.Text) <> 0 Then
 
                             ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
 
