@@ -119,7 +119,7 @@ Partial Public Class frmTransactionCal
             ' FinY is the starting year, so the valid range is 1 April FinY to 31 March
             ' FinY+1. For FinY 2023 that is 01-04-2023 to 31-03-2024. The strings are read day
             ' first.
-            If DateTimePicker1.Value > Convert.ToDateTime("31-03-" & FinY + 1) Then
+            If DateTimePicker1.Value.Date > Convert.ToDateTime("31-03-" & FinY + 1) Then
                 ShowMessage("Please enter the date in the Selected Financial Year", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 Exit Function
             End If
