@@ -318,10 +318,14 @@ Partial Public Class frmTransactionCal
             TextBox1.Text = transactionObject.ExpenseCapitalOutgo
             TxtPaymentAmt.Text = round1(transactionObject.PaymentAmount, 0)
             TextBox7.Text = transactionObject.AmtTaxDeductedPresRate
-            ' Unlike the earlier assignment, this one is not inside its own Try. A date outside
-            ' the range reaches the outer Catch, and the remaining fields are then left unfilled.
+            ' Like the earlier assignment, this one is inside its own Try. A date outside
+            ' the range leaves the previous value, and the remaining fields are still filled.
             If Not DateCheckBool Then
-                DateTimePicker1.Value = transactionObject.DateAmountPaid
+                Try
+                    DateTimePicker1.Value = transactionObject.DateAmountPaid
+                Catch ex As Exception
+
+                End Try
             End If
             ' The stored user rates are assigned again after the earlier loads.
             txtOtherRateTDSOth.Text = transactionObject.TDSRateUser
@@ -358,19 +362,19 @@ Partial Public Class frmTransactionCal
                     ' becomes 1-4-2023 to 31-3-2024.
                     If DateTimePicker2.MaxDate > DateTimePicker2.MinDate Then
                         Try
-                            DateTimePicker2.MinDate = "1-4-" & FinY
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
+                            DateTimePicker2.MinDate = New Date(CInt(FinY), 4, 1)
+                            DateTimePicker2.MaxDate = New Date(CInt(FinY) + 1, 3, 31)
                         Catch ex As Exception
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
-                            DateTimePicker2.MinDate = "1-4-" & FinY
+                            DateTimePicker2.MaxDate = New Date(CInt(FinY) + 1, 3, 31)
+                            DateTimePicker2.MinDate = New Date(CInt(FinY), 4, 1)
                         End Try
                     Else
                         Try
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
-                            DateTimePicker2.MinDate = "1-4-" & FinY
+                            DateTimePicker2.MaxDate = New Date(CInt(FinY) + 1, 3, 31)
+                            DateTimePicker2.MinDate = New Date(CInt(FinY), 4, 1)
                         Catch ex As Exception
-                            DateTimePicker2.MinDate = "1-4-" & FinY
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
+                            DateTimePicker2.MinDate = New Date(CInt(FinY), 4, 1)
+                            DateTimePicker2.MaxDate = New Date(CInt(FinY) + 1, 3, 31)
                         End Try
                     End If
                 Catch ex As Exception
@@ -395,6 +399,7 @@ Partial Public Class frmTransactionCal
             getErrorMsg()
             Clslogger.LogInfo(ex)
         Finally
+            fetchingdata = False
             Clslogger.LogInfo(" Leaving Procedure FetchDataToEdit")
         End Try
 
