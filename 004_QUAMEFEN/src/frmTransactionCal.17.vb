@@ -8,10 +8,12 @@ Partial Public Class frmTransactionCal
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub tlsBtnOtherCalcPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlsBtnOtherCalcPrint.Click
+        Dim r_Document As ReportDocument = Nothing
+        Dim rptForm As frmrptorganisation = Nothing
         Try
-            Dim r_Document As New ReportDocument
+            r_Document = New ReportDocument
             Dim ReportPath As String
-            Dim rptForm As New frmrptorganisation
+            rptForm = New frmrptorganisation
             ReportPath = Application.StartupPath & "\reports\TransactionNew.rpt"
             ' Stops with a message before Load, which would otherwise fail on a missing file.
             If System.IO.File.Exists(ReportPath) = False Then
@@ -31,8 +33,8 @@ Partial Public Class frmTransactionCal
             r_Document.DataDefinition.FormulaFields("DeducteeCode").Text = "'" & CboDeducteeCode.Text & "'"
             r_Document.DataDefinition.FormulaFields("dateofPayment").Text = "'" & DateTimePicker1.Text & "'"
             r_Document.DataDefinition.FormulaFields("Dateofded").Text = "'" & DateTimePicker2.Text & "'"
-            r_Document.DataDefinition.FormulaFields("des_payment").Text = "'" & txtOtherDescPayment.Text & "'"
-            r_Document.DataDefinition.FormulaFields("reasonNonDeduction").Text = "'" & CmbRemarks.Text & "'"
+            r_Document.DataDefinition.FormulaFields("des_payment").Text = "'" & Replace(txtOtherDescPayment.Text, "'", "''") & "'"
+            r_Document.DataDefinition.FormulaFields("reasonNonDeduction").Text = "'" & Replace(CmbRemarks.Text, "'", "''") & "'"
             r_Document.DataDefinition.FormulaFields("total_amount_pres").Text = "'" & TextBox7.Text & "'"
             r_Document.DataDefinition.FormulaFields("tdsratetdspres").Text = "'" & txtOtherRateTDSAct.Text & "'"
             r_Document.DataDefinition.FormulaFields("OtherRateSurchargeAct").Text = "'" & txtOtherRateSurchargeAct.Text & "'"
@@ -84,6 +86,12 @@ Partial Public Class frmTransactionCal
             Clslogger.LogInfo(ex)
             ' The toolbar is shown again after any failure while building or showing the report.
             ToolStrip1.Visible = True
+        Finally
+            If rptForm IsNot Nothing Then rptForm.Dispose()
+            If r_Document IsNot Nothing Then
+                r_Document.Close()
+                r_Document.Dispose()
+            End If
         End Try
     End Sub
     ''' <summary>
@@ -101,6 +109,7 @@ Partial Public Class frmTransactionCal
             cnt1.Left = cnt2.Left
             cnt2.Top = cnt1Top
             cnt2.Left = Cnt1Left
+            swapControlPosition = True
 
         Catch ex As Exception
             swapControlPosition = False
