@@ -126,7 +126,7 @@ Partial Public Class frmTransactionCal
     End Sub
 
     Private Sub tlsBtnOtherCalcCancel_Click_1(sender As Object, e As EventArgs) Handles tlsBtnOtherCalcCancel.Click
-        tlsBtnOtherCalcCancel.PerformClick()
+        tlsBtnOtherCalcCancel_Click(sender, e)
     End Sub
 
     ''' <summary>
