@@ -111,9 +111,10 @@ Partial Public Class frmTransactionCal
                                         OtherEC = Format((Val(txt) + OtherSC) * 0.02, "0.00")
                                         OtherSHEC = Format((Val(txt) + OtherSC) * 0.01, "0.00")
 
-                                        ' The surcharge box is not given a value on this path.
-                                        ' Only the two cess boxes are filled, and the surcharge
+                                        ' The surcharge box is given the computed surcharge.
+                                        ' The two cess boxes are filled too, and the surcharge
                                         ' fields are opened for the user to edit.
+                                        txtOtherRateSurchargeOth.Text = OtherSC
                                         txtOtherRateECOth.Text = OtherEC
                                         txtOtherRateSHECOth.Text = OtherSHEC
                                         txtOtherRateSurchargeOth.Enabled = True
@@ -154,12 +155,14 @@ Partial Public Class frmTransactionCal
                                         TxtSHECPres.ReadOnly = False
                                     End If
                                 ' Every other deductee on a 27Q form gets cess only. The surcharge
-                                ' boxes are locked at 0, but the cess boxes are not refreshed with
+                                ' boxes are locked at 0, and the cess boxes are refreshed with
                                 ' the new values here.
                                 Case Else
                                     OtherSC = 0
                                     OtherEC = Format((Val(txt) + OtherSC) * 0.02, "0.00")
                                     OtherSHEC = Format((Val(txt) + OtherSC) * 0.01, "0.00")
+                                    txtOtherRateECOth.Text = OtherEC
+                                    txtOtherRateSHECOth.Text = OtherSHEC
 
                                     txtOtherRateSurchargeOth.Enabled = False
                                     txtOtherRateSurchargeOth.ReadOnly = True
@@ -193,6 +196,7 @@ Partial Public Class frmTransactionCal
                                         OtherEC = Format((Val(txt) + OtherSC) * 0.02, "0.00")
                                         OtherSHEC = Format((Val(txt) + OtherSC) * 0.01, "0.00")
 
+                                        txtOtherRateSurchargeOth.Text = OtherSC
                                         txtOtherRateECOth.Text = OtherEC
                                         txtOtherRateSHECOth.Text = OtherSHEC
                                         txtOtherRateSurchargeOth.Enabled = True
