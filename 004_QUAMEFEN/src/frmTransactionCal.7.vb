@@ -34,6 +34,7 @@ Partial Public Class frmTransactionCal
                         SurchargeAmt1 = 0.0
                     End If
                 Case Else
+                    SurchargeAmt1 = 0.0
                     chkSurchargeCheck.Visible = True
             End Select
 
