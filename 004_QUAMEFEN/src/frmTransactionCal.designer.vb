@@ -608,7 +608,7 @@ Partial Class frmTransactionCal
         RadListDataItem3.TextWrap = True
         RadListDataItem4.Text = "C"
         RadListDataItem4.TextWrap = True
-        RadListDataItem5.Text = "Y"
+        RadListDataItem5.Text = "T"
         RadListDataItem5.TextWrap = True
         RadListDataItem6.Text = "Y"
         RadListDataItem6.TextWrap = True
