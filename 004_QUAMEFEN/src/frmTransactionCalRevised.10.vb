@@ -291,8 +291,8 @@ Partial Public Class frmTransactionCalRevised
             Dim RateTds As Double
             RateTds = (extraTDS / paymentamt * 100)
             txtOtherRateTDSOth.Text = Math.Round(Val(RateTds), 2)
-            ' With payment and TDS both 0, the division yields NaN, which is reset here.
-            If txtOtherRateTDSOth.Text = "NaN" Then
+            ' With payment 0, the division yields NaN or infinity, which is reset here.
+            If Double.IsNaN(RateTds) OrElse Double.IsInfinity(RateTds) Then
                 txtOtherRateTDSOth.Text = 0
             End If
         End If
