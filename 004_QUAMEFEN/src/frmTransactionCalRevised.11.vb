@@ -95,13 +95,13 @@ Partial Public Class frmTransactionCalRevised
                 Exit Sub
             End If
             ' Keeps the payment date within 1 April FinY to 31 March FinY+1, e.g. FinY 2023 allows
-            ' 1-04-2023 to 31-03-2024. The strings are day first and are parsed by
-            ' Convert.ToDateTime under the current culture. Assigning Value re-raises this event,
+            ' 1-04-2023 to 31-03-2024. The bounds are built from year, month and day, so the
+            ' current culture does not matter. Assigning Value re-raises this event,
             ' and the second pass is already in range.
-            If Convert.ToDateTime(DateTimePicker1.Value) > Convert.ToDateTime("31-03-" & (FinY + 1)) Then
-                DateTimePicker1.Value = Convert.ToDateTime("31-03-" & (FinY + 1))
-            ElseIf DateTimePicker1.Value < Convert.ToDateTime("1-04-" & FinY) Then
-                DateTimePicker1.Value = Convert.ToDateTime("1-04-" & FinY)
+            If Convert.ToDateTime(DateTimePicker1.Value) > New Date(FinY + 1, 3, 31) Then
+                DateTimePicker1.Value = New Date(FinY + 1, 3, 31)
+            ElseIf DateTimePicker1.Value < New Date(FinY, 4, 1) Then
+                DateTimePicker1.Value = New Date(FinY, 4, 1)
             End If
             ' MinDate is set before Value, so the deduction date can never be earlier than the
             ' payment date. It is then reset to match the payment date.
@@ -146,13 +146,15 @@ Partial Public Class frmTransactionCalRevised
                             CmbRemarks.Text = ""
                             Exit Sub
                         End If
-                    ' C is allowed only with a placeholder PAN. The accepted cases leave before
-                    ' the remark is stored below.
+                    ' C is allowed only with a placeholder PAN. The accepted cases store the
+                    ' remark and leave.
                     Case "C"
                         Select Case CboDeducteePAN.Text
                             Case "PANNOTAVBL", "PANAPPLIED"
+                                transactionObject.ReasonforNonDeduction = CmbRemarks.Text
                                 Exit Sub
                             Case "PANINVALID"
+                                transactionObject.ReasonforNonDeduction = CmbRemarks.Text
                                 Exit Sub
                             Case Else
                                 ShowMessage("Please select this option in case of deduction of tax at higher rate due to non-availability of PAN ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -195,7 +197,7 @@ Partial Public Class frmTransactionCalRevised
                             cmbOtherSectionCode.Text = "194EE" Or cmbOtherSectionCode.Text = "194G" Or
                             cmbOtherSectionCode.Text = "194H" Or cmbOtherSectionCode.Text = "194I" Or
                             cmbOtherSectionCode.Text = "194J" Or cmbOtherSectionCode.Text = "194LA" Then
-                            If Not (txtOtherRateTDSOth.Text = 0.0) Then
+                            If Not (Val(txtOtherRateTDSOth.Text) = 0.0) Then
                                 ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                                 txtOtherRateTDSOth.Focus()
                                 ' The remark stays selected but is not stored while the TDS rate
