@@ -210,6 +210,9 @@ Partial Public Class frmTransactionCalRevised
                     Else
                         ' OldTransactionID must be copied before transactionid is replaced, or the
                         ' revision loses its link to the row it revises.
+                        Dim prevTransactionId = transactionObject.transactionid
+                        Dim prevFlagRevised = transactionObject.FlagRevised
+                        Dim prevFlagtype = transactionObject.Flagtype
                         transactionObject.OldTransactionID = transactionObject.transactionid
                         transactionObject.transactionid = Guid.NewGuid().ToString()
                         transactionObject.FlagRevised = 1
@@ -221,6 +224,11 @@ Partial Public Class frmTransactionCalRevised
                             SaveData = True
                             challanValue()
                             Me.Close()
+                        Else
+                            transactionObject.transactionid = prevTransactionId
+                            transactionObject.FlagRevised = prevFlagRevised
+                            transactionObject.Flagtype = prevFlagtype
+                            ShowMessage("Error in Saving", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
                         End If
                     End If
                 End If
@@ -363,7 +371,7 @@ Partial Public Class frmTransactionCalRevised
             End If
 
             fillchallanamount()
-            If Not CboDeDeducteeName.SelectedValue.ToString = "System.Data.DataRowView" Then txtRecptType.Text = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
+            If Not IsNothing(CboDeDeducteeName.SelectedValue) AndAlso Not CboDeDeducteeName.SelectedValue.ToString = "System.Data.DataRowView" Then txtRecptType.Text = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
 
             txtOtherRateTDSOth.Text = StrOthERATETDS
             txtOtherRateSurchargeOth.Text = StrOthERATESurcharge
