@@ -313,8 +313,11 @@ Partial Public Class frmTransactionCalRevised
             TextBox7.Text = transactionObject.AmtTaxDeductedPresRate
 
             If DateCheckBool = False Then
-                DateTimePicker1.Value = transactionObject.DateAmountPaid
+                Try
+                    DateTimePicker1.Value = transactionObject.DateAmountPaid
+                Catch ex As Exception
 
+                End Try
             End If
             txtOtherRateTDSOth.Text = transactionObject.TDSRateUser
             txtOtherRateSurchargeOth.Text = transactionObject.SurchargeRateUser
@@ -353,21 +356,21 @@ Partial Public Class frmTransactionCalRevised
                     ' 1-4-2015 to 31-3-2016.
                     If DateTimePicker2.MaxDate > DateTimePicker2.MinDate Then
                         Try
-                            ' These strings are converted under the current culture, so they read
-                            ' as 1 April and 31 March only where the culture puts the day first.
-                            DateTimePicker2.MinDate = "1-4-" & FinY
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
+                            ' These dates are built from year, month and day, so they read as
+                            ' 1 April and 31 March under any culture.
+                            DateTimePicker2.MinDate = New Date(FinY, 4, 1)
+                            DateTimePicker2.MaxDate = New Date(FinY + 1, 3, 31)
                         Catch ex As Exception
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
-                            DateTimePicker2.MinDate = "1-4-" & FinY
+                            DateTimePicker2.MaxDate = New Date(FinY + 1, 3, 31)
+                            DateTimePicker2.MinDate = New Date(FinY, 4, 1)
                         End Try
                     Else
                         Try
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
-                            DateTimePicker2.MinDate = "1-4-" & FinY
+                            DateTimePicker2.MaxDate = New Date(FinY + 1, 3, 31)
+                            DateTimePicker2.MinDate = New Date(FinY, 4, 1)
                         Catch ex As Exception
-                            DateTimePicker2.MinDate = "1-4-" & FinY
-                            DateTimePicker2.MaxDate = "31-3-" & FinY + 1
+                            DateTimePicker2.MinDate = New Date(FinY, 4, 1)
+                            DateTimePicker2.MaxDate = New Date(FinY + 1, 3, 31)
                         End Try
 
                     End If
@@ -375,10 +378,15 @@ Partial Public Class frmTransactionCalRevised
                     Clslogger.LogInfo("ERROR DUE TO DATE MIN/MAX VALUE ")
                     Clslogger.LogInfo(ex.StackTrace)
                 End Try
-                ' This line is outside the inner Try. A deduction date outside the new window
-                ' throws to the outer Catch, and the remarks and button caption below are then not
+                ' A deduction date outside the new window throws here; it is logged and the
+                ' picker keeps its previous value, so the remarks and button caption are still
                 ' filled.
-                DateTimePicker2.Value = transactionObject.DateTaxDeducted
+                Try
+                    DateTimePicker2.Value = transactionObject.DateTaxDeducted
+                Catch ex As Exception
+                    Clslogger.LogInfo("ERROR DUE TO DATE MIN/MAX VALUE ")
+                    Clslogger.LogInfo(ex.StackTrace)
+                End Try
             End If
 
             CmbRemarks.Text = transactionObject.ReasonforNonDeduction
