@@ -161,7 +161,7 @@ Partial Public Class frmTransactionCalRevised
     Private Sub tlsBtnOtherCalcNew_Click(sender As Object, e As EventArgs) Handles tlsBtnOtherCalcNew.Click
         ' While SelectedValue is still a DataRowView, no deductee key is available and nothing is
         ' reset.
-        If CboDeducteeCode.SelectedValue.ToString() = "System.Data.DataRowView" Then
+        If CboDeducteeCode.SelectedValue Is Nothing OrElse CboDeducteeCode.SelectedValue.ToString() = "System.Data.DataRowView" Then
         Else
             ' A fresh transaction is created for the current organisation and the selected
             ' deductee.
