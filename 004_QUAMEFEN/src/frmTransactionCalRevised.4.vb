@@ -421,6 +421,9 @@ Partial Public Class frmTransactionCalRevised
                                 SelectOption = 19
                             ElseIf RadioButton30.Checked = True Then
                                 SelectOption = 20
+                            Else
+                                SelectOption = 11
+                                RadioButton21.Checked = True
                             End If
 
                         End If
