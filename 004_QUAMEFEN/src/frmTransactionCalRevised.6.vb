@@ -36,6 +36,7 @@ Partial Public Class frmTransactionCalRevised
                     End If
                 Case Else
                     chkSurchargeCheck.Visible = True
+                    SurchargeAmt1 = 0
 
             End Select
 
