@@ -212,7 +212,7 @@ Partial Public Class frmTransactionCalRevised
             Dim gg As String = txtOtherRateECOth.Text
             Dim ii As String = txtOtherRateSHECOth.Text
             Dim kk As String = txtOtherRateTotalOth.Text
-            If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+            If Not IsNothing(CboDeDeducteeName.SelectedValue) AndAlso CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
                 ' Val reads the leading number of the selected value; a non-numeric value gives 0.
                 txtRecptType.Text = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
             End If
@@ -239,7 +239,7 @@ Partial Public Class frmTransactionCalRevised
             txtOtherRateSHECOth.Text = ii
             txtOtherRateTotalOth.Text = kk
         ElseIf gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ" Or gCurrentFormCode = "26Q" Then
-            If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+            If Not IsNothing(CboDeDeducteeName.SelectedValue) AndAlso CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
                 txtRecptType.Text = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
             End If
             CalcCheckbox()
