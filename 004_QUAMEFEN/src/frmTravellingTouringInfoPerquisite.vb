@@ -238,9 +238,9 @@ Public Class frmTravellingTouringInfoPerquisite
         If IsFormLoaded Then
             ' Writing Text here raises this handler again. The second pass leaves the text
             ' unchanged because it is already a plain number. The pattern strips lowercase letters
-            ' and every non-word character, including '.', ',' and '-'. For example, "1,200"
+            ' and every non-word character except '.', including ',' and '-'. For example, "1,200"
             ' becomes 1200. Text that is still not numeric afterwards becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(0) = CheckNumericValue(txtSalary1.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(0) = CheckNumericValue(txtAmoRec1.Text)
 
@@ -256,7 +256,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(1) = CheckNumericValue(txtSalary2.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(1) = CheckNumericValue(txtAmoRec2.Text)
@@ -269,7 +269,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, txtAmoRec3.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(2) = CheckNumericValue(txtSalary3.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(2) = CheckNumericValue(txtAmoRec3.Text)
@@ -282,7 +282,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, txtAmoRec4.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(3) = CheckNumericValue(txtSalary4.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(3) = CheckNumericValue(txtAmoRec4.Text)
@@ -295,7 +295,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, txtAmoRec5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(4) = CheckNumericValue(txtSalary5.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(4) = CheckNumericValue(txtAmoRec5.Text)
 
@@ -307,7 +307,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, txtAmoRec6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(5) = CheckNumericValue(txtSalary6.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(5) = CheckNumericValue(txtAmoRec6.Text)
 
@@ -319,7 +319,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(6) = CheckNumericValue(txtSalary7.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(6) = CheckNumericValue(txtAmoRec7.Text)
 
@@ -331,7 +331,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, txtAmoRec8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(7) = CheckNumericValue(txtSalary8.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(7) = CheckNumericValue(txtAmoRec8.Text)
 
@@ -343,7 +343,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(8) = CheckNumericValue(txtSalary9.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(8) = CheckNumericValue(txtAmoRec9.Text)
 
@@ -355,7 +355,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(9) = CheckNumericValue(txtSalary10.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(9) = CheckNumericValue(txtAmoRec10.Text)
 
@@ -367,7 +367,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(10) = CheckNumericValue(txtSalary11.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(10) = CheckNumericValue(txtAmoRec11.Text)
 
@@ -379,7 +379,7 @@ Public Class frmTravellingTouringInfoPerquisite
 
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtSalary12.TextChanged, txtAmoRec12.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TravellingTouringInfoPerquisiteDetails.MonthlyGrossValue(11) = CheckNumericValue(txtSalary12.Text)
             TravellingTouringInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(11) = CheckNumericValue(txtAmoRec12.Text)
 
@@ -421,7 +421,7 @@ Public Class frmTravellingTouringInfoPerquisite
                     ' The summary row is updated only if a row with this ID already exists. Single
                     ' quotes are doubled so the values fit inside SQL string literals.
                     If ClsDLDataManager.ReturnDT("SELECT * FROM PerquisiteTravelTourAccomodation WHERE ID='" & Replace(ParentRefID, "'", "''") & "'").Rows.Count > 0 Then
-                        ClsDLDataManager.executequery("UPDATE PerquisiteTravelTourAccomodation SET PerquisiteName='" & Replace(CType(Me.NameOfPerquisitetxt, Telerik.WinControls.UI.RadTextBox).Text, "'", "''") & "', GrossValue=" & CheckNumericValue(txtSalaryTotal.Text) & ", AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", CreatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', UpdatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
+                        ClsDLDataManager.executequery("UPDATE PerquisiteTravelTourAccomodation SET PerquisiteName='" & Replace(CType(Me.NameOfPerquisitetxt, Telerik.WinControls.UI.RadTextBox).Text, "'", "''") & "', GrossValue=" & CheckNumericValue(txtSalaryTotal.Text) & ", AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", UpdatedBy='" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
                     End If
                 End If
 
