@@ -15,9 +15,9 @@ Partial Public Class frmTravellingTouringPerquisite
         ' untouched.
         If IsFormLoaded Then
             ' The NOP box holds a name, so it skips numeric cleanup. Amount boxes drop lowercase
-            ' letters and non-word characters, then CheckNumericValue turns any non-numeric
-            ' remainder into 0, so "abc" becomes "" and the box shows 0.
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' letters and non-word characters other than the decimal point, then CheckNumericValue
+            ' turns any non-numeric remainder into 0, so "abc" becomes "" and the box shows 0.
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             ' Row 15 on the form is index 14 in the arrays. Each row n uses index n - 1.
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(14) = CheckNumericValue(txtSalary15.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(14) = NOP15.Text
@@ -42,7 +42,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles NOP16.TextChanged, txtSalary16.TextChanged, txtAmoRec16.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(15) = CheckNumericValue(txtSalary16.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(15) = NOP16.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(15) = CheckNumericValue(txtAmoRec16.Text)
@@ -58,7 +58,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles NOP17.TextChanged, txtSalary17.TextChanged, txtAmoRec17.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(16) = CheckNumericValue(txtSalary17.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(16) = NOP17.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(16) = CheckNumericValue(txtAmoRec17.Text)
@@ -74,7 +74,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles NOP18.TextChanged, txtSalary18.TextChanged, txtAmoRec18.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(17) = CheckNumericValue(txtSalary18.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(17) = CheckNumericValue(txtAmoRec18.Text)
@@ -90,7 +90,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec19.TextChanged, txtSalary19.TextChanged, NOP19.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(18) = CheckNumericValue(txtSalary19.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(18) = NOP19.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(18) = CheckNumericValue(txtAmoRec19.Text)
@@ -105,7 +105,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec20.TextChanged, txtSalary20.TextChanged, NOP20.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(19) = CheckNumericValue(txtSalary20.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(19) = NOP20.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(19) = CheckNumericValue(txtAmoRec20.Text)
@@ -120,7 +120,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary21_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(20) = CheckNumericValue(txtSalary21.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(20) = NOP21.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(20) = CheckNumericValue(txtAmoRec21.Text)
@@ -135,7 +135,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary22_TextChanged(sender As Object, e As EventArgs) Handles txtSalary22.TextChanged, txtAmoRec22.TextChanged, NOP22.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(21) = CheckNumericValue(txtSalary22.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(21) = NOP22.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(21) = CheckNumericValue(txtAmoRec22.Text)
@@ -150,7 +150,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary23_TextChanged(sender As Object, e As EventArgs) Handles txtSalary23.TextChanged, txtAmoRec23.TextChanged, NOP23.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(22) = CheckNumericValue(txtSalary23.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(22) = NOP23.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(22) = CheckNumericValue(txtAmoRec23.Text)
@@ -165,7 +165,7 @@ Partial Public Class frmTravellingTouringPerquisite
     ''' </summary>
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            If Not sender.name.ToString.Contains("NOP") Then sender.Text = CleanAmountText(sender.Text)
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(23) = CheckNumericValue(txtSalary24.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(23) = NOP24.Text
             TravellingTouringPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(23) = CheckNumericValue(txtAmoRec24.Text)
@@ -189,6 +189,12 @@ Partial Public Class frmTravellingTouringPerquisite
         ' IsNumeric is False for Nothing, an empty string or text such as "12a", so each of these
         ' yields 0 instead of throwing from CDbl.
         Return CDbl(IIf(IsNumeric(strValue), strValue, 0))
+    End Function
+
+    Private Function CleanAmountText(ByVal text As String) As String
+        ' Keeps the decimal point, and keeps numeric text as typed so a trailing point survives.
+        Dim cleaned As String = Regex.Replace(text, "[a-z]|[^\w.]+", "")
+        Return If(IsNumeric(cleaned), cleaned, CheckNumericValue(cleaned).ToString())
     End Function
 
     Public Sub EnableDisableControl(obj As Telerik.WinControls.UI.RadTextBox, Action As String)
