@@ -160,10 +160,11 @@ Public Class frmUncommutedPension
     Private Sub txtPensionAmount1_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount1.TextChanged, txtTaxableRetirementBenefit1.TextChanged
         If IsFormLoaded Then
             ' The regex is case-sensitive, so it strips lowercase letters and every non-word
-            ' character, including the decimal point and the minus sign. For example "12.50"
-            ' becomes 1250 and "-300" becomes 300, while "12A" is kept as is and then becomes 0
-            ' because it is not numeric.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' character except the decimal point, including the minus sign. A numeric result such
+            ' as "12.50" is kept as typed and "-300" becomes 300, while "12A" is kept as is and
+            ' then becomes 0 because it is not numeric.
+            Dim strCleaned As String = Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")
+            sender.Text = If(IsNumeric(strCleaned), strCleaned, CheckNumericValue(strCleaned).ToString())
             UncommutedPensionDetails.PensionAmount(0) = CheckNumericValue(txtPensionAmount1.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(0) = CheckNumericValue(txtTaxableRetirementBenefit1.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -183,7 +184,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount2_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount2.TextChanged, txtTaxableRetirementBenefit2.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(1) = CheckNumericValue(txtPensionAmount2.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(1) = CheckNumericValue(txtTaxableRetirementBenefit2.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -196,7 +197,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount3_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount3.TextChanged, txtTaxableRetirementBenefit3.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(2) = CheckNumericValue(txtPensionAmount3.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(2) = CheckNumericValue(txtTaxableRetirementBenefit3.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -209,7 +210,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount4_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount4.TextChanged, txtTaxableRetirementBenefit4.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(3) = CheckNumericValue(txtPensionAmount4.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(3) = CheckNumericValue(txtTaxableRetirementBenefit4.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -222,7 +223,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount5_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount5.TextChanged, txtTaxableRetirementBenefit5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(4) = CheckNumericValue(txtPensionAmount5.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(4) = CheckNumericValue(txtTaxableRetirementBenefit5.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -235,7 +236,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount6_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount6.TextChanged, txtTaxableRetirementBenefit6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(5) = CheckNumericValue(txtPensionAmount6.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(5) = CheckNumericValue(txtTaxableRetirementBenefit6.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -248,7 +249,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount7_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount7.TextChanged, txtTaxableRetirementBenefit7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(6) = CheckNumericValue(txtPensionAmount7.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(6) = CheckNumericValue(txtTaxableRetirementBenefit7.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -261,7 +262,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount8_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount8.TextChanged, txtTaxableRetirementBenefit8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(7) = CheckNumericValue(txtPensionAmount8.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(7) = CheckNumericValue(txtTaxableRetirementBenefit8.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -274,7 +275,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount9_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount9.TextChanged, txtTaxableRetirementBenefit9.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(8) = CheckNumericValue(txtPensionAmount9.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(8) = CheckNumericValue(txtTaxableRetirementBenefit9.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -287,7 +288,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount10_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount10.TextChanged, txtTaxableRetirementBenefit10.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(9) = CheckNumericValue(txtPensionAmount10.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(9) = CheckNumericValue(txtTaxableRetirementBenefit10.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -300,7 +301,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount11_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount11.TextChanged, txtTaxableRetirementBenefit11.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(10) = CheckNumericValue(txtPensionAmount11.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(10) = CheckNumericValue(txtTaxableRetirementBenefit11.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -313,7 +314,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount12_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount12.TextChanged, txtTaxableRetirementBenefit12.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(11) = CheckNumericValue(txtPensionAmount12.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(11) = CheckNumericValue(txtTaxableRetirementBenefit12.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
