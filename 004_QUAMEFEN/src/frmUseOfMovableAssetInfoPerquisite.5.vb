@@ -51,9 +51,9 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
                 If ClsDLDataManager.ReturnDT("SELECT * FROM PerquisiteUseOfMovableAsset WHERE ID='" & ParentRefID & "'").Rows.Count > 0 Then
                     ' The totals come from the text boxes, not from the rows, so they must be
                     ' current before saving. Quotes in the name are doubled to keep it inside the
-                    ' SQL string literal. Both date columns get only the date part of the current
+                    ' SQL string literal. The update date gets only the date part of the current
                     ' time.
-                    ClsDLDataManager.executequery("UPDATE PerquisiteUseOfMovableAsset SET PerquisiteName='" & NameOfPerquisitetxt.Text.Replace("'", "''") & "', ActualCostOfAsset='" & CheckNumericValue(txtActualCostOfAsset.Text) & "', RentPaidByEmployer=" & CheckNumericValue(txtRentPaidTotal.Text) & ", AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", CreatedBy='" & My.Settings.gCurrentUserID & "', CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & ParentRefID & "'", True)
+                    ClsDLDataManager.executequery("UPDATE PerquisiteUseOfMovableAsset SET PerquisiteName='" & NameOfPerquisitetxt.Text.Replace("'", "''") & "', ActualCostOfAsset='" & CheckNumericValue(txtActualCostOfAsset.Text) & "', RentPaidByEmployer=" & CheckNumericValue(txtRentPaidTotal.Text) & ", AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & ParentRefID & "'", True)
                 End If
             End If
             ' Replaced with a new instance for the same parent and user after the writes.
