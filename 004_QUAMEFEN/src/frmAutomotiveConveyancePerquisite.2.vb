@@ -276,9 +276,9 @@ Partial Public Class frmAutomotiveConveyancePerquisite
         If IsFormLoaded Then
 
 
-            ' The pattern removes lowercase letters and every non-word character, including '.',
-            ' ',' and '-'. "1,200" becomes 1200. Any text still not numeric after this becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' The pattern removes lowercase letters and every non-word character except '.', including
+            ' ',' and '-'. "1,200" becomes 1200 and "12.50" becomes 12.5. Any text still not numeric after this becomes 0.
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(0) = CheckNumericValue(txtExpenditureEmployer1.Text)
@@ -307,7 +307,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
         If IsFormLoaded Then
 
 
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(1) = CheckNumericValue(txtExpenditureEmployer2.Text)
             AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(1) = CheckNumericValue(txtOfficialExpenditure2.Text)

@@ -73,9 +73,9 @@ Public Class frmCommutedPension
     Private Sub txtInputRent1_TextChanged(sender As Object, e As EventArgs) Handles txtPercentageOfCommutedPension.TextChanged, txtCommutedPensionReceived.TextChanged
         If (IsFormLoaded) Then
             ' Option Compare Text does not apply to Regex, so [a-z] removes only lowercase
-            ' letters; \W removes every non-word character, so "1,250" becomes "1250". Anything
+            ' letters; [^\w.] removes every non-word character but the point, so "1,250" becomes "1250". Anything
             ' still non-numeric becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CommutedPension = New ClsCommutedPension(ParentRefID, False, My.Settings.gCurrentUserID, False)
             CommutedPension.CommutedPensionReceived = CheckNumericValue(txtCommutedPensionReceived.Text)
             txtPercentageOfCommutedPension.Text = txtPercentageOfCommutedPension.Text

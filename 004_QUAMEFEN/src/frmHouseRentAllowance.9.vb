@@ -18,10 +18,10 @@ Partial Public Class frmHouseRentAllowance
             ' Only a sender whose name lacks "ddlistCitytypes" has its text cleaned; a city-type
             ' list would pass through unchanged.
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                ' Strips lowercase letters and every run of non-word characters, so "12,500"
-                ' becomes "12500". The decimal point goes too, so "1500.75" becomes "150075".
+                ' Strips lowercase letters and every run of non-word characters but the point, so "12,500"
+                ' becomes "12500". The decimal point stays, so "1500.75" stays "1500.75".
                 ' Uppercase letters are not matched.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim Allowances As New AllowancesCalculation
             Dim HRA As New AllowancesCalculation.HRAValues

@@ -162,10 +162,10 @@ Public Class frmLeaveSalaryBenfits
 
     Private Sub txtInputRent1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CurrentYearLeaveSalary.TextChanged, CurrentYearLeaveSalary.TextChanged, ServiceLengthYear.TextChanged, Last10MonthTotalSalary.TextChanged, LeaveDuringServicePeriod.TextChanged, LeaveAvailedOrEncashmentDuringServicePeriod.TextChanged, ExemptionClaimed.TextChanged, LeaveSalaryAtRetirementTime.TextChanged
         If IsFormLoaded = True Then
-            ' The pattern removes lower-case letters and every non-word character, including the
-            ' decimal point and minus sign, so "12.5" becomes 125. Anything left that is not
+            ' The pattern removes lower-case letters and every non-word character but the point, including the
+            ' minus sign, so "-12.5" becomes 12.5. Anything left that is not
             ' numeric becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Each change starts from a freshly loaded object, then copies every box value into
             ' it.
             LeaveSalaryBenfits = New ClsLeaveSalaryBenfits(ParentRefID, False, My.Settings.gCurrentUserID, False)

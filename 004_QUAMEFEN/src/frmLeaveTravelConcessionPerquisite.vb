@@ -256,9 +256,9 @@ Public Class frmLeaveTravelConcessionPerquisite
             If sender.name.ToString.Contains("ddFacilityProvided") = False And
                sender.name.ToString.Contains("CheckIsTrain") = False Then
 
-                ' Strips lowercase letters and every non-word character, so "1,250.50" becomes
-                ' 125050; any other text left over makes the value 0.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+                ' Strips lowercase letters and every non-word character but the point, so "1,250.50" becomes
+                ' 1250.5; any other text left over makes the value 0.
+                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             LeaveTravelPerquisiteDetails.YearlyAmountSpentByEmployer = CheckNumericValue(txtAmountSpent.Text)

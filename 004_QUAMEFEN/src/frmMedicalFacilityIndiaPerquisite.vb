@@ -111,9 +111,9 @@ Public Class frmMedicalFacilityIndiaPerquisite
 
     Private Sub txtEmployerHospital_TextChanged(sender As Object, e As EventArgs) Handles txtEmployerHospital.TextChanged, txtGovernmentHospital.TextChanged, txtCommissionerApproved.TextChanged, txtReimbursement.TextChanged, txtMedicalInsurance.TextChanged, txtTaxableAmount.TextChanged
         If IsFormLoaded = True Then
-            ' Strips lower-case letters and symbols, so "12,000" becomes 12000. Anything still not
+            ' Strips lower-case letters and symbols but the point, so "12,000" becomes 12000. Anything still not
             ' numeric, such as upper-case letters, becomes 0.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             MedicalIndiaPerquisiteDetails.YearlyAmountEmployerHospital = CheckNumericValue(Me.txtEmployerHospital.Text)
             MedicalIndiaPerquisiteDetails.YearlyAmountGovtHospital = CheckNumericValue(Me.txtGovernmentHospital.Text)

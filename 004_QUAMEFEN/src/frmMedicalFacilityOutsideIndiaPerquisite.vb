@@ -105,9 +105,9 @@ Public Class frmMedicalFacilityOutsideIndiaPerquisite
             ' The sender can be the checkbox when this handler is called from
             ' chkIfGrossTotalExceeds_CheckStateChanged, and its text must not be rewritten.
             If sender.name.ToString.Contains("chkIfGrossTotalExceeds") = False Then
-                ' The pattern removes lowercase letters and every non-word character, so signs and
+                ' The pattern removes lowercase letters and every non-word character but the point, so signs and
                 ' separators are dropped before the numeric check: "1,500" becomes 1500.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MedicalOutsideIndiaPerquisiteDetails2021.MonthlyAmountSpentByEmployerOnMedicalTreatmentAbroad(0) = CheckNumericValue(txtMedicalTreatmentAbroad.Text)
             MedicalOutsideIndiaPerquisiteDetails2021.MonthlyAmountSpentOnStayAbroad(0) = CheckNumericValue(txtExpenditureAbroadStay.Text)

@@ -315,8 +315,8 @@ Partial Public Class frmMotarCarInfoPerquisite
         If IsFormLoaded = True Then
 
             ' Regex matching is case-sensitive whatever Option Compare says, so "[a-z]" removes
-            ' only lowercase letters. "\W+" also removes "." and "-", so "12.50" becomes "1250".
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|\W+", ""))
+            ' only lowercase letters. "[^\w.]+" also removes "-" but keeps ".", so "12.50" stays "12.50".
+            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(0) = 0
             ' Hire charges take priority. The cost of the car is used only when the hire charges
             ' are zero.
