@@ -34,12 +34,11 @@ Partial Public Class ClsSalaryCalculation
                         ' so the appended text starts clean.
                         ReDim Preserve strQuery(0 To strQuery.Length)
                         AllowanceValues = AllowancesCalculationObj.CalHighAltitudeAllowance(CheckNumericValue(dt.Rows(IncRow)("AllowanceReceived")), CInt(CheckNumericValue(dt.Rows(IncRow)("RangeOfAltitudeId"))), False, gCurrentFinyear, IsNewRegime)
-                        ' Each recalculation rewrites CreatedBy and CreatedDate as well as the
-                        ' Updated columns.
+                        ' Each recalculation rewrites the Updated columns; CreatedBy and CreatedDate
+                        ' keep the values of the first save.
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceHighAltitude SET " &
                                                         "ExemptedAllowance=" & CheckNumericValue(AllowanceValues.ExemptedAllowance) & ", " &
                                                         "TaxableAllowance=" & CheckNumericValue(AllowanceValues.TaxableAllowance) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         ' Filtering by parent as well as by ID keeps the statement to this
                         ' parent's rows, even if the ID matches a row under another parent. ID
@@ -99,7 +98,6 @@ Partial Public Class ClsSalaryCalculation
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceHighlyActiveArea SET " &
                                                         "ExemptedAllowance=" & CheckNumericValue(AllowanceValues.ExemptedAllowance) & ", " &
                                                         "TaxableAllowance=" & CheckNumericValue(AllowanceValues.TaxableAllowance) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "WHERE AllowanceHighlyActiveAreaSummaryId IN(SELECT ID FROM AllowanceHighlyActiveAreaSummary WHERE ParentRefId='" & ParentRefId & "')" & " AND ID='" & EscapeSqlLiteral(Convert.ToString(dt.Rows(IncRow)("ID"))) & "'"
                     Next
@@ -144,7 +142,6 @@ Partial Public Class ClsSalaryCalculation
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceIslandDuty SET " &
                                                         "ExemptedAllowance=" & CheckNumericValue(AllowanceValues.ExemptedAllowance) & ", " &
                                                         "TaxableAllowance=" & CheckNumericValue(AllowanceValues.TaxableAllowance) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "WHERE AllowanceIslandDutySummaryId IN(SELECT ID FROM AllowanceIslandDutySummary WHERE ParentRefId='" & ParentRefId & "')" & " AND ID='" & EscapeSqlLiteral(Convert.ToString(dt.Rows(IncRow)("ID"))) & "'"
                     Next
@@ -191,7 +188,6 @@ Partial Public Class ClsSalaryCalculation
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceDaily SET " &
                                                         "ExemptedAllowance=" & CheckNumericValue(AllowanceValues.ExemptedAllowance) & ", " &
                                                         "TaxableAllowance=" & CheckNumericValue(AllowanceValues.TaxableAllowance) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "WHERE AllowanceDailySummaryId IN(SELECT ID FROM AllowanceDailySummary WHERE ParentRefId='" & ParentRefId & "')" & " AND ID='" & EscapeSqlLiteral(Convert.ToString(dt.Rows(IncRow)("ID"))) & "'"
                     Next
@@ -239,7 +235,6 @@ Partial Public Class ClsSalaryCalculation
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceBorderArea SET " &
                                                         "ExemptedAllowance=" & CheckNumericValue(AllowanceValues.ExemptedAllowance) & ", " &
                                                         "TaxableAllowance=" & CheckNumericValue(AllowanceValues.TaxableAllowance) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "WHERE AllowanceBorderAreaSummaryId IN(SELECT ID FROM AllowanceBorderAreaSummary WHERE ParentRefId='" & ParentRefId & "')" & " AND ID='" & EscapeSqlLiteral(Convert.ToString(dt.Rows(IncRow)("ID"))) & "'"
                     Next
@@ -286,7 +281,6 @@ Partial Public Class ClsSalaryCalculation
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceOtherTaxableInfo SET " &
                                                         "ExemptedAllowance=0, " &
                                                         "TaxableAllowance=" & CheckNumericValue(dtSubList.Rows(IncRow)("AllowanceReceived")) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         ' Sub-list statements reuse the same two-level filter plus the row ID, so
                         ' they only reach rows under this parent.
@@ -308,7 +302,6 @@ Partial Public Class ClsSalaryCalculation
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceOtherTaxable SET " &
                                                         "ExemptedAllowance=0, " &
                                                         "TaxableAllowance=" & CheckNumericValue(dt.Rows(IncRow)("AllowanceReceived")) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "WHERE AllowanceOtherTaxableSummaryId IN(SELECT ID FROM AllowanceOtherTaxableSummary WHERE ParentRefId='" & ParentRefId & "')" & " AND ID='" & EscapeSqlLiteral(Convert.ToString(dt.Rows(IncRow)("ID"))) & "'"
                     Next
@@ -355,7 +348,6 @@ Partial Public Class ClsSalaryCalculation
                         ' Only the TaxableAmount of the result is stored, in PerquisiteValue.
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE PerquisiteLeaveTravelConcession SET " &
                                                         "PerquisiteValue=" & CheckNumericValue(PerquisiteValues.TaxableAmount) & ", " &
-                                                        "CreatedBy='" & UserID & "', CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "WHERE PerquisiteLeaveTravelConcessionSummaryId IN(SELECT ID FROM PerquisiteLeaveTravelConcessionSummary WHERE ParentRefId='" & ParentRefId & "')" & " AND ID='" & EscapeSqlLiteral(Convert.ToString(dt.Rows(IncRow)("ID"))) & "'"
                     Next

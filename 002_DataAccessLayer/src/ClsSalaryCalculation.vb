@@ -81,7 +81,7 @@ Partial Public Class ClsSalaryCalculation
                         Dim resultsHRA As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalResearchAllowance(CheckNumericValue(dt.Rows(i)("AllowanceReceived")), CheckNumericValue(dt.Rows(i)("AmountSpentForAllowancePurpose")), gCurrentFinyear, IsNewRegime)
                         ' Calculator outputs go through CheckNumericValue before being
                         ' concatenated, so every SET value is written as a numeric literal.
-                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceResearch SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceResearch SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         ' The ID filter limits the update to this one detail row. The summary
                         ' subquery keeps it inside this ParentRefId's rows.
                         strQuery(strQuery.Length - 1) &= "WHERE AllowanceResearchSummaryId IN(SELECT ID FROM AllowanceResearchSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dt.Rows(i)("ID")) & "'"
@@ -121,7 +121,7 @@ Partial Public Class ClsSalaryCalculation
                     For i As Integer = 0 To dt.Rows.Count - 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim resultsHRA As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalHelperAllowance(CheckNumericValue(dt.Rows(i)("AllowanceReceived")), CheckNumericValue(dt.Rows(i)("AmountSpentForAllowancePurpose")), gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceHelper SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceHelper SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) &= "WHERE AllowanceHelperSummaryId IN(SELECT ID FROM AllowanceHelperSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dt.Rows(i)("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -153,7 +153,7 @@ Partial Public Class ClsSalaryCalculation
                     For i As Integer = 0 To dt.Rows.Count - 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim resultsHRA As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalUniformAllowance(CheckNumericValue(dt.Rows(i)("AllowanceReceived")), CheckNumericValue(dt.Rows(i)("AmountSpentForAllowancePurpose")), gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceUniform SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceUniform SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) &= "WHERE AllowanceUniformSummaryId IN(SELECT ID FROM AllowanceUniformSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dt.Rows(i)("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -187,7 +187,7 @@ Partial Public Class ClsSalaryCalculation
                         ' the Short range. That exception aborts the whole batch before anything
                         ' runs.
                         Dim resultsHRA As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalHillyAreaAllowance(CheckNumericValue(dt.Rows(i)("AllowanceReceived")), CShort(CheckNumericValue(dt.Rows(i)("AreaOfPostingTypeId"))), False, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceHillyArea SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceHillyArea SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) &= "WHERE AllowanceHillyAreaSummaryId IN(SELECT ID FROM AllowanceHillyAreaSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dt.Rows(i)("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -222,7 +222,7 @@ Partial Public Class ClsSalaryCalculation
                         ' CheckNumericValue. A NULL in that column makes CBool throw
                         ' InvalidCastException, which stops the whole batch.
                         Dim resultsHRA As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalSpecialCompensatoryAllowance(CheckNumericValue(dt.Rows(i)("AllowanceReceived")), True, CBool(dt.Rows(i)("IsEmployeePostedInTribalOrScheduleArea")), gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceSpecialCompensatory SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceSpecialCompensatory SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) &= "WHERE AllowanceSpecialCompensatorySummaryId IN(SELECT ID FROM AllowanceSpecialCompensatorySummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dt.Rows(i)("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -254,7 +254,7 @@ Partial Public Class ClsSalaryCalculation
                     For i As Integer = 0 To dt.Rows.Count - 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim resultsHRA As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalEmpTransportAllowance(CheckNumericValue(dt.Rows(i)("AllowanceReceived")), False, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceTransportEmployee SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) &= "UPDATE AllowanceTransportEmployee SET ExemptedAllowance=" & CheckNumericValue(resultsHRA.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(resultsHRA.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) &= "WHERE AllowanceTransportEmployeeSummaryId IN(SELECT ID FROM AllowanceTransportEmployeeSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dt.Rows(i)("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)

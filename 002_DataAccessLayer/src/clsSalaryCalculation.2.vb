@@ -33,10 +33,9 @@ Partial Public Class ClsSalaryCalculation
                         ' A NumberOfChildrenTypeId outside the Short range makes CShort throw,
                         ' which stops the whole batch before anything is returned.
                         Dim HRAValuesObj As AllowancesCalculation.HRAValues = AllowancesCalculationObj.ChildrenEducationAllowance(CShort(CheckNumericValue(dtAllowanceChildrenEducationInfo.Rows(ics).Item("NumberOfChildrenTypeId"))), CheckNumericValue(dtAllowanceChildrenEducationInfo.Rows(ics).Item("AllowanceReceived")), True, gCurrentFinyear, IsNewRegime)
-                        ' The Created columns are overwritten along with the Updated ones. After
-                        ' this runs, CreatedBy and CreatedDate show this user and the server time,
-                        ' not the first entry.
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenEducationInfo SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        ' Only the Updated columns are set. CreatedBy and CreatedDate keep the
+                        ' first entry.
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenEducationInfo SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         ' The ParentRefId filter is kept next to the ID match, so a row is updated
                         ' only if it still belongs to this reference.
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceChildrenEducationId IN(SELECT ID FROM AllowanceChildrenEducation WHERE AllowanceChildrenEducationSummaryID IN(SELECT ID FROM AllowanceChildrenEducationSummary WHERE ParentRefId='" & ParentRefId & "')) AND ID='" & Convert.ToString(dtAllowanceChildrenEducationInfo.Rows(ics).Item("ID")) & "'"
@@ -57,7 +56,7 @@ Partial Public Class ClsSalaryCalculation
                         ' new figures if the statements from the first loop run before it, so the
                         ' array must be executed in order. An allowance row with no Info rows gets
                         ' NULL in both columns, because SUM over no rows is NULL.
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenEducation SET ExemptedAllowance=(SELECT SUM(ExemptedAllowance) FROM AllowanceChildrenEducationInfo WHERE AllowanceChildrenEducationId='" & Convert.ToString(dtAllowanceChildrenEducation.Rows(ics).Item("ID")) & "'), TaxableAllowance=(SELECT SUM(TaxableAllowance) FROM AllowanceChildrenEducationInfo WHERE AllowanceChildrenEducationId='" & Convert.ToString(dtAllowanceChildrenEducation.Rows(ics).Item("ID")) & "'), CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenEducation SET ExemptedAllowance=(SELECT SUM(ExemptedAllowance) FROM AllowanceChildrenEducationInfo WHERE AllowanceChildrenEducationId='" & Convert.ToString(dtAllowanceChildrenEducation.Rows(ics).Item("ID")) & "'), TaxableAllowance=(SELECT SUM(TaxableAllowance) FROM AllowanceChildrenEducationInfo WHERE AllowanceChildrenEducationId='" & Convert.ToString(dtAllowanceChildrenEducation.Rows(ics).Item("ID")) & "'), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceChildrenEducationSummaryId IN(SELECT ID FROM AllowanceChildrenEducationSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtAllowanceChildrenEducation.Rows(ics).Item("ID")) & "'"
                     Next
                     ' The summary statement is added only when allowance rows exist. It must come
@@ -98,7 +97,7 @@ Partial Public Class ClsSalaryCalculation
                     For ics As Integer = 0 To dtAllowanceChildrenHostelInfo.Rows.Count - 1 Step 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim HRAValuesObj As AllowancesCalculation.HRAValues = AllowancesCalculationObj.ChildrenHostelAllowance(CShort(CheckNumericValue(dtAllowanceChildrenHostelInfo.Rows(ics).Item("NumberOfChildrenTypeId"))), CheckNumericValue(dtAllowanceChildrenHostelInfo.Rows(ics).Item("AllowanceReceived")), True, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenHostelInfo SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenHostelInfo SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceChildrenHostelId IN(SELECT ID FROM AllowanceChildrenHostel WHERE AllowanceChildrenHostelSummaryID IN(SELECT ID FROM AllowanceChildrenHostelSummary WHERE ParentRefId='" & ParentRefId & "')) AND ID='" & Convert.ToString(dtAllowanceChildrenHostelInfo.Rows(ics).Item("ID")) & "'"
                     Next
                 End If
@@ -113,7 +112,7 @@ Partial Public Class ClsSalaryCalculation
                         ReDim Preserve strQuery(strQuery.Length)
                         ' Must run after the hostel Info updates above. An allowance row with no
                         ' Info rows gets NULL totals.
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenHostel SET ExemptedAllowance=(SELECT SUM(ExemptedAllowance) FROM AllowanceChildrenHostelInfo WHERE AllowanceChildrenHostelId='" & Convert.ToString(dtAllowanceChildrenHostel.Rows(ics).Item("ID")) & "'), TaxableAllowance=(SELECT SUM(TaxableAllowance) FROM AllowanceChildrenHostelInfo WHERE AllowanceChildrenHostelId='" & Convert.ToString(dtAllowanceChildrenHostel.Rows(ics).Item("ID")) & "'), CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceChildrenHostel SET ExemptedAllowance=(SELECT SUM(ExemptedAllowance) FROM AllowanceChildrenHostelInfo WHERE AllowanceChildrenHostelId='" & Convert.ToString(dtAllowanceChildrenHostel.Rows(ics).Item("ID")) & "'), TaxableAllowance=(SELECT SUM(TaxableAllowance) FROM AllowanceChildrenHostelInfo WHERE AllowanceChildrenHostelId='" & Convert.ToString(dtAllowanceChildrenHostel.Rows(ics).Item("ID")) & "'), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceChildrenHostelSummaryId IN(SELECT ID FROM AllowanceChildrenHostelSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtAllowanceChildrenHostel.Rows(ics).Item("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -150,7 +149,7 @@ Partial Public Class ClsSalaryCalculation
                     For ics As Integer = 0 To dtAllowanceCompensatoryFieldArea.Rows.Count - 1 Step 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim HRAValuesObj As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalCompensatoryFieldAreaAllowance(CheckNumericValue(dtAllowanceCompensatoryFieldArea.Rows(ics).Item("AllowanceReceived")), False, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceCompensatoryFieldArea SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceCompensatoryFieldArea SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceCompensatoryFieldAreaSummaryId IN(SELECT ID FROM AllowanceCompensatoryFieldAreaSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtAllowanceCompensatoryFieldArea.Rows(ics).Item("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -185,7 +184,7 @@ Partial Public Class ClsSalaryCalculation
                     For ics As Integer = 0 To dtAllowanceCompensatoryModifiedFieldArea.Rows.Count - 1 Step 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim HRAValuesObj As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalCompensatoryModifiedFieldAreaAllowance(CheckNumericValue(dtAllowanceCompensatoryModifiedFieldArea.Rows(ics).Item("AllowanceReceived")), False, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceCompensatoryModifiedFieldArea SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceCompensatoryModifiedFieldArea SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceCompensatoryModifiedFieldAreaSummaryId IN(SELECT ID FROM AllowanceCompensatoryModifiedFieldAreaSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtAllowanceCompensatoryModifiedFieldArea.Rows(ics).Item("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -219,7 +218,7 @@ Partial Public Class ClsSalaryCalculation
                     For ics As Integer = 0 To dtAllowanceCounterInsurgency.Rows.Count - 1 Step 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim HRAValuesObj As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalCounterInsurgencyAllowance(CheckNumericValue(dtAllowanceCounterInsurgency.Rows(ics).Item("AllowanceReceived")), False, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceCounterInsurgency SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceCounterInsurgency SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceCounterInsurgencySummaryId IN(SELECT ID FROM AllowanceCounterInsurgencySummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtAllowanceCounterInsurgency.Rows(ics).Item("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)
@@ -253,7 +252,7 @@ Partial Public Class ClsSalaryCalculation
                     For ics As Integer = 0 To dtAllowanceUnderGround.Rows.Count - 1 Step 1
                         ReDim Preserve strQuery(strQuery.Length)
                         Dim HRAValuesObj As AllowancesCalculation.HRAValues = AllowancesCalculationObj.CalUndergroundAllowance(CheckNumericValue(dtAllowanceUnderGround.Rows(ics).Item("AllowanceReceived")), False, gCurrentFinyear, IsNewRegime)
-                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceUnderGround SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE AllowanceUnderGround SET ExemptedAllowance=" & CheckNumericValue(HRAValuesObj.ExemptedAllowance) & ", TaxableAllowance=" & CheckNumericValue(HRAValuesObj.TaxableAllowance) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE AllowanceUnderGroundSummaryId IN(SELECT ID FROM AllowanceUnderGroundSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtAllowanceUnderGround.Rows(ics).Item("ID")) & "'"
                     Next
                     ReDim Preserve strQuery(strQuery.Length)

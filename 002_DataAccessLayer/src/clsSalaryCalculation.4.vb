@@ -49,7 +49,7 @@ Partial Public Class ClsSalaryCalculation
                                                                                        CInt(dtPerquisiteAccomodationOtherThanHotel.Rows(jk)("PeriodTypeId")))
                         End If
 
-                        strQuery(strQuery.Length - 1) += "UPDATE PerquisiteAccomodationOtherThanHotel SET PerquisiteValue=" & CheckNumericValue(PerquisiteAccomodationOtherThanHotelOut.Perquisite) & ", CreatedBy='" & UserID & "', CreatedDate=GETDATE(), UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
+                        strQuery(strQuery.Length - 1) += "UPDATE PerquisiteAccomodationOtherThanHotel SET PerquisiteValue=" & CheckNumericValue(PerquisiteAccomodationOtherThanHotelOut.Perquisite) & ", UpdatedBy='" & UserID & "', UpdatedDate=GETDATE() "
                         strQuery(strQuery.Length - 1) += "WHERE PerquisiteAccomodationOtherThanHotelSummaryId IN" &
                                                   "(SELECT ID FROM PerquisiteAccomodationOtherThanHotelSummary WHERE ParentRefId='" & ParentRefId & "') AND ID='" & Convert.ToString(dtPerquisiteAccomodationOtherThanHotel.Rows(jk)("ID")) & "'"
                     Next
@@ -164,8 +164,6 @@ Partial Public Class ClsSalaryCalculation
                         "CommissionAsFixedPercentageOfTurnOver=" & CommissionAsFixedPercentageOfTurnOver & ", " &
                         "ExemptedAllowance=" & ExemptedAllowance & ", " &
                         "TaxableAllowance=" & TaxableAllowance & ", " &
-                        "CreatedBy='" & UserID & "', " &
-                        "CreatedDate=GETDATE(), " &
                         "UpdatedBy='" & UserID & "', " &
                         "UpdatedDate=GETDATE() "
 
@@ -281,8 +279,6 @@ Partial Public Class ClsSalaryCalculation
             strQuery += "BasicSalary=" & BasicSalary & ", " &
                                                         "ExemptedAllowance=" & ExemptedAllowance & ", " &
                                                         "TaxableAllowance=" & TaxableAllowance & ", " &
-                                                        "CreatedBy='" & UserID & "', " &
-                                                        "CreatedDate=GETDATE(), " &
                                                         "UpdatedBy='" & UserID & "', " &
                                                         "UpdatedDate=GETDATE() "
 

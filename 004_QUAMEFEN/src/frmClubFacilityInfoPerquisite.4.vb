@@ -157,9 +157,9 @@ Partial Public Class frmClubFacilityInfoPerquisite
                 ' The parent row is only updated, never inserted. If no PerquisiteClubFacility row
                 ' has this ID, only the monthly rows are saved.
                 If ClsDLDataManager.ReturnDT("SELECT * FROM PerquisiteClubFacility WHERE ID='" & SafeParentRefID & "'").Rows.Count > 0 Then
-                    ' Every save sets the Created and Updated columns alike to the current user
-                    ' and today's date, and marks the perquisite as computed.
-                    ClsDLDataManager.executequery("UPDATE PerquisiteClubFacility SET PerquisiteName='" & Strings.Replace(NameOfPerquisitetxt.Text, "'", "''") & "', AmountSpentByEmployer=" & CheckNumericValue(txtAmountSpentTotal.Text) & ", AmountSpentForOfficialUse=" & CheckNumericValue(txtSalaryTotal.Text) & ", AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", CreatedBy='" & My.Settings.gCurrentUserID & "', CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & SafeParentRefID & "'", True)
+                    ' Every save sets the Updated columns to the current user and today's date,
+                    ' and marks the perquisite as computed.
+                    ClsDLDataManager.executequery("UPDATE PerquisiteClubFacility SET PerquisiteName='" & Strings.Replace(NameOfPerquisitetxt.Text, "'", "''") & "', AmountSpentByEmployer=" & CheckNumericValue(txtAmountSpentTotal.Text) & ", AmountSpentForOfficialUse=" & CheckNumericValue(txtSalaryTotal.Text) & ", AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & SafeParentRefID & "'", True)
                 End If
             End If
             ' The details object is rebuilt from ParentRefID and the form is refilled, so both

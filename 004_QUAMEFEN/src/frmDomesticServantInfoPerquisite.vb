@@ -479,7 +479,7 @@ ByVal e As System.EventArgs) Handles _
                 ' Yearly totals go on the parent row only when it exists. Without it, only the
                 ' monthly rows are saved.
                 If dt.Rows.Count > 0 Then
-                    executequery("UPDATE PerquisiteDomesticServant SET PerquisiteName='" & Replace(NameOfPerquisitetxt.Text, "'", "''") & "', SalaryToServent=" & CheckNumericValue(txtSalaryTotal.Text) & ", AmountRecovered=" & CheckNumericValue(txtAmoRecTotal.Text) & ", TaxablePerquisite=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", CreatedBy='" & My.Settings.gCurrentUserID & "', CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
+                    executequery("UPDATE PerquisiteDomesticServant SET PerquisiteName='" & Replace(NameOfPerquisitetxt.Text, "'", "''") & "', SalaryToServent=" & CheckNumericValue(txtSalaryTotal.Text) & ", AmountRecovered=" & CheckNumericValue(txtAmoRecTotal.Text) & ", TaxablePerquisite=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', IsPerquisiteComputed=1 WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
                 End If
 
 

@@ -229,8 +229,6 @@ Partial Public Class frmFreeEducationInfoPerquisite
                                     "EducationFacilityTypeId=0, " &
                                     "AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", " &
                                     "PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", " &
-                                    "CreatedBy='" & My.Settings.gCurrentUserID & "', " &
-                                    "CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', " &
                                     "UpdatedBy='" & My.Settings.gCurrentUserID & "', " &
                                     "UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', " &
                                     "IsPerquisiteComputed=1 " &

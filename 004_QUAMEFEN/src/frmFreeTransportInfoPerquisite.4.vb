@@ -161,8 +161,6 @@ Partial Public Class frmFreeTransportInfoPerquisite
                                                   "AmountSpentByEmployer=" & CheckNumericValue(txtSalaryTotal.Text) & ", " &
                                                   "AmountRecovered=" & CheckNumericValue(txtAmoRecTotal.Text) & ", " &
                                                   "PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", " &
-                                                  "CreatedBy='" & My.Settings.gCurrentUserID & "', " &
-                                                  "CreatedDate='" & ConvertDateForSql(Date.Now.ToShortDateString) & "', " &
                                                   "UpdatedBy='" & My.Settings.gCurrentUserID & "', " &
                                                   "UpdatedDate='" & ConvertDateForSql(Date.Now.ToShortDateString) & "', " &
                                                   "IsPerquisiteComputed=1 " &

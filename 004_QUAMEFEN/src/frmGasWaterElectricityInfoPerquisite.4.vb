@@ -270,8 +270,6 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
                             "FacilityProviderId=0, " &
                             "AmountRecoveredFromEmployee=" & CheckNumericValue(txtAmoRecTotal.Text) & ", " &
                             "PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", " &
-                            "CreatedBy='" & SqlLiteralText(My.Settings.gCurrentUserID) & "', " &
-                            "CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString()) & "', " &
                             "UpdatedBy='" & SqlLiteralText(My.Settings.gCurrentUserID) & "', " &
                             "UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString()) & "', " &
                             "IsPerquisiteComputed=1 WHERE ID='" & SqlLiteralText(ParentRefID) & "'", True)

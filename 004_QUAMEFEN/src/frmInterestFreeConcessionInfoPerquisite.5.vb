@@ -44,8 +44,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 ' 1 on every save.
                 ClsDLDataManager.executequery("UPDATE PerquisiteInterestFreeConcessionalLoan SET PerquisiteName='" & Replace(NameOfPerquisitetxt.Text, "'", "''") & "', Type=" & CheckNumericValue(radiochecker) &
                                           ", PerquisiteValue=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) &
-                                          ", CreatedBy='" & My.Settings.gCurrentUserID & "', CreatedDate='" & ConvertDateForSQL(DateTime.Now.ToShortDateString()) &
-                                                                        "', UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(DateTime.Now.ToShortDateString()) & "', IsPerquisiteComputed=1 " &
+                                                                        ", UpdatedBy='" & My.Settings.gCurrentUserID & "', UpdatedDate='" & ConvertDateForSQL(DateTime.Now.ToShortDateString()) & "', IsPerquisiteComputed=1 " &
                                                        " WHERE ID='" & Replace(ParentRefID, "'", "''") & "'", True)
 
 

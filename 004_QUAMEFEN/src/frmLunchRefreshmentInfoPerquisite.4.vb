@@ -184,8 +184,6 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
                           "LunchRefreshmentFacilityTypeId=0, " &
                           "AmountRecoveredFromEmployee=" & CheckNumericValue(Me.txtAmoRecTotal.Text) & ", " &
                           "PerquisiteValue=" & CheckNumericValue(Me.txtTaxablePerquisiteTotal.Text) & ", " &
-                          "CreatedBy='" & My.Settings.gCurrentUserID & "', " &
-                          "CreatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', " &
                           "UpdatedBy='" & My.Settings.gCurrentUserID & "', " &
                           "UpdatedDate='" & ConvertDateForSQL(Date.Now.ToShortDateString) & "', " &
                           "IsPerquisiteComputed=1 " &
