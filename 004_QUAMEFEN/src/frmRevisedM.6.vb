@@ -186,7 +186,7 @@ Partial Public Class frmRevisedM
                             stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("EmailId").ToString()), "") & "^" &
-                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())), "") & "^" &
+                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) OrElse dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OPhno").ToString()), "") & "^" & "^" &
                             Trim(dtOrg.Rows(0)("OrgType").ToString()) & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("ResponPerson").ToString()), "") & "^" &
@@ -200,7 +200,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPin").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PREmail").ToString()), "") & "^" &
                             Convert.ToString(dtOrg.Rows(0)("PRCountryName").ToString()) & "^" &
-                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) Or dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString())), "") & "^" &
+                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) OrElse dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(mobilienumb), "") & "^^" &
                             Format(Val(totamount), "0.00") & "^^^^^^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OrgType").ToString()), "") & "^" &
@@ -232,7 +232,7 @@ Partial Public Class frmRevisedM
                             stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0") & "^" &
                             IIf(orgupdate <> 0, Trim(Convert.ToString(dtOrg.Rows(0)("Pincode").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("EmailId").ToString()), "") & "^" &
-                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) Or dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())), "") & "^" &
+                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("Ostdcode")) OrElse dtOrg.Rows(0)("Ostdcode") = "", "0", dtOrg.Rows(0)("Ostdcode").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OPhno").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, CStr(IIf(Trim(dtOrg.Rows(0)("ChangedAddLastRet").ToString()).ToUpper = "TRUE", "Y", "N")), "") & "^" &
                             Trim(dtOrg.Rows(0)("OrgType").ToString()) & "^" &
@@ -247,7 +247,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPin").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PREmail").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, Trim(mobilienumb), "") & "^" &
-                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) Or dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString())), "") & "^" &
+                            IIf(orgupdate <> 0, Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) OrElse dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString())), "") & "^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PRPhone").ToString()), "") & "^" &
                             IIf(orgupdate <> 0, CStr(IIf(Trim(dtOrg.Rows(0)("ChanAddResPerson").ToString()).ToUpper = "TRUE", "Y", "N")), "") & "^" &
                             Format(Val(totamount), "0.00") & "^^^^N^^" &

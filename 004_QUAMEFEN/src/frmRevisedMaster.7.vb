@@ -242,7 +242,7 @@ Partial Public Class frmRevisedMaster
                         IIf(Len(CStr(stt.getstatecode(Val(Trim(dtOrg.Rows(0)("PRState").ToString))))) = 1, "0" & stt.getstatecode(Val(Trim(dtOrg.Rows(0)("PRState").ToString))), stt.getstatecode(Val(Trim(dtOrg.Rows(0)("PRState").ToString)))) & "^" &
                         Trim(dtOrg.Rows(0)("PRPin").ToString) & "^" &
                         Trim(dtOrg.Rows(0)("PREmail").ToString) & "^" &
-                        Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) = True Or dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString)) & "^" &
+                        Trim(IIf(IsDBNull(dtOrg.Rows(0)("PRStdCOde")) = True OrElse dtOrg.Rows(0)("PRStdCOde") = "", "0", dtOrg.Rows(0)("PRStdCOde").ToString)) & "^" &
                         Trim(dtOrg.Rows(0)("PRPhone").ToString) & "^" &
                         IIf(Trim(dtOrg.Rows(0)("ChanAddResPerson").ToString).ToUpper() = "TRUE", "Y", "N") & "^" &
                         Format(Val(totamount), "0.00") & "^^^^N^^")
