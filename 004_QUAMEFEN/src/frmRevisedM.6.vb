@@ -204,7 +204,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, Trim(mobilienumb), "") & "^^" &
                             Format(Val(totamount), "0.00") & "^^^^^^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OrgType").ToString()), "") & "^" &
-                            CStr(IIf(UCase(sOrgType) = "E" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))), ""), "")) & "^" &
+                            CStr(IIf(UCase(sOrgType) = "E" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0"), ""), "")) & "^" &
                             CStr(IIf(UCase(sOrgType) = "A" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "D" Or UCase(sOrgType) = "E" Or UCase(sOrgType) = "G" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "L" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PAOCode").ToString()), ""), "")) & "^" &
                             CStr(IIf(UCase(sOrgType) = "A" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "D" Or UCase(sOrgType) = "E" Or UCase(sOrgType) = "G" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "L" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("DDOCode").ToString()), ""), "")) & "^" &
                             CStr(IIf(UCase(sOrgType) = "A" Or UCase(sOrgType) = "D" Or UCase(sOrgType) = "G" Or UCase(sOrgType) = "E" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "L" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("MinistryName").ToString()), ""), "")) & "^" &
@@ -252,7 +252,7 @@ Partial Public Class frmRevisedM
                             IIf(orgupdate <> 0, CStr(IIf(Trim(dtOrg.Rows(0)("ChanAddResPerson").ToString()).ToUpper = "TRUE", "Y", "N")), "") & "^" &
                             Format(Val(totamount), "0.00") & "^^^^N^^" &
                             IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("OrgType").ToString()), "") & "^" &
-                            CStr(IIf(UCase(sOrgType) = "E" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))), ""), "")) & "^" &
+                            CStr(IIf(UCase(sOrgType) = "E" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, stt.getstatecode(Val(Trim(dtOrg.Rows(0)("State").ToString()))).ToString.PadLeft(2, "0"), ""), "")) & "^" &
                             CStr(IIf(UCase(sOrgType) = "A" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "D" Or UCase(sOrgType) = "E" Or UCase(sOrgType) = "G" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "L" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("PAOCode").ToString()), ""), "")) & "^" &
                             CStr(IIf(UCase(sOrgType) = "A" Or UCase(sOrgType) = "S" Or UCase(sOrgType) = "D" Or UCase(sOrgType) = "E" Or UCase(sOrgType) = "G" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "L" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("DDOCode").ToString()), ""), "")) & "^" &
                             CStr(IIf(UCase(sOrgType) = "A" Or UCase(sOrgType) = "D" Or UCase(sOrgType) = "G" Or UCase(sOrgType) = "E" Or UCase(sOrgType) = "H" Or UCase(sOrgType) = "L" Or UCase(sOrgType) = "N", IIf(orgupdate <> 0, Trim(dtOrg.Rows(0)("MinistryName").ToString()), ""), "")) & "^" &
