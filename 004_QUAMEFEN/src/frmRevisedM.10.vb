@@ -278,7 +278,8 @@ Partial Public Class frmRevisedM
                         reasonfornonDeduction = GetScalarValue("Select ReasonforNonDeduction from DeducteeTransactionsRevised where challanid='" & Replace(Convert.ToString(dtTable.Rows(id)("Challanid")), "'", "''") & "'and Transactionid = '" & Replace(Convert.ToString(dtTable.Rows(id)("Transactionid")), "'", "''") & "'")
 
                         Dim DatePaidDeposited As String = ""
-                        DatePaidDeposited = FormatDate_ddmmyyyyRevised(GetScalarValue("Select DateDeposit from HeadEntryTaxDepositRevised where Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and challanid='" & Replace(Convert.ToString(DTC9.Rows(ik)("Challanid")), "'", "''") & "' and  finyear=" & gCurrentFinyear & " and formcode='" & Replace(gCurrentFormCode, "'", "''") & "' and CH_Qtr = " & RevisedQtr & ""))
+                        Dim depValue As Object = GetScalarValue("Select DateDeposit from HeadEntryTaxDepositRevised where Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and challanid='" & Replace(Convert.ToString(DTC9.Rows(ik)("Challanid")), "'", "''") & "' and  finyear=" & gCurrentFinyear & " and formcode='" & Replace(gCurrentFormCode, "'", "''") & "' and CH_Qtr = " & RevisedQtr & "")
+                        If Len(Convert.ToString(depValue)) > 0 Then DatePaidDeposited = FormatDate_ddmmyyyyRevised(depValue)
 
 
                         Dim varDD_SectionCode As String = ""

@@ -737,8 +737,9 @@ Partial Public Class frmRevisedMaster
 
                         DateTDSDeposite = ""
 
-                        ' The revised deposit date is sent only for 24Q.
-                        DateTDSDeposite = FormatDate_ddmmyyyyRevised(ClsDLDataManager.GetScalarValue("Select DateDeposit from HeadEntryTaxDepositRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and challanid='" & Convert.ToString(DTC3.Rows(z).Item("Challanid")) & "' and  finyear=" & gCurrentFinyear & " and formcode='" & gCurrentFormCode & "' and ChallanMonth in " & GetQtrMonth(RevisedQtr) & ""))
+                        ' The revised deposit date is sent only for 24Q; a challan with no deposit date leaves it blank.
+                        Dim depValue As Object = ClsDLDataManager.GetScalarValue("Select DateDeposit from HeadEntryTaxDepositRevised where Orgid='" & My.Settings.gCurrentOrgID & "' and challanid='" & Convert.ToString(DTC3.Rows(z).Item("Challanid")) & "' and  finyear=" & gCurrentFinyear & " and formcode='" & gCurrentFormCode & "' and ChallanMonth in " & GetQtrMonth(RevisedQtr) & "")
+                        If Len(Convert.ToString(depValue)) > 0 Then DateTDSDeposite = FormatDate_ddmmyyyyRevised(depValue)
 
                         CFlagdrpan = ""
                         Altpan = ""
