@@ -173,9 +173,9 @@ Partial Public Class frmRevisedM
                     dlg.FileName = gCurrentTaNNo & "*.csi"
                     If System.Windows.Forms.DialogResult.OK = dlg.ShowDialog() Then
                         ' A name without ".csi" goes to the error branch, and an empty name ends
-                        ' quietly. String.IndexOf is case-sensitive here, because Option Compare
-                        ' Text does not affect it.
-                        If dlg.FileName.IndexOf(".csi") < 1 Then
+                        ' quietly. IndexOf here ignores case, like the Option Compare
+                        ' Text comparisons.
+                        If dlg.FileName.IndexOf(".csi", StringComparison.OrdinalIgnoreCase) < 1 Then
                             If dlg.FileName = "" Then
                                 Me.Cursor = Cursors.Default
                                 Exit Sub

@@ -125,7 +125,7 @@ ReDownload:
 
                         ' A result below 1 covers both "not found" (-1) and a name that starts
                         ' with ".csi".
-                        If op.FileName.IndexOf(".csi") < 1 Then
+                        If op.FileName.IndexOf(".csi", StringComparison.OrdinalIgnoreCase) < 1 Then
                             If op.FileName = "" Then
                                 Cursor = Cursors.Default
                                 Exit Sub

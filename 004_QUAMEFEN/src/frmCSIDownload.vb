@@ -535,7 +535,7 @@ Public Class frmCSIDownload
         Dim OpenFD As New OpenFileDialog()
         OpenFD.Filter = "Csi Files(*.csi)|*.csi"
         If OpenFD.ShowDialog = Windows.Forms.DialogResult.OK Then
-            If OpenFD.FileName.IndexOf(".csi") < 1 Then
+            If OpenFD.FileName.IndexOf(".csi", StringComparison.OrdinalIgnoreCase) < 1 Then
                 btnBrowseCsiFile.Enabled = True
                 btnContinue.Enabled = False
                 If OpenFD.FileName = "" Then
