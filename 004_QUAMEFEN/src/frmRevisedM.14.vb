@@ -57,6 +57,7 @@ Partial Public Class frmRevisedM
                 FrmFileShow.WebBrowser1.ShowPrintDialog()
                 Exit Try
             Catch ex As Exception
+                getErrorMsg()
             Finally
             End Try
             MnuPrintFVUFile.ToggleState = Telerik.WinControls.Enumerations.ToggleState.Off
@@ -70,6 +71,7 @@ Partial Public Class frmRevisedM
                 FrmFileShow.WBWarning.ShowPrintDialog()
                 Exit Try
             Catch ex As Exception
+                getErrorMsg()
             Finally
             End Try
             MnuPrintWarningFile.ToggleState = Telerik.WinControls.Enumerations.ToggleState.Off
