@@ -233,8 +233,8 @@ Partial Public Class FrmPensionDetails2021
                     ' Text columns in DGVAllowances have no length limit.
                     If dgv.Name = "DGVAllowances" Then Exit Select
 
-                    ' Once the text reaches 50 characters, every further key is dropped.
-                    If dgvtext2.Text.Length > 49 Then
+                    ' Once the text reaches 50 characters, every key but backspace is dropped.
+                    If dgvtext2.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                         Exit Sub
                     End If
@@ -243,7 +243,7 @@ Partial Public Class FrmPensionDetails2021
                     If dgv.Name = "DGVAllowances" Then Exit Select
 
                     ' Section accepts at most 7 characters.
-                    If dgvtext2.Text.Length > 6 Then
+                    If dgvtext2.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                         Exit Sub
                     End If

@@ -26,13 +26,13 @@ Partial Public Class FrmPensionDetails2021Revised
             ' character than the number shown.
             Select Case dgv.Columns(dgv.CurrentCell.ColumnIndex).Name
                 Case "AllDesc", "Description", "LandLordName", "LandLordPAN", "LenderName", "LenderPAN", "NameSuperannuationFund"
-                    If txtbox.Text.Length > 49 Then
+                    If txtbox.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case "Section"
                     If dgv.Name = "DGVAllowances" Then Exit Sub
                     ' Allows up to 7 characters. The Section column in DGVAllowances has no limit.
-                    If txtbox.Text.Length > 6 Then
+                    If txtbox.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case "ExemptSection"

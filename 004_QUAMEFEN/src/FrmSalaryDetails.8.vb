@@ -437,13 +437,13 @@ Partial Public Class FrmSalaryDetails
             Select Case CurCellColumnNAme
                 Case "AllDesc", "Description"
                     ' Description text is held to 50 characters: once 50 are present, further keys
-                    ' are refused.
-                    If numcurctrl.Text.Length > 49 Then
+                    ' but backspace are refused.
+                    If numcurctrl.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case "Section"
                     ' Section text is held to 7 characters.
-                    If numcurctrl.Text.Length > 6 Then
+                    If numcurctrl.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case Else

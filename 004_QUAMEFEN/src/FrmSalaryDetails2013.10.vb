@@ -163,13 +163,13 @@ Partial Public Class FrmSalaryDetails2013
                 Select Case DGV.Columns(DGV.CurrentCell.ColumnIndex).Name
                     Case "AllDesc", "Description", "LandLordName", "LandLordPAN", "LenderName", "LenderPAN", "NameSuperannuationFund"
                         ' Limit checks run before the key is added, so text fields stop at 50
-                        ' characters and backspace is not exempt.
-                        If .Text.Length > 49 Then
+                        ' characters; backspace (character 8) still passes.
+                        If .Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     Case "Section"
                         ' Section codes stop at 7 characters.
-                        If .Text.Length > 6 Then
+                        If .Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     Case Else

@@ -29,9 +29,9 @@ Partial Public Class FrmSalaryDetails2013Revised
                 Case "AllDesc", "Description", "LandLordName", "LandLordPAN", "LenderName", "LenderPAN", "NameSuperannuationFund"
                     ' Text is read before the key is added, so these cells stop at 50 characters
                     ' and Section at 7.
-                    If txtBox.Text.Length > 49 Then e.Handled = True
+                    If txtBox.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then e.Handled = True
                 Case "Section"
-                    If txtBox.Text.Length > 6 Then e.Handled = True
+                    If txtBox.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then e.Handled = True
                 Case Else
                     ' Backspace is still let through once 15 characters are reached; every other
                     ' key in an amount column goes to DecimalValidsal.

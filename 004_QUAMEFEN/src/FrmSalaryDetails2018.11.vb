@@ -179,7 +179,7 @@ Partial Public Class FrmSalaryDetails2018
                     Else
                         ' The length is checked before the new key is added, so these columns stop
                         ' at 50 characters. The allowances grid has no limit.
-                        If txtbox.Text.Length > 49 Then
+                        If txtbox.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     End If
@@ -188,7 +188,7 @@ Partial Public Class FrmSalaryDetails2018
 
                     Else
                         ' Section codes stop at 7 characters, except in the allowances grid.
-                        If txtbox.Text.Length > 6 Then
+                        If txtbox.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     End If

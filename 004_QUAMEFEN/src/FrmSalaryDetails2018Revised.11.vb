@@ -32,7 +32,7 @@ Partial Public Class FrmSalaryDetails2018Revised
             ' case-insensitive.
             Select Case dgv.Columns(CType(dgv.CurrentCell, Telerik.WinControls.UI.GridCellElement).ColumnIndex).Name
                 Case "AllDesc", "Description", "LandLordName", "LandLordPAN", "LenderName", "LenderPAN", "NameSuperannuationFund"
-                    If (txtBox.Text.Length > 49) Then
+                    If (txtBox.Text.Length > 49) And (Asc(e.KeyChar) <> 8) Then
                         e.Handled = True
                     End If
                 Case "Section"
@@ -40,7 +40,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                     ' Section in the allowances grid has no length limit; in every other grid it
                     ' stops at 7 characters.
                     If dgv.Name = "DGVAllowances" Then
-                    ElseIf (txtBox.Text.Length > 6) Then
+                    ElseIf (txtBox.Text.Length > 6) And (Asc(e.KeyChar) <> 8) Then
                         e.Handled = True
                     End If
                 Case "ExemptSection"

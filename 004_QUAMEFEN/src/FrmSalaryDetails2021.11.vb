@@ -188,15 +188,15 @@ Partial Public Class FrmSalaryDetails2021
                 If xx = "AllDesc" Or xx = "Description" Or xx = "LandLordName" Or xx = "LandLordPAN" Or xx = "LenderName" Or xx = "LenderPAN" Or xx = "NameSuperannuationFund" Then
                     If dgv.Name = "DGVAllowances" Then
                     Else
-                        ' Once the text holds 50 characters, every further key, Backspace
-                        ' included, is refused. DGVAllowances has no limit.
-                        If x.Text.Length > 49 Then e.Handled = True
+                        ' Once the text holds 50 characters, every further key but Backspace
+                        ' is refused. DGVAllowances has no limit.
+                        If x.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then e.Handled = True
                     End If
                 ElseIf xx = "Section" Then
                     If dgv.Name = "DGVAllowances" Then
                     Else
                         ' Section text stops at 7 characters outside DGVAllowances.
-                        If x.Text.Length > 6 Then e.Handled = True
+                        If x.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then e.Handled = True
                     End If
                 ElseIf xx = "ExemptSection" Then
                 Else

@@ -27,8 +27,8 @@ Partial Public Class FrmSalaryDetails2024Revised
             Select Case dgv.Columns(dgv.CurrentCell.ColumnIndex).Name
                 Case "AllDesc", "Description", "LandLordName", "LandLordPAN", "LenderName", "LenderPAN", "NameSuperannuationFund"
                     ' The length is checked before the key is added, so text stops at 50
-                    ' characters. At that length every key is rejected.
-                    If rdText.Text.Length > 49 Then
+                    ' characters. At that length every key but backspace is rejected.
+                    If rdText.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case "Section"
@@ -36,7 +36,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                     ' 7 characters.
                     If dgv.Name = "DGVAllowances" Then
                     Else
-                        If rdText.Text.Length > 6 Then
+                        If rdText.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     End If

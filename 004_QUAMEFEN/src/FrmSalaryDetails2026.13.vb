@@ -180,7 +180,7 @@ Partial Public Class FrmSalaryDetails2026
                     End If
                     ' The test runs before the key is added, so names and PANs stop at 50
                     ' characters. DGVAllowances has no limit on these columns.
-                    If txt.Text.Length > 49 Then
+                    If txt.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case "Section"
@@ -188,7 +188,7 @@ Partial Public Class FrmSalaryDetails2026
                         Exit Sub
                     End If
                     ' Section codes stop at 7 characters.
-                    If txt.Text.Length > 6 Then
+                    If txt.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 ' This column has no length or digit limit.

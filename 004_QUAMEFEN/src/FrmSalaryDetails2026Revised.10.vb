@@ -33,7 +33,7 @@ Partial Public Class FrmSalaryDetails2026Revised
 
                     ' The text is checked before this key is added, so these columns stop at 50
                     ' characters.
-                    If txtbox.Text.Length > 49 Then
+                    If txtbox.Text.Length > 49 And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                 Case "Section"
@@ -41,7 +41,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                     ' stops at 7 characters.
                     If dgv.Name = "DGVAllowances" Then
                     Else
-                        If txtbox.Text.Length > 6 Then
+                        If txtbox.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     End If

@@ -186,13 +186,13 @@ Partial Public Class FrmSalaryDetailsRevised
             Select Case col_name
                 Case "AllDesc", "Description"
                     ' Stops typing once the text reaches 50 characters.
-                    If (txtBoxSalarydetails.Text.Length > 49) Then
+                    If (txtBoxSalarydetails.Text.Length > 49) And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                     Exit Sub
                 Case "Section"
                     ' Section codes stop at 7 characters.
-                    If (txtBoxSalarydetails.Text.Length > 6) Then
+                    If (txtBoxSalarydetails.Text.Length > 6) And Asc(e.KeyChar) <> 8 Then
                         e.Handled = True
                     End If
                     Exit Sub

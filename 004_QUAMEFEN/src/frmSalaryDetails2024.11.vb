@@ -183,7 +183,7 @@ Partial Public Class FrmSalaryDetails2024
                 Case "Section"
                     If CType(gridview, Telerik.WinControls.UI.RadGridView).Name = "DGVAllowances" Then
                     Else
-                        If txtdgvsalarydetails.Text.Length > 6 Then
+                        If txtdgvsalarydetails.Text.Length > 6 And Asc(e.KeyChar) <> 8 Then
                             e.Handled = True
                         End If
                     End If
