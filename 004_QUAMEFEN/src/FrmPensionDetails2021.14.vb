@@ -24,7 +24,7 @@ Partial Public Class FrmPensionDetails2021
     End Sub
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
-        Dim DR As OleDb.OleDbDataReader
+        Dim DR As OleDb.OleDbDataReader = Nothing
         Dim Gender As Integer
         Try
             ' If RecState cannot be read and a deductee ID setting exists, that row is set to
@@ -40,6 +40,7 @@ Partial Public Class FrmPensionDetails2021
                     Exit Do
                 Catch ex As Exception
                     If My.Settings.G_DeducteeID <> "" Then
+                        DR.Close()
                         ' Single quotes are doubled so the ID stays inside the SQL string literal.
                         ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
                         Continue Do
@@ -68,6 +69,8 @@ NoDeducteeData:
             CmbGender.SelectedIndex = 0
         Catch ex As Exception
 
+        Finally
+            If DR IsNot Nothing AndAlso Not DR.IsClosed Then DR.Close()
         End Try
     End Sub
 

@@ -12,6 +12,7 @@ Partial Public Class FrmPensionDetails2021
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim MYDR As OleDb.OleDbDataReader = Nothing
         Try
             Dim Gender As Integer = 0
             gCurrentFormCode = "24QP" 'For only popup window header display
@@ -24,7 +25,7 @@ Partial Public Class FrmPensionDetails2021
 ' This is reached again after RecState is stamped as 1. A missing or non-numeric RecState fails
 ' the conversion to Integer and sends execution to the Catch block.
 RETRY:
-                Dim MYDR As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
+                MYDR = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
                 Dim TAX As Double
 
                 ' A null reader or an empty result goes to NOTAVBL, which only resets the birth
@@ -33,7 +34,7 @@ RETRY:
                     If MYDR.HasRows Then
                         MYDR.Read()
                         Try : RecState = Convert.ToString(MYDR("RecState"))
-                        Catch ex As Exception : ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True) : GoTo RETRY : End Try
+                        Catch ex As Exception : MYDR.Close() : ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True) : GoTo RETRY : End Try
                     Else : GoTo NOTAVBL : End If
                 Else : GoTo NOTAVBL : End If
 
@@ -76,6 +77,8 @@ NOTAVBL:
             End If
         Catch ex As Exception
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If MYDR IsNot Nothing AndAlso Not MYDR.IsClosed Then MYDR.Close()
         End Try
     End Sub
 

@@ -37,9 +37,10 @@ Partial Public Class FrmSalaryDetails2018
         TxtFld17.Text = Format(Val(TxtFld15.Text) - Val(txtWholeTax.Text), "0.00")
     End Sub
     Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim dDR As OleDb.OleDbDataReader = Nothing
         Try
 Read_DeducteeData:
-            Dim dDR As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR("", False)
+            dDR = SalaryObject.getDeducteeDR("", False)
 
             If dDR IsNot Nothing Then
                 If dDR.HasRows Then
@@ -55,6 +56,7 @@ Read_DeducteeData:
                     Try
                         RecState = Convert.ToString(dDR("RecState"))
                     Catch ex As Exception
+                        dDR.Close()
                         ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
                         GoTo Read_DeducteeData
                     End Try
@@ -84,6 +86,8 @@ Read_DeducteeData:
 
         Catch ex As Exception
 
+        Finally
+            If dDR IsNot Nothing AndAlso Not dDR.IsClosed Then dDR.Close()
         End Try
     End Sub
     Private Sub DateTimePickerDOB_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePickerDOB.ValueChanged
@@ -289,6 +293,7 @@ Read_DeducteeData:
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        Dim dDR As OleDb.OleDbDataReader = Nothing
         Try
             ' The form code is "24QE" only while the search dialog is open.
             gCurrentFormCode = "24QE"
@@ -301,7 +306,6 @@ Read_DeducteeData:
 
             ' An empty id after the dialog means no deductee was chosen, so nothing is loaded.
             If My.Settings.G_DeducteeID = "" Then Exit Sub
-            Dim dDR As OleDb.OleDbDataReader
 
 
 Read_DeducteeData:
@@ -319,6 +323,7 @@ Read_DeducteeData:
                     Try
                         RecState = Convert.ToString(dDR("RecState"))
                     Catch ex As Exception
+                        dDR.Close()
                         ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
 
                         GoTo Read_DeducteeData
@@ -350,6 +355,8 @@ Read_DeducteeData:
         Catch ex As Exception
             ' Unlike GetDeducteeData, load errors here are shown to the user.
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If dDR IsNot Nothing AndAlso Not dDR.IsClosed Then dDR.Close()
         End Try
 
     End Sub

@@ -44,8 +44,8 @@ Partial Public Class FrmSalaryDetails2018Revised
     End Sub
 
     Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim rs As OleDb.OleDbDataReader = Nothing
         Try
-            Dim rs As OleDb.OleDbDataReader
             Dim gen As Integer
             Dim dataFound As Boolean = False
 
@@ -66,6 +66,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                     RecState = Convert.ToString(rs("RecState"))
                 Catch ex As Exception
                     If My.Settings.G_DeducteeID <> "" Then
+                        rs.Close()
                         ' Single quotes in the ID are doubled so the ID stays inside the SQL
                         ' string literal.
                         DataAccessLayer.ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
@@ -108,6 +109,8 @@ Partial Public Class FrmSalaryDetails2018Revised
         Catch ex As Exception
 
 
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
         End Try
 
     End Sub

@@ -31,9 +31,9 @@ Partial Public Class FrmSalaryDetails2021
         TxtFld17.Text = Format(Val(TxtFld15.Text) - Val(txtWholeTax.Text), "0.00")
     End Sub
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             Dim temp As Integer
-            Dim dr As OleDb.OleDbDataReader
 
             ' Repeat until RecState can be read. When reading it fails, the row is set to
             ' RecState=1 and queried again. With no current deductee ID, the loop stops and the
@@ -49,6 +49,7 @@ Partial Public Class FrmSalaryDetails2021
                             Exit While
                         Catch ex As Exception
                             If My.Settings.G_DeducteeID <> "" Then
+                                dr.Close()
                                 ' Single quotes are doubled so the ID stays a valid SQL string
                                 ' literal.
                                 Call ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & My.Settings.G_DeducteeID.Replace("'", "''") & "'", True)
@@ -88,6 +89,8 @@ NoDeductee:
             DateTimePickerDOB.Value = CDate("01-01-1900")
             CmbGender.SelectedIndex = 0
         Catch ex As Exception
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
     End Sub
 

@@ -24,8 +24,8 @@ Partial Public Class FrmSalaryDetails2024
     End Sub
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim Data As OleDb.OleDbDataReader = Nothing
         Try
-            Dim Data As OleDb.OleDbDataReader
             ' Reads the deductee row. If RecState cannot be read, the row is marked RecState=1 and
             ' read again. With no deductee ID set, the loop ends and loading continues with the
             ' row already read.
@@ -44,6 +44,7 @@ Partial Public Class FrmSalaryDetails2024
                     Exit While
                 Catch ex As Exception
                     If My.Settings.G_DeducteeID <> "" Then
+                        Data.Close()
                         DataAccessLayer.ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & My.Settings.G_DeducteeID.Replace("'", "''") & "'", True)
                     Else
                         Exit While
@@ -83,6 +84,8 @@ Partial Public Class FrmSalaryDetails2024
 
         Catch ex As Exception
             Return
+        Finally
+            If Data IsNot Nothing AndAlso Not Data.IsClosed Then Data.Close()
         End Try
     End Sub
 

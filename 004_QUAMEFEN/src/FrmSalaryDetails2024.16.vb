@@ -27,6 +27,7 @@ Partial Public Class FrmSalaryDetails2024
     End Sub
 
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             ' The code is "24QE" only while the search dialog is open, then goes back to "24Q".
             gCurrentFormCode = "24QE"
@@ -34,7 +35,6 @@ Partial Public Class FrmSalaryDetails2024
             gCurrentFormCode = "24Q"
             Dim gender As Integer = 0
             If My.Settings.G_DeducteeID <> "" Then
-                Dim dr As OleDb.OleDbDataReader
                 ' The loop only exits once RecState converts. When it fails, RecState is set to 1
                 ' in DeducteeMaster and the same row is read again.
                 Do
@@ -51,6 +51,7 @@ Partial Public Class FrmSalaryDetails2024
                         RecState = Convert.ToString(dr("RecState"))
                         Exit Do
                     Catch ex As Exception
+                        dr.Close()
                         ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
                     End Try
                 Loop
@@ -87,6 +88,8 @@ Partial Public Class FrmSalaryDetails2024
             End If
         Catch ex As Exception
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
     End Sub
 

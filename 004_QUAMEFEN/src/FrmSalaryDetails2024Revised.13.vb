@@ -37,9 +37,9 @@ Partial Public Class FrmSalaryDetails2024Revised
     End Sub
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim dR As OleDb.OleDbDataReader = Nothing
         Try
-1000:       Dim dR As OleDb.OleDbDataReader = Nothing
-            dR = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
+1000:       dR = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
             ' An empty ID discards the reader, so the form falls through to the default birth date
             ' and gender below.
             If DeducteeId = "" Then dR = Nothing
@@ -51,6 +51,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                 RecState = Convert.ToString(dR.Item("RecState"))
             Catch ex As Exception
                 If My.Settings.G_DeducteeID <> "" Then
+                    dR.Close()
                     ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
                     ' Sets RecState to 1 for the deductee held in settings, then jumps back to
                     ' reload the reader. If that setting is empty, loading carries on without a
@@ -83,6 +84,8 @@ exitFn:
 
         Catch ex As Exception
 
+        Finally
+            If dR IsNot Nothing AndAlso Not dR.IsClosed Then dR.Close()
         End Try
     End Sub
 

@@ -31,9 +31,9 @@ Partial Public Class FrmSalaryDetails2026
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
 
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
 
-            Dim dr As OleDb.OleDbDataReader
 
             ' Reads RecState first; if that read throws and a global deductee ID is set, RecState
             ' is written as 1 and the record is fetched again. Every other path leaves the loop
@@ -50,6 +50,7 @@ Partial Public Class FrmSalaryDetails2026
                         Exit Do
                     Catch ex As Exception
                         If My.Settings.G_DeducteeID <> "" Then
+                            dr.Close()
                             ' Single quotes are doubled so the ID stays inside the SQL string
                             ' literal.
                             ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
@@ -107,6 +108,8 @@ Partial Public Class FrmSalaryDetails2026
             End If
 
         Catch ex As Exception
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
     End Sub
     Private Sub DateTimePickerDOB_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePickerDOB.ValueChanged

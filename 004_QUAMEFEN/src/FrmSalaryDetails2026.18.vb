@@ -37,13 +37,13 @@ Partial Public Class FrmSalaryDetails2026
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        Dim data As OleDbDataReader = Nothing
         Try
             ' The code is restored straight after the dialog, so only the search sees all
             ' employees.
             gCurrentFormCode = "24QE" ' for getting all Employee's
             FrmSearchDeductee.ShowDialog(Me)
             gCurrentFormCode = "24Q" ' for getting only Resident Employee's
-            Dim data As OleDbDataReader
             Dim gendertypeindian As Integer = 0
             ' An empty ID means no employee was picked in the search.
             If My.Settings.G_DeducteeID = "" Then Exit Sub
@@ -63,6 +63,7 @@ Partial Public Class FrmSalaryDetails2026
                     RecState = Convert.ToString(data("RecState"))
                     Exit While
                 Catch ex As Exception
+                    data.Close()
                     ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
                 End Try
             End While
@@ -95,6 +96,8 @@ Partial Public Class FrmSalaryDetails2026
             Exit Sub
         Catch ex As Exception
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If data IsNot Nothing AndAlso Not data.IsClosed Then data.Close()
         End Try
     End Sub
 

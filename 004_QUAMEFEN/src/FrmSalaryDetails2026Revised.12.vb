@@ -36,8 +36,8 @@ Partial Public Class FrmSalaryDetails2026Revised
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
 
+        Dim reader As OleDb.OleDbDataReader = Nothing
         Try
-            Dim reader As OleDb.OleDbDataReader
 
             ' If reading RecState throws, RecState is set to 1 for the configured deductee and the
             ' row is fetched again. With no configured deductee the loop exits and the row already
@@ -54,6 +54,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                     Exit While
                 Catch ex As Exception
                     If My.Settings.G_DeducteeID <> "" Then
+                        reader.Close()
                         ' Single quotes are doubled so the ID stays inside the SQL string literal.
                         DataAccessLayer.ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
                     Else
@@ -91,6 +92,8 @@ lnxt:
             DateTimePickerDOB.Value = "01-01-1900"
             CmbGender.SelectedIndex = 0
         Catch ex As Exception
+        Finally
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
         End Try
     End Sub
 
