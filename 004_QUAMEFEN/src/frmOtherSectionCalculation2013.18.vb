@@ -119,9 +119,9 @@ Partial Public Class frmOtherSectionCalculation2013
                     RadioButton4.Visible = False
                     RadioButton5.Visible = False
                     tlslblSectionNo.Text = "Section 194"
-                    ' Both tests must pass for the longer buy-back title. A financial year of 2024
-                    ' in quarter 2, or 2023 in quarter 4, still shows the resident-dividend title.
-                    If gCurrentQuarter >= 3 And gCurrentFinyear >= 2024 Then
+                    ' Year 2024 from quarter 3 onward, and every later year, gets the buy-back
+                    ' wording; earlier periods keep the resident-dividend wording.
+                    If (gCurrentQuarter >= 3 And gCurrentFinyear = 2024) Or gCurrentFinyear > 2024 Then
                         tlslblSectionName.Text = "(Dividend or deemed dividend on buy back of shares referred to in section 2(22)(f))"
                     Else
                         tlslblSectionName.Text = "(Dividend to a resident)"

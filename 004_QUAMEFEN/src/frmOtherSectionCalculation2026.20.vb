@@ -115,10 +115,9 @@ Partial Public Class frmOtherSectionCalculation2026
                     RadioButton4.Visible = False
                     RadioButton5.Visible = False
                     tlslblSectionNo.Text = "Section 194"
-                    ' Both conditions must hold, since VB And evaluates both sides and needs both
-                    ' true. With gCurrentQuarter 2 and gCurrentFinyear 2025 the title is still
-                    ' "(Dividend to a resident)"; the buy-back title needs quarter 3 or later.
-                    If gCurrentQuarter >= 3 And gCurrentFinyear >= 2024 Then
+                    ' Year 2024 from quarter 3 onward, and every later year, gets the buy-back
+                    ' wording; earlier periods keep the resident-dividend wording.
+                    If (gCurrentQuarter >= 3 And gCurrentFinyear = 2024) Or gCurrentFinyear > 2024 Then
                         tlslblSectionName.Text = "(Dividend or deemed dividend on buy back of shares referred to in section 2(22)(f))"
                     Else
                         tlslblSectionName.Text = "(Dividend to a resident)"

@@ -125,9 +125,9 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     RadioButton5.Visible = False
                     tlslblSectionNo.Text = "Section 194"
 
-                    ' Both conditions must hold. For example, financial year 2025 in quarter 2
-                    ' still shows the "(Dividend to a resident)" caption.
-                    If gCurrentQuarter >= 3 And gCurrentFinyear >= 2024 Then
+                    ' Year 2024 from quarter 3 onward, and every later year, gets the buy-back
+                    ' wording; earlier periods keep the resident-dividend wording.
+                    If (gCurrentQuarter >= 3 And gCurrentFinyear = 2024) Or gCurrentFinyear > 2024 Then
                         tlslblSectionName.Text = "(Dividend or deemed dividend on buy back of shares referred to in section 2(22)(f))"
                     Else
                         tlslblSectionName.Text = "(Dividend to a resident)"

@@ -281,10 +281,9 @@ Partial Public Class frmTransactionCal
                     chkNonDomesticCheck.Visible = False
 
                     tlslblSectionNo.Text = "Section 194"
-                    ' Both conditions must hold, so quarters 1 and 2 of any year show the
-                    ' resident-dividend caption. Example: quarter 3 of 2024 shows the section
-                    ' 2(22)(f) caption; quarter 2 of 2024 does not.
-                    If gCurrentQuarter >= 3 And gCurrentFinyear >= 2024 Then
+                    ' Year 2024 from quarter 3 onward, and every later year, gets the buy-back
+                    ' wording; earlier periods keep the resident-dividend wording.
+                    If (gCurrentQuarter >= 3 And gCurrentFinyear = 2024) Or gCurrentFinyear > 2024 Then
                         tlslblSectionName.Text = "(Dividend or deemed dividend on buy back of shares referred to in section 2(22)(f))"
                     Else
                         tlslblSectionName.Text = "(Dividend to a resident)"
