@@ -43,10 +43,10 @@ Partial Public Class frmOtherSectionCalculation
             Dim TaxDed As Int64 = Val(TxtTDSPres.Text)
 
             ' Rate is back-calculated as tax over payment, e.g. 5000 on 50000 gives 10. Val is
-            ' rounded to whole numbers by the Int64 variables first. Zero over zero gives NaN,
-            ' which is reset to 0.
+            ' rounded to whole numbers by the Int64 variables first. A zero payment gives NaN
+            ' or infinity, which is reset to 0.
             txtOtherRateTDSOth.Text = Math.Round(Val((TaxDed / Pay) * 100), 4)
-            If txtOtherRateTDSOth.Text = "NaN" Then txtOtherRateTDSOth.Text = "0"
+            If Pay = 0 Then txtOtherRateTDSOth.Text = "0"
         End If
         C = CType(sender, Telerik.WinControls.UI.RadTextBox)
         ' A negative amount is set to 0, which re-raises this handler with the corrected value.

@@ -151,10 +151,10 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     TdsAmount = Val(TxtTDSPres.Text)
 
                     ' Effective rate is TDS as a percentage of payment, to 4 places; for example,
-                    ' 1000 on 50000 gives 2. A zero payment with zero TDS gives NaN, which is
+                    ' 1000 on 50000 gives 2. A zero payment gives NaN or infinity, which is
                     ' shown as 0.
                     txtOtherRateTDSOth.Text = Math.Round(Val((TdsAmount / Amount) * 100), 4)
-                    If txtOtherRateTDSOth.Text = "NaN" Then
+                    If Amount = 0 Then
                         txtOtherRateTDSOth.Text = "0"
                     End If
                 End If

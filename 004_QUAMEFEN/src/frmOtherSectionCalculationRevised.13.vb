@@ -57,8 +57,8 @@ Partial Public Class frmOtherSectionCalculationRevised
             txtOtherRateTDSOth.Text = Math.Round(Val((percentage / payment * 100)), 2)
             txtOtherRateTDSOth.Text = Math.Round(Val((percentage / payment * 100)), 4)
 
-            ' A zero payment with zero TDS divides 0 by 0, and the NaN result shows as text here.
-            If txtOtherRateTDSOth.Text = "NaN" Then
+            ' A zero payment divides by 0, giving NaN or infinity, which is reset to 0.
+            If payment = 0 Then
                 txtOtherRateTDSOth.Text = "0"
             End If
         End If
