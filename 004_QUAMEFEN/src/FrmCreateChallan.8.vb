@@ -168,6 +168,7 @@ Partial Public Class FrmCreateChallan
         ' Val drops trailing zeros, so "1500.00" is sent as "1500".
         oBjVerifychallan.ChallanAmount = Convert.ToString(Val(txtDtTotalAmount.Text))
         oBjVerifychallan.ShowDialog(Me)
+        oBjVerifychallan.Dispose()
     End Sub
 
 

@@ -105,7 +105,8 @@ Public Class frmPanAadharLinkStatus
                     Dim str As String = """" & My.Settings.RequestType & """ """
                     str = str & getCsiParam.pan & """ """ & getCsiParam.pwd & """ ""AadharLinkStatus"""
                     setting.Arguments = str
-                    Dim procF As Process = Process.Start(setting)
+                    Using procF As Process = Process.Start(setting)
+                    End Using
                     Timer2.Enabled = True
 
                 End If

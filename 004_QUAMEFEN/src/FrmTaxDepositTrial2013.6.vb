@@ -132,10 +132,10 @@ Partial Public Class FrmTaxDepositTrial2013
           End If
         Else
           ShowMessage("The operation has timed out, Please try again after sometime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
-          ObjCaptcha.Dispose()
-          ObjVerify.Dispose()
         End If
       End If
+      ObjCaptcha.Dispose()
+      ObjVerify.Dispose()
     End If
   End Sub
 
