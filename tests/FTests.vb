@@ -300,6 +300,8 @@ Public Class FTests
 
     <TestCase("C2", "PNEC66661A")>
     <TestCase("C5", "PNEC66662A")>
+    <TestCase("C3", "PNEC66663A")>
+    <TestCase("C9", "PNEC66664A")>
     Public Sub Job66_GenerationSummarisesTheCorrections(batch As String, tan As String)
         Dim revised As Form = OpenCorrection(tan, "CORRECTION " & batch & " CO")
         Dim generate = Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
@@ -326,6 +328,14 @@ Public Class FTests
             CType(Member(c5, "TextBox4"), Control).Text = "ABCPL5679G"
             GetType(Control).GetMethod("OnKeyPress", BF).Invoke(Member(c5, "TextBox4"), New Object() {New KeyPressEventArgs(ChrW(13))})
             Dialogs.Answer(Sub() CType(Member(c5, "btnSave"), Object).PerformClick())
+        ElseIf batch <> "C2" Then
+            ' C3: a deduction corrected, with no STD code stored for the deductor or the responsible person.
+            ' C9: the challan added, one deduction added under it and the other deleted.
+            Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = '" & tan & "'")
+            For Each q In If(batch = "C3", {"OrgTDSDetailRevised set STDCode = NULL where", "OrgAuthorisedPersonsRevised set PRStdCOde = NULL where", "DeducteeTransactionsRevised set RecordFlag = 'U' where PaymentAmount = 10000 and"},
+                                           {"HeadEntryTaxDepositRevised set RecordFlag = 'A' where", "DeducteeTransactionsRevised set RecordFlag = 'A' where PaymentAmount = 10000 and", "DeducteeTransactionsRevised set RecordFlag = 'D' where PaymentAmount = 5000 and"})
+                ClsDLDataManager.executequery("update " & q & " OrgId = '" & org & "'", False)
+            Next
         End If
         Assert.That(Dialogs.Answer(generate), [Is].Empty)
         Dim summary As Form = DefaultForm("FrmCurrectionSummary")
@@ -349,11 +359,19 @@ Public Class FTests
         Assert.That(shown.Visible, [Is].True, String.Join(" | ", seen))
         Assert.That(CType(Member(shown, "LblValidIndicator"), Control).Text, [Is].EqualTo("Valid File Generated"))
         ' Every batch header (here the corrected batch's) writes the deductor's state as the code that the program's own .tds import reads as TELANGANA.
-        Dim bhs = IO.File.ReadAllLines(CStr(Member(shown, "sCreatedtextfile")) & "\140CQ1.txt").Where(Function(l) l.Contains("^BH^")).Select(Function(l) l.Split("^"c)).ToList()
+        Dim lines = IO.File.ReadAllLines(CStr(Member(shown, "sCreatedtextfile")) & "\140CQ1.txt")
+        Dim bhs = lines.Where(Function(l) l.Contains("^BH^")).Select(Function(l) l.Split("^"c)).ToList()
         Assert.That(bhs.Select(Function(bh) bh(5)), Has.Member(batch))
         For Each bh In bhs
             Assert.That(ClsDLDataManager.GetScalarValue("select Text from PickCode where PickCode = 4 and SysCode = " & New GenricClass.StateRevised().GetSysCode(bh(25))), [Is].EqualTo("TELANGANA"), String.Join("^", bh))
         Next
+        ' C3's header writes 0 for the STD codes not stored (fields 28, 43); C9's challan counts the deductees written under it.
+        Dim header = bhs.First(Function(bh) bh(5) = batch)
+        If batch = "C3" Then Assert.That({header(28), header(43)}, [Is].EqualTo({"0", "0"}), String.Join("^", header))
+        If batch = "C9" Then
+            Dim cd As Integer = Array.FindIndex(lines, Array.IndexOf(lines, String.Join("^", header)), Function(l) l.Contains("^CD^"))
+            Assert.That(lines(cd).Split("^"c)(4), [Is].EqualTo(lines.Skip(cd + 1).TakeWhile(Function(l) l.Contains("^DD^")).Count().ToString()), String.Join(" | ", lines))
+        End If
         shown.Close()
         Dialogs.Answer(Sub() revised.Close())
     End Sub
