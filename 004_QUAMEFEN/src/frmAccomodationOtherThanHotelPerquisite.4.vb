@@ -221,6 +221,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
             If findControl.Length = 1 Then
                 obj = findControl(0)
             End If
+            If Not obj.ContainsFocus Then Exit Sub
             ' Text boxes supply their number, with non-numeric text read as 0. Drop-downs supply
             ' their list position rather than their ID. Checkboxes supply CDbl(True) = -1 or
             ' CDbl(False) = 0.

@@ -67,6 +67,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
             If objFind.Length = 1 Then
                 Ctrl = objFind(0)
             End If
+            If Not Ctrl.ContainsFocus Then Exit Sub
 
             Dim dblVal As Double = CheckNumericValue(Ctrl.Text)
             If TypeOf Ctrl Is RadTextBox Then

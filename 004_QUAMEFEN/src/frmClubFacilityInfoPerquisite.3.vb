@@ -35,6 +35,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
             Dim CurrControl As Control = Nothing
             Dim FindControl = Controls.Find(SelectedTextBox, True)
             If FindControl.Length = 1 Then CurrControl = FindControl(0)
+            If Not CurrControl.ContainsFocus Then Exit Sub
             ' Starts from the control's Text and is replaced below by the value that suits the
             ' control's type.
             Dim SelectedValue As Double = CheckNumericValue(CurrControl.Text)

@@ -43,6 +43,7 @@ Partial Public Class frmCreditCardInfoPerquisite
             Else
                 'TextBox not found!
             End If
+            If Not FoundTextBox.ContainsFocus Then Exit Sub
             gTextBox = CheckNumericValue(FoundTextBox.Text)
             If TypeOf FoundTextBox Is Telerik.WinControls.UI.RadTextBox Then
                 gTextBox = CheckNumericValue(CType(FoundTextBox, Telerik.WinControls.UI.RadTextBox).Text)

@@ -111,6 +111,7 @@ ByVal e As System.EventArgs) Handles _
             If cont.Length = 1 Then
                 ctl = cont(0)
             End If
+            If Not ctl.ContainsFocus Then Exit Sub
 
             Dim Val As Double = CheckNumericValue(ctl.Text)
 

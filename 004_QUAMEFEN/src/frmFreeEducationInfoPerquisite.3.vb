@@ -20,6 +20,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
             If sControl.Length = 1 Then
                 c = sControl(0)
             End If
+            If Not c.ContainsFocus Then Exit Sub
             Dim CValue As Double = CheckNumericValue(c.Text)
             ' This replaces the value read from c.Text above, so a drop-down passes its index and
             ' a check box its checked state.

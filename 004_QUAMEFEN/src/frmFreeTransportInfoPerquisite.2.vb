@@ -63,6 +63,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
             Dim SelectedControl As Control = Nothing
             Dim ty = Me.Controls.Find(SelectedTextBox, True)
             If ty.Length = 1 Then SelectedControl = ty(0)
+            If Not SelectedControl.ContainsFocus Then Exit Sub
             Dim CopiedResult As Double = CheckNumericValue(SelectedControl.Text)
             If TypeOf SelectedControl Is Telerik.WinControls.UI.RadTextBox Then
                 CopiedResult = CheckNumericValue(DirectCast(SelectedControl, Telerik.WinControls.UI.RadTextBox).Text)

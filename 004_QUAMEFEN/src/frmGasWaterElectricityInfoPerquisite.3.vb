@@ -41,6 +41,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
             If Controls.Length = 1 Then
                 ProvideControl = Controls(0)
             End If
+            If Not ProvideControl.ContainsFocus Then Exit Sub
             OriginalTextboxValue = CheckNumericValue(ProvideControl.Text)
             If TypeOf ProvideControl Is Telerik.WinControls.UI.RadTextBox Then
                 OriginalTextboxValue = CheckNumericValue(CType(ProvideControl, Telerik.WinControls.UI.RadTextBox).Text)

@@ -369,12 +369,13 @@ Public Class frmGratuityInfo
 
         ' Enter copies the focused box's value into every later, enabled month of the same column.
         ' For example, Enter in txtDA3 fills txtDA4 to txtDA10. Each copy raises TextChanged, so
-        ' the record and totals follow. SelectedTextBox is never cleared, so the source is the
-        ' last input box that had focus.
+        ' the record and totals follow. SelectedTextBox is never cleared, so Enter copies only
+        ' while that box still has focus.
         If e.KeyCode = Keys.Enter And SelectedTextBox <> "" Then
             Dim CurrentControl As Control = Nothing
             Dim cnt = Me.Controls.Find(SelectedTextBox, True)
             If cnt.Length = 1 Then CurrentControl = cnt(0)
+            If Not CurrentControl.ContainsFocus Then Exit Sub
 
             Dim CurrentControlValue As Double = CheckNumericValue(CurrentControl.Text)
             If TypeOf CurrentControl Is RadTextBox Then

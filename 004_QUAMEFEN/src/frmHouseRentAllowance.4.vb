@@ -43,6 +43,7 @@ Partial Public Class frmHouseRentAllowance
             Dim I As New Object
             I = Me.Controls.Find(SelectedTextBox, True)
             If I.Length = 1 Then ctrl = I(0)
+            If Not ctrl.ContainsFocus Then Exit Sub
             Dim selectedValue As Double = CheckNumericValue(ctrl.Text)
             If TypeOf ctrl Is Telerik.WinControls.UI.RadTextBox Then
                 selectedValue = CheckNumericValue(DirectCast(ctrl, Telerik.WinControls.UI.RadTextBox).Text)

@@ -69,6 +69,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
             If ctrls.Length = 1 Then
                 dCurrValue = ctrls(0)
             End If
+            If Not dCurrValue.ContainsFocus Then Exit Sub
             Dim dCurrText As Double = CheckNumericValue(dCurrValue.Text)
             If TypeOf dCurrValue Is Telerik.WinControls.UI.RadTextBox Then
                 dCurrText = CheckNumericValue(DirectCast(dCurrValue, Telerik.WinControls.UI.RadTextBox).Text)

@@ -51,6 +51,7 @@ Public Class frmLeaveSalaryBenefitInfo
             If num.Length = 1 Then
                 rctrl = num(0)
             End If
+            If Not rctrl.ContainsFocus Then Exit Sub
             Dim selectedValue As Double = CheckNumericValue(rctrl.Text)
             If TypeOf (rctrl) Is RadTextBox Then
                 selectedValue = CheckNumericValue(CType(rctrl, Telerik.WinControls.UI.RadTextBox).Text)

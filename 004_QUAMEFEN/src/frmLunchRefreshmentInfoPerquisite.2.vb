@@ -62,6 +62,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
             If ctls.Length = 1 Then
                 ctl = ctls(0)
             End If
+            If Not ctl.ContainsFocus Then Exit Sub
 
             Dim val As Double = CheckNumericValue((ctl).Text)
             If TypeOf ctl Is RadTextBox Then

@@ -142,6 +142,7 @@ DNExceeRadio11.GotFocus, DNExceeRadio12.GotFocus
             Dim ctrl As Control = Nothing
             Dim Result = Me.Controls.Find(SelectedTextBox, True)
             If Result.Length = 1 Then ctrl = Result(0)
+            If Not ctrl.ContainsFocus Then Exit Sub
             ' For RadTextBox, CheckBox and RadioButton the branches below overwrite this value. It
             ' is kept only for controls of other types.
             Dim Ctrlval As Double = CheckNumericValue(ctrl.Text)

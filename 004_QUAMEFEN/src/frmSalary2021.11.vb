@@ -321,6 +321,7 @@ Partial Public Class frmSalary2021
             ' Find matches names case-insensitively and searches every nested container.
             Dim vFind = Me.Controls.Find(SelectedTextBox, True)
             If vFind.Length = 1 Then myControl = vFind(0)
+            If Not myControl.ContainsFocus Then Exit Sub
 
             Dim SelectedValue As Double = CheckNumericValue(myControl.Text)
             If TypeOf (myControl) Is Telerik.WinControls.UI.RadTextBox Then
@@ -371,8 +372,8 @@ Partial Public Class frmSalary2021
 
     ''' <summary>
     ''' Only boxes listed here can become the Enter fill-down source. SelectedTextBox is never
-    ''' cleared, so once focus moves to an unlisted box, Enter still fills from the row of the last
-    ''' listed box.
+    ''' cleared, so once focus moves to an unlisted box, Enter fills nothing until a listed box
+    ''' has focus again.
     ''' </summary>
     Private Sub txtBox_GotFocus(sender As Object, e As EventArgs) Handles _
     txtBasicSalary1.GotFocus,

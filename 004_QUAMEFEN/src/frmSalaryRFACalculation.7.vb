@@ -48,6 +48,7 @@ Partial Public Class frmSalaryRFACalculation
             If ctls.Length = 1 Then
                 ctl = ctls(0)
             End If
+            If Not ctl.ContainsFocus Then Exit Sub
             Dim FromMonthAmount As Double = CheckNumericValue(ctl.Text)
             If TypeOf ctl Is RadTextBox Then
                 FromMonthAmount = CheckNumericValue(CType(ctl, RadTextBox).Text)

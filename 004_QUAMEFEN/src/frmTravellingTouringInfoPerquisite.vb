@@ -98,6 +98,7 @@ Public Class frmTravellingTouringInfoPerquisite
             If SelectedControl.Length = 1 Then
                 ctrl = SelectedControl(0)
             End If
+            If Not ctrl.ContainsFocus Then Exit Sub
 
             Dim SelectedValue As Double = CheckNumericValue(ctrl.Text)
 

@@ -55,6 +55,7 @@ Public Class frmUncommutedPension
             If ctrl.Length = 1 Then
                 ctrlname = ctrl(0)
             End If
+            If Not ctrlname.ContainsFocus Then Exit Sub
             Dim ctrlvalue As Double = CheckNumericValue(ctrlname.Text)
             If TypeOf ctrlname Is Telerik.WinControls.UI.RadTextBox Then ctrlvalue = CheckNumericValue(CType(ctrlname, Telerik.WinControls.UI.RadTextBox).Text)
             If TypeOf ctrlname Is Telerik.WinControls.UI.RadDropDownList Then ctrlvalue = CType(ctrlname, Telerik.WinControls.UI.RadDropDownList).SelectedIndex

@@ -73,6 +73,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
             If SelectedControl.Length = 1 Then
                 CurrentControl = SelectedControl(0)
             End If
+            If Not CurrentControl.ContainsFocus Then Exit Sub
             ' Text that IsNumeric rejects becomes 0, so "abc" in one month is copied as "0".
             Dim CurrentValue As Double = CheckNumericValue(CurrentControl.Text)
 
