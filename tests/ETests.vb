@@ -287,6 +287,90 @@ Public Class ETests
         Assert.That({CDbl(shown), CDbl(salary("fld1a")), CDbl(salary("fld2"))}, [Is].EqualTo({607000.0, 607000.0, 3200.0}))
     End Sub
 
+    ' The salary screen opened by its button: 5,000 typed for April, then the Allowances page picked and the switch without saving
+    ' agreed to (nothing stored); 1000.50 pasted for April and saved; on the Retirement page the retrenchment compensation's
+    ' form, 3,00,000 as per the industrial dispute act and 8,00,000 received saved: 3,00,000 exempt, 5,00,000 taxable; on the
+    ' Perquisite page a tour added by one user, its details (1200.50 pasted) saved by another: the tour keeps its creator.
+    <Test>
+    Public Sub Job35_SalaryScreenAndItsFormsStoreWhatIsSaved()
+        Dim emp As String = NewEmployee("ASHA VERMA", "ABMPV2468V")
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
+        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
+        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), leftUnsaved As Integer = -1, parentRefId As String = ""
+        Dim user As Object = Settings("gCurrentUserID") : Settings("gCurrentUserID") = "ADMIN"
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                ticks += 1
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible OrElse Not d.Modal Then Continue For
+                    Dim click = Sub(name As String) CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)
+                    If ticks > 300 Then
+                        d.DialogResult = DialogResult.Cancel : d.Close()
+                    ElseIf TypeOf d Is QUAMEFEN.frmRetrenchmentCompensation Then
+                        If stage <> 1 Then Continue For
+                        stage = 2
+                        parentRefId = CType(d, QUAMEFEN.frmRetrenchmentCompensation).ParentRefID
+                        d.Controls.Find("txtAmountCalculatedAsPerAida", True)(0).Text = "300000"
+                        d.Controls.Find("txtAmountReceived", True)(0).Text = "800000"
+                        d.BeginInvoke(New Action(Sub() click("save_grid_changes_and_exit")))
+                    ElseIf TypeOf d Is QUAMEFEN.frmTravellingTouringPerquisite Then
+                        If stage = 2 AndAlso CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) IsNot Nothing Then
+                            stage = 3 : d.Controls.Find("NOP1", True)(0).Text = "SITE VISIT TO PUNE"
+                            d.BeginInvoke(New Action(Sub() click("MI1")))
+                        ElseIf stage = 4 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmTravellingTouringInfoPerquisite)().Any() Then
+                            stage = 5 : d.BeginInvoke(New Action(Sub() click("cancelButton")))
+                        End If
+                    ElseIf TypeOf d Is QUAMEFEN.frmTravellingTouringInfoPerquisite Then
+                        If stage <> 3 Then Continue For
+                        stage = 4
+                        d.Controls.Find("txtSalary1", True)(0).Text = "1200.50"
+                        Settings("gCurrentUserID") = "CLERK"
+                        d.BeginInvoke(New Action(Sub() click("btnSave")))
+                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
+                        If stage <> 0 OrElse Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) OrElse Not CBool(d.GetType().GetField("IsSalaryFormShown", BF).GetValue(d)) Then Continue For
+                        stage = 1
+                        Dim pages = CType(d.Controls.Find("TabPageView", True)(0), Telerik.WinControls.UI.RadPageView)
+                        d.BeginInvoke(New Action(Sub()
+                                                     d.Controls.Find("txtBasicSalary1", True)(0).Text = "5000"
+                                                     pages.SelectedPage = pages.Pages("tabAllowances")
+                                                     leftUnsaved = CInt(ClsDLDataManager.GetScalarValue("select count(*) from ScheduleSSalaryDetail where ScheduleSId = '" & salaryId & "' and BasicSalary = 5000"))
+                                                     pages.SelectedPage = pages.Pages("tabSalary")
+                                                     d.Controls.Find("txtBasicSalary1", True)(0).Text = "1000.50"
+                                                     click("btnSave")
+                                                     pages.SelectedPage = pages.Pages("tabRetirement")
+                                                     click("btnRetrenchmentCompensation")
+                                                     pages.SelectedPage = pages.Pages("tabPerqiusite")
+                                                     click("btnPerquisiteTravelTourAccomodation")
+                                                     click("btnRetirementClose")
+                                                 End Sub))
+                    ElseIf d IsNot f Then
+                        said.Add(TextsOf(d)) : d.DialogResult = DialogResult.Yes
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        CType(f.Controls.Find("btnSalaryDetails", True)(0), Button).PerformClick()
+        watcher.Stop() : watcher.Dispose()
+        Settings("gCurrentUserID") = user
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Assert.That(leftUnsaved, [Is].EqualTo(0), String.Join(" | ", said))
+        Assert.That(CDbl(ClsDLDataManager.GetScalarValue("select BasicSalary from ScheduleSSalaryDetail where ScheduleSId = '" & salaryId & "' and PeriodTypeID = 1")), [Is].EqualTo(1000.5), String.Join(" | ", said))
+        Dim paid As DataRow = ClsDLDataManager.ReturnDT("select * from RetirementBenefitRetrenchmentCompension where ParentRefId = '" & parentRefId & "'").Rows(0)
+        Assert.That({CDbl(paid("AmountReceived")), CDbl(paid("BenefitExempted")), CDbl(paid("TaxableRetirementBenefit"))}, [Is].EqualTo({800000.0, 300000.0, 500000.0}), String.Join(" | ", said))
+        Dim tour As DataRow = ClsDLDataManager.ReturnDT("select * from PerquisiteTravelTourAccomodation where PerquisiteName = 'SITE VISIT TO PUNE'").Rows(0)
+        Assert.That({CDbl(tour("GrossValue")), tour("CreatedBy")}, [Is].EqualTo({1200.5, "ADMIN"}), String.Join(" | ", said))
+    End Sub
+
 
     ' A salary held with three or four allowance rows (with the row added, more rows than the grid shows), opened by Edit: on the allowance grid's new-row line a type is picked and its
     ' Section cell clicked, and the row left there or ended by Enter or by Tab past its last cell (the rows scroll up by one); the row's header clicked
