@@ -249,16 +249,16 @@ Partial Public Class FrmPensionDetails2021
 
                     End Select
 
-                ' 80CCG ignores the year. Above 25000 gross, blank cells take the flat 25000. At
-                ' or below it, blank cells take half the gross. So gross 30000 gives 25000, not
-                ' 15000, while gross 20000 gives 10000. A qualifying or deductible value the user
+                ' 80CCG ignores the year. Above 50000 gross, blank cells take the flat 25000. At
+                ' or below it, blank cells take half the gross. So gross 60000 gives 25000, not
+                ' 30000, while gross 20000 gives 10000. A qualifying or deductible value the user
                 ' already typed is kept, and later passes only cap it at 25000.
                 Case "Deduction under section 80CCG"
                     '25000max
                     'amount to be allowed for policies purchased before 8th November.2004
                     'and is allowed max upto 50% of  PREMIUM paid 
 
-                    If CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value) > 25000 Then
+                    If CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value) > 50000 Then
                         If IsDBNull(DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value) = True Then
 
                             DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value = 25000

@@ -206,13 +206,13 @@ Partial Public Class FrmPensionDetails2021
                                     End Select
 
                                 Case "Deduction under section 80CCG"
-                                    ' Up to 25000, half the claim is used; above 25000, a flat
-                                    ' 25000. A claim of 20000 gives 10000, and 30000 gives 25000.
+                                    ' Up to 50000, half the claim is used; above 50000, a flat
+                                    ' 25000. A claim of 20000 gives 10000, and 60000 gives 25000.
                                     ' A claim of 12345 gives 6172.5, which the rupee rounding at
                                     ' the end turns into 6172.
                                     Select Case gCurrentFinyear
                                         Case Is >= 2012
-                                            If CDbl(DgvViaT.CurrentRow.Cells(5).Value) > 25000 Then
+                                            If CDbl(DgvViaT.CurrentRow.Cells(5).Value) > 50000 Then
                                                 DgvViaT.CurrentRow.Cells(6).Value = 25000
                                                 DgvViaT.CurrentRow.Cells(7).Value = 25000
                                             Else

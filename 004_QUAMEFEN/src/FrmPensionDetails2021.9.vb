@@ -235,13 +235,13 @@ Partial Public Class FrmPensionDetails2021
                             ' The halving applies from 2012 on, and earlier years zero the row.
                             Case Is >= 2012
 
-                                If CDbl(rd.CurrentRow.Cells(5).Value) > 25000 Then
+                                If CDbl(rd.CurrentRow.Cells(5).Value) > 50000 Then
 
                                     rd.CurrentRow.Cells(6).Value = 25000
                                     rd.CurrentRow.Cells(7).Value = 25000
                                 Else
-                                    ' At or below 25000, columns 6 and 7 get half of the amount,
-                                    ' so 10000 entered gives 5000. Above 25000 both are set to
+                                    ' At or below 50000, columns 6 and 7 get half of the amount,
+                                    ' so 10000 entered gives 5000. Above 50000 both are set to
                                     ' 25000.
                                     rd.CurrentRow.Cells(6).Value = (CDbl(rd.CurrentRow.Cells(5).Value)) / 2
                                     rd.CurrentRow.Cells(7).Value = (CDbl(rd.CurrentRow.Cells(5).Value)) / 2

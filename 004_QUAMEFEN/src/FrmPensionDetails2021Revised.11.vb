@@ -211,8 +211,8 @@ Partial Public Class FrmPensionDetails2021Revised
 					End Select
 				Case "Deduction under section 80CCG"
 					' 80CCG allows half the amount, up to 25000. For example, 20000 gives 10000.
-					' Above 25000 the result is the cap itself: 30000 gives 25000.
-					If CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value) > 25000 Then
+					' Above 50000 the result is the cap itself: 60000 gives 25000.
+					If CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value) > 50000 Then
 						If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then
 							DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value = 25000
 						End If

@@ -222,14 +222,14 @@ Partial Public Class FrmPensionDetails2021Revised
                             Case "Deduction under section 80CCG"
                                 Select Case gCurrentFinyear
                                     Case Is >= 2012
-                                        If CType(dgv, RadGridView).CurrentRow.Cells(5).Value > 25000 Then
+                                        If CType(dgv, RadGridView).CurrentRow.Cells(5).Value > 50000 Then
                                             CType(dgv, RadGridView).CurrentRow.Cells(6).Value = 25000
                                             CType(dgv, RadGridView).CurrentRow.Cells(7).Value = 25000
                                         Else
-                                            ' The 25000 cap is tested on the gross amount before
-                                            ' any halving. At or below it, half the gross is used.
-                                            ' So 20000 gives 10000 and 25000 gives 12500, while
-                                            ' 30000 gives 25000. An odd gross such as 20001 gives
+                                            ' The gross is tested against 50000, twice the 25000
+                                            ' cap. At or below it, half the gross is used.
+                                            ' So 20000 gives 10000 and 50000 gives 25000, while
+                                            ' 60000 gives 25000. An odd gross such as 20001 gives
                                             ' 10000.5, which the final rounding turns into 10000
                                             ' under roundoffsalflag.
                                             CType(dgv, RadGridView).CurrentRow.Cells(6).Value = CType(dgv, RadGridView).CurrentRow.Cells(5).Value / 2

@@ -78,10 +78,10 @@ Partial Public Class FrmSalaryDetails
                     Case "Deduction under section 80DDB"
 
                     Case "Deduction under section 80CCG"
-                        ' Above 25000, blank amounts default to the 25000 cap. At or below it they
-                        ' default to half the gross: gross 20000 gives 10000, and gross 30000
+                        ' Above 50000, blank amounts default to the 25000 cap. At or below it they
+                        ' default to half the gross: gross 20000 gives 10000, and gross 60000
                         ' gives 25000.
-                        If CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value) > 25000 Then
+                        If CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value) > 50000 Then
                             If IsDBNull(DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value) = True Then
                                 DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value = 25000
                             End If

@@ -116,13 +116,13 @@ Partial Public Class FrmSalaryDetails
                                     .CurrentRow.Cells(6).Value = 0
                                     .CurrentRow.Cells(7).Value = 0
                                 Case Else
-                                    If CDbl(.CurrentRow.Cells(5).Value) > 25000 Then
+                                    If CDbl(.CurrentRow.Cells(5).Value) > 50000 Then
                                         .CurrentRow.Cells(6).Value = 25000
                                         .CurrentRow.Cells(7).Value = 25000
                                     Else
                                         ' Below the cap the deduction is half the amount entered;
-                                        ' above 25000 both columns take the flat 25000. Example:
-                                        ' 20000 gives 10000, 30000 gives 25000.
+                                        ' above 50000 both columns take the flat 25000. Example:
+                                        ' 20000 gives 10000, 60000 gives 25000.
                                         .CurrentRow.Cells(6).Value = CDbl(.CurrentRow.Cells(5).Value) / 2
                                         .CurrentRow.Cells(7).Value = CDbl(.CurrentRow.Cells(5).Value) / 2
                                     End If

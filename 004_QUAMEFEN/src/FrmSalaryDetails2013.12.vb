@@ -170,10 +170,10 @@ Partial Public Class FrmSalaryDetails2013
                         End Select
 
                     Case "Deduction under section 80CCG"
-                        ' No year split here. Only empty cells are filled: with cell 5 above 25000
-                        ' they take 25000, otherwise half of cell 5. For example, cell 5 of 30000
+                        ' No year split here. Only empty cells are filled: with cell 5 above 50000
+                        ' they take 25000, otherwise half of cell 5. For example, cell 5 of 60000
                         ' fills 25000 and 20000 fills 10000.
-                        If CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double) > 25000 Then
+                        If CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double) > 50000 Then
                             If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then
                                 DgvChapterVIAOthers.Rows(i).Cells(6).Value = 25000
                             End If

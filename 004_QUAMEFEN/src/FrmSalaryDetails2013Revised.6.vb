@@ -147,7 +147,7 @@ Partial Public Class FrmSalaryDetails2013Revised
                                 Case "Deduction under section 80CCG"
                                     Dim filter As Integer = gCurrentFinyear
                                     If filter >= 2012 Then
-                                        If CDbl(dgv.CurrentRow.Cells(5).Value) > 25000 Then
+                                        If CDbl(dgv.CurrentRow.Cells(5).Value) > 50000 Then
                                             dgv.CurrentRow.Cells(6).Value = 25000
                                             dgv.CurrentRow.Cells(7).Value = 25000
                                         Else

@@ -252,10 +252,10 @@ Partial Public Class FrmSalaryDetails2018
                             End Select
 
                         ' 80CCG has a 25000 cap in every year, with no year check. When cell 5 is
-                        ' 25000 or less, blank cells get half of cell 5, so 20000 gives 10000.
-                        ' Above 25000, blank cells get 25000.
+                        ' 50000 or less, blank cells get half of cell 5, so 20000 gives 10000.
+                        ' Above 50000, blank cells get 25000.
                         Case "Deduction under section 80CCG"
-                            If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 25000 Then
+                            If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 50000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then
                                     DgvChapterVIAOthers.Rows(i).Cells(6).Value = 25000
                                 End If

@@ -215,11 +215,11 @@ Partial Public Class FrmSalaryDetails2018
                     Case "Deduction under section 80CCG"
                         Select Case gCurrentFinyear
                             Case Is >= 2012
-                                ' Above 25000 the amount is capped. At or below 25000, only half
-                                ' the entered amount is taken. Examples: 30000 gives 25000, and
+                                ' Above 50000 the amount is capped. At or below 50000, only half
+                                ' the entered amount is taken. Examples: 60000 gives 25000, and
                                 ' 20000 gives 10000. Edits made directly to column 6 or 7 are only
                                 ' capped at 25000 and never halved.
-                                If CDbl(DgvChildGrid.CurrentRow.Cells(5).Value) > 25000 Then
+                                If CDbl(DgvChildGrid.CurrentRow.Cells(5).Value) > 50000 Then
                                     DgvChildGrid.CurrentRow.Cells(6).Value = 25000
                                     DgvChildGrid.CurrentRow.Cells(7).Value = 25000
                                 Else

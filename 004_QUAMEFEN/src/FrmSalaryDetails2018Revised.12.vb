@@ -173,12 +173,12 @@ Partial Public Class FrmSalaryDetails2018Revised
                         Case Else
                     End Select
                 Case "Deduction under section 80CCG"
-                    If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 25000 Then
+                    If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 50000 Then
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 25000
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 25000
                     Else
                         ' Under the cap, empty cells get half of cell 5; above it they get the
-                        ' full 25000. Cell 5 at 20000 gives 10000, while cell 5 at 30000 gives
+                        ' full 25000. Cell 5 at 20000 gives 10000, while cell 5 at 60000 gives
                         ' 25000.
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) / 2
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) / 2

@@ -179,13 +179,13 @@ Partial Public Class FrmSalaryDetails2018Revised
                            Case "Deduction under section 80CCG"
                                Select Case gCurrentFinyear
                                    Case Is >= 2012
-                                       If CDbl(dgr.CurrentRow.Cells(5).Value) > 25000 Then
+                                       If CDbl(dgr.CurrentRow.Cells(5).Value) > 50000 Then
                                            dgr.CurrentRow.Cells(6).Value = 25000
                                            dgr.CurrentRow.Cells(7).Value = 25000
                                        Else
-                                           ' Below the 25000 limit, the allowed amount is half of
+                                           ' Up to 50000, the allowed amount is half of
                                            ' what was entered. For example, 20000 in column 5
-                                           ' gives 10000 in both columns 6 and 7, and 30000 gives
+                                           ' gives 10000 in both columns 6 and 7, and 60000 gives
                                            ' 25000. Later edits to column 6 or 7 apply only the
                                            ' 25000 limit, not the halving.
                                            dgr.CurrentRow.Cells(6).Value = CDbl(dgr.CurrentRow.Cells(5).Value) / 2

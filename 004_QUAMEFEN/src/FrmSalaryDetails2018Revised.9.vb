@@ -265,7 +265,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                                 Select Case gCurrentFinyear
 
                                     Case Is >= 2012
-                                        If CDbl(dgv.CurrentRow.Cells(5).Value) > 25000 Then
+                                        If CDbl(dgv.CurrentRow.Cells(5).Value) > 50000 Then
                                             dgv.CurrentRow.Cells(6).Value = 25000
                                             dgv.CurrentRow.Cells(7).Value = 25000
                                         Else

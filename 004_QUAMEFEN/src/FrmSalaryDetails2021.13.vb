@@ -192,10 +192,10 @@ Partial Public Class FrmSalaryDetails2021
                         Case Else
                     End Select
                 Case "Deduction under section 80CCG"
-                    ' 80CCG: a column 5 above 25000 gives 25000, while one at or below it gives
-                    ' half. So 20000 gives 10000, but 30000 gives 25000. The halving applies only
+                    ' 80CCG: a column 5 above 50000 gives 25000, while one at or below it gives
+                    ' half. So 20000 gives 10000, but 60000 gives 25000. The halving applies only
                     ' to cells that are empty.
-                    If CDbl(DgvChapterVIAOthers.Rows(t).Cells(5).Value) > 25000 Then
+                    If CDbl(DgvChapterVIAOthers.Rows(t).Cells(5).Value) > 50000 Then
                         If IsDBNull(DgvChapterVIAOthers.Rows(t).Cells(6).Value) Then DgvChapterVIAOthers.Rows(t).Cells(6).Value = 25000
                         If IsDBNull(DgvChapterVIAOthers.Rows(t).Cells(7).Value) Then DgvChapterVIAOthers.Rows(t).Cells(7).Value = 25000
                     Else

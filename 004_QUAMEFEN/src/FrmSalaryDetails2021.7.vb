@@ -198,7 +198,7 @@ Partial Public Class FrmSalaryDetails2021
                             Case "Deduction under section 80CCG"         '25000
                                 Select Case gCurrentFinyear
                                     Case Is >= 2012
-                                        If CDbl(dgvr.CurrentRow.Cells(5).Value) > 25000 Then
+                                        If CDbl(dgvr.CurrentRow.Cells(5).Value) > 50000 Then
                                             dgvr.CurrentRow.Cells(6).Value = 25000
                                             dgvr.CurrentRow.Cells(7).Value = 25000
                                         Else

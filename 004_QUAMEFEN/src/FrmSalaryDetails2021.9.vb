@@ -214,7 +214,7 @@ Partial Public Class FrmSalaryDetails2021
 
                     Case "Deduction under section 80CCG"
                         If CInt(gCurrentFinyear) >= 2012 Then
-                            If (CDbl(dgv.CurrentRow.Cells(5).Value)) > 25000 Then
+                            If (CDbl(dgv.CurrentRow.Cells(5).Value)) > 50000 Then
                                 dgv.CurrentRow.Cells(6).Value = 25000
                                 dgv.CurrentRow.Cells(7).Value = 25000
                             Else

@@ -229,11 +229,11 @@ Partial Public Class FrmSalaryDetails2024
                                     End If
                             End Select
                         Case "Deduction under section 80CCG"
-                            ' 80CCG has no year test. Over 25000, an empty cell takes 25000; at or
-                            ' under it, an empty cell takes half the gross. Example: gross 30000
-                            ' gives 25000, gross 20000 gives 10000, and gross exactly 25000 gives
-                            ' 12500.
-                            If CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(5).Value) > 25000 Then
+                            ' 80CCG has no year test. Over 50000, an empty cell takes 25000; at or
+                            ' under it, an empty cell takes half the gross. Example: gross 60000
+                            ' gives 25000, gross 20000 gives 10000, and gross exactly 50000 gives
+                            ' 25000.
+                            If CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(5).Value) > 50000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(cnt).Cells(6).Value) = True Then
                                     DgvChapterVIAOthers.Rows(cnt).Cells(6).Value = 25000
                                 End If

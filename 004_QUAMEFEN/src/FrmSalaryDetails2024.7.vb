@@ -191,13 +191,13 @@ Partial Public Class FrmSalaryDetails2024
                             Case "Deduction under section 80CCG"
                                 Select Case gCurrentFinyear
                                     Case Is >= 2012
-                                        If CDbl(dgvType.CurrentRow.Cells(5).Value) > 25000 Then
+                                        If CDbl(dgvType.CurrentRow.Cells(5).Value) > 50000 Then
                                             dgvType.CurrentRow.Cells(6).Value = 25000
                                             dgvType.CurrentRow.Cells(7).Value = 25000
                                         Else 'In A.Y. 2014-15 half of actual amt deduction allowed upto 25000
-                                            ' Half of cell 5 is taken only when it is 25000 or
+                                            ' Half of cell 5 is taken only when it is 50000 or
                                             ' less; above that the full 25000 goes in. Worked:
-                                            ' 20000 gives 10000 in cells 6 and 7, 30000 gives
+                                            ' 20000 gives 10000 in cells 6 and 7, 60000 gives
                                             ' 25000.
                                             dgvType.CurrentRow.Cells(6).Value = CDbl(dgvType.CurrentRow.Cells(5).Value) / 2
                                             dgvType.CurrentRow.Cells(7).Value = CDbl(dgvType.CurrentRow.Cells(5).Value) / 2

@@ -227,13 +227,13 @@ Partial Public Class FrmSalaryDetails2024
                                 rad.CurrentRow.Cells(7).Value = 0
                         End Select
                     ' From 2012, columns 6 and 7 get half the typed amount, but any entry over
-                    ' 25000 sets them to 25000. For example, 20000 gives 10000 and 30000 gives
+                    ' 50000 sets them to 25000. For example, 20000 gives 10000 and 60000 gives
                     ' 25000. Halving happens only on a column-5 edit; edits to column 6 or 7 are
                     ' only capped at 25000.
                     Case "Deduction under section 80CCG"
                         Select Case gCurrentFinyear
                             Case Is >= 2012
-                                If CDbl(rad.CurrentRow.Cells(5).Value) > 25000 Then
+                                If CDbl(rad.CurrentRow.Cells(5).Value) > 50000 Then
                                     rad.CurrentRow.Cells(6).Value = 25000
                                     rad.CurrentRow.Cells(7).Value = 25000
                                 Else

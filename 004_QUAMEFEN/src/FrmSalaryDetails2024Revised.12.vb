@@ -187,9 +187,9 @@ Partial Public Class FrmSalaryDetails2024Revised
 
                     End Select
                 Case "Deduction under section 80CCG"
-                    ' The cap test is on cell 5, not on the half. Cell 5 = 20,000 gives 10,000 in
-                    ' each empty cell, while 30,000 gives 25,000.
-                    If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 25000 Then
+                    ' The test is on cell 5, at twice the cap. Cell 5 = 20,000 gives 10,000 in
+                    ' each empty cell, while 60,000 gives 25,000.
+                    If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 50000 Then
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 25000
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 25000
                     Else

@@ -222,13 +222,13 @@ Partial Public Class FrmSalaryDetails2024Revised
                                 Case "Deduction under section 80CCG"
                                     Select Case gCurrentFinyear
                                         Case Is >= 2012
-                                            If CDbl(.CurrentRow.Cells(5).Value) > 25000 Then
+                                            If CDbl(.CurrentRow.Cells(5).Value) > 50000 Then
                                                 .CurrentRow.Cells(6).Value = 25000
                                                 .CurrentRow.Cells(7).Value = 25000
                                             Else
-                                                ' Below or at the cap, only half the claimed amount
+                                                ' Up to 50000 claimed, only half the claimed amount
                                                 ' qualifies. For example, claimed 20000 gives 10000
-                                                ' qualifying and 10000 deductible. Above 25000 both
+                                                ' qualifying and 10000 deductible. Above 50000 both
                                                 ' are set to the flat 25000.
                                                 .CurrentRow.Cells(6).Value = CDbl(.CurrentRow.Cells(5).Value) / 2
                                                 .CurrentRow.Cells(7).Value = CDbl(.CurrentRow.Cells(5).Value) / 2

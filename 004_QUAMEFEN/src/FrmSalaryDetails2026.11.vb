@@ -223,11 +223,11 @@ Partial Public Class FrmSalaryDetails2026
                                 dgvCurRow.CurrentRow.Cells(7).Value = 0
                         End Select
 
-                    ' For 80CCG, a gross above 25000 gives exactly 25000. At or below 25000 it
-                    ' gives half the gross, so 20000 gives 10000 while 30000 gives 25000.
+                    ' For 80CCG, a gross above 50000 gives exactly 25000. At or below 50000 it
+                    ' gives half the gross, so 20000 gives 10000 while 60000 gives 25000.
                     Case "Deduction under section 80CCG"
                         If gCurrentFinyear >= 2012 Then
-                            If dgvCurRow.CurrentRow.Cells(5).Value > 25000 Then
+                            If dgvCurRow.CurrentRow.Cells(5).Value > 50000 Then
                                 dgvCurRow.CurrentRow.Cells(6).Value = (25000)
                                 dgvCurRow.CurrentRow.Cells(7).Value = (25000)
                             Else

@@ -179,12 +179,12 @@ Partial Public Class FrmSalaryDetails2026
                 Case "Deduction under section 80CCG"
                     ' 80CCG and 80CCF have no year bands; 80CCF caps at 20000 and copies cell 5 in
                     ' full below it.
-                    If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 25000 Then
+                    If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 50000 Then
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 25000
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 25000
                     Else
                         ' Below the cap, an empty cell gets half of cell 5; above it, the flat cap
-                        ' applies. For example, 18000 gives 9000 and 40000 gives 25000. A value
+                        ' applies. For example, 18000 gives 9000 and 60000 gives 25000. A value
                         ' already typed in is left for the later passes to cap.
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) / 2
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) / 2

@@ -217,7 +217,7 @@ Partial Public Class FrmSalaryDetails2026
                                         Case "Deduction under section 80CCG"
                                             Select Case gCurrentFinyear
                                                 Case Is >= 2012
-                                                    If CDbl(rgvNew.CurrentRow.Cells(5).Value) > 25000 Then
+                                                    If CDbl(rgvNew.CurrentRow.Cells(5).Value) > 50000 Then
                                                         rgvNew.CurrentRow.Cells(6).Value = 25000
                                                         rgvNew.CurrentRow.Cells(7).Value = 25000
                                                     Else

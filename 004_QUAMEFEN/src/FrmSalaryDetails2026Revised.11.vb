@@ -223,12 +223,12 @@ Partial Public Class FrmSalaryDetails2026Revised
 
                     End Select
 
-                ' Up to 25000, half of cell 5 is written, so cell 5 = 18000 gives 9000. When cell
-                ' 5 is above 25000, the figure 25000 itself is written, so cell 5 = 40000 gives
+                ' Up to 50000, half of cell 5 is written, so cell 5 = 18000 gives 9000. When cell
+                ' 5 is above 50000, the figure 25000 itself is written, so cell 5 = 60000 gives
                 ' 25000.
                 Case "Deduction under section 80CCG"
 
-                    If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value) > 25000 Then
+                    If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value) > 50000 Then
 
                         '50% of actual qualifying amount or Rs.25000 whichever is lower
                         If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = 25000

@@ -223,7 +223,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                             Case "Deduction under section 80CCG"
                                 Select Case gCurrentFinyear
                                     Case Is >= 2012
-                                        If CDbl(Rdo.CurrentRow.Cells(5).Value) > 25000 Then
+                                        If CDbl(Rdo.CurrentRow.Cells(5).Value) > 50000 Then
                                             Rdo.CurrentRow.Cells(6).Value = 25000
                                             Rdo.CurrentRow.Cells(7).Value = 25000
                                         Else

@@ -110,13 +110,13 @@ Partial Public Class FrmSalaryDetailsRevised
                         Case "Deduction under section 80CCG"
 
                             If gCurrentFinyear >= 2012 Then
-                                If CDbl(dgv.CurrentRow.Cells(5).Value) > 25000 Then
+                                If CDbl(dgv.CurrentRow.Cells(5).Value) > 50000 Then
                                     dgv.CurrentRow.Cells(6).Value = 25000
                                     dgv.CurrentRow.Cells(7).Value = 25000
                                 Else
                                     ' Below the cap, the allowed figure is half the entered
                                     ' amount; above it, the flat cap applies. For example, 20000
-                                    ' gives 10000, while 30000 and 40000 both give 25000.
+                                    ' gives 10000, while 60000 and 80000 both give 25000.
                                     dgv.CurrentRow.Cells(6).Value = CDbl(dgv.CurrentRow.Cells(5).Value) / 2
                                     dgv.CurrentRow.Cells(7).Value = CDbl(dgv.CurrentRow.Cells(5).Value) / 2
                                 End If

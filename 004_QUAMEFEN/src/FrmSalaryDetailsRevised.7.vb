@@ -135,14 +135,14 @@ Partial Public Class FrmSalaryDetailsRevised
                                             .Cells(6).Value = 0
                                             .Cells(7).Value = 0
                                         End If
-                                    ' From 2012 on, an 80CCG amount above 25000 gives 25000
+                                    ' From 2012 on, an 80CCG amount above 50000 gives 25000
                                     ' and anything else gives half the amount. For example
-                                    ' 20000 gives 10000 and 30000 gives 25000, while 20001
+                                    ' 20000 gives 10000 and 60000 gives 25000, while 20001
                                     ' gives 10000.5, which the whole-number rounding below
                                     ' turns into 10000.
                                     Case "Deduction under section 80CCG"
                                         If Not (gCurrentFinyear < 2012) Then
-                                            If CDbl(.Cells(5).Value) > 25000 Then
+                                            If CDbl(.Cells(5).Value) > 50000 Then
                                                 .Cells(6).Value = 25000
                                                 .Cells(7).Value = 25000
                                             Else
@@ -465,11 +465,11 @@ Partial Public Class FrmSalaryDetailsRevised
                                             .Cells(6).Value = 0
                                             .Cells(7).Value = 0
                                         End If
-                                    ' As in the new-row branch, 20000 gives 10000 and 30000
+                                    ' As in the new-row branch, 20000 gives 10000 and 60000
                                     ' gives 25000.
                                     Case "Deduction under section 80CCG"
                                         If Not (gCurrentFinyear < 2012) Then
-                                            If CDbl(.Cells(5).Value) > 25000 Then
+                                            If CDbl(.Cells(5).Value) > 50000 Then
                                                 .Cells(6).Value = 25000
                                                 .Cells(7).Value = 25000
                                             Else

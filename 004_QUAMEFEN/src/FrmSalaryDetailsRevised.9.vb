@@ -66,7 +66,7 @@ Partial Public Class FrmSalaryDetailsRevised
                 ' the final clamp limits them to the entered amount.
                 Case "Deduction under section 80DDB"
                 Case "Deduction under section 80CCG"
-                    If CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) > 25000 Then 'gross amt
+                    If CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) > 50000 Then 'gross amt
                         If IsDBNull(DgvChapterVIAOthers.Rows(R).Cells(6).Value) Then DgvChapterVIAOthers.Rows(R).Cells(6).Value = 25000 'grossamt
                         If IsDBNull(DgvChapterVIAOthers.Rows(R).Cells(7).Value) Then DgvChapterVIAOthers.Rows(R).Cells(7).Value = 25000 'qualiamt
                     Else
