@@ -18,7 +18,9 @@ Public Class HTests
 
     <OneTimeSetUp>
     Public Sub HelperBesideTheProgram()
-        Place("GetCsiApp.exe", File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetCsiApp.exe")))
+        ' (copied, so that the bundled stand-in stays executable)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetCsiApp.exe"), Path.Combine(Folder, "GetCsiApp.exe"), True)
+        Placed.Add(Path.Combine(Folder, "GetCsiApp.exe"))
         Place("GetCsiApp.portal.xml", Text.Encoding.UTF8.GetBytes(
             "<portal><user id='PNEA12345B' password='Tr@ces1' mobile='9876543210'/>" &
             "<tan no='PNEA12345B' name='ASHA TRADERS PRIVATE LIMITED' category='Company' state='MAHARASHTRA'/>" &

@@ -20,8 +20,10 @@ Imports System.IO
 
 Module Program
 
-    ' (the program names it with Windows separators, "<folder>\GetCsiApp.exe", which Mono keeps in the location)
-    Private ReadOnly Self As String = Path.GetFullPath(Reflection.Assembly.GetExecutingAssembly().Location.Replace("\"c, Path.DirectorySeparatorChar))
+    ' (the program names it with Windows separators, "<folder>\GetCsiApp.exe", which Mono keeps in the location; bundled with
+    ' the runtime, the stand-in's location has no folder, and it is the process's own file)
+    Private ReadOnly Self As String = If(Path.IsPathRooted(Reflection.Assembly.GetExecutingAssembly().Location),
+        Path.GetFullPath(Reflection.Assembly.GetExecutingAssembly().Location.Replace("\"c, Path.DirectorySeparatorChar)), Process.GetCurrentProcess().MainModule.FileName)
     Private ReadOnly Folder As String = Path.GetDirectoryName(Self)
     Private Portal As XElement
 
@@ -31,8 +33,9 @@ Module Program
 
     ''' <summary>
     ''' The program waits for its helper, and stops it, by the process name GetCsiApp. Under Mono a managed
-    ''' program is named after the runtime's file, so the stand-in does its work in a child started through a
-    ''' link to the runtime named GetCsiApp, and waits for it (so a caller holding the first process waits too).
+    ''' program is named after the runtime's file, so the stand-in, where it is not bundled, does its work in a
+    ''' child started through a link to the runtime named GetCsiApp, and waits for it (so a caller holding the
+    ''' first process waits too).
     ''' </summary>
     Private Function RunAsNamedChild(args As String()) As Integer
         Dim runtime As String = Process.GetCurrentProcess().MainModule.FileName
