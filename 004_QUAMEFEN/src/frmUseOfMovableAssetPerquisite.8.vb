@@ -520,6 +520,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
                 ' ShowDialog blocks until the detail window closes. Only after that is the load
                 ' handler re-run, so the form reloads with whatever the detail window stored.
                 frmUseOfMovableAssetInfoPerquisite.ShowDialog()
+                frmUseOfMovableAssetInfoPerquisite.Dispose()
                 frmEducationPerquisite_Load(sender, e)
 
             Else
