@@ -5,6 +5,7 @@ Public Class frmUserRegistration
     Dim cmd As New OleDb.OleDbCommand
     Dim cn As New OleDb.OleDbConnection
     Dim ds As New DataSet
+    Dim cryRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
 #Region " Single Arrangement Functionality "
     Public Sub New()
         ' This call is required by the Windows Form Designer.
@@ -28,7 +29,6 @@ Public Class frmUserRegistration
         ChangeBackGroundImage(Me)
 
         Try
-            Dim cryRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
             cryRpt = New CrystalDecisions.CrystalReports.Engine.ReportDocument
             cryRpt.Load(My.Application.Info.DirectoryPath & "\REPORTS\" & "UserInformation.rpt")
 
@@ -53,6 +53,7 @@ Public Class frmUserRegistration
             End With
         Catch ex As Exception
             ' Any failure leaves the viewer empty.
+            ReleaseReport()
             ShowMessage("System error report Can not be Opened." + ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
@@ -63,5 +64,18 @@ Public Class frmUserRegistration
     Private Sub frmUserRegistration_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Me.Invalidate()
 
+    End Sub
+
+    Private Sub frmUserRegistration_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ReleaseReport()
+    End Sub
+
+    Private Sub ReleaseReport()
+        If cryRpt IsNot Nothing Then
+            Me.ReportViewer.ReportSource = Nothing
+            cryRpt.Close()
+            cryRpt.Dispose()
+            cryRpt = Nothing
+        End If
     End Sub
 End Class
