@@ -124,7 +124,7 @@ Public Class frmUserinfo
     End Sub
 
     Private Sub ttipCreateuser_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ttipCreateuser.Click
-        IsEdit = False
+        IsEdit = False : ChangePassword = False
         Dim ObjGeneral As New General(Me.Name, Convert.ToString(Guid.NewGuid))
 
         Panel1.Left = (Me.RadPanel1.Width / 2) - (Panel1.Width / 2)
@@ -166,7 +166,7 @@ Public Class frmUserinfo
             Panel2.Visible = True
             txtpassword.Enabled = False : txtRePassword.Enabled = False
         End If
-        txtpassword.Text = "" : txtRePassword.Text = "" : txtcngepassword.Enabled = False : txtcngerepassword.Enabled = False
+        txtpassword.Text = "" : txtRePassword.Text = "" : txtcngepassword.Enabled = True : txtcngerepassword.Enabled = True
     End Sub
 
     Private Sub RadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, _
@@ -223,6 +223,7 @@ Public Class frmUserinfo
                         Panel1.Visible = False
                         load1()
                     Else
+                        ShowMessage("Cannot delete User.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                         Panel1.Visible = False
                         load1()
                     End If
@@ -269,6 +270,7 @@ Public Class frmUserinfo
                 ShowMessage("Password is not correct", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             End If
         Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
@@ -335,7 +337,7 @@ Public Class frmUserinfo
             txtpassword.Enabled = True : txtRePassword.Enabled = True
 
             ttipChangepassword.Visibility = Telerik.WinControls.ElementVisibility.Hidden
-            flag = 4
+            flag = 4 : ChangePassword = False
             Panel1.Left = (Me.RadPanel1.Width / 2) - (Panel1.Width / 2)
             Panel1.Top = (Me.RadPanel1.Height / 2) - (Panel1.Height / 2)
             Panel1.Visible = True
