@@ -55,15 +55,17 @@ Public Class frmVerify194NApplicability
             requestBin = WebRequest.Create(EportalUrl & "foservices/")
             requestBin.Method = "GET"
             requestBin.CookieContainer = New CookieContainer
-            responseBin = requestBin.GetResponse
             cookiesBin = New CookieContainer
             requestBin.KeepAlive = True
             requestBin.CookieContainer = cookiesBin
+            responseBin = requestBin.GetResponse
             responseBin = CType(requestBin.GetResponse(), HttpWebResponse)
 
             Dim responseStreambin As IO.Stream = responseBin.GetResponseStream()
             Dim responseReader As IO.StreamReader = New IO.StreamReader(responseStreambin)
             Dim strResponseData = responseReader.ReadToEnd
+            responseReader.Close()
+            responseBin.Close()
             postReqData = New StringBuilder
             Net.ServicePointManager.Expect100Continue = True
             Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
@@ -279,7 +281,7 @@ Public Class frmVerify194NApplicability
                 strError = Regex.Match(result, "type[\""|\:]+error[\,\""]+desc[\""|\:]+(?<error>.*?)\""\,", RegexOptions.IgnoreCase).Groups("error").Value.ToString.Trim
                 ' Takes the first desc in the response, whether it is an error or not.
                 strStatus = Regex.Match(result, "desc[\""|\:]+(?<desc>.*?)[\""]+", RegexOptions.IgnoreCase).Groups("desc").Value.ToString.Trim
-                If strStatus.Length > 0 Then
+                If strStatus.Length > 0 AndAlso strError.Length = 0 Then
                     ' Submit stays disabled until an input change runs the reset handler.
                     Me.btnSubmit.Enabled = False
                     Me.lblStatus.Text = strStatus
