@@ -131,15 +131,15 @@ Public Class frmbankMaster
         Strsql = "Select BSRCode from BankMaster ORDER BY BSRCODE"
         Dim ODR As OleDb.OleDbDataReader = getDataReader(Strsql)
 
-        ' The list is cleared only when rows come back. An empty table leaves the previous items
-        ' in place.
+        ' The list is cleared before reading, so an empty table leaves it empty.
+        cboAddBsrcode.Items.Clear()
         If ODR.HasRows = True Then
-            cboAddBsrcode.Items.Clear()
             While ODR.Read()
                 cboAddBsrcode.Items.Add(ODR(0).ToString())
             End While
         Else
         End If
+        ODR.Close()
     End Sub
 
     Private Sub ChkFind_CheckedChanged(sender As Object, e As EventArgs) Handles ChkFind.ToggleStateChanged
@@ -191,7 +191,7 @@ Public Class frmbankMaster
 
         ChangeBackGroundImage(Me)
         TxtBankName.Focus()
-        DtBankDetails.Tables.Add(getTable("Select BSRID, BSRCode as [BSR Code],BankName as [Bank Name], BankBranch as [Branch Name], BankAddress  as [Bank Address] from BankMaster ", True, False))
+        DtBankDetails.Tables.Add(getTable("Select BSRID, BSRCode, BankName, BankBranch, BankAddress from BankMaster ", True, False))
         ' The table is renamed so the save path can find it as "BankMaster".
         DtBankDetails.Tables(0).TableName = "BankMaster"
         AddBsrCode()
