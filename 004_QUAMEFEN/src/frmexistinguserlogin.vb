@@ -38,9 +38,9 @@ Public Class frmexistinguserlogin
     End Function
 
     Private Function GetNodeValue(ByRef doc As Xml.XmlDocument, ByVal xpath As String) As String
-        ' If no node matches the XPath this throws, and the empty Catch in
-        ' FillUserInformationFromNet then stops at that field, leaving later fields unchanged.
-        If Not doc.SelectSingleNode(xpath).FirstChild Is Nothing Then
+        ' If no node matches the XPath this returns an empty string, the same as a node
+        ' with no child, so FillUserInformationFromNet goes on to the later fields.
+        If Not doc.SelectSingleNode(xpath) Is Nothing AndAlso Not doc.SelectSingleNode(xpath).FirstChild Is Nothing Then
             Return doc.SelectSingleNode(xpath).FirstChild.InnerText
         Else
             Return ""
