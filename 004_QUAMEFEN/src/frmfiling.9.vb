@@ -78,13 +78,14 @@ Partial Public Class Frmfiling
                 tableBuilder += "<tr>"
                 For Each column As DataColumn In dataGridView1.Columns
                     ' DBNull becomes "" and then "&nbsp;", so no cell or anchor text is written
-                    ' empty. These writes go back into the caller's table. If a column cannot take
-                    ' a string, the outer catch ends the build and returns partial HTML.
-                    If IsDBNull(row(column)) Then
-                        row(column) = ""
+                    ' empty. Values are HTML-encoded into a local string; the caller's table is
+                    ' not changed.
+                    Dim cellText As String = ""
+                    If Not IsDBNull(row(column)) Then
+                        cellText = System.Net.WebUtility.HtmlEncode(row(column).ToString())
                     End If
-                    If row(column).ToString().Trim() = "" Then
-                        row(column) = "&nbsp;"
+                    If cellText.Trim() = "" Then
+                        cellText = "&nbsp;"
                     End If
                     ' The link column is matched only on the part of strLinkColumn before its
                     ' first ':'.
@@ -94,16 +95,16 @@ Partial Public Class Frmfiling
                             "<a name='" + strLinkColumn + "' href='" + strHyperlinkIDCol + ":"
                         If strHyperlinkIDCol.Contains(":") Then
                             For Each k As String In strHyperlinkIDCol.Split(":")
-                                tableBuilder = tableBuilder + row(k).ToString() + ";"
+                                tableBuilder = tableBuilder + System.Net.WebUtility.HtmlEncode(row(k).ToString()) + ";"
                             Next
                         Else
-                            tableBuilder += row(strHyperlinkIDCol).ToString()
+                            tableBuilder += System.Net.WebUtility.HtmlEncode(row(strHyperlinkIDCol).ToString())
                         End If
 
-                        tableBuilder = tableBuilder + "'>" + row(strLinkColumn).ToString() + "</a>" & "</td>"
+                        tableBuilder = tableBuilder + "'>" + cellText + "</a>" & "</td>"
                     Else
                         If (Not strHyperlinkIDCol.ToLower().Trim().Contains(column.ColumnName.ToLower().Trim())) Then
-                            tableBuilder += "<td style='border: 1px solid #ccc'>" & row(column).ToString() & "</td>"
+                            tableBuilder += "<td style='border: 1px solid #ccc'>" & cellText & "</td>"
                         End If
                     End If
                 Next
@@ -176,7 +177,7 @@ Partial Public Class Frmfiling
                                         "WHERE Orgid='{0}' AND Finyear='{1}' AND FormCode='{2}' AND DDqtr='{3}' AND PaymentAmount='{4}' AND DeducteeId='{5}' AND B.ChallanSerial='{6}'"
                         strQ = String.Format(strQ, My.Settings.gCurrentOrgID.ToString(), gCurrentFinyear, gCurrentFormCode, gCurrentQuarter, Replace(DeducteeName.TrimEnd("'"), "'", "''"), Replace(strDeducteeID, "'", "''"), Replace(SerialNo.TrimEnd("'"), "'", "''"))
                         Dim transactionID As String = ClsDLDataManager.GetScalarValue(strQ)
-                        strUrlParam = "transactionid:" + transactionID + ";" + strDeducteeID
+                        strUrlParam = "transactionid:" + transactionID + ";" + strDeducteeID + ";" + SerialNo.TrimEnd("'")
                     ElseIf (strid.Contains("CD:")) Then
                         '"void(CD:200213163755158:02:2015-04-09:680)"
                         Dim strChallanid As String = strid.Split(":")(0)
@@ -230,8 +231,9 @@ Partial Public Class Frmfiling
                         FrmRegular.PnlMain.Controls.Add(objOrgInfo)
                         objOrgInfo.Show()
                         objOrgInfo.BringToFront()
-                        ' This returns before e.Cancel is set, so a BH link is not cancelled,
-                        ' unlike every other link.
+                        ' This returns before the shared cancel below, so the BH link is
+                        ' cancelled here.
+                        e.Cancel = True
                         Return
                     End If
                 End If
@@ -303,7 +305,7 @@ Partial Public Class Frmfiling
                                     If Len(gCurrentTransaction) > 0 Then
                                         FrmTransactionParameter.SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                                     End If
-                                    OtherSectionDeduction.ChallanSerial = arr(arr.Length - 1).ToString().Trim().Split(";")(3).ToString()
+                                    OtherSectionDeduction.ChallanSerial = arr(arr.Length - 1).ToString().Trim().Split(";")(2).ToString()
                                     OtherSectionDeduction.tlsBtnSaveNext.Enabled = False
                                     OtherSectionDeduction.SectionFromEdit = True
                                     OtherSectionDeduction.Newtransation = False
@@ -359,7 +361,8 @@ Partial Public Class Frmfiling
 
             End If
         Catch ex As Exception
-
+            e.Cancel = True
+            MsgBox(ex.Message)
         End Try
     End Sub
 
