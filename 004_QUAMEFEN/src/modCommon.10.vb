@@ -260,6 +260,8 @@ Partial Module modCommon
         'load source image
         objSrcImg.Image = New Bitmap(srcImgAdr)
         Dim srcImg As New Bitmap(objSrcImg.Image)
+        objSrcImg.Image.Dispose()
+        objSrcImg.Dispose()
         ' The source is stretched to exactly width × height, so the aspect ratio is not kept.
         Dim dstImg As New Bitmap(width, height)
         'get graphics context
