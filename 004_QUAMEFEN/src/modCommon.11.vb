@@ -301,7 +301,7 @@ adonlylable:
         Dim datatype7() As String = {"varchar(10)", "varchar(10)", "varchar(15)"}
 
         Dim Columns3() As String = {"Fvu_lineno", "FVu_ch_sequenceno", "Fvu_return_version", "ch_qtr", "challan_status_indic", "RecordFlag", "CHAmtFlag", "Interest1", "Others1", "TDSFileBookEntry", "CHBulkUpdFlag"}
-        Dim datatype3() As String = {"float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1) DEFAULT O ", "VARCHAR(2) DEFAULT O", "Double DEFAULT 0", "Double DEFAULT 0", "VARCHAR(1)", "float DEFAULT 0 "}
+        Dim datatype3() As String = {"float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1) DEFAULT O ", "VARCHAR(2) DEFAULT O", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1)", "float DEFAULT 0 "}
 
         Dim Columns4() As String = {"DD_Fvu_lineno", "DD_FVU_ch_sequenceno", "DD_FVU_dd_sequenceno", "DD_fvu_returnver", "DDqtr", "DD_status_indicator", "RecordFlag", "DTAmtFlag", "PanUpdateFlag", "TorgRate", "DDTypeT", "DDNameT", "PanCountUpdate", "SurCheck2", "SurCheck3", "BulkUpdFlag", "FVUMode"}
         Dim datatype4() As String = {"float", "float", "float", "float", "float", "float", "VARCHAR(1) DEFAULT O", "VARCHAR(2) DEFAULT O", "VARCHAR(2) DEFAULT O ", "float DEFAULT 0 ", "float DEFAULT 0 ", "varchar(80)", "float DEFAULT 0 ", "YesNo DEFAULT NO", "YesNo DEFAULT NO", "float DEFAULT 0 ", "varchar(2) DEFAULT O"}
@@ -363,7 +363,7 @@ adonlylable:
             ' Adding a nullable column with a default leaves existing rows NULL. The UPDATE fills
             ' them with -1, only on the run that created a column.
             If AlterTable("UserMaster", Columns19, datatype19, "UserID", "Add") Then
-                DataAccessLayer.ClsDLDataManager.executequery("UPDATE UserMaster SET QuestIndex = -1", True)
+                DataAccessLayer.ClsDLDataManager.executequery("UPDATE UserMaster SET QuestIndex = -1 WHERE QuestIndex IS NULL", True)
             End If
             AlterTable("EmployeesalaryDetails", Columns20, datatype20, "Fld388A", "Add")
             Columns20 = {"Fld388A"}
