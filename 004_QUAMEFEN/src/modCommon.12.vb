@@ -111,7 +111,7 @@ Partial Module modCommon
 
         ' Adds [Section] only when the column list has no entry named Section. The comparison
         ' ignores case. If no column rows come back, nothing is added. Errors in this block are
-        ' swallowed without logging.
+        ' logged and not rethrown.
         Try
             Dim dt As DataTable
             Dim FlgAddsectioncol As Boolean = False
@@ -134,7 +134,8 @@ Partial Module modCommon
                 End If
             End If
         Catch ex As Exception
-
+            Clslogger.LogInfo(ex)
+            Clslogger.LogInfo(ex.StackTrace)
         End Try
 
         ' This call sits outside any Try, so an exception here reaches the caller and skips the
@@ -172,7 +173,7 @@ Partial Module modCommon
         Dim OrgAuthorisedColsType1() As String = {"Varchar(12) DEFAULT 0"}
 
         Dim OrgAuthorisedCols2() As String = {"PRAltStdCode"}
-        Dim OrgAuthorisedColsType2() As String = {"Varchar(5) DEFAULT 0"}
+        Dim OrgAuthorisedColsType2() As String = {"Varchar(6) DEFAULT 0"}
 
         Dim HCols() As String = {"Fvu_lineno", "FVu_ch_sequenceno", "Fvu_return_version", "ch_qtr", "challan_status_indic", "RecordFlag", "Interest1", "Others1", "TDSFileBookEntry"}
         Dim HColsType() As String = {"float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1) DEFAULT O ", "Double DEFAULT 0", "Double DEFAULT 0", "VARCHAR(1) DEFAULT N "}
