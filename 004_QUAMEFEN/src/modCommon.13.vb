@@ -31,8 +31,6 @@ Partial Module modCommon
                             ' match.
                             If dt.Rows(i).Item("Column_Name").ToString.ToUpper = "DEDUCTEEID" Then
                                 udtd = dt.Rows(i).Item("Index_Name").ToString
-                            Else
-                                udtd = ""
                             End If
                         End If
                     Next
@@ -60,8 +58,6 @@ Partial Module modCommon
                         If dt.Columns(j).ColumnName.ToString.ToUpper = "COLUMN_NAME" Then
                             If dt.Rows(i).Item("Column_Name").ToString.ToUpper = "ORGID" Then
                                 udtd = dt.Rows(i).Item("Index_Name").ToString
-                            Else
-                                udtd = ""
                             End If
                         End If
                     Next
@@ -85,8 +81,6 @@ Partial Module modCommon
                         If dt.Columns(j).ColumnName.ToString.ToUpper = "COLUMN_NAME" Then
                             If dt.Rows(i).Item("Column_Name").ToString.ToUpper = "PRID" Then
                                 udtd = dt.Rows(i).Item("Index_Name").ToString
-                            Else
-                                udtd = ""
                             End If
                         End If
                     Next
@@ -109,8 +103,6 @@ Partial Module modCommon
                         If dt.Columns(j).ColumnName.ToString.ToUpper = "COLUMN_NAME" Then
                             If dt.Rows(i).Item("Column_Name").ToString.ToUpper = "ORGID" Then
                                 udtd = dt.Rows(i).Item("Index_Name").ToString
-                            Else
-                                udtd = ""
                             End If
                         End If
                     Next
