@@ -17,8 +17,7 @@ Partial Module modCommon
     Public Sub RETURNACKNOWLEDGEMENTNO(ByVal IMPORTFILEPATH As String, Optional ByVal iRevised As Boolean = True)
         If iRevised Then
             Dim sTextData As String = ""
-            Dim spp As StreamReader
-            spp = New StreamReader(IMPORTFILEPATH)
+            Using spp As New StreamReader(IMPORTFILEPATH)
             While (spp.EndOfStream = False)
                 sTextData = spp.ReadLine
                 ' Lines that do not split into at least two fields on ^ throw at arr(1).
@@ -81,6 +80,7 @@ Partial Module modCommon
                     End Select
                 End If
             End While
+            End Using
 
         Else
             Dim sCmdText As String = ""
@@ -300,6 +300,7 @@ Partial Module modCommon
             OpenKey = parentRootKey.OpenSubKey(Key)
             If OpenKey IsNot Nothing Then
                 RegValue = OpenKey.GetValue(ValueName)
+                OpenKey.Close()
             End If
 
         Catch ex As Exception
@@ -342,15 +343,17 @@ Partial Module modCommon
             If SeparatorSymbol <> "/" Or lSeparatorSymbol <> "dd/MM/yyyy" Then
                 If ShowMessage(sProdName & " require DD/MM/YYYY format. " & vbNewLine & "Do you wish to change the Format of Date ", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes Then
 
-                    WriteValue(Registry.CurrentUser, "Control Panel\International", "sDate", "/")
-                    WriteValue(Registry.CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy")
+                    If WriteValue(Registry.CurrentUser, "Control Panel\International", "sDate", "/") AndAlso WriteValue(Registry.CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy") Then
 
-                    ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
-                    ChangeDtFormat = True
-                    ' The new format only applies to a fresh process, so the application exits
-                    ' after returning True. Answering No returns False and lets the application
-                    ' continue.
-                    Windows.Forms.Application.Exit()
+                        ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                        ChangeDtFormat = True
+                        ' The new format only applies to a fresh process, so the application exits
+                        ' after returning True. Answering No returns False and lets the application
+                        ' continue.
+                        Windows.Forms.Application.Exit()
+                    Else
+                        ShowMessage("Date format could not be changed. Kindly change it to DD/MM/YYYY manually.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+                    End If
                 End If
             Else
 
@@ -415,14 +418,16 @@ Partial Module modCommon
         Dim fname As String
         Dim fso As Scripting.FileSystemObject
         Dim BackupPath As String
-        Dim cn As OleDbConnection
+        Dim cn As OleDbConnection = Nothing
         Dim ck As String
         Dim sQuery As String
         Dim cbasever As OleDbCommand
+        Try
         Do
             fname = ""
             fso = New Scripting.FileSystemObject
             BackupPath = connstr
+            If cn IsNot Nothing Then cn.Dispose()
             cn = New OleDbConnection
             ck = ""
             cn = New OleDbConnection(BackupPath)
@@ -448,7 +453,7 @@ Partial Module modCommon
                 Else
                     If Convert.ToDouble(ck) < CurrentBaseVersion Then
                         ck = CurrentBaseVersion
-                        ClsDLDataManager.executequery("UPDATE BaseVersion SET BaseVersion='" & CurrentBaseVersion & "', [Desc]='As on 15 Feb, 2025', CurVer='" & CurrentBaseVersion & "'", True)
+                        ClsDLDataManager.executequery("UPDATE BaseVersion SET BaseVersion='" & CurrentBaseVersion & "', [Desc]='As on 15 Feb, 2026', CurVer='" & CurrentBaseVersion & "'", True)
                     End If
                     Exit Do
                 End If
@@ -471,14 +476,18 @@ Partial Module modCommon
         End Try
 
         If iUserClient = 1 Then
-            If Convert.ToDouble(ck) < CurrentBaseVersion Then
+            If ck <> "" AndAlso Convert.ToDouble(ck) < CurrentBaseVersion Then
                 ClsDLDataManager.executequery("INSERT INTO [etdsLiveUpdate] values('" & CurrentBaseVersion & "', 'As on Feb 15, 2026', '15/02/2026')", True)
             End If
         End If
         cLiveVer.Dispose()
 
-        cn.Close()
-        cn.Dispose()
+        Finally
+        If cn IsNot Nothing Then
+            cn.Close()
+            cn.Dispose()
+        End If
+        End Try
 
         If ck = "2013" Then
             File.Delete(fname)
@@ -504,7 +513,7 @@ Partial Module modCommon
                 Catch ex As Exception
                 End Try
 
-                ext = registryKey.GetValue(String.Empty).ToString
+                ext = Convert.ToString(registryKey.GetValue(String.Empty))
                 registryKey.SetValue("", "jarfile", RegistryValueKind.String)
                 registryKey.SetValue("Progid", "jarfile", RegistryValueKind.String)
             End If
