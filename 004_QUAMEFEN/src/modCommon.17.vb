@@ -193,7 +193,7 @@ Partial Module modCommon
 
             Else
                 ' New token rows get SelFlag 'N' by default and an auto-numbered ID starting at 1.
-                ws = "CREATE TABLE PreviousTokenNo(OrgId varchar(50) ,TokenNo varchar(15) ,FormCode varchar(4) , SelFlag varchar(1) DEFAULT N , Finyear smallint  ,Quarter varchar(2) , ID  IDENTITY (1,1) )"
+                ws = "CREATE TABLE PreviousTokenNo(OrgId varchar(50) ,TokenNo varchar(15) ,FormCode varchar(4) , SelFlag varchar(1) DEFAULT 'N' , Finyear smallint  ,Quarter varchar(2) , ID int IDENTITY (1,1) )"
                 executequery(ws, True)
             End If
 
@@ -267,9 +267,9 @@ Partial Module modCommon
             If dt1.Rows.Count > 0 Then
                 ' Each deductee row takes the quarter of its own challan, matched on both Orgid
                 ' and Challanid. Rows with no matching challan keep a NULL DDQtr.
-                ws = "UPDATE DeducteeTransactions2013 inner join  HeadEntryTaxDeposit2013 on DeducteeTransactions2013.Orgid=HeadEntryTaxDeposit2013.Orgid "
+                ws = "UPDATE DeducteeTransactions2013 SET DeducteeTransactions2013.DDQtr = HeadEntryTaxDeposit2013.Ch_Qtr "
+                ws += " FROM DeducteeTransactions2013 inner join  HeadEntryTaxDeposit2013 on DeducteeTransactions2013.Orgid=HeadEntryTaxDeposit2013.Orgid "
                 ws += " and DeducteeTransactions2013.Challanid=HeadEntryTaxDeposit2013.Challanid "
-                ws += " SET DeducteeTransactions2013.DDQtr = HeadEntryTaxDeposit2013.Ch_Qtr "
                 ' Only NULL quarters are filled. Rows that already have a quarter are never
                 ' overwritten, even when the challan's quarter differs.
                 ws += " where DeducteeTransactions2013.DDQtr is null "
