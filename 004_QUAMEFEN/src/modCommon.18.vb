@@ -149,15 +149,19 @@ Module modCommon
             Try ' a process that ends meanwhile has no name to read
             If UCase(proc.ProcessName) = UCase("eTdsLiveUpdate") Then
                 proc.Kill()
+                proc.WaitForExit()
             End If
             If UCase(proc.ProcessName) = UCase("eTDS2009Popup") Then
                 proc.Kill()
+                proc.WaitForExit()
             End If
             If UCase(proc.ProcessName) = UCase("eTdsLiveUpdatePop") Then
                 proc.Kill()
+                proc.WaitForExit()
             End If
             If UCase(proc.ProcessName) = UCase("eTDS_ServicePack") Then
                 proc.Kill()
+                proc.WaitForExit()
             End If
             Catch ex As InvalidOperationException
             End Try
@@ -412,17 +416,18 @@ Module modCommon
     End Sub
 
     ''' <summary>
-    ''' Any completed ping returns True whatever its status, including a timeout. False comes only
-    ''' from an empty Log_Server or an exception. A Nothing Log_Server throws and is caught.
+    ''' A completed ping returns True only when its status is Success. False comes from any other
+    ''' status, an empty Log_Server or an exception. A Nothing Log_Server throws and is caught.
     ''' </summary>
     Public Function CheckServerIsON() As Boolean
         Try
             If Log_Server.Trim.Length > 0 Then
-                Dim objPing As New Ping
-                Dim objPingRes As PingReply
-                objPingRes = objPing.Send(Log_Server)
-                Dim strRes As String = CStr(CInt(objPingRes.Status))
-                Return True
+                Using objPing As New Ping
+                    Dim objPingRes As PingReply
+                    objPingRes = objPing.Send(Log_Server)
+                    Dim strRes As String = CStr(CInt(objPingRes.Status))
+                    Return objPingRes.Status = IPStatus.Success
+                End Using
             Else
                 CheckServerIsON = False
                 ShowMessage("Please specify the server name or Ip address first.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -458,7 +463,7 @@ Module modCommon
                     ' and True is returned.
                     If iUserClient <> 2 Then
                         If ShowMessage("User already logged In. Do you want to force logout this User?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                            ExecuteQuery("Delete From UserLoginChk where  Usrname='" & Replace(strUser, "'", "''") & "'", True)
+                            ExecuteQuery("Delete From UserLoginChk where  Usrname='" & Replace(iUser, "'", "''") & "'", True)
                             Return False
                         Else
                             Return True
@@ -467,6 +472,8 @@ Module modCommon
                         ShowMessage("User already logged In. Do you want to force logout this User?", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                         Return True
                     End If
+                Else
+                    Return True
                 End If
             Else
                 Return False
