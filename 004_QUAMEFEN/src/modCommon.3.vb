@@ -100,8 +100,7 @@ Partial Module modCommon
             TextBoxBackColor = Color.LavenderBlush
             AlterForeColor = Color.Cornsilk
         End If
-        ' Honey Dew sets no report tool strip image and no AlterForeColor. So on frmtabmaster the
-        ' tool strip image name is blank, and grid alternate rows get Color.Empty.
+        ' Honey Dew sets no AlterForeColor, so grid alternate rows get Color.Empty.
         If UCase(ThemeName.Trim) = UCase("Honey Dew".Trim) Then
             bgcolor = Color.Honeydew
             bgcolor1 = Color.SeaShell
@@ -114,6 +113,7 @@ Partial Module modCommon
             DataHeadForecolor = Color.Black
             AlterBgColor = Color.Thistle
             toolstripImage = "topmenu_rpt.gif"
+            toolstripImageRpt = "topmenu_rpt.gif"
             TextBoxBackColor = Color.LavenderBlush
         End If
         If cr.Name.ToLower = "frmtabmaster" Then
@@ -150,7 +150,7 @@ Partial Module modCommon
                         btn.ForeColor = Color.White
                     End If
                     If TypeOf cnt Is System.Windows.Forms.GroupBox Then
-                        Dim myGroupBox As New GroupBox
+                        Dim myGroupBox As GroupBox = CType(cnt, GroupBox)
                         myGroupBox.BackColor = Color.Transparent
                     End If
                 Next
@@ -628,7 +628,7 @@ Partial Module modCommon
             Select Case Val(Left(TensText, 1))
                 Case 2 : Result = "Twenty "
                 Case 3 : Result = "Thirty "
-                Case 4 : Result = "Fourty "
+                Case 4 : Result = "Forty "
                 Case 5 : Result = "Fifty "
                 Case 6 : Result = "Sixty "
                 Case 7 : Result = "Seventy "
