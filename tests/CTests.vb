@@ -132,6 +132,14 @@ Public Class CTests
         regular.Dispose()
     End Sub
 
+    ' The ITNS 281 form puts the challan amount's words by place into its boxes: an amount of exactly one hundred
+    ' gave no words, so its hundreds box read Zero.
+    <Test>
+    Public Sub Job27_ChallanAmountOfOneHundredIsSpelledInWords()
+        Dim words As Object = Program.GetType("QUAMEFEN.modCommon").GetMethod("CurrencyToWordE_Challan").Invoke(Nothing, {"100"})
+        Assert.That(words, Does.Contain("One Hundred"))
+    End Sub
+
     <Test>
     Public Sub Job24_ChallansExportedToExcelAreImportedIntoAnotherReturn()
         Dim from As String = OpenReturn("Challan Export Co", 2026, 1, "26Q")

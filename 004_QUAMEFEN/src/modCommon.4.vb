@@ -34,6 +34,8 @@ Partial Module modCommon
         Word(0) = " Thousand"
         Word(2) = " Lakh;"
         Word(4) = " Crore;"
+        ' Arab and Kharab take no space or ";": they stay in the crore place, the highest one
+        ' that TaxChallan prints (its Crores box), e.g. "TwoArabFourteen".
         Word(6) = "Arab"
         Word(8) = "Kharab"
         ' A runtime error does not reach the caller. Execution carries on with the next statement.
@@ -48,8 +50,9 @@ Partial Module modCommon
             ' added.
             MyNumber = Trim(Left(MyNumber, DecimalPlace - 1))
         End If
+        If MyNumber = "" Then Return ""
         ' Numeric comparison of the string, not a text comparison.
-        If MyNumber > 100 Then
+        If MyNumber >= 100 Then
             ' Must run before Result1 is read below. ConvertHundredsE_Challan sets Result1 as a
             ' side effect.
             Hundreds = ConvertHundredsE_Challan(Right(MyNumber, 3))
@@ -65,6 +68,8 @@ Partial Module modCommon
                     RtnWord = ConvertDigitE_Challan(Dig) & Word(Multiplier) & RtnWord
                     MyNumber = Left(MyNumber, Len(MyNumber) - 1)
                 Else
+                    ' An all-zero pair keeps its group word (" Thousand", " Lakh;"): TaxChallan reads
+                    ' the words by their ";" places and shows Zero in that place's box.
                     RtnWord = ConvertTensE_Challan(Dig) & Word(Multiplier) & RtnWord
                     MyNumber = Left(MyNumber, Len(MyNumber) - 2)
                 End If
@@ -91,9 +96,9 @@ Partial Module modCommon
             ' Reached for amounts up to 100. Two characters go to the tens routine and anything
             ' else to the single-digit routine.
             If Len(MyNumber) = 2 Then
-                lsOutput = ConvertTensE_Challan(Mid(MyNumber, 1))
+                lsOutput = ConvertTensE_Challan(Mid(MyNumber, 1)) & DecimalWord
             Else
-                lsOutput = ConvertDigitE_Challan(MyNumber)
+                lsOutput = ConvertDigitE_Challan(MyNumber) & DecimalWord
                 wordsval = True
             End If
         End If
@@ -264,7 +269,7 @@ Partial Module modCommon
                 If Not (xValidObj.mailformatcheck(xObj.Text) Or OptionFlag = True) Then
                     ErrProv.SetError(xObj, "Invalid emailid Format,enter emailid in correct format eg:-mail@mail.com")
                     flag = True
-                Else
+                ElseIf flag = False Then
                     ErrProv.SetError(xObj, "")
                 End If
             Case Is = "mailid1"
@@ -327,7 +332,7 @@ Partial Module modCommon
             Case Is = "Cheque"
                 Dim xValidObj As New GenricClass.chequeValid
                 If Not (xValidObj.ChequeNoformatcheck(xObj.Text) Or OptionFlag = True) Then
-                    If (IsNumeric(xObj) = False) Then
+                    If (IsNumeric(xObj.Text) = False) Then
                         ErrProv.SetError(xObj, "Please Verify Cheque Number")
                         flag = True
                     Else
@@ -466,7 +471,7 @@ Partial Module modCommon
                 Dim xValidObj As New GenricClass.chequeValid
 
                 If Not (xValidObj.ChequeNoformatcheck(xObj.Text) Or OptionFlag = True) Then
-                    If (IsNumeric(xObj) = False) Then
+                    If (IsNumeric(xObj.Text) = False) Then
                         ErrProv.SetError(xObj, "Please Verify Cheque Number")
                         flag = True
                     Else
