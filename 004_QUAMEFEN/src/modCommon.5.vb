@@ -160,6 +160,7 @@ Foo:
             Dim response As HttpWebResponse
             Try
                 response = CType(request.GetResponse(), HttpWebResponse)
+                response.Close()
                 FirstTry = True
             Catch ex As Exception
                 If ex.Message.ToString.Contains("trust relationship") Then
@@ -176,6 +177,7 @@ Foo:
                     request = CType(WebRequest.Create(New Uri(url)), HttpWebRequest)
                     Try
                         response = CType(request.GetResponse(), HttpWebResponse)
+                        response.Close()
                         SecondTry = True
                     Catch ex1 As Exception
                         Clslogger.LogInfo(ex1)
@@ -260,7 +262,7 @@ Foo:
         Try
             Dim url As String
             If Len(firstname) > 0 Then
-                url = "https://incometaxindiaefiling.gov.in/knowpan/SearchPAN.do?firstName=" & firstname & "&midName=" & middlename & "&surname=" & lastname & "&dob=" & dob
+                url = "https://incometaxindiaefiling.gov.in/knowpan/SearchPAN.do?firstName=" & Uri.EscapeDataString(firstname) & "&midName=" & Uri.EscapeDataString(middlename) & "&surname=" & Uri.EscapeDataString(lastname) & "&dob=" & Uri.EscapeDataString(dob)
             Else
                 url = "https://www.tdscpc.gov.in/app/ded/panverify.xhtml"
             End If
@@ -345,7 +347,7 @@ Foo:
             CurDay = Now.Date.Day
             CurMonth = Now.Date.Month
             CurYear = Now.Date.Year
-            CurDate = CurDay & "/" & CurMonth & "/" & CurYear
+            CurDate = New Date(CInt(CurYear), CInt(CurMonth), CInt(CurDay))
             fromDD = "01"
             FromMonth = "04"
             Do While Convert.ToInt16(CurDay) > 28 And (CurMonth = "02" Or CurMonth = "2")
@@ -454,7 +456,7 @@ Foo:
             ServicePointManager.Expect100Continue = True
             Dim request As HttpWebRequest
             Dim response As HttpWebResponse
-            Dim reader As StreamReader
+            Dim reader As StreamReader = Nothing
             Dim content As String
             Dim Tls12Protocol As SecurityProtocolType = SecurityProtocolType.Tls12
             ServicePointManager.SecurityProtocol = Tls12Protocol Or SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
@@ -462,6 +464,7 @@ Foo:
             request = CType(WebRequest.Create(httppath), HttpWebRequest)
             request.Method = "POST"
             response = CType(request.GetResponse(), HttpWebResponse)
+            Try
             Dim FileName As String = response.Headers("Content-Disposition")
             If Not IsNothing(FileName) Then
                 If FileName.IndexOf("=") > 0 Then FileName = FileName.Substring(FileName.IndexOf("=") + 1)
@@ -474,11 +477,16 @@ Foo:
             content = reader.ReadToEnd()
             Dim StartPath As String = Application.StartupPath.ToString
             FilePath = StartPath & "\" & FileName
-            Dim fs As New FileStream(FilePath, FileMode.Create)
+            Using fs As New FileStream(FilePath, FileMode.Create)
             Dim writer As New StreamWriter(fs)
             writer.Write(content)
             writer.Flush()
             writer.Close()
+            End Using
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                response.Close()
+            End Try
         Else
             ShowMessage("Internet connection is required to get CSI File", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             FilePath = ""
