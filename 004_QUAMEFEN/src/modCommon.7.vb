@@ -267,6 +267,9 @@ Partial Module modCommon
                                 .Cells(currentrownum, ocolumn).Value = objDT.Rows(i).ItemArray(orownum)
 
                             End If
+                            If (EmpCheck = 6 Or EmpCheck = 0) Then
+                                .Cells(currentrownum, ocolumn).Value = objDT.Rows(i).ItemArray(orownum)
+                            End If
 
                             currentrownum = currentrownum + 1
                         Next
@@ -292,16 +295,23 @@ Partial Module modCommon
                 ' This HRESULT is only logged, and the user gets no message.
                 If e.Message.Contains("Exception from HRESULT: 0x800A03EC") Then
                     Clslogger.LogInfo(e)
+                    vMyExcel.Quit()
+                    If Marshal.IsComObject(vMyExcel) Then Marshal.ReleaseComObject(vMyExcel)
+                    vMyExcel = Nothing
                 ElseIf e.Message.Contains("SaveAs method of Workbook class failed") Then
                     vMyExcel.Quit()
                     Marshal.ReleaseComObject(vMyExcel)
                     vMyExcel = Nothing
                 ElseIf e.Message.Contains("Cannot access") Then
-                    Marshal.ReleaseComObject(vMyExcel)
+                    vMyExcel.Quit()
+                    If Marshal.IsComObject(vMyExcel) Then Marshal.ReleaseComObject(vMyExcel)
                     vMyExcel = Nothing
                     ShowMessage("This file already opend. Please close file first.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 Else
                     getErrorMsg()
+                    vMyExcel.Quit()
+                    If Marshal.IsComObject(vMyExcel) Then Marshal.ReleaseComObject(vMyExcel)
+                    vMyExcel = Nothing
                 End If
             End Try
         Catch e As Exception
