@@ -28,7 +28,7 @@ Partial Module modCommon
             Next
         Next
 
-        ws.Range(ws.Cells(3, 1), ws.Cells(dt.Rows.Count, dt.Columns.Count)).Value = tmp
+        ws.Range(ws.Cells(3, 1), ws.Cells(dt.Rows.Count + 2, dt.Columns.Count)).Value = tmp
 
     End Sub
 
@@ -244,10 +244,11 @@ Partial Module modCommon
                 ShowMessage("Data exported to Excel Succesfully in '" & foldername & "'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             Catch ex As Exception
 
-                ' HRESULT 0x800A03EC is only logged, and the user sees no message. Excel is not
-                ' quit on this path.
+                ' HRESULT 0x800A03EC is logged and reported to the user. Excel is quit on every
+                ' path below.
                 If ex.Message.Contains("Exception from HRESULT: 0x800A03EC") Then
                     Clslogger.LogInfo(ex)
+                    getErrorMsg()
                 ElseIf ex.Message.Contains("SaveAs method of Workbook class failed") Then
                     objApp.Quit()
                     If Not foldername.ToLower().Contains(".xlsm") Then
@@ -256,6 +257,13 @@ Partial Module modCommon
                     objApp = Nothing
                 Else
                     getErrorMsg()
+                End If
+                If objApp IsNot Nothing Then
+                    objApp.Quit()
+                    If Not foldername.ToLower().Contains(".xlsm") Then
+                        If System.Runtime.InteropServices.Marshal.IsComObject(objApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
+                    End If
+                    objApp = Nothing
                 End If
             End Try
         Catch ex As Exception
