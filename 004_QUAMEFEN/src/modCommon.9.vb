@@ -17,7 +17,7 @@ Module modCommon
     ''' never written, and data starts at row 2.
     ''' </summary>
     Private Sub ExportToExcelForm15GH(ByVal objDT As DataSet, ByVal foldername As String)
-        Dim objXlApp As Object
+        Dim objXlApp As Object = Nothing
         Try
             objXlApp = CreateObject("Excel.Application")
 
@@ -115,6 +115,12 @@ Module modCommon
         Catch ex As Exception
             ShowMessage("It appears that Excel is not installed on this machine or there is some issue in Excel installation.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
+        Finally
+            If objXlApp IsNot Nothing Then
+                objXlApp.Quit()
+                If Runtime.InteropServices.Marshal.IsComObject(objXlApp) Then Runtime.InteropServices.Marshal.ReleaseComObject(objXlApp)
+                objXlApp = Nothing
+            End If
         End Try
     End Sub
 
@@ -165,7 +171,7 @@ Module modCommon
                     ' Collapses the doubled separator that appears when formcode is empty. For
                     ' example, "C:\Out" & "\" & "" & "\" & "a.xls" gives "C:\Out\\a.xls", which
                     ' becomes "C:\Out\a.xls".
-                    SaveExcelPath = SaveExcelPath.Replace("\\", "\")
+                    SaveExcelPath = If(SaveExcelPath.StartsWith("\\"), "\\" & SaveExcelPath.Substring(2).Replace("\\", "\"), SaveExcelPath.Replace("\\", "\"))
                     Dim dss = New DataSet
                     dss.Tables.Add(DtDetails)
                     Try
