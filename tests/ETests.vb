@@ -729,4 +729,27 @@ Public Class ETests
         Assert.That(exempt, [Is].EqualTo(380769.0))
     End Sub
 
+    <Test>
+    Public Sub Job35_VoluntaryRetirementKeepsTheRule2BATickedBeforeTheAmount()
+        Dim emp As String = NewEmployee("ASHA IYER", "ABMPI3344L")
+        Settings("G_DeducteeID") = emp
+        Dim salaryId As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & salaryId & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 0)", False)
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        ' The summary row the salary screen keeps for the form.
+        ClsDLDataManager.executequery("insert into RetirementBenefitVoluntarySummary (ParentRefId, ID, IsComputed) values ('" & salaryId & "', '" & Guid.NewGuid.ToString & "', 0)", False)
+        ' Rule 2BA ticked, then 7,00,000 typed and saved: 5,00,000 exempt, and so once more when the form is opened again.
+        Dim f As New QUAMEFEN.frmVoluntaryRetirement
+        Dialogs.Answer(Sub() f.Show())
+        CType(f.Controls.Find("IsFallingUnderRule2BA", True)(0), CheckBox).Checked = True
+        f.Controls.Find("txtAmountReceived", True)(0).Text = "700000"
+        Dialogs.Answer(Sub() CType(f.Controls.Find("btnSave", True)(0), Button).PerformClick())
+        f.Close()
+        Dim again As New QUAMEFEN.frmVoluntaryRetirement
+        Dialogs.Answer(Sub() again.Show())
+        Dim shown = {CType(again.Controls.Find("IsFallingUnderRule2BA", True)(0), CheckBox).Checked.ToString, again.Controls.Find("txtExemptedAmt", True)(0).Text}
+        again.Close()
+        Assert.That(shown, [Is].EqualTo({"True", "500000"}))
+    End Sub
+
 End Class

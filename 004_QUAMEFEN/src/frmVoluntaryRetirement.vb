@@ -62,6 +62,8 @@ Public Class frmVoluntaryRetirement
             ' blank.
             sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             VoluntaryRetirement = New ClsVoluntaryRetirement(ParentRefID, False, My.Settings.gCurrentUserID, False)
+            VoluntaryRetirement.IsReliefUnderSection89 = IsReliefUnderSection89.Checked
+            VoluntaryRetirement.IsFallingUnderRule2BA = IsFallingUnderRule2BA.Checked
             VoluntaryRetirement.AmountReceived = CheckNumericValue(txtAmountReceived.Text)
             VoluntaryRetirement.BenefitExempted = CheckNumericValue(txtExemptedAmt.Text)
             VoluntaryRetirement.BenefitTaxable = CheckNumericValue(txtTaxableAmt.Text)
@@ -96,6 +98,10 @@ Public Class frmVoluntaryRetirement
         ' value would be overwritten.
         txtExemptedAmt.Text = Result.ExemptedAmount
         txtTaxableAmt.Text = Result.TaxableAmount
+        If IsFormLoaded = True Then
+            VoluntaryRetirement.BenefitExempted = CheckNumericValue(txtExemptedAmt.Text)
+            VoluntaryRetirement.BenefitTaxable = CheckNumericValue(txtTaxableAmt.Text)
+        End If
     End Sub
     Public Function SaveData() As Boolean
         SaveData = False
