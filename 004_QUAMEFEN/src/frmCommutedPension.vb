@@ -77,6 +77,7 @@ Public Class frmCommutedPension
             ' still non-numeric becomes 0.
             sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CommutedPension = New ClsCommutedPension(ParentRefID, False, My.Settings.gCurrentUserID, False)
+            CommutedPension.IsGratutyReceived = IsGratutyReceived.Checked
             CommutedPension.CommutedPensionReceived = CheckNumericValue(txtCommutedPensionReceived.Text)
             txtPercentageOfCommutedPension.Text = txtPercentageOfCommutedPension.Text
             CommutedPension.PercentageOfCommutedPension = CheckNumericValue(txtPercentageOfCommutedPension.Text)
@@ -99,6 +100,10 @@ Public Class frmCommutedPension
         RetirementResults = GratuityObj.CommutedPensionCalculation(ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False), CheckNumericValue(txtCommutedPensionReceived.Text), CheckNumericValue(txtPercentageOfCommutedPension.Text), IsGratutyReceived.Checked, gCurrentFinyear)
         txtExemptedAmt.Text = RetirementResults.ExemptedAmount
         txtTaxableAmt.Text = RetirementResults.TaxableAmount
+        If (IsFormLoaded) Then
+            CommutedPension.BenefitExempted = CheckNumericValue(txtExemptedAmt.Text)
+            CommutedPension.BenefitTaxable = CheckNumericValue(txtTaxableAmt.Text)
+        End If
     End Sub
     Public Function SaveData() As Boolean
         Dim retval As Boolean = False
