@@ -435,6 +435,7 @@ Partial Public Class frmChildEducationAllowance
                 ' example, picking the item at index 3 opens the dialog for 3 children.
                 FrmChildren.NumberOfChildern = CType(k, RadDropDownList).SelectedIndex
                 FrmChildren.ShowDialog()
+                FrmChildren.Dispose()
                 ' The load routine runs again once the modal dialog has closed, however it was
                 ' closed, because the dialog result is not checked.
                 Call frmChildEducationAllowance_Load(sender, e)

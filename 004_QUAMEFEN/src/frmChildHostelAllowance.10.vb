@@ -448,6 +448,7 @@ Partial Public Class frmChildHostelAllowance
                 ' ShowDialog is modal, so the reload below runs only after the detail dialog
                 ' closes.
                 frm35C.ShowDialog()
+                frm35C.Dispose()
                 ' The load handler runs again after the dialog, so whatever it sets up is rebuilt
                 ' from the current data.
                 Call frmChildHostelAllowance_Load(sender, e)

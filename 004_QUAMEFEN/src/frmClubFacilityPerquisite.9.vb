@@ -474,6 +474,7 @@ Partial Public Class frmClubFacilityPerquisite
                 frm.MaximizeBox = False
                 frm.PerquisiteName = ControlName.Text
                 frm.ShowDialog()
+                frm.Dispose()
                 ' ShowDialog blocks until the detail dialog closes. The load handler then runs
                 ' again, so the form is rebuilt after the dialog has finished.
                 frmClubFacility_Load(sender, e)

@@ -552,9 +552,10 @@ Partial Public Class frmCreditCardPerquisite
                 Dim Options As New frmCreditCardInfoPerquisite(ThisControl.Text, CStr(sender.Tag))
                 Options.MaximizeBox = False
                 Options.PerquisiteName = ThisControl.Text
-                ' ShowDialog is modal, so the reload on the next line waits until the dialog
+                ' ShowDialog is modal, so the reload below waits until the dialog
                 ' closes.
                 Options.ShowDialog()
+                Options.Dispose()
                 frmCreditCard_Load(sender, e)
             Else
                 ' An empty name gets no save and no dialog. Focus goes back to the name field so

@@ -468,6 +468,7 @@ Partial Public Class frmDomesticServantPerquisite
                 frmPerInfo.MaximizeBox = False
                 frmPerInfo.PerquisiteName = RET.Text
                 frmPerInfo.ShowDialog()
+                frmPerInfo.Dispose()
                 ' ShowDialog is modal, so the Load handler reruns only after the detail dialog has
                 ' closed.
                 frmDomesticServantPerquisite_Load(sender, e)

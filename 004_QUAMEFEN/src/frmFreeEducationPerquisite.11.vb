@@ -485,6 +485,7 @@ Partial Public Class frmFreeEducationPerquisite
                 frmSelPerquisiteInfo.MaximizeBox = False
                 frmSelPerquisiteInfo.PerquisiteName = TargetNOP.Text
                 frmSelPerquisiteInfo.ShowDialog()
+                frmSelPerquisiteInfo.Dispose()
                 ' After the modal dialog closes, the load handler runs again so the form is
                 ' rebuilt from current data. The clicked button and its event arguments are passed
                 ' along as if raised by the form.

@@ -540,6 +540,7 @@ Partial Public Class frmFreeTransportPerquisite
                 f.MaximizeBox = False
                 f.PerquisiteName = tx1.Text
                 f.ShowDialog()
+                f.Dispose()
                 ' The load handler runs again after the dialog closes, with the clicked MI control
                 ' as sender instead of the form, so that handler must not rely on sender being the
                 ' form.

@@ -497,6 +497,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                 MI.MaximizeBox = False
                 MI.PerquisiteName = PerquisiteControl.Text
                 MI.ShowDialog()
+                MI.Dispose()
                 ' The dialog is modal, so this reload runs only after it closes. It rebuilds the
                 ' rows from the data the dialog may have changed.
                 frmGasWaterElectricityPerquisite_Load(sender, e)

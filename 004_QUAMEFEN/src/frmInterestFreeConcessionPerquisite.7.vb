@@ -63,6 +63,7 @@ Partial Public Class frmInterestFreeConcessionPerquisite
                 frmInterestFreeConcessionInfo.PerquisiteName = TextBoxControl.Text.ToString()
                 frmInterestFreeConcessionInfo.ParentRefID = sender.Tag.ToString
                 frmInterestFreeConcessionInfo.ShowDialog()
+                frmInterestFreeConcessionInfo.Dispose()
                 ' Reloads once the dialog closes, so edits made there show on this form.
                 frmInterestFreeConcessionalLoan_Load(sender, e)
             End If

@@ -471,6 +471,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
                 ' closes. Re-running Load refreshes this screen, passing the click's own sender
                 ' and arguments.
                 frm.ShowDialog()
+                frm.Dispose()
                 frmLunchRefreshmentPerquisite_Load(sender, e)
             Else
                 ' A blank name moves focus to that row's name box instead of opening the dialog.

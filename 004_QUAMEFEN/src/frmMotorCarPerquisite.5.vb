@@ -560,6 +560,7 @@ Partial Public Class frmMotorCarPerquisite
                 Dim frmPerq As New frmMotarCarInfoPerquisite(sender.Tag.ToString)
                 frmPerq.PerquisiteName = sender.Text.ToString
                 frmPerq.ShowDialog()
+                frmPerq.Dispose()
                 ' ShowDialog is modal, so this reload runs only after the dialog closes, and the
                 ' screen is rebuilt from whatever the dialog left behind.
                 frmMotorCar_Load(sender, e)

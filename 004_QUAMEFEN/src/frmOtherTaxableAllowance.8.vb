@@ -456,6 +456,7 @@ Partial Public Class frmOtherTaxableAllowance
                 AddOtherTaxableAllowance.AllowanceName = MyControl.Text
                 ' ShowDialog is modal, so the reload below runs only after the dialog closes.
                 AddOtherTaxableAllowance.ShowDialog()
+                AddOtherTaxableAllowance.Dispose()
                 ' The load handler runs again so the rows show what the dialog changed.
                 Call frmOtherTaxableAllowance_Load(sender, e)
             Else

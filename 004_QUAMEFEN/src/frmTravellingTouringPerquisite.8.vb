@@ -441,6 +441,7 @@ Partial Class frmTravellingTouringPerquisite
                 NewfrmTravellingTouringInfoPerquisite.MaximizeBox = False
                 NewfrmTravellingTouringInfoPerquisite.PerquisiteName = Temp.Text
                 NewfrmTravellingTouringInfoPerquisite.ShowDialog()
+                NewfrmTravellingTouringInfoPerquisite.Dispose()
                 ' ShowDialog blocks until the detail form closes, so the screen is reloaded only
                 ' after that form is gone.
                 frmTravelTourAccomodation_Load(sender, e)
