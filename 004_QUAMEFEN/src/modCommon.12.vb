@@ -42,7 +42,7 @@ Partial Module modCommon
         Dim AddChallanColsType() As String = {"varchar(10)", "varchar(10)", "varchar(15)"}
 
         Dim HCols() As String = {"Fvu_lineno", "FVu_ch_sequenceno", "Fvu_return_version", "ch_qtr", "challan_status_indic", "RecordFlag", "CHAmtFlag", "Interest1", "Others1", "TDSFileBookEntry", "MinorHead", "ChSrno", "FeeDep"}
-        Dim HColsType() As String = {"float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1) DEFAULT O ", "VARCHAR(2)", "Double DEFAULT 0", "Double DEFAULT 0", "VARCHAR(1)", "float DEFAULT 200", "float DEFAULT 0", "float DEFAULT 0 "}
+        Dim HColsType() As String = {"float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1) DEFAULT O ", "VARCHAR(2)", "float DEFAULT 0", "float DEFAULT 0", "VARCHAR(1)", "float DEFAULT 200", "float DEFAULT 0", "float DEFAULT 0 "}
 
         Dim DedTranCols() As String = {"DD_Fvu_lineno", "DD_FVU_ch_sequenceno", "DD_FVU_dd_sequenceno", "DD_fvu_returnver", "DDqtr", "DD_status_indicator", "RecordFlag", "DTAmtFlag", "PanUpdateFlag", "TorgRate", "DDTypeT", "DDNameT", "PanCountUpdate", "PanNoRv", "Surcheck2", "Surcheck3", "CertificateNo", "TDSDTAARate", "Natureofremittance", "UNIACKNO", "CountryMade", "FVUMode", "AmtPaidExeedOneCrore", "AmtPaidExeedTwentyLakh"}
         Dim DedTranColsType() As String = {"float", "float", "float", "float", "float", "float", "VARCHAR(1) DEFAULT O", "VARCHAR(2)", "VARCHAR(2)", "float DEFAULT 0 ", "float DEFAULT 0 ", "varchar(80)", "float DEFAULT 0 ", "varchar(10)", "YesNo DEFAULT NO", "YesNo DEFAULT NO", "VARCHAR(20)", "VARCHAR(1)", "VARCHAR(3)", "VARCHAR(15)", "VARCHAR(3)", "varchar(2) DEFAULT O", "float DEFAULT 0", "float DEFAULT 0"}
