@@ -48,12 +48,15 @@ Partial Public Class FrmMDI
 			Try ' a process that ends meanwhile has no name to read
 			If UCase(lProc.ProcessName) = UCase("eTdsLiveUpdate") Then
 				lProc.Kill()
+				lProc.WaitForExit()
 			End If
 			If UCase(lProc.ProcessName) = UCase("eTDS2009Popup") Then
 				lProc.Kill()
+				lProc.WaitForExit()
 			End If
 			If UCase(lProc.ProcessName) = UCase("eTdsLiveUpdatePop") Then
 				lProc.Kill()
+				lProc.WaitForExit()
 			End If
 			Catch ex As InvalidOperationException
 			End Try
