@@ -11,7 +11,7 @@ Partial Public Class FrmEditDeductee15GH
         Try
             Dim sDestFolerName As String = getFileName_PathFromUser()
             If Len(sDestFolerName) = 0 Then Exit Sub
-            sDestFolerName = (sDestFolerName & "\" & formcode).Replace("\\", "\")
+            sDestFolerName = If(sDestFolerName.StartsWith("\\"), "\\" & (sDestFolerName.Substring(2) & "\" & formcode).Replace("\\", "\"), (sDestFolerName & "\" & formcode).Replace("\\", "\"))
             System.IO.Directory.CreateDirectory(sDestFolerName)
             Dim DtDetails As New DataTable("DeducteeMaster")
             Using con As New OleDb.OleDbConnection(DataAccessLayer.ClsDLDataManager.filepath), cmd As New OleDb.OleDbCommand("Select DeducteeCode, FirstName As [Name], FlatNo, Premises, Road, Area, City, State, PinCode, PAN, EmailID From DeducteeMaster15GH Where OrgId = ? And FormType = ? Order By DeducteeCode", con)
@@ -21,7 +21,7 @@ Partial Public Class FrmEditDeductee15GH
                     da.Fill(DtDetails)
                 End Using
             End Using
-            If DtDetails.Rows.Count > 0 Then ExportToExcel(DtDetails, (sDestFolerName & "\" & sFileName).Replace("\\", "\"), 1, "")
+            If DtDetails.Rows.Count > 0 Then ExportToExcel(DtDetails, If(sDestFolerName.StartsWith("\\"), "\\" & (sDestFolerName.Substring(2) & "\" & sFileName).Replace("\\", "\"), (sDestFolerName & "\" & sFileName).Replace("\\", "\")), 1, "")
         Catch ex As Exception
             getErrorMsg()
             Clslogger.LogInfo(ex)
