@@ -323,11 +323,11 @@ Public Class frmPrimtAllDG
             ' Single quotes are doubled so the id stays one SQL string literal.
             Using dr As OleDbDataReader = ClsDLDataManager.getDataReader("select orgname from Organizationmaster where Orgid ='" & Replace(orgBrabchid, "'", "''") & "' ")
 
-                While dr.Read
+            While dr.Read
 
-                    ' With several matching rows the last one read wins; no row or an error gives "".
-                    GetOrgNameworksheet = dr.Item(0).ToString
-                End While
+                ' With several matching rows the last one read wins; no row or an error gives "".
+                GetOrgNameworksheet = dr.Item(0).ToString
+            End While
             End Using
         Catch ex As Exception
             GetOrgNameworksheet = ""

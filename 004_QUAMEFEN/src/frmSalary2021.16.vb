@@ -91,10 +91,10 @@ Partial Public Class frmSalary2021
         ' Windows treat the press as a click on the title bar, which is how this borderless form
         ' gets dragged.
         If e.Button = MouseButtons.Left Then
-            ReleaseCapture()
-            ' Handle is the form's own handle, so the whole window moves even when the event comes
-            ' from a child control.
-            SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        ReleaseCapture()
+        ' Handle is the form's own handle, so the whole window moves even when the event comes
+        ' from a child control.
+        SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
         End If
         pnlAllowances_MouseMove()
     End Sub
@@ -186,15 +186,15 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub tabRetirement_MouseMove(sender As Object, e As MouseEventArgs) Handles tabRetirement.MouseMove
         If e.Button = MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        ReleaseCapture()
+        SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
         End If
         pnlRetirement_MouseMove()
     End Sub
     Private Sub PerquisitePanel_MouseMove(sender As Object, e As MouseEventArgs) Handles PerquisitePanel.MouseMove
         If e.Button = MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
+        ReleaseCapture()
+        SendMessage(Handle, WM_NCLBUTTONDOWN, 2, 0)
         End If
         pnlPerquisite_MouseMove()
     End Sub

@@ -33,12 +33,12 @@ Public Class frmTDSUserGuide
         ' When Option1 returns False, nothing happens and no message is shown. A Try guards this
         ' Process.Start, as in the other handlers.
         Try
-            If Option1() Then
-                ' Gapplicationpath is reassigned here before use, so any earlier value set elsewhere
-                ' does not matter.
-                Gapplicationpath = My.Application.Info.DirectoryPath
-                System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\tdsprovisions.pdf")
-            End If
+        If Option1() Then
+            ' Gapplicationpath is reassigned here before use, so any earlier value set elsewhere
+            ' does not matter.
+            Gapplicationpath = My.Application.Info.DirectoryPath
+            System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\tdsprovisions.pdf")
+        End If
         Catch ex As Exception
             getErrorMsg()
         End Try
@@ -46,10 +46,10 @@ Public Class frmTDSUserGuide
 
     Private Sub LinkLabelTaxRate_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelTaxRate.LinkClicked
         Try
-            If Option1() Then
-                Gapplicationpath = My.Application.Info.DirectoryPath
-                System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\Taxrates.pdf")
-            End If
+        If Option1() Then
+            Gapplicationpath = My.Application.Info.DirectoryPath
+            System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\Taxrates.pdf")
+        End If
         Catch ex As Exception
             getErrorMsg()
         End Try
@@ -464,10 +464,10 @@ Public Class frmTDSUserGuide
 
     Private Sub LinkLabelWhatsNew_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabelWhatsNew.LinkClicked
         Try
-            If Option1() Then
-                Gapplicationpath = My.Application.Info.DirectoryPath
-                System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\whatsnew.pdf")
-            End If
+        If Option1() Then
+            Gapplicationpath = My.Application.Info.DirectoryPath
+            System.Diagnostics.Process.Start(Gapplicationpath & "\TDSManual\whatsnew.pdf")
+        End If
         Catch ex As Exception
             getErrorMsg()
         End Try

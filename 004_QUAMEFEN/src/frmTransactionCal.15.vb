@@ -322,7 +322,7 @@ Partial Public Class frmTransactionCal
             ' the range leaves the previous value, and the remaining fields are still filled.
             If Not DateCheckBool Then
                 Try
-                    DateTimePicker1.Value = transactionObject.DateAmountPaid
+                DateTimePicker1.Value = transactionObject.DateAmountPaid
                 Catch ex As Exception
 
                 End Try

@@ -314,7 +314,7 @@ Partial Public Class frmTransactionCalRevised
 
             If DateCheckBool = False Then
                 Try
-                    DateTimePicker1.Value = transactionObject.DateAmountPaid
+                DateTimePicker1.Value = transactionObject.DateAmountPaid
                 Catch ex As Exception
 
                 End Try
@@ -382,7 +382,7 @@ Partial Public Class frmTransactionCalRevised
                 ' picker keeps its previous value, so the remarks and button caption are still
                 ' filled.
                 Try
-                    DateTimePicker2.Value = transactionObject.DateTaxDeducted
+                DateTimePicker2.Value = transactionObject.DateTaxDeducted
                 Catch ex As Exception
                     Clslogger.LogInfo("ERROR DUE TO DATE MIN/MAX VALUE ")
                     Clslogger.LogInfo(ex.StackTrace)

@@ -345,12 +345,12 @@ Partial Module modCommon
 
                     If WriteValue(Registry.CurrentUser, "Control Panel\International", "sDate", "/") AndAlso WriteValue(Registry.CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy") Then
 
-                        ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
-                        ChangeDtFormat = True
-                        ' The new format only applies to a fresh process, so the application exits
-                        ' after returning True. Answering No returns False and lets the application
-                        ' continue.
-                        Windows.Forms.Application.Exit()
+                    ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                    ChangeDtFormat = True
+                    ' The new format only applies to a fresh process, so the application exits
+                    ' after returning True. Answering No returns False and lets the application
+                    ' continue.
+                    Windows.Forms.Application.Exit()
                     Else
                         ShowMessage("Date format could not be changed. Kindly change it to DD/MM/YYYY manually.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                     End If
@@ -484,8 +484,8 @@ Partial Module modCommon
 
         Finally
         If cn IsNot Nothing Then
-            cn.Close()
-            cn.Dispose()
+        cn.Close()
+        cn.Dispose()
         End If
         End Try
 
