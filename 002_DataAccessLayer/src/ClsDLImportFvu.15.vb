@@ -1,4 +1,5 @@
 Imports System.Text.RegularExpressions
+Imports System.Globalization
 Imports DataAccessLayer.ModCommon
 Partial Public Class ClsDLImportFvu
     ''' <summary>
@@ -149,20 +150,20 @@ Partial Public Class ClsDLImportFvu
                     ' with this PAN for the organisation. The revised row further down is
                     ' refreshed either way.
                     If checkDeducteeData = False Then
-                        ' AutoNumber - 1 is used as the row index into both DeducteeMaster and
-                        ' DeducteeMasterRevised. A deductee's AutoNumber must therefore equal its
-                        ' 1-based position in each table; for example, AutoNumber 5 addresses
-                        ' Rows(4).
+                        ' AutoNumber - 1 is used as the row index into DeducteeMaster. A
+                        ' deductee's AutoNumber must therefore equal its 1-based position in that
+                        ' table; for example, AutoNumber 5 addresses Rows(4). The revised row is
+                        ' found by DeducteeID.
                         DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("Gender") = IIf(emitems(9) = "W", 1, 0)
                         ' Item 9 sets both Gender, which is 1 only for "W", and the value stored
                         ' as DateofBirth through GetEmpCategoryFromCode.
                         DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                         ' Item 10 is expected as ddmmyyyy, so "01042023" becomes "01-04-2023"
-                        ' before CDate reads it in the current culture's date order. An item
+                        ' before it is read as day-month-year in any culture. An item
                         ' shorter than four characters makes Insert throw. The outer Catch then
                         ' ends this record.
-                        DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                        DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                        DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("DateofJoining") = Date.ParseExact(emitems(10).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
+                        DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("RetirementDate") = Date.ParseExact(emitems(11).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
                         DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("PanCountUpdate") = Val(emitems(31))
                         DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("Recordflag") = "O"
                         DatasetFVU.Tables("DeducteeMaster").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("PanUpdateFlag") = ""
@@ -172,19 +173,20 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("PanUpdateFlag") = ""
                     DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("PanCountUpdate") = Val(emitems(31))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("Empid") = CheckDeductee(0).Item("DeducteeID")
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("Gender") = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    Dim RevisedDeducteeRow As DataRow = DatasetFVU.Tables("DeducteeMasterRevised").Select("DeducteeID='" & CheckDeductee(0).Item("DeducteeID").ToString.Replace("'", "''") & "'")(0)
+                    RevisedDeducteeRow.Item("Gender") = IIf(emitems(9) = "W", 1, 0)
+                    RevisedDeducteeRow.Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
+                    RevisedDeducteeRow.Item("DateofJoining") = Date.ParseExact(emitems(10).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
+                    RevisedDeducteeRow.Item("RetirementDate") = Date.ParseExact(emitems(11).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("PanUpdateFlag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("DNameFlag") = ""
+                    RevisedDeducteeRow.Item("Recordflag") = "O"
+                    RevisedDeducteeRow.Item("PanUpdateFlag") = ""
+                    RevisedDeducteeRow.Item("DNameFlag") = ""
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("PanUpdateFlag") = ""
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("PanCountUpdate") = Val(emitems(31))
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("PanNoRv") = emitems(6)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("PanCountUpdate") = Val(emitems(31))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(CheckDeductee(0).Item("AutoNumber") - 1).Item("Quarter") = Quarter
+                    RevisedDeducteeRow.Item("PanCountUpdate") = Val(emitems(31))
+                    RevisedDeducteeRow.Item("Quarter") = Quarter
                     DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld6II") = Val(emitems(34))
                     DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("PrvEmpAmt") = Val(emitems(35))
                     DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("PrvTaxDed") = Val(emitems(37))
@@ -253,8 +255,8 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Gender") = IIf(emitems(9) = "W", 1, 0)
                             DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                             DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DeducteeID") = DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DeducteeID")
-                            DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                            DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                            DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DateofJoining") = Date.ParseExact(emitems(10).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
+                            DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("RetirementDate") = Date.ParseExact(emitems(11).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
                             DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Designation") = "Not available"
                             DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Createdby") = currentuser
                             DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Createdon") = Now
@@ -272,8 +274,8 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Gender") = IIf(emitems(9) = "W", 1, 0)
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DeducteeID") = DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DeducteeID")
-                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DateofJoining") = Date.ParseExact(emitems(10).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("RetirementDate") = Date.ParseExact(emitems(11).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Designation") = "Not available"
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Createdby") = currentuser
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Createdon") = Now
@@ -289,8 +291,8 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Quarter") = Quarter
 
                         ' DeducteeAutonumber advances once per new deductee, after both rows took
-                        ' the same value. This keeps the AutoNumber - 1 row indexing above aligned
-                        ' across the two tables.
+                        ' the same value. This keeps the AutoNumber - 1 row indexing into
+                        ' DeducteeMaster above aligned.
                         DeducteeAutonumber = DeducteeAutonumber + 1
                     End If
                 End If
@@ -332,8 +334,8 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("Gender") = IIf(emitems(9) = "W", 1, 0)
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DeducteeID") = DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DeducteeID")
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DateofJoining") = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("RetirementDate") = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DateofJoining") = Date.ParseExact(emitems(10).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("RetirementDate") = Date.ParseExact(emitems(11).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", CultureInfo.InvariantCulture)
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("Designation") = "Not available"
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("Createdby") = currentuser
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("Createdon") = Now
@@ -419,9 +421,9 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld6") = Val(emitems(16))
                 If FileFinYear >= 2018 Then
                     If emitems.Length > 67 Then
-                        ' From 2018, with more than 67 items, fld7 adds item 77 to item 17. For
+                        ' From 2018, with more than 67 items, fld7 adds item 76 to item 17. For
                         ' example, 150000 + 25000 = 175000.
-                        DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld7") = Val(emitems(17)) + Val(emitems(77))
+                        DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld7") = Val(emitems(17)) + Val(emitems(76))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld7") = Val(emitems(17))
                     End If
@@ -432,11 +434,11 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld10") = Val(emitems(21))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld11") = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
-                        ' Item 78 is subtracted only when the record has more than 67 items and
-                        ' item 78 is shorter than 36 characters. For example, 300000 - 12500 =
+                    If emitems.Length > 67 And emitems(77).Length < 36 Then
+                        ' Item 77 is subtracted only when the record has more than 67 items and
+                        ' item 77 is shorter than 36 characters. For example, 300000 - 12500 =
                         ' 287500. Otherwise fld12 is item 23 as given.
-                        DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(78))
+                        DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(77))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld12") = Val(emitems(23))
                     End If
@@ -448,7 +450,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld13III") = Val(emitems(26))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld15") = Val(emitems(27))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld16") = Val(emitems(28))
-                DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld16edit") = Val(emitems(36))
+                DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld16edit") = Val(emitems(35))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld17") = Val(emitems(29))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("Createdby") = currentuser
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("Createdon") = Now
@@ -478,15 +480,18 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("TotTaxDed") = Val(emitems(35))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("PanFur") = IIf(emitems(38).ToString.Trim.Length > 1, "N", emitems(38))
 
-                ' Unlike the main row, the revised row has no 2017 or 2007 case. Every year before
-                ' 2018 takes item 11 less item 34 (from 2013 on), so main and revised fld1a can
-                ' differ for those years.
+                ' The revised row takes fld1a the same way as the main row, including the 2017
+                ' and 2007 cases.
                 If FileFinYear >= 2018 Then
                     If Val(emitems(66)) + Val(emitems(67)) > 0 Then
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld1a") = Val(emitems(66))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld1a") = Val(emitems(11)) - IIf(FileFinYear >= 2013, Val(emitems(34)), 0)
                     End If
+                ElseIf FileFinYear >= 2017 Then
+                    DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld1a") = Val(emitems(33))
+                ElseIf FileFinYear >= 2007 Then
+                    DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld1a") = Val(emitems(12))
                 Else
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld1a") = Val(emitems(11)) - IIf(FileFinYear >= 2013, Val(emitems(34)), 0)
                 End If
@@ -506,7 +511,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld6") = Val(emitems(16))
                 If FileFinYear >= 2018 Then
                     If emitems.Length > 67 Then
-                        DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld7") = Val(emitems(17)) + Val(emitems(77))
+                        DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld7") = Val(emitems(17)) + Val(emitems(76))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld7") = Val(emitems(17))
                     End If
@@ -517,8 +522,8 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld10") = Val(emitems(21))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld11") = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
-                        DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(78))
+                    If emitems.Length > 67 And emitems(77).Length < 36 Then
+                        DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(77))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23))
                     End If
@@ -530,7 +535,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld13III") = Val(emitems(26))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld15") = Val(emitems(27))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld16") = Val(emitems(28))
-                DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld16edit") = Val(emitems(36))
+                DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld16edit") = Val(emitems(35))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld17") = Val(emitems(29))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("Createdby") = currentuser
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("Createdon") = Now
