@@ -93,7 +93,7 @@ Partial Public Class ClsDLImportFvu
 
                 ' The first matching row is taken. Later duplicates with the same name and PAN are
                 ' ignored.
-                If drmaster.Length > 0 Then
+                If drmaster IsNot Nothing AndAlso drmaster.Length > 0 Then
                     EmpId = drmaster(0)("DeducteeID")
                     deducteeno = drmaster(0)("DeducteeCode")
                     ' A missing AutoNumber is stored as 0. deducteeno and Autono are used later
@@ -377,23 +377,23 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld2") = 0
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld4b") = 0
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld4c") = 0
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld6") = Val(emitems(13))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld6") = Val(emitems(12))
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("CapVI") = Val(emitems(16))
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("OTH") = Val(emitems(18)) - Val(emitems(16))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld7") = Val(emitems(14))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld8") = Val(emitems(15))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld10") = Val(emitems(17))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld11") = Val(emitems(20))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld12") = Val(emitems(21))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Surcharge") = Val(emitems(23))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Ecess") = Val(emitems(24))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld13III") = Val(emitems(26))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld7") = Val(emitems(13))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld8") = Val(emitems(14))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld10") = Val(emitems(18))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld11") = Val(emitems(19))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld12") = Val(emitems(20))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Surcharge") = Val(emitems(22))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Ecess") = Val(emitems(23))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld13III") = Val(emitems(25))
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld15") = Val(emitems(24))
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld16") = Val(emitems(25))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld16") = Val(emitems(24))
 
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld16edit") = Val(emitems(33))
 
-                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld17") = Val(emitems(27))
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("fld17") = Val(emitems(26))
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Createdby") = currentuser
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Createdon") = Now
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("LastUpdatedby") = currentuser
@@ -409,11 +409,10 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("FVUMode") = emitems(4)
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("PanNoRv") = emitems(7)
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("OtherSource1922B") = Val(emitems(13))
-                If ClsDLDataManager.gCurrentFinyear >= 2023 Then
+                If FileFinYear >= 2023 Then
                     ' PanFur depends on whether field 10 has more than one character after
-                    ' trimming. The year test here uses gCurrentFinyear, not FileFinYear, so the
-                    ' application's current year decides the Y/N sense rather than the year of the
-                    ' file.
+                    ' trimming. The year test here uses FileFinYear, so the year of the file
+                    ' decides the Y/N sense, as for the regime flag.
                     DatasetFVU.Tables("EmployeePensionDetails").Rows(introwin).Item("PanFur") = IIf(emitems(10).ToString.Trim.Length > 1, "Y", "N")
                     DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("PanFur") = IIf(emitems(10).ToString.Trim.Length > 1, "Y", "N")
                 Else
@@ -506,7 +505,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("PanNoRv") = emitems(7)
                 DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("OtherSource1922B") = Val(emitems(15))
 
-                If ClsDLDataManager.gCurrentFinyear >= 2023 Then
+                If FileFinYear >= 2023 Then
                     DatasetFVU.Tables("EmployeePensionDetails").Rows(introwin).Item("PanFur") = IIf(emitems(10).ToString.Trim.Length > 1, "Y", "N")
                     DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("PanFur") = IIf(emitems(10).ToString.Trim.Length > 1, "Y", "N")
                 Else
