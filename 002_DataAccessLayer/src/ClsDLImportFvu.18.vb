@@ -71,6 +71,8 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(I)("fld337A") = Val(emitems(6))
             ElseIf emitems(5) = "16(ii)" Then
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(I)("fld4b") = Val(Convert.ToString(DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(I)("fld4b"))) + Val(emitems(6))
+            ElseIf emitems(5) = "16(iii)" And emitems(1) = "P16" Then
+                DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(I)("fld4c") = Val(emitems(6))
             Else
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(I)("fld4c") = Val(Convert.ToString(DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(I)("fld4c"))) + Val(emitems(6))
             End If
