@@ -204,7 +204,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(RowIdx)("Description") = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
             Else
                 DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(RowIdx)("Section") = "Others"
-                DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(RowIdx)("Description") = "Deduction under section 80GGC"
+                DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(RowIdx)("Description") = IIf(FileFinYear <= 2017 And emitems(5) = "OTHERS", "Deduction under section 80D", "Deduction under section 80GGC")
             End If
 
             DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(RowIdx)("RecordFlag") = "O"
