@@ -78,7 +78,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
             Else
                 DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Section") = "Others"
-                DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = "Deduction under section 80CCH (Agnipath Scheme)"
+                DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = "Deduction under section 80GGC"
             End If
             DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("RecordFlag") = "O"
             getChapVIADataRevised = True
@@ -265,12 +265,15 @@ Partial Public Class ClsDLImportFvu
     ''' </summary>
     Public Function RefineDeducteeMaster() As Boolean
         Try
+            RefineDeducteeMaster = False
             Dim s As String
             Dim RowColl() As DataRow
             Dim ilst As Integer
             Dim z As Integer
-            For ilst = 0 To DatasetFVU.Tables("DeducteeMaster").Rows.Count - 1
-                s = Convert.ToString(DatasetFVU.Tables("DeducteeMaster").Rows(ilst)("PAN"))
+            Dim RowSnap() As DataRow = DatasetFVU.Tables("DeducteeMaster").Select()
+            For ilst = 0 To RowSnap.Length - 1
+                If RowSnap(ilst).RowState = DataRowState.Detached Then Continue For
+                s = Convert.ToString(RowSnap(ilst)("PAN"))
                 If s <> "PANNOTAVBL" AndAlso s <> "PANAPPLIED" AndAlso s <> "PANINVALID" Then
                     ' Single quotes are doubled so that a value containing one still forms a valid
                     ' DataTable.Select filter.
@@ -283,12 +286,14 @@ Partial Public Class ClsDLImportFvu
                     End If
                 End If
             Next
-            For ilst = 0 To DatasetFVU.Tables("DeducteeMaster").Rows.Count - 1
-                s = Convert.ToString(DatasetFVU.Tables("DeducteeMaster").Rows(ilst)("PAN"))
+            RowSnap = DatasetFVU.Tables("DeducteeMaster").Select()
+            For ilst = 0 To RowSnap.Length - 1
+                If RowSnap(ilst).RowState = DataRowState.Detached Then Continue For
+                s = Convert.ToString(RowSnap(ilst)("PAN"))
                 ' Placeholder PANs cannot identify a deductee, so this pass matches on FirstName
                 ' instead.
                 If s = "PANNOTAVBL" Or s = "PANAPPLIED" Or s = "PANINVALID" Then
-                    RowColl = DatasetFVU.Tables("DeducteeMaster").Select("FirstName='" & Convert.ToString(DatasetFVU.Tables("DeducteeMaster").Rows(ilst)("FirstName")).Replace("'", "''") & "'")
+                    RowColl = DatasetFVU.Tables("DeducteeMaster").Select("FirstName='" & Convert.ToString(RowSnap(ilst)("FirstName")).Replace("'", "''") & "' AND PAN IN ('PANNOTAVBL','PANAPPLIED','PANINVALID')")
                     If RowColl.Length > 1 Then
                         For z = 0 To RowColl.Length - 2
                             DatasetFVU.Tables("DeducteeMaster").Rows.Remove(RowColl(z))
@@ -296,6 +301,7 @@ Partial Public Class ClsDLImportFvu
                     End If
                 End If
             Next
+            RefineDeducteeMaster = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
         End Try
