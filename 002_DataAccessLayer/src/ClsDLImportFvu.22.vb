@@ -22,12 +22,12 @@ Partial Public Class ClsDLImportFvu
                     depositrowno = Val(ClsDLDataManager.GetScalarValue("select max(RowNo) from HeadEntryTaxDeposit2013"))
                     For i = 0 To DatasetFVU.Tables("HeadEntryTaxDeposit2013").Rows.Count - 1
                         depositrowno += 1
-                        DatasetFVU.Tables("HeadentryTaxDeposit").Rows(i)("RowNo") = depositrowno
+                        DatasetFVU.Tables("HeadEntryTaxDeposit2013").Rows(i)("RowNo") = depositrowno
                     Next
                     Reliefreturn = Val(ClsDLDataManager.GetScalarValue("select max(Reliefreturn) from DeducteeTransactions2013"))
                     For i = 0 To DatasetFVU.Tables("DeducteeTransactions2013").Rows.Count - 1
                         Reliefreturn += 1
-                        DatasetFVU.Tables("DeducteeTransactions").Rows(i)("Reliefreturn") = Reliefreturn
+                        DatasetFVU.Tables("DeducteeTransactions2013").Rows(i)("Reliefreturn") = Reliefreturn
                     Next
                 Case Else
                     depositrowno = Val(ClsDLDataManager.GetScalarValue("select max(RowNo) from HeadEntryTaxDeposit"))
