@@ -90,7 +90,7 @@ Partial Public Class ClsDLImportFvu
     Public Function GetFinyearTDSFile(ByVal Importfilepath As String) As Integer
         Dim strdtupld As String = ""
         Dim emitems As String()
-        Dim objstrrd As New StreamReader(Importfilepath)
+        Using objstrrd As New StreamReader(Importfilepath)
 
         While objstrrd.EndOfStream = False
             strdtupld = objstrrd.ReadLine
@@ -113,7 +113,7 @@ Partial Public Class ClsDLImportFvu
                 End Select
             End If
         End While
-        objstrrd.Close()
+        End Using
 
     End Function
     ''' <summary>
@@ -201,9 +201,9 @@ Partial Public Class ClsDLImportFvu
                         '****************
                     End If
                     ' And binds tighter than Or, so the length test applies only together with
-                    ' emitems(47). A non-empty emitems(45) or emitems(46) alone also adds this
+                    ' emitems(47). A non-empty emitems(46) alone also adds this
                     ' row.
-                    If emitems(45) <> "" Or emitems(46) <> "" Or emitems(47) <> "" And emitems(46).Length > 8 Then
+                    If emitems(46) <> "" Or emitems(47) <> "" And emitems(46).Length > 8 Then
                         DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows.Add()
                         rowCounter = DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows.Count - 1
                         DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows(rowCounter)("Orgid") = Orgid
@@ -291,9 +291,9 @@ Partial Public Class ClsDLImportFvu
                         '****************
                     End If
                     ' As in the TXT branch, And binds first. Only the emitems(48) check is tied to
-                    ' the length of emitems(47), so a non-empty emitems(46) or emitems(47) alone
+                    ' the length of emitems(47), so a non-empty emitems(47) alone
                     ' adds the row.
-                    If emitems(46) <> "" Or emitems(47) <> "" Or emitems(48) <> "" And emitems(47).Length > 8 Then
+                    If emitems(47) <> "" Or emitems(48) <> "" And emitems(47).Length > 8 Then
                         DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows.Add()
                         rowCounter = DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows.Count - 1
                         DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows(rowCounter)("Orgid") = Orgid
