@@ -19,11 +19,10 @@ Partial Public Class ClsDLImportFvu
     Public Function getLenderData(ByVal emitems As String(), ByVal Orgid As String, salaryid As String) As Boolean
         Try
             Dim result As Boolean = False
-            ' Lender fields are read only for files of year 2016 or later, and only when field 50
-            ' is non-empty. Because "And" evaluates both sides, field 50 is read even for earlier
-            ' years, so the array must reach at least index 50.
-            If FileFinYear >= 2016 And emitems(50) <> "" Then
-                If emitems(50).Length > 0 Then
+            ' Lender fields are read only for files of year 2016 or later. Each pair below is
+            ' then checked on its own.
+            If FileFinYear >= 2016 Then
+                If emitems(50) IsNot Nothing Then
                     Dim index As Integer = 0
                     ' The two source layouts place the lender pairs one field apart. Text files
                     ' use 50 to 57, and the other format uses 51 to 58. Any change to one branch's
