@@ -172,7 +172,7 @@ Partial Public Class ClsDLImportFvu
                         TotAmt = TotAmt + Val(emitems(72))
                     End If
                     ''''''13A Rent
-                    If emitems(74) <> "" And Val(emitems(73)) > 0 Then
+                    If emitems(73) <> "" And Val(emitems(73)) > 0 Then
                         AddRowWithPrimaryKey(DatasetFVU.Tables("EmployeeAllowances"), "Rowid")
                         iOrgRowCount = DatasetFVU.Tables("EmployeeAllowances").Rows.Count - 1
                         DatasetFVU.Tables("EmployeeAllowances").Rows(iOrgRowCount).Item("Orgid") = Orgid
@@ -263,6 +263,7 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("EmployeeAllowancesRevised").Rows(iOrgRowCount).Item("AllAmt") = emitems(74)
                         End If
                     End If
+                    If IsFVUImportFromTXT = False Then
                     If Val(emitems(76)) > 0 Then 'aestimate
                         If emitems(75) <> "" Then 'other
                             AddRowWithPrimaryKey(DatasetFVU.Tables("EmployeeAllowances"), "Rowid")
@@ -318,6 +319,7 @@ Partial Public Class ClsDLImportFvu
                             DatasetFVU.Tables("EmployeeAllowancesRevised").Rows(iOrgRowCount).Item("AllDesc") = AllDesc_10
                             DatasetFVU.Tables("EmployeeAllowancesRevised").Rows(iOrgRowCount).Item("AllAmt") = emitems(75)
                         End If
+                    End If
                     End If
 
                     ' The section 10(14) amount is read only for 2023 onward. It is added to
