@@ -18,11 +18,12 @@ Partial Public Class ClsDLImportFvu
         Dim objReader As StreamReader
         Dim IpFileLine As String = ""
         objReader = New StreamReader(ImportfilePath)
+        Try
         ' Quarter "3" is compared against "Q3".
         Quarter = "Q" & Quarter
         Do While Not objReader.EndOfStream
             IpFileLine = objReader.ReadLine()
-            If Len(IpFileLine) > 0 Or Not IsNothing(IpFileLine) Then
+            If Len(IpFileLine) > 0 AndAlso Not IsNothing(IpFileLine) Then
                 Dim vtArray() As String = IpFileLine.Split("^"c)
                 If vtArray(1) = "BH" Then
                     ' Substring(0, 4) throws if field 16 is shorter than four characters.
@@ -35,6 +36,9 @@ Partial Public Class ClsDLImportFvu
                 End If
             End If
         Loop
+        Finally
+            objReader.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -198,12 +202,12 @@ Partial Public Class ClsDLImportFvu
                                     CompareDataWithFVU = dt_CD
                                     Continue Do
                                 Else
-                                    ' Later CD rows always take field 11, whatever Checktype held
-                                    ' for the first row. Only the column count was fixed by the
-                                    ' first row.
+                                    ' Later CD rows choose field 11 or 13 by the same test as the
+                                    ' first row, read on their own field 36. The column count was
+                                    ' fixed by the first row.
                                     Dim P = 0
                                     For i = 0 To vtArray.Length - 1
-                                        If (i = 3 Or i = 11 Or i = 15 Or i = 17 Or i = 20 Or i = 21 Or i = 22 Or i = 23 Or i = 24 Or i = 25 Or i = 35 Or i = 38) Then
+                                        If (i = 3 Or i = If(Checktype <> "A" And Checktype <> "S" Or vtArray(36).ToString = "N", 11, 13) Or i = 15 Or i = 17 Or i = 20 Or i = 21 Or i = 22 Or i = 23 Or i = 24 Or i = 25 Or i = 35 Or i = 38) Then
                                             If i = 3 Then
                                                 ReDim Preserve ch(DD_Count)
                                                 ch(DD_Count) = vtArray(i)
@@ -442,7 +446,7 @@ Partial Public Class ClsDLImportFvu
         ' The DataSet is created first, so callers never receive Nothing, even after a logged
         ' error.
         ImportDataToDSThroughFVU = New DataSet
-        Dim objReader As StreamReader
+        Dim objReader As StreamReader = Nothing
         Dim IpFilehavetoparse As Boolean = False
         Dim IsCharges = True
         Dim dt_CD As New DataTable
@@ -459,7 +463,7 @@ Partial Public Class ClsDLImportFvu
             pdrawdown = ""
             If File.Exists(Importfilepath) Then
                 objReader = New StreamReader(Importfilepath)
-                Do While Not objReader.EndOfStream
+                Do
                     IpFileLine = objReader.ReadLine()
 
                     If Len(IpFileLine) > 0 Or Not IsNothing(IpFileLine) Then
@@ -616,6 +620,8 @@ Partial Public Class ClsDLImportFvu
             End If
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
     End Function
 
