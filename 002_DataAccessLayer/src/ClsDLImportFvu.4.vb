@@ -283,13 +283,21 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRPin") = emitems(40)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PREmail") = emitems(41)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRFax") = emitems(43)
-                ' For the revised row the choice depends on the application's current financial
-                ' year, gCurrentFinyear, not on the year read from the file.
-                If ClsDLDataManager.gCurrentFinyear >= 2025 Then
-                    DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(47)
+                ' For the revised row the choice follows the same record-length and file-year
+                ' rule as the master row.
+                If emitems.Length >= 70 Then
+                    If FileFinYear >= 2025 Then
+                        DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(47)
+                    ElseIf FileFinYear > 2022 Then
+                        DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(42)
+                    ElseIf FileFinYear > 2021 Then
+                        DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(47)
+                    Else
+                        DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(42)
+                    End If
 
                 Else
-                    DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(42)
+                    DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(47)
                 End If
 
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRStdCOde") = emitems(43)
@@ -387,9 +395,9 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Quarter") = qurter
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("Finyear") = FileFinYear
 
-                ' In this branch the PAO and DDO fields are read only when the record has exactly
-                ' 69 fields. Records with 70 or more fields leave these columns unset.
-                If emitems.Length = 69 Then
+                ' In this branch the PAO and DDO fields are read only when the record has at least
+                ' 69 fields.
+                If emitems.Length >= 69 Then
                     DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("PAOCode") = emitems(54)
                     DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("DDOCode") = emitems(55)
                     DatasetFVU.Tables("OrganizationMasterRevised").Rows(inxves).Item("MinistryName") = emitems(56)
@@ -419,11 +427,12 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRPin") = emitems(40)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PREmail") = emitems(41)
                 DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("PRFax") = emitems(43)
-                ' This branch has no separate rule for 2025 and later, so for records with 70 or
-                ' more fields any year above 2022 uses field 42. Records with fewer than 70 fields
-                ' use field 47.
+                ' For records with 70 or more fields, 2025 and later use field 47 and other years
+                ' above 2022 use field 42. Records with fewer than 70 fields use field 47.
                 If emitems.Length >= 70 Then
-                    If FileFinYear > 2022 Then
+                    If FileFinYear >= 2025 Then
+                        DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(47)
+                    ElseIf FileFinYear > 2022 Then
                         DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(42)
                     ElseIf FileFinYear > 2021 Then
                         DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(inxves).Item("prmobileno") = emitems(47)
