@@ -138,7 +138,7 @@ Partial Public Class ClsDLImportFvu
 
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRFax") = emitems(43)
 
-            DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("prmobileno") = emitems(47)
+            DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("prmobileno") = emitems(42)
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRStdCOde") = emitems(43)
 
             DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows(rowcountorg)("PRPhone") = emitems(44)
