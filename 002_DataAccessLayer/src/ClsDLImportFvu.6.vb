@@ -13,8 +13,11 @@ Partial Public Class ClsDLImportFvu
     ''' result stays False.
     ''' </summary>
     Public Function getChallanData(ByVal emitems() As String, ByVal Orgid As String) As Boolean
+        Dim startCount As Integer = -1
+        Dim hashAdded As Boolean = False
         Try
             getChallanData = False
+            startCount = DatasetFVU.Tables("HeadentryTaxDeposit").Rows.Count
             Dim datariw As DataRow
             datariw = DatasetFVU.Tables("HeadentryTaxDeposit").NewRow
             ' This ChallanID is replaced below by ChallanMstID, which links the row to the revised
@@ -28,9 +31,10 @@ Partial Public Class ClsDLImportFvu
             Dim nowJ As Integer = DatasetFVU.Tables("HeadentryTaxDeposit").Rows.Count - 1
 
             ' Hashtable.Add throws on a duplicate key. A second deposit with the same sequence
-            ' number fails the call, and the row already added above stays in the table. Keys come
+            ' number fails the call, and the rows added for it are removed again. Keys come
             ' from Val, so "3" and "03" collide.
             ChallanHash.Add(Val(emitems(3)), ChallanMstID)
+            hashAdded = True
             DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("OrgID") = Orgid
             DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("ChallanID") = ChallanMstID
             DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("Finyear") = FileFinYear
@@ -47,9 +51,9 @@ Partial Public Class ClsDLImportFvu
             BSRGetter = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
 
             DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("BSRCode") = emitems(15)
-            ' "15012020" becomes "15-01-2020". CDate reads this using the current culture, so the
-            ' day and month order depends on that setting.
-            DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            ' "15012020" becomes "15-01-2020". It is read as day-month-year whatever the current
+            ' culture.
+            DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             ' Only "94L" is rewritten, to "94LA"; all other sections pass through unchanged.
             DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("SectionCode") = IIf(emitems(20) = "94L", "94LA", emitems(20))
             DatasetFVU.Tables("HeadentryTaxDeposit").Rows(nowJ).Item("FormCode") = formcode
@@ -146,7 +150,7 @@ Partial Public Class ClsDLImportFvu
             BSRGetter = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
 
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(nowJ).Item("BSRCode") = emitems(15)
-            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(nowJ).Item("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(nowJ).Item("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(nowJ).Item("SectionCode") = IIf(emitems(20) = "94L", "94LA", emitems(20))
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(nowJ).Item("FormCode") = formcode
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(nowJ).Item("IncomeTax") = Val(emitems(21))
@@ -266,6 +270,17 @@ Partial Public Class ClsDLImportFvu
             getChallanData = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+            If startCount >= 0 Then
+                For Each tblName As String In New String() {"HeadentryTaxDeposit", "HeadentryTaxDepositRevised", "ChallanSerial", "ChallanSerialRevised"}
+                    Dim tbl As DataTable = DatasetFVU.Tables(tblName)
+                    If tbl IsNot Nothing Then
+                        While tbl.Rows.Count > startCount
+                            tbl.Rows.RemoveAt(tbl.Rows.Count - 1)
+                        End While
+                    End If
+                Next
+            End If
+            If hashAdded Then ChallanHash.Remove(Val(emitems(3)))
         End Try
     End Function
 End Class
