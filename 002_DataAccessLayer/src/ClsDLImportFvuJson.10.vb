@@ -34,8 +34,8 @@ Partial Public Class ClsDLImportFvuJson
                 Case "Q4"
                     qtr = 4
             End Select
-            ' Transaction rows are added only inside this block. Code after it still indexes by
-            ' tranpos, which stays 0 when this block is skipped.
+            ' Transaction rows are added only inside this block. When it is skipped, the method
+            ' returns False without writing to any transaction entry.
             If IsOrgExistRevised = True Then
                 '************Added for Bulk Dedn Code Challan Serial No*****************
                 If ddmasterRevised.Tables(0).Rows.Count = 0 Then
@@ -353,6 +353,7 @@ Partial Public Class ClsDLImportFvuJson
                 End If
             End If
 
+            If IsOrgExistRevised <> True Then Exit Function
             DatasetFVUJson.DeducteeTransactionsRevisedList(tranpos).Challanid = chlId
             DatasetFVUJson.DeducteeTransactionsRevisedList(tranpos).Orgid = Orgid
             Select Case formcode
@@ -645,6 +646,13 @@ Partial Public Class ClsDLImportFvuJson
         Catch ex As Exception
             ' Any failure is logged and swallowed. The caller gets False if the failure came
             ' before the success flag was set, and otherwise the value already assigned.
+            ' A transaction entry added without its serial entry is dropped so both lists stay paired.
+            If DatasetFVUJson.DeducteeTransactionsRevisedList IsNot Nothing Then
+                Dim serialCount As Integer = If(DatasetFVUJson.ChallanTranSerialRevisedList Is Nothing, 0, DatasetFVUJson.ChallanTranSerialRevisedList.Count)
+                If DatasetFVUJson.DeducteeTransactionsRevisedList.Count > serialCount Then
+                    DatasetFVUJson.DeducteeTransactionsRevisedList.RemoveAt(DatasetFVUJson.DeducteeTransactionsRevisedList.Count - 1)
+                End If
+            End If
             clsloggerDAL.getErrorMsg(ex)
         Finally
 
