@@ -38,13 +38,13 @@ Partial Public Class ClsDLImportFvuJson
                         IsDuplicaTan = False
                         Continue For
                     End If
-                    ' A date such as "15062023" becomes "15-06-2023" before CDate, which reads it
-                    ' by the current culture.
-                    If dt.Rows(jj)("Date of Payment/Credit") <> CDate(emitems(22).Insert(2, "-").Insert(5, "-")) Then
+                    ' A date such as "15062023" becomes "15-06-2023" and is read as day-month-year
+                    ' whatever the current culture.
+                    If dt.Rows(jj)("Date of Payment/Credit") <> Date.ParseExact(emitems(22).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture) Then
                         IsDuplicaTan = False
                         Continue For
                     End If
-                    If dt.Rows(jj)("Date of Deduction") <> CDate(emitems(23).Insert(2, "-").Insert(5, "-")) Then
+                    If dt.Rows(jj)("Date of Deduction") <> Date.ParseExact(emitems(23).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture) Then
                         IsDuplicaTan = False
                         Continue For
                     End If
@@ -52,10 +52,9 @@ Partial Public Class ClsDLImportFvuJson
                         IsDuplicaTan = False
                         Continue For
                     End If
+                    dt.Rows(jj)("Check") = 1
                 End If
-                dt.Rows(jj)("Check") = 1
             Next
-            IsDuplicaTan = True
             ' Marked even when its fields differ. A RowId outside the rows throws and is logged
             ' below.
             dt.Rows(RowId)("Check") = 1
