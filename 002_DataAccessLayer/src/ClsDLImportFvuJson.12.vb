@@ -300,11 +300,8 @@ Partial Public Class ClsDLImportFvuJson
 
             dr1 = pensionmaster.Tables(0).Select("Empid='" & employeeCode & "' and finyear=" & FileFinYear)
             If dr1.Length > 0 Then
-                DatasetFVUJson.EmployeePensionDetailsList.RemoveAt(p)
-
                 DatasetFVUJson.EmployeePensionDetailsList(p).RecordFlag = "O"
                 DatasetFVUJson.EmployeePensionDetailsList(p).PanUpdateFlag = ""
-                DatasetFVUJson.EmployeePensionDetailsRevisedList.RemoveAt(p)
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).RecordFlag = "O"
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).PanUpdateFlag = ""
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).PanCountUpdate = Val(emitems(31))
@@ -323,6 +320,8 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).TotTaxDed = Val(emitems(36))
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).PanFur = IIf(emitems(38).ToString().Trim().Length > 1, "N", emitems(38))
 
+                DatasetFVUJson.EmployeePensionDetailsList.RemoveAt(p)
+                DatasetFVUJson.EmployeePensionDetailsRevisedList.RemoveAt(p)
                 Pensionid = ""
                 clsloggerDAL.Clslogger.LogInfo("Pension Details of " & emitems(8) & "  Already Exixts")
                 getPensionData = False
@@ -357,7 +356,7 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeePensionDetailsList(p).fld6 = Val(emitems(16))
                 If FileFinYear >= 2018 Then
                     If emitems.Length > 67 Then
-                        DatasetFVUJson.EmployeePensionDetailsList(p).fld7 = Val(emitems(17)) + Val(emitems(77))
+                        DatasetFVUJson.EmployeePensionDetailsList(p).fld7 = Val(emitems(17)) + Val(emitems(76))
                     Else
                         DatasetFVUJson.EmployeePensionDetailsList(p).fld7 = Val(emitems(17))
                     End If
@@ -369,8 +368,8 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeePensionDetailsList(p).fld10 = Val(emitems(21))
                 DatasetFVUJson.EmployeePensionDetailsList(p).fld11 = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
-                        DatasetFVUJson.EmployeePensionDetailsList(p).fld12 = Val(emitems(23)) - Val(emitems(78))
+                    If emitems.Length > 67 AndAlso emitems(77).Length < 36 Then
+                        DatasetFVUJson.EmployeePensionDetailsList(p).fld12 = Val(emitems(23)) - Val(emitems(77))
                     Else
                         DatasetFVUJson.EmployeePensionDetailsList(p).fld12 = Val(emitems(23))
                     End If
@@ -417,6 +416,10 @@ Partial Public Class ClsDLImportFvuJson
                     Else
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld1a = Val(emitems(11)) - IIf(FileFinYear >= 2013, Val(emitems(34)), 0)
                     End If
+                ElseIf FileFinYear >= 2017 Then
+                    DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld1a = Val(emitems(33))
+                ElseIf FileFinYear >= 2007 Then
+                    DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld1a = Val(emitems(12))
                 Else
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld1a = Val(emitems(11)) - IIf(FileFinYear >= 2013, Val(emitems(34)), 0)
                 End If
@@ -436,7 +439,7 @@ Partial Public Class ClsDLImportFvuJson
 
                 If FileFinYear >= 2018 Then
                     If emitems.Length > 67 Then
-                        DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld7 = Val(emitems(17)) + Val(emitems(77))
+                        DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld7 = Val(emitems(17)) + Val(emitems(76))
                     Else
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld7 = Val(emitems(17))
                     End If
@@ -448,8 +451,8 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld10 = Val(emitems(21))
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld11 = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
-                        DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld12 = Val(emitems(23)) - Val(emitems(78))
+                    If emitems.Length > 67 AndAlso emitems(77).Length < 36 Then
+                        DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld12 = Val(emitems(23)) - Val(emitems(77))
                     Else
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld12 = Val(emitems(23))
                     End If
