@@ -7,6 +7,7 @@ Imports Newtonsoft.Json
 Partial Public Class ClsDLImportFvuJson
 
     Public Function getPensionDataRevised(ByVal emitems() As String, ByVal Orgid As String, ByRef Pensionid As String) As Boolean
+        Dim PensionEntry As etdsFvuDataSet.EmployeePensionDetailsRevised = Nothing
         Try
 
             Dim result As Boolean = False
@@ -38,6 +39,7 @@ Partial Public Class ClsDLImportFvuJson
                })
 
             Dim PensionLastIndex = DatasetFVUJson.EmployeePensionDetailsRevisedList.Count - 1
+            PensionEntry = DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex)
 
             DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Orgid = Orgid
             DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Pensionid = Pensionid
@@ -150,21 +152,22 @@ Partial Public Class ClsDLImportFvuJson
 
                 If DeducteeMasterFiltered.Count > 0 Then
 
+                    deducteeid = DeducteeMasterFiltered(0).DeducteeID
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Empid = DeducteeMasterFiltered(0).DeducteeID
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).Gender = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    DeducteeMasterFiltered(0).Gender = IIf(emitems(9) = "W", 1, 0)
+                    DeducteeMasterFiltered(0).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
+                    DeducteeMasterFiltered(0).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    DeducteeMasterFiltered(0).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
 
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).RecordFlag = "O"
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DeducteeID = deducteeid
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanCountUpdate = Val(emitems(31))
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).Quarter = Quarter
+                    DeducteeMasterFiltered(0).RecordFlag = "O"
+                    DeducteeMasterFiltered(0).PanUpdateFlag = ""
+                    DeducteeMasterFiltered(0).DNameFlag = ""
+                    DeducteeMasterFiltered(0).DeducteeID = deducteeid
+                    DeducteeMasterFiltered(0).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
+                    DeducteeMasterFiltered(0).PanCountUpdate = Val(emitems(31))
+                    DeducteeMasterFiltered(0).Quarter = Quarter
 
 
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).PanNoRv = emitems(6)
@@ -194,9 +197,9 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).FirstName = ReplaceExtraSpaces(emitems(8))
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).OrgID = Orgid
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DeducteeCode = deducteeCodeValue
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DNameFlag = ""
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanCountUpdate = Val(emitems(31))
                     DeducteeCode = DeducteeCode + 1
@@ -215,10 +218,10 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanRefNumber = emitems(7)
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).AutoNumber = DeducteeAutoNo
 
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).Quarter = Quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).Quarter = Quarter
 
                     DeducteeAutonumber += 1
 
@@ -271,6 +274,8 @@ Partial Public Class ClsDLImportFvuJson
                         DatasetFVUJson.DeducteeMasterRevisedList = New List(Of etdsFvuDataSet.DeducteeMasterRevised)()
                     End If
 
+                    DatasetFVUJson.DeducteeMasterRevisedList.Add(New etdsFvuDataSet.DeducteeMasterRevised())
+
                     recipienttype = 0
                     DeducteeLastIndex = DatasetFVUJson.DeducteeMasterRevisedList.Count - 1
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Empid = deducteeid
@@ -279,9 +284,9 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).FirstName = ReplaceExtraSpaces(emitems(8))
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).OrgID = Orgid
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DeducteeCode = deducteeCodeValue
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DNameFlag = ""
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanCountUpdate = Val(emitems(31))
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).Gender = IIf(emitems(9) = "W", 1, 0)
@@ -298,10 +303,10 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecptType = recipienttype
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanRefNumber = emitems(7)
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).AutoNumber = DeducteeAutoNo
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).Quarter = Quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).Quarter = Quarter
 
                 End If
             End If
@@ -326,7 +331,7 @@ Partial Public Class ClsDLImportFvuJson
 
             If FileFinYear >= 2018 Then
 
-                If Val(emitems(68)) + Val(emitems(69)) > 0 Then
+                If emitems.Length > 69 AndAlso Val(emitems(68)) + Val(emitems(69)) > 0 Then
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld1a = Val(emitems(12)) - (Val(emitems(35)) + Val(emitems(68)) + Val(emitems(69))) '10E
                 Else
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld1a = Val(emitems(12)) - IIf(FileFinYear >= 2013, Val(emitems(35)), 0) '10E
@@ -338,7 +343,7 @@ Partial Public Class ClsDLImportFvuJson
 
             End If
 
-            If emitems.Length > 66 Then
+            If emitems.Length > 76 Then
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld1b = IIf(FileFinYear >= 2018, Val(emitems(68)), 0) '16i
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld1c = IIf(FileFinYear >= 2018, Val(emitems(69)), 0) '16ii
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld2 = IIf(FileFinYear >= 2018, Val(emitems(76)), 0) '16iii
@@ -352,7 +357,7 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld4c = 0
             DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld6 = Val(emitems(16))
             If FileFinYear >= 2018 Then
-                If emitems.Length > 67 Then
+                If emitems.Length > 77 Then
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld7 = Val(emitems(17)) + Val(emitems(77)) '19
                 Else
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld7 = Val(emitems(17))
@@ -366,7 +371,7 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld10 = Val(emitems(21))
             DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld11 = Val(emitems(22)) '25
             If FileFinYear >= 2018 Then
-                If emitems.Length > 67 Then
+                If emitems.Length > 78 Then
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld12 = Val(emitems(23)) - Val(emitems(78)) '27
                 Else
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld12 = Val(emitems(23)) '27
@@ -420,10 +425,10 @@ Partial Public Class ClsDLImportFvuJson
             End If
 
             If FileFinYear >= 2018 Then
-                If emitems.Length > 66 Then
+                If emitems.Length > 78 Then
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).HPIncome = Val(emitems(17))
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).OtherSource1922B = Val(emitems(77))
-                    DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Rebate87A = CDbl(emitems(78))
+                    DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Rebate87A = Val(emitems(78))
                     getExemptAllowanceRevisedData(emitems, Orgid, Pensionid)
                 End If
             End If
@@ -433,6 +438,9 @@ Partial Public Class ClsDLImportFvuJson
 
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+            If PensionEntry IsNot Nothing Then
+                DatasetFVUJson.EmployeePensionDetailsRevisedList.Remove(PensionEntry)
+            End If
         End Try
 
 
