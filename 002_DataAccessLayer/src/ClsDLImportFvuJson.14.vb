@@ -220,9 +220,10 @@ Partial Public Class ClsDLImportFvuJson
                 ' refreshed from this employee record.
                 If drDucteeFil.Count > 0 Then
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).Empid = drDucteeFil(0).DeducteeID
-                    ' The matched deductee is reached by its AutoNumber minus one, in both
-                    ' DeducteeMasterList and DeducteeMasterRevisedList. This needs AutoNumber n to
-                    ' sit at index n-1 in each list. New deductees keep that because each one is
+                    ' The matched deductee is reached by its AutoNumber minus one in
+                    ' DeducteeMasterList and by its DeducteeID in DeducteeMasterRevisedList. This
+                    ' needs AutoNumber n to sit at index n-1 in DeducteeMasterList. New deductees
+                    ' keep that because each one is
                     ' appended to both lists and given the current DeducteeAutonumber, which only
                     ' goes up by one after both appends.
                     DatasetFVUJson.DeducteeMasterList(drDucteeFil(0).AutoNumber - 1).Gender = IIf(emitems(9) = "W", 1, 0)
@@ -244,14 +245,15 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).PanUpdateFlag = ""
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).PanCountUpdate = Val(emitems(31))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).Empid = drDucteeFil(0).DeducteeID
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).Gender = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    Dim RevIndex As Integer = DatasetFVUJson.DeducteeMasterRevisedList.FindIndex(Function(r) r.DeducteeID = drDucteeFil(0).DeducteeID)
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).Gender = IIf(emitems(9) = "W", 1, 0)
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).DNameFlag = ""
 
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).PanUpdateFlag = ""
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).PanCountUpdate = Val(emitems(31))
@@ -259,8 +261,8 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).PanNoRv = emitems(6)
 
                     'variable added for rectification file
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).PanCountUpdate = Val(emitems(31))
-                    DatasetFVUJson.DeducteeMasterRevisedList(drDucteeFil(0).AutoNumber - 1).Quarter = quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).PanCountUpdate = Val(emitems(31))
+                    DatasetFVUJson.DeducteeMasterRevisedList(RevIndex).Quarter = quarter
 
                     'variable added for rectification file
 
@@ -477,15 +479,11 @@ Partial Public Class ClsDLImportFvuJson
             'check for salary data
             Dim dr() = salarymaster.Tables(0).Select("Empid='" & Empid & "' and finyear=" & FileFinYear)
             If dr.Length > 0 Then
-                ' This drops the entry appended at the start of the call, so an employee already
-                ' holding a salary for the year gets no second one.
-                DatasetFVUJson.EmployeesalaryDetailsList.RemoveAt(Dtlcount)
                 'variable added for rectificationfile
                 DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).RecordFlag = "O"
                 DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).PanUpdateFlag = ""
 
 
-                DatasetFVUJson.EmployeeSalaryDetailsRevisedList.RemoveAt(Dtlcount)
                 'variable added for rectificationfile
                 DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).RecordFlag = "O"
                 DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).PanUpdateFlag = ""
@@ -511,6 +509,10 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).TotTaxDed = Val(emitems(36))
             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).PanFur = IIf(emitems(38).ToString.Trim.Length > 1, "N", emitems(38))
 
+                ' This drops the entry appended at the start of the call, so an employee already
+                ' holding a salary for the year gets no second one.
+                DatasetFVUJson.EmployeesalaryDetailsList.RemoveAt(Dtlcount)
+                DatasetFVUJson.EmployeeSalaryDetailsRevisedList.RemoveAt(Dtlcount)
                 ' When a salary for this employee and year already exists, Salaryid is returned
                 ' empty, the duplicate is logged by name and the result is False.
                 Salaryid = ""
