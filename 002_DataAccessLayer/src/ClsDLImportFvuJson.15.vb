@@ -131,29 +131,30 @@ Partial Public Class ClsDLImportFvuJson
 
                 If dradduedtEmp.Count > 0 Then
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).Empid = dradduedtEmp(0).DeducteeID
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).Gender = IIf(emitems(9) = "W", 1, 0)
+                    Dim indDed As Integer = DatasetFVUJson.DeducteeMasterRevisedList.IndexOf(dradduedtEmp(0))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).Gender = IIf(emitems(9) = "W", 1, 0)
 
                     ' Item 9 decides the defaults. "W" sets Gender 1 and "S" sets a birth date of
                     ' 1 January 1950. Any other value gives Gender 0 and 1 January 1980.
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
                     ' Items 10 and 11 are read as ddMMyyyy: "15062019" becomes "15-06-2019" before
                     ' CDate, which parses with the current culture. A value that does not convert
                     ' throws, and the outer handler returns False.
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
 
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).RecordFlag = "O"
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).PanUpdateFlag = ""
 
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DeducteeID = Empid
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeID = Empid
                     ' The flag is stored as the text "True" or "False", and an empty item 30
                     ' counts as "True".
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanCountUpdate = Val(emitems(31))
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).Quarter = quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanCountUpdate = Val(emitems(31))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).Quarter = quarter
 
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).PanNoRv = emitems(6)
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).PanCountUpdate = Val(emitems(31))
@@ -182,16 +183,16 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PAN = emitems(6)
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).FirstName = ReplaceExtraSpaces(emitems(8))
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).OrgID = Orgid
-                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeCode = deducteecode
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeCode = Me.DeducteeCode
 
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DNameFlag = ""
 
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanCountUpdate = Val(emitems(31))
 
-                    DeducteeCode = DeducteeCode + 1
+                    Me.DeducteeCode = Me.DeducteeCode + 1
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).Gender = IIf(emitems(9) = "W", 1, 0)
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeID = DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeID
@@ -205,14 +206,14 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeType = EmployeeType
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecptType = recipienttype
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanRefNumber = emitems(7)
-                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).AutoNumber = deducteeautonumber
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).Quarter = quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).AutoNumber = Me.DeducteeAutonumber
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).Quarter = quarter
 
 
-                    DeducteeAutonumber = DeducteeAutonumber + 1
+                    Me.DeducteeAutonumber = Me.DeducteeAutonumber + 1
                 End If
             Else
 
@@ -227,19 +228,20 @@ Partial Public Class ClsDLImportFvuJson
 
                 If dradduedtEmp.Count > 0 Then
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).Empid = dradduedtEmp(0).DeducteeID
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).Gender = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    Dim indDed As Integer = DatasetFVUJson.DeducteeMasterRevisedList.IndexOf(dradduedtEmp(0))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).Gender = IIf(emitems(9) = "W", 1, 0)
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).PanNoRv = emitems(6)
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).RecordFlag = "O"
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).PanUpdateFlag = ""
 
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanCountUpdate = Val(emitems(31))
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).Quarter = quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanCountUpdate = Val(emitems(31))
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).Quarter = quarter
 
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).fld6II = Val(emitems(34))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(ind).PrvEmpAmt = Val(emitems(35))
@@ -252,6 +254,7 @@ Partial Public Class ClsDLImportFvuJson
                     If DatasetFVUJson.DeducteeMasterRevisedList Is Nothing Then
                         DatasetFVUJson.DeducteeMasterRevisedList = New List(Of etdsFvuDataSet.DeducteeMasterRevised)()
                     End If
+                    DatasetFVUJson.DeducteeMasterRevisedList.Add(New etdsFvuDataSet.DeducteeMasterRevised())
                     recipienttype = 0
                     Dim indDed As Integer = DatasetFVUJson.DeducteeMasterRevisedList.Count - 1
 
@@ -262,9 +265,9 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).OrgID = Orgid
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).DeducteeCode = deducteecode
 
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DNameFlag = ""
 
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanvalidFlag = IIf(emitems(30) = "Y" Or emitems(30) = "", "True", "False")
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanCountUpdate = Val(emitems(31))
@@ -283,10 +286,10 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecptType = recipienttype
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanRefNumber = emitems(7)
                     DatasetFVUJson.DeducteeMasterRevisedList(indDed).AutoNumber = deducteeautonumber
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(ind).Quarter = quarter
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).RecordFlag = "O"
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).PanUpdateFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).DNameFlag = ""
+                    DatasetFVUJson.DeducteeMasterRevisedList(indDed).Quarter = quarter
                 End If
             End If
 
