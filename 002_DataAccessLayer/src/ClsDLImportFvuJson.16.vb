@@ -69,6 +69,7 @@ Partial Public Class ClsDLImportFvuJson
     Public Function getChapVIAData(ByVal emitems() As String, Orgid As String, salaryid As String, EmpCatgID As String) As Boolean
         Try
             Dim intcnt7 As Integer
+            Dim strSection As String = UCase(emitems(5))
             getChapVIAData = False
             If DatasetFVUJson.EmployeeChapVIADetailsList Is Nothing Then
                 DatasetFVUJson.EmployeeChapVIADetailsList = New List(Of etdsFvuDataSet.EmployeeChapVIADetails)
@@ -119,62 +120,62 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "  "
 
             ' 80CCE is stored under section 80C.
-            If emitems(5) = "80CCE" Then
+            If strSection = "80CCE" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "80C"
-            ElseIf emitems(5) = "80CCG" Then
+            ElseIf strSection = "80CCG" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCG"
-            ElseIf emitems(5) = "80C" Then
+            ElseIf strSection = "80C" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "80C"
-            ElseIf emitems(5) = "80CCC" Then
+            ElseIf strSection = "80CCC" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "80CCC"
-            ElseIf emitems(5) = "80CCD(1)" Then
+            ElseIf strSection = "80CCD(1)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "80CCD(1)"
-            ElseIf emitems(5) = "80CCD(1B)" Then
+            ElseIf strSection = "80CCD(1B)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCD(1B)"
-            ElseIf emitems(5) = "80CCD(2)" Then
+            ElseIf strSection = "80CCD(2)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Any other including 80CCD(2) [Employer's cont. to NPS]"
-            ElseIf emitems(5) = "80D" Then
+            ElseIf strSection = "80D" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80D"
-            ElseIf emitems(5) = "80E" Then
+            ElseIf strSection = "80E" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80E"
-            ElseIf emitems(5) = "80G" Then
+            ElseIf strSection = "80G" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80G"
-            ElseIf emitems(5) = "80TTA" Then
+            ElseIf strSection = "80TTA" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 ' The 80TTA code gets the 80TTB description when EmpCatgID is S or O.
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = IIf(EmpCatgID = "S" Or EmpCatgID = "O", "Deduction under section 80TTB", "Deduction under section 80TTA")
 
             Else
                 ' Every code not matched above lands here, including OTHERS and 80CCH(1), so their
-                ' final text depends on the year checks that follow. These comparisons are
-                ' case-sensitive, unlike the upper-cased Select Case, so a lower-case 80c also
-                ' ends up here.
+                ' final text depends on the year checks that follow. These comparisons use the
+                ' upper-cased code, like the Select Case, so a lower-case 80c is matched as
+                ' 80C.
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80GGC"
             End If
 
-            ' Year rules apply only to the original row and only to the exact upper-case code
+            ' Year rules apply only to the original row and only to the upper-cased code
             ' OTHERS, which the chain above has already set to 80GGC. Up to 2017 it becomes 80D,
             ' from 2023 it becomes 80CCH, and from 2018 to 2022 it stays 80GGC. The revised row
             ' has no year rule, so there OTHERS stays 80GGC in every year.
-            If FileFinYear <= 2017 And emitems(5) = "OTHERS" Then
+            If FileFinYear <= 2017 And strSection = "OTHERS" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80D"
             End If
 
-            If FileFinYear >= 2023 And emitems(5) = "OTHERS" Then
+            If FileFinYear >= 2023 And strSection = "OTHERS" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCH (Agnipath Scheme)"
             End If
             ' Before 2023, 80CCH(1) keeps the 80GGC text set above. A bare 80CCH has no rule in
             ' the original row and always keeps 80GGC.
-            If FileFinYear >= 2023 And emitems(5) = "80CCH(1)" Then
+            If FileFinYear >= 2023 And strSection = "80CCH(1)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
             End If
@@ -223,39 +224,39 @@ Partial Public Class ClsDLImportFvuJson
 
             ' The mapping matches the original row except for the 80CCH branches and the absent
             ' year rules.
-            If emitems(5) = "80CCE" Then
+            If strSection = "80CCE" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "80C"
-            ElseIf emitems(5) = "80CCG" Then
+            ElseIf strSection = "80CCG" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80CCG"
-            ElseIf emitems(5) = "80C" Then
+            ElseIf strSection = "80C" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "80C"
-            ElseIf emitems(5) = "80CCC" Then
+            ElseIf strSection = "80CCC" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "80CCC"
-            ElseIf emitems(5) = "80CCD(1)" Then
+            ElseIf strSection = "80CCD(1)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "80CCD(1)"
-            ElseIf emitems(5) = "80CCD(1B)" Then
+            ElseIf strSection = "80CCD(1B)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80CCD(1B)"
-            ElseIf emitems(5) = "80CCD(2)" Then
+            ElseIf strSection = "80CCD(2)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Any other including 80CCD(2) [Employer's cont. to NPS]"
-            ElseIf emitems(5) = "80D" Then
+            ElseIf strSection = "80D" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80D"
-            ElseIf emitems(5) = "80E" Then
+            ElseIf strSection = "80E" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80E"
-            ElseIf emitems(5) = "80G" Then
+            ElseIf strSection = "80G" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80G"
-            ElseIf emitems(5) = "80TTA" Then
+            ElseIf strSection = "80TTA" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = IIf(EmpCatgID = "S" Or EmpCatgID = "O", "Deduction under section 80TTB", "Deduction under section 80TTA")
-            ElseIf emitems(5) = "80CCH" Then
+            ElseIf strSection = "80CCH" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80CCH (Agnipath Scheme)"
-            ElseIf emitems(5) = "80CCH(1)" Then
+            ElseIf strSection = "80CCH(1)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
             Else
