@@ -268,7 +268,7 @@ Partial Public Class ClsDLImportFvuJson
     Public Function RefineDeducteeMaster() As Boolean
         Try
             Dim lstBlank As New Generic.List(Of DeducteeMaster)
-            Dim lstPanNotAvl As Generic.List(Of DeducteeMaster)
+            Dim lstPanNotAvl As New Generic.List(Of DeducteeMaster)
             Dim id As String
             lstBlank = New Generic.List(Of DeducteeMaster)
 
@@ -284,7 +284,7 @@ Partial Public Class ClsDLImportFvuJson
                                                                   End If
                                                               End Sub)
                     If lstBlank.Count > 1 Then
-                        For j = 0 To lstBlank.Count - 2
+                        For j = lstBlank.Count - 2 To 0 Step -1
                             lstBlank.RemoveAt(j)
                         Next
                     End If
@@ -301,13 +301,14 @@ Partial Public Class ClsDLImportFvuJson
                                                                       lstPanNotAvl.Add(DatasetFVUJson.DeducteeMasterList(i))
                                                                   End If
                                                               End Sub)
-                    If DatasetFVUJson.DeducteeMasterList.Count > 1 Then
-                        For Cnt = 0 To DatasetFVUJson.DeducteeMasterList.Count - 2
-                            DatasetFVUJson.DeducteeMasterList.RemoveAt(Cnt)
+                    If lstPanNotAvl.Count > 1 Then
+                        For Cnt = lstPanNotAvl.Count - 2 To 0 Step -1
+                            lstPanNotAvl.RemoveAt(Cnt)
                         Next
                     End If
                 End If
             Next
+            RefineDeducteeMaster = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
         End Try
