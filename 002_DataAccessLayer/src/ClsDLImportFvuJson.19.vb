@@ -443,9 +443,9 @@ Partial Public Class ClsDLImportFvuJson
 
                 End If
             Else
-                ' When the organisation already exists, this branch saves house-property, HRA and
-                ' superannuation rows only from the revised lists. It saves allowance rows only
-                ' from the original list. Challan serial rows are saved without the empty-ID
+                ' When the organisation already exists, this branch saves house-property, HRA,
+                ' superannuation and allowance rows from both the original and revised lists.
+                ' Challan serial rows are saved without the empty-ID
                 ' filter, and authorised persons with an empty Orgid are skipped.
                 If FileFinYear >= 2018 Then
                     tot = DatasetFVUJson.OrganizationMasterList.Count + DatasetFVUJson.OrgTDSDetailList.Count + DatasetFVUJson.OrgAuthorisedPersonsList.Count +
@@ -466,10 +466,19 @@ Partial Public Class ClsDLImportFvuJson
                            DatasetFVUJson.DeducteeMasterList.Count + DatasetFVUJson.HeadEntryTaxDepositList.Count + DatasetFVUJson.DeducteeTransactionsList.Count + DatasetFVUJson.EmployeesalaryDetailsList.Count +
                            DatasetFVUJson.EmployeeChapVIADetailsList.Count + DatasetFVUJson.ChallanSerialList.Count + DatasetFVUJson.ChallanTranSerialList.Count
                 End If
-                ' Here the revised lists add only their ten common counts, whatever the year.
+                ' Here the revised lists add their ten common counts, then the year-dependent ones.
                 tot = tot + DatasetFVUJson.OrganizationMasterRevisedList.Count + DatasetFVUJson.OrgTDSDetailRevisedList.Count + DatasetFVUJson.OrgAuthorisedPersonsRevisedList.Count +
                     DatasetFVUJson.DeducteeMasterRevisedList.Count + DatasetFVUJson.HeadEntryTaxDepositRevisedList.Count + DatasetFVUJson.DeducteeTransactionsRevisedList.Count + DatasetFVUJson.EmployeeSalaryDetailsRevisedList.Count +
                     DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Count + DatasetFVUJson.ChallanSerialRevisedList.Count + DatasetFVUJson.ChallanTranSerialRevisedList.Count
+                If FileFinYear >= 2016 Then
+                    tot = tot + DatasetFVUJson.EmployeeHousePropertyLenderPANRevisedList.Count + DatasetFVUJson.EmployeeHRAWithLandLordPANRevisedList.Count
+                End If
+                If FileFinYear >= 2013 Then
+                    tot = tot + DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList.Count
+                End If
+                If FileFinYear >= 2018 Then
+                    tot = tot + DatasetFVUJson.EmployeeAllowancesRevisedList.Count
+                End If
                 pbr.Minimum = 0
                 pbr.Maximum = tot
 
@@ -662,9 +671,9 @@ Partial Public Class ClsDLImportFvuJson
                     End If
                     Ss = Ss + sZeros + (maxNumDD + (z1 + 1)).ToString
                     If Len(Convert.ToString(DatasetFVUJson.DeducteeMasterRevisedList(z1).PanRefNumber)) > 0 Then
-                        ' Unlike the other copies of this test, this one takes the length without
-                        ' Trim, so trailing spaces count toward the nine characters.
-                        If Convert.ToString(DatasetFVUJson.DeducteeMasterRevisedList(z1).PanRefNumber) = "" Or Len(Convert.ToString(DatasetFVUJson.DeducteeMasterRevisedList(z1).PanRefNumber)) <= 9 Then
+                        ' Like the other copies of this test, this one takes the length after
+                        ' Trim, so trailing spaces do not count toward the nine characters.
+                        If Convert.ToString(DatasetFVUJson.DeducteeMasterRevisedList(z1).PanRefNumber) = "" Or Len(Convert.ToString(DatasetFVUJson.DeducteeMasterRevisedList(z1).PanRefNumber).Trim) <= 9 Then
                             DatasetFVUJson.DeducteeMasterRevisedList(z1).PanRefNumber = Ss
                         End If
                     Else
@@ -730,6 +739,20 @@ Partial Public Class ClsDLImportFvuJson
                 Next
 
                 If FileFinYear >= 2016 Then
+                    For s12 = 0 To DatasetFVUJson.EmployeeHousePropertyLenderPANList.Count - 1
+                        If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeHousePropertyLenderPANList)), currentuser, s12, trans, "") = False) Then
+                            Throw New Exception("Error In Saving")
+                        End If
+                        i = i + 1
+                        pbr.Value = i
+                    Next
+                    For s120 = 0 To DatasetFVUJson.EmployeeHRAWithLandLordPANList.Count - 1
+                        If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeHRAWithLandLordPANList)), currentuser, s120, trans, "") = False) Then
+                            Throw New Exception("Error In Saving")
+                        End If
+                        i = i + 1
+                        pbr.Value = i
+                    Next
                     For s11 = 0 To DatasetFVUJson.EmployeeHousePropertyLenderPANRevisedList.Count - 1
                         If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeHousePropertyLenderPANRevisedList)), currentuser, s11, trans, "") = False) Then
                             Throw New Exception("Error In Saving")
@@ -747,6 +770,13 @@ Partial Public Class ClsDLImportFvuJson
                 End If
 
                 If FileFinYear >= 2013 Then
+                    For s112 = 0 To DatasetFVUJson.EmployeeSuperAnnuationAdditionalList.Count - 1
+                        If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeSuperAnnuationAdditionalList)), currentuser, s112, trans, "") = False) Then
+                            Throw New Exception("Error In Saving")
+                        End If
+                        i = i + 1
+                        pbr.Value = i
+                    Next
                     For s111 = 0 To DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList.Count - 1
                         If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList)), currentuser, s111, trans, "") = False) Then
                             Throw New Exception("Error In Saving")
@@ -759,6 +789,13 @@ Partial Public Class ClsDLImportFvuJson
                 If FileFinYear >= 2018 Then
                     For s111 = 0 To DatasetFVUJson.EmployeeAllowancesList.Count - 1
                         If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeAllowancesList)), currentuser, s111, trans, "") = False) Then
+                            Throw New Exception("Error In Saving")
+                        End If
+                        i = i + 1
+                        pbr.Value = i
+                    Next
+                    For s1101 = 0 To DatasetFVUJson.EmployeeAllowancesRevisedList.Count - 1
+                        If (ClsDLDataManager.SaveObject(ConvertToTable(Newtonsoft.Json.JsonConvert.SerializeObject(DatasetFVUJson.EmployeeAllowancesRevisedList)), currentuser, s1101, trans, "") = False) Then
                             Throw New Exception("Error In Saving")
                         End If
                         i = i + 1
@@ -780,8 +817,9 @@ Partial Public Class ClsDLImportFvuJson
 
             ' This loop runs after Commit and outside the transaction, so the Rollback in Catch
             ' does not undo its updates. SaveData is already True here. An exception from this
-            ' loop still reaches Catch, which sets SaveData back to False while the inserts stay
-            ' committed. Only DeducteeMasterRevisedList is walked.
+            ' loop is logged below and does not reach Catch, so SaveData stays True as the inserts
+            ' stay committed. Only DeducteeMasterRevisedList is walked.
+            Try
             For iii As Integer = 0 To DatasetFVUJson.DeducteeMasterRevisedList.Count - 1
                 Dim Deduteeid As String = DatasetFVUJson.DeducteeMasterRevisedList(iii).DeducteeID
                 Dim panvalid As Integer
@@ -797,6 +835,9 @@ Partial Public Class ClsDLImportFvuJson
                 ' each apostrophe keeps a quote inside DeducteeID from ending the string literal.
                 ClsDLDataManager.executequery("Update DeducteeMaster Set Panvalidflag=" & panvalid & " where Deducteeid='" & Replace(Deduteeid, "'", "''") & "' ", True)
             Next
+            Catch exFlag As Exception
+                clsloggerDAL.getErrorMsg(exFlag)
+            End Try
 
             ' This line is reached only on success. On failure DatasetFVUJson keeps the
             ' AutoNumber, RowNo, Reliefreturn and PanRefNumber values written so far. A generated
