@@ -21,7 +21,7 @@ Partial Public Class ClsDLImportFvuJson
         Dim rowCountBH As Integer
         Dim rowCountS16 As Integer
 
-        Dim sr As New StreamReader(ImportfilePath)
+        Using sr As New StreamReader(ImportfilePath)
 
         ' Field 17 carries the quarter with a "Q" prefix, so a caller's "3" is compared as "Q3".
         Quarter = "Q" & Quarter
@@ -30,7 +30,7 @@ Partial Public Class ClsDLImportFvuJson
 
             str = sr.ReadLine
 
-            If Len(str) > 0 Or Not IsNothing(str) Then
+            If Len(str) > 0 AndAlso Not IsNothing(str) Then
 
                 hdr = str.Split("^")
                 Select Case hdr(1)
@@ -52,6 +52,7 @@ Partial Public Class ClsDLImportFvuJson
 
 
         End While
+        End Using
         Return bh
 
     End Function
@@ -222,10 +223,10 @@ jmp1:
 
                                                 If iCol = 17 Then
                                                     ' Two slashes are inserted into an eight-character
-                                                    ' field, so "DDMMYYYY" becomes "DD/MM/YYYY". CDate
-                                                    ' then parses it under the current culture, and the
+                                                    ' field, so "DDMMYYYY" becomes "DD/MM/YYYY", which
+                                                    ' is parsed as day, month, year whatever the current culture, and the
                                                     ' result is stored back into a String slot.
-                                                    objRowCD(countCD) = CDate(hdr(iCol).Insert(2, "/").Insert(5, "/"))
+                                                    objRowCD(countCD) = DateTime.ParseExact(hdr(iCol).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                                                 Else
                                                     objRowCD(countCD) = hdr(iCol)
                                                 End If
@@ -266,7 +267,7 @@ jmp1:
                                 ' restarts at 0, so each row fills its slots in the same order.
                                 Dim aCD As Integer = 0
                                 For iCol As Integer = 0 To hdr.Length - 1
-                                    If iCol = 3 Or iCol = 11 Or iCol = 15 Or iCol = 17 Or iCol = 20 Or iCol = 21 Or iCol = 22 Or iCol = 23 Or iCol = 24 Or iCol = 25 Or iCol = 35 Or iCol = 38 Then
+                                    If iCol = 3 Or iCol = If(batchType <> "A" And batchType <> "S" Or hdr(36).ToString() = "N", 11, 13) Or iCol = 15 Or iCol = 17 Or iCol = 20 Or iCol = 21 Or iCol = 22 Or iCol = 23 Or iCol = 24 Or iCol = 25 Or iCol = 35 Or iCol = 38 Then
                                         If iCol = 3 Then
                                             ReDim Preserve ch(dr)
                                             ch(dr) = (hdr(iCol))
@@ -530,7 +531,7 @@ jmp2:
         Dim dsFVU As New DataSet
 
         Dim str As String
-        Dim objStreamReader As StreamReader
+        Dim objStreamReader As StreamReader = Nothing
         Dim Chk As Boolean = False
         Dim MS As Boolean = True
 
@@ -795,6 +796,10 @@ jmp2:
             ' Tables are added only at the end of the file, so after an error the DataSet comes
             ' back with no tables.
             clsLoggerDAL.getErrorMsg(ex)
+        Finally
+            If objStreamReader IsNot Nothing Then
+                objStreamReader.Close()
+            End If
         End Try
 
         Return dsFVU
