@@ -6,8 +6,7 @@ Partial Public Class ClsDLImportFvuJson
     ''' <summary>
     ''' Reports whether the statement in eitems is already stored. Field 4 is the form code, 12
     ''' the TAN, 16 the year text and 17 the quarter. A match must belong to an organisation
-    ''' with ArchiveOrg = 0. Any exception falls through to the Boolean default, so the result
-    ''' is False.
+    ''' with ArchiveOrg = 0. Any exception is logged and rethrown to the caller.
     ''' </summary>
     Private Function IsDataAlreadyImported(ByVal eitems() As String) As Boolean
         Try
@@ -51,6 +50,8 @@ Partial Public Class ClsDLImportFvuJson
                 Return False
             End If
         Catch ex As Exception
+            Call clsloggerDAL.getErrorMsg(ex)
+            Throw
         End Try
     End Function
 
@@ -82,6 +83,7 @@ Partial Public Class ClsDLImportFvuJson
         Dim FinYear As Integer
         Dim sLine As String = ""
         sReader = New IO.StreamReader(Importfilepath)
+        Try
         Do Until sReader.EndOfStream
             sLine = sReader.ReadLine()
 
@@ -99,8 +101,10 @@ Partial Public Class ClsDLImportFvuJson
                 End Select
             End If
         Loop
-        ' Close is reached only when no exception occurs during the loop.
-        sReader.Close()
+        Finally
+            ' Close runs whether or not an exception occurs during the loop.
+            sReader.Close()
+        End Try
         Return FinYear
     End Function
     ''' <summary>
