@@ -29,11 +29,11 @@ Partial Public Class ClsDLImportFvuJson
         Try
             Dim flag As Boolean
             flag = False
-            ' This uses And, not AndAlso, so emitems(50) is read even when FileFinYear is below
-            ' 2016. The array therefore needs at least 51 elements for every year. Otherwise an
+            ' This uses AndAlso, so emitems(50) is read only when FileFinYear is 2016 or later.
+            ' For those years the array needs at least 51 elements. Otherwise an
             ' IndexOutOfRangeException is logged and False is returned. In both layouts, lender
             ' pairs are read only when index 50 is non-empty.
-            If FileFinYear >= 2016 And emitems(50) <> "" Then
+            If FileFinYear >= 2016 AndAlso emitems(50) <> "" Then
                 If emitems(50).Length > 0 Then
                     ' counter is reused for both lists. It always holds the index of the latest
                     ' row in whichever list was just appended to.
