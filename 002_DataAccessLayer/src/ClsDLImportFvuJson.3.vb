@@ -47,10 +47,9 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.OrgAuthorisedPersonsList = New List(Of etdsFvuDataSet.OrgAuthorisedPersons)
                 End If
                 DatasetFVUJson.OrgAuthorisedPersonsList.Add(New etdsFvuDataSet.OrgAuthorisedPersons() With {
-                    .PRId = Guid.NewGuid.ToString
+                    .PRId = Guid.NewGuid.ToString,
+                    .Orgid = Guid.NewGuid.ToString
                 })
-                DatasetFVUJson.OrgAuthorisedPersonsList.Add(New etdsFvuDataSet.OrgAuthorisedPersons() With
-                                                           {.Orgid = Guid.NewGuid.ToString})
 
                 ''**********Organization dataset for  non revised deductor descriptions********************
                 If DatasetFVUJson.OrgTDSDetailList Is Nothing Then
@@ -204,27 +203,28 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.OrganizationMasterList(H1).RecordFlag = "O"
                 DatasetFVUJson.OrgAuthorisedPersonsList(H1).RecordFlag = "O"
                 DatasetFVUJson.OrgTDSDetailList(H1).RecordFlag = "O"
-                ' Revised rows are seeded with Orgid only when their list does not exist yet. On
-                ' later calls the list is indexed with the same H1 as the non-revised lists.
+                ' A revised row seeded with Orgid is appended to each revised list, and H1 is
+                ' then moved to that row.
                 If DatasetFVUJson.OrganizationMasterRevisedList Is Nothing Then
                     DatasetFVUJson.OrganizationMasterRevisedList = New List(Of etdsFvuDataSet.OrganizationMasterRevised)
-                    DatasetFVUJson.OrganizationMasterRevisedList.Add(New etdsFvuDataSet.OrganizationMasterRevised() With {
-                        .OrgId = Orgid
-                    })
                 End If
+                DatasetFVUJson.OrganizationMasterRevisedList.Add(New etdsFvuDataSet.OrganizationMasterRevised() With {
+                    .OrgId = Orgid
+                })
 
                 If DatasetFVUJson.OrgAuthorisedPersonsRevisedList Is Nothing Then
                     DatasetFVUJson.OrgAuthorisedPersonsRevisedList = New List(Of etdsFvuDataSet.OrgAuthorisedPersonsRevised)
-                    DatasetFVUJson.OrgAuthorisedPersonsRevisedList.Add(New etdsFvuDataSet.OrgAuthorisedPersonsRevised() With {
-                        .Orgid = Orgid
-                    })
                 End If
+                DatasetFVUJson.OrgAuthorisedPersonsRevisedList.Add(New etdsFvuDataSet.OrgAuthorisedPersonsRevised() With {
+                    .Orgid = Orgid
+                })
                 If DatasetFVUJson.OrgTDSDetailRevisedList Is Nothing Then
                     DatasetFVUJson.OrgTDSDetailRevisedList = New List(Of etdsFvuDataSet.OrgTDSDetailRevised)
-                    DatasetFVUJson.OrgTDSDetailRevisedList.Add(New etdsFvuDataSet.OrgTDSDetailRevised() With {
-                        .Orgid = Orgid
-                    })
                 End If
+                DatasetFVUJson.OrgTDSDetailRevisedList.Add(New etdsFvuDataSet.OrgTDSDetailRevised() With {
+                    .Orgid = Orgid
+                })
+                H1 = DatasetFVUJson.OrganizationMasterRevisedList.Count - 1
                 ' The revised rows repeat the same organisation, person and TDS values. Unlike the
                 ' non-revised rows, they also carry Quarter and Finyear.
                 DatasetFVUJson.OrgTDSDetailRevisedList(H1).Orgid = Orgid
@@ -278,9 +278,13 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).PRPin = CInt(emitems(40))
                 DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).PREmail = emitems(41)
                 DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).PRFax = emitems(43)
-                ' Unlike the non-revised row, the revised mobile number always comes from position
-                ' 47, whatever the record length.
-                DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).prmobileno = emitems(47)
+                ' As in the non-revised row, the revised mobile number comes from position 42 in
+                ' 70-field records and from 47 otherwise.
+                If emitems.Length = 70 Then
+                    DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).prmobileno = emitems(42)
+                Else
+                    DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).prmobileno = emitems(47)
+                End If
                 DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).PRStdCOde = emitems(43)
                 DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).PRPhone = emitems(44)
                 DatasetFVUJson.OrgAuthorisedPersonsRevisedList(H1).Quarter = qtrnm
@@ -363,17 +367,9 @@ Partial Public Class ClsDLImportFvuJson
                 If DatasetFVUJson.OrganizationMasterList Is Nothing Then
                     DatasetFVUJson.OrganizationMasterList = New List(Of etdsFvuDataSet.OrganizationMaster)
                 End If
-                DatasetFVUJson.OrganizationMasterList.Add(New etdsFvuDataSet.OrganizationMaster() With {
-                    .OrgId = Guid.NewGuid.ToString
-                })
                 If DatasetFVUJson.OrgAuthorisedPersonsList Is Nothing Then
                     DatasetFVUJson.OrgAuthorisedPersonsList = New List(Of etdsFvuDataSet.OrgAuthorisedPersons)
                 End If
-                DatasetFVUJson.OrgAuthorisedPersonsList.Add(New etdsFvuDataSet.OrgAuthorisedPersons() With {
-                    .PRId = Guid.NewGuid.ToString
-                })
-                DatasetFVUJson.OrgAuthorisedPersonsList.Add(New etdsFvuDataSet.OrgAuthorisedPersons() With
-                                                           {.Orgid = Guid.NewGuid.ToString})
                 ' In this branch H1 is taken from the revised list, so it points at the revised
                 ' row appended above.
                 Dim H1 As Integer = DatasetFVUJson.OrganizationMasterRevisedList.Count - 1
@@ -415,8 +411,9 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.OrganizationMasterRevisedList(H1).EmailId = emitems(27)
                 DatasetFVUJson.OrganizationMasterRevisedList(H1).Quarter = qtrnm
                 DatasetFVUJson.OrganizationMasterRevisedList(H1).Finyear = FileFinYear
-                ' In this branch the PAO, DDO and ministry fields are read from 69-field records.
-                If emitems.Length = 69 Then
+                ' The PAO, DDO and ministry fields sit at 54 to 60 in both 69- and 70-field
+                ' records, as fields 58 and 62 to 68 do below.
+                If emitems.Length = 69 Or emitems.Length = 70 Then
                     DatasetFVUJson.OrganizationMasterRevisedList(H1).PAOCode = emitems(54)
                     DatasetFVUJson.OrganizationMasterRevisedList(H1).DDOCode = emitems(55)
                     DatasetFVUJson.OrganizationMasterRevisedList(H1).MinistryName = emitems(56)
