@@ -5,16 +5,19 @@ Partial Public Class ClsDLImportFvuJson
     ''' <summary>
     ''' Builds one original entry, one revised entry and one serial entry for each of them from a
     ''' single split challan line. All four share one challan id. Returns True only when every step
-    ''' completes. On any exception the result stays False and entries already added stay in the
-    ''' lists.
+    ''' completes. On any exception the result stays False and entries added by this call are
+    ''' removed from the lists, as is its sequence number from ChallanHash.
     ''' </summary>
     Public Function getChallanData2013(ByVal emitems() As String, ByVal Orgid As String) As Boolean
+        Dim challanStart As Integer = -1
+        Dim hashAdded As Boolean = False
         Try
             getChallanData2013 = False
             'Challan(i)
             If DatasetFVUJson.HeadEntryTaxDeposit2013List Is Nothing Then
                 DatasetFVUJson.HeadEntryTaxDeposit2013List = New List(Of HeadEntryTaxDeposit2013)
             End If
+            challanStart = DatasetFVUJson.HeadEntryTaxDeposit2013List.Count
             ' The Guid set here is replaced below by the shared challanid.
             DatasetFVUJson.HeadEntryTaxDeposit2013List.Add(New HeadEntryTaxDeposit2013 With {.Challanid = Guid.NewGuid.ToString})
             Dim challanid As String = Guid.NewGuid.ToString
@@ -23,8 +26,9 @@ Partial Public Class ClsDLImportFvuJson
             ' entry to each.
             Dim rowcount = DatasetFVUJson.HeadEntryTaxDeposit2013List.Count - 1
             ' Hashtable.Add throws on a key already present, so a repeated sequence number ends
-            ' the call here with False. The entry added above remains in the list.
+            ' the call here with False. The entry added above is removed again in the Catch block.
             ChallanHash.Add(Val(emitems(3)), challanid)
+            hashAdded = True
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).Orgid = Orgid
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).Challanid = challanid
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).FinYear = FileFinYear
@@ -36,9 +40,9 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).ChallanMonth = IIf(Val(emitems(17).Substring(2, 2)) = 1, 10, IIf(Val(emitems(17).Substring(2, 2)) = 2, 11, IIf(Val(emitems(17).Substring(2, 2)) = 3, 12, Val(emitems(17).Substring(2, 2)))))
             Dim Bsrcode As String = ClsDLDataManager.GetScalarValue("Select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).BSRCode = emitems(15)
-            ' "15012014" becomes "15-01-2014" before CDate. Both the parse and the string
-            ' conversion follow the current culture.
-            DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).DateDeposit = CStr(CDate(emitems(17).Insert(2, "-").Insert(5, "-")))
+            ' "15012014" becomes "15-01-2014" before parsing. The parse reads day first in any
+            ' culture; the string conversion follows the current culture.
+            DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).DateDeposit = CStr(Date.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture))
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).SectionCode = ""
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).FormCode = formcode
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).IncomeTax = Val(emitems(21))
@@ -142,7 +146,7 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).ChallanMonth = IIf(Val(emitems(17).Substring(2, 2)) = 1, 10, IIf(Val(emitems(17).Substring(2, 2)) = 2, 11, IIf(Val(emitems(17).Substring(2, 2)) = 3, 12, Val(emitems(17).Substring(2, 2)))))
             Bsrcode = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).BSRCode = emitems(15)
-            DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).DateDeposit = CStr(CDate(emitems(17).Insert(2, "-").Insert(5, "-")))
+            DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).DateDeposit = CStr(Date.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture))
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).SectionCode = ""
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).FormCode = formcode
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).IncomeTax = Val(emitems(21))
@@ -199,30 +203,33 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).RecordFlag = "O"
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).ChSrno = emitems(3)
             DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).CH_Qtr = Mid(FileQuarter, 2, 2)
-            ' These run after the assignments above and replace them. For a TXT file with FinYear
-            ' up to 2013, the original entry ends with Penalty from field 39.
+            ' These give the revised entry the same penalty and fee fields as the original entry.
             If IsFVUImportFromTXT = True Then
                 If FileFinYear <= 2013 Then
-                    DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).Penalty = Val(emitems(39))
+                    DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).Penalty = Val(emitems(38))
 
                 Else
-                    DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).Penalty = Val(emitems(38))
-                    DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).FeeDep = Val(emitems(37))
+                    DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).Penalty = Val(emitems(38))
+                    DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).FeeDep = Val(emitems(37))
                 End If
             Else
-                DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).FeeDep = Val(emitems(39))
-                DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).Penalty = Val(emitems(39))
+                DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).FeeDep = Val(emitems(39))
+                DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).Penalty = Val(emitems(39))
             End If
 
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).ChSrno = emitems(3)
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).ch_qtr = Mid(FileQuarter, 2, 2)
-            ' For TXT lines this replaces the original entry's MinorHead set earlier. Here field
-            ' 40 is used only when the line has more than 41 fields.
+            ' For TXT lines this replaces the original entry's MinorHead set earlier and gives the
+            ' revised entry the same: a 41-field line, as the return-file writer makes it, holds
+            ' the minor head in field 39 and leaves field 40 empty. Other lines set the revised
+            ' entry's MinorHead only.
             If IsFVUImportFromTXT = True Then
                 If emitems.Length > 41 Then
                     DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).MinorHead = IIf(FileFinYear >= 2013, Val(emitems(40)), "0")
+                    DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).MinorHead = IIf(FileFinYear >= 2013, Val(emitems(40)), "0")
                 Else
                     DatasetFVUJson.HeadEntryTaxDeposit2013List(rowcount).MinorHead = IIf(FileFinYear >= 2013, Val(emitems(39)), "0")
+                    DatasetFVUJson.HeadEntryTaxDepositRevisedList(rowcount).MinorHead = IIf(FileFinYear >= 2013, Val(emitems(39)), "0")
                 End If
             Else
                 If emitems.Length > 40 Then
@@ -285,7 +292,20 @@ Partial Public Class ClsDLImportFvuJson
             ' The error is logged and not rethrown. Callers learn of the failure only through the
             ' False result.
             clsloggerDAL.getErrorMsg(ex)
+            If challanStart >= 0 Then
+                TrimToChallanCount(DatasetFVUJson.HeadEntryTaxDeposit2013List, challanStart)
+                TrimToChallanCount(DatasetFVUJson.HeadEntryTaxDepositRevisedList, challanStart)
+                TrimToChallanCount(DatasetFVUJson.ChallanSerialList, challanStart)
+                TrimToChallanCount(DatasetFVUJson.ChallanSerialRevisedList, challanStart)
+            End If
+            If hashAdded Then ChallanHash.Remove(Val(emitems(3)))
         End Try
     End Function
+
+    Private Shared Sub TrimToChallanCount(Of T)(ByVal items As List(Of T), ByVal count As Integer)
+        If items IsNot Nothing AndAlso items.Count > count Then
+            items.RemoveRange(count, items.Count - count)
+        End If
+    End Sub
 
 End Class
