@@ -89,10 +89,9 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.DeducteeTransactionsList.Add(New etdsFvuDataSet.DeducteeTransactions With {.Transactionid = Guid.NewGuid.ToString})
 
             strChllanid = Convert.ToString(ChallanHash(Val(emitems(3))))
-            ' intmst is reused below as the row index into DeducteeTransactionsRevisedList,
-            ' ChallanTranSerialList and ChallanTranSerialRevisedList. This method appends exactly
-            ' one row to each of those lists. So when all four lists start at the same length, the
-            ' same index names the matching row in each.
+            ' intmst is reused below as the row index into DeducteeTransactionsRevisedList. This
+            ' method appends exactly one row to each of those lists. So when both lists start at
+            ' the same length, the same index names the matching row in each.
             intmst = DatasetFVUJson.DeducteeTransactionsList.Count - 1
             DatasetFVUJson.DeducteeTransactionsList(intmst).DeducteeId = DeducteeID
             ' This one GUID links the original transaction, the revised transaction and both
@@ -177,10 +176,13 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeTransactionsList(intmst).DDTypeT = IIf(formcode <> "24Q", emitems(7), EmployeeType)
                     DatasetFVUJson.DeducteeTransactionsList(intmst).DDNameT = ReplaceExtraSpaces(emitems(12).Replace("'", "''"))
                     DatasetFVUJson.DeducteeTransactionsList(intmst).PanCountUpdate = IIf(emitems(31) = "", CInt("0"), emitems(31))
-                    DatasetFVUJson.DeducteeMasterRevisedList(intmst).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(intmst).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(intmst).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(intmst).Quarter = RevisionNumber
+                    intMstRevised = DatasetFVUJson.DeducteeMasterRevisedList.FindIndex(Function(w) w.DeducteeID = lst(0).DeducteeID)
+                    If intMstRevised >= 0 Then
+                        DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).RecordFlag = "O"
+                        DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).PanUpdateFlag = ""
+                        DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).DNameFlag = ""
+                        DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).Quarter = RevisionNumber
+                    End If
                     DatasetFVUJson.DeducteeTransactionsRevisedList(intmst).DeducteeId = lst(0).DeducteeID
 
                     DatasetFVUJson.DeducteeTransactionsRevisedList(intmst).RecordFlag = "O"
@@ -259,8 +261,8 @@ Partial Public Class ClsDLImportFvuJson
                         DatasetFVUJson.DeducteeMasterRevisedList = New List(Of etdsFvuDataSet.DeducteeMasterRevised)
                     End If
                     DatasetFVUJson.DeducteeMasterRevisedList.Add(New etdsFvuDataSet.DeducteeMasterRevised With {.DeducteeID = DeducteeID})
-                    DatasetFVUJson.DeducteeMasterRevisedList(intmst).DeducteeID = DeducteeID
                     intMstRevised = DatasetFVUJson.DeducteeMasterRevisedList.Count - 1
+                    DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).DeducteeID = DeducteeID
                     DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).DeducteeID = DeducteeID
                     DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).PAN = emitems(9)
                     DatasetFVUJson.DeducteeMasterRevisedList(intMstRevised).Designation = "Not available"
@@ -707,20 +709,22 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.ChallanTranSerialList = New List(Of etdsFvuDataSet.ChallanTranSerial)
             End If
             DatasetFVUJson.ChallanTranSerialList.Add(New etdsFvuDataSet.ChallanTranSerial With {.ChallanID = Guid.NewGuid().ToString, .TransactionID = Guid.NewGuid.ToString})
-            ' Indexing by intmst relies on this list being the same length as
-            ' DeducteeTransactionsList before the Add at 623.
-            DatasetFVUJson.ChallanTranSerialList(intmst).ChallanSerial = ddchlnserial
-            DatasetFVUJson.ChallanTranSerialList(intmst).ChallanID = strChllanid
-            DatasetFVUJson.ChallanTranSerialList(intmst).TransactionID = strDedTranid
+            ' The row just added is the last one in this list.
+            Dim intSerial As Integer
+            intSerial = DatasetFVUJson.ChallanTranSerialList.Count - 1
+            DatasetFVUJson.ChallanTranSerialList(intSerial).ChallanSerial = ddchlnserial
+            DatasetFVUJson.ChallanTranSerialList(intSerial).ChallanID = strChllanid
+            DatasetFVUJson.ChallanTranSerialList(intSerial).TransactionID = strDedTranid
 
             If DatasetFVUJson.ChallanTranSerialRevisedList Is Nothing Then
                 DatasetFVUJson.ChallanTranSerialRevisedList = New List(Of etdsFvuDataSet.ChallanTranSerialRevised)
             End If
             DatasetFVUJson.ChallanTranSerialRevisedList.Add(New etdsFvuDataSet.ChallanTranSerialRevised With {.ChallanID = Guid.NewGuid().ToString, .TransactionID = Guid.NewGuid.ToString})
-            ' The same index rule applies to the revised challan-serial list and the Add at 631.
-            DatasetFVUJson.ChallanTranSerialRevisedList(intmst).ChallanSerial = ddchlnserial
-            DatasetFVUJson.ChallanTranSerialRevisedList(intmst).ChallanID = strChllanid
-            DatasetFVUJson.ChallanTranSerialRevisedList(intmst).TransactionID = strDedTranid
+            ' The same rule applies to the revised challan-serial list and the Add at 631.
+            intSerial = DatasetFVUJson.ChallanTranSerialRevisedList.Count - 1
+            DatasetFVUJson.ChallanTranSerialRevisedList(intSerial).ChallanSerial = ddchlnserial
+            DatasetFVUJson.ChallanTranSerialRevisedList(intSerial).ChallanID = strChllanid
+            DatasetFVUJson.ChallanTranSerialRevisedList(intSerial).TransactionID = strDedTranid
             boolValue = True
             ' Rates come from GetTransactionRates only for forms other than 24Q, and its result
             ' becomes the return value. For 24Q the method returns True once it gets this far.
