@@ -47,6 +47,7 @@ Partial Public Class ClsDLImportFvuJson
             Dim strSerial As String
             Dim AutonumberDirect As Long
             Dim CreateDeducteePANRefUpdate As Integer
+            Dim strSection As String
             Dim DD_Transac As List(Of etdsFvuDataSet.HeadEntryTaxDeposit2013)
             ' An empty master table means no existing deductee can match. The record then goes to
             ' the in-import search or creates a new master.
@@ -310,6 +311,8 @@ Partial Public Class ClsDLImportFvuJson
                         'Update into Revised Table
 
 
+                        nextmaster = DatasetFVUJson.DeducteeMasterRevisedList.FindIndex(Function(item) item.DeducteeID = FilteredList(0).DeducteeID)
+                        If nextmaster >= 0 Then
                         With DatasetFVUJson.DeducteeMasterRevisedList(nextmaster)
                             .RecordFlag = "O"
                             .PanUpdateFlag = ""
@@ -328,6 +331,7 @@ Partial Public Class ClsDLImportFvuJson
                             End If
 
                         End With
+                        End If
 
                         With DatasetFVUJson.DeducteeTransactionsRevisedList(masterIndex)
                             .DeducteeId = FilteredList(0).DeducteeID
@@ -504,7 +508,7 @@ Partial Public Class ClsDLImportFvuJson
                                 .DedAddress = emitems(40)
                                 .DedContact = emitems(39)
                                 If formcode = "27EQ" And FileFinYear > 2016 Then
-                                    With DatasetFVUJson.DeducteeMasterList(masterIndex)
+                                    With DatasetFVUJson.DeducteeMasterList(nextmaster)
                                         If IsFVUImportFromTXT = True Then
                                             .IsDeducteeResident = Trim(emitems(29))
                                             .PermanentEstablishment = Trim(emitems(30))
@@ -521,7 +525,7 @@ Partial Public Class ClsDLImportFvuJson
                                 .DedTIN = emitems(40)
                                 .DedAddress = emitems(41)
                                 .DedContact = emitems(42)
-                                With DatasetFVUJson.DeducteeMasterList(masterIndex)
+                                With DatasetFVUJson.DeducteeMasterList(nextmaster)
                                     If formcode = "27EQ" And FileFinYear > 2016 Then
 
                                         If IsFVUImportFromTXT = True Then
@@ -593,7 +597,7 @@ Partial Public Class ClsDLImportFvuJson
                                     End With
                                     If formcode = "27EQ" And FileFinYear > 2016 Then
 
-                                        With DatasetFVUJson.DeducteeMasterList(masterIndex)
+                                        With DatasetFVUJson.DeducteeMasterList(nextmaster)
 
                                             If IsFVUImportFromTXT = True Then
                                                 .IsDeducteeResident = Trim(emitems(30))
@@ -614,9 +618,9 @@ Partial Public Class ClsDLImportFvuJson
                                     End With
                                     If formcode = "27EQ" And FileFinYear > 2016 Then
 
-                                        With DatasetFVUJson.DeducteeMasterList(masterIndex)
+                                        With DatasetFVUJson.DeducteeMasterList(nextmaster)
                                             If IsFVUImportFromTXT = True Then
-                                                With DatasetFVUJson.DeducteeMasterList(masterIndex)
+                                                With DatasetFVUJson.DeducteeMasterList(nextmaster)
                                                     .IsDeducteeResident = Trim(emitems(30))
                                                     .PermanentEstablishment = Trim(emitems(31))
                                                 End With
@@ -645,10 +649,10 @@ Partial Public Class ClsDLImportFvuJson
                             .PanRefNumber = emitems(11)
                             .AutoNumber = DeducteeAutonumber
                             .Quarter = qtr
-                            .EmailId = emitems(39)
-                            .DedTIN = emitems(40)
-                            .DedAddress = emitems(41)
-                            .DedContact = emitems(42)
+                            .EmailId = IIf(IsFVUImportFromTXT = True, emitems(38), emitems(39))
+                            .DedTIN = IIf(IsFVUImportFromTXT = True, emitems(41), emitems(40))
+                            .DedAddress = IIf(IsFVUImportFromTXT = True, emitems(40), emitems(41))
+                            .DedContact = IIf(IsFVUImportFromTXT = True, emitems(39), emitems(42))
                         End With
                         Try
                             If formcode = "27EQ" And FileFinYear > 2016 Then
@@ -722,7 +726,7 @@ Partial Public Class ClsDLImportFvuJson
                 End If
 
                 If FilteredListRevised.Count > 0 Then
-
+                    DatasetFVUJson.DeducteeMasterRevisedList.RemoveAt(DatasetFVUJson.DeducteeMasterRevisedList.Count - 1)
                 Else        'Create dedutee in master
 
 
@@ -1119,12 +1123,13 @@ Partial Public Class ClsDLImportFvuJson
                 .TotalValueofPurchase = Val(CStr(emitems(20)))
                 .PaymentAmount = Val(CStr(emitems(21)))
 
-                ' Applies from FY 2020 to 26Q and 27Q rows with these four sections. Field 32 is
-                ' read as the section whatever the source.
-                If FileFinYear >= 2020 And (formcode = "26Q" Or formcode = "27Q") And (Trim(emitems(32)) = "94N" Or Trim(emitems(32)) = "4NC" Or Trim(emitems(32)) = "4NF" Or Trim(emitems(32)) = "9FT") Then
+                strSection = Trim(If(IsFVUImportFromTXT = True, emitems(32), emitems(33)))
+                ' Applies from FY 2020 to 26Q and 27Q rows with these four sections. The section
+                ' is read from field 32 for the text source and from field 33 otherwise.
+                If FileFinYear >= 2020 And (formcode = "26Q" Or formcode = "27Q") And (strSection = "94N" Or strSection = "4NC" Or strSection = "4NF" Or strSection = "9FT") Then
                     ' 4NF reads its one-crore amount from field 44, and the other three sections
                     ' read field 42. Field 43 is the twenty-lakh amount for all four.
-                    If Trim(emitems(32)) = "94N" Or Trim(emitems(32)) = "4NC" Or Trim(emitems(32)) = "9FT" Then
+                    If strSection = "94N" Or strSection = "4NC" Or strSection = "9FT" Then
                         .AmtPaidExeedOneCrore = Val(emitems(42))
                     Else
                         .AmtPaidExeedOneCrore = Val(emitems(44))
@@ -1136,17 +1141,16 @@ Partial Public Class ClsDLImportFvuJson
                     If Val(emitems(44)) > 0 Then .IsNotFiledThreePreceeding = "True"
                 End If
 
-                ' Fields 22 and 23 hold dates as eight digits with no separators. "05072021"
-                ' becomes "05/072021" after the first Insert and "05/07/2021" after the second.
-                ' CDate then reads it in the current culture's day and month order. A field
-                ' shorter than two characters, or text CDate cannot read, throws and ends the call
-                ' through the outer Catch.
-                .DateAmountPaid = CDate(emitems(22).Insert(2, "/").Insert(5, "/"))
+                ' Fields 22 and 23 hold dates as eight digits with no separators, in day, month
+                ' and year order. "05072021" is read as 5 July 2021 whatever the current culture.
+                ' A field that is not a valid date in that form throws and ends the call through
+                ' the outer Catch.
+                .DateAmountPaid = DateTime.ParseExact(Trim(emitems(22)), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 ' A blank deduction date falls back to the payment date in field 22.
                 If Len(Trim(emitems(23))) < 1 Then
-                    .DateTaxDeducted = CDate(emitems(22).Insert(2, "/").Insert(5, "/"))
+                    .DateTaxDeducted = DateTime.ParseExact(Trim(emitems(22)), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 Else
-                    .DateTaxDeducted = CDate(emitems(23).Insert(2, "/").Insert(5, "/"))
+                    .DateTaxDeducted = DateTime.ParseExact(Trim(emitems(23)), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 End If
 
                 ' The final BookEntry is True only when field 27 is exactly "Y".
@@ -1177,8 +1181,8 @@ Partial Public Class ClsDLImportFvuJson
                 .TotalValueofPurchase = Val(CStr(emitems(20)))
                 .PaymentAmount = Val(CStr(emitems(21)))
 
-                If FileFinYear >= 2020 And (formcode = "26Q" Or formcode = "27Q") And (Trim(emitems(32)) = "94N" Or Trim(emitems(32)) = "4NC" Or Trim(emitems(32)) = "4NF" Or Trim(emitems(32)) = "9FT") Then
-                    If Trim(emitems(32)) = "94N" Or Trim(emitems(32)) = "4NC" Or Trim(emitems(32)) = "9FT" Then
+                If FileFinYear >= 2020 And (formcode = "26Q" Or formcode = "27Q") And (strSection = "94N" Or strSection = "4NC" Or strSection = "4NF" Or strSection = "9FT") Then
+                    If strSection = "94N" Or strSection = "4NC" Or strSection = "9FT" Then
                         .AmtPaidExeedOneCrore = Val(emitems(42))
                     Else
                         .AmtPaidExeedOneCrore = Val(emitems(44))
@@ -1188,11 +1192,11 @@ Partial Public Class ClsDLImportFvuJson
                     If Val(emitems(44)) > 0 Then .IsNotFiledThreePreceeding = "True"
                 End If
 
-                .DateAmountPaid = CDate(emitems(22).Insert(2, "/").Insert(5, "/"))
+                .DateAmountPaid = DateTime.ParseExact(Trim(emitems(22)), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 If Len(Trim(emitems(23))) < 1 Then
-                    .DateTaxDeducted = CDate(emitems(22).Insert(2, "/").Insert(5, "/"))
+                    .DateTaxDeducted = DateTime.ParseExact(Trim(emitems(22)), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 Else
-                    .DateTaxDeducted = CDate(emitems(23).Insert(2, "/").Insert(5, "/"))
+                    .DateTaxDeducted = DateTime.ParseExact(Trim(emitems(23)), "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture)
                 End If
 
                 .BookEntry = IIf(emitems(27) = "Y", True, False)
@@ -1236,7 +1240,7 @@ Partial Public Class ClsDLImportFvuJson
 
                     Select Case formcode
                         Case "24Q"
-                            .SectionCode = Trim(emitems(33))
+                            .SectionCode = Trim(emitems(32))
                             .CertificateNo = ""
                             .FVUMode = emitems(5)
 
@@ -1363,7 +1367,7 @@ Partial Public Class ClsDLImportFvuJson
 
                         .TDSRateUser = CDbl(IIf(IsDBNull(.TDSRateUser), 0, .TDSRateUser)) + CDbl(IIf(IsDBNull(.SurchargeRateUser), 0, .SurchargeRateUser)) + CDbl(IIf(IsDBNull(.ECRateUser), 0, .ECRateUser)) + CDbl(IIf(IsDBNull(.SHECRateUser), 0, .SHECRateUser))
 
-                        .TDSRateOriginal = CDbl(IIf(IsDBNull(.TDSRateUser), 0, .TDSRateUser)) + CDbl(IIf(IsDBNull(.SurchargeRateUser), 0, .SurchargeRateUser)) + CDbl(IIf(IsDBNull(.ECRateUser), 0, .ECRateUser)) + CDbl(IIf(IsDBNull(.SHECRateUser), 0, .SHECRateUser))
+                        .TDSRateOriginal = CDbl(.TDSRateUser)
 
                         .SurchargeRateUser = 0
                         .ECRateUser = 0
@@ -1374,7 +1378,7 @@ Partial Public Class ClsDLImportFvuJson
             ' Rates are looked up again before the revised row's rates are folded.
             If formcode <> "24Q" Then
 
-                getTransactionData2013 = GetTransactionRates2013(masterIndex, emitems)
+                getTransactionData2013 = GetTransactionRates2013(masterIndex, emitems) And getTransactionData2013
 
             End If
 
@@ -1392,7 +1396,7 @@ Partial Public Class ClsDLImportFvuJson
 
                         .TDSRateUser = CDbl(IIf(IsDBNull(.TDSRateUser), 0, .TDSRateUser)) + CDbl(IIf(IsDBNull(.SurchargeRateUser), 0, .SurchargeRateUser)) + CDbl(IIf(IsDBNull(.ECRateUser), 0, .ECRateUser)) + CDbl(IIf(IsDBNull(.SHECRateUser), 0, .SHECRateUser))
 
-                        .TDSRateOriginal = CDbl(IIf(IsDBNull(.TDSRateUser), 0, .TDSRateUser)) + CDbl(IIf(IsDBNull(.SurchargeRateUser), 0, .SurchargeRateUser)) + CDbl(IIf(IsDBNull(.ECRateUser), 0, .ECRateUser)) + CDbl(IIf(IsDBNull(.SHECRateUser), 0, .SHECRateUser))
+                        .TDSRateOriginal = CDbl(.TDSRateUser)
 
                         .SurchargeRateUser = 0
                         .ECRateUser = 0
@@ -1402,9 +1406,8 @@ Partial Public Class ClsDLImportFvuJson
             End With
 
 
-            ' Every run that reaches this point returns True, whatever the rate lookups above
-            ' returned.
-            getTransactionData2013 = True
+            ' A run that reaches this point returns True unless a rate lookup above returned
+            ' False.
         Catch ex As Exception
             ' Errors are logged and not rethrown; the caller sees only the return value.
             clsloggerDAL.getErrorMsg(ex)
