@@ -948,13 +948,13 @@ Public Class ClsDLOrganizationRevisedU
     Public Property OPhone()
         Get
             If DSOrg.Tables.Count > 0 And DSOrg.Tables(0).Rows.Count > 0 Then
-                Return Convert.ToString(DSOrg.Tables(1).Rows(0).Item("Phone"))
+                Return Convert.ToString(DSOrg.Tables(1).Rows(0).Item("Phno"))
             Else
                 Return ""
             End If
         End Get
         Set(ByVal Value)
-            DSOrg.Tables(1).Rows(0).Item("Phone") = Value
+            DSOrg.Tables(1).Rows(0).Item("Phno") = Value
         End Set
     End Property
 
@@ -1410,7 +1410,7 @@ Public Class ClsDLOrganizationRevisedU
         End Get
         Set(value)
 
-            If value = 0 Then
+            If Convert.ToString(value) = "0" Then
                 value = ""
             End If
             DSOrg.Tables(3).Rows(index).Item("PRPhone") = value
@@ -1881,7 +1881,7 @@ Public Class ClsDLOrganizationRevisedU
     End Function
 
     Public Sub ArchiveOrgList(ByVal dtArchive As DataTable)
-        dtArchive = ClsDLDataManager.ReturnDT("Select * from OrganizationMaster where ArchiveOrg = 1")
+        dtArchive.Merge(ClsDLDataManager.ReturnDT("Select * from OrganizationMaster where ArchiveOrg = 1"))
     End Sub
 
     Public Shared Function GetTAN(ByVal Tan As String, ByVal OrgID As String) As String
@@ -1977,7 +1977,7 @@ Public Class ClsDLOrganizationRevisedU
                                          & "values ('" & orgid & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("OrgName")), "'", "")) & "','" & orgtype & "','" _
                                          & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("FlatNo")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item(4)), "'", "")) & "','" _
                                          & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PostOffice")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("Area")), "'", "")) & "','" _
-                                         & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("City")), "'", "")) & "'," & CStr(sysstate) & "," & Convert.ToString(dsorg.Tables(0).Rows(i).Item("PinCode")) & ",'" _
+                                         & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("City")), "'", "")) & "'," & CStr(sysstate) & "," & CStr(CLng(Convert.ToString(dsorg.Tables(0).Rows(i).Item("PinCode")))) & ",'" _
                                          & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("EmailId")), "'", "")) & "','" & currentuser & "','" & currentuser & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PAOcode")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("DDOcode")), "'", "")) & "','" & Replace(Fileringcode, "'", "") & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("MinistryNameothers")), "'", "")) & "'," & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PAOregistrationno")), "'", "")) & ",'" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("DDOregistrationno")), "'", "")) & "')"
                     Else
                         strQuery(qCount) = "Insert into OrganizationMaster " _
@@ -1987,7 +1987,7 @@ Public Class ClsDLOrganizationRevisedU
                                          & "values ('" & orgid & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("OrgName")), "'", "")) & "','" & Replace(orgtype, "'", "") & "','" _
                                          & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("FlatNo")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item(4)), "'", "")) & "','" _
                                          & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PostOffice")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("Area")), "'", "")) & "','" _
-                                         & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("City")), "'", "")) & "'," & CStr(sysstate) & "," & Convert.ToString(dsorg.Tables(0).Rows(i).Item("PinCode")) & ",'" _
+                                         & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("City")), "'", "")) & "'," & CStr(sysstate) & "," & CStr(CLng(Convert.ToString(dsorg.Tables(0).Rows(i).Item("PinCode")))) & ",'" _
                                          & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("EmailId")), "'", "")) & "','" & currentuser & "','" & currentuser & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PAOcode")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("DDOcode")), "'", "")) & "','" & Replace(Fileringcode, "'", "") & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("MinistryNameothers")), "'", "")) & "','" & getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("DDOregistrationno")), "'", "")) & "')"
                     End If
 
@@ -2001,7 +2001,7 @@ Public Class ClsDLOrganizationRevisedU
                     qCount = qCount + 1
                     strQuery(qCount) = "Insert into OrgAuthorisedPersons " _
                                      & "(OrgId, PRId, NameSignatory, ResponPerson, PRDesignation, PRFlatNo, PRPremises, PRRoad, PRArea, PRCity, PRState, PRPin) " _
-                                     & "values ('" + orgid + "','" + Accid + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("NameSignatory")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("ResponPerson")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PRDesignation")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("FlatNo")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item(4)), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PostOffice")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("Area")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("City")), "'", "")) + "'," + CStr(sysstate) + "," + Convert.ToString(dsorg.Tables(0).Rows(i).Item("PinCode")) + ")"
+                                     & "values ('" + orgid + "','" + Accid + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("NameSignatory")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("ResponPerson")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PRDesignation")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("FlatNo")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item(4)), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("PostOffice")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("Area")), "'", "")) + "','" + getText(Replace(CStr(dsorg.Tables(0).Rows(i).Item("City")), "'", "")) + "'," + CStr(sysstate) + "," + CStr(CLng(Convert.ToString(dsorg.Tables(0).Rows(i).Item("PinCode")))) + ")"
 
                     qCount = qCount + 1
                     strQuery(qCount) = "Insert into OrgBankDetails " _
@@ -2080,7 +2080,7 @@ Public Class ClsDLOrganizationRevisedU
 
             DSOrg.Tables(3).TableName = "OrgAuthorisedPersons"
             For i As Integer = 0 To DSOrg.Tables(3).Rows.Count - 1
-                DSOrg.Tables(3).Rows(0).Item("PRState") = stt.GetSysCode(Convert.ToString(DSOrg.Tables(3).Rows(0).Item("PRState")))
+                DSOrg.Tables(3).Rows(i).Item("PRState") = stt.GetSysCode(Convert.ToString(DSOrg.Tables(3).Rows(i).Item("PRState")))
 
             Next
             DSOrg.Tables.Add(ClsDLDataManager.getTable("Select * from OrgSeriesDetail where OrgID=''", True, False))
@@ -2159,10 +2159,10 @@ Public Class ClsDLOrganizationRevisedU
 
     Public Sub DisposeDsOrg()
         DSOrg.Tables("OrgBankDetails").Clear()
-        DSOrg.Tables("OrgAuthorisedPersons").Clear()
+        DSOrg.Tables(3).Clear()
         DSOrg.Tables("OrgSeriesDetail").Clear()
-        DSOrg.Tables("OrgTDSDetails").Clear()
-        DSOrg.Tables("OrganizationMaster").Clear()
+        DSOrg.Tables(1).Clear()
+        DSOrg.Tables(0).Clear()
         DSOrg.Dispose()
     End Sub
     Public Shared Function UpdateDeducteeType(ByVal deducteeType As Integer, ByVal id As String, Optional ByVal name As String = "") As Boolean
@@ -2175,6 +2175,7 @@ Public Class ClsDLOrganizationRevisedU
             Else
                 clsloggerDAL.getErrorMsg(UCase(name) & " data has been found in the Transaction" + vbCrLf + "First delete the data from transaction to change the deductee Type")
             End If
+            Exit Function
         End If
         UpdateDeducteeType = True
     End Function
