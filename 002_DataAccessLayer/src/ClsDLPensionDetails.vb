@@ -813,10 +813,12 @@ Public Class ClsDLPensionDetails
 		' update.
 		dr = getDataReader("select * from EmployeePensionDetails where salaryid='" & SqlText(Salaryid) & "'")
 		dr.Read()
+		Dim hasRow As Boolean = dr.HasRows
+		dr.Close()
 
 		attachTransaction(tnx)
 		Try
-			If (Not dr.HasRows) Then
+			If (Not hasRow) Then
 				Savesalary = SaveObject(DSSalary.Tables("EmployeePensionDetails"), currentuser, 0, tnx, "")
 			Else
 				Savesalary = UpdateObject(DSSalary.Tables("EmployeePensionDetails"), currentuser, " Salaryid='" & SqlText(Salaryid) & "' ", "Salaryid", tnx, 0, "")
@@ -1466,6 +1468,7 @@ GoAhead:
 					Else
 						CessLess = (Val(Taxwithcess))
 					End If
+					If CessLess < 0 Then CessLess = 0
 					surchargeLess = Taxwithcess - CessLess
 					surchargeLess = IIf(surchargeLess < 0, 0, surchargeLess)
 					totaltaxAmount = Math.Round(surchargeLess * 0.04, 0, MidpointRounding.AwayFromZero)
@@ -1578,6 +1581,7 @@ GoAhead:
 					Else
 						CessLess = (Val(Taxwithcess))
 					End If
+					If CessLess < 0 Then CessLess = 0
 					surchargeLess = Taxwithcess - CessLess
 					surchargeLess = IIf(surchargeLess < 0, 0, surchargeLess)
 					totaltaxAmount = Math.Round(surchargeLess * 0.04, 0, MidpointRounding.AwayFromZero)
@@ -1893,8 +1897,8 @@ GoAhead:
 			ToSAge = Math.Round(fld11 - 10000000, 0)
 			LimitSurcharge = 0
 			If regime115BAC = True Then
-				Dim RebateLimit As Double = IsLessthanZero(11400000 / 2)
-				LimitSurcharge = RebateLimit + RebateLimit * 0.15 + ToSAge
+				Dim RebateLimit As Double = IsLessthanZero(5400000 / 2)
+				LimitSurcharge = RebateLimit + RebateLimit * 0.1 + ToSAge
 			Else
 				If Category = "VS" Then
 					LimitSurcharge = 6160000 / 2 + Math.Round(ToSAge, 0)
@@ -1926,8 +1930,8 @@ GoAhead:
 			ToSAge = Math.Round(fld11 - 20000000, 0)
 			LimitSurcharge = 0
 			If regime115BAC = True Then
-				Dim RebateLimit As Double = IsLessthanZero(29400000 / 2)
-				LimitSurcharge = RebateLimit + RebateLimit * 0.25 + ToSAge
+				Dim RebateLimit As Double = IsLessthanZero(11400000 / 2)
+				LimitSurcharge = RebateLimit + RebateLimit * 0.15 + ToSAge
 			Else
 				If Category = "VS" Then
 					LimitSurcharge = 13340000 / 2 + Math.Round(ToSAge, 0)
@@ -1961,8 +1965,8 @@ GoAhead:
 			ToSAge = Math.Round(fld11 - 50000000, 0)
 			LimitSurcharge = 0
 			If regime115BAC = True Then
-				Dim RebateLimit As Double = IsLessthanZero(2400000 / 2)
-				LimitSurcharge = RebateLimit + ToSAge
+				Dim RebateLimit As Double = IsLessthanZero(29400000 / 2)
+				LimitSurcharge = RebateLimit + RebateLimit * 0.25 + ToSAge
 			Else
 				If Category = "VS" Then
 					LimitSurcharge = 37000000 / 2 + Math.Round(ToSAge, 0)
@@ -2006,6 +2010,8 @@ GoAhead:
 						TempStr = Math.Round(fld12, 0)
 					End If
 
+					surcharge = 0
+				Else
 					surcharge = 0
 				End If
 			Else
@@ -2587,8 +2593,8 @@ GoAhead:
 			ToSAge = Math.Round(fld11 - 10000000, 0)
 			LimitSurcharge = 0
 			If regime115BAC = True Then
-				Dim RebateLimit As Double = IsLessthanZero(11475000 / 2)
-				LimitSurcharge = RebateLimit + RebateLimit * 0.15 + ToSAge
+				Dim RebateLimit As Double = IsLessthanZero(5475000 / 2)
+				LimitSurcharge = RebateLimit + RebateLimit * 0.1 + ToSAge
 			Else
 				If Category = "VS" Then
 					' From here the floor figure also includes the lower band's surcharge. For
@@ -2623,8 +2629,8 @@ GoAhead:
 			ToSAge = Math.Round(fld11 - 20000000, 0)
 			LimitSurcharge = 0
 			If regime115BAC = True Then
-				Dim RebateLimit As Double = IsLessthanZero(29475000 / 2)
-				LimitSurcharge = RebateLimit + RebateLimit * 0.25 + ToSAge
+				Dim RebateLimit As Double = IsLessthanZero(11475000 / 2)
+				LimitSurcharge = RebateLimit + RebateLimit * 0.15 + ToSAge
 			Else
 				If Category = "VS" Then
 					LimitSurcharge = 13340000 / 2 + Math.Round(ToSAge, 0)
@@ -2658,8 +2664,8 @@ GoAhead:
 			ToSAge = Math.Round(fld11 - 50000000, 0)
 			LimitSurcharge = 0
 			If regime115BAC = True Then
-				Dim RebateLimit As Double = IsLessthanZero(1237500)
-				LimitSurcharge = RebateLimit + ToSAge
+				Dim RebateLimit As Double = IsLessthanZero(29475000 / 2)
+				LimitSurcharge = RebateLimit + RebateLimit * 0.25 + ToSAge
 			Else
 				If Category = "VS" Then
 					LimitSurcharge = 37000000 / 2 + Math.Round(ToSAge, 0)
@@ -2708,6 +2714,8 @@ GoAhead:
 						TempStr = Math.Round(fld12, 0)
 					End If
 
+					surcharge = 0
+				Else
 					surcharge = 0
 				End If
 			Else
@@ -2967,6 +2975,8 @@ GoAhead:
 						TempStr = Math.Round(fld12, 0)
 					End If
 
+					surcharge = 0
+				Else
 					surcharge = 0
 				End If
 			Else
