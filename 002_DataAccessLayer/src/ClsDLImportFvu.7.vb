@@ -31,8 +31,8 @@ Partial Public Class ClsDLImportFvu
             Dim BSRCODE = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" + Replace(G_OrgID, "'", "''") + "' and BSRCode = '" + Replace(emitems(15), "'", "''") + "'")
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rwno)("BSRCode") = emitems(15)
 
-            ' "15012014" becomes "15-01-2014" before CDate parses it with the current culture.
-            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rwno)("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            ' "15012014" becomes "15-01-2014", read as day-month-year whatever the current culture.
+            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rwno)("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rwno)("SectionCode") = IIf(emitems(20) = "94L", "94LA", emitems(20))
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rwno)("FormCode") = formcode
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rwno)("IncomeTax") = Val(emitems(21))
