@@ -42,9 +42,9 @@ Partial Public Class ClsDLImportFvu
             Bsrcode = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("BSRCode") = emitems(15)
 
-			' "15012014" becomes "15-01-2014"; CDate reads it with the current culture, so the
-			' day/month order depends on the machine's settings.
-			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+			' "15012014" becomes "15-01-2014"; it is read as day-month-year whatever the
+			' machine's settings.
+			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
 			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("SectionCode") = ""
 			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("FormCode") = formcode
 
@@ -146,7 +146,7 @@ Partial Public Class ClsDLImportFvu
             Bsrcode = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("BSRCode") = emitems(15)
 
-            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("SectionCode") = ""
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("FormCode") = formcode
 
