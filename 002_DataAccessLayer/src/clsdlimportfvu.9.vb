@@ -39,9 +39,9 @@ Partial Public Class ClsDLImportFvu
 
             Dim VBSRCode As String = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("BSRCode") = emitems(15)
-            ' "15012024" becomes "15-01-2024" before CDate. CDate parses with the current culture,
-            ' so the day and month order depends on the machine settings.
-            DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            ' "15012024" becomes "15-01-2024", read as day-month-year whatever the current
+            ' culture.
+            DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("SectionCode") = ""
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("FormCode") = formcode
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("IncomeTax") = Val(emitems(21))
@@ -137,7 +137,7 @@ Partial Public Class ClsDLImportFvu
 
             VBSRCode = ClsDLDataManager.GetScalarValue("select BSRCode from OrgBankDetails where orgid = '" & Replace(G_OrgID, "'", "''") & "' and BSRCode = '" & Replace(emitems(15), "'", "''") & "'")
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("BSRCode") = emitems(15)
-            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("DateDeposit") = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("DateDeposit") = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("SectionCode") = ""
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("FormCode") = formcode
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("IncomeTax") = Val(emitems(21))
