@@ -27,7 +27,7 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(i).BSRCode = emitems(15)
             ' The second dash goes at index 5 because the first insert shifts the text: "15022024"
             ' becomes "15-02-2024".
-            DatasetFVUJson.HeadEntryTaxDepositRevisedList(i).DateDeposit = CDate(emitems(17).Insert(2, "-").Insert(5, "-"))
+            DatasetFVUJson.HeadEntryTaxDepositRevisedList(i).DateDeposit = DateTime.ParseExact(emitems(17).Insert(2, "-").Insert(5, "-"), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             ' Section "94L" is stored as "94LA".
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(i).SectionCode = IIf(emitems(20) = "94L", "94LA", emitems(20))
             DatasetFVUJson.HeadEntryTaxDepositRevisedList(i).FormCode = formcode
