@@ -96,10 +96,10 @@ Partial Public Class ClsDLImportFvu
             DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("Quarter") = intfilequarter
             DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("Finyear") = FileFinYear
 
-            ' The government codes are read only when the record has exactly 69 fields. The
+            ' The government codes are read only when the record has at least 69 fields. The
             ' alternate contact fields below are read regardless, up to index 67, so a record with
             ' fewer than 68 fields fails there.
-            If emitems.Length = 69 Then
+            If emitems.Length >= 69 Then
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("PAOCode") = emitems(54)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("DDOCode") = emitems(55)
                 DatasetFVU.Tables("OrganizationMasterRevised").Rows(rowcountorg)("MinistryName") = emitems(56)
