@@ -69,10 +69,10 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.OrganizationMasterRevisedList(cntOrgMas).Quarter = qur
             DatasetFVUJson.OrganizationMasterRevisedList(cntOrgMas).Finyear = FileFinYear
 
-            ' Fields 54 to 60 are read only from a record of exactly 69 fields. Fields 61 to 67
+            ' Fields 54 to 60 are read only from a record of at least 69 fields. Fields 61 to 67
             ' are read whatever the length, so a record with 67 or fewer fields throws, and the
             ' method returns False.
-            If (emitems.Length = 69) Then
+            If (emitems.Length >= 69) Then
                 DatasetFVUJson.OrganizationMasterRevisedList(cntOrgMas).PAOCode = emitems(54)
                 DatasetFVUJson.OrganizationMasterRevisedList(cntOrgMas).DDOCode = emitems(55)
                 DatasetFVUJson.OrganizationMasterRevisedList(cntOrgMas).MinistryName = emitems(56)
@@ -113,7 +113,7 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).PRPin = emitems(40)
             DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).PREmail = emitems(41)
             DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).PRFax = emitems(43)
-            DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).prmobileno = emitems(47)
+            DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).prmobileno = emitems(42)
 
             DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).PRStdCOde = emitems(43)
             DatasetFVUJson.OrgAuthorisedPersonsRevisedList(cntOrgMas).PRPhone = emitems(44)
