@@ -16,8 +16,11 @@ Partial Public Class ClsDLImportFvu
 	''' and the function returns False.
 	''' </summary>
 	Public Function getChallanData2013(ByVal emitems() As String, ByVal Orgid As String) As Boolean
+		Dim startCount As Integer = -1
+		Dim hashAdded As Boolean = False
 		Try
 			getChallanData2013 = False
+			startCount = DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows.Count
 			AddRowWithPrimaryKey(DatasetFVU.Tables("HeadentryTaxDeposit2013"), "Challanid")
 			Dim TempChallanId As String = Guid.NewGuid.ToString
 
@@ -25,9 +28,10 @@ Partial Public Class ClsDLImportFvu
 			' must have the same row count before the call or values land on the wrong row.
 			Dim Rcount As Integer = DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows.Count - 1
 			' Hashtable.Add throws on a duplicate key, so a repeated deposit sequence number ends
-			' the call with False. The key goes through Val, so "007" and "7" count as the same
-			' key.
+			' the call with False, and the rows added for it are removed again. The key goes
+			' through Val, so "007" and "7" count as the same key.
 			ChallanHash.Add(Val(emitems(3)), TempChallanId)
+			hashAdded = True
 			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("OrgID") = Orgid
 			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("ChallanID") = TempChallanId
 			DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Finyear") = FileFinYear
@@ -273,6 +277,17 @@ Partial Public Class ClsDLImportFvu
 		Catch ex As Exception
 
 			clsloggerDAL.getErrorMsg(ex)
+			If startCount >= 0 Then
+				For Each tblName As String In New String() {"HeadentryTaxDeposit2013", "HeadentryTaxDepositRevised", "ChallanSerial", "ChallanSerialRevised"}
+					Dim tbl As DataTable = DatasetFVU.Tables(tblName)
+					If tbl IsNot Nothing Then
+						While tbl.Rows.Count > startCount
+							tbl.Rows.RemoveAt(tbl.Rows.Count - 1)
+						End While
+					End If
+				Next
+			End If
+			If hashAdded Then ChallanHash.Remove(Val(emitems(3)))
 		End Try
 
 	End Function
