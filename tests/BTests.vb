@@ -251,4 +251,31 @@ Public Class BTests
         Assert.That(ds, [Is].Null)
     End Sub
 
+    <Test>
+    Public Sub Job67_AReturnOfADeductorAlreadyImportedKeepsItsPaoAndDdoCodes()
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TESTPAO26Q.txt")
+        Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
+        Dim imp As New ClsDLImportFvu
+        ClsDLImportFvu.IsOrgExistRevised = False
+        ' A government deductor's first and second quarter, the second one imported for the deductor the first created.
+        For Each q As String In {"Q1", "Q2"}
+            IO.File.WriteAllLines(file, {
+                rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01072024"}, {5, "1"}, {6, "D"}, {7, "DELT54325B"}, {8, "1"}, {9, "VALRELIX"}}),
+                rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "26Q"}, {12, "DELT54325B"}, {14, "AAACT4325B"}, {16, "202425"}, {17, q}, {18, "PAO OFFICE"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "A"},
+                    {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {54, "123456"}, {55, "DDO1234"}, {58, "ABCPS1234A"}}),
+                rec(41, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "N"}, {11, "00001"}, {13, "0510001"}, {17, If(q = "Q1", "07052024", "07082024")}, {21, "1000"}, {26, "1000"}, {40, "01"}}),
+                rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {7, "1"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "1000"}, {16, "1000"}, {18, "1000"}, {20, "10000"}, {22, If(q = "Q1", "30042024", "31072024")}, {23, If(q = "Q1", "30042024", "31072024")}, {33, "94C"}})})
+            Dim ds As DataSet = Nothing, saved As Boolean
+            Dialogs.Answer(Sub()
+                               ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                               saved = imp.SaveData(user, New ProgressBar, 6)
+                           End Sub)
+            Assert.That({ds IsNot Nothing, saved}, [Is].EqualTo({True, True}), q)
+        Next
+        Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54325B'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select PAOCode from OrganizationMasterRevised where OrgId = '" & org & "' and Quarter = 2"), [Is].EqualTo("123456"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select DDOCode from OrganizationMasterRevised where OrgId = '" & org & "' and Quarter = 2"), [Is].EqualTo("DDO1234"))
+    End Sub
+
 End Class
