@@ -19,6 +19,7 @@ Partial Public Class ClsDLImportFvu
         Dim transaction As OleDb.OleDbTransaction = Nothing
         Dim TotalCounts As Integer = 0
         Dim Pcounter As Integer = 0
+        Dim committed As Boolean = False
         Try
 
             ' IsOrgExistRevised picks between two save sequences. Both write original and then
@@ -532,10 +533,20 @@ Partial Public Class ClsDLImportFvu
                     Case Else
                         TotalCounts = DatasetFVU.Tables("OrganizationMaster").Rows.Count + DatasetFVU.Tables("OrgTDSDetail").Rows.Count + DatasetFVU.Tables("OrgAuthorisedPersons").Rows.Count + DatasetFVU.Tables("DeducteeMaster").Rows.Count + DatasetFVU.Tables("HeadentryTaxDeposit").Rows.Count + DatasetFVU.Tables("DeducteeTransactions").Rows.Count + DatasetFVU.Tables("EmployeesalaryDetails").Rows.Count + DatasetFVU.Tables("EmployeeChapVIADetails").Rows.Count + DatasetFVU.Tables("ChallanSerial").Rows.Count + DatasetFVU.Tables("ChallanTranSerial").Rows.Count
                 End Select
-                ' In this branch the revised part of the total is the same for every year and
-                ' covers only these ten tables.
+                ' In this branch the revised part of the total covers these ten tables and both
+                ' pension tables for every year, plus the year-gated revised tables saved below.
                 TotalCounts = TotalCounts _
-                     + DatasetFVU.Tables("OrganizationMasterRevised").Rows.Count + DatasetFVU.Tables("OrgTDSDetailRevised").Rows.Count + DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows.Count + DatasetFVU.Tables("DeducteeMasterRevised").Rows.Count + DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows.Count + DatasetFVU.Tables("DeducteeTransactionsRevised").Rows.Count + DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows.Count + DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows.Count + DatasetFVU.Tables("ChallanSerialRevised").Rows.Count + DatasetFVU.Tables("ChallanTranSerialRevised").Rows.Count
+                     + DatasetFVU.Tables("OrganizationMasterRevised").Rows.Count + DatasetFVU.Tables("OrgTDSDetailRevised").Rows.Count + DatasetFVU.Tables("OrgAuthorisedPersonsRevised").Rows.Count + DatasetFVU.Tables("DeducteeMasterRevised").Rows.Count + DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows.Count + DatasetFVU.Tables("DeducteeTransactionsRevised").Rows.Count + DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows.Count + DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows.Count + DatasetFVU.Tables("ChallanSerialRevised").Rows.Count + DatasetFVU.Tables("ChallanTranSerialRevised").Rows.Count _
+                     + DatasetFVU.Tables("EmployeePensionDetails").Rows.Count + DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows.Count
+                If FileFinYear >= 2016 Then
+                    TotalCounts = TotalCounts + DatasetFVU.Tables("EmployeeHousePropertyLenderPANRevised").Rows.Count + DatasetFVU.Tables("EmployeeHRAWithLandLordPANRevised").Rows.Count
+                End If
+                If FileFinYear >= 2013 Then
+                    TotalCounts = TotalCounts + DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Count
+                End If
+                If FileFinYear >= 2018 Then
+                    TotalCounts = TotalCounts + DatasetFVU.Tables("EmployeeAllowancesRevised").Rows.Count
+                End If
 
                 pbr.Minimum = 0
                 pbr.Maximum = TotalCounts
@@ -857,9 +868,22 @@ Partial Public Class ClsDLImportFvu
                     pbr.Value = Pcounter
                 Next
 
-                ' Only the revised house-property and HRA tables are saved in this branch. The
-                ' original ones are not written.
+                ' Original and revised house-property and HRA tables are saved in this branch.
                 If FileFinYear >= 2016 Then
+                    For ii As Integer = 0 To DatasetFVU.Tables("EmployeeHousePropertyLenderPAN").Rows.Count - 1
+                        If ClsDLDataManager.SaveObject(DatasetFVU.Tables("EmployeeHousePropertyLenderPAN"), currentuser, ii, transaction, "") = False Then
+                            Throw New Exception("error in Saving")
+                        End If
+                        Pcounter += 1
+                        pbr.Value = Pcounter
+                    Next
+                    For ii As Integer = 0 To DatasetFVU.Tables("EmployeeHRAWithLandLordPAN").Rows.Count - 1
+                        If ClsDLDataManager.SaveObject(DatasetFVU.Tables("EmployeeHRAWithLandLordPAN"), currentuser, ii, transaction, "") = False Then
+                            Throw New Exception("error in Saving")
+                        End If
+                        Pcounter += 1
+                        pbr.Value = Pcounter
+                    Next
                     For ii As Integer = 0 To DatasetFVU.Tables("EmployeeHousePropertyLenderPANRevised").Rows.Count - 1
 
 
@@ -878,8 +902,15 @@ Partial Public Class ClsDLImportFvu
                         pbr.Value = Pcounter
                     Next
                 End If
-                ' Only the revised superannuation table is saved in this branch.
+                ' Original and revised superannuation tables are saved in this branch.
                 If FileFinYear >= 2013 Then
+                    For ii As Integer = 0 To DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Count - 1
+                        If ClsDLDataManager.SaveObject(DatasetFVU.Tables("EmployeeSuperAnnuationAdditional"), currentuser, ii, transaction, "") = False Then
+                            Throw New Exception("error in Saving")
+                        End If
+                        Pcounter += 1
+                        pbr.Value = Pcounter
+                    Next
                     For ii As Integer = 0 To DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Count - 1
 
                         If ClsDLDataManager.SaveObject(DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised"), currentuser, ii, transaction, "") = False Then
@@ -891,11 +922,19 @@ Partial Public Class ClsDLImportFvu
                 End If
 
 
-                ' Only EmployeeAllowances is saved in this branch, not EmployeeAllowancesRevised.
+                ' EmployeeAllowances and EmployeeAllowancesRevised are saved in this branch.
                 If FileFinYear >= 2018 Then
                     For ii As Integer = 0 To DatasetFVU.Tables("EmployeeAllowances").Rows.Count - 1
 
                         If ClsDLDataManager.SaveObject(DatasetFVU.Tables("EmployeeAllowances"), currentuser, ii, transaction, "") = False Then
+                            Throw New Exception("error in Saving")
+                        End If
+                        Pcounter += 1
+                        pbr.Value = Pcounter
+                    Next
+
+                    For ii As Integer = 0 To DatasetFVU.Tables("EmployeeAllowancesRevised").Rows.Count - 1
+                        If ClsDLDataManager.SaveObject(DatasetFVU.Tables("EmployeeAllowancesRevised"), currentuser, ii, transaction, "") = False Then
                             Throw New Exception("error in Saving")
                         End If
                         Pcounter += 1
@@ -910,6 +949,7 @@ Partial Public Class ClsDLImportFvu
             ' Commit comes before the Panvalidflag updates below, so those updates are not part of
             ' this transaction, and the Rollback in the Catch cannot undo them.
             transaction.Commit()
+            committed = True
             AutoIncrement()
             isrecsave = True
             ' Only revised deductees have their Panvalidflag copied back to DeducteeMaster,
@@ -945,8 +985,8 @@ Partial Public Class ClsDLImportFvu
             clsloggerDAL.getErrorMsg(ex)
             isrecsave = False
             ' Rows written before the failure are undone here, because all of them were saved
-            ' under this one transaction.
-            If transaction IsNot Nothing Then transaction.Rollback()
+            ' under this one transaction, unless it was already committed.
+            If transaction IsNot Nothing AndAlso Not committed Then transaction.Rollback()
         End Try
 
         Return isrecsave
