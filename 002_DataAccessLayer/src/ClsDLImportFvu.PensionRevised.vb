@@ -104,8 +104,8 @@ Partial Public Class ClsDLImportFvu
             r("PanUpdateflag") = ""
             r("FVUMode") = emitems(4).Trim
             r("PanNoRv") = pan
-            ' From current year 2023 a field 10 longer than one character means "Y", before it "N".
-            r("PanFur") = IIf((emitems(10).Trim.Length > 1) = (ClsDLDataManager.gCurrentFinyear >= 2023), "Y", "N")
+            ' From file year 2023 a field 10 longer than one character means "Y", before it "N".
+            r("PanFur") = IIf((emitems(10).Trim.Length > 1) = (FileFinYear >= 2023), "Y", "N")
             r("Createdby") = currentuser
             r("Createdon") = Now
             r("LastUpdatedby") = currentuser
