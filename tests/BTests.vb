@@ -278,4 +278,29 @@ Public Class BTests
         Assert.That(ClsDLDataManager.GetScalarValue("select DDOCode from OrganizationMasterRevised where OrgId = '" & org & "' and Quarter = 2"), [Is].EqualTo("DDO1234"))
     End Sub
 
+    <Test>
+    Public Sub Job67_AReturnImportedAgainIsSavedWithItsPensioners()
+        ' "Import again" (CheckImportsFileExits) saves through the revised branch of SaveData; a 94P line adds a pensioner.
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24QP.tds")
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01042025"}, {5, "1"}, {6, "D"}, {7, "DELT54324B"}, {8, "1"}, {9, "VALRELIX"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "24Q"}, {12, "DELT54324B"}, {14, "AAACT4324B"}, {16, "202425"}, {17, "Q4"}, {18, "PENSION TRADERS"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {58, "ABCPS1234A"}}),
+            rec(40, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "94P"}, {2, "1"}, {3, "1"}, {4, "A"}, {6, "1"}, {7, "ABCPD1234P"}, {8, "SITA DEVI"}, {9, "S"}, {10, "N"}, {11, "300000"}, {12, "1"}})})
+        Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
+        Dim imp As New ClsDLImportFvu
+        ClsDLImportFvu.IsOrgExistRevised = True
+        Dim ds As DataSet = Nothing, saved As Boolean
+        Dialogs.Answer(Sub()
+                           ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                           saved = imp.SaveData(user, New ProgressBar, 12)
+                       End Sub)
+        ClsDLImportFvu.IsOrgExistRevised = False
+        Assert.That({ds IsNot Nothing, saved}, [Is].EqualTo({True, True}))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54324B'")
+        Assert.That(ClsDLDataManager.GetScalarValue("select fld1a from EmployeePensionDetails where Orgid = '" & org & "'"), [Is].EqualTo("300000"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from EmployeePensionDetailsRevised where Orgid = '" & org & "'"), [Is].EqualTo("1"))
+    End Sub
+
 End Class
