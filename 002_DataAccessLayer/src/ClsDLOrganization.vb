@@ -1408,7 +1408,7 @@ Public Class ClsDLOrganization
             End If
         End Get
         Set(ByVal Value)
-            If Value = 0 Then Value = ""
+            If Convert.ToString(Value) = "0" Then Value = ""
             DSOrg.Tables(3).Rows(index).Item("PRPhone") = Value
         End Set
     End Property
