@@ -2437,7 +2437,7 @@ Public Class ClsDLSalaryDetails
             sal1Ab50 = Math.Round(fld11 - 10000000, 0)
             SalSlab = 0
             If regime115BAC Then
-                Dim Applicable_Rebate = IsLessthanZero(5737500.0) + IsLessthanZero(5737500.0) * 0.15
+                Dim Applicable_Rebate = IsLessthanZero(2737500.0) + IsLessthanZero(2737500.0) * 0.1
                 SalSlab = Applicable_Rebate + sal1Ab50
             Else
                 If Category = "VS" Then
@@ -2466,7 +2466,7 @@ Public Class ClsDLSalaryDetails
             sal1Ab50 = Math.Round(fld11 - 20000000, 0)
             SalSlab = 0
             If regime115BAC Then
-                Dim Applicable_Rebate = IsLessthanZero(14737500.0) + IsLessthanZero(14737500.0) * 0.25
+                Dim Applicable_Rebate = IsLessthanZero(5737500.0) + IsLessthanZero(5737500.0) * 0.15
                 SalSlab = Applicable_Rebate + sal1Ab50
             Else
                 If Category = "VS" Then
@@ -2496,7 +2496,7 @@ Public Class ClsDLSalaryDetails
             sal1Ab50 = Math.Round(fld11 - 50000000, 0)
             SalSlab = 0
             If regime115BAC Then
-                Dim Applicable_Rebate = IsLessthanZero(1237500.0)
+                Dim Applicable_Rebate = IsLessthanZero(14737500.0) + IsLessthanZero(14737500.0) * 0.25
                 SalSlab = Applicable_Rebate + sal1Ab50
             Else
                 If Category = "VS" Then
