@@ -2247,6 +2247,8 @@ Public Class ClsDLSalaryDetails
                         TempStr = Math.Round(fld12, 0)
                     End If
                     surcharge = 0
+                Else
+                    surcharge = 0
                 End If
             Else
                 surcharge = 0
@@ -2537,6 +2539,8 @@ Public Class ClsDLSalaryDetails
                         TempStr = Math.Round(fld12, 0)
                     End If
                     surcharge = 0
+                Else
+                    surcharge = 0
                 End If
             Else
                 surcharge = 0
@@ -2750,6 +2754,8 @@ Public Class ClsDLSalaryDetails
                         TempStr = Math.Round(fld12, 0)
                     End If
 
+                    surcharge = 0
+                Else
                     surcharge = 0
                 End If
             Else
