@@ -798,10 +798,12 @@ Public Class ClsDLSalaryDetails
         Savesalary = False
         Dim salDr As OleDbDataReader = ClsDLDataManager.getDataReader("select * from EmployeesalaryDetails where salaryid='" & Salaryid & "'")
         salDr.Read()
+        Dim hasRow As Boolean = salDr.HasRows
+        salDr.Close()
         ClsDLDataManager.attachTransaction(Trans)
 
         Try
-            If salDr.HasRows = False Then
+            If hasRow = False Then
                 Savesalary = ClsDLDataManager.SaveObject(DSSalary.Tables("EmployeesalaryDetails"), currentuser, 0, Trans, "")
             Else
                 Savesalary = ClsDLDataManager.UpdateObject(DSSalary.Tables("EmployeesalaryDetails"), currentuser, " Salaryid='" & Salaryid & "' ", "Salaryid", Trans, 0, "")
