@@ -246,7 +246,7 @@ jmp1:
                                             Else
                                                 s.Columns.Add(column)
                                                 If iCol = 17 Then
-                                                    objRowCD(countCD) = CDate(hdr(iCol).Insert(2, "/").Insert(5, "/"))
+                                                    objRowCD(countCD) = DateTime.ParseExact(hdr(iCol).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                                                 Else
                                                     objRowCD(countCD) = hdr(iCol)
                                                 End If
@@ -274,7 +274,7 @@ jmp1:
                                             dr = dr + 1
                                         Else
                                             If iCol = 17 Then
-                                                objRowCD(aCD) = CDate(hdr(iCol).Insert(2, "/").Insert(5, "/"))
+                                                objRowCD(aCD) = DateTime.ParseExact(hdr(iCol).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                                             Else
                                                 objRowCD(aCD) = hdr(iCol)
                                             End If
@@ -638,9 +638,9 @@ jmp1:
                                         cd.Columns.Add(column)
 
                                         If iCol = 17 Then
-                                            ' "DDMMYYYY" becomes "DD/MM/YYYY" before CDate parses
-                                            ' it under the current culture.
-                                            objRowCD(cylevan) = CDate(hdr(iCol).Insert(2, "/").Insert(5, "/"))
+                                            ' "DDMMYYYY" becomes "DD/MM/YYYY" and is parsed as day,
+                                            ' month, year whatever the current culture.
+                                            objRowCD(cylevan) = DateTime.ParseExact(hdr(iCol).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                                         Else
                                             objRowCD(cylevan) = hdr(iCol)
                                         End If
@@ -658,7 +658,7 @@ jmp1:
                                     If iCol = 0 Or iCol = 1 Or iCol = 2 Or iCol = 3 Or iCol = 4 Or iCol = 5 Or iCol = 6 Or iCol = 7 Or iCol = 8 Or iCol = 9 Or iCol = 10 Or iCol = 11 Or iCol = 12 Or iCol = 13 Or iCol = 14 Or iCol = 15 Or iCol = 16 Or iCol = 17 Or iCol = 18 Or iCol = 19 Or iCol = 20 Or iCol = 21 Or iCol = 22 Or iCol = 23 Or iCol = 24 Or iCol = 25 Or iCol = 26 Or iCol = 27 Or iCol = 28 Or iCol = 29 Or iCol = 30 Or iCol = 31 Or iCol = 32 Or iCol = 33 Or iCol = 34 Or iCol = 35 Or iCol = 36 Or iCol = 37 Or iCol = 38 Then
 
                                         If iCol = 17 Then
-                                            objRowCD(countsd) = CDate(hdr(iCol).Insert(2, "/").Insert(5, "/"))
+                                            objRowCD(countsd) = DateTime.ParseExact(hdr(iCol).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                                         Else
                                             objRowCD(countsd) = hdr(iCol)
                                         End If
