@@ -109,8 +109,8 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.OrganizationMasterList(H1).State = (stt.GetSysCode(CInt(emitems(25))))
                 DatasetFVUJson.OrganizationMasterList(H1).Pincode = CInt(emitems(26))
                 DatasetFVUJson.OrganizationMasterList(H1).EmailId = emitems(27)
-                ' PAO, DDO and ministry fields are read only from 70-field records.
-                If emitems.Length = 70 Then
+                ' PAO, DDO and ministry fields are read from 69- and 70-field records.
+                If emitems.Length = 69 Or emitems.Length = 70 Then
                     DatasetFVUJson.OrganizationMasterList(H1).PAOCode = emitems(54)
                     DatasetFVUJson.OrganizationMasterList(H1).DDOCode = emitems(55)
                     DatasetFVUJson.OrganizationMasterList(H1).MinistryName = emitems(56)
@@ -249,7 +249,7 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.OrganizationMasterRevisedList(H1).EmailId = emitems(27)
                 DatasetFVUJson.OrganizationMasterRevisedList(H1).Quarter = qtrnm
                 DatasetFVUJson.OrganizationMasterRevisedList(H1).Finyear = FileFinYear
-                If emitems.Length = 70 Then
+                If emitems.Length = 69 Or emitems.Length = 70 Then
                     DatasetFVUJson.OrganizationMasterRevisedList(H1).PAOCode = emitems(54)
                     DatasetFVUJson.OrganizationMasterRevisedList(H1).DDOCode = emitems(55)
                     DatasetFVUJson.OrganizationMasterRevisedList(H1).MinistryName = emitems(56)
