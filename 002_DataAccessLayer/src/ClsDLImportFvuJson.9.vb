@@ -656,7 +656,7 @@ Partial Public Class ClsDLImportFvuJson
                         End With
                         Try
                             If formcode = "27EQ" And FileFinYear > 2016 Then
-                                With DatasetFVUJson.DeducteeMasterRevisedList(masterIndex)
+                                With DatasetFVUJson.DeducteeMasterRevisedList(masterRevisedIndex)
 
                                     If IsFVUImportFromTXT = True Then
                                         .IsDeducteeResident = Trim(emitems(30))
@@ -779,7 +779,7 @@ Partial Public Class ClsDLImportFvuJson
 
                         Try
                             If formcode = "27EQ" And FileFinYear > 2016 Then
-                                With DatasetFVUJson.DeducteeMasterRevisedList(masterIndex)
+                                With DatasetFVUJson.DeducteeMasterRevisedList(masterRevisedIndex)
 
                                     If IsFVUImportFromTXT = True Then
                                         .IsDeducteeResident = Trim(emitems(30))
