@@ -772,10 +772,10 @@ Partial Public Class ClsDLImportFvuJson
 
                         .Quarter = qtr
 
-                        .EmailId = emitems(39)
-                        .DedTIN = emitems(40)
-                        .DedAddress = emitems(41)
-                        .DedContact = emitems(42)
+                        .EmailId = IIf(IsFVUImportFromTXT = True, emitems(38), emitems(39))
+                        .DedTIN = IIf(IsFVUImportFromTXT = True, emitems(41), emitems(40))
+                        .DedAddress = IIf(IsFVUImportFromTXT = True, emitems(40), emitems(41))
+                        .DedContact = IIf(IsFVUImportFromTXT = True, emitems(39), emitems(42))
 
                         Try
                             If formcode = "27EQ" And FileFinYear > 2016 Then
