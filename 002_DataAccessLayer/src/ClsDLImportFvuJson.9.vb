@@ -1388,7 +1388,7 @@ Partial Public Class ClsDLImportFvuJson
                 If FileFinYear >= 2009 Then
                     If .SectionCode = "92A" Or .SectionCode = "92B" Or .SectionCode = "92C" Then
                         .TDSRateUser = CDbl(IIf(IsDBNull(.TDSRateUser), 0, .TDSRateUser)) + CDbl(IIf(IsDBNull(.SurchargeRateUser), 0, .SurchargeRateUser))
-                        .TDSRateOriginal = CDbl(IIf(IsDBNull(.TDSRateUser), 0, .TDSRateUser)) + CDbl(IIf(IsDBNull(.SurchargeRateUser), 0, .SurchargeRateUser))
+                        .TDSRateOriginal = CDbl(.TDSRateUser)
                         .SurchargeRateUser = 0
                     ElseIf .SectionCode = "195" Then
 
