@@ -103,8 +103,6 @@ Partial Public Class ClsDLImportFvu
 					DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("TDSFileBookEntry") = IIf(emitems(35) <> "", emitems(35), "N")
 				End If
 			End If
-			' Penalty and FeeDep set here are assigned again further down, and those later values
-			' are the ones kept.
 			If IsFVUImportFromTXT = True Then
 				DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Interest1") = Val(emitems(33))   'interest  Type 0002
 				DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Others1") = Val(emitems(34))	   'others Type 0003
@@ -208,18 +206,17 @@ Partial Public Class ClsDLImportFvu
 
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("ChSrno") = emitems(3)
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Ch_Qtr") = CInt(Mid(FileQuarter, 2, 2))
-            ' Overrides the earlier Penalty and FeeDep. For text files up to 2013 Penalty ends as
-            ' field 39, not 38. For other imports both columns take field 39.
+            ' These give the revised row the same Penalty and FeeDep fields as the main row.
             If IsFVUImportFromTXT = True Then
                 If FileFinYear <= 2013 Then
-                    DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Penalty") = Val(emitems(39))
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("Penalty") = Val(emitems(38))
                 Else
-                    DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Penalty") = Val(emitems(38))
-                    DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("FeeDep") = Val(emitems(37))
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("Penalty") = Val(emitems(38))
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("FeeDep") = Val(emitems(37))
                 End If
             Else
-                DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("FeeDep") = Val(emitems(39))
-                DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("Penalty") = Val(emitems(39))
+                DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("FeeDep") = Val(emitems(39))
+                DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("Penalty") = Val(emitems(39))
             End If
 
             '' Saving Revised Challan Records
