@@ -224,11 +224,14 @@ Partial Public Class ClsDLImportFvu
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("Ch_Qtr") = CInt(Mid(FileQuarter, 2, 2))
             If IsFVUImportFromTXT = True Then
                 ' For text imports this rewrites the main table's MinorHead using a more-than-41
-                ' test. The revised table's MinorHead is set only for non-text imports.
+                ' test and gives the revised table the same: a 41-field line, as the return-file
+                ' writer makes it, holds the minor head in field 39 and leaves field 40 empty.
                 If emitems.Length > 41 Then
                     DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(40)), "0")
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(40)), "0")
                 Else
                     DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(Rcount)("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(39)), "0")
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(Rcount)("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(39)), "0")
                 End If
             Else
                 If emitems.Length > 40 Then
