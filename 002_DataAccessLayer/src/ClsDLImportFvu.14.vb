@@ -20,7 +20,7 @@ Partial Public Class ClsDLImportFvu
 
             For i As Integer = 0 To dt.Rows.Count - 1
 
-                ' Rows of other challans skip the field checks but are still marked checked below.
+                ' Rows of other challans skip the field checks and are not marked.
                 If ChallanNumber = dt.Rows(i)("Challanid") Then
                     If dt.Rows(i)("PAN") <> emitems(9) Then
                         Abool = False
@@ -62,8 +62,8 @@ Partial Public Class ClsDLImportFvu
                         Abool = False
                         Continue For
                     End If
+                    dt.Rows(i)("Check") = 1
                 End If
-                dt.Rows(i)("Check") = 1
             Next
 
 
