@@ -78,7 +78,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
             Else
                 DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Section") = "Others"
-                DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = "Deduction under section 80GGC"
+                DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = IIf(FileFinYear <= 2017 And emitems(5) = "OTHERS", "Deduction under section 80D", "Deduction under section 80GGC")
             End If
             DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("RecordFlag") = "O"
             getChapVIADataRevised = True
