@@ -136,10 +136,10 @@ Partial Public Class ClsDLImportFvu
                 End If
                 If drmaster1.Length > 0 Then
                     DatasetFVU.Tables("EmployeePensionDetails").Rows(introwin).Item("Empid") = drmaster1(0)("DeducteeID")
-                    ' The payee row is found by position, AutoNumber - 1, in both DeducteeMaster
-                    ' and DeducteeMasterRevised. This relies on AutoNumber starting at 1 and on
-                    ' rows being appended in AutoNumber order with none removed. For example,
-                    ' AutoNumber 5 must sit at row index 4 in both tables.
+                    ' The payee row is found by position, AutoNumber - 1, in DeducteeMaster. This
+                    ' relies on AutoNumber starting at 1 and on rows being appended in AutoNumber
+                    ' order with none removed. For example, AutoNumber 5 must sit at row index 4.
+                    ' The revised row is found by DeducteeID.
                     DatasetFVU.Tables("DeducteeMaster").Rows(drmaster1(0)("AutoNumber") - 1).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                     DatasetFVU.Tables("DeducteeMaster").Rows(drmaster1(0)("AutoNumber") - 1).Item("Recordflag") = "O"
                     DatasetFVU.Tables("DeducteeMaster").Rows(drmaster1(0)("AutoNumber") - 1).Item("PanUpdateFlag") = ""
@@ -148,15 +148,16 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("EmployeePensionDetails").Rows(introwin).Item("PanUpdateFlag") = ""
 
                     DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Empid") = drmaster1(0)("DeducteeID")
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(drmaster1(0)("AutoNumber") - 1).Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
+                    Dim RevisedPayeeRow As DataRow = DatasetFVU.Tables("DeducteeMasterRevised").Select("DeducteeID='" & drmaster1(0)("DeducteeID").ToString.Replace("'", "''") & "'")(0)
+                    RevisedPayeeRow.Item("DateofBirth") = GetEmpCategoryFromCode(FileFinYear, emitems(9))
                     DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(drmaster1(0)("AutoNumber") - 1).Item("Recordflag") = "O"
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(drmaster1(0)("AutoNumber") - 1).Item("PanUpdateFlag") = ""
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(drmaster1(0)("AutoNumber") - 1).Item("DNameFlag") = ""
+                    RevisedPayeeRow.Item("Recordflag") = "O"
+                    RevisedPayeeRow.Item("PanUpdateFlag") = ""
+                    RevisedPayeeRow.Item("DNameFlag") = ""
                     DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("PanUpdateFlag") = ""
                     DatasetFVU.Tables("EmployeePensionDetailsRevised").Rows(introwin).Item("PanNoRv") = emitems(7)
 
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(drmaster1(0)("AutoNumber") - 1).Item("Quarter") = Qtrono
+                    RevisedPayeeRow.Item("Quarter") = Qtrono
 
                 Else
                     ' New payee. The original row gets its key through AddRowWithPrimaryKey, while
