@@ -160,10 +160,9 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80GGC"
             End If
 
-            ' Year rules apply only to the original row and only to the upper-cased code
-            ' OTHERS, which the chain above has already set to 80GGC. Up to 2017 it becomes 80D,
-            ' from 2023 it becomes 80CCH, and from 2018 to 2022 it stays 80GGC. The revised row
-            ' has no year rule, so there OTHERS stays 80GGC in every year.
+            ' Year rules apply only to the upper-cased code OTHERS, which the chain above has
+            ' already set to 80GGC. Up to 2017 it becomes 80D, from 2023 it becomes 80CCH, and
+            ' from 2018 to 2022 it stays 80GGC. The revised row follows only the rule up to 2017.
             If FileFinYear <= 2017 And strSection = "OTHERS" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80D"
@@ -223,7 +222,7 @@ Partial Public Class ClsDLImportFvuJson
             DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "  "
 
             ' The mapping matches the original row except for the 80CCH branches and the absent
-            ' year rules.
+            ' 2023 rule.
             If strSection = "80CCE" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "80C"
             ElseIf strSection = "80CCG" Then
@@ -261,7 +260,7 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
             Else
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "Others"
-                DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "Deduction under section 80GGC"
+                DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = IIf(FileFinYear <= 2017 And strSection = "OTHERS", "Deduction under section 80D", "Deduction under section 80GGC")
             End If
 
             DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).RecordFlag = "O"
