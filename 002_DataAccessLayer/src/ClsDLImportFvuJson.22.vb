@@ -29,12 +29,11 @@ Partial Public Class ClsDLImportFvuJson
         Try
             Dim flag As Boolean
             flag = False
-            ' This uses AndAlso, so emitems(50) is read only when FileFinYear is 2016 or later.
-            ' For those years the array needs at least 51 elements. Otherwise an
-            ' IndexOutOfRangeException is logged and False is returned. In both layouts, lender
-            ' pairs are read only when index 50 is non-empty.
-            If FileFinYear >= 2016 AndAlso emitems(50) <> "" Then
-                If emitems(50).Length > 0 Then
+            ' Lender fields are read only when FileFinYear is 2016 or later. For those years the
+            ' array needs at least 51 elements. Otherwise an IndexOutOfRangeException is logged
+            ' and False is returned. Each pair below is then checked on its own.
+            If FileFinYear >= 2016 Then
+                If emitems(50) IsNot Nothing Then
                     ' counter is reused for both lists. It always holds the index of the latest
                     ' row in whichever list was just appended to.
                     Dim counter As Integer = 0
@@ -45,9 +44,7 @@ Partial Public Class ClsDLImportFvuJson
                     If IsFVUImportFromTXT Then
                         ' A pair is added when either the tax ID or the name is non-empty, so a
                         ' row may carry an empty ID or an empty name. VB string comparison treats
-                        ' Nothing like "", so a Nothing element counts as empty. In this branch
-                        ' index 50 is already known to be non-empty, so the first slot is always
-                        ' added.
+                        ' Nothing like "", so a Nothing element counts as empty.
                         If emitems(50) <> "" Or emitems(51) <> "" Then
                             ' The list is created only when it is Nothing. Existing rows are kept,
                             ' so calling this twice for the same salaryid appends the same lenders
@@ -161,8 +158,8 @@ Partial Public Class ClsDLImportFvuJson
                             DatasetFVUJson.EmployeeHousePropertyLenderPANRevisedList(counter).LenderName = emitems(57)
                         End If
                     Else
-                        ' In this layout the first slot starts at 51. Index 50 must still be
-                        ' non-empty to get here, but it is not stored as a lender field.
+                        ' In this layout the first slot starts at 51. Index 50 is not stored as a
+                        ' lender field.
                         If emitems(51) <> "" Or emitems(52) <> "" Then
                             If DatasetFVUJson.EmployeeHousePropertyLenderPANList Is Nothing Then
                                 DatasetFVUJson.EmployeeHousePropertyLenderPANList = New List(Of etdsFvuDataSet.EmployeeHousePropertyLenderPAN)()
