@@ -303,4 +303,40 @@ Public Class BTests
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from EmployeePensionDetailsRevised where Orgid = '" & org & "'"), [Is].EqualTo("1"))
     End Sub
 
+    <Test>
+    Public Sub Job67_ATextReturnsSalaryKeepsTheRebateOutOfTheOtherIncomeAndTheTax()
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24QSAL.txt")
+        ' An SD line as the return writer lays it out for 2024: item 17 house property, 23 tax with the 87A rebate,
+        ' 76 income under 192(2B), 77 the rebate, 78 the regime flag.
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01042025"}, {5, "1"}, {6, "D"}, {7, "DELT54324B"}, {8, "1"}, {9, "VALRELIX"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "24Q"}, {12, "DELT54324B"}, {14, "AAACT4324B"}, {16, "202425"}, {17, "Q4"}, {18, "REBATE TRADERS"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {58, "ABCPS1234A"}}),
+            rec(41, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "N"}, {11, "00001"}, {13, "0510001"}, {17, "07032025"}, {21, "5000"}, {26, "5000"}, {40, "01"}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "5000"}, {16, "5000"}, {18, "5000"}, {20, "50000"}, {22, "28022025"}, {23, "28022025"}, {33, "92A"}}),
+            rec(88, New Dictionary(Of Integer, String) From {{0, "5"}, {1, "SD"}, {2, "1"}, {3, "1"}, {4, "A"}, {6, "ABCPK1234F"}, {8, "RAMESH KUMAR"}, {9, "G"}, {10, "01042024"}, {11, "31032025"}, {12, "600000.00"},
+                {16, "600000.00"}, {17, "10000.00"}, {18, "615000.00"}, {23, "25000.00"}, {33, "600000.00"}, {34, "0.00"}, {35, "5000.00"}, {36, "0.00"}, {39, "0"}, {48, "N"}, {49, "0"}, {58, "N"},
+                {66, "600000.00"}, {67, "0.00"}, {68, "0.00"}, {75, "0.00"}, {76, "5000.00"}, {77, "25000.00"}, {78, "N"}})})
+        Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
+        Dim imp As New ClsDLImportFvu
+        ClsDLImportFvu.IsOrgExistRevised = False
+        ' As the import screen sets it for a file named .txt.
+        ClsDLImportFvu.IsFVUImportFromTXT = True
+        Dim ds As DataSet = Nothing, saved As Boolean
+        Try
+            Dialogs.Answer(Sub()
+                               ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                               saved = imp.SaveData(user, New ProgressBar, 12)
+                           End Sub)
+        Finally
+            ClsDLImportFvu.IsFVUImportFromTXT = False
+        End Try
+        Assert.That({ds IsNot Nothing, saved}, [Is].EqualTo({True, True}))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54324B'")
+        ' Other income is house property plus 192(2B) income; the tax on total income is the one before the rebate is taken off.
+        Assert.That(Val(ClsDLDataManager.GetScalarValue("select fld7 from EmployeesalaryDetails where Orgid = '" & org & "'")), [Is].EqualTo(15000))
+        Assert.That(Val(ClsDLDataManager.GetScalarValue("select fld12 from EmployeesalaryDetails where Orgid = '" & org & "'")), [Is].EqualTo(0))
+    End Sub
+
 End Class
