@@ -502,7 +502,7 @@ Partial Public Class ClsDLImportFvuJson
                     getSuperAnnuationData(emitems, Orgid, Pensionid)
                 End If
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(77).Length < 20 Then
+                    If emitems.Length > 67 AndAlso emitems(77).Length < 20 Then
                         DatasetFVUJson.EmployeePensionDetailsList(p).HPIncome = Val(emitems(17))
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).HPIncome = Val(emitems(17))
                         DatasetFVUJson.EmployeePensionDetailsList(p).OtherSource1922B = Val(emitems(76))
@@ -552,7 +552,7 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeePensionDetailsList(p).fld10 = Val(emitems(21))
                 DatasetFVUJson.EmployeePensionDetailsList(p).fld11 = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
+                    If emitems.Length > 67 AndAlso emitems(78).Length < 36 Then
                         DatasetFVUJson.EmployeePensionDetailsList(p).fld12 = Val(emitems(23)) - Val(emitems(78))
                     Else
                         DatasetFVUJson.EmployeePensionDetailsList(p).fld12 = Val(emitems(23))
@@ -628,7 +628,7 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld11 = Val(emitems(22))
 
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
+                    If emitems.Length > 67 AndAlso emitems(78).Length < 36 Then
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld12 = Val(emitems(23)) - Val(emitems(78))
                     Else
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).fld12 = Val(emitems(23))
@@ -682,7 +682,7 @@ Partial Public Class ClsDLImportFvuJson
                     getSuperAnnuationData(emitems, Orgid, Pensionid)
                 End If
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 20 Then
+                    If emitems.Length > 67 AndAlso emitems(78).Length < 20 Then
                         DatasetFVUJson.EmployeePensionDetailsList(p).HPIncome = Val(emitems(17))
                         DatasetFVUJson.EmployeePensionDetailsRevisedList(p).HPIncome = Val(emitems(17))
                         DatasetFVUJson.EmployeePensionDetailsList(p).OtherSource1922B = Val(emitems(77))
