@@ -522,7 +522,7 @@ Partial Public Class ClsDLImportFvuJson
             Else
                 ' The text-import layout and the add/edit layout differ by one position for
                 ' several fields. Gross salary is 11 here and 12 below, the 1b/1c amounts are
-                ' 67/68 here and 68/69 below, and the 2018 extras are 75-78 here and 76-78 below.
+                ' 67/68 here and 68/69 below, and the 2018 extras are 75-77 here and 76-78 below.
                 ' A field added to one branch needs its own index in the other.
                 If IsFVUImportFromTXT = True Then
 
@@ -570,9 +570,9 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld6 = Val(emitems(16))
                     If FileFinYear >= 2018 Then
                         If emitems.Length > 67 Then
-                            ' From 2018, fld7 adds emitems(77) to emitems(17) when the record has
+                            ' From 2018, fld7 adds emitems(76) to emitems(17) when the record has
                             ' more than 67 fields.
-                            DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld7 = Val(emitems(17)) + Val(emitems(77))
+                            DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld7 = Val(emitems(17)) + Val(emitems(76))
                         Else
                             DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld7 = Val(emitems(17))
                         End If
@@ -584,11 +584,11 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld10 = Val(emitems(21))
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld11 = Val(emitems(22))
                     If FileFinYear >= 2018 Then
-                        If emitems.Length > 67 And emitems(78).Length < 36 Then
-                            ' From 2018, fld12 is emitems(23) less emitems(78), but only when that
+                        If emitems.Length > 67 And emitems(77).Length < 36 Then
+                            ' From 2018, fld12 is emitems(23) less emitems(77), but only when that
                             ' field's text is shorter than 36 characters. Example: 200000 - 50000
                             ' = 150000.
-                            DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(78))
+                            DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(77))
                         Else
                             DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld12 = Val(emitems(23))
                         End If
@@ -666,7 +666,7 @@ Partial Public Class ClsDLImportFvuJson
 
                     If FileFinYear >= 2018 Then
                         If emitems.Length > 67 Then
-                            DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld7 = Val(emitems(17)) + Val(emitems(77))
+                            DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld7 = Val(emitems(17)) + Val(emitems(76))
                         Else
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld7 = Val(emitems(17))
                         End If
@@ -678,8 +678,8 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld10 = Val(emitems(21))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld11 = Val(emitems(22))
                     If FileFinYear >= 2018 Then
-                        If emitems.Length > 67 And emitems(78).Length < 36 Then
-                            DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(78))
+                        If emitems.Length > 67 And emitems(77).Length < 36 Then
+                            DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(77))
                         Else
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23))
                         End If
