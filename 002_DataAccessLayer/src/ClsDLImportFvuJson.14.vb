@@ -584,7 +584,7 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld10 = Val(emitems(21))
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld11 = Val(emitems(22))
                     If FileFinYear >= 2018 Then
-                        If emitems.Length > 67 And emitems(77).Length < 36 Then
+                        If emitems.Length > 67 AndAlso emitems(77).Length < 36 Then
                             ' From 2018, fld12 is emitems(23) less emitems(77), but only when that
                             ' field's text is shorter than 36 characters. Example: 200000 - 50000
                             ' = 150000.
@@ -678,7 +678,7 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld10 = Val(emitems(21))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld11 = Val(emitems(22))
                     If FileFinYear >= 2018 Then
-                        If emitems.Length > 67 And emitems(77).Length < 36 Then
+                        If emitems.Length > 67 AndAlso emitems(77).Length < 36 Then
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(77))
                         Else
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23))
@@ -740,7 +740,7 @@ Partial Public Class ClsDLImportFvuJson
                         ' Exempt allowances, house-property income, the 192(2B) amount and
                         ' Rebate87A are read only from 2018, for records longer than 67 fields
                         ' whose emitems(77) is under 20 characters. Rebate87A keeps the raw text.
-                        If emitems.Length > 67 And emitems(77).Length < 20 Then
+                        If emitems.Length > 67 AndAlso emitems(77).Length < 20 Then
                             DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).HPIncome = Val(emitems(17))
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).HPIncome = Val(emitems(17))
                             DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).OtherSource1922B = Val(emitems(76))
@@ -799,7 +799,7 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld10 = Val(emitems(21))
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld11 = Val(emitems(22))
             If FileFinYear >= 2018 Then
-                If emitems.Length > 67 And emitems(78).Length < 36 Then
+                If emitems.Length > 67 AndAlso emitems(78).Length < 36 Then
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(78))
                 Else
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).fld12 = Val(emitems(23))
@@ -875,7 +875,7 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld10 = Val(emitems(21))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld11 = Val(emitems(22))
                     If FileFinYear >= 2018 Then
-                        If emitems.Length > 67 And emitems(78).Length < 36 Then
+                        If emitems.Length > 67 AndAlso emitems(78).Length < 36 Then
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23)) - Val(emitems(78))
                         Else
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld12 = Val(emitems(23))
@@ -941,7 +941,7 @@ Partial Public Class ClsDLImportFvuJson
             If FileFinYear >= 2018 Then
                 ' The add/edit layout gates on emitems(78) where the text layout gates on
                 ' emitems(77), following the one-position shift.
-                If emitems.Length > 67 And emitems(78).ToString.Length < 20 Then
+                If emitems.Length > 67 AndAlso emitems(78).ToString.Length < 20 Then
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).HPIncome = Val(emitems(17))
                     DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).HPIncome = Val(emitems(17))
                     DatasetFVUJson.EmployeesalaryDetailsList(Dtlcount).OtherSource1922B = Val(emitems(77))
