@@ -641,6 +641,10 @@ Partial Public Class ClsDLImportFvuJson
                         Else
                             DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld1a = Val(emitems(11)) - IIf(FileFinYear >= 2013, Val(emitems(34)), 0)
                         End If
+                    ElseIf FileFinYear >= 2017 Then
+                        DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld1a = Val(emitems(33))
+                    ElseIf FileFinYear >= 2007 Then
+                        DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld1a = Val(emitems(12))
                     Else
                         DatasetFVUJson.EmployeeSalaryDetailsRevisedList(Dtlcount).fld1a = Val(emitems(11)) - IIf(FileFinYear >= 2013, Val(emitems(34)), 0)
                     End If
