@@ -247,19 +247,19 @@ Partial Public Class ClsDLImportFvuJson
                 If DeducteeMasterFiltered.Count > 0 Then
 
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).Empid = DeducteeMasterFiltered(0).DeducteeID
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).Gender = IIf(emitems(9) = "W", 1, 0)
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
+                    DeducteeMasterFiltered(0).Gender = IIf(emitems(9) = "W", 1, 0)
+                    DeducteeMasterFiltered(0).DateofBirth = IIf(emitems(9) = "S", "01/01/1950", "01/01/1980")
+                    DeducteeMasterFiltered(0).DateofJoining = CDate(emitems(10).Insert(2, "-").Insert(5, "-"))
+                    DeducteeMasterFiltered(0).RetirementDate = CDate(emitems(11).Insert(2, "-").Insert(5, "-"))
 
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).PanNoRv = emitems(6)
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).RecordFlag = "O"
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).RecordFlag = "O"
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanUpdateFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).DNameFlag = ""
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).PanCountUpdate = Val(emitems(31))
-                    DatasetFVUJson.DeducteeMasterRevisedList(PensionLastIndex).Quarter = Quarter
+                    DeducteeMasterFiltered(0).RecordFlag = "O"
+                    DeducteeMasterFiltered(0).PanUpdateFlag = ""
+                    DeducteeMasterFiltered(0).DNameFlag = ""
+                    DeducteeMasterFiltered(0).PanCountUpdate = Val(emitems(31))
+                    DeducteeMasterFiltered(0).Quarter = Quarter
 
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).fld6II = Val(emitems(34))
                     DatasetFVUJson.EmployeePensionDetailsRevisedList(PensionLastIndex).PrvEmpAmt = Val(emitems(35))
