@@ -196,7 +196,7 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PAN = emitems(6)
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).FirstName = ReplaceExtraSpaces(emitems(8))
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).OrgID = Orgid
-                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DeducteeCode = deducteeCodeValue
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DeducteeCode = DeducteeCode
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecordFlag = "O"
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanUpdateFlag = ""
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DNameFlag = ""
@@ -216,7 +216,7 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).DeducteeType = EmployeeType
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecptType = recipienttype
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanRefNumber = emitems(7)
-                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).AutoNumber = DeducteeAutoNo
+                    DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).AutoNumber = DeducteeAutonumber
 
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).RecordFlag = "O"
                     DatasetFVUJson.DeducteeMasterRevisedList(DeducteeLastIndex).PanUpdateFlag = ""
