@@ -15,6 +15,7 @@ Partial Public Class ClsDLImportFvuJson
 
     Public Function getChapVIADataRevised(ByVal emitems As String(), ByVal Orgid As String, ByVal salaryid As String, ByVal EmpCatgID As String) As Boolean
         Try
+            emitems(5) = UCase(emitems(5))
             getChapVIADataRevised = False
             If DatasetFVUJson.EmployeeChapVIADetailsRevisedList Is Nothing Then DatasetFVUJson.EmployeeChapVIADetailsRevisedList = New Generic.List(Of EmployeeChapVIADetailsRevised)
             ' This writes into the last entry already in the list; the caller must add it first.
@@ -47,7 +48,7 @@ Partial Public Class ClsDLImportFvuJson
             ' The two-space description stays only for 80CCE, 80C, 80CCC and 80CCD(1), which map
             ' to a section of their own rather than "Others".
             DatasetFVUJson.EmployeeChapVIADetailsRevisedList(rowcount).Description = "  "
-            ' Unlike the Select above, these comparisons are case-sensitive and take no ToUpper.
+            ' Like the Select above, these comparisons use the upper-cased code.
             ' Any section not matched here, whatever its text, gets the 80GGC label.
             If emitems(5) = "80CCE" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList(rowcount).Section = "80C"
