@@ -16,6 +16,7 @@ Partial Public Class ClsDLImportFvu
     ''' </summary>
     Public Function getChapVIAData(ByVal emitems() As String, Orgid As String, salaryid As String, EmpCatgID As String) As Boolean
         Try
+            emitems(5) = UCase(emitems(5))
             Dim IsDetailsSucess As Boolean = False
             ModCommon.AddRowWithPrimaryKey(DatasetFVU.Tables("EmployeeChapVIADetails"), "Rowid")
             ' This assumes the row added by the previous call is the last one in Rows. The fields
