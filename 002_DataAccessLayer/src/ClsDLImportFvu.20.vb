@@ -6,6 +6,7 @@ Imports System.Data.SqlClient
 Partial Public Class ClsDLImportFvu
     Public Function getChapVIADataRevised(ByVal emitems() As String, ByVal Orgid As String, ByVal salaryid As String, ByVal EmpCatgID As String) As Boolean
         Try
+            emitems(5) = UCase(emitems(5))
             getChapVIADataRevised = False
             Dim rw As DataRow
             ' The row is added before any field is read. If a later step throws, the partly filled
@@ -36,7 +37,7 @@ Partial Public Class ClsDLImportFvu
             ' Two spaces is the default Description. Only the 80C, 80CCE, 80CCC and 80CCD(1)
             ' branches leave it unchanged.
             DatasetFVU.Tables("EmployeeChapVIADetailsRevised").Rows(i).Item("Description") = "  "
-            ' These comparisons are case-sensitive, unlike the ToUpper in the Select above. Any
+            ' These comparisons use the upper-cased code, like the Select above. Any
             ' code not matched exactly, including an unlisted section, falls to the final Else
             ' with Section "Others".
             If emitems(5) = "80CCE" Then
