@@ -434,7 +434,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld10") = Val(emitems(21))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld11") = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(77).Length < 36 Then
+                    If emitems.Length > 67 AndAlso emitems(77).Length < 36 Then
                         ' Item 77 is subtracted only when the record has more than 67 items and
                         ' item 77 is shorter than 36 characters. For example, 300000 - 12500 =
                         ' 287500. Otherwise fld12 is item 23 as given.
@@ -522,7 +522,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld10") = Val(emitems(21))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld11") = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(77).Length < 36 Then
+                    If emitems.Length > 67 AndAlso emitems(77).Length < 36 Then
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(77))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23))
@@ -576,7 +576,7 @@ Partial Public Class ClsDLImportFvu
 
                     ' In text imports, the gate and the Rebate87A value both use item 77. The
                     ' exempt allowance data is read only when this condition holds.
-                    If emitems.Length > 67 And emitems(77).Length < 20 Then
+                    If emitems.Length > 67 AndAlso emitems(77).Length < 20 Then
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("HPIncome") = Val(emitems(17))
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("HPIncome") = Val(emitems(17))
 
@@ -628,7 +628,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld10") = Val(emitems(21))
                 DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld11") = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
+                    If emitems.Length > 67 AndAlso emitems(78).Length < 36 Then
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(78))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("fld12") = Val(emitems(23))
@@ -694,7 +694,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld10") = Val(emitems(21))
                 DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld11") = Val(emitems(22))
                 If FileFinYear >= 2018 Then
-                    If emitems.Length > 67 And emitems(78).Length < 36 Then
+                    If emitems.Length > 67 AndAlso emitems(78).Length < 36 Then
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23)) - Val(emitems(78))
                     Else
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("fld12") = Val(emitems(23))
@@ -753,7 +753,7 @@ Partial Public Class ClsDLImportFvu
 
                     ' Here the gate and Rebate87A use item 78, and OtherSource1922B uses item 77.
                     ' Rebate87A is stored as the raw string, not passed through Val.
-                    If emitems.Length > 67 And emitems(78).Length < 20 Then
+                    If emitems.Length > 67 AndAlso emitems(78).Length < 20 Then
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("HPIncome") = Val(emitems(17))
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("HPIncome") = Val(emitems(17))
 
