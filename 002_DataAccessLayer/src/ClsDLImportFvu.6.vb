@@ -270,17 +270,25 @@ Partial Public Class ClsDLImportFvu
             getChallanData = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
-            If startCount >= 0 Then
-                For Each tblName As String In New String() {"HeadentryTaxDeposit", "HeadentryTaxDepositRevised", "ChallanSerial", "ChallanSerialRevised"}
-                    Dim tbl As DataTable = DatasetFVU.Tables(tblName)
-                    If tbl IsNot Nothing Then
-                        While tbl.Rows.Count > startCount
-                            tbl.Rows.RemoveAt(tbl.Rows.Count - 1)
-                        End While
-                    End If
-                Next
-            End If
-            If hashAdded Then ChallanHash.Remove(Val(emitems(3)))
+            RemoveFailedDeposit("HeadentryTaxDeposit", startCount, hashAdded, Val(emitems(3)))
         End Try
     End Function
+
+    ''' <summary>
+    ''' Removes the rows that a failed deposit added to its deposit table, the revised deposit
+    ''' table and both serial tables, and its sequence number when it was added to ChallanHash.
+    ''' </summary>
+    Private Sub RemoveFailedDeposit(ByVal depositTable As String, ByVal startCount As Integer, ByVal hashAdded As Boolean, ByVal sequenceNumber As Double)
+        If startCount >= 0 Then
+            For Each tblName As String In New String() {depositTable, "HeadentryTaxDepositRevised", "ChallanSerial", "ChallanSerialRevised"}
+                Dim tbl As DataTable = DatasetFVU.Tables(tblName)
+                If tbl IsNot Nothing Then
+                    While tbl.Rows.Count > startCount
+                        tbl.Rows.RemoveAt(tbl.Rows.Count - 1)
+                    End While
+                End If
+            Next
+        End If
+        If hashAdded Then ChallanHash.Remove(sequenceNumber)
+    End Sub
 End Class

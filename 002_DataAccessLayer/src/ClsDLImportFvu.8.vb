@@ -277,17 +277,7 @@ Partial Public Class ClsDLImportFvu
 		Catch ex As Exception
 
 			clsloggerDAL.getErrorMsg(ex)
-			If startCount >= 0 Then
-				For Each tblName As String In New String() {"HeadentryTaxDeposit2013", "HeadentryTaxDepositRevised", "ChallanSerial", "ChallanSerialRevised"}
-					Dim tbl As DataTable = DatasetFVU.Tables(tblName)
-					If tbl IsNot Nothing Then
-						While tbl.Rows.Count > startCount
-							tbl.Rows.RemoveAt(tbl.Rows.Count - 1)
-						End While
-					End If
-				Next
-			End If
-			If hashAdded Then ChallanHash.Remove(Val(emitems(3)))
+			RemoveFailedDeposit("HeadentryTaxDeposit2013", startCount, hashAdded, Val(emitems(3)))
 		End Try
 
 	End Function
