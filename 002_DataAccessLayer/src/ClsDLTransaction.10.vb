@@ -17,7 +17,7 @@ Partial Public Class ClsDLTransaction
         Try
 
             pbr.Minimum = 0
-            pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
+            pbr.Maximum = Math.Max(0, DTDeductee.Tables(0).Rows.Count - 1)
             Dim orgcode As String = currentOrg
 
             Dim empqry As String = "Select esd.salaryid,dm.pan,dm.Deducteecode from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.orgid='" & orgcode & "' and esd.finyear=" & sFinyear
@@ -72,7 +72,7 @@ Partial Public Class ClsDLTransaction
         Try
 
             pbr.Minimum = 0
-            pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
+            pbr.Maximum = Math.Max(0, DTDeductee.Tables(0).Rows.Count - 1)
             Dim orgcode As String = currentOrg
 
             Dim empqry As String = "Select esd.salaryid,dm.pan,dm.Deducteecode from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.orgid='" & orgcode & "' and esd.finyear=" & sFinyear
@@ -196,7 +196,7 @@ Partial Public Class ClsDLTransaction
         Try
 
             pbr.Minimum = 0
-            pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
+            pbr.Maximum = Math.Max(0, DTDeductee.Tables(0).Rows.Count - 1)
             Dim orgcode As String = currentOrg
 
             Dim empqry As String = "Select esd.salaryid,dm.pan,dm.Deducteecode from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.orgid='" & orgcode & "' and esd.finyear=" & sFinyear
@@ -215,7 +215,7 @@ Partial Public Class ClsDLTransaction
                     pan = ""
                     If dr IsNot Nothing AndAlso dr.Length > 0 Then pan = dr(0).ItemArray(0).ToString
 
-                    If pan <> "" Then
+                    If pan <> "" AndAlso DTDeductee.Tables(0).Rows(k)("Date from superannuation fund").ToString <> "" AndAlso DTDeductee.Tables(0).Rows(k)("Date to superannuation fund").ToString <> "" Then
 
                         allQueries(k) = "Insert into  EmployeeSuperAnnuationAdditional(Orgid,Salaryid,Rowid,FinYear,NameSuperannuationFund,Datefrom,DateTo,AmtPrincipalSuper,AvgRateTaxProceedingThreeYrs,AmtDeductionSuper,GrossTotIncome) values"
                         allQueries(k) &= "('" & orgcode & "','" & pan & "','" & Guid.NewGuid.ToString & "'," & sFinyear & ",'" & DTDeductee.Tables(0).Rows(k)("Name of superannuation fund").ToString.Replace("'", "''") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(k)("Date from superannuation fund")), "dd-MMM-yyyy") & "' ,'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(k)("Date to superannuation fund")), "dd-MMM-yyyy") & "' ," & Val(DTDeductee.Tables(0).Rows(k)("Amount of principal and interest")) & ", " & Val(DTDeductee.Tables(0).Rows(k)("Average rate of deduction of tax")) & " , " & Val(DTDeductee.Tables(0).Rows(k)("Amount of tax deducted on repayment of superannuation fund")) & " ," & Val(DTDeductee.Tables(0).Rows(k)("Gross total superannuation fund")) & " )"
@@ -308,7 +308,7 @@ Partial Public Class ClsDLTransaction
         Try
 
             pbr.Minimum = 0
-            pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
+            pbr.Maximum = Math.Max(0, DTDeductee.Tables(0).Rows.Count - 1)
             Dim orgcode As String = currentOrg
 
             Dim empqry As String = ""
