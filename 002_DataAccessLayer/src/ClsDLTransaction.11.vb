@@ -32,15 +32,17 @@ Partial Public Class ClsDLTransaction
                     DeducteeCode = DTDeductee.Tables("DEDUCTIONSVIA80C80CCC80CCD").Rows(i)("Employee Serial No").ToString
                     pan = DTDeductee.Tables("DEDUCTIONSVIA80C80CCC80CCD").Rows(i)("EMP PAN NO").ToString
 
+                    sqry = ""
                     If DeducteeCode <> "" And pan <> "" Then
                         sqry = "Select esd.salaryid from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.pan ='" + SqlText(pan) + "'" + " and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     ElseIf DeducteeCode <> "" Then
-                        sqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
+                        sqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.Deducteecode='" & SqlText(DeducteeCode) & "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     ElseIf pan <> "" Then
                         sqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where pan ='" + SqlText(pan) + "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     End If
 
-                    SalarayID = ClsDLDataManager.GetScalarValue(sqry)
+                    SalarayID = ""
+                    If sqry <> "" Then SalarayID = ClsDLDataManager.GetScalarValue(sqry)
 
                     If SalarayID <> "" Then
                         Dim sectionDesc As String
@@ -88,6 +90,10 @@ Partial Public Class ClsDLTransaction
         Try
             saveDeductionOthToDB = False
             pbr.Minimum = 0
+            If DTDeductee.Tables(0).Rows.Count = 0 Then
+                saveDeductionOthToDB = True
+                Exit Function
+            End If
             pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
 
             OrgID = currentOrg
@@ -166,15 +172,17 @@ Partial Public Class ClsDLTransaction
                     DeducteeCode = DTDeductee.Tables("DEDUCTIONS OTHER VIA").Rows(i)("Employee Serial No").ToString
                     pan = DTDeductee.Tables("DEDUCTIONS OTHER VIA").Rows(i)("EMP PAN NO").ToString
 
+                    sqry = ""
                     If DeducteeCode <> "" And pan <> "" Then
                         sqry = "Select esd.salaryid from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.pan ='" + SqlText(pan) + "'" + " and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     ElseIf DeducteeCode <> "" Then
-                        sqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
+                        sqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.Deducteecode='" & SqlText(DeducteeCode) & "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     ElseIf pan <> "" Then
                         sqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where pan ='" + SqlText(pan) + "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     End If
 
-                    SalarayID = ClsDLDataManager.GetScalarValue(sqry)
+                    SalarayID = ""
+                    If sqry <> "" Then SalarayID = ClsDLDataManager.GetScalarValue(sqry)
 
                     If SalarayID <> "" Then
                         sbaseqry(i) = "Insert into  EmployeeChapVIADetails (Orgid,Salaryid,Rowid,GrossAmt,DeductibleAmt,QualifyingAmt,[Section],[Description]) values"
@@ -216,6 +224,10 @@ Partial Public Class ClsDLTransaction
             saveForm15GHToDB = False
             pbr.Minimum = 0
 
+            If DTDeductee.Tables(0).Rows.Count = 0 Then
+                saveForm15GHToDB = True
+                Exit Function
+            End If
             pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
 
             OrgID = currentOrg
@@ -301,6 +313,10 @@ Partial Public Class ClsDLTransaction
         Try
             saveIncomeDetailForm15GHToDB = False
             pbr.Minimum = 0
+            If DTDeductee.Tables(0).Rows.Count = 0 Then
+                saveIncomeDetailForm15GHToDB = True
+                Exit Function
+            End If
             pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
 
             OrgID = currentOrg
