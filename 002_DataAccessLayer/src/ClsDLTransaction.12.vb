@@ -20,9 +20,10 @@ Partial Public Class ClsDLTransaction
             dtPerq = dv.ToTable
             dtPerq.AcceptChanges()
             pbr.Minimum = 0
-            pbr.Maximum = dtPerq.Rows.Count - 1
+            pbr.Maximum = Math.Max(0, dtPerq.Rows.Count - 1)
             OrgID = currentOrg
             Dim dtColDtl As DataTable = New DataTable
+            Dim delStr As List(Of String) = New List(Of String)
             dtColDtl = ClsDLDataManager.PerquisiteNameDS()
             Dim mQuery As String = "Select esd.salaryid,dm.pan,dm.Deducteecode,esd.Empid from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
             Dim dt As DataTable
@@ -43,16 +44,18 @@ Partial Public Class ClsDLTransaction
                         drSal = dt.Select("pan = '" & LTrim(RTrim(dtPerq.Rows(i).Item("EMP PAN NO").ToString)) & "'")
                         Salaryid1 = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where pan ='" & EMPPanNum & "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     End If
-                    If drSal.Length > 0 Then
+                    If drSal IsNot Nothing AndAlso drSal.Length > 0 Then
                         Salaryid = drSal(0).ItemArray(0).ToString
                         tempEmpid = drSal(0).ItemArray(3).ToString
+                    Else
+                        Salaryid = ""
                     End If
                     If Salaryid <> "" Then
                         If tempPan <> tempEmpid Then
                             empidalrydel.Add(tempEmpid)
-                            ClsDLDataManager.executequery("Delete from Employee12BADetails where orgid='" & OrgID & "' and Empid='" & tempEmpid.ToString() & "' and finyear=" & sFinyear & "" & "", True)
-                            ClsDLDataManager.executequery("Delete from Employee12BAOthersBenefit where orgid='" & OrgID & "' and Empid='" & tempEmpid.ToString() & "' and finyear=" & sFinyear & "" & "", True)
-                            ClsDLDataManager.executequery("Delete from Employee12BAOthers where orgid='" & OrgID & "' and Empid='" & tempEmpid.ToString() & "' and finyear=" & sFinyear & "" & "", True)
+                            delStr.Add("Delete from Employee12BADetails where orgid='" & OrgID & "' and Empid='" & tempEmpid.ToString() & "' and finyear=" & sFinyear & "" & "")
+                            delStr.Add("Delete from Employee12BAOthersBenefit where orgid='" & OrgID & "' and Empid='" & tempEmpid.ToString() & "' and finyear=" & sFinyear & "" & "")
+                            delStr.Add("Delete from Employee12BAOthers where orgid='" & OrgID & "' and Empid='" & tempEmpid.ToString() & "' and finyear=" & sFinyear & "" & "")
                         End If
                         Select Case CInt(Val(dtPerq.Rows(i).Item("SnOrder").ToString))
                             Case 190
@@ -70,7 +73,8 @@ Partial Public Class ClsDLTransaction
                 pbr.Value = i
             Next
             dt = Nothing
-            Dim bRetExe As Boolean = ClsDLDataManager.executeTransaction(str)
+            delStr.AddRange(str)
+            Dim bRetExe As Boolean = ClsDLDataManager.executeTransaction(delStr.ToArray())
             If bRetExe = True Then
                 Dim strothers As String = ""
                 If empidalrydel.Count > 0 Then
@@ -184,7 +188,7 @@ Partial Public Class ClsDLTransaction
                         drSal = dt.Select("pan = '" & LTrim(RTrim(dtPerq.Rows(i).Item("EMP PAN NO").ToString)) & "'")
                         Salaryid1 = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where pan ='" & EMPPanNum & "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     End If
-                    If drSal.Length > 0 Then
+                    If drSal IsNot Nothing AndAlso drSal.Length > 0 Then
                         Salaryid = drSal(0).ItemArray(0).ToString
                         tempEmpid = drSal(0).ItemArray(3).ToString
                         tempDeducteeCode = drSal(0).ItemArray(2).ToString
@@ -204,10 +208,14 @@ Partial Public Class ClsDLTransaction
                         dtColDtl.Columns.Add("ValueofPerq", GetType(Double))
                         dtColDtl.Columns.Add("AmtRecovered", GetType(Double))
                         dtColDtl.Columns.Add("AmtChargeable", GetType(Double))
-                        dtPerq.DefaultView.RowFilter = "[EMP PAN NO]='" & EMPPanNum & "'"
+                        If EMPPanNum <> "" Then
+                            dtPerq.DefaultView.RowFilter = "[EMP PAN NO]='" & EMPPanNum & "'"
+                        Else
+                            dtPerq.DefaultView.RowFilter = "[Employee Serial No]='" & QuoteSqlText(empsno) & "'"
+                        End If
                         Dim dtPan As DataTable = dtPerq.DefaultView.ToTable
                         For Each dr As DataRow In dtPan.Rows
-                            dtColDtl.DefaultView.RowFilter = "PerquisitesName='" & dr("PerquisitesName").ToString & "'"
+                            dtColDtl.DefaultView.RowFilter = "PerquisitesName='" & QuoteSqlText(dr("PerquisitesName").ToString) & "'"
                             If dtColDtl.DefaultView.Count > 0 Then
                                 dtColDtl.DefaultView(0)("ValueofPerq") = CDbl(IIf(dr("ValueofPerq") Is DBNull.Value, 0, dr("ValueofPerq")))
                                 dtColDtl.DefaultView(0)("AmtRecovered") = CDbl(IIf(dr("AmtRecovered") Is DBNull.Value, 0, dr("AmtRecovered")))
