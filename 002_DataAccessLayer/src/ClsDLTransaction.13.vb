@@ -28,6 +28,7 @@ Partial Public Class ClsDLTransaction
         counterDeductee = 0
         Dim query As String = ""
         Dim strDeducteeName As String = ""
+        Dim bAllRowsSaved As Boolean = True
         Try
             Dim dt As New DataTable
             dt = DTDeductee.Tables(0).Copy
@@ -138,15 +139,14 @@ Partial Public Class ClsDLTransaction
                     ' Rows whose PAN, name and org match no deductee, or that have a blank GL
                     ' HeadID, are skipped silently.
                     If CStr(DeducteeCode) <> "" And GLHeadId.Trim() <> "" Then
-                        ' The return value is ignored, so a row that fails inside is not reported
-                        ' here.
-                        ImportFDInterestData(DeducteeCode, GLHeadId, CustomerNumb, deducteeName, PAN, Address, DateOpening, DateMaturity, chkIsResident, ReceiptType, valPayablePeriod, InterestPayablePeriod, ROIn, FDAmount, MatValAfterMat, FDRNumDeductee, ModeOfInterest, ValIntCredited, Status, IsTDSApplicable, currentOrg, currentuser, DateofBirth, CInt(sFinyear))
+                        ' A row that fails inside makes the whole import report failure.
+                        If Not ImportFDInterestData(DeducteeCode, GLHeadId, CustomerNumb, deducteeName, PAN, Address, DateOpening, DateMaturity, chkIsResident, ReceiptType, valPayablePeriod, InterestPayablePeriod, ROIn, FDAmount, MatValAfterMat, FDRNumDeductee, ModeOfInterest, ValIntCredited, Status, IsTDSApplicable, currentOrg, currentuser, DateofBirth, CInt(sFinyear)) Then bAllRowsSaved = False
                     End If
                 End If
                 pbr.Value = i
             Next
             GC.Collect()
-            saveFDUsersToDB2020 = True
+            saveFDUsersToDB2020 = bAllRowsSaved
         Catch ex As Exception
             Call clsloggerDAL.getErrorMsg(ex)
             saveFDUsersToDB2020 = False
@@ -257,11 +257,11 @@ Partial Public Class ClsDLTransaction
             Dim datedob As Date
             datedob = CDate(dtDOB)
             ' Senior status is judged by year difference alone, then refined, and only from
-            ' financial year 2020. Example: year 2021 and birth 15-Feb-1962 gives 59, not before
-            ' 2-Apr-1961, but a January to March birth, so 1; birth 10-Jun-1962 gives 0.
+            ' financial year 2020. Example: year 2021 and birth 15-Feb-1962 gives 59, and is
+            ' before 2-Apr-1962, so 1; birth 10-Jun-1962 gives 0.
             If Not gCurrentFinyear - datedob.Year < 59 Then
                 If Not gCurrentFinyear < 2020 Then
-                    If datedob < CDate("02-Apr-1961") Then
+                    If datedob < DateSerial(gCurrentFinyear - 59, 4, 2) Then
                         IsSeniorCitizen = 1
                     Else
                         If datedob.Month = 1 Or datedob.Month = 2 Or datedob.Month = 3 Then
@@ -285,10 +285,11 @@ Partial Public Class ClsDLTransaction
                 strQuery = strQuery & "'" & Replace(dtOpening, "'", "''") & "', '" & FDPeriod & "', '" & Replace(dtMaturity, "'", "''") & "', '" & strAddress & "', '" & ROIn & "', '" & FDAmount & "', '" & MaturityAmt & "', '" & Replace(FDRNumDeductee, "'", "''") & "', '" & Replace(ModOfInt, "'", "''") & "', "
                 strQuery = strQuery & "'" & valPayablePeriod & "', '" & InterestPaid & "', '" & Replace(txtStatus, "'", "''") & "', " & IsTDSApp & ", " & boolRestident & ", '" & gettransactionid & "', "
                 strQuery = strQuery & "" & RcptType & ", '" & Replace(gCurrentOrgID, "'", "''") & "', '" & Replace(gCurrentUserID, "'", "''") & "', '" & strEvening & "', '" & Replace(gCurrentUserID, "'", "''") & "', '" & strEvening & "', " & IsSeniorCitizen & ")"
-                ClsDLDataManager.executequery(strQuery, True)
+                If Not ClsDLDataManager.executequery(strQuery, True) Then Exit Function
             End If
             ImportFDInterestData = True
         Catch ex As Exception
+            clsloggerDAL.Clslogger.LogInfo(ex)
             ImportFDInterestData = False
         End Try
     End Function
@@ -304,10 +305,10 @@ Partial Public Class ClsDLTransaction
             DeleteTransaction = False
             Query = "Delete from DeducteeTransactions where transactionid='" & Replace(tranid, "'", "''") & "'"
             DeleteTransaction = ClsDLDataManager.executequery(Query, True)
-            ' The result reflects only this second delete, because the first one's result is
-            ' overwritten. An exception leaves the default False.
+            ' The result is True only when both deletes succeed. An exception leaves the
+            ' default False.
             Query = "Delete from ChallanTranSerial where TransactionID='" & Replace(tranid, "'", "''") & "'"
-            DeleteTransaction = ClsDLDataManager.executequery(Query, True)
+            DeleteTransaction = ClsDLDataManager.executequery(Query, True) And DeleteTransaction
         Catch ex As Exception
 
         End Try
@@ -332,7 +333,7 @@ Partial Public Class ClsDLTransaction
         Dim nomonths As Integer = 0
         Dim Datejoing As Date
         Dim datrall As Date
-        Dim rec As OleDbDataReader
+        Dim rec As OleDbDataReader = Nothing
         Try
 
             ' -1 means the instance's Finyear is used.
@@ -400,7 +401,9 @@ Partial Public Class ClsDLTransaction
             End If
 
         Catch ex As Exception
-
+            clsloggerDAL.Clslogger.LogInfo(ex)
+        Finally
+            If rec IsNot Nothing AndAlso Not rec.IsClosed Then rec.Close()
         End Try
     End Function
 End Class
