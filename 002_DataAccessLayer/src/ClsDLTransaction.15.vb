@@ -172,6 +172,9 @@ Partial Public Class ClsDLTransaction
 
                     End Select
 
+                    fOneCrore = 0
+                    fTwentyLakh = 0
+                    IsNotFiledThreeYears = ""
                     If (formCode3 = "27Q" Or formCode3 = "26Q") And (sectioncode = "94N" Or sectioncode = "4NC" Or sectioncode = "4NF" Or sectioncode = "9FT") And CInt(sFinyear) >= 2019 Then
                         fOneCrore = Convert.ToDouble(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore"))
                     End If
@@ -188,6 +191,8 @@ Partial Public Class ClsDLTransaction
 
                     ' From 2021, 27EQ section "R" sets both counts to 1. They are written to
                     ' TaxCollectible206C and TaxDeductible206C.
+                    DDCount = 0
+                    ReliefIDCount = 0
                     If CInt(sFinyear) >= 2021 Then
                         If formCode3 = "27EQ" And sectioncode = "R" Then
                             DDCount = 1
@@ -285,9 +290,9 @@ Partial Public Class ClsDLTransaction
                     ' Counts only saved rows, keeping QueryArr and QueryArr1 index-aligned.
                     countArr = countArr + 1
 
+                    ' Builds a quoted, comma-terminated id list such as 'a','b',.
+                    ImportedTransactionIds = ImportedTransactionIds & "'" & transactionID & "',"
                 End If
-                ' Builds a quoted, comma-terminated id list such as 'a','b',.
-                ImportedTransactionIds = ImportedTransactionIds & "'" & transactionID & "',"
                 ' i stays within 0..Count-1, matching Maximum.
                 pbr.Value = i
             Next
