@@ -24,28 +24,30 @@ Partial Public Class ClsDLTransaction
                     ' O'Neil becomes 'O''Neil'.
                     If Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "String".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "dateTime".ToLower() Then
                         columnList += CStr(Sortlist.GetKey(i))
-                        valueList += "'" & Sortlist(Sortlist.GetKey(i)).ToString().Replace("'", "''") & "'"
+                        valueList += "'" & If(TypeOf Sortlist(Sortlist.GetKey(i)) Is Date, Format(Sortlist(Sortlist.GetKey(i)), "dd-MMM-yyyy"), Sortlist(Sortlist.GetKey(i)).ToString()).Replace("'", "''") & "'"
                     End If
                     ' Numbers and booleans go in unquoted via ToString; a value whose type name
                     ' matches neither list adds neither column nor value.
                     If Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Double".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Integer".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int16".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int32".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int64".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "boolean".ToLower() Then
                         columnList += CStr(Sortlist.GetKey(i))
-                        valueList += Sortlist(Sortlist.GetKey(i)).ToString()
+                        valueList += Convert.ToString(Sortlist(Sortlist.GetKey(i)), CultureInfo.InvariantCulture)
 
                     End If
 
                 Else
                     If Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "String".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "dateTime".ToLower() Then
                         columnList += CStr(Sortlist.GetKey(i)) & ","
-                        valueList += "'" & Sortlist(Sortlist.GetKey(i)).ToString().Replace("'", "''") & "'" & ","
+                        valueList += "'" & If(TypeOf Sortlist(Sortlist.GetKey(i)) Is Date, Format(Sortlist(Sortlist.GetKey(i)), "dd-MMM-yyyy"), Sortlist(Sortlist.GetKey(i)).ToString()).Replace("'", "''") & "'" & ","
                     End If
                     If Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Double".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Integer".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int16".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int32".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "Int64".ToLower() Or Sortlist(Sortlist.GetKey(i)).GetType().Name.ToString.ToLower() = "boolean".ToLower() Then
                         columnList += CStr(Sortlist.GetKey(i)) & ","
-                        valueList += Sortlist(Sortlist.GetKey(i)).ToString() & ","
+                        valueList += Convert.ToString(Sortlist(Sortlist.GetKey(i)), CultureInfo.InvariantCulture) & ","
                     End If
                 End If
 
             Next
+            columnList = columnList.TrimEnd(","c)
+            valueList = valueList.TrimEnd(","c)
             query = "insert into DeducteeTransactions(" & columnList & ")Values(" & valueList & ")"
             ClsDLDataManager.executequery(query, True)
             ' This runs after the first insert, so an unparsable SerialNumber leaves a
