@@ -29,9 +29,9 @@ Partial Public Class ClsDLTransaction
 
                 dt.ImportRow(DTTransaction.Rows(I))
 
-                ' Rows with a total below 1 skip rate computation and keep whatever rates were
-                ' imported with the row.
-                If Val(DTTransaction.Rows(I)("TotalAmtUser")) < 1 Then
+                ' Rows with a total below 1 or a zero payment skip rate computation and keep
+                ' whatever rates were imported with the row.
+                If Val(DTTransaction.Rows(I)("TotalAmtUser")) < 1 OrElse Val(DTTransaction.Rows(I)("PaymentAmount")) = 0 Then
                     GoTo label
                 Else
                     ' Rate is amount as a percentage of payment, rounded to two decimals: 200 /
@@ -166,6 +166,8 @@ label:
                                     dSurchargeAmount = 0
                                 Case "2007", "2008"
                                     dSurchargeAmount = CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser"))
+                                Case Else
+                                    dSurchargeAmount = CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser"))
                             End Select
 
                             dECAmount = CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser"))
@@ -205,6 +207,10 @@ label:
                                     End If
 
                                 Case "2007", "2008"
+                                    dSurchargeAmount = CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser"))
+                                    dECAmount = CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser"))
+                                    dSHECAmount = CDbl(DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
+                                Case Else
                                     dSurchargeAmount = CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser"))
                                     dECAmount = CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser"))
                                     dSHECAmount = CDbl(DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
