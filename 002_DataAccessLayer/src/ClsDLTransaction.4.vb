@@ -79,6 +79,8 @@ Partial Public Class ClsDLTransaction
                                     sSchg = 0
                                 Case "2007", "2008"
                                     sSchg = DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser")
+                                Case Else
+                                    sSchg = DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser")
                             End Select
                             sEC = DTDeductee.Tables(0).Rows(i).Item("ECAmtUser")
                             sSHEC = DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser")
@@ -189,7 +191,7 @@ Partial Public Class ClsDLTransaction
                         sSQL += " from DeducteeMaster where orgid='" & EscapeSqlText(currentOrg) & "' "
                         sSQL += " and DeducteeID='" & EscapeSqlText(t.ToString) & "' "
                         Try
-                            ClsDLDataManager.executequery(sSQL, True)
+                            If Not ClsDLDataManager.executequery(sSQL, True) Then Return False
                         Catch ex As Exception
 
                         End Try
@@ -233,7 +235,9 @@ Partial Public Class ClsDLTransaction
                                 Next
                             End If
                         Next
-                        ClsDLDataManager.executeTransaction(al)
+                        If Not ClsDLDataManager.executeTransaction(al) Then
+                            Return False
+                        End If
                     End If
                     DTItems.Dispose()
 
