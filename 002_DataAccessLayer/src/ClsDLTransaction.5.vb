@@ -45,7 +45,7 @@ Partial Public Class ClsDLTransaction
 
             ' All of the organisation's deductees are loaded once, so each row is matched in
             ' memory instead of with a query per row.
-            Dim dtDeductees As DataTable = getTable("Select DeducteeID,Deducteecode,pan from deducteemaster where " & " OrgID = '" & sOrgID & "'", True, False)
+            Dim dtDeductees As DataTable = getTable("Select DeducteeID,Deducteecode,EMPCODE,pan from deducteemaster where " & " OrgID = '" & sOrgID & "'", True, False)
             For iColumn = 0 To DTDeductee.Tables(0).Rows.Count - 1
                 ' Reading fields of a deleted DataRow throws, so deleted rows are skipped and get
                 ' no statement.
@@ -55,15 +55,15 @@ Partial Public Class ClsDLTransaction
                     ' This is reset on every row so a previous row's match never carries over.
                     sDeducteeID = ""
                     Dim drr As DataRow() = Nothing
-                    ' Matching order is PAN with [EMP CODE], then PAN with Deducteecode, then PAN
+                    ' Matching order is PAN with EMPCODE, then PAN with Deducteecode, then PAN
                     ' alone. Each lookup runs only if the one before it found nothing.
                     If sEmpcode <> "" And sPan <> "" Then
                         'use both pan and deductee code
-                        drr = dtDeductees.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("PAN").ToString)) & "' and [EMP CODE]='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("EMP CODE").ToString)) & "'")
+                        drr = dtDeductees.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("PAN").ToString)) & "' and [EMPCODE]='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("EMP CODE").ToString)) & "'")
 
                         ' Same PAN, with the employee code now compared against Deducteecode.
                         If drr.Length = 0 Then
-                            drr = dtDeductees.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("PAN").ToString)) & "' and [Deducteecode]='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("EMP CODE").ToString)) & "'")
+                            drr = dtDeductees.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("PAN").ToString)) & "' and Convert([Deducteecode], 'System.String')='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("EMP CODE").ToString)) & "'")
                         End If
 
                         ' Last resort is PAN alone. If several deductees share it, the first one
@@ -74,7 +74,7 @@ Partial Public Class ClsDLTransaction
 
                     ElseIf sEmpcode <> "" Then
                         'use deductee code
-                        drr = dtDeductees.Select("[EMP CODE]='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("EMP CODE").ToString)) & "'")
+                        drr = dtDeductees.Select("[EMPCODE]='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("EMP CODE").ToString)) & "'")
                     ElseIf sPan <> "" Then
                         'use pan
                         drr = dtDeductees.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(iColumn)("PAN").ToString)) & "'")
