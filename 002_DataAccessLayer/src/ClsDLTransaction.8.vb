@@ -58,21 +58,21 @@ Partial Public Class ClsDLTransaction
                     spc = Nothing
                     Empid = ""
                     ' When the row has both a code and a PAN, both must match. When it has only
-                    ' one, that one alone is used. A code of 0 or below counts as absent, so code
+                    ' one, that one alone is used. A code of 0 or below, or of only spaces, counts as absent, so code
                     ' "0" with a PAN falls through to PAN-only matching. These tests use the raw
                     ' cells, while the filters trim spaces and double quotes for the
                     ' DataTable.Select expression.
-                    If Empcode <> "" AndAlso pan <> "" AndAlso CInt(Empcode) > 0 Then
+                    If Empcode <> "" AndAlso pan <> "" AndAlso HasEmpCode(Empcode) Then
 
                         spc = vDtdeductee.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(i)("PAN").ToString)).Replace("'", "''") & "' and EMPCODE='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(i)("EMP CODE").ToString)).Replace("'", "''") & "'")
-                    ElseIf Empcode <> "" AndAlso CInt(Empcode) > 0 Then
+                    ElseIf Empcode <> "" AndAlso HasEmpCode(Empcode) Then
 
                         spc = vDtdeductee.Select("EMPCODE='" & LTrim(RTrim(DTDeductee.Tables(0).Rows(i)("EMP CODE").ToString)).Replace("'", "''") & "'")
                     ElseIf pan <> "" Then
 
                         spc = vDtdeductee.Select("pan = '" & LTrim(RTrim(DTDeductee.Tables(0).Rows(i)("PAN").ToString)).Replace("'", "''") & "'")
                     End If
-                    If spc.Length > 0 Then
+                    If spc IsNot Nothing AndAlso spc.Length > 0 Then
                         ' Column 0 is DeducteeID from the query above. If several deductees match,
                         ' the first row returned wins.
                         Empid = spc(0).ItemArray(0).ToString()
@@ -227,6 +227,11 @@ Partial Public Class ClsDLTransaction
             clsloggerDAL.getErrorMsg(ex)
             Return False
         End Try
+    End Function
+
+    Private Shared Function HasEmpCode(ByVal code As String) As Boolean
+        If code.Trim = "" Then Return False
+        Return Not IsNumeric(code) OrElse Math.Round(CDbl(code)) > 0
     End Function
 
 End Class
