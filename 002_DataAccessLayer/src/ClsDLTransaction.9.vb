@@ -192,6 +192,9 @@ Partial Public Class ClsDLTransaction
         Dim SFinyear1 As Integer = 0
         Try
             pbr.Minimum = 0
+            If DTDeductee.Tables(0).Rows.Count = 0 Then
+                Return True
+            End If
             pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
             orgid = QuoteLiteral(currentOrg)
             sFinyear = CInt(sFinyear).ToString()
