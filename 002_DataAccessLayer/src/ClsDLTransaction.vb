@@ -175,9 +175,10 @@ Public Partial Class ClsDLTransaction
     Public Property Finyear() As Integer
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0)("Finyear"))
+                If IsDBNull(gTableTran.Rows(0)("Finyear")) Then Return 0
+                Return Convert.ToInt32(gTableTran.Rows(0)("Finyear"))
             Else
-                Return ""
+                Return 0
             End If
 
         End Get
@@ -188,9 +189,10 @@ Public Partial Class ClsDLTransaction
     Public Property RecordType() As Integer
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0)("RecordType"))
+                If IsDBNull(gTableTran.Rows(0)("RecordType")) Then Return 0
+                Return Convert.ToInt32(gTableTran.Rows(0)("RecordType"))
             Else
-                Return ""
+                Return 0
             End If
 
         End Get
@@ -201,9 +203,10 @@ Public Partial Class ClsDLTransaction
     Public Property Month() As Integer
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0)("Month"))
+                If IsDBNull(gTableTran.Rows(0)("Month")) Then Return 0
+                Return Convert.ToInt32(gTableTran.Rows(0)("Month"))
             Else
-                Return ""
+                Return 0
             End If
 
         End Get
@@ -227,9 +230,10 @@ Public Partial Class ClsDLTransaction
     Public Property DatePosted() As Date
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0)("DatePosted"))
+                If IsDBNull(gTableTran.Rows(0)("DatePosted")) Then Return "01-01-1900"
+                Return Convert.ToDateTime(gTableTran.Rows(0)("DatePosted"))
             Else
-                Return ""
+                Return "01-01-1900"
             End If
 
         End Get
@@ -298,9 +302,10 @@ Public Partial Class ClsDLTransaction
     Public Property DateAmountPaid() As Date
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0)("DateAmountPaid"))
+                If IsDBNull(gTableTran.Rows(0)("DateAmountPaid")) Then Return "01-01-1900"
+                Return Convert.ToDateTime(gTableTran.Rows(0)("DateAmountPaid"))
             Else
-                Return ""
+                Return "01-01-1900"
             End If
 
         End Get
