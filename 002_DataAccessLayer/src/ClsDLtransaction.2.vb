@@ -72,7 +72,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property TDSRateOrgLessPres() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TDSRateOrgLessPres")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TDSRateOrgLessPres")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -87,7 +87,7 @@ Partial Public Class ClsDLTransaction
     End Property
     Public Property SurRateOrgLessPres() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurRateOrgLessPres")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurRateOrgLessPres")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -102,7 +102,7 @@ Partial Public Class ClsDLTransaction
     End Property
     Public Property EcessRateOrgLessPres() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("EcessRateOrgLessPres")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("EcessRateOrgLessPres")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -117,7 +117,7 @@ Partial Public Class ClsDLTransaction
     End Property
     Public Property SHECRateOrgLessPres() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SHECRateOrgLessPres")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SHECRateOrgLessPres")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -256,7 +256,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property FlagRevised() As Integer
         Get
-            If IsDBNull(gTableTran.Rows(0)("FlagRevised")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("FlagRevised")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -275,7 +275,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property Flagtype() As Integer
         Get
-            If IsDBNull(gTableTran.Rows(0)("Flagtype")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("Flagtype")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -291,7 +291,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property CreatedBy() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("CreatedBy")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("CreatedBy")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -310,7 +310,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property Createdon() As Date
         Get
-            If IsDBNull(gTableTran.Rows(0)("Createdon")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("Createdon")) Then
                 Return "1-1-1900"
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -326,7 +326,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property LastUpdatedBy() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("LastUpdatedBy")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("LastUpdatedBy")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -344,7 +344,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property LastUpdatedOn() As Date
         Get
-            If IsDBNull(gTableTran.Rows(0)("LastUpdatedOn")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("LastUpdatedOn")) Then
                 Return "1-1-1900"
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -363,7 +363,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property RecordFlag() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("RecordFlag")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("RecordFlag")) Then
                 Return "O"
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -378,7 +378,7 @@ Partial Public Class ClsDLTransaction
     End Property
     Public Property TOrgRate() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TOrgRate")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TOrgRate")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -399,7 +399,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property SurCheck2() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurCheck2")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurCheck2")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -415,7 +415,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property SurCheck3() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurCheck3")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurCheck3")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -431,7 +431,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property SurCheck4() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurCheck4")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurCheck4")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -446,7 +446,7 @@ Partial Public Class ClsDLTransaction
     End Property
     Public Property SurCheck5() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurCheck5")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurCheck5")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -465,7 +465,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property NonFiler206AB_CCA() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("NonFiler206AB_CCA")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("NonFiler206AB_CCA")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -485,7 +485,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property IsThreshHold() As Integer
         Get
-            If IsDBNull(gTableTran.Rows(0)("IsThreshHold")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("IsThreshHold")) Then
                 Return 1
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -505,7 +505,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property IsTotalAmountDeposited() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("IsTotalAmountDeposited")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("IsTotalAmountDeposited")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -524,7 +524,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property TaxCollectible206C() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("TaxCollectible206C")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TaxCollectible206C")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -540,7 +540,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property TaxDeductible206C() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("TaxDeductible206C")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TaxDeductible206C")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -560,7 +560,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property LRSRemittance() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("LRSRemittance")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("LRSRemittance")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -576,7 +576,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property CertificateNo() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("CertificateNo")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("CertificateNo")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -594,7 +594,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property TDSDTAARate() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("TDSDTAARate")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TDSDTAARate")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -610,7 +610,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property Natureofremittance() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("Natureofremittance")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("Natureofremittance")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -626,7 +626,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property UNIACKNO() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("UNIACKNO")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("UNIACKNO")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -642,7 +642,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property CountryMade() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("CountryMade")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("CountryMade")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -660,7 +660,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Property IsNewRegime27Q() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("IsNewRegime")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("IsNewRegime")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -676,7 +676,7 @@ Partial Public Class ClsDLTransaction
 
     Public Property IsGrossedUp() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("IsGrossedUp")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("IsGrossedUp")) Then
                 Return False
             End If
             If gTableTran.Rows.Count > 0 Then
