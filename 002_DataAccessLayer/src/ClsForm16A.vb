@@ -45,9 +45,9 @@ Public Class clsForm16A
 
             Select Case finyear
                 Case Is >= 2013
-                    qs = "select  Format( DateAmountPaid,'mmmm') as [DateAmountPaid1] from DeducteeTransactions2013 dt inner join headentrytaxdeposit2013 hd on hd.challanid = dt.challanid where dt.Orgid = '" & orgid & "' and dt.DeducteeId = '" & deducteeId & "' and dt.SectionCode = '" & section & "' and dt.Finyear =" & finyear & " and hd.CH_Qtr = " & Q & "" & IIf(iFormCode.Trim().Length = 0, "", " AND dt.FormCode = '" & iFormCode.Replace("'", "") & "'")
+                    qs = "select  Format( DateAmountPaid,'mmmm') as [DateAmountPaid1] from DeducteeTransactions2013 dt inner join headentrytaxdeposit2013 hd on hd.challanid = dt.challanid where dt.Orgid = '" & orgid & "' and dt.DeducteeId = '" & deducteeId & "' and dt.SectionCode = '" & section & "' and dt.Finyear =" & finyear & IIf(Q = "", "", " and hd.CH_Qtr = " & Q) & "" & IIf(iFormCode.Trim().Length = 0, "", " AND dt.FormCode = '" & iFormCode.Replace("'", "") & "'")
                 Case Else
-                    qs = "select  Format( DateAmountPaid,'mmmm') as [DateAmountPaid1] from DeducteeTransactions dt inner join headentrytaxdeposit hd on hd.challanid = dt.challanid where dt.Orgid = '" & orgid & "' and dt.DeducteeId = '" & deducteeId & "' and dt.SectionCode = '" & section & "' and dt.Finyear =" & finyear & " and hd.CH_Qtr = " & Q & "" & IIf(iFormCode.Trim().Length = 0, "", " AND dt.FormCode = '" & iFormCode.Replace("'", "") & "'")
+                    qs = "select  Format( DateAmountPaid,'mmmm') as [DateAmountPaid1] from DeducteeTransactions dt inner join headentrytaxdeposit hd on hd.challanid = dt.challanid where dt.Orgid = '" & orgid & "' and dt.DeducteeId = '" & deducteeId & "' and dt.SectionCode = '" & section & "' and dt.Finyear =" & finyear & IIf(Q = "", "", " and hd.CH_Qtr = " & Q) & "" & IIf(iFormCode.Trim().Length = 0, "", " AND dt.FormCode = '" & iFormCode.Replace("'", "") & "'")
             End Select
 
             Return ClsDLDataManager.getDataReader(qs)
@@ -288,11 +288,11 @@ Public Class clsForm16A
                         qs = "select * from DeducteeTransactions2013 where  DeducteeId = '" & dedId & "' "
                         qs = qs & " and finyear =" & finyear & " and SectionCode= '" & section & "' " & IIf(iFormCode.Trim().Length = 0, "", " AND FormCode = '" & iFormCode.Replace("'", "") & "' ")
 
-                        qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit2013 where orgid = '" & orgID & "' and finyear =" & finyear & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
+                        qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit2013 where finyear =" & finyear & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
                     Case Else
                         qs = "select * from DeducteeTransactions where  DeducteeId = '" & dedId & "' "
                         qs = qs & " and finyear =" & finyear & " and SectionCode= '" & section & "' "
-                        qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit where orgid = '" & orgID & "' and finyear =" & finyear & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
+                        qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit where finyear =" & finyear & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
                 End Select
 
             End If
@@ -340,7 +340,7 @@ Public Class clsForm16A
                 qs = "select * from DeducteeTransactions where  DeducteeId = '" & dedId & "' "
                 qs = qs & " and finyear =" & finyear & " and SectionCode= '" & section & "' "
 
-                qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit where orgid = '" & orgid & "' and finyear =" & finyear & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
+                qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit where finyear =" & finyear & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
 
             End If
             Return ClsDLDataManager.getDataReader(qs)
@@ -379,7 +379,7 @@ Public Class clsForm16A
             Else
                 qs = "select * from DeducteeTransactions where  DeducteeId = '" & dedId & "' "
                 qs = qs & " and finyear =" & finyear & " and SectionCode= '" & section & "' "
-                qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit where orgid = '" & orgid & "' and finyear =" & finyear & " "
+                qs = qs & " and challanid in (Select challanid from HeadentryTaxdeposit where finyear =" & finyear & " "
                 qs = qs & " and ChallanMonth " & Q & " ) order by DateAmountPaid"
             End If
             Return ClsDLDataManager.getDataReader(qs)
@@ -473,7 +473,7 @@ Public Class clsForm16A
     End Function
     Function get_Recipent_pan_detail(ByVal orgid As String, ByVal pan As String, Optional ByVal findText As String = "") As OleDbDataReader
         Try
-            qs = "select DeducteeId from DeducteeMaster where pan='" & pan & "' and orgid='" & orgid & "' " & findText & ""
+            qs = "select DeducteeId from DeducteeMaster where pan='" & pan.Replace("'", "''") & "' and orgid='" & orgid & "' " & findText & ""
             Return ClsDLDataManager.getDataReader(qs)
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
@@ -585,7 +585,7 @@ Public Class clsForm16A
                         qs += "and challanid in (select challanid from HeadentryTaxdeposit2013 where orgid='" & orgid & "' and finyear=" & finyear & " "
                         qs += "and CH_Qtr=" & q & ") and ReportStatus = 0 "
                         qs += "SELECT DISTINCT DM.DeducteeCode as [Deductee Name], FirstName as empname,DM.DeducteeID as empcode,DM.pan as [PAN], DT.option1 from DeducteeMaster DM LEFT OUTER JOIN DeducteeTransactions2013 DT ON DT.DeducteeID=DM.DeducteeID "
-                        qs += "where DM.orgid='" & orgid & "' and SectionCode in ('" & section & "') " & IIf(iFormCode.Trim().Length = 0, "", " and FormCode = '" & iFormCode.Replace("'", "") & "' ") & " AND DDqtr = " & q & " and DM.DeducteeID in(SELECT DeducteeID FROM #TempDataTable) order by FirstName "
+                        qs += "where DM.orgid='" & orgid & "' and SectionCode in ('" & section & "') " & IIf(iFormCode.Trim().Length = 0, "", " and FormCode = '" & iFormCode.Replace("'", "") & "' ") & " AND DDqtr = " & q & " and DM.DeducteeID in(SELECT DeducteeID FROM #TempDataTable) " & findText & " order by FirstName "
 
                     Else
 
@@ -594,7 +594,7 @@ Public Class clsForm16A
                         qs += "and challanid in (select challanid from HeadentryTaxdeposit2013 where orgid='" & orgid & "' and finyear=" & finyear & " "
                         qs += "and CH_Qtr=" & q & ") "
                         qs += "SELECT DISTINCT DM.DeducteeCode as [Deductee Name], FirstName as empname,DM.DeducteeID as empcode,DM.pan as [PAN], DT.option1 from DeducteeMaster DM LEFT OUTER JOIN DeducteeTransactions2013 DT ON DT.DeducteeID=DM.DeducteeID "
-                        qs += "where DM.orgid='" & orgid & "' and SectionCode in ('" & section & "') " & IIf(iFormCode.Trim().Length = 0, "", " and FormCode = '" & iFormCode.Replace("'", "") & "' ") & " AND DDqtr = " & q & " and DM.DeducteeID in(SELECT DeducteeID FROM #TempDataTable) order by FirstName "
+                        qs += "where DM.orgid='" & orgid & "' and SectionCode in ('" & section & "') " & IIf(iFormCode.Trim().Length = 0, "", " and FormCode = '" & iFormCode.Replace("'", "") & "' ") & " AND DDqtr = " & q & " and DM.DeducteeID in(SELECT DeducteeID FROM #TempDataTable) " & findText & " order by FirstName "
 
                     End If
                 Case Is > 2009
@@ -1028,6 +1028,7 @@ Public Class clsForm16A
                     End If
                 Else
                     str = "(4,5,6,7,8,9,10,11,12,1,2,3)"
+                    Q = " in(4,5,6,7,8,9,10,11,12,1,2,3)"
                 End If
             End If
             If FormCode = "16A" Then
