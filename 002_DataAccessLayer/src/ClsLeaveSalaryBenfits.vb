@@ -1,18 +1,17 @@
 Imports System.Data
 Imports System.Data.SqlClient
 ''' <summary>
-''' Holds the single leave salary encashment row for one parent reference. The table and the
-''' presence flag are Shared, so constructing another instance replaces the row that earlier
-''' instances read and write.
+''' Holds the single leave salary encashment row for one parent reference. Each instance keeps
+''' its own table; the presence flag is Shared and reflects only the most recent construction.
 ''' </summary>
 Public Class ClsLeaveSalaryBenfits
 
 
     ''' <summary>
-    ''' Every constructor call reassigns this table. If several rows match the parent, only row 0 is
+    ''' Each instance loads its own table. If several rows match the parent, only row 0 is
     ''' ever read or written.
     ''' </summary>
-    Public Shared dtLeaveSalaryBenfits As DataTable
+    Public dtLeaveSalaryBenfits As DataTable
     Public DSLeaveSalaryBenfits As DataSet
 
     ''' <summary>
@@ -26,15 +25,17 @@ Public Class ClsLeaveSalaryBenfits
         End Get
     End Property
     ''' <summary>
-    ''' Returns the ID of the leave salary summary row for the parent. A missing row or any query
-    ''' failure yields a fresh GUID, so the caller cannot tell an existing ID from a new one.
+    ''' Returns the ID of the leave salary summary row for the parent. A missing row yields a fresh
+    ''' GUID; so does a failed query, which ReturnDT logs and answers with an empty table.
     ''' </summary>
     Public Shared Function GetParentRefIDBySalaryID(ParentRefId As String) As String
         Try
             ' Single quotes are doubled so the parent value stays inside the SQL literal.
-            Return ClsDLDataManager.ReturnDT("Select ID from RetirementBenefitLeaveSalarySummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0)("ID").ToString
+            Dim dtSummary As DataTable = ClsDLDataManager.ReturnDT("Select ID from RetirementBenefitLeaveSalarySummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'")
+            If dtSummary.Rows.Count = 0 Then Return Guid.NewGuid.ToString
+            Return dtSummary.Rows(0)("ID").ToString
         Catch ex As Exception
-            Return Guid.NewGuid.ToString
+            Throw
         End Try
     End Function
     Public Sub New(ParentRefId As String, Yearly As Boolean, strUsr As String, Optional Revised As Boolean = False)
