@@ -1,16 +1,15 @@
 Imports System.Data
 Imports System.Data.SqlClient
 ''' <summary>
-''' Holds the single provident fund interest row for one parent reference. The table and the
-''' presence flag are Shared, so the most recent construction decides what every instance reads and
-''' writes.
+''' Holds the single provident fund interest row for one parent reference. The presence flag is
+''' Shared, so the most recent construction decides what IsDataPresent reports.
 ''' </summary>
 Public Class ClsPFInterest
 
     ''' <summary>
     ''' Every constructor call reassigns this table. Properties use only row 0.
     ''' </summary>
-    Public Shared dtPFInterest As DataTable
+    Public dtPFInterest As DataTable
     Public DSPFInterest As DataSet
 
     ''' <summary>
