@@ -1,28 +1,29 @@
 ''' <summary>
-''' One employee's retrenchment compensation record, held as a single row in a shared table and
+''' One employee's retrenchment compensation record, held as a single row in its own table and
 ''' keyed by ParentRefId.
 ''' </summary>
 Public Class ClsRetrenchmentCompensation
 
     ''' <summary>
-    ''' Shared, so constructing another instance replaces the table that every instance reads and
-    ''' writes.
+    ''' Held per instance, so constructing another instance leaves this instance's table in
+    ''' place.
     ''' </summary>
-    Public Shared dtRetrenchmentCompensation As DataTable
+    Public dtRetrenchmentCompensation As DataTable
     Public DSRetrenchmentCompensation As DataSet 
     ''' <summary>
     ''' Reset to True by each constructor and set False when no row was found and a blank one was
     ''' made.
     ''' </summary>
-    Public Shared DataPresent As Boolean = True
-    Public Shared ReadOnly Property IsDataPresent As Boolean
+    Public DataPresent As Boolean = True
+    Public ReadOnly Property IsDataPresent As Boolean
         Get
             Return DataPresent
         End Get
     End Property
     ''' <summary>
     ''' Returns the summary ID for ParentRefId; when no summary row exists, Rows(0) throws and a new
-    ''' GUID is returned instead. Any other failure of the query also yields a new GUID.
+    ''' GUID is returned instead; a failed query, which ReturnDT logs and answers with an empty
+    ''' table, does the same. Any other exception is passed to the caller.
     ''' </summary>
     Public Shared Function GetParentRefIDBySalaryID(ParentRefId As String) As String
         Try
@@ -30,7 +31,7 @@ Public Class ClsRetrenchmentCompensation
             ' O''Neil.
             Dim ID As String = ClsDLDataManager.ReturnDT("Select ID from RetirementBenefitRetrenchmentCompensionSummary where ParentRefId='" & Replace(ParentRefId, "'", "''") & "'").Rows(0)("ID").ToString()
             Return ID
-        Catch ex As Exception
+        Catch ex As IndexOutOfRangeException
             Dim ID As String = System.Guid.NewGuid().ToString()
             Return ID
         End Try

@@ -54,7 +54,7 @@ Public Class frmRetrenchmentCompensation
         ' financial year.
         CalculateGratuity()
 
-        If ClsRetrenchmentCompensation.IsDataPresent = True Then
+        If RetrenchmentCompensation.IsDataPresent = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
@@ -104,7 +104,7 @@ Public Class frmRetrenchmentCompensation
             End If
 
             RetrenchmentCompensation = New ClsRetrenchmentCompensation(ParentRefID, False, My.Settings.gCurrentUserID, False)
-            If ClsRetrenchmentCompensation.IsDataPresent = True Then
+            If RetrenchmentCompensation.IsDataPresent = True Then
                 resetButton.Enabled = True
             Else
                 resetButton.Enabled = False
