@@ -228,10 +228,9 @@ Partial Public Class ClsSalaryCalculation
                     IsSalDetaExists = True
                     For IncRow As Integer = 0 To dt.Rows.Count - 1
                         ReDim Preserve strQuery(0 To strQuery.Length)
-                        ' The offset of 5 is added to the raw column value before
-                        ' CheckNumericValue and CInt, so a stored AreaOfPostingTypeId of 2 is
-                        ' passed as 7.
-                        AllowanceValues = AllowancesCalculationObj.CalBorderAreaAllowance(CheckNumericValue(dt.Rows(IncRow)("AllowanceReceived")), CInt(CheckNumericValue(dt.Rows(IncRow)("AreaOfPostingTypeId") + 5)), False, gCurrentFinyear, IsNewRegime)
+                        ' The offset of 5 is added after CheckNumericValue and before CInt,
+                        ' so a stored AreaOfPostingTypeId of 2 is passed as 7.
+                        AllowanceValues = AllowancesCalculationObj.CalBorderAreaAllowance(CheckNumericValue(dt.Rows(IncRow)("AllowanceReceived")), CInt(CheckNumericValue(dt.Rows(IncRow)("AreaOfPostingTypeId")) + 5), False, gCurrentFinyear, IsNewRegime)
                         strQuery(strQuery.Length - 1) = strQuery(strQuery.Length - 1) & "UPDATE AllowanceBorderArea SET " &
                                                         "ExemptedAllowance=" & CheckNumericValue(AllowanceValues.ExemptedAllowance) & ", " &
                                                         "TaxableAllowance=" & CheckNumericValue(AllowanceValues.TaxableAllowance) & ", " &
