@@ -474,12 +474,11 @@ Partial Public Class ClsSalaryCalculation
                 End If
             End If
             ' Example: 2 children, 2021, modeOfComputation False, received 3000. The limit is
-            ' 1200, so 1200 is exempt and 1800 taxable.
-            If noOfChildren < 3 Then
-                ' Math.Min(1, noOfChildren) makes the multiplier 0 for no children and 1 for one
-                ' or two. The cap is one flat figure, not per child. With three or more children
-                ' this block is skipped and the exemption stays 0.
-                UpperLimit = UpperLimit * Math.Min(Convert.ToInt16(1), noOfChildren)
+            ' 2400, so 2400 is exempt and 600 taxable.
+            If noOfChildren > 0 Then
+                ' Math.Min(2, noOfChildren) makes the cap per child, for at most two children.
+                ' With no children this block is skipped and the exemption stays 0.
+                UpperLimit = UpperLimit * Math.Min(Convert.ToInt16(2), noOfChildren)
                 ExemptedChildrenEducationAllowance = Math.Min(amountReceived, UpperLimit)
             End If
             If IsNewRegime Then ExemptedChildrenEducationAllowance = 0
@@ -509,11 +508,11 @@ Partial Public Class ClsSalaryCalculation
                     UpperLimit = UpperLimit * 12
                 End If
             End If
-            ' Same single-cap rule as ChildrenEducationAllowance. Example: 1 child, 2021,
+            ' Same per-child rule as ChildrenEducationAllowance. Example: 1 child, 2021,
             ' modeOfComputation False, received 5000. The limit is 3600, so 3600 is exempt and
             ' 1400 taxable.
-            If noOfChildren < 3 Then
-                UpperLimit = UpperLimit * Math.Min(Convert.ToInt16(1), noOfChildren)
+            If noOfChildren > 0 Then
+                UpperLimit = UpperLimit * Math.Min(Convert.ToInt16(2), noOfChildren)
                 ExemptedChildrenHostelAllowance = Math.Min(amountReceived, UpperLimit)
             End If
             If IsNewRegime Then ExemptedChildrenHostelAllowance = 0
