@@ -204,21 +204,21 @@ Partial Public Class ClsSalaryCalculation
                     Case 1
                         '      OTHER THAN SELFOWNED Populated
                         '       1 crore and above is 15% since realized
-                        If sFinYear <= 2023 And MonthID < 6 Then
+                        If sFinYear < 2023 Or (sFinYear = 2023 And MonthID < 6) Then
                             ValueA = Math.Round(CDbl(SalaryY) * 15 / 100, MidpointRounding.AwayFromZero)
                         Else
                             ValueA = Math.Round(CDbl(SalaryY) * 10 / 100, MidpointRounding.AwayFromZero)
                         End If
                     Case 2
                         '       10 lakh to below 1 crore is 10% since realized
-                        If sFinYear <= 2023 And MonthID < 6 Then
+                        If sFinYear < 2023 Or (sFinYear = 2023 And MonthID < 6) Then
                             ValueA = Math.Round(CDbl(SalaryY) * 10 / 100, MidpointRounding.AwayFromZero)
                         Else
                             ValueA = Math.Round(CDbl(SalaryY) * 7.5 / 100, MidpointRounding.AwayFromZero)
                         End If
                     Case 3
                         '       Other cities is 7.5% since realized
-                        If sFinYear <= 2023 And MonthID < 6 Then
+                        If sFinYear < 2023 Or (sFinYear = 2023 And MonthID < 6) Then
                             ValueA = Math.Round(CDbl(SalaryY) * 7.5 / 100, MidpointRounding.AwayFromZero)
                         Else
                             ValueA = Math.Round(CDbl(SalaryY) * 5.0 / 100, MidpointRounding.AwayFromZero)
@@ -241,7 +241,7 @@ Partial Public Class ClsSalaryCalculation
                 Dim salaryPer As Double = 0
                 '       OTHER THAN SELFOWNED Populated
                 '       1 crore and above is 15% since realized
-                If sFinYear <= 2023 And MonthID < 6 Then
+                If sFinYear < 2023 Or (sFinYear = 2023 And MonthID < 6) Then
                     salaryPer = Math.Round(CDbl(SalaryY) * 15 / 100, MidpointRounding.AwayFromZero)
                 Else
                     salaryPer = Math.Round(CDbl(SalaryY) * 10 / 100, MidpointRounding.AwayFromZero)
