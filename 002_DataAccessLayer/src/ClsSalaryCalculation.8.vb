@@ -169,8 +169,8 @@ Partial Public Class ClsSalaryCalculation
             SQLs.Add("DELETE FROM RetirementBenefitGratuity WHERE ParentRefId IN(SELECT ID FROM RetirementBenefitGratuitySummary WHERE ParentRefId='" + ParentRefId + "')")
             SQLs.Add("DELETE From RetirementBenefitGratuitySummary Where ParentRefId ='" + ParentRefId + "'")
 
-            SQLs.Add("DELETE From RetirementBenefitLeaveSalary Where ParentRefId IN(SELECT ID FROM RetirementBenefitLeaveSalaryDetail WHERE ParentRefId='" + ParentRefId + "')")
-            SQLs.Add("DELETE From RetirementBenefitLeaveSalaryDetail Where RetirementBenefitLeaveSalaryId IN(SELECT ID FROM RetirementBenefitLeaveSalary WHERE ParentRefId='" + ParentRefId + "')")
+            SQLs.Add("DELETE From RetirementBenefitLeaveSalaryDetail Where RetirementBenefitLeaveSalaryId IN(SELECT ID FROM RetirementBenefitLeaveSalary WHERE ParentRefId IN(SELECT ID FROM RetirementBenefitLeaveSalarySummary WHERE ParentRefId='" + ParentRefId + "'))")
+            SQLs.Add("DELETE From RetirementBenefitLeaveSalary Where ParentRefId IN(SELECT ID FROM RetirementBenefitLeaveSalarySummary WHERE ParentRefId='" + ParentRefId + "')")
             SQLs.Add("DELETE From RetirementBenefitLeaveSalaryEntitledDetail Where RetirementBenefitLeaveSalaryId IN(SELECT ID FROM RetirementBenefitLeaveSalarySummary WHERE ParentRefId='" + ParentRefId + "')")
             SQLs.Add("DELETE From RetirementBenefitLeaveSalarySummary Where ParentRefId ='" + ParentRefId + "'")
 
