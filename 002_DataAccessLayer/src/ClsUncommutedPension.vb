@@ -8,6 +8,7 @@ Public Class ClsUncommutedPension
     Public Shared dtUncommutedPensionMView As DataTable
     Public DSAccomodationHotelPerqu As DataSet
     Public Shared DataPresent As Boolean = True
+    Private mUncommutedPensionMView As DataTable
 
     Public Shared ReadOnly Property IsDataPresent As Boolean
         Get
@@ -102,6 +103,7 @@ Public Class ClsUncommutedPension
         End If
         DSAccomodationHotelPerqu.Tables.Add(dtUncommutedPensionAnnually)
         DSAccomodationHotelPerqu.Tables.Add(dtUncommutedPensionMView)
+        mUncommutedPensionMView = dtUncommutedPensionMView
     End Sub
 
     ''' <summary>
@@ -110,8 +112,8 @@ Public Class ClsUncommutedPension
     ''' </summary>
     Default Public Property PensionAmount(PeriodTypeID As Integer) As Double
         Get
-            If dtUncommutedPensionMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtUncommutedPensionMView.Rows(PeriodTypeID)("PensionAmount")), 0, dtUncommutedPensionMView.Rows(PeriodTypeID)("PensionAmount"))
+            If mUncommutedPensionMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(mUncommutedPensionMView.Rows(PeriodTypeID)("PensionAmount")), 0, mUncommutedPensionMView.Rows(PeriodTypeID)("PensionAmount"))
             Else
                 Return 0
             End If
@@ -119,7 +121,7 @@ Public Class ClsUncommutedPension
         Set(ByVal value As Double)
             ' Unlike the getter, the setter has no range check; the position must be below the
             ' monthly row count.
-            dtUncommutedPensionMView.Rows(PeriodTypeID)("PensionAmount") = value
+            mUncommutedPensionMView.Rows(PeriodTypeID)("PensionAmount") = value
         End Set
     End Property
     ''' <summary>
@@ -127,14 +129,14 @@ Public Class ClsUncommutedPension
     ''' </summary>
     Public Property TaxableRetirementBenefit(PeriodTypeID As Integer) As Double
         Get
-            If dtUncommutedPensionMView.Rows.Count > PeriodTypeID Then
-                Return IIf(IsDBNull(dtUncommutedPensionMView.Rows(PeriodTypeID)("TaxableRetirementBenefit")), 0, dtUncommutedPensionMView.Rows(PeriodTypeID)("TaxableRetirementBenefit"))
+            If mUncommutedPensionMView.Rows.Count > PeriodTypeID Then
+                Return IIf(IsDBNull(mUncommutedPensionMView.Rows(PeriodTypeID)("TaxableRetirementBenefit")), 0, mUncommutedPensionMView.Rows(PeriodTypeID)("TaxableRetirementBenefit"))
             Else
                 Return 0
             End If
         End Get
         Set(ByVal value As Double)
-            dtUncommutedPensionMView.Rows(PeriodTypeID)("TaxableRetirementBenefit") = value
+            mUncommutedPensionMView.Rows(PeriodTypeID)("TaxableRetirementBenefit") = value
         End Set
     End Property 
 End Class
