@@ -1,14 +1,13 @@
 ''' <summary>
-''' One employee's voluntary retirement record, held as a single row in a shared table and keyed by
+''' One employee's voluntary retirement record, held as a single row in its own table and keyed by
 ''' ParentRefId.
 ''' </summary>
 Public Class ClsVoluntaryRetirement
 
     ''' <summary>
-    ''' Shared, so constructing another instance replaces the table that every instance reads and
-    ''' writes.
+    ''' Per instance, so each instance reads and writes only its own table.
     ''' </summary>
-    Public Shared dtVoluntaryRetirement As DataTable
+    Public dtVoluntaryRetirement As DataTable
     Public DSVoluntaryRetirement As DataSet
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent As Boolean
