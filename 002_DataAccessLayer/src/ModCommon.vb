@@ -217,8 +217,12 @@ Public Module ModCommon
                 mon1 = {"jan", "feb", "mar", "apr", "may", "jun", "jul", "aug", "sep", "oct", "nov", "dec"}
             End If
 
-            ' An unknown name gives 0 here, and months(-1) then throws out of this method.
+            ' An unknown name gives 0 here, and the format message is shown instead.
             strArr(1) = CStr(Array.IndexOf(mon1, strArr(1).ToLower()) + 1)
+            If strArr(1) = "0" Then
+                ShowMessage("Please check date format, it should be DD/MM/YYYY", MessageBoxButtons.OK, "Valrelix's e-TDS Returns")
+                Return strDate
+            End If
             strArr(1) = months(CInt(strArr(1)) - 1)
         End Try
 
