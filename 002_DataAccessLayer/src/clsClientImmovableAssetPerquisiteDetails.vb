@@ -4,10 +4,10 @@
 ''' </summary>
 Public Class ClsClientUseOfMovableAssetPerquisiteDetails2021
 	''' <summary>
-	''' This table is Shared, so each new instance replaces it for every instance. Properties
-	''' always read the most recently loaded table.
+	''' Each instance holds its own table. Properties read the table loaded by this
+	''' instance's constructor.
 	''' </summary>
-	Public Shared PerquisiteUseOfMovPerquisiteMView As DataTable
+	Public PerquisiteUseOfMovPerquisiteMView As DataTable
 	Public Shared Function GetParentRefIDBySalaryID(ParentRefId As String) As String
 
 		Try
@@ -183,7 +183,7 @@ End Class
 ''' </summary>
 Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 
-	Public Shared dtUseOfMovableAssetPerquisiteMView As DataTable
+	Public dtUseOfMovableAssetPerquisiteMView As DataTable
 	''' <summary>
 	''' Returns the ID of the first item row found under the summary for this ParentRefId. The
 	''' query has no ORDER BY, so "first" is whatever order the database returns. If there are
@@ -204,8 +204,8 @@ Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 	Public Sub New(ByVal parentRefID As String, ByVal gCurrentUserID As String, ByVal PerquisiteName As String, ByVal v As Boolean)
 		FacilityProvider = ClsDLDataManager.ReturnDT("SELECT ID, Name FROM AssetTypeDevice")
 		FacilityProvider.TableName = "FacilityProvider"
-		' On an early exit, FacilityProvider has already been reloaded, but the Shared monthly
-		' table keeps the previous instance's data, or Nothing. The DataSet also stays empty.
+		' On an early exit, FacilityProvider has already been reloaded, but the monthly
+		' table stays Nothing. The DataSet also stays empty.
 		If parentRefID.Trim = "" Then Exit Sub
 		If PerquisiteName.Trim = "" Then Exit Sub
 		strParentRefID = parentRefID
