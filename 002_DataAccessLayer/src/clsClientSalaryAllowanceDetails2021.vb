@@ -10,35 +10,35 @@ Public Class ClsClientSalaryAllowanceDetails2021
 
 
     ''' <summary>
-    ''' These tables are Shared, while DSSalaryAllowances is per instance. Each construction
-    ''' overwrites all 22 fields, so every property on every instance reads and writes the tables of
-    ''' the instance built last. An earlier instance's DataSet still holds its own, older tables.
+    ''' These tables are per instance, like DSSalaryAllowances. Each construction fills its own
+    ''' 22 fields, so every property reads and writes the tables of its own instance, the same
+    ''' tables held in that instance's DataSet.
     ''' </summary>
-    Public Shared DtAllowanceHouseRentSummary As DataTable
-    Public Shared DtAllowanceEntertainmentSummary As DataTable
-    Public Shared DtAllowanceTransportSummary As DataTable
-    Public Shared DtAllowanceConveyanceSummary As DataTable
-    Public Shared DtAllowanceResearchSummary As DataTable
-    Public Shared DtAllowanceHelperSummary As DataTable
-    Public Shared DtAllowanceUniformSummary As DataTable
-    Public Shared DtAllowanceHillyAreaSummary As DataTable
-    Public Shared DtAllowanceSpecialCompensatorySummary As DataTable
-    Public Shared DtAllowanceTransportEmployeeSummary As DataTable
-    Public Shared DtAllowanceChildrenEducationSummary As DataTable
-    Public Shared DtAllowanceChildrenHostelSummary As DataTable
-    Public Shared DtAllowanceCompensatoryFieldAreaSummary As DataTable
-    Public Shared DtAllowanceCompensatoryModifiedFieldAreaSummary As DataTable
-    Public Shared DtAllowanceCounterInsurgencySummary As DataTable
-    Public Shared DtAllowanceUnderGroundSummary As DataTable
-    Public Shared DtAllowanceHighAltitudeSummary As DataTable
-    Public Shared DtAllowanceHighlyActiveAreaSummary As DataTable
-    Public Shared DtAllowanceIslandDutySummary As DataTable
-    Public Shared DtAllowanceDailySummary As DataTable
-    Public Shared DtAllowanceBorderAreaSummary As DataTable
+    Public DtAllowanceHouseRentSummary As DataTable
+    Public DtAllowanceEntertainmentSummary As DataTable
+    Public DtAllowanceTransportSummary As DataTable
+    Public DtAllowanceConveyanceSummary As DataTable
+    Public DtAllowanceResearchSummary As DataTable
+    Public DtAllowanceHelperSummary As DataTable
+    Public DtAllowanceUniformSummary As DataTable
+    Public DtAllowanceHillyAreaSummary As DataTable
+    Public DtAllowanceSpecialCompensatorySummary As DataTable
+    Public DtAllowanceTransportEmployeeSummary As DataTable
+    Public DtAllowanceChildrenEducationSummary As DataTable
+    Public DtAllowanceChildrenHostelSummary As DataTable
+    Public DtAllowanceCompensatoryFieldAreaSummary As DataTable
+    Public DtAllowanceCompensatoryModifiedFieldAreaSummary As DataTable
+    Public DtAllowanceCounterInsurgencySummary As DataTable
+    Public DtAllowanceUnderGroundSummary As DataTable
+    Public DtAllowanceHighAltitudeSummary As DataTable
+    Public DtAllowanceHighlyActiveAreaSummary As DataTable
+    Public DtAllowanceIslandDutySummary As DataTable
+    Public DtAllowanceDailySummary As DataTable
+    Public DtAllowanceBorderAreaSummary As DataTable
     ''' <summary>
     ''' Other taxable is loaded last, so it sits at the highest index of DSSalaryAllowances.
     ''' </summary>
-    Public Shared DtAllowanceOtherTaxableSummary As DataTable
+    Public DtAllowanceOtherTaxableSummary As DataTable
 
 
     ''' <summary>
@@ -46,7 +46,7 @@ Public Class ClsClientSalaryAllowanceDetails2021
     ''' DSSalaryAllowances. Any table with no row for this salary gets one blank row, so afterwards
     ''' every table has at least one row. The properties below rely on that: their setters write
     ''' Rows(0) without checking the count. A failure inside ReturnDT stops the constructor partway,
-    ''' leaving some Shared fields updated and others from the previous instance.
+    ''' leaving some fields loaded and others still Nothing.
     ''' </summary>
     Public Sub New(ByVal SalaryId As String, ByVal strUser As String)
         ' Every single quote is doubled so the id can sit inside the quoted SQL literal below; for
@@ -462,10 +462,10 @@ Public Class ClsClientSalaryAllowanceDetails2021
     End Sub
 
     ''' <summary>
-    ''' Every property below follows the same pattern. Getters read only Rows(0) of one Shared table
+    ''' Every property below follows the same pattern. Getters read only Rows(0) of one table
     ''' and return False or 0 when that table has no rows or the cell is DBNull. Setters write
     ''' Rows(0) without checking the count, so they need the row the constructor guarantees. If a
-    ''' caller empties a Shared table, setters throw IndexOutOfRangeException while getters keep
+    ''' caller empties one of these tables, setters throw IndexOutOfRangeException while getters keep
     ''' returning False or 0.
     ''' </summary>
     Public Property IsHRAllowanceComputed() As Boolean
