@@ -181,7 +181,7 @@ Partial Public Class ClsDLFilling
                                     strquery = "SELECT case  when B2.recpttype in(129,125,130,136,124,132) then 0 else 1 end as RecptType," & _
 "B2.DeducteeCode ,AA.TotalValueofPurchase, B2.PAN as PanNo, B2.PanRefNumber as PanRefNo, B2.FirstName  as [Name],  AA.tdsAmtuser+AA.TDSAmtuserLessPres  as TdsAmount, AA.SurchargeAmtUser + AA.SurAmtuserLessPres  as TdsSurcharge, (AA.ECAmtUser+AA.SHECAmtUser + aa.EcessAmtUserLessPres + AA.SurAmtUserLessPres ) as TdsCess, " & _
 " AA.TotalTaxDeductedorCollected  as TdsTotalTax, AA.PaymentAmount as AmmountPaid,AA.TDSRateUser + AA.SurchargeRateUser + AA.ECRateUser + AA.SHECRateUser + AA.TDSRateUserLessPres + AA.SurRateUserLessPres + AA.EcessRateUserLessPres + AA.SHECRateUserLessPres  as RateTaxDeducted, AA.DateAmountPaid, " & _
-" AA.datetaxdeducted as DateTaxDeducted, AA.ReasonForNonDeduction,AA.Flagtype,AA.FlagRevised,AA.TransactionID" & _
+" AA.datetaxdeducted as DateTaxDeducted, AA.ReasonForNonDeduction,AA.Flagtype,AA.FlagRevised,AA.TransactionID,AA.bookentry" & _
 " FROM DeducteeTransactions AA LEFT OUTER JOIN DeducteeMaster B2 ON  AA.DeducteeID=B2.DeducteeID WHERE " & _
 " AA.ChallanID='" & CStr(DtDeducteeR.Rows(ii).Item("Column10")).Replace("'", "''") & "' and AA.TransactionID='" & CStr(DtDeducteeR.Rows(ii).Item("Column11")).Replace("'", "''") & "' and AA.orgID = '" & clschallan.Orgid.ToString().Replace("'", "''") & "'"
                                 Else
@@ -220,11 +220,11 @@ Partial Public Class ClsDLFilling
 
                                         BookEntryType = ""
                                     Case Else
-                                        BookEntryType = IIf(UCase(row.Item("bookentry").ToString) = "TRUE", "Y", "N")
+                                        If row Is Nothing Then BookEntryType = "" Else BookEntryType = IIf(UCase(row.Item("bookentry").ToString) = "TRUE", "Y", "N")
                                 End Select
 
 
-                                If Trim(ChallanID) = Trim(DtDeducteeR.Rows(ii).Item("Column10")) Then
+                                If row IsNot Nothing AndAlso Trim(ChallanID) = Trim(DtDeducteeR.Rows(ii).Item("Column10")) Then
                                     LineId = LineId + 1
                                     Deducteeid = Deducteeid + 1
 
