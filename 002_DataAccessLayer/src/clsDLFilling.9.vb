@@ -210,7 +210,6 @@ Partial Public Class ClsDLFilling
                             NewLine.Append("" & "^")
                             NewLine.Append("" & "^")
                             NewLine.Append("" & "^")
-                            NewLine.Append("" & "^")
                             NewLine.Append("")
                             temp = NewLine.ToString
                         Else
