@@ -22,12 +22,12 @@ Partial Public Class ClsDLImportFvuJson
                 consolidatedRowNomotherTable = Val(ClsDLDataManager.GetScalarValue("select max(RowNo) from HeadEntryTaxDeposit2013"))
                 For j = 0 To DatasetFVUJson.HeadEntryTaxDeposit2013List.Count - 1
                     consolidatedRowNomotherTable = consolidatedRowNomotherTable + 1
-                    DatasetFVUJson.HeadEntryTaxDepositList(j).RowNo = CInt(consolidatedRowNomotherTable)
+                    DatasetFVUJson.HeadEntryTaxDeposit2013List(j).RowNo = CInt(consolidatedRowNomotherTable)
                 Next
                 ReliefTotal = Val(ClsDLDataManager.GetScalarValue("select max(Reliefreturn) from DeducteeTransactions2013"))
                 For j = 0 To DatasetFVUJson.DeducteeTransactions2013List.Count - 1
                     ReliefTotal = ReliefTotal + 1
-                    DatasetFVUJson.DeducteeTransactionsList(j).Reliefreturn = CInt(ReliefTotal)
+                    DatasetFVUJson.DeducteeTransactions2013List(j).Reliefreturn = CInt(ReliefTotal)
                 Next
             Else
                 consolidatedRowNomotherTable = Val(ClsDLDataManager.GetScalarValue("select max(RowNo) from HeadEntryTaxDeposit"))
