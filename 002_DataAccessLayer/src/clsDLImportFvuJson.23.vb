@@ -39,11 +39,11 @@ Partial Public Class ClsDLImportFvuJson
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).WhetherContributionsPaid = emitems(58)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).NameSuperannuationFund = emitems(59)
                         ' The eight-digit date gets slashes after its second and fourth
-                        ' characters, so "01042019" becomes "01/04/2019". CDate then reads that
-                        ' text in the current culture's date order. A value that is empty, too
+                        ' characters, so "01042019" becomes "01/04/2019". ParseExact then reads that
+                        ' text as day, month, year in any culture. A value that is empty, too
                         ' short or not a valid date throws, which lands in the Catch below.
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).Datefrom = CDate(emitems(60).Insert(2, "/").Insert(5, "/"))
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).DateTo = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).Datefrom = DateTime.ParseExact(emitems(60).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).DateTo = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                         ' Val returns 0 for empty or non-numeric text instead of throwing, and it
                         ' stops at the first character it cannot read. "12.5x" gives 12.5. A
                         ' missing amount is therefore stored as 0 rather than failing the row.
@@ -65,8 +65,8 @@ Partial Public Class ClsDLImportFvuJson
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Finyear = FileFinYear
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).WhetherContributionsPaid = emitems(58)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).NameSuperannuationFund = emitems(59)
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Datefrom = CDate(emitems(60).Insert(2, "/").Insert(5, "/"))
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).DateTo = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Datefrom = DateTime.ParseExact(emitems(60).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).DateTo = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AmtPrincipalSuper = Val(emitems(62))
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AvgRateTaxProceedingThreeYrs = Val(emitems(63))
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AmtDeductionSuper = Val(emitems(64))
@@ -88,8 +88,8 @@ Partial Public Class ClsDLImportFvuJson
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).Finyear = FileFinYear
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).WhetherContributionsPaid = emitems(59)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).NameSuperannuationFund = emitems(60)
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).Datefrom = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).DateTo = CDate(emitems(62).Insert(2, "/").Insert(5, "/"))
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).Datefrom = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).DateTo = DateTime.ParseExact(emitems(62).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).AmtPrincipalSuper = Val(emitems(63))
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).AvgRateTaxProceedingThreeYrs = Val(emitems(64))
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalList(Current).AmtDeductionSuper = Val(emitems(65))
@@ -108,8 +108,8 @@ Partial Public Class ClsDLImportFvuJson
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Finyear = FileFinYear
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).WhetherContributionsPaid = emitems(59)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).NameSuperannuationFund = emitems(60)
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Datefrom = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))
-                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).DateTo = CDate(emitems(62).Insert(2, "/").Insert(5, "/"))
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Datefrom = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                        DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).DateTo = DateTime.ParseExact(emitems(62).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AmtPrincipalSuper = Val(emitems(63))
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AvgRateTaxProceedingThreeYrs = Val(emitems(64))
                         DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AmtDeductionSuper = Val(emitems(65))
@@ -326,8 +326,8 @@ Partial Public Class ClsDLImportFvuJson
                     DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Finyear = FileFinYear
                     DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).WhetherContributionsPaid = emitems(59)
                     DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).NameSuperannuationFund = emitems(60)
-                    DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Datefrom = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))
-                    DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).DateTo = CDate(emitems(62).Insert(2, "/").Insert(5, "/"))
+                    DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).Datefrom = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                    DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).DateTo = DateTime.ParseExact(emitems(62).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AmtPrincipalSuper = Val(emitems(63))
                     DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AvgRateTaxProceedingThreeYrs = Val(emitems(64))
                     DatasetFVUJson.EmployeeSuperAnnuationAdditionalRevisedList(Current).AmtDeductionSuper = Val(emitems(65))
