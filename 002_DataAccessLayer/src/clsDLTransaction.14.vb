@@ -99,6 +99,9 @@ Partial Public Class ClsDLTransaction
 
                             Select Case CInt(sFinyear)
                                 Case Is >= 2019
+                                    tdsamt = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")))
+                                    samt = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ECAmtUser")))
+                                    ecamt = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SHECAmtUser")))
                                     If (formCode = "27Q" Or formCode = "26Q") And (sectionCode = "94N" Or sectionCode = "4NC" Or sectionCode = "4NF" Or sectionCode = "9FT") Then
                                         DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore") = CDbl(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore"))
                                         DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = CDbl(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh"))
@@ -178,6 +181,9 @@ Partial Public Class ClsDLTransaction
                             Option1 = ""
                     End Select
 
+                    AmtPaidExeedOneCrore = 0
+                    AmtPaidExeedTwentyLakh = 0
+                    IsNotFiledThreePreceeding = ""
                     If (formCode = "27Q" Or formCode = "26Q") And (sectionCode = "94N" Or sectionCode = "4NC" Or sectionCode = "4NF" Or sectionCode = "9FT") And CInt(sFinyear) >= 2019 Then
                         AmtPaidExeedOneCrore = Convert.ToDouble(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore"))
                     End If
@@ -194,6 +200,8 @@ Partial Public Class ClsDLTransaction
                     End If
 
                     '' Code Added to check 27EQ and Is New Regime Better 
+                    checkIsNewRegimefor27eq = 0
+                    TransactionTypeCheck = 0
                     If CInt(sFinyear) >= 2021 Then
                         If formCode = "27EQ" And sectionCode = "R" Then
                             checkIsNewRegimefor27eq = 1
@@ -280,24 +288,18 @@ Partial Public Class ClsDLTransaction
                     dataList(index) = "Insert into ChallanTranSerial (ChallanID,ChallanSerial,TransactionID) values"
                     dataList(index) += "('" & srnumber & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & TransID & "')"
                     index = index + 1
+                    ImportedTransactionIds = ImportedTransactionIds & "'" & TransID & "',"
 
                 End If
 
-                ImportedTransactionIds = ImportedTransactionIds & "'" & TransID & "',"
                 pbr.Value = i
             Next
 
             clsloggerDAL.Clslogger.LogInfo("End point  " & Now)
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now)
-            If ClsDLDataManager.executeTransaction(query) = True Then
-                If ClsDLDataManager.executeTransaction(dataList) = True Then
-                    clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
-                    Return True
-                Else
-                    ImportedTransactionIds = ""
-                    Return False
-
-                End If
+            If ClsDLDataManager.executeTransaction(query.Concat(dataList).Where(Function(q) q IsNot Nothing).ToArray()) = True Then
+                clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
+                Return True
             Else
                 ImportedTransactionIds = ""
 
