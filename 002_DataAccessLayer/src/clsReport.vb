@@ -74,6 +74,7 @@ Public Class clsReport
 
             Return ClsDLDataManager.getTable(qs, True)
         Catch ex As Exception
+            clsloggerDAL.getErrorMsg(ex)
             Return Nothing
         End Try
     End Function
@@ -88,13 +89,13 @@ Public Class clsReport
                         qs += " left outer join OrgBankDetails C on C.BSRCode=a.BSRCode and C.orgid=a.orgid  "
                         qs = qs & " where  a.orgid='" & orgid & "' and a.challanid='" & SelectedRowId & "'"
                     Else
-                        qs = "select a.*,b.text as RecptStatus from headentrytaxdeposit2013 a,pickcode b,deducteemaster c where  a.orgid='" & orgid & "' and challanid='" & SelectedRowId & "' and b.syscode=c.recptType "
+                        qs = "select a.*,isnull(b.text,'') as RecptStatus from headentrytaxdeposit2013 a left outer join deducteemaster c on c.DeducteeID in (select DeducteeId from DeducteeTransactions2013 where DeducteeTransactions2013.Challanid = a.challanid) left outer join pickcode b on b.syscode=c.recptType where  a.orgid='" & orgid & "' and a.challanid='" & SelectedRowId & "' "
                     End If
                 Case Else
                     If section = "192" Then
                         qs = "select a.*  from headentrytaxdeposit a where  a.orgid='" & orgid & "' and challanid='" & SelectedRowId & "'"
                     Else
-                        qs = "select a.*,b.text as RecptStatus from headentrytaxdeposit a,pickcode b,deducteemaster c where  a.orgid='" & orgid & "' and challanid='" & SelectedRowId & "' and b.syscode=c.recptType "
+                        qs = "select a.*,isnull(b.text,'') as RecptStatus from headentrytaxdeposit a left outer join deducteemaster c on c.DeducteeID in (select DeducteeId from DeducteeTransactions where DeducteeTransactions.Challanid = a.challanid) left outer join pickcode b on b.syscode=c.recptType where  a.orgid='" & orgid & "' and a.challanid='" & SelectedRowId & "' "
                     End If
             End Select
 
@@ -255,9 +256,9 @@ Public Class clsReport
 
             Select Case finyear
                 Case Is >= 2013
-                    qs = "select DeducteeID,DeducteeCode as [Employee Code],FirstName  as [Employee Name],pan as [PAN],iif(deducteeType=0,'Both', iif(deducteeType=1,'Others',iif(deducteeType=2, 'Employee',))) as [Deductee_Type] from Deducteemaster where orgid = '" & orgid & "' and DeducteeID in (select Empid from EmployeesalaryDetails where FinYear = " & finyear & ") and DeducteeID in (select DeducteeId from DeducteeTransactions2013 where finyear=" & finyear & " and (SectionCode = '92A' or SectionCode = '92B' or SectionCode = '92C' )) and DeducteeType in(0,2) " & findData & " order by DeducteeCode"
+                    qs = "select DeducteeID,DeducteeCode as [Employee Code],FirstName  as [Employee Name],pan as [PAN],iif(deducteeType=0,'Both', iif(deducteeType=1,'Others',iif(deducteeType=2, 'Employee',''))) as [Deductee_Type] from Deducteemaster where orgid = '" & orgid & "' and DeducteeID in (select Empid from EmployeesalaryDetails where FinYear = " & finyear & ") and DeducteeID in (select DeducteeId from DeducteeTransactions2013 where finyear=" & finyear & " and (SectionCode = '92A' or SectionCode = '92B' or SectionCode = '92C' )) and DeducteeType in(0,2) " & findData & " order by DeducteeCode"
                 Case Else
-                    qs = "select DeducteeID,DeducteeCode as [Employee Code],FirstName  as [Employee Name],pan as [PAN],iif(deducteeType=0,'Both', iif(deducteeType=1,'Others',iif(deducteeType=2, 'Employee',))) as [Deductee_Type] from Deducteemaster where orgid = '" & orgid & "' and DeducteeID in (select Empid from EmployeesalaryDetails where FinYear = " & finyear & ") and DeducteeID in (select DeducteeId from DeducteeTransactions where finyear=" & finyear & " and (SectionCode = '92A' or SectionCode = '92B')) and DeducteeType in(0,2) " & findData & " order by DeducteeCode"
+                    qs = "select DeducteeID,DeducteeCode as [Employee Code],FirstName  as [Employee Name],pan as [PAN],iif(deducteeType=0,'Both', iif(deducteeType=1,'Others',iif(deducteeType=2, 'Employee',''))) as [Deductee_Type] from Deducteemaster where orgid = '" & orgid & "' and DeducteeID in (select Empid from EmployeesalaryDetails where FinYear = " & finyear & ") and DeducteeID in (select DeducteeId from DeducteeTransactions where finyear=" & finyear & " and (SectionCode = '92A' or SectionCode = '92B')) and DeducteeType in(0,2) " & findData & " order by DeducteeCode"
             End Select
 
             dt = ClsDLDataManager.getTable(qs, True)
@@ -316,7 +317,7 @@ Public Class clsReport
                 If Len(Mnth) > 0 Then
                     qs = "select DISTINCT DM.DeducteeID,DM.DeducteeCode as [Recipent Code],FirstName  as [Recipent Name],DM.pan as [PAN],iif(DM.deducteeType=0,'Both', iif(DM.deducteeType=1,'Others',iif(DM.deducteeType=2, 'Employee',''))) as [Deductee_Type], DT.option1 from Deducteemaster DM LEFT Outer Join DeducteeTransactions2013 DT ON DT.DeducteeID = DM.DeducteeId where DM.orgid = '" & orgid & "' and DeducteeType in (0,1)and DM.deducteeid in (select DeducteeTransactions2013.DeducteeId from  DeducteeTransactions2013 DeducteeTransactions2013  inner join HeadEntryTaxDeposit2013 HeadEntryTaxDeposit2013 on HeadEntryTaxDeposit2013.Challanid = DeducteeTransactions2013.Challanid where DeducteeTransactions2013.finyear=" & finyear & "  and DeducteeTransactions2013.Sectioncode IN('" & sec & "') and ltrim(rtrim(DeducteeTransactions2013.Challanid)) <>'' and HeadEntryTaxDeposit2013.CH_Qtr = " & sCh & " " & IIf(sFormCode.Trim.Length = 0, "", " AND DeducteeTransactions2013.FormCode = '" & sFormCode & "' ") & ") AND DT.finyear=" & finyear & "  and DT.Sectioncode IN('" & sec & "') " & find
                 Else
-                    qs = "select DISTINCT DeducteeID,DeducteeCode as [Recipent Code],FirstName  as [Recipent Name],pan as [PAN],iif(deducteeType=0,'Both', iif(deducteeType=1,'Others',iif(deducteeType=2, 'Employee',''))) as [Deductee_Type] from Deducteemaster where orgid = '" & orgid & "' and DeducteeType in (0,1)and deducteeid in (select DeducteeId from DeducteeTransactions2013 where Sectioncode='" & sec & "' and finyear=" & finyear & " and rtrim(ltrim(Challanid)) <>'' " & IIf(iFormCode.Trim.Length = 0, "", " AND FormCode = '" & iFormCode & "' ") & ")  " & find
+                    qs = "select DISTINCT DeducteeID,DeducteeCode as [Recipent Code],FirstName  as [Recipent Name],pan as [PAN],iif(deducteeType=0,'Both', iif(deducteeType=1,'Others',iif(deducteeType=2, 'Employee',''))) as [Deductee_Type] from Deducteemaster where orgid = '" & orgid & "' and DeducteeType in (0,1)and deducteeid in (select DeducteeId from DeducteeTransactions2013 where Sectioncode IN('" & sec & "') and finyear=" & finyear & " and rtrim(ltrim(Challanid)) <>'' " & IIf(sFormCode.Trim.Length = 0, "", " AND FormCode = '" & sFormCode & "' ") & ")  " & find
                 End If
             Case Else
                 If Len(Mnth) > 0 Then
@@ -603,6 +604,7 @@ Public Class clsReport
             strFld8 = VB.IIf(IsDBNull(dr.Item("fld8")), 0.0, dr.Item("fld8").ToString)
             Exit While
         End While
+        dr.Close()
         Return strFld8
     End Function
 
@@ -644,6 +646,7 @@ Public Class clsReport
                 taxpaid = Val(IIf(IsDBNull(dr("total")), 0, dr("total")))
                 Exit While
             End While
+            dr.Close()
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
         End Try
@@ -666,6 +669,7 @@ Public Class clsReport
                 taxpaid = Val(IIf(IsDBNull(dr("total")), 0, dr("total")))
                 Exit While
             End While
+            dr.Close()
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
         End Try
@@ -749,8 +753,10 @@ Public Class clsReport
             Dim dr As OleDb.OleDbDataReader
             dr = ClsDLDataManager.getDataReader(qs)
             While dr.Read
+                dr.Close()
                 Return True
             End While
+            dr.Close()
             Return False
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
