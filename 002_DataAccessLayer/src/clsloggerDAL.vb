@@ -51,7 +51,7 @@ Public Class clsloggerDAL
                 Catch sf As System.IO.FileNotFoundException
                     Clslogger.LogInfo(sf)
                 Catch ex As Exception
-                    Clslogger.LogInfo(ex)
+                    System.Diagnostics.Trace.WriteLine(ex.Message)
                 End Try
             Else
                 Try
@@ -69,7 +69,7 @@ Public Class clsloggerDAL
                 Catch sd As System.IO.DirectoryNotFoundException
                     Clslogger.LogInfo(sd)
                 Catch ex As Exception
-                    Clslogger.LogInfo(ex)
+                    System.Diagnostics.Trace.WriteLine(ex.Message)
                 End Try
             End If
         End Sub
