@@ -70,6 +70,7 @@ Public Class ExcelClass
             ' getErrorMsg reads Err.Description, which Visual Basic sets from the caught
             ' exception.
             getErrorMsg()
+            If excel IsNot Nothing AndAlso Not excel.Visible Then excel.Quit()
             releaseObject(wbook)
             releaseObject(excel)
         End Try
@@ -145,6 +146,8 @@ Public Class ExcelClass
         Catch ex As Exception
 
             getErrorMsg()
+            If wbook IsNot Nothing Then wbook.Close(False)
+            If excel IsNot Nothing Then excel.Quit()
             releaseObject(wbook)
             releaseObject(excel)
         End Try
@@ -170,6 +173,7 @@ Public Class ExcelClass
                 ' registry lookup.
                 Return IsExcelInstalledViaCOM()
             End If
+            excelKey.Close()
             Return (excelKey IsNot Nothing)
         Catch ex As Exception
             System.Diagnostics.Trace.WriteLine("Error checking Excel installation: " & ex.Message)
@@ -186,6 +190,7 @@ Public Class ExcelClass
             If wpsKey Is Nothing Then
                 Return IsWPSInstalledViaCOM()
             End If
+            wpsKey.Close()
             Return (wpsKey IsNot Nothing)
         Catch ex As Exception
             System.Diagnostics.Trace.WriteLine("Error checking WPS installation: " & ex.Message)
