@@ -399,7 +399,7 @@ L0:
         Catch ex As Exception
             Dim st As New StackTrace(ex, True)
             Dim sf As New StackFrame
-            st.GetFrame(2)
+            sf = st.GetFrame(st.FrameCount - 1)
             Clslogger.LogInfo("Error = " & ex.Message.ToString & " : Methodname = " & sf.GetMethod().Name.ToString & " : Linenumber = " & sf.GetFileLineNumber)
             blnSendMail_Mapi = False
         End Try
@@ -412,7 +412,7 @@ L0:
     Public Function NullToNum(ByRef vVar As Object) As Object
         On Error GoTo L0
 
-        If IsDBNull(vVar) Or vVar = "" Then
+        If IsDBNull(vVar) OrElse CStr(vVar) = "" Then
             NullToNum = 0
         Else
             NullToNum = vVar
