@@ -62,7 +62,7 @@ Public Class Dialog1
                 ' Every form hosted in the main panel except Frmfiling is closed before the lock
                 ' check. A link refused because another user has the record open still leaves the
                 ' panel cleared. Errors while closing are ignored.
-                For Each itm As Form In FrmRegular.PnlMain.Controls
+                For Each itm As Form In FrmRegular.PnlMain.Controls.OfType(Of Form)().ToList()
                     ' Option Compare Text makes this name comparison ignore case.
                     If itm.Name <> "Frmfiling" Then
                         itm.Close()
