@@ -162,6 +162,7 @@ LogintoNewOrg:
         sSQL += " where Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and FinYear =" & gCurrentFinyear & " and Quarter = 'Q" & QuarterARR & "' "
         sSQL += " and FormCode='" & Replace(gCurrentFormCode, "'", "''") & "' and TanNo='" & OrgTanrrr.ToString.Replace("'", "''") & "' "
         Dim reader As OleDbDataReader = DataAccessLayer.ClsDLDataManager.getDataReader(sSQL)
+        If reader IsNot Nothing Then reader.Close()
 
         Dim OrgName As String = ""
         Dim OrgId As String = ""
@@ -207,6 +208,7 @@ LogintoNewOrg:
                 strCurrentConso = "Selected Options : " & gCurrentOrgName & " - " & gCurrentFinyear & " - " & gCurrentFormCode & " - Q" & gCurrentQuarter
             End If
         End If
+        Sline.Close()
         ' If this lookup fails, OrgId is empty and the file is treated as not yet imported.
         Try
             Dim sOrgIdSQL As String = " Select TOP 1 OrgID from TDSRevisedDataFile  "
@@ -312,6 +314,8 @@ LogintoNewOrg:
                     End If
                 Catch ex As Exception
                     ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                Finally
+                    If reader IsNot Nothing Then reader.Close()
                 End Try
             Else
                 Label2.Text = ""
