@@ -50,7 +50,7 @@ Public Class Form16A
             qs = "Drop table Main16A"
             dtable = ClsDLDataManager.GetDataBaseView("T")
             Dim createtable As Boolean = True
-            If Not dtable.Select("TABLE_NAME='Main16A'").Length < 0 Then
+            If Not dtable.Select("TABLE_NAME='Main16A'").Length > 0 Then
                 createtable = False
             End If
             If createtable = True Then
@@ -105,6 +105,7 @@ Public Class Form16A
                 Combosection.Items.Add(sec.getDisplayMemFromValue(dr(0).ToString))
 
             End While
+            dr.Close()
         End If
         ' From 2026 the section list gets the form-code value of the main form's section. From
         ' 2013 to 2025 it gets the section text as shown. The item is added only when it is absent
@@ -313,7 +314,7 @@ Public Class Form16A
         Dim dt As New DataTable
         Dim st As String = sec.getTextFormCode(tcode)
         txtNP.Text = st.Replace("194LBA(1)", "194LBA").Replace("194LBA(2)", "194LBA")
-        txtNP.Text = st.Replace("194LBC(2)", "194LBC").Replace("194LBC", "194LBC")
+        txtNP.Text = txtNP.Text.Replace("194LBC(2)", "194LBC").Replace("194LBC", "194LBC")
         ' "Yearly" is always item 0, so index 0 means the whole period and the month items follow
         ' it.
         dr = rp16.getMonthDetail(D_OrgCode, empcode, Strings.Left(gCurrentFinyear, 4), sec.getValueFormCode(frmAnnualQuarterReturns.tlscmbAnnualOtherSection.Text.ToString), gCurrentQuarter, "")
@@ -428,6 +429,7 @@ Public Class Form16A
 
 
                 End If
+                dr.Close()
             End If
         Catch ex As Exception
             getErrorMsg()
@@ -584,6 +586,7 @@ Public Class Form16A
                                 .Rows(.Rows.Count - 1).Cells("BookEntry").Value = (dr1("BookEntry"))
                             End With
                         End While
+                        dr1.Close()
 
                         If gCurrentFinyear > 2009 Then
                             ' da is a comma-separated value list with quoted text, so its order is
@@ -645,6 +648,8 @@ Public Class Form16A
                 query = "Update Main16A SET AmtinWords='" & SqlText(txtwords.Text) & "', TotalDeposit= " & amt & " WHERE Orgid = '" & SqlText(My.Settings.gCurrentOrgID) & "' AND  DeducteeId = '" & SqlText(empcode) & "'  and finyear = " & gCurrentFinyear & " AND SectionCode= '" & SqlText(sec.getValueFormCode(Combosection.Text)) & "' AND FormCode = " & SectionSelectedONForm16A & ""
                 ClsDLDataManager.executequery(query, True)
             Catch ex As Exception
+                Clslogger.LogInfo(ex)
+                getErrorMsg()
             Finally
 
             End Try
@@ -1072,10 +1077,10 @@ Public Class Form16A
 
                 rpNew16A.createtemp_16A()
                 If Comboseries.Text <> "None" Then
-                    ' In this path the series counter is stored as Txtsr1 + 1, after
-                    ' ToolStripButton1_Click has already stored Txtsr1 itself. With Txtsr1 = 42
-                    ' the counter ends at 43, while the printed number is built from 42.
-                    rpNew16A.UpdateSeries16A(CInt(Txtsr1.Text) + 1, Orgidstr, Comboseries.Text)
+                    ' In this path the series counter is stored as Txtsr1, the same value
+                    ' ToolStripButton1_Click has already stored. With Txtsr1 = 42 the counter
+                    ' ends at 42, and the printed number is built from 42.
+                    rpNew16A.UpdateSeries16A(CInt(Txtsr1.Text), Orgidstr, Comboseries.Text)
                     ' "000" is a fixed prefix, not padding. Series "AB" with Txtsr1 = 42 gives "AB
                     ' 00042".
                     seriesvalue = Comboseries.Text + " " + "000" & CInt(Txtsr1.Text)
