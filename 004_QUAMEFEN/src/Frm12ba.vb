@@ -182,7 +182,7 @@ Public Class Frm12ba
             ' 01/01/1900 is the value saved when no payment date is given, and it is shown as
             ' blank here.
             txtDate.Text = IIf(dt.Rows(0).Item("DateofPayGov").ToString() = "01/01/1900", "", dt.Rows(0).Item("DateofPayGov").ToString())
-            txtDate.Text = Format(CDate(txtDate.Text), "dd/MM/yyyy")
+            If txtDate.Text <> "" Then txtDate.Text = Format(CDate(txtDate.Text), "dd/MM/yyyy")
         End If
         dt.Dispose()
 
@@ -236,7 +236,7 @@ Public Class Frm12ba
         End If
 
         If gCurrentFinyear < 2014 Then
-            If Val(DgvPerquisites.Rows(18).Cells("ColOrderNo").Value) = 190 Then
+            If Val(DgvPerquisites.Rows(21).Cells("ColOrderNo").Value) = 190 Then
                 strsql = ""
                 strsql = "Select fld1c, fld2  from EmployeesalaryDetails "
                 strsql = strsql & " where orgid='" & SqlText(My.Settings.gCurrentOrgID.ToString()) & "' "
@@ -256,17 +256,17 @@ Public Class Frm12ba
 
 
                 If iValueOfPerquisite > 0 And iAmountLessRecovery > 0 Then
-                    DgvPerquisites.Rows(18).Cells("ColValueofperquisite").Value = 0
-                    DgvPerquisites.Rows(18).Cells("ColAmountRecovered").Value = iValueOfPerquisite
-                    DgvPerquisites.Rows(18).Cells("ColAmountofperquisite").Value = 0
+                    DgvPerquisites.Rows(21).Cells("ColValueofperquisite").Value = 0
+                    DgvPerquisites.Rows(21).Cells("ColAmountRecovered").Value = iValueOfPerquisite
+                    DgvPerquisites.Rows(21).Cells("ColAmountofperquisite").Value = 0
                 ElseIf iValueOfPerquisite > 0 And iAmountLessRecovery <= 0 Then
-                    DgvPerquisites.Rows(18).Cells("ColValueofperquisite").Value = 0
-                    DgvPerquisites.Rows(18).Cells("ColAmountRecovered").Value = iValueOfPerquisite
-                    DgvPerquisites.Rows(18).Cells("ColAmountofperquisite").Value = 0
+                    DgvPerquisites.Rows(21).Cells("ColValueofperquisite").Value = 0
+                    DgvPerquisites.Rows(21).Cells("ColAmountRecovered").Value = iValueOfPerquisite
+                    DgvPerquisites.Rows(21).Cells("ColAmountofperquisite").Value = 0
                 ElseIf iAmountLessRecovery > 0 And iValueOfPerquisite <= 0 Then
-                    DgvPerquisites.Rows(18).Cells("ColValueofperquisite").Value = iAmountLessRecovery
-                    DgvPerquisites.Rows(18).Cells("ColAmountRecovered").Value = 0
-                    DgvPerquisites.Rows(18).Cells("ColAmountofperquisite").Value = iAmountLessRecovery
+                    DgvPerquisites.Rows(21).Cells("ColValueofperquisite").Value = iAmountLessRecovery
+                    DgvPerquisites.Rows(21).Cells("ColAmountRecovered").Value = 0
+                    DgvPerquisites.Rows(21).Cells("ColAmountofperquisite").Value = iAmountLessRecovery
                 End If
             End If
         Else
@@ -481,9 +481,9 @@ Public Class Frm12ba
             End If
             ClearControlvalue()
             FrmEdit12BADetails.FillGrid12BA()
+            ' The form closes only when the transaction succeeded.
+            Me.Close()
         End If
-        ' The form closes whether or not the transaction succeeded.
-        Me.Close()
     End Sub
 
     Private Sub TlSClose_Click(sender As Object, e As EventArgs) Handles TlSClose.Click
