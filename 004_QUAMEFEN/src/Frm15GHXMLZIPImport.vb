@@ -31,6 +31,7 @@ Public Class Frm15GHXMLZIPImport
     Dim OrgLen As Integer = 0
     Dim TanNo As String = ""
     Dim PrnNo As String = ""
+    Private bFileInfoError As Boolean = False
     Public fTab As FrmMDI
     Public FormName As String
     Public ImportGHType As String = ""
@@ -103,16 +104,18 @@ Public Class Frm15GHXMLZIPImport
                         Catch ex As Exception
                             Clslogger.LogInfo(ex.StackTrace)
                             Try
-                                Shell("regsvr32  -s """ & Application.StartupPath & "\PolarZIPLight.dll""")
+                                Shell("regsvr32  -s """ & Application.StartupPath & "\PolarZIPLight.dll""", AppWinStyle.MinimizedFocus, True)
                             Catch ex2 As Exception
                                 Clslogger.LogInfo(ex2.StackTrace)
                                 ShowMessage("We are unable to register some files. So kindly run this application as an administrator.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                                Me.BtnClose.Enabled = True
                                 Exit Sub
                             End Try
                             ExtractZipFile(filename, True)
                         End Try
                     Catch
                         ShowMessage("Invalid File !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                        Me.BtnClose.Enabled = True
                         System.IO.Directory.Delete(Replace(filename, Path.GetExtension(Path.GetFileName(filename)), ""), True)
                         Exit Sub
                     End Try
@@ -130,11 +133,13 @@ Public Class Frm15GHXMLZIPImport
                         Next
                     Catch
                         ShowMessage("Invalid File !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                        Me.BtnClose.Enabled = True
                         System.IO.Directory.Delete(Replace(filename, Path.GetExtension(Path.GetFileName(filename)), ""), True)
                         Exit Sub
                     End Try
                 Case Else
                     ShowMessage("No Import Type Found !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                    Me.BtnClose.Enabled = True
                     Exit Sub
             End Select
 
@@ -142,6 +147,10 @@ Public Class Frm15GHXMLZIPImport
             ' s15GHFormType and Imp15ghFileType, which the regular/revised test and
             ' CheckImportsFile15GHExist read.
             Call GetFileInfoAckNo(filename)
+            If bFileInfoError Then
+                Me.BtnClose.Enabled = True
+                Exit Sub
+            End If
 
 
             ' Outside revised mode only Regular files are accepted. In revised mode both Regular
@@ -150,6 +159,18 @@ Public Class Frm15GHXMLZIPImport
                 ShowMessage("Please select as valid regular file", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 Me.BtnClose.Enabled = True
                 Exit Sub
+            End If
+            Dim currentOrgID As String = ""
+            currentOrgID = ""
+            currentOrgID = DataAccessLayer.ClsDLDataManager.GetScalarValue("Select Orgid From OrgTDSDetails Where TAN = '" & Import15GHXMLZipObj.tan.ToString.Replace("'", "''") & "'")
+            If currentOrgID.Trim.Length > 0 Then
+                ' The check uses the organization found for the file's TAN and runs before
+                ' CheckImportsFile15GHExist cleans any earlier data.
+                If ChkOpenUser(currentOrgID.ToString, strUser, "", "", "") Then
+                    ShowMessage("Some users are already working on this organization. So you are able import.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    Me.Close()
+                    Exit Sub
+                End If
             End If
             If CheckImportsFile15GHExist() = False Then
                 Me.BtnClose.Enabled = True
@@ -164,19 +185,6 @@ Public Class Frm15GHXMLZIPImport
             End If
             Me.btnImport.Enabled = True
             Me.BtnClose.Enabled = True
-            Dim currentOrgID As String = ""
-            currentOrgID = ""
-            currentOrgID = DataAccessLayer.ClsDLDataManager.GetScalarValue("Select Orgid From OrgTDSDetails Where TAN = '" & Import15GHXMLZipObj.tan.ToString.Replace("'", "''") & "'")
-            If currentOrgID.Trim.Length > 0 Then
-                ' The check uses My.Settings.gCurrentOrgID, which CheckImportsFile15GHExist has
-                ' just set from the file's TAN.
-                If ChkOpenUser(My.Settings.gCurrentOrgID.ToString, strUser, "", "", "") Then
-                    ShowMessage("Some users are already working on this organization. So you are able import.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
-                    Me.Close()
-                    Exit Sub
-                End If
-            End If
-
             DGVOrganization.Rows.Clear()
             DGVOrganization.Rows.Add(Import15GHXMLZipObj.Orgname.ToString, Import15GHXMLZipObj.FileFinYear.ToString, Import15GHXMLZipObj.FileQuarter.ToString, Import15GHXMLZipObj.tan.ToString)
 
@@ -240,6 +248,7 @@ Public Class Frm15GHXMLZIPImport
             getErrorMsg()
             Clslogger.LogInfo(ex)
             Me.btnImport.Enabled = False
+            Me.BtnClose.Enabled = True
         End Try
     End Sub
 
@@ -381,6 +390,8 @@ Public Class Frm15GHXMLZIPImport
             End If
         Catch ex As Exception
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If rdr IsNot Nothing Then rdr.Close()
         End Try
         Return resultbool
     End Function
@@ -427,6 +438,7 @@ Public Class Frm15GHXMLZIPImport
     ''' </summary>
     Private Sub GetFileInfoAckNo(ByVal sFileName As String)
         Dim DSx As New DataSet
+        bFileInfoError = False
         Try
             DSx.ReadXml(sFileName)
             If DSx.Tables.Count > 0 Then
@@ -470,6 +482,7 @@ Public Class Frm15GHXMLZIPImport
                                 Import15GHXMLZipObj.Imp15ghFileType = "Revised"
                                 OImp15ghFileType = "Revised"
                             Else
+                                ORIGNALrrr = ""
                                 Import15GHXMLZipObj.Imp15ghFileType = "Regular"
                                 OImp15ghFileType = "Regular"
                             End If
@@ -478,9 +491,12 @@ Public Class Frm15GHXMLZIPImport
             End If
         Catch ex As Exception
             ShowMessage("Invalid File !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+            bFileInfoError = True
             ' The folder removed is derived from sFileName itself, e.g. C:\x\abc.xml gives
             ' C:\x\abc.
-            System.IO.Directory.Delete(Replace(sFileName, Path.GetExtension(Path.GetFileName(sFileName)), ""), True)
+            If ImportGHType = "zipFile" Then
+                System.IO.Directory.Delete(Replace(sFileName, Path.GetExtension(Path.GetFileName(sFileName)), ""), True)
+            End If
             Exit Sub
         End Try
         DSx = Nothing
