@@ -22,6 +22,7 @@ Public Class FrmAddGroup
         If FromOrg = True Then
             cmdnew.PerformClick()
         End If
+        Optionstring = ""
     End Sub
     Private Sub Get_GroupID()
         ' Each reload returns the form to add mode and disables Delete until a row is current.
@@ -299,7 +300,7 @@ Public Class FrmAddGroup
 
         ' Edit and Delete turn on only while the add/edit panel is hidden, so moving the selection
         ' mid-entry leaves them as set.
-        If e.CurrentRow.Index >= 0 And Not PnlAdd.Visible = True Then
+        If e.CurrentRow IsNot Nothing AndAlso e.CurrentRow.Index >= 0 And Not PnlAdd.Visible = True Then
             CmdEdit.Enabled = True
             cmdDelete.Enabled = True
         End If
