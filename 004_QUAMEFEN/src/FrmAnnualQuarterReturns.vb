@@ -656,6 +656,7 @@ Public Class frmAnnualQuarterReturns
                                 txtFourthQ.Text = "Not available as the last quarterly statement is yet to be furnished"
                             End If
                         End If
+                        reader.Close()
                     End If
                 End If
             End If
@@ -705,8 +706,8 @@ Public Class frmAnnualQuarterReturns
 
                 ' Delete then add keeps one acknowledgement row per organisation, form and year.
                 If gCurrentFormCode = "16/16AA" Then
-                    rp.DeleteAcknowledgmentNumber(D_OrgCode, AckFormName, CInt(Strings.Left(gCurrentFinyear, 4)).ToString)
-                    rp.AddAcknowledgmentNumber(D_OrgCode, Trim(AckFormName), CInt(Strings.Left(gCurrentFinyear, 4)).ToString, Trim(txtFirstQ.Text), Trim(txtSecondQ.Text), Trim(txtThirdQ.Text), Trim(txtFourthQ.Text))
+                    rp.DeleteAcknowledgmentNumber(D_OrgCode, AckFormName, (CInt(Strings.Left(gCurrentFinyear, 4)) - 1).ToString)
+                    rp.AddAcknowledgmentNumber(D_OrgCode, Trim(AckFormName), (CInt(Strings.Left(gCurrentFinyear, 4)) - 1).ToString, Trim(txtFirstQ.Text), Trim(txtSecondQ.Text), Trim(txtThirdQ.Text), Trim(txtFourthQ.Text))
                 ElseIf gCurrentFormCode = "16A" Then
                     rp.DeleteAcknowledgmentNumber(D_OrgCode, AckFormName, Strings.Left(gCurrentFinyear, 4))
                     rp.AddAcknowledgmentNumber(D_OrgCode, Trim(AckFormName), Strings.Left(gCurrentFinyear, 4), Trim(txtFirstQ.Text), Trim(txtSecondQ.Text), Trim(txtThirdQ.Text), Trim(txtFourthQ.Text))
