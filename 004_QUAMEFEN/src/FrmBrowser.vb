@@ -46,7 +46,7 @@ Public Class FrmBrowser
             If (UCase(WebBrowser1.Document.GetElementsByTagName("Input")(2).Name) = UCase("Surname")) Then
                 If (sNames.Length = 3) Then
                     WebBrowser1.Document.GetElementsByTagName("Input")(2).SetAttribute("Value", sNames(2))
-                Else
+                ElseIf (sNames.Length > 1) Then
                     WebBrowser1.Document.GetElementsByTagName("Input")(2).SetAttribute("Value", sNames(1))
                 End If
             End If
@@ -444,10 +444,11 @@ Public Class FrmBrowser
             Return_Value = modCommon.gCurrentFinyear
             GetToYear = Return_Value
             ' Only the fourth quarter (index 3) crosses a year boundary. With gCurrentFinyear 2019
-            ' and index 3, the from year is 2019 and the to year is 2020, with months 01 and 03
+            ' and index 3, the from year and the to year are both 2020, with months 01 and 03
             ' and day 31.
             If Frmfiling.ToolStripComboBoxQuarter.SelectedIndex = 3 Then
-                GetToYear = Return_Value + 1
+                Return_Value = Return_Value + 1
+                GetToYear = Return_Value
             End If
         End If
         Return Return_Value
