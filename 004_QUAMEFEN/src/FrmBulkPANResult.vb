@@ -41,7 +41,7 @@ Partial Public Class FrmBulkPANResult
         ' already resolved are left alone. Child controls get their own hit tests, so with
         ' Padding(2) and docked children the resize grips sit in the 2 px purple border.
         If m.Msg = &H84 AndAlso m.Result.ToInt32() = 1 Then
-            Dim lParam As Integer = m.LParam.ToInt32
+            Dim lParam As Integer = BitConverter.ToInt32(BitConverter.GetBytes(m.LParam.ToInt64()), 0)
             ' lParam packs screen X in the low word and Y in the high word as signed 16-bit
             ' values, which go negative on monitors left of or above the primary. For example,
             ' &H0064FFF6 gives X = -10 and Y = 100.
@@ -151,9 +151,9 @@ Partial Public Class FrmBulkPANResult
         Dim newLeft As Integer = screenBounds.Left + (screenBounds.Width - w) \ 2
         Dim newTop As Integer = screenBounds.Top + (screenBounds.Height - h) \ 2
 
-        ' Keep everything inside the current monitor
-        Dim workArea As Rectangle = Screen.FromControl(Me).WorkingArea
-        ' The position is clamped to the working area of the monitor this form is on, so no edge
+        ' Keep everything inside the target monitor
+        Dim workArea As Rectangle = Screen.FromRectangle(New Rectangle(newLeft, newTop, w, h)).WorkingArea
+        ' The position is clamped to the working area of the monitor the centered position falls on, so no edge
         ' ends up off-screen or under the taskbar.
         newLeft = Math.Max(workArea.Left, Math.Min(newLeft, workArea.Right - w))
         newTop = Math.Max(workArea.Top, Math.Min(newTop, workArea.Bottom - h))
