@@ -187,9 +187,9 @@ Public Class FrmBulkUpdate
                 Case 4
                     sSql = sSql & " And DT.SectionCode ='" & txtSearch.Text.Replace("'", "''") & "' "
                 Case 5
-                    sSql = sSql & " And DT.DateAmountPaid = CONVERT(datetime, '" & CDate(txtSearch.Text) & "', 120) "
+                    sSql = sSql & " And DT.DateAmountPaid = CONVERT(datetime, '" & Format(CDate(txtSearch.Text), "yyyy-MM-dd") & "', 120) "
                 Case 6
-                    sSql = sSql & " And DT.DateTaxDeducted = CONVERT(datetime, '" & CDate(txtSearch.Text) & "', 120) "
+                    sSql = sSql & " And DT.DateTaxDeducted = CONVERT(datetime, '" & Format(CDate(txtSearch.Text), "yyyy-MM-dd") & "', 120) "
                 Case 7
                     sSql = sSql & " And DT.PaymentAmount =" & Val(txtSearch.Text) & " "
                 Case 8
@@ -240,9 +240,9 @@ Public Class FrmBulkUpdate
                 Case 4
                     sSql = sSql & " And DT.SectionCode ='" & txtSearch.Text.Replace("'", "''") & "' "
                 Case 5
-                    sSql = sSql & " And DT.DateAmountPaid = CONVERT(datetime, '" & CDate(txtSearch.Text) & "', 120) "
+                    sSql = sSql & " And DT.DateAmountPaid = CONVERT(datetime, '" & Format(CDate(txtSearch.Text), "yyyy-MM-dd") & "', 120) "
                 Case 6
-                    sSql = sSql & " And DT.DateTaxDeducted = CONVERT(datetime, '" & CDate(txtSearch.Text) & "', 120) "
+                    sSql = sSql & " And DT.DateTaxDeducted = CONVERT(datetime, '" & Format(CDate(txtSearch.Text), "yyyy-MM-dd") & "', 120) "
                 Case 7
                     sSql = sSql & " And DT.PaymentAmount =" & Val(txtSearch.Text) & " "
                 Case 8
@@ -954,7 +954,7 @@ Public Class FrmBulkUpdate
         End If
 
         For ii As Integer = 0 To dt.Rows.Count - 1
-            If Convert.ToString(dt.Rows(ii)("Transactionid").ToString()) <> "A" Then
+            If Convert.ToString(dt.Rows(ii)("Recordflag").ToString()) <> "A" Then
 
                 Dim DeducteeId As String = ""
                 sSql = ""
@@ -1012,8 +1012,8 @@ Public Class FrmBulkUpdate
 
                     sSql_1 = "Update DeducteeTransactionsRevised Set "
                     sSql_1 = sSql_1 & " PaymentAmount=" & CDbl(IIf(DR1("Amount Paid").ToString = "", 0, DR1("Amount Paid").ToString)) & " , "
-                    sSql_1 = sSql_1 & " DateTaxDeducted='" & CDate(IIf(Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Deduction")))) = "", (Now.Date).ToShortDateString().ToString, Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Deduction")))))) & "' , "
-                    sSql_1 = sSql_1 & " DateAmountPaid='" & CDate(IIf(Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Payment")))) = "", (Now.Date).ToShortDateString().ToString, Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Payment")))))) & "' , "
+                    sSql_1 = sSql_1 & " DateTaxDeducted='" & ConvertDateForSQL(IIf(Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Deduction")))) = "", (Now.Date).ToShortDateString().ToString, Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Deduction")))))) & "' , "
+                    sSql_1 = sSql_1 & " DateAmountPaid='" & ConvertDateForSQL(IIf(Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Payment")))) = "", (Now.Date).ToShortDateString().ToString, Convert.ToString(FormatDate_ddmmyyyy(CDate(DR1("Date of Payment")))))) & "' , "
                     sSql_1 = sSql_1 & " TDSAmtUser=" & CDbl(IIf((DR1("TDS").ToString()) = "", 0, DR1("TDS").ToString())) & " , "
                     sSql_1 = sSql_1 & " SurchargeAmtUser=" & CDbl(IIf((DR1("Surcharge").ToString()) = "", 0, DR1("Surcharge").ToString())) & " , "
                     sSql_1 = sSql_1 & " ECAmtUser= " & CDbl(DR1("Education Cess")) & " , "
@@ -1022,7 +1022,7 @@ Public Class FrmBulkUpdate
                     sSql_1 = sSql_1 & " TotalTaxDeductedorCollected=" & CDbl(IIf((DR1("TotalTaxDeducted").ToString()) = "", 0, DR1("TotalTaxDeducted").ToString())) & " , "
                     sSql_1 = sSql_1 & " TotalTaxDeposited=" & CDbl(IIf((DR1("TotalTaxDeposited").ToString()) = "", 0, DR1("TotalTaxDeposited").ToString())) & " , "
                     sSql_1 = sSql_1 & " ReasonforNondeduction='" & Trim(DR1("Reason for Lower").ToString()).Replace("'", "''") & "' , "
-                    sSql_1 = sSql_1 & " BookEntry=" & CBool(IIf(DR1("Book Entry").ToString().ToUpper() = "TRUE", True, False)) & " , "
+                    sSql_1 = sSql_1 & " BookEntry='" & CBool(IIf(DR1("Book Entry").ToString().ToUpper() = "TRUE", True, False)) & "' , "
                     sSql_1 = sSql_1 & " RecordFlag ='O' , "
                     sSql_1 = sSql_1 & " TOrgRate =" & DR1("Rate") & " , "
                     sSql_1 = sSql_1 & " DDTypeT =" & DR1("DeducteeType") & " , "
@@ -1217,7 +1217,7 @@ Public Class FrmBulkUpdate
 
                 Dim iValue As Integer
 
-                iValue = CInt(Val(GetScalarValue("Select Count(*) from DeducteeTransactionsRevised where orgid='" & My.Settings.gCurrentOrgID & "' and Finyear=" & gCurrentFinyear & " and FormCode='" & gCurrentFormCode & "' and DDQtr=" & gCurrentQuarter & " And RecordFlag in ('U','D') ")))
+                iValue = CInt(Val(GetScalarValue("Select Count(*) from DeducteeTransactionsRevised where orgid='" & My.Settings.gCurrentOrgID & "' and Finyear=" & gCurrentFinyear & " and FormCode='" & gCurrentFormCode & "' and DDQtr=" & gCurrentQuarter & " And RecordFlag in ('U','D') and Transactionid='" & trid & "' ")))
 
                 If iValue > 0 Then
                     If ShowMessage("If you Uncheck the option  then this transaction should not come in Revised genration", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
