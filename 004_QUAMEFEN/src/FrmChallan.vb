@@ -160,12 +160,12 @@ Public Class FrmChallan
             Exit Sub
         End If
         ' The payload has one Row per grid row. Dates are written as dd-MMM-yyyy, e.g.
-        ' 05-Apr-2014, with the month name taken from the current culture.
+        ' 05-Apr-2014, with English month names whatever the current culture.
         Dim p As String = "<xml>{0}</xml>"
         Dim r As String = ""
         For i As Int16 = 0 To DgvPanList.Rows.Count - 1
             Dim [cDate] As DateTime = DgvPanList.Rows(i).Cells(DgvPanList.Columns(1).Name).Value
-            Dim sDate As String = [cDate].ToString("dd-MMM-yyyy")
+            Dim sDate As String = [cDate].ToString("dd-MMM-yyyy", System.Globalization.CultureInfo.InvariantCulture)
             r += String.Concat("<Row><BSRCode>", DgvPanList.Rows(i).Cells(DgvPanList.Columns(2).Name).Value.ToString(), "</BSRCode><DateOfDeposit>", sDate, "</DateOfDeposit><ChallanAmount>", DgvPanList.Rows(i).Cells(DgvPanList.Columns(3).Name).Value.ToString(), "</ChallanAmount><ChallanNo>", DgvPanList.Rows(i).Cells(DgvPanList.Columns(0).Name).Value.ToString(), "</ChallanNo></Row>")
         Next
         p = p.Replace("{0}", r)
@@ -183,10 +183,13 @@ Public Class FrmChallan
         Dim wndProcessArray() As Process
         wndProcessArray = Process.GetProcessesByName("GetCsiApp")
         If wndProcessArray.Length >= 0 Then
+            btnPanvarify.Enabled = False
+            btnRefresh.Enabled = False
+            btnClose.Enabled = False
             Try
                 ' Waits while any process named GetCsiApp is running, not only the one started
                 ' here. Each second the bar advances and wraps to 0 at Maximum. DoEvents keeps the
-                ' form painting and accepting clicks meanwhile.
+                ' form painting meanwhile; Verify, Refresh and Close stay disabled until it ends.
                 Do While Process.GetProcessesByName(processName).Length > 0
                     System.Threading.Thread.Sleep(1000)
                     If Pbr.Value1 >= Pbr.Maximum Then
@@ -198,6 +201,10 @@ Public Class FrmChallan
                     Application.DoEvents()
                 Loop
             Catch ex As Exception
+            Finally
+                btnPanvarify.Enabled = True
+                btnRefresh.Enabled = True
+                btnClose.Enabled = True
             End Try
         End If
 
@@ -232,10 +239,9 @@ Public Class FrmChallan
                     st = PanStatus.ParentNode.SelectSingleNode("Status").InnerText
                     Dim ID As String = DgvPanList.Rows(k).Cells(DgvPanList.Columns(5).Name).Value
                     Try
-                        DgvPanList.Rows(k).Cells(DgvPanList.Columns(4).Name).Value = st
-                        UpdateChallanStatus(st, ID)
+                        If UpdateChallanStatus(st, ID) Then DgvPanList.Rows(k).Cells(DgvPanList.Columns(4).Name).Value = st
                     Catch ex As Exception
-
+                        ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
                     End Try
                 End If
             Next
@@ -279,12 +285,13 @@ Public Class FrmChallan
     End Function
 
     ''' <summary>
-    ''' Writes only to HeadEntryTaxDeposit2013, whichever table FillDGVPan read from.
+    ''' Writes to the same table FillDGVPan read from, chosen by FinYear.
     ''' </summary>
-    Private Sub UpdateChallanStatus(ByVal status As String, ByVal challanID As String)
-        Dim sSql As Object = "UPDATE HeadEntryTaxDeposit2013 SET ChallanStatus='" & Replace(status, "'", "''") & "' WHERE ChallanID='" & Replace(challanID, "'", "''") & "' "
-        executequery(sSql, True)
-    End Sub
+    Private Function UpdateChallanStatus(ByVal status As String, ByVal challanID As String) As Boolean
+        Dim sTable As String = If(Val(Mid(FinYear, 1, 4)) >= 2013, "HeadEntryTaxDeposit2013", "HeadEntryTaxDeposit")
+        Dim sSql As Object = "UPDATE " & sTable & " SET ChallanStatus='" & Replace(status, "'", "''") & "' WHERE ChallanID='" & Replace(challanID, "'", "''") & "' "
+        Return executequery(sSql, True)
+    End Function
 
 
     ''' <summary>
@@ -305,7 +312,7 @@ Public Class FrmChallan
             ' ExcelML export writes at most 65,536 rows per sheet.
             export.SheetMaxRows = Telerik.WinControls.UI.Export.ExcelMaxRows._65536
             export.ExportVisualSettings = False
-            ' Export and open failures are ignored without a message.
+            ' Export failures are reported; open failures are ignored without a message.
             Try
                 export.RunExport(SaveFile.FileName)
                 If ShowMessage("The data in the grid was exported successfully. Do you want to open the file?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes Then
@@ -317,6 +324,7 @@ Public Class FrmChallan
                     End Try
                 End If
             Catch ex As Exception
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         End If
     End Sub
