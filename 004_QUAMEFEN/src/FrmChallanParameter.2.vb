@@ -117,11 +117,11 @@ Partial Public Class FrmChallanParameter
         ' This lets the record-count label repaint before the page list is built.
         Application.DoEvents()
 
-        ' The page count is counts / pageSize, floored, and the loop adds one more page than that.
-        ' For example, 45 records at 20 per page gives 2.25, floored to 2, so 3 pages. Each page
+        ' The page count is counts / pageSize, rounded up, and the loop adds that many pages.
+        ' For example, 45 records at 20 per page gives 2.25, rounded up to 3, so 3 pages. Each page
         ' is a schema-only clone with no rows.
         Dim PageCount As Decimal = Convert.ToDecimal(Convert.ToInt64(dtn.Rows(0)("counts")) / pageSize)
-        Dim p1 As Int64 = Math.Floor(PageCount)
+        Dim p1 As Int64 = Math.Ceiling(PageCount) - 1
 
         For iVar As Long = 0 To p1
             tables.Add(dtn.Clone)
