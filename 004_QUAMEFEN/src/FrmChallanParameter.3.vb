@@ -56,7 +56,7 @@ Partial Public Class FrmChallanParameter
                 
             End If
             ' This runs outside the column-count check. A missing column name throws, and the
-            ' outer Catch hides the error, leaving the rest of the headers unset.
+            ' outer Catch reports and logs the error, leaving the rest of the headers unset.
             DgvOrgList.Columns("SerialNumber").HeaderText = "Serial Number"
             DgvOrgList.Columns("SectionCode").HeaderText = "Section Code"
             DgvOrgList.Columns("TotalAmount").HeaderText = "Total Amount"
@@ -65,6 +65,8 @@ Partial Public Class FrmChallanParameter
             DgvOrgList.Columns("EducationCess + SHEC").HeaderText = IIf(gCurrentFinyear > 2017, "Health & EducationCess", "EducationCess + SHEC")
            
         Catch ex As Exception
+            getErrorMsg()
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
     Private Sub SetSectionCode(ByVal sectioncode As String, ByVal challanid As String)
@@ -294,11 +296,11 @@ Partial Public Class FrmChallanParameter
 
     End Sub
     Public Sub GetChallanIDtoExport()
-        ' After this ReDim the array always has at least one element, so it is never Nothing. Its
+        ' After this Erase the array stays Nothing until a row with an id is found. Its
         ' indexes follow grid row positions, which has two effects. Rows with a DBNull id leave
         ' Nothing entries between filled ones. Trailing DBNull rows are left out of the array's
         ' length.
-        ReDim ChallanId(0)
+        Erase ChallanId
         ' The counter is Int16, so a grid with more than 32767 rows throws an OverflowException.
         For i As Int16 = 0 To DgvOrgList.Rows.Count - 1
             If IsDBNull(DgvOrgList.Rows(i).Cells("Challanid").Value) = False Then
