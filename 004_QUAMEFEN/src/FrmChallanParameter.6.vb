@@ -194,6 +194,8 @@ Partial Public Class FrmChallanParameter
                 If Convert.ToString(thd.captchacodepath) = "4.0" Then
 
                     ShowMessage(".Net framework is older than required or Internet Explorer need to update. " & vbCrLf & "Please update .net 4.5 or update latest version of internet explorer on this machine.", MessageBoxButtons.OK, QUAMEFEN.sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                    thd.Dispose()
+                    verFrm.Dispose()
                     Exit Sub
 
                 End If
@@ -233,6 +235,8 @@ Partial Public Class FrmChallanParameter
 
                         End If
                     End If
+                    thd.Dispose()
+                    verFrm.Dispose()
                 Else
                     ShowMessage("The operation has timed out, Please try again after sometime.", MessageBoxButtons.OK, QUAMEFEN.sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                     thd.Dispose()
@@ -290,8 +294,8 @@ Partial Public Class FrmChallanParameter
         'Send your request and parse out the response
         responseString = String.Empty
 
-        ' Any exception from this point on, including failed database updates, is swallowed. The
-        ' function returns "" in every case.
+        ' Any exception from this point on, including failed database updates, is caught and
+        ' shown to the user. The function returns "" in every case.
         Try
 
 
@@ -389,6 +393,7 @@ Partial Public Class FrmChallanParameter
 
                                     ' The Book Entry flag text is mapped to minor code 200 or 400.
                                     ' Any other value passes through unchanged.
+                                    RS_MINOR_CD = Convert.ToString(RS_BSR_CD)
                                     If RS_MINOR_CD = "False" Then
                                         RS_MINOR_CD = 200
                                     ElseIf RS_MINOR_CD = "True" Then
@@ -519,6 +524,7 @@ Partial Public Class FrmChallanParameter
         Catch ex As Exception
 
             blnFlagCorrectionRecord = False
+            ShowMessage(ex.Message, MessageBoxButtons.OK, QUAMEFEN.sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
 
         End Try
 
