@@ -73,7 +73,7 @@ Partial Public Class FrmChallanParameter
                             ' stored as the value attribute of the input at that index, then "-",
                             ' then the cell text. For example, value='12' and text "Yes" give
                             ' "12-Yes".
-                            If digitalSignature.Count > 0 And columndataCounter = 7 Then
+                            If digitalSignature.Count > columndataCounter And columndataCounter = 7 Then
                                 Dim valueMatchs As MatchCollection = Regex.Matches(digitalSignature(columndataCounter).ToString(), valueExpr, RegexOptions.Multiline Or RegexOptions.IgnoreCase Or RegexOptions.Singleline)
                                 row(columndataCounter) = valueMatchs(0).Groups(1).ToString() + "-" + columnMatch.Groups(1).ToString().Trim()
                             Else
@@ -172,6 +172,9 @@ Partial Public Class FrmChallanParameter
                 Dim xmlRes As New XmlDocument
                 Try
                     xmlRes.LoadXml(XMLrespStr)
+                    For Each xmlnodes As XmlNode In xmlRes.SelectNodes("//ChallanDetail")
+                        If xmlnodes.ChildNodes.Count < 3 Then Throw New XmlException("A challan detail in the response is incomplete.")
+                    Next
                     ' Children are read by position: 0 is the challan number, 1 the quarter, 2 the
                     ' status. Any status containing "not" counts as Unmatched/0 and anything else,
                     ' empty included, as Matched/1. For example, "Not Matched" gives Unmatched.
@@ -192,8 +195,9 @@ Partial Public Class FrmChallanParameter
                         ClsDLDataManager.executequery("UPDATE HeadEntryTaxDeposit2013 SET ChallanStatus='" & status & "', challan_status_indic=" & ind & " WHERE Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' AND ChallanNo='" & Replace(ChallanNo, "'", "''") & "' AND FinYear='" & gCurrentFinyear & "' AND CH_Qtr='" & gCurrentQuarter & "'", True)
                     Next
                 Catch ex As Exception
+                    ShowMessage("The BIN view response could not be processed: " & ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, Nothing)
                 End Try
-                ' This also runs after a parse or node error, which stops the loop partway.
+                ' This also runs after a parse or update error, which stops the loop partway.
                 ' Updates already executed remain.
                 FrmRegular.OpenChallan(gCurrentFormCode)
             End If
@@ -367,6 +371,8 @@ Partial Public Class FrmChallanParameter
         binView.ShowInTaskbar = False
         binView.FormBorderStyle = FormBorderStyle.FixedToolWindow
         binView.ShowDialog()
+        timer1.Dispose()
+        binView.Dispose()
         Return _downloadedFile
     End Function
     Private Sub BrowserChanged(sender As Object, e As EventArgs)
