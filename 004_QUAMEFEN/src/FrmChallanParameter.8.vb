@@ -61,6 +61,10 @@ Partial Public Class FrmChallanParameter
             strTaskHideWNDPath = "TAN: " & txtTan.Text & ",FormType: " & formTypeControl.Text & "," & "AIN: " & txtAin.Text & "," & "FromMonth: " & ddlFromMonth.Text & ", " & "FromYear:" & ddlFromYear.Text & "," & "ToMonth:" & ddlToMonth.Text & ", " & "ToYear:" & ddlToYear.Text
             If ddlFromMonth.Text = "" Or ddlFromYear.Text = "" Or ddlToMonth.Text = "" Or ddlToYear.Text = "" Then
                 ShowMessage("Please select the appropriate ‘From’ and ‘To’ period.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                progressTimer.Stop()
+                progressBar.Visible = False
+                viewButton.Enabled = True
+                Exit Sub
             End If
 
             Dim orgOpr As String = strTaskHideWNDPath
@@ -99,9 +103,10 @@ Partial Public Class FrmChallanParameter
 
                 ' Each value is wrapped in double quotes and separated by a space, in this fixed
                 ' order, with the literal "viewBin" last.
-                Dim ProcessArguments = """" & My.Settings.RequestType & """" & " " & """" & uploadViewBinParam.TAN & """" & " " & """" & uploadViewBinParam.FormCode & """" & " " & """" & uploadViewBinParam.AINNum & """" & " " & """" & uploadViewBinParam.FromMonth & """" & " " & """" & uploadViewBinParam.FromYear & """" & " " & """" & uploadViewBinParam.ToMonth & """" & " " & """" & uploadViewBinParam.ToYear & """" & " " & """" & uploadViewBinParam.challanDetails & """" & " " & """" & "viewBin" & """"
+                Dim ProcessArguments = """" & My.Settings.RequestType & """" & " " & """" & uploadViewBinParam.TAN & """" & " " & """" & uploadViewBinParam.FormCode & """" & " " & """" & uploadViewBinParam.AINNum & """" & " " & """" & uploadViewBinParam.FromMonth & """" & " " & """" & uploadViewBinParam.FromYear & """" & " " & """" & uploadViewBinParam.ToMonth & """" & " " & """" & uploadViewBinParam.ToYear & """" & " " & """" & CStr(uploadViewBinParam.challanDetails).Replace("""", "\""") & """" & " " & """" & "viewBin" & """"
                 startInfo.Arguments = ProcessArguments
-                Dim conversion As Process = Process.Start(startInfo)
+                Using conversion As Process = Process.Start(startInfo)
+                End Using
 
             End If
             Dim procName As String
