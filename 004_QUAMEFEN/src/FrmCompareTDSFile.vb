@@ -51,9 +51,10 @@ Public Class FrmCompareTDSFile
         Dim QtrIs As Integer
 
         QtrIs = GlobalRevisedFunction.Selectquarter()
-        ' The quarter is checked before any row is read, so a quarter mismatch never touches the
+        ' The quarter is checked before any row is read, so a quarter mismatch only closes the
         ' reader.
         If QtrIs <> QuarterARR Then
+            If oRs IsNot Nothing Then oRs.Close()
             Label2.Text = "Wrong File Selection ... "
             Label2.Refresh()
             CheckCompareImportsFileExits = True
@@ -103,7 +104,10 @@ Public Class FrmCompareTDSFile
                 Exit Function
             End If
         Catch ex As Exception
+            CheckCompareImportsFileExits = True
             Call ShowMessage(ex.Message, MessageBoxButtons.OK, modCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If oRs IsNot Nothing Then oRs.Close()
         End Try
 
 
