@@ -10,8 +10,8 @@ Partial Public Class FrmCreateChallan
 
     ''' <summary>
     ''' Sets up the form for one of three modes: new challan, edit (ChallanEdit) or revised
-    ''' (flagRevised). Any exception is only logged, so the setup steps after the failing one are
-    ''' skipped.
+    ''' (flagRevised). Any exception is logged and shown to the user, and the setup steps after
+    ''' the failing one are skipped.
     ''' </summary>
     Private Sub FrmCreateChallan_load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GlobalRevisedFunction.ChangeBackGroundImage(Me)
@@ -260,6 +260,7 @@ Partial Public Class FrmCreateChallan
 
         Catch ex As Exception
             Clslogger.LogInfo(ex)
+            ShowMessage("The challan form could not be fully loaded: " & ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
 
