@@ -306,9 +306,8 @@ Partial Public Class FrmCreateChallan
                 .SubItems.Add(Convert.ToString(dr("EmployeeName")))
                 .SubItems.Add(Convert.ToString(dr("TotalTaxDeductedorCollected")))
                 .SubItems.Add(Convert.ToString(dr("PAN")))
-                ' Keeps the first 10 characters of the date's string form. This assumes the
-                ' current culture renders the date in at least 10 characters.
-                .SubItems.Add(Convert.ToString(CDate(dr("DateTaxDeducted"))).Substring(0, 10))
+                ' Shows the date alone, in the current culture's short date form.
+                .SubItems.Add(CDate(dr("DateTaxDeducted")).ToShortDateString())
                 .SubItems.Add(Convert.ToString(dr("TDSAmt")))
                 .SubItems.Add(Convert.ToString(dr("SurchargeAmt")))
                 .SubItems.Add(Convert.ToString(dr("ECessAmt")))
@@ -321,6 +320,7 @@ Partial Public Class FrmCreateChallan
             lstTaxDepositDetail.Items.Add(lvwitem)
             clearflag = False
         End While
+        dr.Close()
 
         txtTaxDepositTotalTax1.Text = challanobject.TotalAmount
         txtDtChequeNo.Text = challanobject.ChequeNo
@@ -381,7 +381,7 @@ Partial Public Class FrmCreateChallan
 
         ' For revision, only rows already on gCurrentChallan are listed, and any row whose
         ' TransactionID appears as another row's oldtransactionid is left out.
-        strSQL = "Select DM.firstname as EmployeeName ,DT.TDSAmtUser + DT.TDSAmtUserLessPres AS  TDSAmt ,DT.SurchargeAmtUser + DT.SurAmtUserLessPres as SurchargeAmt, DT.ECAmtUser + DT.EcessAmtUserLessPres as ECessAmt,DT.SHECAmtUser + DT.SHECAmtUserLessPres as SHECAmt,DT.* from  DeducteeMaster DM inner join DeducteeTransactions DT on DM.Deducteeid= Dt.DeducteeId  where DT.SectionCode='" & Replace(Convert.ToString(CboSection.SelectedValue), "'", "''") & "' and DT.Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0 and Dt.Challanid in ('" & Replace(gCurrentChallan, "'", "''") & "') and Dt.Transactionid not in (select oldtransactionid from deducteeTransactions)"
+        strSQL = "Select DM.firstname as EmployeeName ,DT.TDSAmtUser + DT.TDSAmtUserLessPres AS  TDSAmt ,DT.SurchargeAmtUser + DT.SurAmtUserLessPres as SurchargeAmt, DT.ECAmtUser + DT.EcessAmtUserLessPres as ECessAmt,DT.SHECAmtUser + DT.SHECAmtUserLessPres as SHECAmt,DT.*,DM.PAN from  DeducteeMaster DM inner join DeducteeTransactions DT on DM.Deducteeid= Dt.DeducteeId  where DT.SectionCode='" & Replace(Convert.ToString(CboSection.SelectedValue), "'", "''") & "' and DT.Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0 and Dt.Challanid in ('" & Replace(gCurrentChallan, "'", "''") & "') and Dt.Transactionid not in (select oldtransactionid from deducteeTransactions)"
         dr = ClsDLDataManager.getDataReader(strSQL)
         If clearflag = True Then
             lstTaxDepositDetail.Items.Clear()
@@ -391,8 +391,9 @@ Partial Public Class FrmCreateChallan
             Dim lvwitem As New ListViewItem
             With lvwitem
                 .SubItems.Add(Convert.ToString(dr("EmployeeName")))
-                .SubItems.Add(Convert.ToString(dr("PaymentAmount")))
                 .SubItems.Add(Convert.ToString(dr("TotalTaxDeductedorCollected")))
+                .SubItems.Add(Convert.ToString(dr("PAN")))
+                .SubItems.Add(CDate(dr("DateTaxDeducted")).ToShortDateString())
                 .SubItems.Add(Convert.ToString(dr("TDSAmt")))
                 .SubItems.Add(Convert.ToString(dr("SurchargeAmt")))
                 .SubItems.Add(Convert.ToString(dr("ECessAmt")))
@@ -400,10 +401,12 @@ Partial Public Class FrmCreateChallan
                 .SubItems.Add(Convert.ToString(dr("TransactionID")))
                 .SubItems.Add(Convert.ToString(dr("orgid")))
                 .SubItems.Add(Convert.ToString(dr("DeducteeID")))
+                .SubItems.Add(Convert.ToString(dr("PaymentAmount")))
             End With
             lstTaxDepositDetail.Items.Add(lvwitem)
             clearflag = False
         End While
+        dr.Close()
         ' Checking every row fires ItemChecked once per row, so the totals are rebuilt from the
         ' full saved slip.
         For i = 0 To lstTaxDepositDetail.Items.Count - 1
