@@ -233,7 +233,7 @@ Partial Public Class FrmCreateChallan
                     Exit Sub
                 End If
             End If
-            If EmployeerType = "A" Or EmployeerType = "S" And CHKBookEntry.Checked = True Then
+            If (EmployeerType = "A" Or EmployeerType = "S") And CHKBookEntry.Checked = True Then
             Else
                 ' A BSR code shorter than 7 characters blocks the save, unless the type is "C" or
                 ' the challan number evaluates to zero.
@@ -284,7 +284,7 @@ Partial Public Class FrmCreateChallan
             ' A blank challan number is saved as "0", except in the book-entry path for types A
             ' and S.
             If Trim(txtDtChallanNo.Text) = "" Then
-                If EmployeerType = "A" Or EmployeerType = "S" And CHKBookEntry.Checked = True Then
+                If (EmployeerType = "A" Or EmployeerType = "S") And CHKBookEntry.Checked = True Then
                 Else
                     challanobject.ChallanNo = "0"
                 End If
@@ -318,7 +318,7 @@ Partial Public Class FrmCreateChallan
             maxRowNo = IIf(ClsDLDataManager.GetScalarValue("SELECT IIF(max(HeadEntryTaxDepositRevised.RowNo) Is Null, '', max(HeadEntryTaxDepositRevised.RowNo)) FROM HeadEntryTaxDepositRevised") = "", 0, ClsDLDataManager.GetScalarValue("SELECT max(HeadEntryTaxDepositRevised.RowNo) FROM HeadEntryTaxDepositRevised"))
             challanobject.RowNo = CInt(maxRowNo) + 1
             ' Quarter "2" maps to months 4–6, "3" to 7–9, "4" to 10–12 and "1" to 1–3. Index 0
-            ' gives the first month and index 3 the third. Any other index or quarter leaves
+            ' gives the first month and index 2 the third. Any other index or quarter leaves
             ' ChallanMonth unchanged.
             setmonth(gCurrentQuarter)
             ' Book-entry challans never carry a cheque number.
@@ -369,8 +369,10 @@ Partial Public Class FrmCreateChallan
             txtChlnSrNumber.Text = Val(txtChlnSrNumber.Text) + 1
 
         Catch ex As Exception
-            ' Exceptions here are only logged, and SaveDone keeps whatever value it had.
+            ' Exceptions here are logged, reported to the user and clear SaveDone.
             Clslogger.LogInfo(ex)
+            SaveDone = False
+            ShowMessage("Error in Saving", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
 
         End Try
     End Sub
@@ -394,7 +396,7 @@ Partial Public Class FrmCreateChallan
                 challanobject.ChallanMonth = 4
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 5
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 6
             End If
         ElseIf gCurrentQuarter = "3" Then
@@ -402,7 +404,7 @@ Partial Public Class FrmCreateChallan
                 challanobject.ChallanMonth = 7
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 8
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 9
             End If
         ElseIf gCurrentQuarter = "4" Then
@@ -410,7 +412,7 @@ Partial Public Class FrmCreateChallan
                 challanobject.ChallanMonth = 10
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 11
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 12
             End If
         ElseIf gCurrentQuarter = "1" Then
@@ -418,7 +420,7 @@ Partial Public Class FrmCreateChallan
                 challanobject.ChallanMonth = 1
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 2
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 3
             End If
         End If
