@@ -77,6 +77,7 @@ Partial Public Class FrmCreateChallan
             frmprint.crv1.DisplayGroupTree = False
             frmprint.crv1.ShowGroupTreeButton = False
             frmprint.ShowDialog(Me)
+            frmprint.Dispose()
         Catch ex As Exception
             ' The command bar is made visible again before the error is shown, so the toolbar is
             ' usable after a failed print.
@@ -101,7 +102,12 @@ Partial Public Class FrmCreateChallan
         BitBlt(dc2, 0, 0, Me.ClientRectangle.Width, Me.ClientRectangle.Height, dc1, 0, 0, &HCC0020)
         myGraphics.ReleaseHdc(dc1)
         memoryGraphics.ReleaseHdc(dc2)
-        memoryImage.Save("c:\abc.bmp")
+        memoryGraphics.Dispose()
+        myGraphics.Dispose()
+        Try
+            memoryImage.Save("c:\abc.bmp")
+        Catch ex As ExternalException
+        End Try
         Return memoryImage
     End Function
 
@@ -245,11 +251,11 @@ Partial Public Class FrmCreateChallan
         ' evaluated before the string joins.
         frmTaxChallanInfo.fin = gCurrentFinyear & "-" & CInt(CStr(gCurrentFinyear).Substring(2, 2)) + 1
         frmTaxChallanInfo.sectioncode = CboSection.Text.Trim
-        ' This form closes before the info form is shown modally. StartPosition is set only after
-        ' that dialog returns, so it takes effect the next time the form is shown.
+        ' This form closes before the info form is shown modally. StartPosition is set before
+        ' that dialog is shown.
         Me.Close()
-        frmTaxChallanInfo.ShowDialog(Me)
         frmTaxChallanInfo.StartPosition = FormStartPosition.CenterParent
+        frmTaxChallanInfo.ShowDialog(Me)
     End Sub
 
 
