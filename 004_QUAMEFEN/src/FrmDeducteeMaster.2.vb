@@ -251,7 +251,7 @@ Partial Public Class FrmDeducteeMaster
                 End If
 
                 If RdbRecipientandemp.Checked = False Then
-                    RdbRecipientandemp.Enabled = True
+                    RdbRecipientandemp.Enabled = RdbRecipient.Checked
                 End If
                 If RdbRecipientandemp.Checked = True Then
                     RdbRecipientandemp.Enabled = True
