@@ -32,9 +32,9 @@ Partial Public Class FrmDeducteeMaster
                 txt_Area_Locality.Text = objDeductee.D_Area
                 txtEmpRefPPO.Text = objDeductee.D_EmpRefNumPPO
                 txt_Town_City_Dist.Text = objDeductee.D_Town
-                ' A non-numeric pin code throws here. The outer Catch then stops the load and
+                ' A non-blank, non-numeric pin code throws here. The outer Catch then stops the load and
                 ' leaves every later field unfilled.
-                TextBoxPIN.Text = CInt(objDeductee.D_PinCode)
+                TextBoxPIN.Text = If(Trim(objDeductee.D_PinCode & "") = "", "", CStr(CInt(objDeductee.D_PinCode)))
                 txtDedAddress.Text = objDeductee.D_DedAddress
                 SameAddress = objDeductee.D_DedAddress
 
@@ -114,9 +114,9 @@ Partial Public Class FrmDeducteeMaster
                 ' Recipient-only records carry no birth, joining or retirement dates.
                 If DeducteeType <> "1" Then
 
-                    DTP_DOB.Value = IIf(IsDBNull(objDeductee.D_DateofBirth), "", objDeductee.D_DateofBirth)
-                    DTP_WithCurrentEmplr.Value = IIf(IsDBNull(objDeductee.D_DateofJoining), "", objDeductee.D_DateofJoining)
-                    DTP_Retirement.Value = IIf(IsDBNull(objDeductee.D_RetirementDate), "", objDeductee.D_RetirementDate)
+                    If Not IsDBNull(objDeductee.D_DateofBirth) AndAlso (objDeductee.D_DateofBirth & "") <> "" Then DTP_DOB.Value = objDeductee.D_DateofBirth
+                    If Not IsDBNull(objDeductee.D_DateofJoining) AndAlso (objDeductee.D_DateofJoining & "") <> "" Then DTP_WithCurrentEmplr.Value = objDeductee.D_DateofJoining
+                    If Not IsDBNull(objDeductee.D_RetirementDate) AndAlso (objDeductee.D_RetirementDate & "") <> "" Then DTP_Retirement.Value = objDeductee.D_RetirementDate
 
                     sCheckStatusEmp(DTP_DOB.Value)
                 End If
@@ -313,6 +313,7 @@ Partial Public Class FrmDeducteeMaster
                 IsError = False
                 Dim objPan As New frmPanverification(Me.TextBoxPANNo.Text.Trim, FirstName, MidleName, LastName, Me, False, "")
                 objPan.ShowDialog(Me)
+                objPan.Dispose()
                 cnt = cnt + 1
                 If IsError = True And cnt < 2 Then
                     System.Threading.Thread.Sleep(1000)
