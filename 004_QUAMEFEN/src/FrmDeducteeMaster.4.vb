@@ -244,7 +244,7 @@ Partial Public Class FrmDeducteeMaster
 
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         ' Copy and paste act only on the PAN box, and only while it has focus.
-        If TextBoxPANNo.Focused Then
+        If TextBoxPANNo.Focused AndAlso TextBoxPANNo.SelectedText <> "" Then
             Clipboard.SetText(TextBoxPANNo.SelectedText)
         End If
     End Sub
