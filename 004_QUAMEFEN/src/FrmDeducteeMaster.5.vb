@@ -33,7 +33,7 @@ Partial Public Class FrmDeducteeMaster
                     ' not in RadioButton3. For example, if the cut-off reads as 2 April 1946, a
                     ' DOB of 1 April 1946 gives 1 and picks RadioButton3. A DOB of 2 April 1946
                     ' gives 0, so it fails that test and passes this one.
-                    If DateDiff(DateInterval.Day, CDate("02/04/1946"), Me.DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, Me.DTP_DOB.Value, CDate("01/04/1965")) > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("02/04/1946"), Me.DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, Me.DTP_DOB.Value, CDate("01/04/1966")) > 0 Then
                         dtflag = False
                         Me.RadioButton2.Checked = True
                     End If
@@ -49,7 +49,7 @@ Partial Public Class FrmDeducteeMaster
                         dtflag = False
                         Me.RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, CDate("02/04/1945"), Me.DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, Me.DTP_DOB.Value, CDate("01/04/1964")) > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("02/04/1945"), Me.DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, Me.DTP_DOB.Value, CDate("01/04/1965")) > 0 Then
                         dtflag = False
                         Me.RadioButton2.Checked = True
                     End If
@@ -62,7 +62,7 @@ Partial Public Class FrmDeducteeMaster
                         dtflag = False
                         Me.RadioButton3.Checked = True
                     End If
-                    If DateDiff(DateInterval.Day, CDate("02/04/1944"), Me.DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, Me.DTP_DOB.Value, CDate("01/04/1963")) > 0 Then
+                    If DateDiff(DateInterval.Day, CDate("02/04/1944"), Me.DTP_DOB.Value) >= 0 And DateDiff(DateInterval.Day, Me.DTP_DOB.Value, CDate("01/04/1964")) > 0 Then
                         dtflag = False
                         Me.RadioButton2.Checked = True
                     End If
