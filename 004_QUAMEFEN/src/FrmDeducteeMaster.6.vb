@@ -99,8 +99,9 @@ Partial Public Class FrmDeducteeMaster
                         ' IsError is reset before each attempt, so only the latest dialog run
                         ' decides whether to retry.
                         IsError = False
-                        Dim frm As New QUAMEFEN.frmPanAadharLinkStatus(TextBoxPANNo.Text.Trim, val1, False)
-                        frm.ShowDialog(Me)
+                        Using frm As New QUAMEFEN.frmPanAadharLinkStatus(TextBoxPANNo.Text.Trim, val1, False)
+                            frm.ShowDialog(Me)
+                        End Using
                         i += 1
                         If IsError = True And i < 2 Then
                             System.Threading.Thread.Sleep(1000)
