@@ -117,8 +117,8 @@ Partial Public Class FrmDeducteeMaster15GH
                     ShowMessage("Deductee code has exceed its limit, It cannot be more than 2147483647", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                 End If
                 txtDetucteeCode.Text = Convert.ToString(objDeductee.MaxRecptCode(My.Settings.gCurrentOrgID) + 1)
-                ' The default date is 1 April of the financial year minus 59 for 2012 to 2020, so
-                ' 2020 gives 01/04/1961 and 2012 gives 01/04/1953. Any other year falls back to
+                ' The default date is 1 April of the financial year minus 59 for 2012 onward, so
+                ' 2020 gives 01/04/1961 and 2012 gives 01/04/1953. Any earlier year falls back to
                 ' 01/04/1952.
                 Select Case gCurrentFinyear
                     Case 2020
@@ -139,6 +139,8 @@ Partial Public Class FrmDeducteeMaster15GH
                         TextBox1.Text = "01/04/1954"
                     Case 2012
                         TextBox1.Text = "01/04/1953"
+                    Case Is > 2020
+                        TextBox1.Text = "01/04/" & (CInt(gCurrentFinyear) - 59).ToString()
                     Case Else
                         TextBox1.Text = "01/04/1952"
                 End Select
