@@ -294,7 +294,7 @@ Partial Public Class FrmDeducteeMasterRevised
     End Function
 
     Private Sub TextBoxPANNo_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If TextBoxPANNo.Text = "" And TextBoxPANNo.Text = "PANNOTAVBL" Then
+        If TextBoxPANNo.Text = "" Or TextBoxPANNo.Text = "PANNOTAVBL" Then
             Panhelp.Text = "F"
             TextBoxPANNo.Text = "PANNOTAVBL"
         Else
@@ -439,9 +439,9 @@ Partial Public Class FrmDeducteeMasterRevised
                 If Dtype = "1" Then
 
                 Else
-                    DTP_DOB.Value = IIf(IsDBNull(objDeducteeRevised.D_DateofBirth), "", objDeducteeRevised.D_DateofBirth)
-                    DTP_WithCurrentEmplr.Value = IIf(IsDBNull(objDeducteeRevised.D_DateofJoining), "", objDeducteeRevised.D_DateofJoining)
-                    DTP_Retirement.Value = IIf(IsDBNull(objDeducteeRevised.D_RetirementDate), "", objDeducteeRevised.D_RetirementDate)
+                    DTP_DOB.Value = IIf(IsDBNull(objDeducteeRevised.D_DateofBirth), DTP_DOB.Value, objDeducteeRevised.D_DateofBirth)
+                    DTP_WithCurrentEmplr.Value = IIf(IsDBNull(objDeducteeRevised.D_DateofJoining), DTP_WithCurrentEmplr.Value, objDeducteeRevised.D_DateofJoining)
+                    DTP_Retirement.Value = IIf(IsDBNull(objDeducteeRevised.D_RetirementDate), DTP_Retirement.Value, objDeducteeRevised.D_RetirementDate)
                     sCheckStatusEmpRevised(DTP_DOB.Value)
                 End If
 
