@@ -284,7 +284,7 @@ Partial Public Class FrmDeducteeMasterRevised
                     setError("Deductee resident status is mandatory", "cmbresStatus")
                     flag = True
                 End If
-                ' Permanent establishment is asked only when the deductee is resident (index 0).
+                ' Permanent establishment is asked only when the deductee is non-resident (index 0).
                 If cmbresStatus.SelectedIndex = 0 Then
                     If cmbPermanentestablishment.SelectedIndex = 0 Then
                         objDeducteeRevised.D_PermanentEstablishment = "Y"
@@ -512,6 +512,10 @@ Partial Public Class FrmDeducteeMasterRevised
     Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton3.CheckedChanged
         If RadioButton3.Checked = True And FirstTimeLoadRevised = False Then
             Select Case gCurrentFinyear
+                Case Is > 2018
+                    DTP_DOB.Text = "01/04/" & Convert.ToString(gCurrentFinyear - 79)
+                    DTP_WithCurrentEmplr.Text = "24-12-" & Convert.ToString(gCurrentFinyear - 30)
+                    TextBox1.Visible = False
                 Case 2018
                     DTP_DOB.Text = "01-04-1939"
                     DTP_WithCurrentEmplr.Text = "24-12-1988"
