@@ -287,13 +287,14 @@ Partial Public Class frmDeducteeinfo
             Dim CertiNo As String = ""
 
             ' This takes the most recent certificate for this deductee and section, paid on or
-            ' before the entered date, in the current or an earlier quarter. DateValue sits
-            ' outside the Try above, so an unparsable payment date throws to the calling event
-            ' handler. The section filter uses the untrimmed Text, while the check above used the
-            ' trimmed value.
+            ' before the entered date, in the current or an earlier quarter. The lookup is skipped
+            ' while the payment date box does not hold a valid date. The section filter uses the
+            ' untrimmed Text, while the check above used the trimmed value.
+            If IsDate(txtDatePaymentDate.Text) Then
             CertiNo = "Select TOP 1 CertificateNo From DeducteeTransactionsRevised Where Orgid = '" & Replace(Convert.ToString(My.Settings.gCurrentOrgID), "'", "''") & "' AND Finyear = " & gCurrentFinyear & " AND DeducteeId = '" & Replace(Convert.ToString(sDDID), "'", "''") & "' AND SectionCode = '" & Replace(Convert.ToString(Me.CboC3Section.Text), "'", "''") & "' AND DDqtr <= " & gCurrentQuarter & " AND DateAmountPaid <= CONVERT(datetime, '" & Format(Microsoft.VisualBasic.DateValue(txtDatePaymentDate.Text), "dd/MMM/yyyy") & "', 120) Order By DateAmountPaid DESC"
             CertiNo = ClsDLDataManager.GetScalarValue(CertiNo)
             Me.txtCertificateno.Text = CertiNo
+            End If
         End If
 
         ' For sections other than these four codes, both split amounts are zeroed and A is
