@@ -435,10 +435,11 @@ Public Class FrmEditOrganization
 
     Public Sub GetOrgIDtoExport()
         Dim r As Int16
+        orgId = Nothing
         ' r is Int16, so more than 32,767 rows would overflow the counter.
         For r = 0 To DataGridViewOrgList.Rows.Count - 1
             ' The array grows by one element per row. With zero rows the loop body never runs and
-            ' orgId keeps its earlier value; it is Nothing only before the first fill.
+            ' orgId stays Nothing.
             ReDim Preserve orgId(r)
             orgId(r) = DataGridViewOrgList.Rows(r).Cells(5).Value
         Next
@@ -474,6 +475,7 @@ Public Class FrmEditOrganization
                     .Show(DataGridViewOrgList, New Point(e.X, e.Y))
                 End With
             Else
+                Me.DataGridViewOrgList.CurrentCell = Me.DataGridViewOrgList.Rows(A_Ind).Cells(0)
                 Me.DataGridViewOrgList.Rows(A_Ind).Selected = True
                 With ctr
                     EmpBoolCheck = False
@@ -549,7 +551,7 @@ Public Class FrmEditOrganization
     Private EmpBoolCheck As Boolean = True
     Private Sub ExportWithDataToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportWithDataToolStripMenuItem.Click
         GetOrgIDtoExport()
-        ' orgId is Nothing only when no export list has been built yet.
+        ' orgId is Nothing when the grid has no rows to export.
         If IsNothing(orgId) Then
             ShowMessage("No Organization Found", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
         Else
