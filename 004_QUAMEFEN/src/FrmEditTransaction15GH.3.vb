@@ -93,8 +93,8 @@ Partial Public Class FrmEditTransaction15GH
             ShowMessage("Please select a record first", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
-        My.Settings.G_DeducteeID = Dgv_Deductee.ChildRows(Dgv_Deductee.MasterTemplate.CurrentRow.Index).Cells(3).Value.ToString()
-        FormType15GH = Dgv_Deductee.ChildRows(Dgv_Deductee.MasterTemplate.CurrentRow.Index).Cells(4).Value.ToString()
+        My.Settings.G_DeducteeID = Dgv_Deductee.CurrentRow.Cells(3).Value.ToString()
+        FormType15GH = Dgv_Deductee.CurrentRow.Cells(4).Value.ToString()
         My.Settings.gCurrentOrgID = My.Settings.gCurrentOrgID.ToString()
         My.Settings.Save()
         If FormName = "Form15" Then
@@ -274,7 +274,7 @@ Partial Public Class FrmEditTransaction15GH
 
     Private Sub Dgv_Deductee_MouseClick(sender As Object, e As MouseEventArgs) Handles Dgv_Deductee.MouseClick
         Try
-            A_Ind = Dgv_Deductee.CurrentRow.Index
+            A_Ind = If(IsNothing(Dgv_Deductee.CurrentRow), -1, Dgv_Deductee.CurrentRow.Index)
 
             Glpath = My.Application.Info.DirectoryPath
 
