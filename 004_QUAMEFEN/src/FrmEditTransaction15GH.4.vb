@@ -359,13 +359,13 @@ Partial Public Class FrmEditTransaction15GH
     ''' </summary>
     Private Function GetandFillAchnoledgement(ByVal sQt As Integer, Optional ByVal sFormCode As String = "") As String
         Dim sAck As String = String.Empty
+        Dim mRs As OleDbDataReader = Nothing
         Try
             txtFirstQ.Text = ""
             txtSecondQ.Text = ""
             txtThirdQ.Text = ""
             txtFourthQ.Text = ""
 
-            Dim mRs As OleDbDataReader = Nothing
             Dim sSQLQuery As String = ""
 
             If Len(My.Settings.gCurrentOrgID.ToString) > 0 Then
@@ -439,7 +439,12 @@ Partial Public Class FrmEditTransaction15GH
             End If
             Return sAck
         Catch ex As Exception
+            Clslogger.LogInfo(ex)
             Return sAck
+        Finally
+            If mRs IsNot Nothing Then
+                mRs.Close()
+            End If
         End Try
     End Function
 
@@ -498,6 +503,7 @@ Partial Public Class FrmEditTransaction15GH
         FrmAttachFiles.OrgID = My.Settings.gCurrentOrgID.ToString
         FrmAttachFiles.TranID = ""
         FrmAttachFiles.ShowDialog(Me)
+        FrmAttachFiles.Dispose()
     End Sub
     ''' <summary>
     ''' The row-header context menu is suppressed; menus on other grid elements still open.
