@@ -216,9 +216,10 @@ Public Class formreport16A
                 ' The temp table is created before FillTemp_16A writes into it.
                 Call objfm16A.createtemp_16A()
                 If Form16A.Comboseries.Text <> "None" Then
-                    ' The stored counter moves one past the number printed now. Txtsr1 set to 7
-                    ' saves 8 and prints "S 0007". CInt throws on non-numeric text.
-                    Call objfm16A.UpdateSeries16A(CInt(Form16A.Txtsr1.Text) + 1, D_OrgCode, Form16A.Comboseries.Text)
+                    ' The stored counter is the number printed now, the value Form16A's print
+                    ' button has already stored. Txtsr1 set to 7 saves 7 and prints "S 0007". CInt
+                    ' throws on non-numeric text.
+                    Call objfm16A.UpdateSeries16A(CInt(Form16A.Txtsr1.Text), D_OrgCode, Form16A.Comboseries.Text)
                     Series16A = Form16A.Comboseries.Text & " " & "000" & CInt(Form16A.Txtsr1.Text)
                 End If
                 ' Only the first four characters of gCurrentFinyear are converted to the year
