@@ -109,6 +109,7 @@ Partial Public Class ClsDLTransaction
                         pan = DTDeductee.Tables(0).Rows(i)("EMP PAN NO").ToString
                     End Try
 
+                    strqry = ""
                     If DeducteeCode <> "" And pan <> "" Then
                         strqry = "Select esd.salaryid from deducteemaster dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where dm.Deducteecode='" & SqlText(DeducteeCode) & "' and dm.pan ='" + SqlText(pan) + "'" + " and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     ElseIf DeducteeCode <> "" Then
@@ -117,7 +118,8 @@ Partial Public Class ClsDLTransaction
                         strqry = "Select esd.salaryid from deducteemaster  dm inner join EmployeesalaryDetails esd on dm.DeducteeID = esd.empid where pan ='" + SqlText(pan) + "' and dm.orgid='" & OrgID & "' and esd.finyear=" & sFinyear
                     End If
 
-                    SalarayID = ClsDLDataManager.GetScalarValue(strqry)
+                    SalarayID = ""
+                    If strqry <> "" Then SalarayID = ClsDLDataManager.GetScalarValue(strqry)
 
                     If SalarayID <> "" Then
                         sbaseqry(i) = "Insert into  EmployeeChapVIADetails (Orgid,Salaryid,Rowid,GrossAmt,DeductibleAmt,QualifyingAmt,[Section],[Description]) values"
