@@ -162,7 +162,7 @@ Partial Public Class FrmTaxDepositTrial
                     Exit Sub
                 End If
             End If
-            If EmployeerType = "A" Or EmployeerType = "S" And CHKBookEntry.Checked = True Then
+            If (EmployeerType = "A" Or EmployeerType = "S") And CHKBookEntry.Checked = True Then
             Else
                 If Len(txtDtBankCode.Text) < 7 And EmployeerType <> "C" And Val(txtDtChallanNo.Text) <> 0 Then
                     ShowMessage("Please enter 7 digit BSR Code", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -202,7 +202,7 @@ Partial Public Class FrmTaxDepositTrial
                 Exit Sub
             End If
             If Trim(txtDtChallanNo.Text) = "" Then
-                If EmployeerType = "A" Or EmployeerType = "S" And CHKBookEntry.Checked = True Then
+                If (EmployeerType = "A" Or EmployeerType = "S") And CHKBookEntry.Checked = True Then
                     'and bulk entery chekced
                 Else
                     ' A blank challan number is stored as "0". After a successful save it is shown
@@ -363,9 +363,11 @@ Partial Public Class FrmTaxDepositTrial
             txtChlnSrNumber.Text = Val(txtChlnSrNumber.Text) + 1
             'to increment the challan serial number
         Catch ex As Exception
-            ' Failures after the first validation block are only logged. No message is shown, and
-            ' SaveDone keeps whatever value it had at that point.
+            ' Failures after the first validation block are logged, reported to the user and
+            ' clear SaveDone.
             Clslogger.LogInfo(ex)
+            SaveDone = False
+            ShowMessage("Error in Saving", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
     Private Sub tlsBtnTaxDtOk_Click(sender As Object, e As EventArgs) Handles tlsBtnTaxDtOk.Click
