@@ -214,7 +214,9 @@ Public Class FrmCert
         If Not proList1.Length < 0 Then
             ' The wait is by process name, so any running GetCsiApp keeps the loop going,
             ' including one started from a download click. The bar only shows activity and wraps
-            ' back to 0 at Maximum. DoEvents keeps the form responsive meanwhile.
+            ' back to 0 at Maximum. DoEvents keeps the form painting meanwhile; Verify, Refresh
+            ' and Close stay disabled until it ends.
+            btnPanvarify.Enabled = False : btnRefresh.Enabled = False : btnClose.Enabled = False
             Do Until Process.GetProcessesByName(exeName).Length <= 0
                 Threading.Thread.Sleep(1000)
                 If Pbr.Value1 < Pbr.Maximum Then
@@ -225,6 +227,7 @@ Public Class FrmCert
                 Pbr.BringToFront()
                 Application.DoEvents()
             Loop
+            btnPanvarify.Enabled = True : btnRefresh.Enabled = True : btnClose.Enabled = True
         End If
 
         Dim RText As String = ""
@@ -379,7 +382,7 @@ Public Class FrmCert
         If (dlgSaveFileDialog.ShowDialog() = DialogResult.OK) Then
             Dim exporter As Telerik.WinControls.UI.Export.ExportToExcelML = New Telerik.WinControls.UI.Export.ExportToExcelML(Me.DgvPanList)
             exporter.SheetName = "197 Certificate Validation"
-            ' A failed export is ignored without a message.
+            ' A failed export is reported to the user.
             exporter.SummariesExportOption = Telerik.WinControls.UI.Export.SummariesOption.ExportAll
             exporter.SheetMaxRows = Telerik.WinControls.UI.Export.ExcelMaxRows._65536
             exporter.ExportVisualSettings = False
@@ -394,7 +397,7 @@ Public Class FrmCert
                     End Try
                 End If
             Catch ex As Exception
-
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         End If
     End Sub
