@@ -112,7 +112,7 @@ Public Class FrmTransactionParameter
     ''' <summary>
     ''' Builds one empty clone of the result table per page and binds that list to BindingSource1.
     ''' The navigator then counts and moves through pages, while RefreshGridData loads the real
-    ''' rows. Example: counts 50 and pageSize 24 give 50 / 24 = 2.08, floor 2, and the loop from 0
+    ''' rows. Example: counts 50 and pageSize 24 give 50 / 24 = 2.08, rounded up to 3, and the loop from 0
     ''' to 2 adds three pages. If dtn has no rows, Rows(0) throws, the error is logged and the page
     ''' list stays empty.
     ''' </summary>
@@ -127,10 +127,10 @@ Public Class FrmTransactionParameter
 
             FrmRegular.LblDeducteesPANValue.Text = "Total Records: " & Convert.ToDouble(dtn.Rows(0)("counts"))
             Dim minutesRemainder As Long = Convert.ToInt64(dtn.Rows(0)("counts"))
-            ' "/" is floating-point division in Visual Basic, hence the Math.Floor. The loop below
-            ' then runs floor + 1 times.
+            ' "/" is floating-point division in Visual Basic, hence the Math.Ceiling. The loop below
+            ' then runs once per page.
             Dim minutes As Decimal = minutesRemainder / pageSize
-            Dim t = Convert.ToInt64(Math.Floor(minutes))
+            Dim t = Convert.ToInt64(Math.Ceiling(minutes)) - 1
             For d As Long = 0 To t
                 tables.Add(dtn.Clone())
             Next
