@@ -1065,12 +1065,12 @@ Public Class FrmEditPension
         Me.DgvEmp.Padding = New Padding(0, Me.BindingNavigator1.Height, 0, 0)
         Me.BindingNavigator1.Visible = True
 
-        ' The counts value divided by pageSize, kept as Decimal so the fraction lasts until the
-        ' floor. Example: 60 rows with pageSize 25 give 2.4.
+        ' The counts value divided by pageSize, kept as Decimal so the fraction lasts until it is
+        ' rounded up. Example: 60 rows with pageSize 25 give 2.4.
         Dim totalRowCount As Decimal = Convert.ToInt64(dtn.Rows(0)("counts")) / pageSize
-        Dim totalPageNum As Int64 = Math.Floor(totalRowCount)
+        Dim totalPageNum As Int64 = Math.Ceiling(totalRowCount) - 1
 
-        ' The upper bound is inclusive, so floor + 1 entries are added: 2.4 floors to 2 and the
+        ' The upper bound is inclusive, so one entry per page is added: 2.4 rounds up to 3 and the
         ' loop adds 3 placeholders. The placeholders of the previous fill are cleared first.
         Me.tables.Clear()
         For i As Long = 0 To totalPageNum
