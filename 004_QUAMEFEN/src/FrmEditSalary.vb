@@ -982,10 +982,10 @@ Public Class FrmEditSalary
         Application.DoEvents()
 
         ' Page count comes from the "counts" column of the first row, so dtn must hold at least
-        ' one row. With 60 records and pageSize 25, 60 / 25 = 2.4 and Math.Floor gives 2. The loop
+        ' one row. With 60 records and pageSize 25, 60 / 25 = 2.4 and Math.Ceiling gives 3. The loop
         ' then runs 0 to 2 and adds three page entries.
         Dim amountOfPages As Decimal = Convert.ToDecimal(Convert.ToInt64(dtn.Rows(0)("counts")) / pageSize)
-        Dim num As Int64 = Math.Floor(amountOfPages)
+        Dim num As Int64 = Math.Ceiling(amountOfPages) - 1
         tables.Clear()
         For i As Int64 = 0 To num
 
