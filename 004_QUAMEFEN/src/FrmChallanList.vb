@@ -88,9 +88,11 @@ Public Class FrmChallanList
             thd.captchacodepath = verFrm.GetCaptcha()
             If String.IsNullOrEmpty(thd.captchacodepath) OrElse thd.captchacodepath = "4.0" Then
                 ShowMessage("The operation has timed out, Please try again after sometime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                thd.Dispose() : verFrm.Dispose()
                 Exit Sub
             End If
             thd.ShowDialog(Me)
+            thd.Dispose() : verFrm.Dispose()
             Dim captcha As String = frmGetCaptcha.captchacode
             If String.IsNullOrEmpty(captcha) Then Exit Sub
             Dim html As String = PostTanSearch(captcha)
