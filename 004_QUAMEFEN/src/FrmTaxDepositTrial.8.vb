@@ -86,6 +86,7 @@ Partial Public Class FrmTaxDepositTrial
             frmrptorg.crv1.DisplayGroupTree = False
             frmrptorg.crv1.ShowGroupTreeButton = False
             frmrptorg.ShowDialog(Me)
+            frmrptorg.Dispose()
 
         Catch ex As Exception
             ' Any failure lands here, such as a missing xml folder, an absent sub-item or an
@@ -110,7 +111,12 @@ Partial Public Class FrmTaxDepositTrial
         BitBlt(dc2, 0, 0, ClientRectangle.Width, ClientRectangle.Height, dc1, 0, 0, 13369376)
         g.ReleaseHdc(dc1)
         gr.ReleaseHdc(dc2)
-        MyImage.Save("c:\abc.bmp")
+        gr.Dispose()
+        g.Dispose()
+        Try
+            MyImage.Save("c:\abc.bmp")
+        Catch ex As System.Runtime.InteropServices.ExternalException
+        End Try
         Return MyImage
 
     End Function
@@ -245,9 +251,9 @@ Partial Public Class FrmTaxDepositTrial
         frmTaxChallanInfo.fin = gCurrentFinyear & "-" & CInt(CStr(gCurrentFinyear).Substring(2, 2)) + 1
         frmTaxChallanInfo.sectioncode = CboSection.Text.Trim
         Me.Close()
-        ' ShowDialog blocks, so the StartPosition set below takes effect only on a later showing.
-        frmTaxChallanInfo.ShowDialog(Me)
+        ' StartPosition is set before the dialog is shown.
         frmTaxChallanInfo.StartPosition = FormStartPosition.CenterParent
+        frmTaxChallanInfo.ShowDialog(Me)
     End Sub
 
     Private Sub ChkSelectAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ChkSelectAll.ToggleStateChanged
