@@ -285,8 +285,8 @@ Partial Public Class FrmChallanParameter
                     frmTaxChallanInfo.ToolStripLabel2.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
                     frmTaxChallanInfo.ToolStripLabel1.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
                     frmTaxChallanInfo.tlscmbsection.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
-                    frmTaxChallanInfo.ShowDialog(Me)
                     frmTaxChallanInfo.StartPosition = FormStartPosition.CenterParent
+                    frmTaxChallanInfo.ShowDialog(Me)
                     ' This screen closes once the report dialog is dismissed.
                     Me.Close()
                 Case Else
@@ -296,8 +296,8 @@ Partial Public Class FrmChallanParameter
                         frmTaxChallanInfo.ToolStripLabel2.Visibility = Telerik.WinControls.ElementVisibility.Visible
                         frmTaxChallanInfo.tlscmbsection.Visibility = Telerik.WinControls.ElementVisibility.Visible
                         frmTaxChallanInfo.sectioncode = Convert.ToString(DgvOrgList.Rows(DgvOrgList.CurrentRow.Index).Cells(3).Value)
-                        frmTaxChallanInfo.ShowDialog(Me)
                         frmTaxChallanInfo.StartPosition = FormStartPosition.CenterParent
+                        frmTaxChallanInfo.ShowDialog(Me)
                         Me.Close()
                     End If
             End Select
