@@ -300,6 +300,20 @@ Public Class HTests
     End Sub
 
     <Test>
+    Public Sub Job72_TracesChallanStatusIsFoundUnderAFrenchCulture()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
+        Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 6, 5), {"00013", 15000D})
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR", False)
+        Dim f As New QUAMEFEN.FrmChallan With {.tOrgidP = org, .FinYear = "2026-27", .FormType = "26Q", .TanNo = "PNEA12345B", .UserID = "PNEA12345B", .Pwd = "Tr@ces1", .Qtr = "Q1"}
+        f.Show()
+        Assert.That(WaitFor(Function() CType(Find(f, "DgvPanList"), Object).RowCount = 1), [Is].True)
+        Dialogs.Answer(Sub() CType(Find(f, "btnPanvarify"), Object).PerformClick())
+        ' the deposit date goes to the portal as 05-Jun-2026, not 05-juin-2026
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit2013 where ChallanID = '" & ids(0) & "'"), [Is].EqualTo("Matched"))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
