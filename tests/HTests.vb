@@ -314,6 +314,22 @@ Public Class HTests
     End Sub
 
     <Test>
+    Public Sub Job72_TracesChallanStatusOfAYearBefore2013IsWrittenToItsChallan()
+        Dim org As String = OpenReturn("PNEA12345B", "26Q", 2012, 1)
+        Dim challan As New ClsDLChallan(org, 2012, 6)
+        challan.FormCode = "26Q" : challan.ChallanNo = "00014" : challan.BSRCode = "0510002"
+        challan.DateDeposit = New Date(2012, 6, 5) : challan.IncomeTax = 900D : challan.TotalAmount = 900D : challan.Ch_Qtr = 1
+        Assert.That(challan.saveChallan("admin", ""), [Is].True)
+        Dim f As New QUAMEFEN.FrmChallan With {.tOrgidP = org, .FinYear = "2012-13", .FormType = "26Q", .TanNo = "PNEA12345B", .UserID = "PNEA12345B", .Pwd = "Tr@ces1", .Qtr = "Q1"}
+        f.Show()
+        Assert.That(WaitFor(Function() CType(Find(f, "DgvPanList"), Object).RowCount = 1), [Is].True)
+        Dialogs.Answer(Sub() CType(Find(f, "btnPanvarify"), Object).PerformClick())
+        ' the list came from HeadEntryTaxDeposit, and the status goes back there
+        Assert.That(ClsDLDataManager.GetScalarValue("select ChallanStatus from HeadEntryTaxDeposit where ChallanID = '" & challan.ChallanID & "'"), [Is].EqualTo("Not Found"))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
