@@ -306,10 +306,8 @@ Partial Public Class FrmTaxDepositTrial
             item.SubItems.Add(Convert.ToString(reader.Item("EmployeeName")))
             item.SubItems.Add(Convert.ToString(reader.Item("TotalTaxDeductedorCollected")))
             item.SubItems.Add(Convert.ToString(reader.Item("PAN")))
-            ' CDate throws on DBNull. Substring(0, 10) keeps only the date when the culture's
-            ' short date is ten characters, e.g. 05/04/2020, and throws if the whole string is
-            ' shorter.
-            item.SubItems.Add(Convert.ToString(CDate(reader.Item("DateTaxDeducted"))).Substring(0, 10))
+            ' CDate throws on DBNull. The date alone is shown, in the culture's short date form.
+            item.SubItems.Add(CDate(reader.Item("DateTaxDeducted")).ToShortDateString())
             item.SubItems.Add(Convert.ToString(reader.Item("TDSAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("SurchargeAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("ECessAmt")))
@@ -320,6 +318,7 @@ Partial Public Class FrmTaxDepositTrial
             item.SubItems.Add(Convert.ToString(reader.Item("PaymentAmount")))
             lstTaxDepositDetail.Items.Add(item)
         End While
+        reader.Close()
         txtTaxDepositTotalTax1.Text = challanobject.TotalAmount
         txtDtChequeNo.Text = challanobject.ChequeNo
         ' The cheque number is padded with leading zeros to six characters. For example "123"
@@ -370,7 +369,7 @@ Partial Public Class FrmTaxDepositTrial
         sQuery = "Select DM.firstname as EmployeeName, DT.* from DeducteeMaster DM inner join DeducteeTransactions DT on DM.Deducteeid= Dt.DeducteeId where DT.SectionCode='" & Convert.ToString(CboSection.SelectedValue) & "' and DT.Challanid='' and month(dt.dateamountpaid)=" & intValue
         ' This query takes only rows already on gCurrentChallan, for any month, and drops any
         ' transaction that a later row names as its oldtransactionid.
-        sQuery = "Select DM.firstname as EmployeeName ,DT.TDSAmtUser + DT.TDSAmtUserLessPres AS  TDSAmt ,DT.SurchargeAmtUser + DT.SurAmtUserLessPres as SurchargeAmt, DT.ECAmtUser + DT.EcessAmtUserLessPres as ECessAmt,DT.SHECAmtUser + DT.SHECAmtUserLessPres as SHECAmt,DT.* from  DeducteeMaster DM inner join DeducteeTransactions DT on DM.Deducteeid= Dt.DeducteeId  where DT.SectionCode='" & SqlText(Convert.ToString(CboSection.SelectedValue)) & "' and DT.Orgid='" & SqlText(My.Settings.gCurrentOrgID) & "' and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0 and Dt.Challanid in ('" & SqlText(gCurrentChallan) & "') and Dt.Transactionid not in (select oldtransactionid from deducteeTransactions)"
+        sQuery = "Select DM.firstname as EmployeeName ,DT.TDSAmtUser + DT.TDSAmtUserLessPres AS  TDSAmt ,DT.SurchargeAmtUser + DT.SurAmtUserLessPres as SurchargeAmt, DT.ECAmtUser + DT.EcessAmtUserLessPres as ECessAmt,DT.SHECAmtUser + DT.SHECAmtUserLessPres as SHECAmt,DT.*,DM.PAN from  DeducteeMaster DM inner join DeducteeTransactions DT on DM.Deducteeid= Dt.DeducteeId  where DT.SectionCode='" & SqlText(Convert.ToString(CboSection.SelectedValue)) & "' and DT.Orgid='" & SqlText(My.Settings.gCurrentOrgID) & "' and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0 and Dt.Challanid in ('" & SqlText(gCurrentChallan) & "') and Dt.Transactionid not in (select oldtransactionid from deducteeTransactions)"
         reader = getDataReader(sQuery)
         If clearflag = True Then
             lstTaxDepositDetail.Items.Clear()
@@ -380,10 +379,9 @@ Partial Public Class FrmTaxDepositTrial
             clearflag = False
             Dim item As New ListViewItem
             item.SubItems.Add(Convert.ToString(reader.Item("EmployeeName")))
-            ' This layout puts PaymentAmount at index 2 and TDSAmt at 4, unlike the layout the
-            ' ItemChecked totals read.
-            item.SubItems.Add(Convert.ToString(reader.Item("PaymentAmount")))
             item.SubItems.Add(Convert.ToString(reader.Item("TotalTaxDeductedorCollected")))
+            item.SubItems.Add(Convert.ToString(reader.Item("PAN")))
+            item.SubItems.Add(CDate(reader.Item("DateTaxDeducted")).ToShortDateString())
             item.SubItems.Add(Convert.ToString(reader.Item("TDSAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("SurchargeAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("ECessAmt")))
@@ -391,8 +389,10 @@ Partial Public Class FrmTaxDepositTrial
             item.SubItems.Add(Convert.ToString(reader.Item("TransactionID")))
             item.SubItems.Add(Convert.ToString(reader.Item("orgid")))
             item.SubItems.Add(Convert.ToString(reader.Item("DeducteeID")))
+            item.SubItems.Add(Convert.ToString(reader.Item("PaymentAmount")))
             lstTaxDepositDetail.Items.Add(item)
         End While
+        reader.Close()
         ' Each Checked assignment raises ItemChecked, so the totals are rebuilt once per row
         ' before the challan fields below overwrite the header boxes.
         For i = 0 To lstTaxDepositDetail.Items.Count - 1
