@@ -349,6 +349,7 @@ Partial Public Class FrmTaxDepositTrial
             End If
         Catch ex As Exception
             Clslogger.LogInfo(ex)
+            ShowMessage("The challan form could not be fully loaded: " & ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
