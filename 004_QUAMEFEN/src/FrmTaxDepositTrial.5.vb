@@ -49,9 +49,8 @@ Partial Public Class FrmTaxDepositTrial
             litm.SubItems.Add(Convert.ToString(objrd("EmployeeName")).Replace("'", "''"))
             litm.SubItems.Add(Convert.ToString(objrd("TotalTaxDeductedorCollected")))
             litm.SubItems.Add(Convert.ToString(objrd("PAN")))
-            ' Keeps the first ten characters of the culture-formatted date. A shorter string
-            ' throws here.
-            litm.SubItems.Add(Convert.ToString(CDate(objrd("DateTaxDeducted"))).Substring(0, 10))
+            ' Shows the date alone, in the culture's short date form.
+            litm.SubItems.Add(CDate(objrd("DateTaxDeducted")).ToShortDateString())
             litm.SubItems.Add(Convert.ToString(objrd("TDSAmt")))
 
             litm.SubItems.Add(Convert.ToString(objrd("SurchargeAmt")))
