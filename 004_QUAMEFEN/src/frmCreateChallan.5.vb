@@ -49,7 +49,7 @@ Partial Public Class FrmCreateChallan
             objList.SubItems.Add(Convert.ToString(dread("EmployeeName")).Replace("'", "''"))
             objList.SubItems.Add(Convert.ToString(dread("TotalTaxDeductedorCollected")))
             objList.SubItems.Add(Convert.ToString(dread("PAN")))
-            objList.SubItems.Add(Convert.ToString(CDate(dread("DateTaxDeducted"))).Substring(0, 10))
+            objList.SubItems.Add(CDate(dread("DateTaxDeducted")).ToShortDateString())
             objList.SubItems.Add(Convert.ToString(dread("TDSAmt")))
             objList.SubItems.Add(Convert.ToString(dread("SurchargeAmt")))
             objList.SubItems.Add(Convert.ToString(dread("ECessAmt")))
