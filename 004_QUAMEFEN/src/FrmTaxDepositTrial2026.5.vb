@@ -213,7 +213,7 @@ Partial Public Class FrmTaxDepositTrial2026
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("EmployeeName")).Replace("'", "''"))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("TotalTaxDeductedorCollected")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("PAN")))
-            liRow.SubItems.Add(Convert.ToString(CDate(detailReader.Item("DateTaxDeducted"))).Substring(0, 10))
+            liRow.SubItems.Add(CDate(detailReader.Item("DateTaxDeducted")).ToShortDateString())
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("TDSAmt")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("SurchargeAmt")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("ECessAmt")))
