@@ -1082,10 +1082,8 @@ Public Class FrmTaxDepositTrial2013Revised
             LV.SubItems.Add(Convert.ToString(Obj.Item("EmployeeName")).Replace("'", "''"))
             LV.SubItems.Add(Convert.ToString(Obj.Item("TotalTaxDeductedorCollected")))
             LV.SubItems.Add(Convert.ToString(Obj.Item("PAN")))
-            ' Keeps the first 10 characters of the culture's date-and-time text, so "05/03/2024
-            ' 00:00:00" gives "05/03/2024". Substring throws if that text is shorter than 10
-            ' characters.
-            LV.SubItems.Add(Convert.ToString(CDate(Obj.Item("DateTaxDeducted"))).Substring(0, 10))
+            ' Shows the date alone, in the culture's short date form, e.g. "05/03/2024".
+            LV.SubItems.Add(CDate(Obj.Item("DateTaxDeducted")).ToShortDateString())
             LV.SubItems.Add(Convert.ToString(Obj.Item("TDSAmt")))
             LV.SubItems.Add(Convert.ToString(Obj.Item("SurchargeAmt")))
             LV.SubItems.Add(Convert.ToString(Obj.Item("ECessAmt")))
