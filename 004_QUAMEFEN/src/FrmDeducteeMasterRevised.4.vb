@@ -385,7 +385,7 @@ Partial Public Class FrmDeducteeMasterRevised
 
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         ' Copy and paste act only while the PAN box has focus.
-        If TextBoxPANNo.Focused = True Then
+        If TextBoxPANNo.Focused = True AndAlso TextBoxPANNo.SelectedText <> "" Then
             Clipboard.SetText(TextBoxPANNo.SelectedText)
         End If
     End Sub
