@@ -66,6 +66,7 @@ Partial Public Class FrmDeducteeMasterRevised
             Next z
             Dim obj As New frmPanverification(TextBoxPANNo.Text.Trim, FirstName, MiddleName, LastName, Me, True, "")
             obj.ShowDialog(Me)
+            obj.Dispose()
         Else
 
         End If
