@@ -225,7 +225,7 @@ Public Class FrmEditDeductee
             Else
                 ' Column 5 is the hidden deductee ID. The ID reaches the opened form through the
                 ' saved G_DeducteeID setting, not as a parameter.
-                My.Settings.G_DeducteeID = Dgv_Deductee.ChildRows(Dgv_Deductee.MasterTemplate.CurrentRow.Index).Cells(5).Value.ToString()
+                My.Settings.G_DeducteeID = Dgv_Deductee.CurrentRow.Cells(5).Value.ToString()
                 My.Settings.gCurrentOrgID = My.Settings.gCurrentOrgID.ToString()
                 My.Settings.Save()
                 If FormName = "Form15" Then
