@@ -161,10 +161,9 @@ Public Class FrmEditDeductee15GH
             ShowMessage("Please select a record first", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         Else
-            ' The ID comes from column 3 of ChildRows at the current row's index. ChildRows
-            ' follows the grid's current sort and filter. The ID is stored and saved to settings
+            ' The ID comes from column 3 of the current row. The ID is stored and saved to settings
             ' before any detail form is opened, because the forms below receive no ID argument.
-            My.Settings.G_DeducteeID = Dgv_Deductee.ChildRows(Dgv_Deductee.MasterTemplate.CurrentRow.Index).Cells(3).Value.ToString
+            My.Settings.G_DeducteeID = Dgv_Deductee.CurrentRow.Cells(3).Value.ToString
             My.Settings.gCurrentOrgID = My.Settings.gCurrentOrgID.ToString
             My.Settings.Save()
             ' FormName picks the target. "Form15" embeds the transaction form in the main panel.
