@@ -411,7 +411,7 @@ Public Class FrmEditPension
                 My.Settings.gCurrentOrgID = D_OrgCode
                 frmAuthorisedReportInfo.D_OrgCode = D_OrgCode
                 If gCurrentFinyear > 2017 Then
-                    frmAuthorisedReportInfo.empid = DgvEmp.ChildRows(e.Row.Index).Cells("Empid").Value.ToString
+                    frmAuthorisedReportInfo.empid = e.Row.Cells("Empid").Value.ToString
                 End If
                 frmAuthorisedReportInfo.ShowDialog(Me)
 
@@ -1171,9 +1171,8 @@ Public Class FrmEditPension
     Public Sub editSalary()
         If DgvEmp.RowCount > 0 Then
 
-            ' Reads Empid through ChildRows, the grid's current view order, at the index of the
-            ' current row. A current row must exist.
-            My.Settings.G_DeducteeID = DgvEmp.ChildRows(DgvEmp.MasterTemplate.CurrentRow.Index).Cells("Empid").Value.ToString
+            ' Reads Empid from the current row. A current row must exist.
+            My.Settings.G_DeducteeID = DgvEmp.CurrentRow.Cells("Empid").Value.ToString
 
             FrmRegular.Text = sProdName & gCurrentOrgName & " -Pension Details"
 
