@@ -360,9 +360,9 @@ Public Class FrmEditSalary
 
 
             If gCurrentFinyear > 2017 Then
-                frmAuthorisedReportInfo.empid = DgvEmp.ChildRows(e.Row.Index).Cells("EmpID").Value.ToString
+                frmAuthorisedReportInfo.empid = e.Row.Cells("EmpID").Value.ToString
             Else
-                frmAuthorisedReportInfo.empid = DgvEmp.ChildRows(e.Row.Index).Cells("EmpID").Value.ToString
+                frmAuthorisedReportInfo.empid = e.Row.Cells("EmpID").Value.ToString
             End If
             frmAuthorisedReportInfo.ShowDialog(Me)
         End If
@@ -1081,10 +1081,8 @@ Public Class FrmEditSalary
 
     Public Sub editSalary()
         If DgvEmp.RowCount > 0 Then
-            ' ChildRows is indexed by the current row's position among the rows the grid shows.
-            ' Empid is read from that row, so sorting or filtering changes which position maps to
-            ' which employee.
-            My.Settings.G_DeducteeID = DgvEmp.ChildRows(DgvEmp.MasterTemplate.CurrentRow.Index).Cells("Empid").Value.ToString
+            ' Empid is read from the current row.
+            My.Settings.G_DeducteeID = DgvEmp.CurrentRow.Cells("Empid").Value.ToString
             FrmRegular.Text = sProdName & gCurrentOrgName & " -Salary Details"
             ' The deductee's tax figures are recalculated before the details form is shown.
             UpSalaryWholeTax(My.Settings.gCurrentOrgID.ToString, gCurrentFinyear, My.Settings.G_DeducteeID.ToString)
