@@ -477,9 +477,8 @@ Public Class FrmEditDeductee
 
     Private Sub Dgv_Deductee_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Dgv_Deductee.MouseClick
         Try
-            ' With no current row this throws and the empty Catch skips the menu. An index of -1
-            ' enables only "New Deductee".
-            A_Ind = Dgv_Deductee.CurrentRow.Index
+            ' With no current row the index is -1, which enables only "New Deductee".
+            A_Ind = If(IsNothing(Dgv_Deductee.CurrentRow), -1, Dgv_Deductee.CurrentRow.Index)
             Glpath = My.Application.Info.DirectoryPath
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 With ctr
