@@ -400,7 +400,7 @@ Public Class FrmEditDeductee15GH
     Private Sub Dgv_Deductee_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Dgv_Deductee.MouseClick
 
         Try
-            A_Ind = Dgv_Deductee.CurrentRow.Index
+            A_Ind = If(IsNothing(Dgv_Deductee.CurrentRow), -1, Dgv_Deductee.CurrentRow.Index)
             Glpath = My.Application.Info.DirectoryPath
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 With ctr
