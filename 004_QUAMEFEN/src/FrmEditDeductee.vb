@@ -1129,6 +1129,7 @@ Public Class FrmEditDeductee
         FrmAttach.TranID = ""
 
         FrmAttach.ShowDialog(Me)
+        FrmAttach.Dispose()
     End Sub
 
     Private Sub LstDedType_ContextMenuOpening(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.ContextMenuOpeningEventArgs) Handles LstDedType.ContextMenuOpening
