@@ -1011,6 +1011,7 @@ Public Class FrmEditDeductee15GH
         objAttchFiles.OrgID = My.Settings.gCurrentOrgID.ToString
         objAttchFiles.TranID = ""
         objAttchFiles.ShowDialog(Me)
+        objAttchFiles.Dispose()
 
     End Sub
 
