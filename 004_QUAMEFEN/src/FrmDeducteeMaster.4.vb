@@ -342,6 +342,10 @@ Partial Public Class FrmDeducteeMaster
             ' Birth year here is the financial year minus 79, as in 2025 to 1946 and 2015 to 1936.
             ' Joining dates are the same as for RadioButton1.
             Select Case gCurrentFinyear
+                Case Is > 2025
+                    DTP_DOB.Text = "02-04-" & Convert.ToString(gCurrentFinyear - 79)
+                    DTP_WithCurrentEmplr.Text = "24-12-" & Convert.ToString(gCurrentFinyear - 30)
+                    TextBox1.Visible = False
                 Case 2025
                     DTP_DOB.Text = "02-04-1946"
                     DTP_WithCurrentEmplr.Text = "24-12-1995"
@@ -417,6 +421,10 @@ Partial Public Class FrmDeducteeMaster
             ' Birth year here is the financial year minus 80, as in 2025 to 1945. The day is 01-04
             ' from 2016 on and 31-03 up to 2015, which shows these strings are day-month-year.
             Select Case gCurrentFinyear
+                Case Is > 2025
+                    DTP_DOB.Text = "01-04-" & Convert.ToString(gCurrentFinyear - 80)
+                    DTP_WithCurrentEmplr.Text = "24-12-" & Convert.ToString(gCurrentFinyear - 30)
+                    TextBox1.Visible = False
                 Case 2025
                     DTP_DOB.Text = "01-04-1945"
                     DTP_WithCurrentEmplr.Text = "24-12-1995"
