@@ -94,6 +94,23 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job16_AnEmployeeWithDeductionsCannotBeMadeRecipientAndEmployee()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'TYPE LOCK TEST', 0)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType, DateofBirth, DateofJoining) values ('" & org & "', '" & ded & "', 1, 'K NAIR', 'ABCPN4444N', 2, 0, '1980-05-10', '2010-06-01')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & ded & "', 2026)", False)
+        ProgramSetting("gCurrentOrgID") = org
+        ProgramSetting("G_DeducteeID") = ded
+        GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear").SetValue(Nothing, 2026)
+        Dim f As New QUAMEFEN.FrmDeducteeMaster
+        Dialogs.Answer(Sub() f.Show())
+        ' The employee has a deduction: its type is locked, the combined type cannot be chosen.
+        Assert.That(CType(f.Controls.Find("RdbEmployee", True)(0), RadioButton).Checked, [Is].True)
+        Assert.That(f.Controls.Find("RdbRecipientandemp", True)(0).Enabled, [Is].False)
+        Dialogs.Answer(Sub() f.Close())
+    End Sub
+
+    <Test>
     Public Sub Job18_DeducteesAreImportedFromAnExcelWorkbook()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Deductee.xls")
         Dim head As String = "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,DateofBirth,DateofJoining,Gender,FatherName,EmailID,Designation,RecptType"
