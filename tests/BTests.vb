@@ -111,6 +111,26 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job16_AnEmployeeInHisSixtiethYearShowsAsSeniorCitizen()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'AGE TEST', 0)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType, DateofBirth, DateofJoining) values ('" & org & "', '" & ded & "', 1, 'P MENON', 'ABCPM6565M', 2, 0, '1965-06-15', '1990-07-01')", False)
+        ProgramSetting("gCurrentOrgID") = org
+        ProgramSetting("G_DeducteeID") = ded
+        Dim finyear = GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear")
+        finyear.SetValue(Nothing, 2025)
+        Try
+            Dim f As New QUAMEFEN.FrmDeducteeMaster
+            Dialogs.Answer(Sub() f.Show())
+            ' Born 15/06/1965, sixty during 2025-26: a senior citizen.
+            Assert.That(CType(f.Controls.Find("RadioButton2", True)(0), RadioButton).Checked, [Is].True)
+            Dialogs.Answer(Sub() f.Close())
+        Finally
+            finyear.SetValue(Nothing, 2026)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub Job18_DeducteesAreImportedFromAnExcelWorkbook()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Deductee.xls")
         Dim head As String = "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,DateofBirth,DateofJoining,Gender,FatherName,EmailID,Designation,RecptType"
