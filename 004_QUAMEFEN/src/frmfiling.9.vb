@@ -246,7 +246,7 @@ Partial Public Class Frmfiling
                     Try
                         ' Other forms hosted in the main panel are closed before an editor opens.
                         ' An exception here ends the sweep but not the handling of the link.
-                        For Each frm As Form In FrmRegular.PnlMain.Controls
+                        For Each frm As Form In FrmRegular.PnlMain.Controls.OfType(Of Form)().ToList()
                             If frm.Name <> "Frmfiling" Then
                                 frm.Close()
                             End If
