@@ -280,6 +280,7 @@ Public Class FrmDeleteChallan
                     .Show(DGVChallanDetail, New Point(e.X, e.Y))
                 End With
             Else
+                DGVChallanDetail.CurrentCell = DGVChallanDetail.Rows.Item(A_Ind).Cells(0)
                 DGVChallanDetail.Rows.Item(A_Ind).Selected = True
                 With ctr
                     EmpBoolCheck = False
