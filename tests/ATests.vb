@@ -33,6 +33,38 @@ Public Class ATests
         Assert.That(ClsDLDataManager.GetScalarValue("select Category from GroupMaster where Name = 'WEST REGION'"), [Is].EqualTo("BRANCHES"))
     End Sub
 
+    ' The organisation screen's EDIT opens its chosen group; left with Cancel, the group master opened next adds a new group.
+    <Test>
+    Public Sub Job13_GroupMasterAfterAnEditFromTheOrganisationScreenAddsANewGroup()
+        ClsDLDataManager.executequery("insert into GroupMaster(id,Name,Category,Remarks) values('00071','NORTH ZONE','BRANCHES','')", False)
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        pages.SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim info As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        CType(info.Controls.Find("cmbGroup", True)(0), Telerik.WinControls.UI.RadDropDownList).SelectedValue = "00071"
+        Dim edited As String = Nothing
+        Dialogs.Answer(Sub() CType(info.Controls.Find("btnAddGroup", True)(0), Object).PerformClick(),
+                       work:=Function(d As Form)
+                                 If TypeOf d IsNot QUAMEFEN.FrmAddGroup Then Return False
+                                 edited = d.Controls.Find("txtGroupName", True)(0).Text
+                                 d.BeginInvoke(New MethodInvoker(Sub() CType(d.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("CmdCancel").PerformClick()))
+                                 Return True
+                             End Function)
+        mdi.Dispose()
+        Assert.That(edited, [Is].EqualTo("NORTH ZONE"))
+        Dim f As New QUAMEFEN.FrmAddGroup
+        f.Show()
+        Dim strip As ToolStrip = CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip)
+        strip.Items("cmdnew").PerformClick()
+        f.Controls.Find("txtGroupName", True)(0).Text = "SOUTH ZONE"
+        f.Controls.Find("txtGroupCategry", True)(0).Text = "BRANCHES"
+        Dialogs.Answer(Sub() strip.Items("cmdsave").PerformClick())
+        f.Close()
+        Assert.That(ClsDLDataManager.GetScalarValue("select Name from GroupMaster where id = '00071'"), [Is].EqualTo("NORTH ZONE"))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from GroupMaster where Name = 'SOUTH ZONE'"), [Is].EqualTo("1"))
+    End Sub
+
     <Test>
     Public Sub Job9_NewDeductorIsRefusedWithABadTanThenSavedAndEdited()
         Dim mdi As New QUAMEFEN.FrmMDI
