@@ -745,4 +745,21 @@ Public Class FTests
         Assert.That(ClsDLDataManager.GetScalarValue("select DateAmountPaid from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Does].StartWith("20/06/2026"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
+
+    ' C3 (job 62): bulk update's search by date of payment (30/04/2026, day first) finds the challan's two deductions.
+    <Test>
+    Public Sub Job62_BulkUpdateFindsDeductionsByDateOfPayment()
+        Dim revised As Form = OpenCorrection("PNEC62622A", "DATE SEARCH CO")
+        Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
+        Dim info As Form = DefaultForm("frmDeducteeinfo")
+        Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
+        Dim bulk As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of Form)().First(Function(f) f.Name = "FrmBulkUpdate")
+        Grid(bulk, "DgvChSelect").Rows(0).Cells(0).Value = True
+        CType(Member(bulk, "TbConMain"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(bulk, "TbpTransaction"), Telerik.WinControls.UI.RadPageViewPage)
+        CType(Member(bulk, "CboSearchType"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 5
+        CType(Member(bulk, "txtSearch"), Control).Text = "30/04/2026"
+        Assert.That(Dialogs.Answer(Sub() CType(Member(bulk, "btnGo"), Object).PerformClick()), [Is].Empty)
+        Assert.That(Grid(bulk, "DgvBulk").Rows.Count, [Is].EqualTo(2))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
 End Class
