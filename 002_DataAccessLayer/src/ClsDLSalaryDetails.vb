@@ -1742,7 +1742,7 @@ Public Class ClsDLSalaryDetails
     Public Shared Function DeleteSalary(ByVal SalId As String, Optional ByVal Revised As Boolean = False) As Boolean
         Try
             If Len(SalId) > 0 Then
-                Dim strDel(6) As String
+                Dim strDel(7) As String
                 If Revised = False Then
                     strDel(0) = ClsDLDataManager.ReturnQueryStr("DelSalary", "EmployeesalaryDetails", SalId, "", "", "", False, "")
                     strDel(1) = ClsDLDataManager.ReturnQueryStr("DelSalary", "EmployeeChapVIADetails", SalId, "", "", "", False, "")
@@ -1756,7 +1756,7 @@ Public Class ClsDLSalaryDetails
 
                     End Try
 
-                    strDel(6) = ClsDLDataManager.ReturnQueryStr("DelSalary", "GratuityAllowances", SalId, "", "", "", False, "")
+                    strDel(7) = ClsDLDataManager.ReturnQueryStr("DelSalary", "GratuityAllowances", SalId, "", "", "", False, "")
                 Else
                     strDel(0) = ClsDLDataManager.ReturnQueryStr("DelSalary", "EmployeesalaryDetailsRevised", SalId, "", "", "", False, "")
                     strDel(1) = ClsDLDataManager.ReturnQueryStr("DelSalary", "EmployeeChapVIADetailsRevised", SalId, "", "", "", False, "")
@@ -1769,7 +1769,7 @@ Public Class ClsDLSalaryDetails
                     Catch ex As Exception
 
                     End Try
-                    strDel(6) = ClsDLDataManager.ReturnQueryStr("DelSalary", "GratuityAllowancesRevised", SalId, "", "", "", False, "")
+                    strDel(7) = ClsDLDataManager.ReturnQueryStr("DelSalary", "GratuityAllowancesRevised", SalId, "", "", "", False, "")
 
                 End If
 
