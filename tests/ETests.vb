@@ -752,4 +752,24 @@ Public Class ETests
         Assert.That(shown, [Is].EqualTo({"True", "500000"}))
     End Sub
 
+    <Test>
+    Public Sub Job35_ChildrenEducationAllowanceForTwoChildrenExemptsTheCapOfEach()
+        Dim emp As String = NewEmployee("MOHAN DAS", "ABMPD5566M")
+        Settings("G_DeducteeID") = emp
+        Dim salaryId As String = Guid.NewGuid.ToString
+        ' The old regime (the 115BAC opt-out), under which the allowance is exempt.
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, regime115BAC) values ('" & salaryId & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 0, 'N')", False)
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        ClsDLDataManager.executequery("insert into AllowanceChildrenEducationSummary (ParentRefId, ID, IsAllowanceComputed) values ('" & salaryId & "', '" & Guid.NewGuid.ToString & "', 0)", False)
+        ' "Two children" picked and 3,000 received: 100 a month for each child, 2,400 of it exempt and 600 taxable.
+        Dim f As New QUAMEFEN.frmChildEducationAllowance
+        Dialogs.Answer(Sub() f.Show())
+        Dim children = CType(f.Controls.Find("ddlNoOfChildren1", True)(0), Telerik.WinControls.UI.RadDropDownList)
+        Dialogs.Answer(Sub() children.SelectedIndex = children.FindStringExact("Two children"))
+        f.Controls.Find("txtAllowanceReceived1", True)(0).Text = "3000"
+        Dim shown = {f.Controls.Find("txtEA1", True)(0).Text, f.Controls.Find("txtTA1", True)(0).Text}
+        f.Close()
+        Assert.That(shown, [Is].EqualTo({"2400", "600"}))
+    End Sub
+
 End Class
