@@ -772,4 +772,25 @@ Public Class ETests
         Assert.That(shown, [Is].EqualTo({"2400", "600"}))
     End Sub
 
+    <Test>
+    Public Sub Job35_AccommodationOfAYearBefore2023IsValuedAtTheOldRateInSeptember()
+        Dim emp As String = NewEmployee("LEELA PILLAI", "ABMPP7788P")
+        Settings("G_DeducteeID") = emp
+        Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2022)
+        ClsDLDataManager.gCurrentFinyear = 2022
+        Dim salaryId As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & salaryId & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2022, 0)", False)
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 1200000, 1200000)", False)
+        ' September of 2022-23: accommodation owned by the employer in a city above 25 lakh, salary 1,00,000: 15% of it, 15,000.
+        Dim f As New QUAMEFEN.frmAccomodationOtherThanHotelPerquisite
+        Dialogs.Answer(Sub() f.Show())
+        Dim city = CType(f.Controls.Find("ddCityPopulation6", True)(0), Telerik.WinControls.UI.RadDropDownList)
+        Dialogs.Answer(Sub() city.SelectedIndex = city.FindStringExact("Population above 25 lakh (40 lakh from Sep 2023)"))
+        CType(f.Controls.Find("chkIsEmployer6", True)(0), CheckBox).Checked = True
+        f.Controls.Find("txtSalary6", True)(0).Text = "100000"
+        Dim shown As String = f.Controls.Find("txtPerquisiteValue6", True)(0).Text
+        f.Close()
+        Assert.That(shown, [Is].EqualTo("15000"))
+    End Sub
+
 End Class
