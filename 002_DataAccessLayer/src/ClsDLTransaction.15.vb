@@ -104,6 +104,9 @@ Partial Public Class ClsDLTransaction
                             ' first branch and never the 2009 one.
                             Select Case CInt(sFinyear)
                                 Case Is >= 2019
+                                    SurchargeAmtUser = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")))
+                                    ECAmtUser = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ECAmtUser")))
+                                    SHECAmtUser = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SHECAmtUser")))
                                     If (formCode3 = "27Q" Or formCode3 = "26Q") And (sectioncode = "94N" Or sectioncode = "4NC" Or sectioncode = "4NF" Or sectioncode = "9FT") Then
                                         ' CDbl fails on a null cell, which ends the whole save
                                         ' with False.
