@@ -312,7 +312,7 @@ Partial Public Class ClsDLTransaction
                         chkChallanTranSerial = chkChallanTranSerial & " and DeducteeID='" & sDeducteeID.ToString & "' "
 
                         Try
-                            ClsDLDataManager.executequery(chkChallanTranSerial, True)
+                            If Not ClsDLDataManager.executequery(chkChallanTranSerial, True) Then Return False
                         Catch ex As Exception
 
                         End Try
@@ -351,7 +351,7 @@ Partial Public Class ClsDLTransaction
                                 Next
                             End If
                         Next
-                        ClsDLDataManager.executeTransaction(arrayUpdate)
+                        If Not ClsDLDataManager.executeTransaction(arrayUpdate) Then Return False
                     End If
 
                     dtordercheck1.Dispose()
