@@ -255,13 +255,12 @@ Public Partial Class ClsDLTransaction
         End Set
     End Property
     ''' <summary>
-    ''' The null check reads the first row before the row count is tested. So this getter, like
-    ''' every getter below that tests for DBNull, throws IndexOutOfRangeException when no row is
+    ''' Like every getter below that tests for DBNull, this one returns its default when no row is
     ''' loaded. A null amount reads as 0.
     ''' </summary>
     Public Property PaymentAmount() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("PaymentAmount")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("PaymentAmount")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -283,7 +282,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property DateTaxDeducted() As Date
         Get
-            If IsDBNull(gTableTran.Rows(0)("DateTaxDeducted")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("DateTaxDeducted")) Then
                 ' Day and month are both 01, so this text gives the same date whether the culture
                 ' reads day first or month first.
                 Return "01-01-1900"
@@ -319,7 +318,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property BookEntry() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("BookEntry")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("BookEntry")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -335,7 +334,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SurchargeCheck() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurchargeCheck")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurchargeCheck")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -355,7 +354,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property TDSRateOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TDSRateOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TDSRateOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -371,7 +370,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SurchargeRateOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurchargeRateOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurchargeRateOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -387,7 +386,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property ECRateOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("ECRateOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("ECRateOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -403,7 +402,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SHECRateOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SHECRateOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SHECRateOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -423,7 +422,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property TDSRateUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TDSRateUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TDSRateUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -439,7 +438,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SurchargeRateUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurchargeRateUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurchargeRateUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -455,7 +454,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SHECRateUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SHECRateUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SHECRateUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -471,7 +470,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property ECRateUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("ECRateUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("ECRateUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -491,7 +490,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property TDSAmtOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TDSAmtOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TDSAmtOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -507,7 +506,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SurchargeAmtOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurchargeAmtOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurchargeAmtOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -523,7 +522,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property ECAmtOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("ECAmtOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("ECAmtOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -539,7 +538,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SHECAmtOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SHECAmtOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SHECAmtOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -555,7 +554,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property TotalAmtOriginal() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TotalAmtOriginal")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TotalAmtOriginal")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -571,7 +570,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property TDSAmtUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TDSAmtUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TDSAmtUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -590,7 +589,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property IsNotFiledThreePreceeding() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("IsNotFiledThreePreceeding")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("IsNotFiledThreePreceeding")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -610,7 +609,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property AmtPaidExeedOneCrore() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("AmtPaidExeedOneCrore")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("AmtPaidExeedOneCrore")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -626,7 +625,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property AmtPaidExeedTwentyLakh() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("AmtPaidExeedTwentyLakh")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("AmtPaidExeedTwentyLakh")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -642,7 +641,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SurchargeAmtUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SurchargeAmtUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SurchargeAmtUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -658,7 +657,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property ECAmtUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("ECAmtUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("ECAmtUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -674,7 +673,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property SHECAmtUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("SHECAmtUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("SHECAmtUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -690,7 +689,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property Reliefreturn() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("Reliefreturn")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("Reliefreturn")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -706,7 +705,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property TotalAmtUser() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TotalAmtUser")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TotalAmtUser")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -722,7 +721,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property Interest() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("Interest")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("Interest")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -742,7 +741,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property PaymentDesc() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("PaymentDesc")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("PaymentDesc")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -758,7 +757,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property ExpenseCapitalOutgo() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("ExpenseCapitalOutgo")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("ExpenseCapitalOutgo")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -777,7 +776,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property IsTDSliable27EQ() As Boolean
         Get
-            If IsDBNull(gTableTran.Rows(0)("IsTDSliable27EQ")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("IsTDSliable27EQ")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -794,7 +793,7 @@ Public Partial Class ClsDLTransaction
 
     Public Property AmtTaxDeductedPresRate() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("AmtTaxDeductedPresRate")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("AmtTaxDeductedPresRate")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -810,7 +809,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property AmtTaxDeductedLessPresRate() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("AmtTaxDeductedLessPresRate")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("AmtTaxDeductedLessPresRate")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -826,7 +825,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property TotalTaxDeductedorCollected() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TotalTaxDeductedorCollected")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TotalTaxDeductedorCollected")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -842,7 +841,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property TotalTaxdeposited() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TotalTaxdeposited")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TotalTaxdeposited")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -861,7 +860,7 @@ Public Partial Class ClsDLTransaction
     ''' </summary>
     Public Property ReasonforNonDeduction() As String
         Get
-            If IsDBNull(gTableTran.Rows(0)("ReasonforNonDeduction")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("ReasonforNonDeduction")) Then
                 Return ""
             End If
             If gTableTran.Rows.Count > 0 Then
@@ -877,7 +876,7 @@ Public Partial Class ClsDLTransaction
     End Property
     Public Property TotalValueofPurchase() As Double
         Get
-            If IsDBNull(gTableTran.Rows(0)("TotalValueofPurchase")) Then
+            If gTableTran.Rows.Count > 0 AndAlso IsDBNull(gTableTran.Rows(0)("TotalValueofPurchase")) Then
                 Return 0
             End If
             If gTableTran.Rows.Count > 0 Then
