@@ -397,6 +397,44 @@ Public Class DTests
     End Sub
 
     <Test>
+    Public Sub Job32_A27QDeductionImportedAfterAnotherWithSurchargeKeepsItsOwnAmounts()
+        Dim org As String = NewOrganisation("Import Surcharge Co")
+        Dim dedId As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'JOHN MILLER', 'ABCPM1234J', 0)", False)
+        ClsDLDataManager.executequery("insert into OrgBankDetails (Orgid, Rowid, BankName, BSRCode) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 'STATE BANK', '0510002')", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "27Q") : ClsDLDataManager.gCurrentFinyear = 2026
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() regular.Show())
+        ' A section 1057 deduction with surcharge and cess, then an ordinary 27Q one without, each on its section's challan.
+        For Each t In {({"1057", "100000", "20000", "2000", "880", "22880", "2026-05-05", "1"}), ({"1040", "40000", "4000", "0", "0", "4000", "2026-05-12", "2"})}
+            Dim tran As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit, SectionCode) values ('" & org & "', '" & challan & "', 2026, 2, '27Q', 1, 0, " & t(5) & ", " & t(5) & ", '0004" & t(7) & "', '0510002', '2026-06-07', '" & t(0) & "')", False)
+            ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', " & t(7) & ")", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, SurchargeAmtUser, ECAmtUser, SHECAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted, TDSDTAARate, Natureofremittance, CountryMade, IsNewRegime, IsGrossedUp) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '" & t(0) & "', 2026, '27Q', 1, " & t(1) & ", " & t(2) & ", " & t(3) & ", " & t(4) & ", 0, " & t(5) & ", " & t(5) & ", " & t(5) & ", '" & t(6) & "', '" & t(6) & "', 'A', '2', '1', 0, 0)", False)
+            ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', " & t(7) & ", '" & tran & "')", False)
+        Next
+        ' Exported to the sheet and imported back as the import screen's Validate does.
+        Dim list As New QUAMEFEN.FrmTransactionParameter
+        Dialogs.Answer(Sub() list.Show())
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DeductionExport27Q")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "27Q"}))
+        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET27Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
+        ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
+        sheet.TableName = "DeducteeTransactions2013"
+        sheet.DataSet.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '27Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
+        Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = sheet.DataSet, .sImpType = "TRANSACTION"}
+        Dialogs.Answer(Sub() import.Show())
+        Dim said = Dialogs.Answer(Sub() CType(import.Controls.Find("btnValidate", True)(0), Object).PerformClick())
+        Dim stored = Function(section As String) ClsDLDataManager.GetScalarValue("select cast(SurchargeAmtUser as int) || ' ' || cast(ECAmtUser as int) from DeducteeTransactions2013 where Orgid = '" & org & "' and SectionCode = '" & section & "'")
+        Assert.That({stored("1057"), stored("1040")}, [Is].EqualTo({"2000 880", "0 0"}), String.Join(" | ", said))
+        import.Dispose() : list.Dispose()
+        regular.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job33_FDInterestPageOpensTheUsersListAndSavesAnFD()
         Dim org As String = NewOrganisation("Zaltarel Bank Pune")
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
