@@ -10,8 +10,11 @@ Partial Public Class ClsDLImportFvu
     ''' the result False.
     ''' </summary>
     Public Function getChallanData2026(ByVal emitems As String(), ByVal Orgid As String) As Boolean
+        Dim startCount As Integer = -1
+        Dim hashAdded As Boolean = False
         Try
             getChallanData2026 = False
+            startCount = DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows.Count
 
             'Add row in table "HeadentryTaxDeposit2013"
             ModCommon.AddRowWithPrimaryKey(DatasetFVU.Tables("HeadentryTaxDeposit2013"), "Challanid")
@@ -22,9 +25,9 @@ Partial Public Class ClsDLImportFvu
             ' another voucher's row.
             Dim rowIndex As Integer = DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows.Count() - 1
             ' The key is the numeric value of field 3, so "12" and "012" collide. A repeated key
-            ' makes Add throw, and the catch returns False with the row added above still in the
-            ' table.
+            ' makes Add throw, and the catch removes the rows this call added and returns False.
             ChallanHash.Add(Val(emitems(3)), str_ChallanId)
+            hashAdded = True
 
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("OrgID") = Orgid
             DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("ChallanID") = str_ChallanId
@@ -206,14 +209,17 @@ Partial Public Class ClsDLImportFvu
             End If
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("ChSrno") = emitems(3)
             DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("Ch_Qtr") = CInt(Mid(FileQuarter, 2, 2))
-            ' In a text import this overwrites the original row's minor head set above, using the
-            ' more-than-41-fields rule. Only the non-text branch writes the revised row's minor
-            ' head.
+            ' In a text import this overwrites the original row's minor head set above and sets
+            ' the revised row's, using the more-than-41-fields rule: a 41-field line, as the
+            ' return-file writer makes it, holds the minor head in field 39 and leaves field 40
+            ' empty.
             If IsFVUImportFromTXT Then
                 If emitems.Length > 41 Then
                     DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(40)), "0")
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(40)), "0")
                 Else
                     DatasetFVU.Tables("HeadentryTaxDeposit2013").Rows(rowIndex).Item("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(39)), "0")
+                    DatasetFVU.Tables("HeadentryTaxDepositRevised").Rows(rowIndex).Item("MinorHead") = IIf(FileFinYear >= 2013, Val(emitems(39)), "0")
                 End If
             Else
                 If emitems.Length > 40 Then
@@ -223,7 +229,7 @@ Partial Public Class ClsDLImportFvu
                 End If
             End If
             Dim ch_mnth As String = GetchlnMnth(FileQuarter)
-            Dim strChQtr As String = FileQuarter
+            Dim strChQtr As String = CInt(Mid(FileQuarter, 2, 2)).ToString()
             Dim ThisChallanSrno As String
             ' The serial is seeded from the database only while SerialFilled is False. After that
             ' it lives in user settings and carries over between calls and runs.
@@ -257,6 +263,7 @@ Partial Public Class ClsDLImportFvu
             getChallanData2026 = True
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+            RemoveFailedDeposit("HeadentryTaxDeposit2013", startCount, hashAdded, Val(emitems(3)))
         End Try
     End Function
 End Class
