@@ -242,7 +242,7 @@ Partial Public Class ClsDLImportFvu
             End If
 
             Dim ChlnMonth As String = GetchlnMnth(FileQuarter)
-            Dim ChalnQtr As String = FileQuarter
+            Dim ChalnQtr As String = CInt(Mid(FileQuarter, 2, 2)).ToString()
             Dim snumbr As String
             ' The counter is seeded from the database only while SerialFilled is False. It takes
             ' the highest serial for this org, year, form and quarter, or 0 when none exists.
