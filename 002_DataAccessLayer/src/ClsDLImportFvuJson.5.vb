@@ -101,7 +101,7 @@ Partial Public Class ClsDLImportFvuJson
             'challanid-chalanserial
             Dim mon = GetchlnMnth(FileQuarter)
             Dim result As String
-            Dim quarter = FileQuarter
+            Dim quarter = CInt(Mid(FileQuarter, 2, 2)).ToString()
             ' SerialFilled is only ever set here, never cleared, so only the first call seeds
             ' ChallanSerial from the highest stored serial for this org, year, form and quarter;
             ' later calls continue the saved counter.
