@@ -385,6 +385,12 @@ Public Class ClsDLImport15GHXMLZipFile
             Dataset15GH.Tables.Add(ClsDLDataManager.getTable("Select * from IncomeDetailsForm15GH where Orgid=''", True, False))
             Dataset15GH.Tables(2).TableName = "IncomeDetailsForm15GH"
 
+            Dataset15GH.Tables.Add(ClsDLDataManager.getTable("Select * from TableForm15GHRevised where Orgid=''", True, False))
+            Dataset15GH.Tables(3).TableName = "TableForm15GHRevised"
+
+            Dataset15GH.Tables.Add(ClsDLDataManager.getTable("Select * from IncomeDetailsForm15GHRevised where Orgid=''", True, False))
+            Dataset15GH.Tables(4).TableName = "IncomeDetailsForm15GHRevised"
+
             clsloggerDAL.Clslogger.LogInfo("Frm import 15GH Dataset created --------> " & Now())
 
             If Dataset15GH.Tables.Count > 0 Then
@@ -460,7 +466,7 @@ Public Class ClsDLImport15GHXMLZipFile
             clsloggerDAL.getErrorMsg(ex)
             Get15GHinDataset = Nothing
         Finally
-            Dataset15GH = Nothing
+            dsImp = Nothing
 
         End Try
 
@@ -468,13 +474,19 @@ Public Class ClsDLImport15GHXMLZipFile
 
     ''' <summary>
     ''' Appends one regular and one revised declaration row for a basic row, and stages or refreshes
-    ''' its payee master row. It returns False on any exception; rows already appended stay in the
-    ''' tables.
+    ''' its payee master row. It returns False on any exception; rows it appended are removed
+    ''' again.
     ''' </summary>
     Function GetBasicDetailsData(ByVal drow As DataRow, ByVal Orgid As String, ByVal sForm15GHtype As String) As Boolean
+        Dim iRegCount As Integer = -1
+        Dim iRevCount As Integer = -1
+        Dim iMstCount As Integer = -1
         Try
             clsloggerDAL.Clslogger.LogInfo("Frm import 15GH XML/Zip File Master Data and Basic Detail Start 1 --------> " & Now.Millisecond)
             GetBasicDetailsData = False
+            iRegCount = Dataset15GH.Tables("TableForm15GH").Rows.Count
+            iRevCount = Dataset15GH.Tables("TableForm15GHRevised").Rows.Count
+            iMstCount = Dataset15GH.Tables("DeducteeMaster15GH").Rows.Count
             Dim Rowcount As Integer
             Dim Rowcount2 As Integer
             Dim scrollDedCode As Long
@@ -527,7 +539,7 @@ FillPart1:
             If dedid = "" Then
                 Dim dtrr As DataRow()
                 dtrr = Nothing
-                dtrr = Dataset15GH.Tables("DeducteeMaster15GH").Select("PAN='" & drow(6).ToString() & "' and FormType='" & sForm15GHtype.ToString() & "' ")
+                dtrr = Dataset15GH.Tables("DeducteeMaster15GH").Select("PAN='" & ReturnDataRowValue(drow, "AssesseePAN") & "' and FormType='" & sForm15GHtype.ToString() & "' ")
                 If dtrr.Length > 0 Then
                     dedid = dtrr(0)("DeducteeID")
                     scrollDedCode = CLng(dtrr(0)("DeducteeCode"))
@@ -536,7 +548,7 @@ FillPart1:
 
                     Dataset15GH.Tables("TableForm15GHRevised").Rows(Rowcount2)("DeducteeID") = dedid
                     Dataset15GH.Tables("TableForm15GHRevised").Rows(Rowcount2)("DeducteeCode") = scrollDedCode
-                    FillDeducteMaster(drow, Orgid, sForm15GHtype, dedid, scrollDedCode, Rowcount, scrollDedCode)
+                    FillDeducteMaster(drow, Orgid, sForm15GHtype, dedid, scrollDedCode, Dataset15GH.Tables("DeducteeMaster15GH").Rows.IndexOf(dtrr(0)), CLng(dtrr(0)("AutoNumber")))
                 Else
                     ' A new payee gets a fresh GUID and the next DeducteeCode. Both counters
                     ' advance only on this path, so codes stay contiguous.
@@ -567,7 +579,7 @@ FillPart1:
                     Dataset15GH.Tables("TableForm15GH").Rows(Rowcount)("DeducteeCode") = scrollDedCode
                     Dataset15GH.Tables("TableForm15GHRevised").Rows(Rowcount2)("DeducteeID") = dedid
                     Dataset15GH.Tables("TableForm15GHRevised").Rows(Rowcount2)("DeducteeCode") = scrollDedCode
-                    FillDeducteMaster(drow, Orgid, sForm15GHtype, dedid, scrollDedCode, Rowcount, scrollDedCode)
+                    FillDeducteMaster(drow, Orgid, sForm15GHtype, dedid, scrollDedCode, Dataset15GH.Tables("DeducteeMaster15GH").Rows.IndexOf(dtrr(0)), CLng(dtrr(0)("AutoNumber")))
                 Else
                     ' The staged copy keeps the database id and code, so at save it is found in
                     ' dtDeductID and updated rather than inserted.
@@ -720,6 +732,9 @@ FillPart1:
             clsloggerDAL.Clslogger.LogInfo("Frm import 15GH XML/Zip File Master Data and Basic Detail end  --------> " & Now.Millisecond)
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
+            TrimRows("TableForm15GH", iRegCount)
+            TrimRows("TableForm15GHRevised", iRevCount)
+            TrimRows("DeducteeMaster15GH", iMstCount)
         End Try
     End Function
 
@@ -756,7 +771,7 @@ FillPart1:
 
             ''revwised
             Dataset15GH.Tables("IncomeDetailsForm15GHRevised").Rows.Add()
-            Dim Rowcount2 As Integer = Dataset15GH.Tables("IncomeDetailsForm15GH").Rows.Count - 1
+            Dim Rowcount2 As Integer = Dataset15GH.Tables("IncomeDetailsForm15GHRevised").Rows.Count - 1
             Dataset15GH.Tables("IncomeDetailsForm15GHRevised").Rows(Rowcount2)("Orgid") = Orgid
             Dataset15GH.Tables("IncomeDetailsForm15GHRevised").Rows(Rowcount2)("Finyear") = FileFinYear
             Dataset15GH.Tables("IncomeDetailsForm15GHRevised").Rows(Rowcount2)("DeducteeCode") = ReturnDataRowValue(drow, "DeducteeCode")
@@ -824,6 +839,13 @@ PartDT:
         End Try
 
     End Function
+
+    Private Sub TrimRows(ByVal tblName As String, ByVal keepCount As Integer)
+        If keepCount < 0 Then Exit Sub
+        While Dataset15GH.Tables(tblName).Rows.Count > keepCount
+            Dataset15GH.Tables(tblName).Rows.RemoveAt(Dataset15GH.Tables(tblName).Rows.Count - 1)
+        End While
+    End Sub
 
 
     ''' <summary>
