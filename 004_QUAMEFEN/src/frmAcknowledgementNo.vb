@@ -118,6 +118,7 @@ Public Class FrmAcknowledgementNo
                 ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         End If
+        If OleReader IsNot Nothing Then OleReader.Close()
         Return ExistsFile
     End Function
 
