@@ -243,11 +243,11 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("WhetherContributionsPaid") = emitems(58) 'WhetherContributionsPaid
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("NameSuperannuationFund") = emitems(59) 'NameSuperannuationFund
                         ' The file holds the date as eight digits with no separators. Inserting
-                        ' "/" at 2 and then at 5 turns "31032017" into "31/03/2017". CDate then
-                        ' parses it with the current culture's date order. Input shorter than 5
+                        ' "/" at 2 and then at 5 turns "31032017" into "31/03/2017", read as day,
+                        ' month, year whatever the current culture. Input shorter than 5
                         ' characters makes Insert throw, so nothing after this line is written.
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("Datefrom") = CDate(emitems(60).Insert(2, "/").Insert(5, "/")) 'Datefrom
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("DateTo") = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))  'DateTo
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("Datefrom") = DateTime.ParseExact(emitems(60).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) 'Datefrom
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("DateTo") = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)  'DateTo
                         ' Val reads leading digits with "." as the decimal point whatever the
                         ' culture, and stops at the first other character. So "12.50" gives 12.5,
                         ' "1,000" gives 1, and an empty field gives 0 rather than an error.
@@ -267,8 +267,8 @@ Partial Public Class ClsDLImportFvu
 
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("WhetherContributionsPaid") = emitems(58) 'WhetherContributionsPaid
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("NameSuperannuationFund") = emitems(59) 'NameSuperannuationFund
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("Datefrom") = CDate(emitems(60).Insert(2, "/").Insert(5, "/")) 'Datefrom
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("DateTo") = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))  'DateTo
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("Datefrom") = DateTime.ParseExact(emitems(60).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) 'Datefrom
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("DateTo") = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)  'DateTo
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("AmtPrincipalSuper") = Val(emitems(62)) 'AmtPrincipalSuper
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("AvgRateTaxProceedingThreeYrs") = Val(emitems(63)) 'AvgRateTaxProceedingThreeYrs 
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("AmtDeductionSuper") = Val(emitems(64))     'AmtDeductionSuper
@@ -289,8 +289,8 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("NameSuperannuationFund") = emitems(60) 'NameSuperannuationFund
                         ' This layout sits one position later than the text layout: the fund date
                         ' range comes from fields 61 and 62, not 60 and 61.
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("Datefrom") = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))  'Datefrom
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("DateTo") = CDate(emitems(62).Insert(2, "/").Insert(5, "/"))  'DateTo
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("Datefrom") = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)  'Datefrom
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("DateTo") = DateTime.ParseExact(emitems(62).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)  'DateTo
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("AmtPrincipalSuper") = Val(emitems(63))  'AmtPrincipalSuper
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("AvgRateTaxProceedingThreeYrs") = Val(emitems(64))  'AvgRateTaxProceedingThreeYrs 
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditional").Rows.Item(index).Item("AmtDeductionSuper") = Val(emitems(65))  'AmtDeductionSuper
@@ -304,8 +304,8 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("Finyear") = FileFinYear
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("WhetherContributionsPaid") = emitems(59) 'WhetherContributionsPaid
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("NameSuperannuationFund") = emitems(60) 'NameSuperannuationFund
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("Datefrom") = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))  'Datefrom
-                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("DateTo") = CDate(emitems(62).Insert(2, "/").Insert(5, "/"))  'DateTo
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("Datefrom") = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)  'Datefrom
+                        DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("DateTo") = DateTime.ParseExact(emitems(62).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)  'DateTo
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("AmtPrincipalSuper") = Val(emitems(63))  'AmtPrincipalSuper
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("AvgRateTaxProceedingThreeYrs") = Val(emitems(64))  'AvgRateTaxProceedingThreeYrs 
                         DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows.Item(index).Item("AmtDeductionSuper") = Val(emitems(65))  'AmtDeductionSuper
