@@ -148,12 +148,11 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows(rowcount)("WhetherContributionsPaid") = emitems(59)
                     DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows(rowcount)("NameSuperannuationFund") = emitems(60)
                     ' Expects eight digits, day first. For example, "31032020" becomes "31/032020"
-                    ' after the first Insert and then "31/03/2020". CDate parses it with the
-                    ' current culture, so a month-first culture reads day and month the other way
-                    ' round or throws. If it throws, the row keeps the values already set and its
-                    ' dates and amounts stay empty.
-                    DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows(rowcount)("Datefrom") = CDate(emitems(61).Insert(2, "/").Insert(5, "/"))
-                    DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows(rowcount)("DateTo") = CDate(emitems(62).Insert(2, "/").Insert(5, "/"))
+                    ' after the first Insert and then "31/03/2020", read as day, month, year
+                    ' whatever the current culture. If it throws, the row keeps the values already
+                    ' set and its dates and amounts stay empty.
+                    DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows(rowcount)("Datefrom") = DateTime.ParseExact(emitems(61).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                    DatasetFVU.Tables("EmployeeSuperAnnuationAdditionalRevised").Rows(rowcount)("DateTo") = DateTime.ParseExact(emitems(62).Insert(2, "/").Insert(5, "/"), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                     ' Val never throws on bad text. It returns 0 for empty or non-numeric input
                     ' and stops at the first character it cannot read, so "1,000" gives 1 and
                     ' "12.5x" gives 12.5.
