@@ -376,4 +376,34 @@ Public Class BTests
         Assert.That(Val(ClsDLDataManager.GetScalarValue("select fld12 from EmployeesalaryDetails where Orgid = '" & org & "'")), [Is].EqualTo(0))
     End Sub
 
+    <Test>
+    Public Sub Job67_ATextReturnOf2026KeepsTheChallansMinorHeadInItsCorrectionCopy()
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q2026.txt")
+        ' A CD line of 41 fields as the return writer lays it out: the minor head in item 39, item 40 empty.
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01072026"}, {5, "1"}, {6, "D"}, {7, "DELT54326B"}, {8, "1"}, {9, "VALRELIX"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "26Q"}, {12, "DELT54326B"}, {14, "AAACT4326B"}, {16, "202627"}, {17, "Q1"}, {18, "MINOR HEAD TRADERS"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {58, "ABCPS1234A"}}),
+            rec(41, New Dictionary(Of Integer, String) From {{0, "3"}, {1, "CD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "N"}, {11, "00001"}, {13, "0510001"}, {15, "0510001"}, {17, "07052026"}, {21, "1000"}, {26, "1000"}, {36, "N"}, {39, "200"}}),
+            rec(50, New Dictionary(Of Integer, String) From {{0, "4"}, {1, "DD"}, {2, "1"}, {3, "1"}, {4, "1"}, {5, "O"}, {7, "1"}, {9, "ABCPK1234F"}, {12, "RAMESH KUMAR"}, {13, "1000"}, {16, "1000"}, {18, "1000"}, {20, "10000"}, {22, "30042026"}, {23, "30042026"}, {33, "94C"}})})
+        Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
+        Dim imp As New ClsDLImportFvu
+        ClsDLImportFvu.IsOrgExistRevised = False
+        ClsDLImportFvu.IsFVUImportFromTXT = True
+        Dim ds As DataSet = Nothing, saved As Boolean
+        Try
+            Dialogs.Answer(Sub()
+                               ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                               saved = imp.SaveData(user, New ProgressBar, 6)
+                           End Sub)
+        Finally
+            ClsDLImportFvu.IsFVUImportFromTXT = False
+        End Try
+        Assert.That({ds IsNot Nothing, saved}, [Is].EqualTo({True, True}))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54326B'")
+        Assert.That(Val(ClsDLDataManager.GetScalarValue("select MinorHead from HeadEntryTaxDeposit2013 where Orgid = '" & org & "'")), [Is].EqualTo(200))
+        Assert.That(Val(ClsDLDataManager.GetScalarValue("select MinorHead from HeadEntryTaxDepositRevised where Orgid = '" & org & "'")), [Is].EqualTo(200))
+    End Sub
+
 End Class
