@@ -21,6 +21,8 @@ Partial Public Class FrmEditTransaction15GH
                 ' A revised filing needs the acknowledgement number of the earlier filing.
                 ' When it is empty, or the user answers No, the entry panel is shown and
                 ' generation stops. The user must run it again after entering the number.
+                ' GetRecords refreshes gCurrentQuarter, which the acknowledgement lookup reads.
+                GetRecords("15G")
                 If IsRevised15GH Then
 
                     AckNumber15GH = GetandFillAchnoledgement(gCurrentQuarter, "15G")
@@ -43,9 +45,6 @@ Partial Public Class FrmEditTransaction15GH
                     End If
 
                 End If
-                ' gCurrentQuarter is only refreshed inside GetRecords, which runs after the
-                ' acknowledgement lookup above has read it.
-                GetRecords("15G")
                 ' Both the deductee master rows and the income rows must be present, or only a
                 ' message is shown.
                 If (dtAllDedDetails.Rows.Count > 0) Then
@@ -60,17 +59,18 @@ Partial Public Class FrmEditTransaction15GH
 
 
                     Else
-                        ShowMessage("NO Income Details found for Form 15G in " & Me.TlsCmbQuarter.SelectedText & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                        ShowMessage("NO Income Details found for Form 15G in " & Me.TlsCmbQuarter.SelectedItems(0).Text & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                     End If
 
 
                 Else
-                    ShowMessage("NO Basic Details found for Form 15G in " & Me.TlsCmbQuarter.SelectedText & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    ShowMessage("NO Basic Details found for Form 15G in " & Me.TlsCmbQuarter.SelectedItems(0).Text & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
 
 
             Catch ex As Exception
-
+                Clslogger.LogInfo(ex)
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         End If
     End Sub
@@ -85,6 +85,7 @@ Partial Public Class FrmEditTransaction15GH
         Else
             Try
 
+                GetRecords("15H")
                 If IsRevised15GH Then
 
                     AckNumber15GH = GetandFillAchnoledgement(gCurrentQuarter, "15H")
@@ -107,7 +108,6 @@ Partial Public Class FrmEditTransaction15GH
 
                 End If
 
-                GetRecords("15H")
                 If (dtAllDedDetails.Rows.Count > 0) Then
                     If (DtAllIncomeDetailsForm15GH.Rows.Count > 0) Then
                         If IsRevised15GH Then
@@ -118,15 +118,16 @@ Partial Public Class FrmEditTransaction15GH
                         End If
 
                     Else
-                        ShowMessage("NO Income Details found for Form 15H in " & Me.TlsCmbQuarter.SelectedText & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                        ShowMessage("NO Income Details found for Form 15H in " & Me.TlsCmbQuarter.SelectedItems(0).Text & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                     End If
                 Else
-                    ShowMessage("NO Basic Details found for Form 15H in " & Me.TlsCmbQuarter.SelectedText & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    ShowMessage("NO Basic Details found for Form 15H in " & Me.TlsCmbQuarter.SelectedItems(0).Text & "", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
 
 
             Catch ex As Exception
-
+                Clslogger.LogInfo(ex)
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         End If
     End Sub
@@ -601,7 +602,8 @@ Partial Public Class FrmEditTransaction15GH
                 ShowMessage("Zip File with XML File For Form 15G has Saved.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             End If
         Catch ex As Exception
-
+            Clslogger.LogInfo(ex)
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
