@@ -20,7 +20,7 @@ Partial Public Class FrmEditTransaction15GH
     ''' <summary>
     ''' Builds the Form 15G declaration file for the selected quarter, one Part1 per row of
     ''' dtAllDedDetails, then saves it, offers validation and zips it. An exception at any step ends
-    ''' the method without a message. If it happens before the save, no file is written.
+    ''' the method with an error message. If it happens before the save, no file is written.
     ''' </summary>
     Private Sub GenerateXMLFor15GRevised()
         Try
@@ -89,7 +89,7 @@ Partial Public Class FrmEditTransaction15GH
             xDcNameSpace.AppendChild(xDcFormDetails)
             xdc.ChildNodes.Item(1).AppendChild(xDcNameSpace)
 
-            ' Throws if no quarter is selected, which ends generation silently.
+            ' Throws if no quarter is selected, which ends generation with an error message.
             Dim sQtrCode As String = TlsCmbQuarter.SelectedItems(0).Text.ToString()
             Dim sQtr As String
             ' Option Compare Text makes these matches case-insensitive. Any other text falls back
@@ -378,7 +378,7 @@ Partial Public Class FrmEditTransaction15GH
             ShowMessage("Zip File with XML File For Form 15G has Saved.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
 
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
     End Sub
