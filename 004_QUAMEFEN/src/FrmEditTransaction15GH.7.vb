@@ -13,7 +13,7 @@ Partial Public Class FrmEditTransaction15GH
     ''' <summary>
     ''' Builds the Form 15H return for the selected quarter, with one Part1 per row of
     ''' dtAllDedDetails. It saves the file where the user picks, can validate it, then zips it. Any
-    ''' exception ends the method silently, so a failure at any row leaves no file and no zip.
+    ''' exception ends the method with an error message, so a failure at any row leaves no file and no zip.
     ''' </summary>
     Private Sub GenerateXMLFor15H()
         Try
@@ -313,15 +313,16 @@ Partial Public Class FrmEditTransaction15GH
                     rtb.BringToFront()
                     rtb.Show()
                     frmval.Text = "Please resolve issues."
-                    frmval.Visible = True
                     frmval.Location = New Point(leftPos, topPos)
                     frmval.ShowDialog()
+                    frmval.Dispose()
                 End If
             End If
             ' The zip is made whether validation was skipped, passed or reported errors.
             CreateZipFromXml(fpath, "Form15H_eTDS")
             ShowMessage("Zip File with XML File For Form 15H has Saved.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
         Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 End Class
