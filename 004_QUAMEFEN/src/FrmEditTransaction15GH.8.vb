@@ -328,6 +328,8 @@ Partial Public Class FrmEditTransaction15GH
             End If
 
         Catch ex As Exception
+            getErrorMsg()
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
 
@@ -338,6 +340,8 @@ Partial Public Class FrmEditTransaction15GH
                     getMessageBox("No Organization Selected to add Ackhnowledgment Number")
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
             ' The financial year is cut to its first four characters, for example "2016". It is
             ' placed unquoted in the SQL text, so it must be numeric.
@@ -487,12 +491,13 @@ Partial Public Class FrmEditTransaction15GH
             End Using
         Catch ex As Exception
             m_success = False
+            If sbValError IsNot Nothing Then sbValError.AppendLine("Validation error : " + ex.Message)
         End Try
         Return m_success
     End Function
 
     Private Sub ValidationHandlerList(sender As Object, args As ValidationEventArgs)
-        Dim LineNumber As Int32 = Convert.ToInt16(sender.LineNumber)
+        Dim LineNumber As Int32 = Convert.ToInt32(sender.LineNumber)
         m_success = False
         sbValError.AppendLine("Validation error : " + args.Message + " for PAN : " + PanNumber + " and LineNumber : " & LineNumber)
         sbValError.AppendLine("---------------------------------------------------------------------------------------------------------------------------------------------")
