@@ -113,13 +113,15 @@ Public Class FrmEnterBankDetails
             BankRow("BankName") = TxtBankName.Text
             BankRow("BankBranch") = TxtBankBranch.Text
             BankRow("BankAddress") = TxtBankAddress.Text
-            ' The table is emptied so that SaveObject receives only this one new row, not the rows
-            ' loaded into the grid.
-            DtBankDetails.Tables("OrgBankDetails").Rows.Clear()
-            DtBankDetails.Tables("OrgBankDetails").Rows.Add(BankRow)
-            If SaveObject(DtBankDetails.Tables("OrgBankDetails"), "dfsdf", 0, Nothing, "OrgBankDetails") Then
+            ' A copy of the table holds only this one new row, so SaveObject does not receive the
+            ' rows loaded into the grid.
+            Dim SaveTable As DataTable = DtBankDetails.Tables("OrgBankDetails").Clone()
+            SaveTable.Rows.Add(BankRow.ItemArray)
+            If SaveObject(SaveTable, "dfsdf", 0, Nothing, "OrgBankDetails") Then
+                DtBankDetails.Tables("OrgBankDetails").Rows.Add(BankRow)
+                BankRow.AcceptChanges()
                 ShowMessage("Data saved Successfully", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
-                Me.Close()
+                If Not DtBankDetails.HasChanges() Then Me.Close()
             Else
                 ShowMessage("error in saving", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             End If
@@ -236,9 +238,9 @@ Public Class FrmEnterBankDetails
 
     Private Sub DGVBankDetails_RowValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DGVBankDetails.RowValidating
         If BSRvarification.BSRCodeformatcheck(Convert.ToString(DGVBankDetails.Rows(e.RowIndex).Cells("BSRCode").Value)) = False Then
-            DGVBankDetails.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = "Invalid BSR code format,enter 7 digit Pincodeeg:-0001077"
+            DGVBankDetails.Rows(e.RowIndex).Cells("BSRCode").ErrorText = "Invalid BSR code format,enter 7 digit Pincodeeg:-0001077"
         Else
-            DGVBankDetails.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
+            DGVBankDetails.Rows(e.RowIndex).Cells("BSRCode").ErrorText = ""
         End If
         ' ErrorText only marks the cell. e.Cancel is never set, so the user can still leave the
         ' row.
