@@ -224,5 +224,6 @@ Public Class FrmExemptDeductionReport
         Dim rFrmMergePdf As Object = New FrmPdfMergeDialog
         rFrmMergePdf.ShowDialog(Me)
         rFrmMergePdf.BringToFront()
+        rFrmMergePdf.Dispose()
     End Sub
 End Class
