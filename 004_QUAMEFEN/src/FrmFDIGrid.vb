@@ -129,14 +129,14 @@ Public Class FrmFDIGrid
                             If Me.TlsSearchType.SelectedIndex = 1 Then
                                 ' Replace doubles each single quote so the text stays inside the
                                 ' SQL literal. For example, O'Neil becomes O''Neil.
-                                gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and " + DateTime.Now.ToString("dd/MM/yyyy") + " <= MaturityDate  and CustomerNum = '" + Replace(Me.TlsSearch.Text, "'", "''") + "' order by " & SortBy & ""
+                                gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and CONVERT(datetime, '" + DateTime.Now.ToString("yyyy-MM-dd") + "', 120) <= MaturityDate  and CustomerNum = '" + Replace(Me.TlsSearch.Text, "'", "''") + "' order by " & SortBy & ""
                             ElseIf Me.TlsSearchType.SelectedIndex = 2 Then
-                                gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and " + DateTime.Now.ToString("dd/MM/yyyy") + " <= MaturityDate  and Name like '%" + Replace(Me.TlsSearch.Text, "'", "''") + "%' order by " & SortBy & ""
+                                gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and CONVERT(datetime, '" + DateTime.Now.ToString("yyyy-MM-dd") + "', 120) <= MaturityDate  and Name like '%" + Replace(Me.TlsSearch.Text, "'", "''") + "%' order by " & SortBy & ""
                             ElseIf Me.TlsSearchType.SelectedIndex = 3 Then
-                                gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and " + DateTime.Now.ToString("dd/MM/yyyy") + " <= MaturityDate  and PAN = '" + Replace(Me.TlsSearch.Text, "'", "''") + "' order by " & SortBy & ""
+                                gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and CONVERT(datetime, '" + DateTime.Now.ToString("yyyy-MM-dd") + "', 120) <= MaturityDate  and PAN = '" + Replace(Me.TlsSearch.Text, "'", "''") + "' order by " & SortBy & ""
                             End If
                         Else
-                            gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and " + DateTime.Now.ToString("dd/MM/yyyy") + " <= MaturityDate order by " & SortBy & ""
+                            gstrSQL = "SELECT ItemID, GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, iif(IsTDSApplicable=1,'Yes','No') as IsTDSApplicable, iif(IsResident=1,'Yes','No') as IsResident, ChallanAttachedID, OrgID, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "' and Year(MaturityDate) >= " & gCurrentFinyear & " and CONVERT(datetime, '" + DateTime.Now.ToString("yyyy-MM-dd") + "', 120) <= MaturityDate order by " & SortBy & ""
                         End If
                 End Select
 
@@ -462,12 +462,12 @@ Public Class FrmFDIGrid
             Else
                 currentTransIndex = rowIndex + 1
             End If
-            If DgvOrgList.ChildRows(rowIndex).Index = -1 Then
+            If DgvOrgList.Rows(rowIndex).Index = -1 Then
                 Exit Sub
             End If
             ChallanEdit = True
-            If Len(Convert.ToString(DgvOrgList.ChildRows(rowIndex).Cells("ItemID").Value)) > 0 Then
-                gCurrentTransaction = Convert.ToString(DgvOrgList.ChildRows(rowIndex).Cells("ItemID").Value)
+            If Len(Convert.ToString(DgvOrgList.Rows(rowIndex).Cells("ItemID").Value)) > 0 Then
+                gCurrentTransaction = Convert.ToString(DgvOrgList.Rows(rowIndex).Cells("ItemID").Value)
                 gCurrentFinyear = gCurrentFinyear
                 ' The previous instance is disposed before being set up for the new
                 ' gCurrentTransaction.
@@ -509,7 +509,7 @@ Public Class FrmFDIGrid
                 ' Every selected row's ItemID is collected first. The rows are deleted only after
                 ' a single confirmation.
                 For Each row As Telerik.WinControls.UI.GridViewDataRowInfo In DgvOrgList.SelectedRows
-                    ChallanId(rowindex) = Convert.ToString(DgvOrgList.ChildRows(row.Index).Cells("ItemID").Value)
+                    ChallanId(rowindex) = Convert.ToString(row.Cells("ItemID").Value)
                     rowindex = rowindex + 1
                 Next
             End If
