@@ -78,6 +78,7 @@ Partial Public Class FrmFVUImport
                     ImportTdsExcel.DeleteExcFile()
                     Me.Close()
                     Me.Dispose()
+                    Exit Sub
                 Else
                     ' Clears answers left from an earlier import, so a cancelled or partly filled
                     ' dialog cannot reuse them.
@@ -107,8 +108,8 @@ Partial Public Class FrmFVUImport
                                 "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn], " &
                                 "[PAOCode], [DDOCode], [MinistryName], [MinistryNameOther], [PAORegistrationNo], [DDORegistrationNo]) Select '" &
                                 iOrgId & "', [F19], '" & Replace(ImportTdsExcel.ExcOrgType, "'", "''") & "', [F21], [F22], [F23], [F24], [F25], " &
-                                iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" &
-                                My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(ImportTdsExcel.ExcPaoCode, "'", "''") & "', '" &
+                                iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" &
+                                My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(ImportTdsExcel.ExcPaoCode, "'", "''") & "', '" &
                                 Replace(ImportTdsExcel.ExcDdoCode, "'", "''") & "', '" & Replace(ImportTdsExcel.ExcMinName, "'", "''") & "', '" &
                                 Replace(ImportTdsExcel.ExcMinNameOth, "'", "''") & "', " & Val(ImportTdsExcel.ExcPaoRegNo) & ", '" &
                                 Replace(ImportTdsExcel.ExcDdoRegNo, "'", "''") & "' From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
@@ -121,13 +122,13 @@ Partial Public Class FrmFVUImport
                 ' The optional columns grow with the header row's width, and the column list and
                 ' value list use the same thresholds, so change both together. With 57 columns,
                 ' PAOCode, DDOCode and MinistryName are written and the last three are left out.
-                If (OrgLen >= 62) Then
+                If (nOrgLen >= 55) Then
                     iExcQuery = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[OrganizationMaster] ([OrgId], [OrgName], [OrgType], [FlatNo], [Premises], " &
                                     "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn]" &
                                     IIf(nOrgLen >= 55, ", [PAOCode]", "") & IIf(nOrgLen >= 56, ", [DDOCode]", "") & IIf(nOrgLen >= 57, ", [MinistryName]", "") &
                                     IIf(nOrgLen >= 58, ", [MinistryNameOther]", "") & IIf(nOrgLen >= 59, ", [PAORegistrationNo]", "") & IIf(nOrgLen >= 60, ", [DDORegistrationNo]", "") &
                                     ") Select '" & iOrgId & "', [F19], [F32], [F21], [F22], [F23], [F24], [F25], " & iStCode & ", [F27], [F28], '" &
-                                     My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#" &
+                                     My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#" &
                                      IIf(nOrgLen >= 55, ", [F55]", "") & IIf(nOrgLen >= 56, ", [F56]", "") & IIf(nOrgLen >= 57, ", CSTR(Val([F57]))", "") &
                                      IIf(nOrgLen >= 58, ", [F58]", "") & IIf(nOrgLen >= 59, ", IIF(LEN(CSTR([F59])) = 0, 0, CINT([F59]))", "") &
                                      IIf(nOrgLen >= 60, ", [F60]", "") & " From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
@@ -137,8 +138,8 @@ Partial Public Class FrmFVUImport
                     iExcQuery = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[OrganizationMaster] ([OrgId], [OrgName], [OrgType], [FlatNo], [Premises], " &
                                     "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn]" &
                                     ") Select '" & iOrgId & "', [F19], [F32], [F21], [F22], [F23], [F24], [F25], " & iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', " &
-                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:ss") & "', 120), '" & My.Settings.gCurrentUserID & "', " &
-                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
+                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "', 120), '" & My.Settings.gCurrentUserID & "', " &
+                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
                 End If
             End If
 
@@ -154,8 +155,8 @@ Partial Public Class FrmFVUImport
                             "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn], " &
                             "[PAOCode], [DDOCode], [MinistryName], [MinistryNameOther], [PAORegistrationNo], [DDORegistrationNo]) Select '" &
                             iOrgId & "', [F19], '" & Replace(ImportTdsExcel.ExcOrgType, "'", "''") & "', [F21], [F22], [F23], [F24], [F25], " &
-                            iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" &
-                            My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(ImportTdsExcel.ExcPaoCode, "'", "''") & "', '" &
+                            iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" &
+                            My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(ImportTdsExcel.ExcPaoCode, "'", "''") & "', '" &
                             Replace(ImportTdsExcel.ExcDdoCode, "'", "''") & "', '" & Replace(ImportTdsExcel.ExcMinName, "'", "''") & "', '" &
                             Replace(ImportTdsExcel.ExcMinNameOth, "'", "''") & "', " & Val(ImportTdsExcel.ExcPaoRegNo) & ", '" &
                             Replace(ImportTdsExcel.ExcDdoRegNo, "'", "''") & "' From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
@@ -204,6 +205,7 @@ Partial Public Class FrmFVUImport
                         ImportTdsExcel.DeleteExcFile()
                         Me.Close()
                         Me.Dispose()
+                        Exit Sub
                     Else
                         ImportTdsExcel.ExcMinName = ""
                         ImportTdsExcel.ExcOrgType = ""
@@ -226,8 +228,8 @@ Partial Public Class FrmFVUImport
                                     "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn], " &
                                     "[PAOCode], [DDOCode], [MinistryName], [MinistryNameOther], [PAORegistrationNo], [DDORegistrationNo]) Select '" &
                                     iOrgId & "', [F19], '" & Replace(ImportTdsExcel.ExcOrgType, "'", "''") & "', [F21], [F22], [F23], [F24], [F25], " &
-                                    iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" &
-                                    My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(ImportTdsExcel.ExcPaoCode, "'", "''") & "', '" &
+                                    iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" &
+                                    My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(ImportTdsExcel.ExcPaoCode, "'", "''") & "', '" &
                                 Replace(ImportTdsExcel.ExcDdoCode, "'", "''") & "', '" & Replace(ImportTdsExcel.ExcMinName, "'", "''") & "', '" &
                                 Replace(ImportTdsExcel.ExcMinNameOth, "'", "''") & "', " & Val(ImportTdsExcel.ExcPaoRegNo) & ", '" &
                                 Replace(ImportTdsExcel.ExcDdoRegNo, "'", "''") & "' From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
@@ -235,13 +237,13 @@ Partial Public Class FrmFVUImport
                 Else
                     ' The same layout rule as for the base row applies: optional columns depend on
                     ' the header width.
-                    If (OrgLen >= 62) Then
+                    If (nOrgLen >= 55) Then
                         iExcQuery = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[OrganizationMasterRevised] ([OrgId], [OrgName], [OrgType], [FlatNo], [Premises], " &
                                     "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn]" &
                                     IIf(nOrgLen >= 55, ", [PAOCode]", "") & IIf(nOrgLen >= 56, ", [DDOCode]", "") & IIf(nOrgLen >= 57, ", [MinistryName]", "") &
                                     IIf(nOrgLen >= 58, ", [MinistryNameOther]", "") & IIf(nOrgLen >= 59, ", [PAORegistrationNo]", "") & IIf(nOrgLen >= 60, ", [DDORegistrationNo]", "") &
                                     ") Select '" & iOrgId & "', [F19], [F32], [F21], [F22], [F23], [F24], [F25], " & iStCode & ", [F27], [F28], '" &
-                                     My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#" &
+                                     My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#" &
                                      IIf(nOrgLen >= 55, ", [F55]", "") & IIf(nOrgLen >= 56, ", [F56]", "") & IIf(nOrgLen >= 57, ", CSTR(Val([F57]))", "") &
                                      IIf(nOrgLen >= 58, ", [F58]", "") & IIf(nOrgLen >= 59, ", IIF(LEN(CSTR([F59])) = 0, 0, CINT([F59]))", "") &
                                      IIf(nOrgLen >= 60, ", [F60]", "") & " From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
@@ -249,20 +251,20 @@ Partial Public Class FrmFVUImport
                         iExcQuery = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[OrganizationMasterRevised] ([OrgId], [OrgName], [OrgType], [FlatNo], [Premises], " &
                                     "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn]" &
                                     ") Select '" & iOrgId & "', [F19], [F32], [F21], [F22], [F23], [F24], [F25], " & iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', " &
-                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:ss") & "', 120), '" & My.Settings.gCurrentUserID & "', " &
-                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
+                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "', 120), '" & My.Settings.gCurrentUserID & "', " &
+                                    "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
                     End If
                 End If
             Else
                 ' This path is reached for a new organisation without the dialog, so the revised
                 ' row mirrors the base row just written.
-                If (OrgLen >= 62) Then
+                If (nOrgLen >= 55) Then
                     iExcQuery = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[OrganizationMasterRevised] ([OrgId], [OrgName], [OrgType], [FlatNo], [Premises], " &
                                 "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn]" &
                                 IIf(nOrgLen >= 55, ", [PAOCode]", "") & IIf(nOrgLen >= 56, ", [DDOCode]", "") & IIf(nOrgLen >= 57, ", [MinistryName]", "") &
                                 IIf(nOrgLen >= 58, ", [MinistryNameOther]", "") & IIf(nOrgLen >= 59, ", [PAORegistrationNo]", "") & IIf(nOrgLen >= 60, ", [DDORegistrationNo]", "") &
                                 ") Select '" & iOrgId & "', [F19], [F32], [F21], [F22], [F23], [F24], [F25], " & iStCode & ", [F27], [F28], '" &
-                                 My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#" &
+                                 My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#" &
                                  IIf(nOrgLen >= 55, ", [F55]", "") & IIf(nOrgLen >= 56, ", [F56]", "") & IIf(nOrgLen >= 57, ", CSTR(Val([F57]))", "") &
                                  IIf(nOrgLen >= 58, ", [F58]", "") & IIf(nOrgLen >= 59, ", IIF(LEN(CSTR([F59])) = 0, 0, CINT([F59]))", "") &
                                  IIf(nOrgLen >= 60, ", [F60]", "") & " From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
@@ -270,8 +272,8 @@ Partial Public Class FrmFVUImport
                     iExcQuery = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[OrganizationMasterRevised] ([OrgId], [OrgName], [OrgType], [FlatNo], [Premises], " &
                                 "[PostOffice], [Area], [City], [State], [Pincode], [EmailId], [Createdby], [Createdon], [Lastupdatedby], [LastUpdatedOn]" &
                                 ") Select '" & iOrgId & "', [F19], [F32], [F21], [F22], [F23], [F24], [F25], " & iStCode & ", [F27], [F28], '" & My.Settings.gCurrentUserID & "', " &
-                                "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:ss") & "', 120), '" & My.Settings.gCurrentUserID & "', " &
-                                "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
+                                "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "', 120), '" & My.Settings.gCurrentUserID & "', " &
+                                "CONVERT(datetime, '" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
                 End If
             End If
 
