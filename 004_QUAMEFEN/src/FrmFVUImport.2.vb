@@ -45,7 +45,7 @@ Partial Public Class FrmFVUImport
         Clslogger.LogInfo("Browse Start For Import " & Now)
         DGVOrganization.Rows.Clear()
 
-        ' Close stays disabled through the import and is re-enabled here only on Cancel.
+        ' Close stays disabled through the import and is re-enabled here on Cancel or a failed import.
         BtnClose.Enabled = False
         Dim strFileName As String = ""
 
@@ -69,8 +69,8 @@ Partial Public Class FrmFVUImport
             ' Reset first so a flag set by an earlier .txt pick doesn't carry over to a .tds
             ' import.
             ClsDLImportFvu.IsFVUImportFromTXT = False
-            ' Any ".txt" in the full path sets the flag, whatever the case.
-            If strFileName.ToLower.Contains(".txt") Then
+            ' A ".txt" file extension sets the flag, whatever the case.
+            If strFileName.ToLower.EndsWith(".txt") Then
                 ClsDLImportFvu.IsFVUImportFromTXT = True
             End If
 
@@ -85,6 +85,7 @@ Partial Public Class FrmFVUImport
             getErrorMsg()
             Clslogger.LogInfo(ex)
             Button1.Enabled = False
+            BtnClose.Enabled = True
         End Try
 
     End Sub
