@@ -208,6 +208,10 @@ Partial Public Class FrmFVUImport
 
     Private Sub PutTranSrNo()
         Dim i As Integer = 0
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf PutTranSrNo))
+            Exit Sub
+        End If
         With DataGridView3
             ' Serials are 1-based and follow the grid's current row order.
             For i = 0 To .RowCount - 1
@@ -218,6 +222,10 @@ Partial Public Class FrmFVUImport
 
     Private Sub PutChallanSrNo()
         Dim i As Integer = 0
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf PutChallanSrNo))
+            Exit Sub
+        End If
         With DGVChallan
             For i = 0 To .RowCount - 1
                 .Rows(i).Cells(0).Value = i + 1
