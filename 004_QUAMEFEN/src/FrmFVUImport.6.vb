@@ -32,7 +32,7 @@ Partial Public Class FrmFVUImport
             Application.DoEvents()
             strQuery = "INSERT INTO " & ExcMyDb & ".[TempDeducteeCheck] " & _
              "([iName]) " & _
-             "Select FirstName + '' + PAN + '' + PanRefNumber " & _
+             "Select FirstName + '' + PAN + '' + IIF(PanRefNumber Is Null, '', PanRefNumber) " & _
             "From " & ExcMyDb & ".[DeducteeMaster] " & _
             "Where OrgId = '" & Replace(CurrOrgId, "'", "''") & "'"
             ExecuteExcQuery(strQuery)
@@ -218,8 +218,8 @@ Partial Public Class FrmFVUImport
             "iDD.[F13], " & StCode & ", " &
             "iDD.[F10], 'Not available', " &
             "CINT(iDD.[F8]), '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, " & EmpType & ", " & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & EmpType & ", " & _
             "IIF(iDD.[F12] Is Null OR LEN(CSTR(iDD.[F12])) = 0 OR iDD.[F12] = 'NOT AVAILABLE', MID(CSTR(iDD.[F10]), 1, 5) + IIF(LEN(CSTR(iTb5.dNo)) > 4, '', IIF(LEN(CSTR(iTb5.dNo)) = 4, '0', " & _
             "IIF(LEN(CSTR(iTb5.dNo)) = 3, '00', IIF(LEN(CSTR(iTb5.dNo))  = 2, '000', IIF(LEN(CSTR(iTb5.dNo)) = 1, '0000', '00000'))))) + " & _
             "CSTR(iTb5.dNo), iDD.[F12]), iTb4.aNo, " & _
@@ -248,8 +248,8 @@ Partial Public Class FrmFVUImport
             "IIf(CSTR(iDD.[F10]) = 'S', Format(CDATE('1950/01/01'), 'yyyy/MM/dd'), Format(CDATE('1980/01/01'), 'yyyy/MM/dd')), " &
             "IIf(CSTR(iDD.[F10]) = 'W', 1, 0), 'Not available', " &
             "0, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, " & EmpType & ", " & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & EmpType & ", " & _
              "IIF(iDD.[F8] Is Null OR LEN(CSTR(iDD.[F8])) = 0 OR iDD.[F8] = 'NOT AVAILABLE', MID(CSTR(iDD.[F7]), 1, 5) + IIF(LEN(CSTR(iTb5.dNo)) > 4, '', IIF(LEN(CSTR(iTb5.dNo)) = 4, '0', " & _
             "IIF(LEN(CSTR(iTb5.dNo)) = 3, '00', IIF(LEN(CSTR(iTb5.dNo))  = 2, '000', IIF(LEN(CSTR(iTb5.dNo)) = 1, '0000', '00000'))))) + " & _
             "CSTR(iTb5.dNo), iDD.[F8]), iTb4.aNo, " & _
@@ -280,8 +280,8 @@ Partial Public Class FrmFVUImport
             "iDD.[F13], " & StCode & ", " &
             "iDD.[F10], 'Not available', " &
             "CINT(iDD.[F8]), '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, " & EmpType & ", " & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & EmpType & ", " & _
             "IIF(iDD.[F12] Is Null OR LEN(CSTR(iDD.[F12])) = 0 OR iDD.[F12] = 'NOT AVAILABLE', MID(CSTR(iDD.[F10]), 1, 5) + IIF(LEN(CSTR(iTb5.dNo)) > 4, '', IIF(LEN(CSTR(iTb5.dNo)) = 4, '0', " & _
             "IIF(LEN(CSTR(iTb5.dNo)) = 3, '00', IIF(LEN(CSTR(iTb5.dNo))  = 2, '000', IIF(LEN(CSTR(iTb5.dNo)) = 1, '0000', '00000'))))) + " & _
             "CSTR(iTb5.dNo), iDD.[F12]), iTb4.aNo, " & _
@@ -308,8 +308,8 @@ Partial Public Class FrmFVUImport
             "IIf(CSTR(iDD.[F10]) = 'S', Format(CDATE('1950/01/01'), 'yyyy/MM/dd'), Format(CDATE('1980/01/01'), 'yyyy/MM/dd')), " &
             "IIf(CSTR(iDD.[F10]) = 'W', 1, 0), 'Not available', " &
             "0, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
-            Format(Now, "yyyy/MM/dd HH:ss") & "#, " & EmpType & ", " & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, '" & Replace(My.Settings.gCurrentUserID, "'", "''") & "', #" & _
+            Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & EmpType & ", " & _
             "IIF(iDD.[F8] Is Null OR LEN(CSTR(iDD.[F8])) = 0 OR iDD.[F8] = 'NOT AVAILABLE', MID(CSTR(iDD.[F7]), 1, 5) + IIF(LEN(CSTR(iTb5.dNo)) > 4, '', IIF(LEN(CSTR(iTb5.dNo)) = 4, '0', " & _
             "IIF(LEN(CSTR(iTb5.dNo)) = 3, '00', IIF(LEN(CSTR(iTb5.dNo))  = 2, '000', IIF(LEN(CSTR(iTb5.dNo)) = 1, '0000', '00000'))))) + " & _
             "CSTR(iTb5.dNo), iDD.[F8]), iTb4.aNo, " & _
