@@ -58,13 +58,13 @@ Partial Public Class FrmFVUImport
         Application.DoEvents()
 
         ' Each DD row links to the challan whose sequence number equals F4 within this
-        ' organisation.
-        iSql = "INSERT INTO " + ExcMyDb + ".[ChallanTranSerial] ([ChallanSerial], [ChallanID], [TransactionID]) Select Val(iDD.[F4]), iTb3.Challanid, iTb2.iDid From [" + ExcSheetName + "] iDD, " + ExcMyDb + ".[TempChallan] As iTb2, " + ExcMyDb + ".[HeadEntryTaxDeposit] As iTb3 Where iDD.[F2] = 'DD' AND iTb2.[cNo] = Val(iDD.[F1]) AND iTb3.[FVu_ch_sequenceno] = Val(iDD.[F4]) AND iTb3.[OrgId] = '" + Replace(CurrOrgId, "'", "''") + "'"
+        ' organisation, quarter and year.
+        iSql = "INSERT INTO " + ExcMyDb + ".[ChallanTranSerial] ([ChallanSerial], [ChallanID], [TransactionID]) Select Val(iDD.[F4]), iTb3.Challanid, iTb2.iDid From [" + ExcSheetName + "] iDD, " + ExcMyDb + ".[TempChallan] As iTb2, " + ExcMyDb + ".[HeadEntryTaxDeposit] As iTb3 Where iDD.[F2] = 'DD' AND iTb2.[cNo] = Val(iDD.[F1]) AND iTb3.[FVu_ch_sequenceno] = Val(iDD.[F4]) AND iTb3.[OrgId] = '" + Replace(CurrOrgId, "'", "''") + "' AND iTb3.[ch_qtr] = " & Val(QuarterARR) & " AND iTb3.[FinYear] = " & sRFinyear
         Call ExecuteExcQuery(iSql)
         pbr.Value += 10
         Application.DoEvents()
 
-        iSql = "INSERT INTO " + ExcMyDb + ".[ChallanTranSerialRevised] ([ChallanSerial], [ChallanID], [TransactionID]) Select Val(iDD.[F4]), iTb3.Challanid, iTb2.iDid From [" + ExcSheetName + "] iDD, " + ExcMyDb + ".[TempChallan] As iTb2, " + ExcMyDb + ".[HeadEntryTaxDeposit] As iTb3 Where iDD.[F2] = 'DD' AND iTb2.[cNo] = Val(iDD.[F1]) AND iTb3.[FVu_ch_sequenceno] = Val(iDD.[F4]) AND iTb3.[OrgId] = '" + Replace(CurrOrgId, "'", "''") + "'"
+        iSql = "INSERT INTO " + ExcMyDb + ".[ChallanTranSerialRevised] ([ChallanSerial], [ChallanID], [TransactionID]) Select Val(iDD.[F4]), iTb3.Challanid, iTb2.iDid From [" + ExcSheetName + "] iDD, " + ExcMyDb + ".[TempChallan] As iTb2, " + ExcMyDb + ".[HeadEntryTaxDepositRevised] As iTb3 Where iDD.[F2] = 'DD' AND iTb2.[cNo] = Val(iDD.[F1]) AND iTb3.[FVu_ch_sequenceno] = Val(iDD.[F4]) AND iTb3.[OrgId] = '" + Replace(CurrOrgId, "'", "''") + "' AND iTb3.[ch_qtr] = " & Val(QuarterARR) & " AND iTb3.[FinYear] = " & sRFinyear
         Call ExecuteExcQuery(iSql)
         pbr.Value += 10
         Application.DoEvents()
@@ -129,9 +129,9 @@ Partial Public Class FrmFVUImport
         iSql = iSql + "iDD.[F30], "
         iSql = iSql + "VAL(iDD.[F21]), "
         iSql = iSql + "'" + Replace(My.Settings.gCurrentUserID, "'", "''") + "', "
-        iSql = iSql + "#" + CStr(Format(Now, "yyyy/MM/dd HH:ss")) + "#, "
+        iSql = iSql + "#" + CStr(Format(Now, "yyyy/MM/dd HH:mm:ss")) + "#, "
         iSql = iSql + "'" + Replace(My.Settings.gCurrentUserID, "'", "''") + "', "
-        iSql = iSql + "#" + CStr(Format(Now, "yyyy/MM/dd HH:ss")) + "#, "
+        iSql = iSql + "#" + CStr(Format(Now, "yyyy/MM/dd HH:mm:ss")) + "#, "
         iSql = iSql + "iDD.[F1], "
         iSql = iSql + "iDD.[F33], "
         iSql = iSql + "VAL(iDD.[F1]), "
