@@ -172,8 +172,8 @@ Partial Public Class FrmFVUImport
                "[Fvu_return_version], [ch_qtr], [challan_status_indic], [RecordFlag], [Interest1], [Others1], [TDSFileBookEntry]) " & _
                "Select '" & iOrgId & "', " & _
                "IIF(MID(CSTR(iTb2.gId), 1, 1) = '{', MID(CSTR(iTb2.gId), 2, LEN(CSTR(iTb2.gId)) - 2), iTb2.gId), " & _
-               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, " & _
-               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, " & sRFinyear & ", Val(iTb.[F7]), " & _
+               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & _
+               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & sRFinyear & ", Val(iTb.[F7]), " & _
                "IIf(iTb.[F21] = '94L', '94LA', [F21]), " & _
                "'" & SFormCode & "', " & _
                "IIF(iTb.[F27] Is Null, 0, Val(iTb.[F27])), " & _
@@ -211,8 +211,8 @@ Partial Public Class FrmFVUImport
                "[challan_status_indic], [RecordFlag], [Interest1], [Others1], [TDSFileBookEntry]) " & _
                "Select '" & iOrgId & "', " & _
                "IIF(MID(CSTR(iTb2.gId), 1, 1) = '{', MID(CSTR(iTb2.gId), 2, LEN(CSTR(iTb2.gId)) - 2), iTb2.gId), " & _
-               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, " & _
-               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:ss") & "#, " & sRFinyear & ", Val(iTb.[F7]), " & _
+               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & _
+               "'" & My.Settings.gCurrentUserID & "', #" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, " & sRFinyear & ", Val(iTb.[F7]), " & _
                "IIf(iTb.[F21] = '94L', '94LA', [F21]), " & _
                "'" & SFormCode & "', " & _
                "IIF(iTb.[F27] Is Null, 0, Val(iTb.[F27])), " & _
@@ -283,6 +283,10 @@ Partial Public Class FrmFVUImport
         iSql = "Alter TABLE " & ExcMyDb & ".[TempChallan] ADD [Fl4c] Double DEFAULT 0"
         Call ImportTdsExcel.ExecuteExcQuery(iSql)
 
+        ' Must run before the S16 sums and MakeSalQuery so the amount columns they read with Val
+        ' hold 0 instead of Null.
+        Call UpdateValuesInSalary()
+
         ' Per SD row, sums F7 of the S16 rows with the same F4, split by section. For example, S16
         ' rows of 2500 under 16(ii) and 1000 under another section give Fl4b 2500 and Fl4c 1000.
         ' With no S16 rows both are 0. An S16 row with empty F5 fails both the = and the <> test,
@@ -306,10 +310,6 @@ Partial Public Class FrmFVUImport
 
         pbr.Value += 10
         Application.DoEvents()
-
-        ' Must run before MakeSalQuery so the SD amount columns it reads with Val hold 0 instead
-        ' of Null.
-        Call UpdateValuesInSalary()
 
         ' Each table is filled in two passes. Pass 1 takes rows whose F8 is 'NOT AVAILABLE', and
         ' pass 2 takes all other rows. A row with empty F8 matches neither pass.
@@ -406,9 +406,9 @@ Partial Public Class FrmFVUImport
         iSql = iSql & "Val(iDD.[F30]), "
 
         iSql = iSql & "'" & My.Settings.gCurrentUserID & "', "
-        iSql = iSql & "#" & Format(Now, "yyyy/MM/dd HH:ss") & "#, "
+        iSql = iSql & "#" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, "
         iSql = iSql & "'" & My.Settings.gCurrentUserID & "', "
-        iSql = iSql & "#" & Format(Now, "yyyy/MM/dd HH:ss") & "#, "
+        iSql = iSql & "#" & Format(Now, "yyyy/MM/dd HH:mm:ss") & "#, "
 
         ' F29 feeds both fld16 and fld16edit.
         iSql = iSql & "Val(iDD.[F29]), "
