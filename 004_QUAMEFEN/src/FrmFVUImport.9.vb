@@ -94,7 +94,7 @@ Partial Public Class FrmFVUImport
         sOrgId = My.Settings.gCurrentOrgID
         If sOrgId <> "" Then
             ' The year is CINT of F17's first four characters, so "1234-35" gives 1234.
-            sCommand = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[TDSRevisedDataFile] ([Orgid], [OrgName], [FinYear], [Quarter], [FormCode], [TanNo], [TdsFlagRevised], [RegularAcknowNo], [PreviousAcknowNO], [OrgDate], [PrevDate]) Select '" & Replace(sOrgId.ToString, "'", "''") & "', [F19], CINT(MID([F17], 1, 4)), [F18], [F5], [F13], 1, [F8], [F9], CONVERT(datetime, '" & Format(CDate(sOFilingDate), "dd/MMM/yyyy") & "', 120), CONVERT(datetime, '" & Format(CDate(sPFilingDate), "dd/MMM/yyyy") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
+            sCommand = "INSERT INTO " & ImportTdsExcel.ExcMyDb & ".[TDSRevisedDataFile] ([Orgid], [OrgName], [FinYear], [Quarter], [FormCode], [TanNo], [TdsFlagRevised], [RegularAcknowNo], [PreviousAcknowNO], [OrgDate], [PrevDate]) Select '" & Replace(sOrgId.ToString, "'", "''") & "', [F19], CINT(MID([F17], 1, 4)), [F18], [F5], [F13], 1, [F8], [F9], CONVERT(datetime, '" & Format(CDate(sOFilingDate), "yyyy-MM-dd HH:mm:ss") & "', 120), CONVERT(datetime, '" & Format(CDate(sPFilingDate), "yyyy-MM-dd HH:mm:ss") & "', 120) From [" & ImportTdsExcel.ExcSheetName & "] Where [F2] = 'BH'"
             ImportTdsExcel.ExecuteExcQuery(sCommand)
         Else : ShowMessage("Error in Import file", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
