@@ -128,7 +128,7 @@ Public Class FrmImportDataBankRevised
                 ' as a lower-cased substring.
                 If CmbSearchDataBank.SelectedIndex = 1 Then
                     For index As Integer = 0 To dt_Deductee.Rows.Count - 1
-                        If CStr(dt_Deductee.Rows(index)(1).Value).Trim.ToLower.Contains(txtSearchDataBank.Text.Trim.ToLower) Then
+                        If CStr(dt_Deductee.Rows(index)(1)).Trim.ToLower.Contains(txtSearchDataBank.Text.Trim.ToLower) Then
                             Dim iresIndex As Integer = -1
                             'Setting the RowCount of the DataGrid to Add a New Row
                             With LstDataBankDedType
@@ -148,7 +148,7 @@ Public Class FrmImportDataBankRevised
                 End If
                 If CmbSearchDataBank.SelectedIndex = 2 Then
                     For index As Integer = 0 To dt_Deductee.Rows.Count - 1
-                        If CStr(dt_Deductee.Rows(index)(2).Value).Trim.ToLower.Contains(txtSearchDataBank.Text.Trim.ToLower) Then
+                        If CStr(dt_Deductee.Rows(index)(2)).Trim.ToLower.Contains(txtSearchDataBank.Text.Trim.ToLower) Then
                             Dim iresIndex As Integer = -1
                             'Setting the RowCount of the DataGrid to Add a New Row
                             With LstDataBankDedType
@@ -168,7 +168,7 @@ Public Class FrmImportDataBankRevised
                 End If
                 If CmbSearchDataBank.SelectedIndex = 3 Then
                     For index As Integer = 0 To dt_Deductee.Rows.Count - 1
-                        If CStr(dt_Deductee.Rows(index)(3).Value).Trim.ToLower.Contains(txtSearchDataBank.Text.ToLower) Then
+                        If CStr(dt_Deductee.Rows(index)(3)).Trim.ToLower.Contains(txtSearchDataBank.Text.Trim.ToLower) Then
                             Dim iresIndex As Integer = -1
                             'Setting the RowCount of the DataGrid to Add a New Row
                             With LstDataBankDedType
