@@ -465,6 +465,9 @@ Partial Public Class FrmImportExcel
                                 If DataAccessLayer.ClsDLTransaction.saveDeductionOthToDB2020(My.MySettings.Default.gCurrentUserID.ToString, My.MySettings.Default.gCurrentOrgID.ToString, DSOrg,
                                                                gCurrentFinyear, pbr, gCurrentFormCode, gCurrentQuarter) Then
                                     DataImportMsg()
+                                    If templateType <> "ANNEXUREII" Then
+                                        Exit For
+                                    End If
                                 Else
                                     ShowMessage("Can not Import data successfully.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                                     Exit Sub
