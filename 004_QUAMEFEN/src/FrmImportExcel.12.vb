@@ -234,7 +234,7 @@ Partial Public Class FrmImportExcel
                                 If tCol.FieldName = "PinCode" Then
                                     ' A pin code that fails the pattern is still accepted when it
                                     ' converts to zero.
-                                    If CDbl(Convert.ToString(dgv.Rows(rowIndex).Cells(colIndex).Value)) = 0 Then
+                                    If IsNumeric(Convert.ToString(dgv.Rows(rowIndex).Cells(colIndex).Value)) AndAlso CDbl(Convert.ToString(dgv.Rows(rowIndex).Cells(colIndex).Value)) = 0 Then
                                         Continue For
                                     End If
 
@@ -242,7 +242,7 @@ Partial Public Class FrmImportExcel
                                 Else
                                     If pattern = "^([0-9]|[,])*$" Then
                                         'Zero values or no values are accepted.
-                                        If dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(rowIndex).Cells(colIndex).Value) AndAlso dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
                                         Else
                                             AddGridText(rowIndex, col.HeaderText, col.FieldName, col.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
                                         End If
@@ -331,7 +331,7 @@ Partial Public Class FrmImportExcel
                                     ' because it compares below zero, while ".5" is listed.
                                     If pattern = "^[0-9]+(\.[0-9][0-9]?)?" Then
                                         'Zero values or no values are accepted.
-                                        If dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(rowIndex).Cells(colIndex).Value) AndAlso dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
                                         Else
                                             AddGridText(rowIndex, col.HeaderText, col.FieldName, col.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
                                         End If
@@ -349,7 +349,7 @@ Partial Public Class FrmImportExcel
                                 Else
                                     If pattern = "^([0-9]|[,])*$" Then
                                         'Zero values or no values are accepted.
-                                        If dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(rowIndex).Cells(colIndex).Value) AndAlso dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
                                         Else
                                             AddGridText(rowIndex, col.HeaderText, col.FieldName, col.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
                                         End If
