@@ -319,6 +319,7 @@ Partial Public Class FrmImportExcel
                                     TotalTaxAmt += PendingTax
                                 End If
                             End If
+                            TotalPayment = 0
                             If DtChallan.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(intRowLoop).Item("ChallanSerial")) & "'").Length > 0 Then
                                 TotalPayment = CDbl(DtChallan.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(intRowLoop).Item("ChallanSerial")) & "'")(0).ItemArray(1))
                             End If
@@ -397,7 +398,7 @@ Partial Public Class FrmImportExcel
 
                             drName = Nothing
                             If UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))))) = "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))))) = "PANAPPLIED" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))))) = "PANINVALID" Then
-                                drName = DtDeductee.Select("DeducteeCode='" & CInt(DSOrg.Tables(0).Rows(intRowLoop).Item("DeducteeCode")) & "' AND [Deductee Name]='" & DSOrg.Tables(0).Rows(intRowLoop).Item("Deductee Name") & "'")
+                                drName = DtDeductee.Select("DeducteeCode='" & CInt(DSOrg.Tables(0).Rows(intRowLoop).Item("DeducteeCode")) & "' AND [Deductee Name]='" & Replace(Convert.ToString(DSOrg.Tables(0).Rows(intRowLoop).Item("Deductee Name")), "'", "''") & "'")
                             End If
                             If Not IsNothing(drName) Then
                                 If drName.Length > 0 Then
@@ -1162,7 +1163,7 @@ Partial Public Class FrmImportExcel
                                 AddGridText(intRowLoop, "340", "340", "Mismatch in sum Calculation", dgvError)
                             End If
                         End If
-                        If Format(CDbl(Val(DSOrg.Tables(0).Rows(intRowLoop).Item(16))), "0.00") <> Format(CDbl(Val(DSOrg.Tables(0).Rows(intRowLoop).Item(12)) - Val(DSOrg.Tables(0).Rows(intRowLoop).Item(15))), "0.00") Then
+                        If roundoffsalflag = False AndAlso Format(CDbl(Val(DSOrg.Tables(0).Rows(intRowLoop).Item(16))), "0.00") <> Format(CDbl(Val(DSOrg.Tables(0).Rows(intRowLoop).Item(12)) - Val(DSOrg.Tables(0).Rows(intRowLoop).Item(15))), "0.00") Then
                             AddGridText(intRowLoop, "340", "340", "Mismatch in sum Calculation", dgvError)
                         End If
                         If Format(CDbl(Val(DSOrg.Tables(0).Rows(intRowLoop).Item(22))), "0.00") <> Format((Val(DSOrg.Tables(0).Rows(intRowLoop).Item(17)) + Val(DSOrg.Tables(0).Rows(intRowLoop).Item(18)) + Val(DSOrg.Tables(0).Rows(intRowLoop).Item(19)) + Val(DSOrg.Tables(0).Rows(intRowLoop).Item(20)) - Val(DSOrg.Tables(0).Rows(intRowLoop).Item(21))), "0.00") Then
@@ -1203,7 +1204,7 @@ Partial Public Class FrmImportExcel
                             vgAllowances = 0
 
                             For Each drow In dupdedrow5
-                                vgAllowances += drow.ItemArray(3)
+                                If Not IsDBNull(drow.ItemArray(3)) Then vgAllowances += drow.ItemArray(3)
                             Next
                             vECode = ClsDLDataManager.GetScalarValue(sSQL)
                             sSQL = "select Salaryid from EmployeesalaryDetails where Allowance=" & vgAllowances & " and Empid ='" & vECode & "' " & " and  finyear = " & gCurrentFinyear & "and orgid = '" & My.Settings.gCurrentOrgID.ToString() & "'"
