@@ -70,14 +70,14 @@ Partial Public Class FrmImportExcel
                         If (DSOrg.Tables(0).Rows(i).Item(0).ToString() = "" And DSOrg.Tables(0).Rows(i).Item(1).ToString() = "") Then
                             AddGridText(i, "PAN", "PAN", "PAN/EMP Sr. No. must be in Salary Sheet.", dgvError)
                         End If
-                        EmpCD = DSOrg.Tables(0).Rows(i)("EMPCODE").ToString()
+                        EmpCD = DSOrg.Tables(0).Rows(i)("EMP CODE").ToString()
                         Pannumb = DSOrg.Tables(0).Rows(i)("PAN").ToString()
 
                         If (EmpCD <> "" And Pannumb <> "") Then
-                            If EmpDetailByPAN.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'").Length = 0 Then
+                            If EmpDetailByPAN.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "' and [EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(i, "PAN", "PAN", LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & " PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
-                            RowsDeducteeMaster = EmpDetailByPAN.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'")
+                            RowsDeducteeMaster = EmpDetailByPAN.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "' and [EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMP CODE"))) & "'")
 
                             If RowsDeducteeMaster.Length > 0 Then
                                 ' RecState comes from the first matching master row and later
@@ -92,15 +92,15 @@ Partial Public Class FrmImportExcel
                             ' The sheet is searched against itself. More than one hit means the
                             ' pair repeats, and every copy of it is flagged, not just the later
                             ' ones.
-                            RowsDeducteeMaster = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'")
+                            RowsDeducteeMaster = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMP CODE"))) & "'")
                             If RowsDeducteeMaster.Length > 1 Then
                                 AddGridText(i, "PAN", "PAN", "Duplicate PAN/EMP Sr. No. in Salary Sheet", dgvError)
                             End If
                         ElseIf (EmpCD <> "") Then
-                            If EmpDetailByPAN.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'").Length = 0 Then
+                            If EmpDetailByPAN.Select("[EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(i, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
-                            RowsDeducteeMaster = EmpDetailByPAN.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'")
+                            RowsDeducteeMaster = EmpDetailByPAN.Select("[EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMP CODE"))) & "'")
                             If RowsDeducteeMaster.Length > 0 Then
                                 DedRecState = RowsDeducteeMaster(0)("RecState").ToString()
                                 If Pannumb = "" Then
@@ -114,7 +114,7 @@ Partial Public Class FrmImportExcel
                                     AddGridText(i, "PAN", "PAN", "Salary Record already imported please delete the previous Record", dgvError)
                                 End If
                             End If
-                            RowsDeducteeMaster = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'")
+                            RowsDeducteeMaster = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMP CODE"))) & "'")
                             If RowsDeducteeMaster.Length > 1 Then
                                 AddGridText(i, "EMP CODE", "EMP CODE", "Duplicate EMP Sr. No. in Salary Sheet", dgvError)
                             End If
@@ -371,8 +371,8 @@ Partial Public Class FrmImportExcel
                         EMPid = ""
                         PanNo = ""
                         SalaryID = ""
-                        If (IsDBNull(DSOrg.Tables(0).Rows(i).Item(4)) Or DSOrg.Tables(0).Rows(i).Item(4).ToString.Trim.Length = 0) Then
-                            DSOrg.Tables(0).Rows(i).Item(4) = 0
+                        If (IsDBNull(DSOrg.Tables(0).Rows(i).Item(5)) Or DSOrg.Tables(0).Rows(i).Item(5).ToString.Trim.Length = 0) Then
+                            DSOrg.Tables(0).Rows(i).Item(5) = 0
                         End If
 
                         EMPid = IIf(IsDBNull((DSOrg.Tables(0).Rows(i).Item(0).ToString)) = True, "", DSOrg.Tables(0).Rows(i).Item(0).ToString)
