@@ -41,16 +41,17 @@ Partial Public Class FrmImportExcel
                     tblchk = ClsDLDataManager.getTable("Select Empid from EmployeesalaryDetails where finyear = " & gCurrentFinyear & " and OrgID = '" & My.Settings.gCurrentOrgID.ToString & "'", True, False)
 
                     For irow = 0 To DSOrg.Tables(0).Rows.Count - 1
+                        RecState = ""
                         If DSOrg.Tables(0).Rows(irow)(0).ToString = "" And DSOrg.Tables(0).Rows(irow)(1).ToString = "" Then
                             AddGridText(irow, "PAN", "PAN", "PAN/EMP Sr. No. must be in Salary Sheet.", dgvError)
                         End If
-                        empCode = DSOrg.Tables(0).Rows(irow).Item("EMPCODE").ToString()
+                        empCode = DSOrg.Tables(0).Rows(irow).Item("EMP CODE").ToString()
                         panNo = DSOrg.Tables(0).Rows(irow).Item("PAN").ToString()
                         If (empCode <> "" And panNo <> "") Then
-                            If tblDeductee.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & "' and [Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMPCODE"))) & "'").Length = 0 Then
+                            If tblDeductee.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & "' and [Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(irow, "PAN", "PAN", LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & " PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
-                            drDeductee = tblDeductee.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & "' and [Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMPCODE"))) & "'")
+                            drDeductee = tblDeductee.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & "' and [Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMP CODE"))) & "'")
                             If drDeductee.Length > 0 Then
                                 RecState = drDeductee(0)("RecState").ToString()
                                 If tblchk.Select("empid = '" & drDeductee(0)("DeducteeID") & "'").Length > 0 Then
@@ -58,15 +59,15 @@ Partial Public Class FrmImportExcel
                                 End If
                             End If
                             'Duplicate validation in Excel File Start
-                            Dim drRow() As DataRow = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMPCODE"))) & "'")
+                            Dim drRow() As DataRow = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMP CODE"))) & "'")
                             If drRow.Length > 1 Then
                                 AddGridText(irow, "PAN", "PAN", "Duplicate PAN/EMP Sr. No. in Salary Sheet", dgvError)
                             End If
                         ElseIf empCode <> "" Then
-                            If tblDeductee.Select("[Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMPCODE"))) & "'").Length = 0 Then
+                            If tblDeductee.Select("[Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(irow, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
-                            drDeductee = tblDeductee.Select("[Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMPCODE"))) & "'")
+                            drDeductee = tblDeductee.Select("[Deducteecode]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMP CODE"))) & "'")
                             If drDeductee.Length > 0 Then
                                 RecState = drDeductee(0)("RecState").ToString()
                                 If panNo = "" Then
@@ -78,7 +79,7 @@ Partial Public Class FrmImportExcel
                                 End If
                             End If
                             'Duplicate validation in Excel File Start
-                            Dim drRow() As DataRow = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMPCODE"))) & "'")
+                            Dim drRow() As DataRow = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(irow).Item("EMP CODE"))) & "'")
                             If drRow.Length > 1 Then
                                 AddGridText(irow, "EMP CODE", "EMP CODE", "Duplicate EMP Sr. No. in Salary Sheet", dgvError)
                             End If
@@ -230,7 +231,7 @@ Partial Public Class FrmImportExcel
                     Dim valpage As Object = ""
                     Dim empcode As Object = ""
                     Dim drrowsalary() As DataRow = Nothing
-                    Dim Allowance As Integer = 0
+                    Dim Allowance As Double = 0
                     Dim previousid As String = ""
                     Dim drrowsalary1() As DataRow = Nothing
                     Dim tblExemptSalary As New DataTable
