@@ -214,9 +214,9 @@ Partial Public Class FrmImportExcel
                     Dim pKeyDeductee As Object = ""
                     Dim strPANNo As Object = ""
                     Dim strStr As Object = ""
-                    ' pKey, pKeyIdNumber and DR are declared outside the row loop and are set only
-                    ' in the lookup branch. A row with a blank or placeholder PAN is checked at
-                    ' the lines below against whatever the previous row left in them.
+                    ' pKey, pKeyIdNumber and DR are declared outside the row loop, cleared at the
+                    ' start of each row and set only in the lookup branch. A row with a blank or
+                    ' placeholder PAN is checked at the lines below against the cleared values.
                     Dim pKey As Object = ""
                     Dim strIDNumber As Object = ""
                     Dim pKeyIdNumber As String = ""
@@ -225,6 +225,9 @@ Partial Public Class FrmImportExcel
                     Dim strSTRIDNumber As String = ""
                     If True Then
                         For rw = 0 To DSOrg.Tables(0).Rows.Count - 1
+                            pKey = ""
+                            pKeyIdNumber = ""
+                            DR = Nothing
 
                             ' Column 0 is read as the PAN column by position, not by name. A blank
                             ' value is reported, but the row goes on to the other checks.
@@ -276,8 +279,8 @@ Partial Public Class FrmImportExcel
                                         End If
                                     End If
                                 Else
-                                    ' A blank PAN also leaves pKey unchanged, so the deductee
-                                    ' check below uses the earlier value.
+                                    ' A blank PAN also leaves pKey empty, so the deductee
+                                    ' check below reports it.
                                     AddGridText(rw, "EMP PAN NO", "EMP PAN NO", "Please enter either employee PAN No.", dgvError)
                                 End If
                                 If pKey = "" Then
@@ -286,7 +289,7 @@ Partial Public Class FrmImportExcel
                                 If pKeyIdNumber <> "" Then
                                     AddGridText(rw, "Unique Identification No", "Unique Identification No", "Unique Identification No. already imported", dgvError)
                                 End If
-                                ' DR can still be Nothing here when no lookup has run yet on any
+                                ' DR can still be Nothing here when no lookup has run on this
                                 ' row.
                                 If DR IsNot Nothing AndAlso DR.Length > 0 Then
                                     If DR.Length > 1 Then
@@ -468,6 +471,10 @@ Partial Public Class FrmImportExcel
                     Dim dtrecttype As DataTable
                     If True Then
                         For rw = 0 To DSOrg.Tables(0).Rows.Count - 1
+                            pKeyDeductee = ""
+                            pKeyIdNumber = ""
+                            DeducteeId = ""
+                            DR = Nothing
 
                             If DSOrg.Tables(0).Rows(rw)(0).ToString = "" Then
                                 AddGridText(rw, "EMP PAN NO", "EMP PAN NO", "PAN No. must be in Form 15GH Sheet.", dgvError)
@@ -486,7 +493,7 @@ Partial Public Class FrmImportExcel
                                 End If
                                 If strPANNo <> "" Then
                                     ' A placeholder PAN is reported here and skips the lookups, so
-                                    ' the checks below see values kept from the previous row.
+                                    ' the checks below see the values cleared for this row.
                                     If strPANNo.ToString.ToUpper = ("PANNOTAVBL") Or strPANNo.ToString.ToUpper = ("PANAPPLIED") Or strPANNo.ToString.ToUpper = ("PANINVALID") Then
                                         AddGridText(rw, "EMP PAN NO", "EMP PAN NO", "Please enter Valid PAN No.", dgvError)
                                     Else
