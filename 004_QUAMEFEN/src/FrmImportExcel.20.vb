@@ -20,7 +20,7 @@ Partial Public Class FrmImportExcel
             ' Length is read before any Nothing check, so this path needs a non-Nothing code.
             ' Longer codes are trimmed and cut to four characters, e.g. "194Q1" becomes "194Q".
             ' Codes of four characters or fewer go to the query as they are.
-            If SectionCode.Length > 4 Then SectionCode = SectionCode.Trim.Substring(0, 4)
+            If SectionCode.Length > 4 Then SectionCode = SectionCode.Trim.Substring(0, Math.Min(4, SectionCode.Trim.Length))
             ' Single quotes are doubled so a quote inside the code cannot end the SQL literal,
             ' e.g. 9'A is sent as '9''A'. TOP 1 1 yields 1 when any row matches, so only presence
             ' counts and duplicate rows in the table change nothing.
