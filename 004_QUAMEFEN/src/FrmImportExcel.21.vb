@@ -185,6 +185,8 @@ Partial Public Class FrmImportExcel
             Dim objXL As Object
             objXL = CreateObject("Excel.Application")
             Dim ver As Integer = objXL.version
+            objXL.Quit()
+            releaseObject(objXL)
             objXL = Nothing
             Return ver
         Catch ex As Exception
@@ -256,7 +258,11 @@ Partial Public Class FrmImportExcel
 
                 objsheet.Columns.AutoFit()
 
-                objbook.SaveAs(filename)
+                If Val(applicationxls.Version) >= 12 Then
+                    objbook.SaveAs(filename, 56)
+                Else
+                    objbook.SaveAs(filename)
+                End If
                 objbook.Close()
                 applicationxls.Quit()
 
@@ -268,6 +274,14 @@ Partial Public Class FrmImportExcel
                 ShowMessage("File Saved !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
             Catch ex As Exception
                 getErrorMsg()
+                Try
+                    If objbook IsNot Nothing Then objbook.Close(False)
+                Catch
+                End Try
+                Try
+                    If applicationxls IsNot Nothing Then applicationxls.Quit()
+                Catch
+                End Try
                 ' The same references are released on failure, in case Excel was started before
                 ' the error.
                 releaseObject(objsheet)
