@@ -102,7 +102,7 @@ Partial Public Class FrmImportExcel
                 ' decimals, e.g. 1500 or 1500.25. When it is True, the column gets the "float"
                 ' setting instead.
                 If roundoffanxflag = False Then
-                    dgv.Columns.Add(CreateNumColumn("Payment Amount", "PaymentAmount", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
+                    dgv.Columns.Add(CreateNumColumn("Payment Amount", "PaymentAmount", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?$", True, True))
                 Else
                     dgv.Columns.Add(CreateNumColumn("Payment Amount", "PaymentAmount", 14, GetType(String), False, -1, "float", True, True))
 
@@ -235,7 +235,7 @@ Partial Public Class FrmImportExcel
                     dgv.Columns.Add(createTextColumn("PAN *", "PAN", 10, GetType(String), False, -1, "^[A-Za-z]{5}[0-9]{4}[A-Za-z]{1}$", False, True))
                     dgv.Columns.Add(CreateNumColumn("[335]", "335", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("[336]", "336", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
-                    dgv.Columns.Add(CreateNumColumn("[337]", "337", 14, GetType(DateTime), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
+                    dgv.Columns.Add(CreateNumColumn("[337]", "337", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("[337]", "347", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("[347]", "[347]", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
 
@@ -298,7 +298,7 @@ Partial Public Class FrmImportExcel
                     dgv.Columns.Add(createTextColumn("PAN *", "PAN", 10, GetType(String), False, -1, "^[A-Za-z]{5}[0-9]{4}[A-Za-z]{1}$", False, True))
                     dgv.Columns.Add(CreateNumColumn("[335]", "335", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("[336]", "336", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
-                    dgv.Columns.Add(CreateNumColumn("[337]", "337", 14, GetType(DateTime), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
+                    dgv.Columns.Add(CreateNumColumn("[337]", "337", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("[337]", "347", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("[347]", "[347]", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
 
