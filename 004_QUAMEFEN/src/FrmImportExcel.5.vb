@@ -142,7 +142,7 @@ Partial Public Class FrmImportExcel
                         For J As Integer = 0 To DSOrg.Tables("HeadEntryTaxDeposit2013").Rows.Count - 1
                             ' Whitespace inside the code is stripped after trimming, so "12 34"
                             ' becomes "1234" before padding.
-                            Dim bsrCode As String = DSOrg.Tables("HeadEntryTaxDeposit2013").Rows(J).Item("BSR Code").trim().ToString()
+                            Dim bsrCode As String = DSOrg.Tables("HeadEntryTaxDeposit2013").Rows(J).Item("BSR Code").ToString().Trim()
                             bsrCode = GlobalRevisedFunction.TrimSpecialChars(bsrCode)
                             If bsrCode.Trim().Length > 0 Then
                                 bsrCode = System.Text.RegularExpressions.Regex.Replace(bsrCode, "\s+", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
