@@ -444,7 +444,7 @@ Partial Public Class FrmImportExcel
                                             End If
                                             DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Sectioncode") = "94I"
                                         End If
-                                        If IsDBNull(DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Option1").ToString()) Then DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Option1") = ""
+                                        If IsDBNull(DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Option1")) Then DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Option1") = ""
                                         ' All three spellings, 4LA, 94LA and 94L, are stored as
                                         ' 94LA.
                                         If DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Sectioncode").ToString = "4LA" Or DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Sectioncode").ToString = "94LA" Or DSOrg.Tables("DeducteeTransactions2013").Rows(iRowIndex)("Sectioncode").ToString = "94L" Then
@@ -565,7 +565,7 @@ Partial Public Class FrmImportExcel
                             ' The BSR code is stripped of special characters and all whitespace,
                             ' then written back before padding. An empty result stays empty, and a
                             ' code of seven or more characters is not padded.
-                            Dim strBSRCOde As String = DSOrg.Tables("HeadEntryTaxDeposit2013").Rows(iRowIndex)("BSR Code").trim.ToString()
+                            Dim strBSRCOde As String = DSOrg.Tables("HeadEntryTaxDeposit2013").Rows(iRowIndex)("BSR Code").ToString().Trim()
 
                             strBSRCOde = GlobalRevisedFunction.TrimSpecialChars(strBSRCOde)
                             If strBSRCOde.Trim.Length > 0 Then
@@ -602,11 +602,14 @@ Partial Public Class FrmImportExcel
                 Case "PERQUISITES"
                     If DSOrg.Tables("PERQUISITES").Rows.Count > 0 Then
                         ' This adds the hidden SNO and SnOrder columns only when perquisite rows
-                        ' were loaded, and it assumes the perquisites table is Tables(0). If the
-                        ' columns already exist, Add throws, the outer Catch shows the message,
-                        ' and the binding below is skipped.
-                        DSOrg.Tables(0).Columns.Add(createDataColumn("SNO", GetType(String), True))
-                        DSOrg.Tables(0).Columns.Add(createDataColumn("SnOrder", GetType(String), True))
+                        ' were loaded, and it assumes the perquisites table is Tables(0). Columns
+                        ' that already exist are not added again.
+                        If Not DSOrg.Tables(0).Columns.Contains("SNO") Then
+                            DSOrg.Tables(0).Columns.Add(createDataColumn("SNO", GetType(String), True))
+                        End If
+                        If Not DSOrg.Tables(0).Columns.Contains("SnOrder") Then
+                            DSOrg.Tables(0).Columns.Add(createDataColumn("SnOrder", GetType(String), True))
+                        End If
 
                     End If
                 Case Else
@@ -684,10 +687,9 @@ Partial Public Class FrmImportExcel
                     ' Hiding by name works here because the naming loop set this column's Name to
                     ' "DeducteeID".
                     dgv.Columns("DeducteeID").IsVisible = False
-                    ' The FormCode column has an empty Name, so it is hidden by position. Position
-                    ' 18 is FormCode only when no optional column was added before it, as for
-                    ' 27EQ. Each 26Q or 27Q year column moves a different column to position 18.
-                    dgv.Columns(18).IsVisible = False
+                    ' The FormCode column has an empty Name, so it is hidden by position: it is
+                    ' the column added right after DeducteeID.
+                    dgv.Columns(dgv.Columns.IndexOf(dgv.Columns("DeducteeID")) + 1).IsVisible = False
                     ' This runs after binding, so the deductee codes are filled into rows the grid
                     ' is already showing.
                     fillDeducteeCode()
