@@ -87,6 +87,8 @@ NewStart:
 
                         End Try
                     End If
+                Else
+                    results = DtDeductee.Select("PAN='" & dt.Rows(i)("PAN").ToString.Trim.Replace("'", "''") & "'")
                 End If
 
 
@@ -135,7 +137,7 @@ NewStart:
             For i As Integer = 0 To DSOrg.Tables(0).Rows.Count - 1
                 ' This second pass checks the database for the current organisation and drops
                 ' deductees already saved there. Only the first dt row with that PAN is removed.
-                If DSOrg.Tables(0).Rows(i)("pan").Trim <> "PANNOTAVBL" And DSOrg.Tables(0).Rows(i)("pan").Trim <> "PANAPPLIED" And DSOrg.Tables(0).Rows(i)("pan").Trim <> "PANINVALID" Then
+                If Convert.ToString(DSOrg.Tables(0).Rows(i)("pan")).Trim <> "PANNOTAVBL" And Convert.ToString(DSOrg.Tables(0).Rows(i)("pan")).Trim <> "PANAPPLIED" And Convert.ToString(DSOrg.Tables(0).Rows(i)("pan")).Trim <> "PANINVALID" Then
                     Dim ExecSql = ClsDLDataManager.GetScalarValue("Select PAN from deducteemaster where pan ='" & Convert.ToString(DSOrg.Tables(0).Rows(i)("pan")).Replace("'", "''") & "'  and orgid = '" & My.Settings.gCurrentOrgID.ToString & "'")
                     If ExecSql.ToString <> "" Then
                         Dim row = dt.Select("pan='" & DSOrg.Tables(0).Rows(i)("pan") & "'").FirstOrDefault
