@@ -153,7 +153,7 @@ Partial Public Class FrmImportExcel
                     ' These three values mean there is no real PAN, so the row is matched by name
                     ' instead. The test trims the value and ignores case.
                     If UCase(LTrim(RTrim(DSOrg.Tables(0).Rows(i)("PAN").ToString))) <> "PANNOTAVBL" And UCase(LTrim(RTrim(DSOrg.Tables(0).Rows(i)("PAN").ToString))) <> "PANAPPLIED" And UCase(LTrim(RTrim(DSOrg.Tables(0).Rows(i)("PAN").ToString))) <> "PANINVALID" Then
-                        selectedItems = DtDeductee.Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i)("PAN"))) & "'")
+                        selectedItems = DtDeductee.Select("PAN='" & Replace(LTrim(RTrim(DSOrg.Tables(0).Rows(i)("PAN"))), "'", "''") & "'")
                     Else
                         Try
                             'Regex to remove irregular extra spaces
@@ -169,6 +169,7 @@ Partial Public Class FrmImportExcel
 
                         Catch ex As Exception
                             Clslogger.LogInfo(" There may be some irregular characters or extra space in Deductee Name " & DSOrg.Tables(0).Rows(i).Item(1).ToString & " Kindly check")
+                            selectedItems = New DataRow() {}
                         End Try
                     End If
                     If selectedItems.Length > 0 Then
@@ -184,7 +185,7 @@ Partial Public Class FrmImportExcel
                         If templateType <> "ANNEXUREII" Then
                             Try
                                 If UCase(DSOrg.Tables(0).Rows(i)("PAN")) = "PANNOTAVBL" Or UCase(DSOrg.Tables(0).Rows(i)("PAN")) = "PANAPPLIED" Or UCase(DSOrg.Tables(0).Rows(i)("PAN")) = "PANINVALID" Then
-                                    DSOrg.Tables(0).Rows(i)("DeducteeCode") = selectedItems(0)!DeducteeCode
+                                    DSOrg.Tables(0).Rows(i)("DeducteeCode") = ""
                                 Else
                                     ' A real PAN with no stored match gets a blank code rather
                                     ' than a leftover one.
@@ -209,7 +210,7 @@ Partial Public Class FrmImportExcel
                     ' above. A value such as "02 - Other than company" keeps only the text before
                     ' the first space, giving "02".
                     If DSOrg.Tables(0).Rows(i)("Deductee Code").ToString.Trim.Contains(" - ") Then
-                        DSOrg.Tables(0).Rows(i)("DeducteeCode") = DSOrg.Tables(0).Rows(i)("Deductee Code").ToString.Trim.Substring(0, DSOrg.Tables(0).Rows(i)("Deductee Code").ToString.IndexOf(" "))
+                        DSOrg.Tables(0).Rows(i)("DeducteeCode") = DSOrg.Tables(0).Rows(i)("Deductee Code").ToString.Trim.Substring(0, DSOrg.Tables(0).Rows(i)("Deductee Code").ToString.Trim.IndexOf(" "))
                     Else
                         ' A blank sheet code leaves the code found from the stored deductees in
                         ' place.
