@@ -38,9 +38,9 @@ Partial Public Class FrmImportExcelRevised
             ' section table.
             Case Is >= 2026
 
-                ' Length is checked before trimming, and the code is cut to its first four
+                ' Length is checked after trimming, and the code is cut to its first four
                 ' characters after trimming. For example, "39212" is looked up as "3921".
-                If SectionCode.Length > 4 Then
+                If SectionCode.Trim.Length > 4 Then
                     SectionCode = SectionCode.Trim.Substring(0, 4)
                 End If
 
