@@ -187,6 +187,8 @@ Partial Public Class FrmImportExcelRevised
         Try
             xlApp = CreateObject("Excel.Application")
             version = xlApp.version
+            xlApp.Quit()
+            releaseObject(xlApp)
             xlApp = Nothing
             Return version
         Catch ex As Exception
@@ -212,11 +214,6 @@ Partial Public Class FrmImportExcelRevised
         xlsSheet.Filter = "Excel File (*.Xls)|*.Xls"
         If xlsSheet.ShowDialog() = DialogResult.OK Then
             sTitle = xlsSheet.FileName
-            ' Any existing file is removed first, so SaveAs never meets a file already at that
-            ' path.
-            If IO.File.Exists(sTitle) Then
-                IO.File.Delete(sTitle)
-            End If
             Try
                 oApp = CreateObject("Excel.Application")
                 Dim oBooksLocal As Object = oApp.Workbooks
@@ -239,8 +236,14 @@ Partial Public Class FrmImportExcelRevised
                 oSheets.name = str
                 ExpData(Me.dgvErrorList, oSheets)
                 oSheets.Columns.AutoFit()
-                oBooks.SaveAs(sTitle)
+                Dim sTemp As String = IO.Path.Combine(IO.Path.GetDirectoryName(sTitle), Guid.NewGuid().ToString("N") & IO.Path.GetExtension(sTitle))
+                oBooks.SaveAs(sTemp, If(Val(oApp.Version) >= 12, 56, -4143))
                 oBooks.Close()
+                ' Any existing file is removed only once the new workbook has been saved.
+                If IO.File.Exists(sTitle) Then
+                    IO.File.Delete(sTitle)
+                End If
+                IO.File.Move(sTemp, sTitle)
                 ' Excel is told to quit before its COM references are released.
                 oApp.Quit()
                 releaseObject(oApp)
@@ -249,6 +252,13 @@ Partial Public Class FrmImportExcelRevised
                 ShowMessage("File Saved !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             Catch ex As Exception
                 getErrorMsg()
+                Try
+                    If oApp IsNot Nothing Then
+                        oApp.DisplayAlerts = False
+                        oApp.Quit()
+                    End If
+                Catch
+                End Try
                 releaseObject(oSheets)
                 releaseObject(oBooks)
                 releaseObject(oApp)
