@@ -25,25 +25,25 @@ Partial Public Class FrmImportExcelRevised
             ' Any exception, such as a malformed pattern in a Tag, is swallowed and the cell's
             ' error text stays as it was.
             Try
-                If Not IsNothing(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
-                    If Not Convert.ToString(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) = "" Then
+                If Not IsNothing(e.Value) Then
+                    If Not Convert.ToString(e.Value) = "" Then
                         ' Tax ID columns are recognised by this exact pattern: five letters, four
                         ' digits, one letter.
                         If strFieldFormat = "^[A-Za-z]{5}[0-9]{4}[A-Za-z]{1}$" Then
                             dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = UCase(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                             ' These placeholders are accepted in place of a tax ID. Option Compare
                             ' Text makes this comparison case-insensitive.
-                            If dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "PANNOTREQD" Or dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "PANNOTAVBL" Or dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "PANAPPLIED" Then
+                            If e.Value = "PANNOTREQD" Or e.Value = "PANNOTAVBL" Or e.Value = "PANAPPLIED" Then
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
                             Else
-                                If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), strFieldFormat) Then
+                                If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(e.Value), strFieldFormat) Then
                                     dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = "Please check the format of data."
                                 Else
                                     dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
                                 End If
                             End If
                         Else
-                            If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), strFieldFormat) Then
+                            If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(e.Value), strFieldFormat) Then
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = "Please check the format of data."
                             Else
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
