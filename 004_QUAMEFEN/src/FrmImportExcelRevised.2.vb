@@ -292,6 +292,8 @@ Partial Public Class FrmImportExcelRevised
         If Not MaxInputLength = -1 Then
             column.MaxLength = MaxInputLength
         End If
+        column.ReadOnly = isReadOnly
+        column.IsVisible = isvisible
         column.Tag = pattern
         If DataPropertyName.Length > 0 Then
             column.FieldName = DataPropertyName
