@@ -267,7 +267,7 @@ Partial Public Class FrmImportExcelRevised
                 End If
                 dgv.DataMember = "DeducteeTransactionsRevised"
                 dgv.Columns("DeducteeID").IsVisible = False
-                dgv.Columns(18).IsVisible = False
+                dgv.Columns(dgv.Columns.Count - 1).IsVisible = False
                 Call fillDeducteeCode()
             Case "SALARY"
                 dgv.DataMember = "SALARY"
