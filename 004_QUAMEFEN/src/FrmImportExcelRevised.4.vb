@@ -347,7 +347,7 @@ Partial Public Class FrmImportExcelRevised
                                 End If
                                 DSOrg.Tables("DeducteeTransactionsRevised").Rows(iTran)("Sectioncode") = "94I"
                             End If
-                            If IsDBNull(DSOrg.Tables("DeducteeTransactionsRevised").Rows(iTran)("Option1").ToString) Then
+                            If IsDBNull(DSOrg.Tables("DeducteeTransactionsRevised").Rows(iTran)("Option1")) Then
                                 DSOrg.Tables("DeducteeTransactionsRevised").Rows(iTran)("Option1") = ""
                             End If
                             ' 94L, 4LA and 94LA all end as 94LA. No code matches more than one of
