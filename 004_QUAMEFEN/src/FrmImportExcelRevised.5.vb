@@ -41,7 +41,7 @@ Partial Public Class FrmImportExcelRevised
                     dgv.Columns.Add(CreateNumColumn("347", "347", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("338=(335+336+337-347)", "338=(335+336+337-347)", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("339", "339", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
-                    dgv.Columns.Add(CreateNumColumn("340=(338+339)", "340=(338+339)", 14, GetType(DateTime), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
+                    dgv.Columns.Add(CreateNumColumn("340=(338+339)", "340=(338+339)", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("348", "348", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("349", "349", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
                     dgv.Columns.Add(CreateNumColumn("350", "350", 14, GetType(String), False, -1, "^[0-9]+(\.[0-9][0-9]?)?", True, True))
@@ -71,7 +71,7 @@ Partial Public Class FrmImportExcelRevised
                     dgv.Columns.Add(CreateNumColumn("347", "347", 14, GetType(String), False, -1, "float", True, True))
                     dgv.Columns.Add(CreateNumColumn("338=(335+336+337-347)", "338=(335+336+337-347)", 14, GetType(String), False, -1, "float", True, True))
                     dgv.Columns.Add(CreateNumColumn("339", "339", 14, GetType(String), False, -1, "float", True, True))
-                    dgv.Columns.Add(CreateNumColumn("340=(338+339)", "340=(338+339)", 14, GetType(DateTime), False, -1, "float", True, True))
+                    dgv.Columns.Add(CreateNumColumn("340=(338+339)", "340=(338+339)", 14, GetType(String), False, -1, "float", True, True))
                     dgv.Columns.Add(CreateNumColumn("348", "348", 14, GetType(String), False, -1, "float", True, True))
                     dgv.Columns.Add(CreateNumColumn("349", "349", 14, GetType(String), False, -1, "float", True, True))
                     dgv.Columns.Add(CreateNumColumn("350", "350", 14, GetType(String), False, -1, "float", True, True))
@@ -212,6 +212,7 @@ Partial Public Class FrmImportExcelRevised
 
 
                         Catch ex As Exception
+                            dr = New DataRow() {}
                             Clslogger.LogInfo(" There may be some irregular characters or extra space in Deductee Name " & DSOrg.Tables(0).Rows(i).Item(1).ToString & " Kindly check")
                         End Try
 
