@@ -44,10 +44,10 @@ Partial Public Class FrmImportExcelRevised
                     Select Case UCase(Me.dgv.Columns(Me.dgv.CurrentCell.ColumnIndex).Name)
                         Case "PAYMENTAMOUNT", "TDSAMTUSER", "SURCHARGEAMTUSER", "ECAMTUSER", "SHECAMTUSER", _
                             "TOTALAMTUSER", "TOTALTAXDEDUCTEDORCOLLECTED"
-                            ' Digits are never blocked here. Other keys are blocked only when the
-                            ' text already holds a decimal point.
-                            If Not (Asc(e.KeyChar) > 47 And Asc(e.KeyChar) < 58) Or (Asc(e.KeyChar) = 8) Or (Asc(e.KeyChar) = 46) Then  '46 is for decimal
-                                If newfilter.Text.Contains(".") Then
+                            ' Digits and backspace are never blocked here. A decimal point is
+                            ' blocked only when the text already holds one; other keys are blocked.
+                            If Not (Asc(e.KeyChar) > 47 And Asc(e.KeyChar) < 58) And (Asc(e.KeyChar) <> 8) Then
+                                If (Asc(e.KeyChar) <> 46) Or newfilter.Text.Contains(".") Then  '46 is for decimal
                                     e.Handled = True
                                 End If
                             End If
@@ -371,13 +371,14 @@ Partial Public Class FrmImportExcelRevised
     Private Sub checkMaxLength()
         Dim grdMLength As Integer
         Dim sRegExp As String
+        Dim dblVal As Double
         Dim col As Telerik.WinControls.UI.GridViewColumn
         Dim grdcol As Telerik.WinControls.UI.GridViewTextBoxColumn
         For i As Integer = 0 To Me.dgv.RowCount - 1
             For j As Integer = 0 To Me.dgv.ColumnCount - 1
                 col = Me.dgv.Columns(j)
                 If col.ReadOnly Then Continue For
-                If col.ToString.Contains("DataGridViewTextBoxColumn") Then
+                If TypeOf col Is Telerik.WinControls.UI.GridViewTextBoxColumn Then
                     grdcol = col
                     grdMLength = grdcol.MaxLength
                     If grdMLength > 0 Then
@@ -397,14 +398,14 @@ Partial Public Class FrmImportExcelRevised
                     End If
                     ' The column Tag holds the regular expression for the cell. Empty cells are
                     ' not checked against it.
-                    sRegExp = col.Tag
+                    sRegExp = Convert.ToString(col.Tag)
                     If sRegExp.Length > 0 Then
                         If Convert.ToString(dgv.Rows(i).Cells(j).Value).Trim.Length > 0 Then
                             If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(dgv.Rows(i).Cells(j).Value).Trim, sRegExp) Then
                                 If grdcol.FieldName = "PinCode" Then
                                     ' A PIN code of zero is accepted even though it fails the
                                     ' pattern.
-                                    If CDbl(Convert.ToString(dgv.Rows(i).Cells(j).Value)) = 0 Then
+                                    If Double.TryParse(Convert.ToString(dgv.Rows(i).Cells(j).Value), dblVal) AndAlso dblVal = 0 Then
 
                                     Else
                                         AddGridText(i, grdcol.HeaderText, grdcol.FieldName, grdcol.HeaderText + " has invalid data. Kindly check the format of data.", dgvErrorList)
@@ -415,7 +416,7 @@ Partial Public Class FrmImportExcelRevised
                                     ' pattern because of its '-' sign, but it is still not
                                     ' reported as an error.
                                     If sRegExp = "^([0-9]|[,])*$" Then
-                                        If dgv.Rows(i).Cells(j).Value < 0 Then
+                                        If Double.TryParse(Convert.ToString(dgv.Rows(i).Cells(j).Value), dblVal) AndAlso dblVal < 0 Then
 
                                         Else
                                             AddGridText(i, grdcol.HeaderText, grdcol.FieldName, grdcol.HeaderText + " has invalid data. Kindly check the format of data.", dgvErrorList)
