@@ -51,7 +51,7 @@ Partial Public Class FrmImportExcelRevised
                                         ' Negative amounts are tolerated. For example, "-150.25"
                                         ' fails the pattern because of its sign, but the value is
                                         ' below zero, so no error is added.
-                                        If dgv.Rows(i).Cells(j).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(i).Cells(j).Value) AndAlso dgv.Rows(i).Cells(j).Value < 0 Then
                                             Continue For
                                         End If
                                         AddGridText(i, txtcolumn.HeaderText, txtcolumn.FieldName, txtcolumn.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
@@ -69,7 +69,7 @@ Partial Public Class FrmImportExcelRevised
                                     ' commas, so "1,500" passes. A negative such as "-1500" fails
                                     ' the pattern but is still skipped below.
                                     If pattern = "^([0-9]|[,])*$" Then
-                                        If dgv.Rows(i).Cells(j).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(i).Cells(j).Value) AndAlso dgv.Rows(i).Cells(j).Value < 0 Then
                                             Continue For
                                         End If
                                         AddGridText(i, txtcolumn.HeaderText, txtcolumn.FieldName, txtcolumn.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
@@ -120,7 +120,7 @@ Partial Public Class FrmImportExcelRevised
                                 ' digits-and-commas pattern when it is on.
                                 If roundoffanxflag = False Then
                                     If pattern = "^[0-9]+(\.[0-9][0-9]?)?" Then
-                                        If dgv.Rows(i).Cells(j).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(i).Cells(j).Value) AndAlso dgv.Rows(i).Cells(j).Value < 0 Then
                                             Continue For
                                         End If
                                         AddGridText(i, txtcolumn.HeaderText, txtcolumn.FieldName, txtcolumn.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
@@ -129,7 +129,7 @@ Partial Public Class FrmImportExcelRevised
                                     End If
                                 Else
                                     If pattern = "^([0-9]|[,])*$" Then
-                                        If dgv.Rows(i).Cells(j).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(i).Cells(j).Value) AndAlso dgv.Rows(i).Cells(j).Value < 0 Then
                                             Continue For
                                         End If
                                         AddGridText(i, txtcolumn.HeaderText, txtcolumn.FieldName, txtcolumn.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
