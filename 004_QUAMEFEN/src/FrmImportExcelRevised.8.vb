@@ -377,7 +377,7 @@ Partial Public Class FrmImportExcelRevised
                             ' rows of 400.40 and 600.30 plus 500 already saved give 1500.70, which
                             ' rounds to 1501. A challan of 1500.49 rounds to 1500, so the row is
                             ' flagged.
-                            If Math.Round(TDSAMTTotal, 0) > Math.Round(Challantotal, 0) Then
+                            If tbl1.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(c)("ChallanSerial")) & "'").Length > 0 AndAlso Math.Round(TDSAMTTotal, 0) > Math.Round(Challantotal, 0) Then
                                 AddGridText(c, "Total Tax Deducted or Collected", "TotalTaxDeductedorCollected", "Total value in Transactions for challan serial " & DSOrg.Tables(0).Rows(c)("ChallanSerial") & " is greator than challan amount, Kindly make correction", dgvError)
 
                                 ' Exit Sub ends the whole validation at the first over-allocated
@@ -485,7 +485,7 @@ Partial Public Class FrmImportExcelRevised
                             ' non-numeric code, and that ends the whole run through the outer
                             ' Catch.
                             If UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) = "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) = "PANAPPLIED" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) = "PANINVALID" Then
-                                FinddeducteeByCode = DtDeductee.Select("DeducteeCode='" & CInt(DSOrg.Tables(0).Rows(c)("DeducteeCode")) & "' AND [Deductee Name]='" & DSOrg.Tables(0).Rows(c)("Deductee Name") & "'")
+                                FinddeducteeByCode = DtDeductee.Select("DeducteeCode='" & CInt(DSOrg.Tables(0).Rows(c)("DeducteeCode")) & "' AND [Deductee Name]='" & Replace(Convert.ToString(DSOrg.Tables(0).Rows(c)("Deductee Name")), "'", "''") & "'")
                             End If
 
 
@@ -641,7 +641,7 @@ Partial Public Class FrmImportExcelRevised
                                             AddGridText(c, "Reason for non deduction", "ReasonForNonDeduction", "Invalid selection valid PAN is Required", dgvError)
                                         End If
                                     Case "C"
-                                        If UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) <> "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) <> "PANINVALID" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) <> "PANAPPLIED" Then
+                                        If UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) = "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) = "PANINVALID" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(c)("PAN"))))) = "PANAPPLIED" Then
                                         Else
                                             AddGridText(c, "Reason for non deduction", "ReasonForNonDeduction", "Invalid selection Option C should only be selected when Tax is deducted at higher rate due to non availabilty of PAN", dgvError)
                                         End If
@@ -1179,15 +1179,16 @@ Partial Public Class FrmImportExcelRevised
                                                     End If
 
 
+                                                    Dim sheetBsrCode As String = DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("BSR Code").ToString
                                                     ' The DDO code is stored in the voucher column and
                                                     ' the 24G receipt number in the BSR column,
                                                     ' replacing the values from the sheet.
                                                     DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("Transfer voucher / challan serial No") = DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("DDO Seq Code").ToString.Trim
                                                     DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("BSR Code") = DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("24G Receipt No").ToString.Trim
 
-                                                    ' This reads the BSR value just copied from 24G
-                                                    ' Receipt No, not the BSR code from the sheet.
-                                                    If Len(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("BSR CODE").ToString) > 0 Then
+                                                    ' This reads the BSR code from the sheet, kept
+                                                    ' before it was replaced by 24G Receipt No.
+                                                    If Len(sheetBsrCode) > 0 Then
                                                         If Len(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("DDO Seq Code").ToString.Trim) <= 0 Or Len(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(c).Item("24G Receipt No").ToString.Trim) <= 0 Then
                                                             AddGridText(c, "BSR CODE", "BSR CODE", "BSR code should not be given in case when amount is paid through book entry", dgvError)
                                                         End If
@@ -1332,7 +1333,7 @@ Partial Public Class FrmImportExcelRevised
                     Dim EmpCode As String
                     ' OrgType A and S are the types allowed a value in column 7 (333A).
                     Dim formatNsdl As String = Convert.ToString(ClsDLDataManager.GetScalarValue("Select OrgType from OrganizationMaster where OrgID = '" & My.Settings.gCurrentOrgID.ToString & "'"))
-                    Dim ST As String = "Select DeducteeID,Deducteecode,pan from deducteemaster where  OrgID = '" & My.Settings.gCurrentOrgID.ToString & "'"
+                    Dim ST As String = "Select DeducteeID,Deducteecode,pan,EMPCODE as [EMP CODE] from deducteemaster where  OrgID = '" & My.Settings.gCurrentOrgID.ToString & "'"
                     Dim DtEmp As DataTable = ClsDLDataManager.GetTable(ST, True)
 
                     ' These are the employees who already have salary saved for this financial
@@ -1512,7 +1513,7 @@ Partial Public Class FrmImportExcelRevised
 
                             Allowd = 0
                             For Each DR As DataRow In Sdr
-                                Allowd = Allowd + DR.ItemArray(3)
+                                Allowd = Allowd + If(IsDBNull(DR.ItemArray(3)), 0, DR.ItemArray(3))
                             Next
                             str = ClsDLDataManager.GetScalarValue(QRY1)
                             QRY1 = "select Salaryid from EmployeesalaryDetails where Allowance=" & Allowd & " and Empid ='" & str & "'  and  finyear = " & gCurrentFinyear & "and orgid = '" & My.Settings.gCurrentOrgID.ToString & "'"
@@ -1531,7 +1532,7 @@ Partial Public Class FrmImportExcelRevised
 
                             Allowd = 0
                             For Each DR As DataRow In Sdr
-                                Allowd = Allowd + DR.ItemArray(3)
+                                Allowd = Allowd + If(IsDBNull(DR.ItemArray(3)), 0, DR.ItemArray(3))
                             Next
                             str = ClsDLDataManager.GetScalarValue(QRY1)
                             QRY1 = "select Salaryid from EmployeesalaryDetails where Allowance=" & Allowd & " and Empid ='" & str & "'  and  finyear = " & gCurrentFinyear
