@@ -244,6 +244,7 @@ Partial Public Class FrmImportExcelRevised
                     DtIncomeTax = getTable("select sum(TotalTaxDeductedorCollected),HeadentrytaxdepositRevised.challanid,ChallanSerialRevised.serialnumber  from deducteetransactionsRevised,HeadentrytaxdepositRevised,ChallanSerialRevised where challanserialRevised.ChallnID = HeadentrytaxdepositRevised.challanid and deducteetransactionsRevised.ChallanID = HeadentrytaxdepositRevised.challanid and HeadentrytaxdepositRevised.Orgid = '" + My.Settings.gCurrentOrgID.ToString() + "'  and HeadentrytaxdepositRevised.FinYear = " & gCurrentFinyear & " and HeadentrytaxdepositRevised.ch_qtr = " & gCurrentQuarter & "  and HeadentrytaxdepositRevised.FormCode = '" & gCurrentFormCode & "'  AND deducteetransactionsRevised.RecordFlag<>'D' group by HeadentrytaxdepositRevised.challanid,ChallanSerialRevised.serialnumber")
                     For i = 0 To DSOrg.Tables(0).Rows.Count - 1
                         TotalTax = 0
+                        If DSOrg.Tables(0).Rows(i).RowState = DataRowState.Deleted Then Continue For
                         ' The challan total is checked only when the serial differs from the
                         ' previous row's, and 999999 forces the check on the first row. Rows are
                         ' expected to be grouped by ChallanSerial. If the serials alternate, the
@@ -264,10 +265,11 @@ Partial Public Class FrmImportExcelRevised
                                     TotalTax = TotalTax + dblchlnamt
                                 End If
                             End If
+                            TotalTaxDeposit = 0
                             If dtfromheadentrytaxdeposit.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(i).Item("ChallanSerial")) & "'").Length > 0 Then
                                 TotalTaxDeposit = dtfromheadentrytaxdeposit.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(i).Item("ChallanSerial")) & "'")(0).ItemArray(1)
                             End If
-                            If Math.Round(TotalTax, 0) > Math.Round(TotalTaxDeposit, 0) Then
+                            If dtfromheadentrytaxdeposit.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(i).Item("ChallanSerial")) & "'").Length > 0 AndAlso Math.Round(TotalTax, 0) > Math.Round(TotalTaxDeposit, 0) Then
                                 AddGridText(i, "Total Tax Deducted or Collected", "TotalTaxDeductedorCollected", "Total value in Transactions for challan serial " & DSOrg.Tables(0).Rows(i).Item("ChallanSerial") & " is greator than challan amount, Kindly make correction", dgvError)
                                 ' The first over-allocated challan ends the whole method here.
                                 ' Later rows get no checks at all, and the progress bar is left at
@@ -292,7 +294,7 @@ Partial Public Class FrmImportExcelRevised
                                 ' mismatch.
                                 If Len(DSOrg.Tables(0).Rows(i).Item("ChallanSerial").ToString) <= 9 Then
                                     Dim drow() As DataRow
-                                    drow = DSOrg.Tables(0).Select("ChallanSerial='" & Val(DSOrg.Tables(0).Rows(i).Item("ChallanSerial")) & "'")
+                                    drow = dtfromheadentrytaxdeposit.Select("serialnumber='" & Val(DSOrg.Tables(0).Rows(i).Item("ChallanSerial")) & "'")
                                     If drow.Length >= 1 Then
                                         boolvalidate = True
                                     End If
@@ -358,7 +360,7 @@ Partial Public Class FrmImportExcelRevised
                             ' non-numeric DeducteeCode. The outer Catch then ends all validation
                             ' before the blank-code check further down is reached.
                             If UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) = "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) = "PANAPPLIED" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) = "PANINVALID" Then
-                                dcheckfordeducte1 = DtDeductee.Select("DeducteeCode='" & CInt(DSOrg.Tables(0).Rows(i).Item("DeducteeCode")) & "' AND [Deductee Name]='" & DSOrg.Tables(0).Rows(i).Item("Deductee Name") & "'")
+                                dcheckfordeducte1 = DtDeductee.Select("DeducteeCode='" & CInt(DSOrg.Tables(0).Rows(i).Item("DeducteeCode")) & "' AND [Deductee Name]='" & Replace(Convert.ToString(DSOrg.Tables(0).Rows(i).Item("Deductee Name")), "'", "''") & "'")
 
                             End If
                             If Not IsNothing(dcheckfordeducte1) Then
@@ -529,7 +531,7 @@ Partial Public Class FrmImportExcelRevised
                                         If gCurrentFinyear >= 2014 And Trim(DSOrg.Tables(0).Rows(i).Item("sectioncode").ToString) = "4LC" And gCurrentFormCode = "27Q" And CDate(ConvertDateForSQL((DSOrg.Tables(0).Rows(i).Item("DateAmountPaid")))) >= "01-Oct-2014" Then
                                             AddGridText(i, "Reason for non deduction", "ReasonForNonDeduction", "Option C will not  be applicable from 01-Oct-2014", dgvError)
                                         Else
-                                            If (UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) <> "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) <> "PANINVALID" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) <> "PANAPPLIED") Then
+                                            If (UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) = "PANNOTAVBL" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) = "PANINVALID" Or UCase(Convert.ToString(LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))))) = "PANAPPLIED") Then
 
                                             Else
                                                 AddGridText(i, "Reason for non deduction", "ReasonForNonDeduction", "Invalid selection Option C should only be selected when Tax is deducted at higher rate due to non availabilty of PAN", dgvError)
@@ -1068,7 +1070,7 @@ Partial Public Class FrmImportExcelRevised
                         Catch ex As Exception
                             AddGridText(i, "Date on which tax deposited", "Date on which tax deposited", "Date format is not correct : - dd/mm/yyyy", dgvError)
                         End Try
-                        If CDate(ConvertDateForSQL((DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Date on which tax deposited")))) > dtforstartdate Then
+                        If Not IsDate(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Date on which tax deposited")) OrElse CDate(ConvertDateForSQL((DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Date on which tax deposited")))) > dtforstartdate Then
                         Else
                             AddGridText(i, "Date on which tax deposited", "Date on which tax deposited", "Invalid Date of Tax deposited, It Should be in Current Financial Year ", dgvError)
                         End If
@@ -1103,9 +1105,9 @@ Partial Public Class FrmImportExcelRevised
 
                         ' The total must equal TDS + surcharge + cess + fees + interest + others,
                         ' compared exactly with no rounding. Example: 10000 + 0 + 400 + 200 + 150
-                        ' + 0 = 10750. Fees is not cleaned of commas above, and Val stops at the
-                        ' first comma.
-                        If Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Total Tax Deposited").ToString()) <> (Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("TDS (Income Tax)").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Surcharge").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Education cess").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Fees").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Interest").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Others").ToString())) Then
+                        ' + 0 = 10750. Fees is not cleaned of commas above, so its commas are
+                        ' removed inline before Val reads it.
+                        If Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Total Tax Deposited").ToString()) <> (Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("TDS (Income Tax)").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Surcharge").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Education cess").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Fees").ToString().Replace(",", "")) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Interest").ToString()) + Val(DSOrg.Tables("HeadEntryTaxDepositRevised").Rows(i).Item("Others").ToString())) Then
                             AddGridText(i, "Total Tax deposited", "Total Tax deposited", "Mismatch in total calculation", dgvError)
                         End If
                         pbr.Value = i
@@ -1118,7 +1120,7 @@ Partial Public Class FrmImportExcelRevised
                     Dim j As Integer
                     Dim dRows() As DataRow
                     Dim StrOrg As String = Convert.ToString(getScalarValue("Select OrgType from OrganizationMaster where OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'"))
-                    Dim dtpan As DataTable = getTable("Select DeducteeID,Deducteecode,pan from deducteemaster where  OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'")
+                    Dim dtpan As DataTable = getTable("Select DeducteeID,Deducteecode,pan,EMPCODE as [EMP CODE] from deducteemaster where  OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'")
                     Dim dtsalaryid As DataTable = getTable("Select Empid from EmployeesalaryDetails where finyear = " & gCurrentFinyear & " and OrgID = '" & My.Settings.gCurrentOrgID.ToString() & "'")
                     For i = 0 To DSOrg.Tables(0).Rows.Count - 1
 
@@ -1151,7 +1153,7 @@ Partial Public Class FrmImportExcelRevised
                                 AddGridText(i, "PAN", "PAN", "Duplicate PAN/EMP Sr. No. in Salary Sheet", dgvError)
                             End If
                         Else
-                            If pan <> "" Then
+                            If EmpCode <> "" Then
                                 If dtpan.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("EMPCODE"))) & "'").Length = 0 Then
                                     AddGridText(i, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                                 End If
@@ -1165,7 +1167,7 @@ Partial Public Class FrmImportExcelRevised
                                 If dRows.Length > 1 Then
                                     AddGridText(i, "EMP CODE", "EMP CODE", "Duplicate EMP Sr. No. in Salary Sheet", dgvError)
                                 End If
-                            ElseIf EmpCode <> "" Then
+                            ElseIf pan <> "" Then
                                 If dtpan.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(i).Item("PAN"))) & "'").Length = 0 Then
                                     AddGridText(i, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                                 End If
@@ -1235,7 +1237,7 @@ Partial Public Class FrmImportExcelRevised
                             End If
                         End If
 
-                        If Format(CDbl(Val(DSOrg.Tables(0).Rows(i).Item(16))), "0.00") <> Format(CDbl(Val(DSOrg.Tables(0).Rows(i).Item(12)) - Val(DSOrg.Tables(0).Rows(i).Item(15))), "0.00") Then
+                        If Not roundoffsalflag AndAlso Format(CDbl(Val(DSOrg.Tables(0).Rows(i).Item(16))), "0.00") <> Format(CDbl(Val(DSOrg.Tables(0).Rows(i).Item(12)) - Val(DSOrg.Tables(0).Rows(i).Item(15))), "0.00") Then
                             AddGridText(i, "340", "340", "Mismatch in sum Calculation", dgvError)
                         End If
 
@@ -1526,7 +1528,8 @@ Partial Public Class FrmImportExcelRevised
             pbr.Value = 0
 
         Catch ex As Exception
-            ' The exception is discarded, and only the progress bar is reset.
+            ' The exception is added to the error grid, and the progress bar is reset.
+            AddGridText(pbr.Value, "Validation", "Validation", "Validation could not be completed: " & ex.Message, dgvError)
             pbr.Value = 0
 
         End Try
