@@ -49,6 +49,10 @@ Public Class FrmIntCalTCS24
     Dim DInt As Double = 0
     Friend sMoth As Integer
     Public Sub New()
+        Dim sPymt As String = dtduedtOfPymt
+        Dim sDedu As String = dtduedtOfDedu
+        Dim sDepo As String = dtduedtOfDepo
+        Dim sAct As String = dtactdtOfDepo
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -65,6 +69,10 @@ Public Class FrmIntCalTCS24
         duedtOfDedu.Value = Date.Now
         duedtOfDepo.Value = Date.Now
         actdtOfDepo.Value = Date.Now
+        If sPymt IsNot Nothing Then dtduedtOfPymt = sPymt
+        If sDedu IsNot Nothing Then dtduedtOfDedu = sDedu
+        If sDepo IsNot Nothing Then dtduedtOfDepo = sDepo
+        If sAct IsNot Nothing Then dtactdtOfDepo = sAct
 
     End Sub
     ''' <summary>
@@ -80,11 +88,12 @@ Public Class FrmIntCalTCS24
         dtduedtOfDedu = duedtOfDedu.Value
         ' The due date of deposit is set to day 7 of the month after collection. December rolls to
         ' month 1 of the next year, so a December 2024 collection gives month 1 and year 2025.
-        duedtOfDepo.Value = "07/" & Convert.ToString(Val(IIf(duedtOfDedu.Value.Month = 12, 0, duedtOfDedu.Value.Month)) + 1) & "/" & Convert.ToString(Val(IIf(duedtOfDedu.Value.Month = 12, duedtOfDedu.Value.Year + 1, duedtOfDedu.Value.Year)))
+        duedtOfDepo.Value = New Date(duedtOfDedu.Value.Year, duedtOfDedu.Value.Month, 7).AddMonths(1)
         CaclulateWithDate()
     End Sub
     Public Shared dtduedtOfDepo As String
     Private Sub duedtOfDepo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles duedtOfDepo.ValueChanged
+        dtduedtOfDepo = duedtOfDepo.Value
         CaclulateWithDate()
     End Sub
     Public Sub CaclulateWithDate()
@@ -204,9 +213,9 @@ Public Class FrmIntCalTCS24
 
                     If DateTime.Compare(CDate(actdtOfDepo.Value.ToShortDateString), CDate(duedtOfDepo.Value.ToShortDateString)) > 0 Then
                         ' DateDiff by month counts calendar month boundaries crossed, so 31 March
-                        ' to 7 May gives 2. d1 is charged at 1% and d2 at 1.5%.
+                        ' to 7 May gives 2. d1 is charged at 1.5% and d2 at 1%.
                         d1 = DateDiff(DateInterval.Month, CDate("31-March-2025"), CDate(actdtOfDepo.Value.ToShortDateString))
-                        d2 = DateDiff(DateInterval.Month, CDate("1-April-2025"), CDate(duedtOfDedu.Value.ToShortDateString))
+                        d2 = DateDiff(DateInterval.Month, CDate(duedtOfPymt.Value.ToShortDateString), CDate(duedtOfDedu.Value.ToShortDateString))
                         If d1 < 0 Then
                             d1 = 0
                         End If
@@ -222,9 +231,9 @@ Public Class FrmIntCalTCS24
                     End If
                     ' When the deposit is not later than its due date, d1 and d2 stay 0 and the
                     ' total is 0.
-                    dte1 = Math.Round(Val(txtTaxAmt.Text) * d1 * 0.01)
+                    dte1 = Math.Round(Val(txtTaxAmt.Text) * d1 * 0.015)
 
-                    dte2 = Math.Round(Val(txtTaxAmt.Text) * d2 * 0.015)
+                    dte2 = Math.Round(Val(txtTaxAmt.Text) * d2 * 0.01)
                     txtTotalTDS.Text = Val(dte1) + Val(dte2)
 
                 ElseIf DateTime.Compare(CDate(actdtOfDepo.Value.ToShortDateString), CDate("1-April-2025")) >= 0 And DateTime.Compare(CDate(duedtOfDedu.Value.ToShortDateString), CDate("1-April-2025")) >= 0 Then
