@@ -66,9 +66,9 @@ Public Class FrmIntCalTDS24
     Private Sub duedtOfDedu_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles duedtOfDedu.ValueChanged
         dtduedtOfDedu = duedtOfDedu.Value
         ' Sets the due deposit date to the 7th of the month after deduction, rolling December into
-        ' January of the next year. CDate reads the built string in the current culture's date
-        ' order. Setting it raises duedtOfDepo_ValueChanged.
-        duedtOfDepo.Value = CDate("07" & "/" & Convert.ToString(Val(IIf(duedtOfDedu.Value.Month = 12, 0, duedtOfDedu.Value.Month)) + 1) & "/" & Convert.ToString(Val(IIf(duedtOfDedu.Value.Month = 12, duedtOfDedu.Value.Year + 1, duedtOfDedu.Value.Year))))
+        ' January of the next year. The date is built from its year, month and day parts. Setting
+        ' it raises duedtOfDepo_ValueChanged.
+        duedtOfDepo.Value = New Date(duedtOfDedu.Value.AddMonths(1).Year, duedtOfDedu.Value.AddMonths(1).Month, 7)
         CalculateValue()
     End Sub
     Private Sub duedtOfDepo_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles duedtOfDepo.ValueChanged
