@@ -55,7 +55,7 @@ Public Class FrmMergeDeductee
         ' Stops one column short so the tick-box column keeps its own settings.
         For k As Integer = 0 To DgActDeductee.Columns.Count - 2
             DgActDeductee.Columns(k).AllowFiltering = False
-            DgActDeductee.Columns(k).ReadOnly = False
+            DgActDeductee.Columns(k).ReadOnly = True
         Next
 
     End Sub
