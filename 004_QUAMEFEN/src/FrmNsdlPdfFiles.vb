@@ -194,6 +194,10 @@ Public Class FrmNsdlPdfFiles
     ''' them visible at a time, and Button3_Click and Button6_Click use the same order.
     ''' </summary>
     Private Sub DgvSelectAll()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf DgvSelectAll))
+            Exit Sub
+        End If
         If DGV.Visible = True Then
             For i As Integer = 0 To DGV.RowCount - 1
                 DGV.Item(0, i).Value = True
@@ -214,6 +218,10 @@ Public Class FrmNsdlPdfFiles
     End Sub
 
     Private Sub DgvDeSelectAll()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf DgvDeSelectAll))
+            Exit Sub
+        End If
         If DGV.Visible = True Then
             For i As Integer = 0 To DGV.RowCount - 1
                 DGV.Item(0, i).Value = False
@@ -253,6 +261,7 @@ Public Class FrmNsdlPdfFiles
 
         If TotChecked = 0 Then
             ShowMessage("Please select some records for printing.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
         End If
 
         Pg.Minimum = 0
@@ -293,8 +302,8 @@ Public Class FrmNsdlPdfFiles
                         proc.Start()
                         proc.WaitForExit(10000)
                         proc.CloseMainWindow()
+                        If Not proc.HasExited Then proc.Kill()
                         proc.Close()
-                        proc.Kill()
                     Catch ex As Exception
 
                     End Try
@@ -429,7 +438,7 @@ Public Class FrmNsdlPdfFiles
             DgvNtAvbl.Rows.Clear()
         Else
             If Len(txtNameDb.Text.Trim) > 0 And txtNameDb.Text.ToUpper <> txtNameDb.Tag.ToString.ToUpper Then
-                iPanFilter = "LastName + FirstName + MiddleName LIKE '%" & Replace(txtNameDb.Text.Trim, "'", "''") & "%'"
+                iPanFilter = "iif(LastName is null,'',LastName) + iif(FirstName is null,'',FirstName) + iif(MiddleName is null,'',MiddleName) LIKE '%" & Replace(txtNameDb.Text.Trim, "'", "''") & "%'"
             End If
 
             If Len(txtDedCode.Text.Trim) > 0 And txtDedCode.Text.ToUpper <> txtDedCode.Tag.ToString.ToUpper Then
@@ -443,7 +452,7 @@ Public Class FrmNsdlPdfFiles
             ' Name and code criteria are resolved against the deductee master into a list of PANs,
             ' which then filters F2 of the sheet.
             If Len(iPanFilter.Trim) > 0 Then
-                iStr = "Select PAN From DeducteeMaster Where " & iPanFilter
+                iStr = "Select PAN From DeducteeMaster Where OrgID = '" & Replace(My.Settings.gCurrentOrgID.Trim, "'", "''") & "' AND (" & iPanFilter & ")"
                 iErr = False
                 iDt2 = ClsDLDataManager.getTable(iStr, True, iErr)
                 For Each iRow As DataRow In iDt2.Rows
@@ -456,7 +465,7 @@ Public Class FrmNsdlPdfFiles
             End If
 
             If iPanList.Trim.Length = 0 Then
-                iPanFilter = ""
+                iPanFilter = IIf(iPanFilter.Trim.Length > 0, " AND 1 = 0", "")
             Else
                 iPanFilter = " AND [F2] IN (" & iPanList & ")"
             End If
@@ -815,7 +824,7 @@ Public Class FrmNsdlPdfFiles
         End If
     End Sub
 
-    Private Sub DGV_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV.CellContentClick, DgvNtAvbl.CellContentClick, DgvSrc.CellContentClick
+    Private Sub DGV_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV.CellContentClick, DgvNtAvbl.CellContentClick, DgvSrc.CellContentClick, DgvNtAvbl2.CellContentClick
         If e.RowIndex = -1 Then Exit Sub
         If e.ColumnIndex = 7 Then
             ' The address link (column 7) opens FrmAddInfo, showing the NSDL name and address
