@@ -252,9 +252,9 @@ Partial Public Class frmOtherSectionCalculation2026
                     Application.DoEvents()
                     cmbOtherSectionCode.SelectedIndex = SecCodeIndex
                     If gCurrentFinyear >= 2026 Then
-                        ' The 2026 list mirrors the older list by position. Both are filled by the
-                        ' same FillSection call with the same arguments.
-                        cmbOtherSectionCode26.SelectedIndex = cmbOtherSectionCode.SelectedIndex
+                        ' The 2026 list holds the same items as the older list. Both are filled by the
+                        ' same FillSection call with the same arguments, so the match is made by text.
+                        cmbOtherSectionCode26.SelectedIndex = cmbOtherSectionCode26.FindStringExact(cmbOtherSectionCode.Text)
                     End If
 
                     Application.DoEvents()
