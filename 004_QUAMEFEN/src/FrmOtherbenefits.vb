@@ -91,7 +91,7 @@ Public Class FrmOtherbenefits
                     Me.Close()
                 End If
             Catch ex As Exception
-
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             End Try
         End If
     End Sub
@@ -213,21 +213,19 @@ Public Class FrmOtherbenefits
         End If
     End Sub
     ''' <summary>
-    ''' Saves on every close, including the close from Save. Errors are swallowed so closing is
-    ''' never blocked. With no rows no statements run, so rows saved earlier stay in the table.
+    ''' Saves on every close, including the close from Save. Errors are shown but never block
+    ''' closing. With no rows only the delete runs, so rows removed in the grid are not kept.
     ''' </summary>
     Private Sub FrmOtherbenefits_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         DgvOtherbenefits.EndEdit()
-        If DgvOtherbenefits.Rows.Count > 0 Then
-            SaveBenifit()
-            Try
-                If ClsDLDataManager.executeTransaction(sArrpr) = True Then
-                    AddTotal()
-                End If
-            Catch ex As Exception
-
-            End Try
-        End If
+        SaveBenifit()
+        Try
+            If ClsDLDataManager.executeTransaction(sArrpr) = True Then
+                AddTotal()
+            End If
+        Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+        End Try
     End Sub
 
     Private Sub FrmOtherbenefits_Load(sender As Object, e As EventArgs) Handles MyBase.Load
