@@ -239,6 +239,9 @@ Partial Public Class FrmPensionDetails2021
                 If gCurrentFinyear >= 2023 And SalaryObject.Empid = "" Then
                     CmbIsNewResimeYesNo.SelectedIndex = 0
                     SalaryObject.regime115BAC = True
+                    TxtFld337A.Enabled = True
+                    TxtFld10.Enabled = False
+                    TxtFld4c.Enabled = False
                     CmbIsNewResimeNoYes.SelectedIndex = CmbIsNewResimeYesNo.SelectedIndex
                     CmbIsNewResimeYesNo.Visible = False
                     CmbIsNewResimeNoYes.Visible = True
