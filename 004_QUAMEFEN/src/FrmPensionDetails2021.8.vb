@@ -25,6 +25,8 @@ Partial Public Class FrmPensionDetails2021
                 ' Only the AllAmt column is right-aligned in this grid.
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     x1.TextAlign = HorizontalAlignment.Right
+                Else
+                    x1.TextAlign = HorizontalAlignment.Left
                 End If
                 ' The editor element is reused from cell to cell, so the KeyPress handler is
                 ' removed here and added back at the end. Without the removal, each edit would
@@ -39,8 +41,8 @@ Partial Public Class FrmPensionDetails2021
                         CType(x1, RadItem).Text = DGVAllowances.MasterView.TableAddNewRow.Cells.Item(e.ColumnIndex).Value.ToString
                     End If
                 Else
-                    If Not DGVAllowances.Rows(e.RowIndex).Cells.Item(e.ColumnIndex).Value Is Nothing Then
-                        CType(x1, RadItem).Text = DGVAllowances.Rows(e.RowIndex).Cells.Item(e.ColumnIndex).Value.ToString
+                    If Not DGVAllowances.ChildRows(e.RowIndex).Cells.Item(e.ColumnIndex).Value Is Nothing Then
+                        CType(x1, RadItem).Text = DGVAllowances.ChildRows(e.RowIndex).Cells.Item(e.ColumnIndex).Value.ToString
                     End If
                 End If
                 ' Columns 6 and 7 are locked for the fixed exemptions named in column 5 and left
@@ -139,6 +141,10 @@ Partial Public Class FrmPensionDetails2021
                                 ShowMessage("Not allowed for '" & Convert.ToString(DGVAllowances.ChildRows(i).Cells.Item(5).Value) & "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                             End If
                         Next
+                        If DGVAllowances.MasterView.TableAddNewRow.IsCurrent = True Then
+                            DGVAllowances.CurrentRow.Cells.Item(8).Value = 0
+                            ShowMessage("Not allowed for '" & Convert.ToString(DGVAllowances.CurrentRow.Cells.Item(5).Value) & "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                        End If
                     End If
 
                 Catch ex As Exception
