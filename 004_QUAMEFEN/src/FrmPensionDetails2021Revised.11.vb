@@ -82,7 +82,7 @@ Partial Public Class FrmPensionDetails2021Revised
 								If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then
 									DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value = 150000
 								End If
-								If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then
+								If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value) Then
 									DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value = 150000
 								End If
 							Else
@@ -109,7 +109,7 @@ Partial Public Class FrmPensionDetails2021Revised
 								If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then
 									DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value = 150000
 								End If
-								If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then
+								If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value) Then
 									DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value = 150000
 								End If
 							Else
