@@ -47,9 +47,9 @@ Partial Public Class FrmPensionDetails2021Revised
     ''' leaves fields as set so far.
     ''' </summary>
     Public Sub GetDeducteeData(DeducteeId As String)
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             Dim Gender As Integer
-            Dim dr As OleDb.OleDbDataReader
             dr = ObjPensionRevised.getDeducteeDR(DeducteeId, True)
             If Not dr Is Nothing Then
                 If dr.HasRows = True Then
@@ -60,14 +60,14 @@ Partial Public Class FrmPensionDetails2021Revised
                     txtName.Text = Convert.ToString(dr("FirstName").ToString())
                     TxtPAN.Text = Convert.ToString(dr("PAN"))
                     RecState = Convert.ToString(dr("RecState"))
-                    ObjPensionRevised.DateOfjoin = IIf(Convert.ToString(dr("DateOfJoining")).Trim = "", "01-01-1900", Convert.ToDateTime(dr("DateOfJoining")))
+                    ObjPensionRevised.DateOfjoin = If(Convert.ToString(dr("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dr("DateOfJoining")))
                     Gender = Val(Convert.ToString(dr("gender")))
                     ' A gender outside 0 to 1 selects the first entry. Blank reads as 0.
                     Me.CmbGender.SelectedIndex = IIf(Gender < 0 Or Gender > 1, 0, Gender)
                     Me.txtName.Text = Convert.ToString(dr("FirstName"))
                     Me.TxtPAN.Text = Convert.ToString(dr("PAN"))
                     RecState = Convert.ToString(dr("RecState"))
-                    ObjPensionRevised.DateOfjoin = IIf(Convert.ToString(dr("DateOfJoining")).Trim = "", "01-01-1900", Convert.ToDateTime(dr("DateOfJoining")))
+                    ObjPensionRevised.DateOfjoin = If(Convert.ToString(dr("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dr("DateOfJoining")))
                     Me.DateTimePickerDOB.Value = IIf(IsDBNull(dr("DateofBirth")), "1-jan-1900", IIf(Convert.ToString(dr("DateofBirth")).Trim <> "", dr("DateofBirth"), "1-jan-1900"))
                     ObjPensionRevised.DateOfBirth = DateTimePickerDOB.Value
                     ' These three placeholder values select the first CmbYesNo entry. Any other
@@ -92,6 +92,8 @@ Partial Public Class FrmPensionDetails2021Revised
             Me.CmbGender.SelectedIndex = 0
         Catch ex As Exception
 
+        Finally
+            If dr IsNot Nothing Then dr.Close()
         End Try
 
     End Sub
