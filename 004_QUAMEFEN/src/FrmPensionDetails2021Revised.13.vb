@@ -148,11 +148,19 @@ Partial Public Class FrmPensionDetails2021Revised
             ElseIf gCurrentFinyear >= 2023 Then
                 Dim recstat = ClsDLDataManager.GetScalarValue("Select RecState From DeducteeMaster Where OrgID = '" & My.Settings.gCurrentOrgID & "' AND DeducteeID = '" & My.Settings.G_DeducteeID & "'")
                 If (recstat) = "1" Then
-                    ' The 2023 branch does not check regime115BAC. Income up to 727770 uses the
-                    ' 700000 formula, and the IIf floors the remaining tax at 0.
-                    If Val(TxtFld11.Text) <= 727770 Then
+                    ' Under regime115BAC, income up to 727770 uses the 700000 formula; the old
+                    ' regime caps the rebate at 12500 up to 500000. The IIf floors the remaining tax at 0.
+                    If ObjPensionRevised.regime115BAC = True And Val(TxtFld11.Text) <= 727770 Then
                         If Val(TxtFld12.Text) > 25000 Then
                             TxtRebate.Text = Val(TxtFld12.Text) - ((Val(TxtFld11.Text) - 700000))
+                        Else
+                            TxtRebate.Text = Val(TxtFld12.Text)
+                        End If
+
+                        txtAftRebate.Text = Convert.ToString(IIf((Val(TxtFld12.Text) - Val(TxtRebate.Text)) < 0, 0, (Val(TxtFld12.Text) - Val(TxtRebate.Text))))
+                    ElseIf ObjPensionRevised.regime115BAC = False And Val(TxtFld11.Text) <= 500000 Then
+                        If Val(TxtFld12.Text) > 12500 Then
+                            TxtRebate.Text = "12500"
                         Else
                             TxtRebate.Text = Val(TxtFld12.Text)
                         End If
