@@ -468,7 +468,9 @@ Partial Public Class FrmPensionDetails2021Revised
                 Orgid = My.Settings.gCurrentOrgID
                 lstviewDeductee.Visible = False
             Catch ex As Exception
-
+                fetchingdata = False
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                Exit Sub
             End Try
             ' Only Salaryid is copied into the form-level object; Me. is needed because the local
             ' of the same name hides it.
