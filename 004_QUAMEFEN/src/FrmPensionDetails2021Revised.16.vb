@@ -26,7 +26,7 @@ Partial Public Class FrmPensionDetails2021Revised
 
                 ' A blank PAN is accepted, and so is one that passes LenderPanformatcheck. The
                 ' first row failing both stops the loop and reopens the panel.
-                If Not (P.LenderPanformatcheck(DgvLender.Rows(i).Cells(5).Value.ToString) Or IIf(Trim(DgvLender.Rows(i).Cells(5).Value.ToString) = "", True, False)) Then
+                If Not (P.LenderPanformatcheck(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) Or IIf(Trim(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) = "", True, False)) Then
                     ShowMessage("Invalid PAN Format", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
                     PanelHousingLoan.Visible = True
                     Exit Sub
@@ -43,7 +43,7 @@ Partial Public Class FrmPensionDetails2021Revised
             For i As Int32 = 0 To DgvLender.RowCount - 1
                 Dim P As New PAN
 
-                If Not (P.LenderPanformatcheck(DgvLender.Rows(i).Cells(5).Value.ToString) Or IIf(Trim(DgvLender.Rows(i).Cells(5).Value.ToString) = "", True, False)) Then
+                If Not (P.LenderPanformatcheck(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) Or IIf(Trim(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) = "", True, False)) Then
                     ShowMessage("Invalid PAN Format", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
                     PanelHousingLoan.Visible = True
                     Exit Sub
