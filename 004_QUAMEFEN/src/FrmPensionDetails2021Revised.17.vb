@@ -95,13 +95,12 @@ Partial Public Class FrmPensionDetails2021Revised
         Application.DoEvents()
 
         ' The index mapping is reversed between years. From 2023, index 1 means the new regime. In
-        ' 2020, index 1 means the old one. Only 2020 reaches the second branch, and 2021 and 2022
-        ' leave the flag unchanged.
+        ' 2020 to 2022, index 1 means the old one. Only 2020 to 2022 reach the second branch.
         If (gCurrentFinyear >= 2023) Then
             ObjPensionRevised.regime115BAC = CType(IIf(CmbIsNewResimeYesNo.SelectedIndex = 1, True, False), Boolean)
             CalcTaxDeposit()
             UpdateTDSDetails()
-        ElseIf (gCurrentFinyear > 2019 And gCurrentFinyear <= 2020) Then
+        ElseIf (gCurrentFinyear > 2019 And gCurrentFinyear <= 2022) Then
             ObjPensionRevised.regime115BAC = CType(IIf(CmbIsNewResimeYesNo.SelectedIndex = 1, False, True), Boolean)
             CalcTaxDeposit()
             UpdateTDSDetails()
