@@ -250,7 +250,7 @@ Partial Public Class FrmPensionDetails2021Revised
                                 DGVAllowances.CurrentRow.Cells(6).ReadOnly = True
                                 DGVAllowances.CurrentRow.Cells(7).Value = "Death cum retirement gratuity under section 10(10)"
                                 DGVAllowances.CurrentRow.Cells(7).ReadOnly = True
-                            ElseIf dsc = "Commuted value of pension under section 10(10A). (Col. No. 342)".ToUpper Then
+                            ElseIf dsc = "Commuted value of pension under section 10(10A)".ToUpper Then
                                 DGVAllowances.CurrentRow.Cells(6).Value = "Section 10(10A)"
                                 DGVAllowances.CurrentRow.Cells(6).ReadOnly = True
                                 DGVAllowances.CurrentRow.Cells(7).Value = "Commuted value of pension under section 10(10A)"
