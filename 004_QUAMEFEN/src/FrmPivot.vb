@@ -28,22 +28,6 @@ Public Class FrmPivot
             ' The order of adds sets the nesting: Quarter is the outermost level and Deductee Name
             ' the innermost. GroupNameComparer orders groups by their name text.
             Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "CH_Qtr", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Quarter"})
-            ' Payment dates are bucketed by month inside each quarter. No sort order is set for
-            ' this level.
-            Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.DateTimeGroupDescription() With {.PropertyName = "DateAmountPaid", .Step = Telerik.Pivot.Core.DateTimeStep.Month, .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .CustomName = "Month"})
-            Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "ChallanNo", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Challan No."})
-            Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "SectionCode", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Section Code"})
-            Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "FirstName", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Deductee Name"})
-
-            ' Each figure is a sum over the rows in its group. Columns appear in the order they
-            ' are added.
-            Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "TdsAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Income Tax"})
-            Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "SurchargeAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Surcharge"})
-            Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "EcAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Education Cess"})
-            Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "SHECAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "SHEC"})
-            Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "TotalTaxdeposited", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Total Tax Deducted"})
-
-            Dgv.DataSource = dt
         Else
 
             Dim Sql As String = "Select A.ChallanNo, B.DateAmountPaid, B.TdsAmtUser, B.TdsAmtUserLessPres, B.SurchargeAmtUser, B.SurAmtUserLessPres, " _
@@ -52,6 +36,23 @@ Public Class FrmPivot
                            & " Where A.OrgID = '" & My.Settings.gCurrentOrgID.ToString & "' AND A.FinYear = " & gCurrentFinyear & " AND B.OrgID = A.OrgID AND B.Finyear = A.FinYear AND B.ChallanID = A.ChallanID AND C.OrgID = B.OrgID AND C.DeducteeID = B.DeducteeID" & DataAccessLayer.ModCommon.GetDeActiveUserQuery(My.Settings.gCurrentOrgID, gCurrentFinyear).Replace("DeducteeID", "B.DeducteeID")
             dt = DataAccessLayer.ClsDLDataManager.getTable(Sql, True, False)
         End If
+
+        ' Payment dates are bucketed by month, inside each quarter from 2013. No sort order is
+        ' set for this level.
+        Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.DateTimeGroupDescription() With {.PropertyName = "DateAmountPaid", .Step = Telerik.Pivot.Core.DateTimeStep.Month, .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .CustomName = "Month"})
+        Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "ChallanNo", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Challan No."})
+        Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "SectionCode", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Section Code"})
+        Dgv.RowGroupDescriptions.Add(New Telerik.Pivot.Core.PropertyGroupDescription() With {.PropertyName = "FirstName", .GroupComparer = New Telerik.Pivot.Core.GroupNameComparer(), .SortOrder = Telerik.Pivot.Core.SortOrder.Ascending, .CustomName = "Deductee Name"})
+
+        ' Each figure is a sum over the rows in its group. Columns appear in the order they
+        ' are added.
+        Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "TdsAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Income Tax"})
+        Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "SurchargeAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Surcharge"})
+        Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "EcAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Education Cess"})
+        Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "SHECAmtUser", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "SHEC"})
+        Dgv.AggregateDescriptions.Add(New Telerik.Pivot.Core.PropertyAggregateDescription() With {.PropertyName = "TotalTaxdeposited", .AggregateFunction = Telerik.Pivot.Core.Aggregates.AggregateFunctions.Sum, .CustomName = "Total Tax Deducted"})
+
+        Dgv.DataSource = dt
 
     End Sub
 
