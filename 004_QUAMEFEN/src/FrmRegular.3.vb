@@ -182,11 +182,12 @@ Partial Public Class FrmRegular
 
         End Select
 
-        ' The highlight is applied to e.Page even when the change was cancelled above.
+        ' The highlight is applied to e.Page, or to the page that stays selected when the change was cancelled above.
+        Dim hlPage As Telerik.WinControls.UI.RadPageViewPage = If(e.Cancel, RadPageView1.SelectedPage, e.Page)
         Try
-            CType(e.Page.Item, Telerik.WinControls.UI.LightVisualElement).BackColor = Color.CornflowerBlue
-            CType(e.Page.Item, Telerik.WinControls.UI.LightVisualElement).DrawFill = True
-            CType(e.Page.Item, Telerik.WinControls.UI.LightVisualElement).GradientStyle = Telerik.WinControls.GradientStyles.Solid
+            CType(hlPage.Item, Telerik.WinControls.UI.LightVisualElement).BackColor = Color.CornflowerBlue
+            CType(hlPage.Item, Telerik.WinControls.UI.LightVisualElement).DrawFill = True
+            CType(hlPage.Item, Telerik.WinControls.UI.LightVisualElement).GradientStyle = Telerik.WinControls.GradientStyles.Solid
         Catch ex As Exception
         End Try
 
