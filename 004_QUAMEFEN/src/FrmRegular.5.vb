@@ -140,8 +140,8 @@ Partial Public Class FrmRegular
                 Case "NodeRep16a"
                     OpenForthLink("26Q")
             End Select
+            IfProcessNotDone = False
         End If
-        IfProcessNotDone = False
 
     End Sub
 
@@ -160,8 +160,8 @@ Partial Public Class FrmRegular
                 Case "NodeRep16a"
                     OpenForthLink("27Q")
             End Select
+            IfProcessNotDone = False
         End If
-        IfProcessNotDone = False
     End Sub
 
     Private Sub RadTreeView8_NodeMouseClick(ByVal sender As System.Object, ByVal e As Telerik.WinControls.UI.RadTreeViewEventArgs) Handles RadTreeView8.NodeMouseClick
@@ -179,8 +179,8 @@ Partial Public Class FrmRegular
                 Case "NodeRep27d"
                     OpenForthLink("27EQ")
             End Select
+            IfProcessNotDone = False
         End If
-        IfProcessNotDone = False
     End Sub
 
     Private Sub RadMenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadMenuItem14.Click
@@ -375,8 +375,8 @@ Partial Public Class FrmRegular
                 Case "NodeRep27EQ"
                     GenerateFVU("27EQ")
             End Select
+            IfProcessNotDone = False
         End If
-        IfProcessNotDone = False
     End Sub
 
     Private Sub RadMenuItem33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadMenuItem33.Click
