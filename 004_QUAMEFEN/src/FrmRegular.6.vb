@@ -165,6 +165,9 @@ Partial Public Class FrmRegular
         ' Shown modally with this window as owner, so the main window waits until the report is
         ' closed.
         frmrptorganisation1.ShowDialog(Me)
+        frmrptorganisation1.Dispose()
+        reportDoc1.Close()
+        reportDoc1.Dispose()
 
     End Sub
     ''' <summary>
@@ -278,6 +281,9 @@ Partial Public Class FrmRegular
             My.Settings.Save()
             frmrptorganisation1.BringToFront()
             frmrptorganisation1.ShowDialog(Me)
+            frmrptorganisation1.Dispose()
+            ObjReportDoc.Close()
+            ObjReportDoc.Dispose()
         Else
             getMessageBox("No Record Selected to Print")
         End If
