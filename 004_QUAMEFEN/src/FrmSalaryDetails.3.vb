@@ -183,7 +183,7 @@ Partial Public Class FrmSalaryDetails
 
     ''' <summary>
     ''' This closes the 80C panel and sets TxtFld9I to the sum of the deductible amounts, capped
-    ''' at 100000. The same cap applies in every year.
+    ''' at 100000, or at 150000 from 2014 onward.
     ''' </summary>
     Private Sub Label45_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label45.Click, BtnOKChapVIA80c.Click
 
@@ -196,8 +196,12 @@ Partial Public Class FrmSalaryDetails
                 ' message is shown, and TxtFld9I keeps its old value.
                 lDBLExemption = lDBLExemption + CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
             Next
-            ' For example, rows of 60000 and 70000 give 130000, which is stored as 100000.
-            If lDBLExemption > 100000 Then lDBLExemption = 100000
+            ' For example, before 2014 rows of 60000 and 70000 give 130000, which is stored as 100000.
+            If gCurrentFinyear >= 2014 Then
+                If lDBLExemption > 150000 Then lDBLExemption = 150000
+            Else
+                If lDBLExemption > 100000 Then lDBLExemption = 100000
+            End If
             ' Math.Round uses round-half-to-even by default, so 2.5 becomes 2 and 3.5 becomes
             ' 4. With roundoffsalflag set, the total is rounded to whole units; otherwise it
             ' keeps two decimals.
