@@ -70,7 +70,7 @@ Partial Public Class FrmSalaryDetails
                     If .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value IsNot Nothing Then
                         Dim colvalue = .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper
                         If colvalue = "Deduction under section 80TTA".ToUpper Then
-                            .MasterView.TableAddNewRow.Cells(4).Value = ""
+                            .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End If
                     End If
                 Else
