@@ -44,11 +44,11 @@ Partial Public Class FrmSalaryDetails2013
     ''' Any exception leaves the fields as they were.
     ''' </summary>
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim DR As OleDbDataReader = Nothing
         Try
 
-            Dim DR As OleDbDataReader
             Dim gender As Int32
-            DR = SalaryObject.getDeducteeDR("", False)
+            DR = SalaryObject.getDeducteeDR(DeducteeId, False)
             If Not DR Is Nothing AndAlso DR.HasRows = True Then
                 DR.Read()
                 gender = Val(Convert.ToString(DR.Item("gender")))
@@ -58,7 +58,7 @@ Partial Public Class FrmSalaryDetails2013
                 Me.TxtPAN.Text = Convert.ToString(DR.Item("PAN"))
                 Me.RecState = Convert.ToString(DR.Item("RecState"))
                 ' A blank joining date is stored as 01-01-1900.
-                SalaryObject.DateOfjoin = IIf(Convert.ToString(DR.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DR.Item("DateOfJoining")))
+                SalaryObject.DateOfjoin = If(Convert.ToString(DR.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DR.Item("DateOfJoining")))
                 ' A null or blank date of birth shows as 1-jan-1900.
                 Me.DateTimePickerDOB.Value = IIf(IsDBNull(DR.Item("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(DR.Item("DateofBirth")).Trim <> "", DR.Item("DateofBirth"), CDate("1-jan-1900")))
                 ' Option Compare Text makes these placeholder checks ignore case. Index 0 marks a
@@ -75,6 +75,8 @@ Partial Public Class FrmSalaryDetails2013
             End If
         Catch ex As Exception
 
+        Finally
+            If DR IsNot Nothing AndAlso Not DR.IsClosed Then DR.Close()
         End Try
     End Sub
 
@@ -306,13 +308,13 @@ Partial Public Class FrmSalaryDetails2013
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
+        Dim DR As OleDbDataReader = Nothing
         Try
             gCurrentFormCode = "24QE"
             FrmSearchDeductee.ShowDialog(Me)
             gCurrentFormCode = "24Q" ' to avoid multiple effects on preference form 
             Dim GenderCode As Integer = 0
             If My.Settings.G_DeducteeID <> "" Then
-                Dim DR As OleDbDataReader
                 DR = SalaryObject.getDeducteeDR(My.Settings.G_DeducteeID, False)
                 If Not DR Is Nothing AndAlso DR.HasRows = True Then
                     DR.Read()
@@ -322,7 +324,7 @@ Partial Public Class FrmSalaryDetails2013
                     Me.txtName.Text = Convert.ToString(DR.Item("FirstName"))
                     Me.TxtPAN.Text = Convert.ToString(DR.Item("PAN"))
                     Me.RecState = Convert.ToString(DR.Item("RecState"))
-                    SalaryObject.DateOfjoin = IIf(Convert.ToString(DR.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DR.Item("DateOfJoining")))
+                    SalaryObject.DateOfjoin = If(Convert.ToString(DR.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DR.Item("DateOfJoining")))
                     Me.DateTimePickerDOB.Value = IIf(IsDBNull(DR.Item("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(DR.Item("DateofBirth")).Trim <> "", DR.Item("DateofBirth"), CDate("1-jan-1900")))
                     Me.CmbGender.SelectedIndex = IIf(GenderCode < 0 Or GenderCode > 1, 0, GenderCode)
 
@@ -346,6 +348,8 @@ Partial Public Class FrmSalaryDetails2013
 
         Catch ex As Exception
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If DR IsNot Nothing AndAlso Not DR.IsClosed Then DR.Close()
         End Try
     End Sub
     ''' <summary>
