@@ -264,8 +264,8 @@ Partial Public Class FrmSalaryDetails2013
             ' The description contains an apostrophe ("Employer's"). Doubling it keeps the
             ' DataTable.Select filter literal valid.
             Dim sDescription As String = "Any other including 80CCD(2) [Employer's cont. to NPS]".Replace("'", "''")
-            ' Years 2018 to 2022 check the 80CCD(2) row. From 2023 only the 80CCH row is checked,
-            ' so an 80CCD(2) amount alone gives no reminder.
+            ' Years 2018 to 2022 check the 80CCD(2) row. From 2023 the 80CCD(2) and 80CCH rows are
+            ' checked together and share one reminder.
             If gCurrentFinyear > 2017 And gCurrentFinyear < 2023 Then
                 If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & sDescription & "' AND GrossAmt>0").Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2) " & vbCrLf & "[Employer's cont. to NPS] is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -275,7 +275,7 @@ Partial Public Class FrmSalaryDetails2013
             ' This text has no apostrophe, so it goes into the filter unescaped.
             sDescription = "Deduction under section 80CCH (Agnipath Scheme)"
             If gCurrentFinyear >= 2023 Then
-                If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & sDescription & "' AND GrossAmt>0").Length > 0 Then
+                If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & sDescription & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             End If
