@@ -17,19 +17,19 @@ Partial Public Class FrmSalaryDetails2013
             ' Caps depend on gCurrentFinyear. From 2015 on, each section total and their combined
             ' sum are each capped at 150000.
             If gCurrentFinyear >= 2015 Then
-                For RowI As Integer = 0 To DgvChapterVIA80C.RowCount - 1
+                For RowI As Integer = 0 To DgvChapterVIA80C.Rows.Count - 1
                     ' Option Compare Text makes these section matches case-insensitive. Any
                     ' section other than 80C or 80CCC, including a blank one, is added to the
                     ' 80CCD total.
-                    Select Case DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnSection80C").Value.ToString
+                    Select Case DgvChapterVIA80C.Rows(RowI).Cells("ColumnSection80C").Value.ToString
                         Case "80C"
                             ' DBNull amounts count as zero, so empty deductible cells do not stop
                             ' the total.
-                            Section80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value))
+                            Section80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
-                            Section80CCC += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value))
+                            Section80CCC += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                         Case Else
-                            Section80CCDPos += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value))
+                            Section80CCDPos += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                     End Select
                 Next
                 If Section80C > 150000 Then
@@ -50,14 +50,14 @@ Partial Public Class FrmSalaryDetails2013
                     Sum80CSection = 150000
                 End If
             ElseIf gCurrentFinyear = 2014 Then
-                For RowI As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Select Case DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnSection80C").Value.ToString
+                For RowI As Integer = 0 To DgvChapterVIA80C.Rows.Count - 1
+                    Select Case DgvChapterVIA80C.Rows(RowI).Cells("ColumnSection80C").Value.ToString
                         Case "80C"
-                            Section80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value))
+                            Section80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
-                            Section80CCC += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value))
+                            Section80CCC += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                         Case Else
-                            Section80CCDPos += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(RowI).Cells("ColumnDeductibleAmt80C").Value))
+                            Section80CCDPos += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                     End Select
                 Next
                 If Section80C > 150000 Then
