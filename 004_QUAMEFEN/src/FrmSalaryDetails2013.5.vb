@@ -83,9 +83,9 @@ Partial Public Class FrmSalaryDetails2013
 
         End If
 
-        ' TxtFld4b is capped at 5000 only after this total, so this pass uses the value as typed.
+        ' TxtFld4b counts at most 5000 in this total; the field itself is capped just below.
         ' The result is floored at zero.
-        dATotChap6 = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
+        dATotChap6 = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + System.Math.Min(Val(TxtFld4b.Text), 5000) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
         If dATotChap6 < 0 Then dATotChap6 = 0
 
         If Val(TxtFld4b.Text) > 5000 Then
@@ -125,6 +125,8 @@ Partial Public Class FrmSalaryDetails2013
 
         ' Quotes are doubled so an ID containing an apostrophe stays inside its SQL literal.
         State = GetScalarValue("Select RecState From DeducteeMaster Where OrgID = '" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' AND DeducteeID = '" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'")
+
+        SalaryObject.PanFur = IIf(CmbYesNo.SelectedIndex = 1, False, True)
 
         Dim yearLen As Integer = gCurrentFinyear >= 2019        ' pick the rebate amount
 
@@ -307,9 +309,15 @@ Partial Public Class FrmSalaryDetails2013
         ' This is not floored at zero, so it can go negative.
         TxtFld17.Text = Format(Val(TxtFld15.Text) - Val(txtWholeTax.Text), "0.00")
         ' CalTax20PANNOTAVBL reads SalaryObject.fld11, fld12, surcharge, Ecess, SHEC and PanFur,
-        ' which are only assigned below, so it works on the values stored by the previous pass.
-        ' TxtFld17 is already set above when it may replace TxtFld15.
+        ' so these are assigned from this pass before it runs.
+        ' TxtFld17 is set again after it, since it may replace TxtFld15.
+        SalaryObject.fld11 = Val(TxtFld11.Text)
+        SalaryObject.fld12 = Val(txtAftRebate.Text)
+        SalaryObject.surcharge = Val(TxtSurcharge.Text)
+        SalaryObject.Ecess = Val(TxtEcess.Text)
+        SalaryObject.SHEC = Val(TxtSHEC.Text)
         CalTax20PANNOTAVBL(sTempStr)
+        TxtFld17.Text = Format(Val(TxtFld15.Text) - Val(txtWholeTax.Text), "0.00")
         SalaryObject.fld1a = Val(TxtFld1a.Text)
         SalaryObject.fld1b = Val(TxtFld1b.Text)
         SalaryObject.fld1c = Val(TxtFld1c.Text)
