@@ -49,10 +49,10 @@ Partial Public Class FrmSalaryDetails2013
                     Else
                     End If
                 Case Else
-                    ' Amount text longer than 14 characters skips every limit below, but the
+                    ' Amount text of any length goes through the limits below, and the
                     ' rounding after the outer Select still runs.
                     If sd.Text.Length > 14 Then
-                    Else
+                    End If
                         ' An edit to the amount in column 5 rewrites both columns 6 and 7 from it,
                         ' replacing anything typed into them earlier. The rule is picked by the
                         ' description in column 3.
@@ -596,20 +596,19 @@ Partial Public Class FrmSalaryDetails2013
                                 Case Else
                             End Select
                         End If
-                    End If
             End Select
             ' Rounding runs after the outer Select for every edited column, including the
-            ' description and section columns, and always reads columns 5 to 7 as numbers.
+            ' description and section columns, and reads each of columns 5 to 7 that holds a value as a number.
             ' Math.Round without a MidpointRounding argument rounds halves to even: in whole units
             ' 2.5 gives 2 and 3.5 gives 4, and with two decimals 0.125 gives 0.12.
             If roundoffsalflag Then
-                DgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(5).Value), 0)
-                DgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(6).Value), 0)
-                DgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(DgvNew.CurrentRow.Cells(5).Value) Then DgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(DgvNew.CurrentRow.Cells(6).Value) Then DgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(DgvNew.CurrentRow.Cells(7).Value) Then DgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(7).Value), 0)
             Else
-                DgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(5).Value), 2)
-                DgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(6).Value), 2)
-                DgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(DgvNew.CurrentRow.Cells(5).Value) Then DgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(DgvNew.CurrentRow.Cells(6).Value) Then DgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(DgvNew.CurrentRow.Cells(7).Value) Then DgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvNew.CurrentRow.Cells(7).Value), 2)
             End If
         Catch ex As Exception
             ' Any error is shown in a message box. Cells written before the error keep their new
