@@ -240,7 +240,10 @@ Partial Public Class FrmMDI
 		If My.Settings.GsBackupRem = True Then
 			If iUserClient = 1 Then
 				If ShowMessage("Do you wish to take Backup ?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes Then
-					ShowMessage("Back up has been successfully saved at " & BackupSqlDB(), MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+					Dim sSavedBackup As String = BackupSqlDB()
+					If Len(sSavedBackup) > 0 Then
+						ShowMessage("Back up has been successfully saved at " & sSavedBackup, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+					End If
 				End If
 			End If
 		End If
@@ -444,9 +447,9 @@ Partial Public Class FrmMDI
 			If CurVersion = "" Then
 				CurVersion = GetVersion()
 			End If
-			' Both version strings must parse as numbers or Load throws. CInt rounds the stored
-			' value before the comparison.
-			If CInt(CurVersion) > CDbl(GetVersion()) Then
+			' Both version strings must parse as numbers or Load throws. Both are compared as
+			' Double values.
+			If CDbl(CurVersion) > CDbl(GetVersion()) Then
 				' The update banner is suppressed while a debugger is attached.
 				If System.Diagnostics.Debugger.IsAttached Then
 				Else
@@ -673,7 +676,7 @@ Partial Public Class FrmMDI
 							Me.DgvOrg.Rows(0).IsSelected = True
 						End If
 					Else
-						fillRaddataGridView(Me.DgvOrg, "", "GroupName='" & Replace(cmbgroup.Text, "'", "''") & "'", False, "")
+						fillRaddataGridView(Me.DgvOrg, "", "GroupName='" & Replace(Mid(cmbgroup.Text, 1, 5), "'", "''") & "'", False, "")
 						If Me.DgvOrg.RowCount > 0 Then
 							Me.DgvOrg.Rows(0).IsSelected = True
 						End If
@@ -890,6 +893,7 @@ Partial Public Class FrmMDI
 							ShowMessage("Action Not completed Successfully", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
 						End If
 					End If
+					Me.Cursor = Cursors.Default
 					fillRaddataGridView(Me.DgvOrg, "", "", False, "")
 					If Me.DgvOrg.RowCount > 0 Then
 						Me.DgvOrg.Rows(0).IsSelected = True
@@ -982,7 +986,7 @@ Partial Public Class FrmMDI
 	''' Copies the .mdb into a timestamped folder, zips it into &lt;drive&gt;\eTDSData2012, and
 	''' removes the copy. On failure it registers the zip library silently and retries.
 	''' </summary>
-	Private Function BackUp() As String
+	Private Function BackUp(Optional ByVal isRetry As Boolean = False) As String
 		BackUp = ""
 		Try
 			If iUserClient = 1 Then
@@ -1039,8 +1043,9 @@ Partial Public Class FrmMDI
 		Catch ex As Exception
 
 			Try
+				If isRetry Then Throw ex
 				Shell("regsvr32 -s " & Chr(34) & Glpath & "\PolarZIPLight.dll" & Chr(34), AppWinStyle.MinimizedFocus, False)
-				BackUp()
+				BackUp = BackUp(True)
 			Catch ex1 As Exception
 				Clslogger.LogInfo(ex)
 				getErrorMsg()
@@ -1280,7 +1285,7 @@ Partial Public Class FrmMDI
 	Private Sub Timer4_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer4.Tick
 		If iUserClient = 1 Then
 			If My.Settings.AutoUpdateServicePack Then
-				If _threadServicePack.ThreadState <> Threading.ThreadState.Running Then
+				If Not _threadServicePack.IsAlive Then
 					_threadServicePack.Abort()
 					_threadServicePack = New Threading.Thread(AddressOf UpdateThroughServicePack)
 					_threadServicePack.Start()
@@ -1290,10 +1295,9 @@ Partial Public Class FrmMDI
 	End Sub
 
 	''' <summary>
-	''' KeyDown fires before the text changes, so each search uses the text as it was before this
-	''' key.
+	''' KeyUp fires after the text changes, so each search uses the text including this key.
 	''' </summary>
-	Private Sub TxtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles TxtSearch.KeyDown
+	Private Sub TxtSearch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles TxtSearch.KeyUp
 		Call RadButton1_Click(sender, e)
 	End Sub
 
