@@ -158,6 +158,9 @@ Partial Public Class frmRevisedM
                 Isauto = False
             End If
             FrmAcknowledgementNo.ShowDialog(Me)
+            If AcknowledgePassed = False Then
+                Exit Sub
+            End If
             Dim csifile As String
             csifile = ""
             ' This evaluates as (Isauto = False) = True, so the manual CSI path runs only when
@@ -217,8 +220,7 @@ Partial Public Class frmRevisedM
                     csifile = PdfPath
                 End If
             End If
-            ' AcknowledgePassed is read only after the CSI step. The CSI prompt or download
-            ' therefore still runs when the acknowledgement dialog did not pass.
+            ' AcknowledgePassed is checked before the CSI step and again here.
             If AcknowledgePassed = False Then
                 Exit Sub
             End If
@@ -327,6 +329,7 @@ Partial Public Class frmRevisedM
                         Create27AReports(sFile27A, C1RecordCount, C1ChallanTax, C1DeducteeTax, C1PaidAmount, C2RecordCount, C2ChallanTax, C2DeducteeTax, C2PaidAmount, C5RecordCount, C5ChallanTax, C5DeducteeTax, C5PaidAmount, C3RecordCount, C3ChallanTax, C3DeducteeTax, C3PaidAmount, C4RecordCount, C4ChallanTax, C4DeducteeTax, C4PaidAmount, C9RecordCount, C9ChallanTax, C9DeducteeTax, C9PaidAmount, C1Flag, C5Fag, C2Flag, C3Flag, C4Flag, C9Flag)
                     End If
                 Catch ex As Exception
+                    ShowMessage("Errorr in file genration....")
                 End Try
             Else
                 ' Before financial year 2026, files are named after the form code (for example
@@ -378,6 +381,7 @@ Partial Public Class frmRevisedM
                 End If
                 ' Record groups are written in strArr order. Matching is case-insensitive, empty
                 ' entries are skipped, and unknown codes write nothing.
+                Try
                 For i As Integer = 0 To strArr.Count - 1
                     If strArr(i).ToString <> "" Then
                         Select Case strArr(i).ToString.ToUpper
@@ -398,6 +402,11 @@ Partial Public Class frmRevisedM
                         End Select
                     End If
                 Next i
+                Catch
+                    sr.Close()
+                    sr.Dispose()
+                    Throw
+                End Try
                 Application.DoEvents()
                 Try
                     ' The writer must be closed before FillingProcess reads sSourcefile, or the
