@@ -321,11 +321,10 @@ Partial Public Class FrmRegular
 
             End Select
 
+            ' The flag is reset here and not inside each case, so one click can never leave the
+            ' tree locked; a click blocked above leaves it to the running handler.
+            IfProcessNotDone = False
         End If
-
-        ' The flag is reset here and not inside each case, so one click can never leave the tree
-        ' locked.
-        IfProcessNotDone = False
     End Sub
 
     Private Sub RemoveOrg(Optional IsSwitchUser As Boolean = True)
