@@ -184,8 +184,8 @@ Partial Public Class FrmRegular
                 Case "NodeSumaryTaxDedEmp"
                     ShowSelectedListType("SumaryTaxDedEmp")
             End Select
+            IfProcessNotDone = False
         End If
-        IfProcessNotDone = False
     End Sub
     Private Sub OpenAnnIII()
 
