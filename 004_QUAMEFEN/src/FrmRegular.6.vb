@@ -224,8 +224,8 @@ Partial Public Class FrmRegular
                     ShowFrom10Report()
             End Select
 
+            IfProcessNotDone = False
         End If
-        IfProcessNotDone = False
     End Sub
     ''' <summary>
     ''' A new FrmPivot is created on each open, unlike the other screens here, which reuse their
