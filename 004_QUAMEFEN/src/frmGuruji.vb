@@ -80,7 +80,7 @@ Public Class frmGuruji
     ''' root. The unzipped copy is then removed. Returns the zip base path without extension, or ""
     ''' when the retry also fails.
     ''' </summary>
-    Private Function BackUp() As String
+    Private Function BackUp(Optional ByVal isRetry As Boolean = False) As String
         Dim Filename As String = ""
         Try
             Glpath = My.Application.Info.DirectoryPath
@@ -134,10 +134,11 @@ Public Class frmGuruji
             End If
             Filename = employeesFolder & "\Etds" & FirstCaption
         Catch ex As Exception
-            ' On failure the zip library is registered silently and the backup is run again.
+            ' On failure the zip library is registered silently and the backup is run once more.
             Try
+                If isRetry Then Throw ex
                 Shell("regsvr32 -s """ & (Glpath & "\PolarZIPLight.dll") & """", AppWinStyle.MinimizedFocus)
-                BackUp()
+                Filename = BackUp(True)
 
             Catch ex1 As Exception
                 Clslogger.LogInfo(ex)
