@@ -124,10 +124,11 @@ Partial Public Class frmRevisedMaster
         End If
 
 
-        ' The acknowledgement dialog runs before the CSI choice, but AcknowledgePassed is only
-        ' tested after the CSI file has been picked or downloaded. A failed acknowledgement
-        ' therefore still costs the user the CSI step before the method exits.
+        ' A failed acknowledgement ends the run before the CSI file is picked or downloaded.
         FrmAcknowledgementNo.ShowDialog()
+        If AcknowledgePassed = False Then
+            Exit Sub
+        End If
 
         Dim ofile As String
 
