@@ -241,6 +241,34 @@ Public Class CTests
     End Sub
 
     <Test>
+    Public Sub Job28_TcsInterestChargesLateCollectionAndLateDeposit()
+        OpenReturn("Tcs Interest Co", 2026, 1, "27EQ")
+        Dim regular As Form = ProgramForm("FrmRegular")
+        regular.Show()
+        Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"27EQ"}))
+        Dialogs.Answer(Sub() CType(Member(ProgramForm("FrmChallanParameter"), "_TlsNewChln"), ToolStripItem).PerformClick())
+        Dim entry As Form = ProgramForm("FrmTaxDepositTrial2026")
+        CType(Member(entry, "_txtDtIncomeTax"), Control).Text = "1000"
+        ' TCS calculator: collectible 15 January 2025, collected 15 March, due 7 April, deposited 10 June 2025.
+        Dim user As New Timer With {.Interval = 100}
+        AddHandler user.Tick, Sub()
+                                  Dim calc As Form = Application.OpenForms.OfType(Of QUAMEFEN.FrmIntCalTCS24)().FirstOrDefault(Function(x) x.Visible)
+                                  If calc Is Nothing Then Return
+                                  user.Stop()
+                                  For Each d In {({"duedtOfPymt", "15/01/2025"}), ({"duedtOfDedu", "15/03/2025"}), ({"duedtOfDepo", "07/04/2025"}), ({"actdtOfDepo", "10/06/2025"})}
+                                      CType(Member(calc, "_" & d(0)), DateTimePicker).Value = Date.ParseExact(d(1), "dd/MM/yyyy", Nothing)
+                                  Next
+                                  CType(Member(calc, "_btnGetamount"), Object).PerformClick()
+                              End Sub
+        user.Start()
+        CType(Member(entry, "_Button1"), Object).PerformClick()
+        user.Dispose()
+        ' 3 months of late deposit at 1.5% (45) and 2 months of late collection at 1% (20) on 1000
+        Assert.That(CType(Member(entry, "_txtDtInterest"), Control).Text, [Is].EqualTo("65"))
+        regular.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job29_GetAllChallansListsTheTansChallansFromOltas()
         Dim url As String = HTests.FreeUrl("/oltas/servlet/")
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "oltas29")
