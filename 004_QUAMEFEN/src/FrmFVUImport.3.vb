@@ -12,6 +12,7 @@ Partial Public Class FrmFVUImport
     ''' re-enables BtnClose.
     ''' </summary>
     Public Sub BtnFileBrowseImportProcess(ByVal str As String)
+        Dim i As System.IO.StreamReader = Nothing
         Try
 
             Dim vDeli As String
@@ -48,7 +49,6 @@ Partial Public Class FrmFVUImport
                 End If
             End If
             Dim stringHolder As String
-            Dim i As System.IO.StreamReader
             i = New System.IO.StreamReader(str)
             Dim myFSO
             myFSO = CreateObject("Scripting.FileSystemObject")
@@ -168,6 +168,7 @@ Partial Public Class FrmFVUImport
             ' When no dataset comes back, the grids keep whatever they showed before.
             If dsShowData Is Nothing Then
                 BtnClose.Enabled = True
+                Timer1.Enabled = False
                 Exit Sub
             End If
             Button1.Enabled = True
@@ -178,8 +179,9 @@ Partial Public Class FrmFVUImport
             ' The open-user check runs only when an organisation with this TAN already exists. If
             ' others are working on it, the form closes before any grid is filled.
             If strOrgid.Trim.Length > 0 Then
-                If ChkOpenUser(My.Settings.gCurrentOrgID.ToString, strUser, "", "", "") = True Then
+                If ChkOpenUser(strOrgid, strUser, "", "", "") = True Then
                     Call ShowMessage("Some users are already working on this organization. So you are unable to import.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    Timer1.Enabled = False
                     Me.Close()
                     Exit Sub
                 End If
@@ -572,6 +574,8 @@ Partial Public Class FrmFVUImport
             ' disabled, and it is enabled only after a successful load.
             Call getErrorMsg()
             Clslogger.LogInfo(ex)
+            If i IsNot Nothing Then i.Close()
+            Timer1.Enabled = False
 
             Button1.Enabled = False
 
