@@ -576,6 +576,7 @@ Partial Public Class FrmFVUImport
             Clslogger.LogInfo(ex)
             If i IsNot Nothing Then i.Close()
             Timer1.Enabled = False
+            BtnClose.Enabled = True
 
             Button1.Enabled = False
 
