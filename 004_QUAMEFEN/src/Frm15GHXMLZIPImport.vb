@@ -181,6 +181,7 @@ Public Class Frm15GHXMLZIPImport
 
             If dsShowData Is Nothing Then
                 Me.BtnClose.Enabled = True
+                Me.Timer1.Enabled = False
                 Exit Sub
             End If
             Me.btnImport.Enabled = True
@@ -249,6 +250,7 @@ Public Class Frm15GHXMLZIPImport
             Clslogger.LogInfo(ex)
             Me.btnImport.Enabled = False
             Me.BtnClose.Enabled = True
+            Me.Timer1.Enabled = False
         End Try
     End Sub
 
