@@ -530,6 +530,7 @@ Partial Public Class FrmFVUImport
                     If ShowMessage("Data successfully Imported, However, Data Imported from old TDS file" & vbCrLf & "Kindly fill the neccessary details, Do you wish to continue", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.No Then
                         Me.Close()
                         Me.Dispose()
+                        Exit Sub
                     Else
                         Me.Enabled = False
                         OrgTypeForImport.WindowState = FormWindowState.Normal
@@ -546,6 +547,7 @@ Partial Public Class FrmFVUImport
                     If ShowMessage("Data successfully Imported, However, Data Imported from old TDS file" & vbCrLf & "Kindly fill the neccessary details, Do you wish to continue", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.No Then
                         Me.Close()
                         Me.Dispose()
+                        Exit Sub
                     Else
 
                         Me.Enabled = False
