@@ -220,6 +220,30 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job67_TheImportScreensBrowseRefusesACorrectionAndLeavesCloseUsable()
+        ' A correction (C) return picked with Browse on the import screen the main window shows: it is refused as not
+        ' valid, Import stays off, and Close is usable again. (Under Mono a message box keeps its text in msgbox_text.)
+        Dim BF = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TESTC26Q.tds")
+        IO.File.WriteAllLines(file, {String.Join("^", {"1", "FH", "NS1", "C", "01072024", "1", "D", "DELT54327B", "1", "VALRELIX"}.Concat(Enumerable.Repeat("", 8)))})
+        QUAMEFEN.My.MySettings.Default.App_Single_User = True
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        Dim tree = CType(mdi.Controls.Find("PageImport", True)(0).Controls.Find("RadTreeView1", False)(0), TreeView)
+        Dim node = tree.Nodes("NodeImport")
+        Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, node.Bounds.X + 5, node.Bounds.Y + 5)}))
+        Dim import As Control = mdi.Controls.Find("FrmFVUImport", True).Single()
+        Dim told As New List(Of String)
+        Dialogs.Answer(Sub() CType(import.Controls.Find("BtnFileBrowse", True)(0), Object).PerformClick(), fileName:=file, work:=Function(d)
+                                     told.Add(Convert.ToString(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d)))
+                                     Return False
+                                 End Function)
+        Assert.That(told, Has.Some.Contains("File not Valid"))
+        Assert.That({import.Controls.Find("Button1", True)(0).Enabled, import.Controls.Find("BtnClose", True)(0).Enabled}, [Is].EqualTo({False, True}))
+        mdi.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job67_AReturnFileCreatesTheOrganisationWithItsData()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q.txt")
