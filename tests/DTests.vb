@@ -484,6 +484,8 @@ Public Class DTests
         Assert.That({fd.HorizontalScroll.Visible, inside, c("txtChallan").Text, box.Width > TextRenderer.MeasureText(c("txtChallan").Text, c("txtChallan").Font).Width}, [Is].EqualTo(New Object() {False, True, "00021", True}))
         Dialogs.Answer(Sub() fd.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(fd).PerformClick())
         Assert.That(ClsDLDataManager.GetScalarValue("select FDRNum || ' ' || InterestPayablePeriod from FDInterestUserData where OrgID = '" & org & "'"), [Is].EqualTo("FD778 7,000.00"))
+        ' A deposit that matured yesterday is not listed: the list that comes back after the second FD leaves it out.
+        ClsDLDataManager.executequery("insert into FDInterestUserData (ItemID, GLHeadID, CustomerNum, Name, FDRNum, EffectiveDate, MaturityDate, IsTDSApplicable, IsResident, OrgID) values ('" & Guid.NewGuid.ToString & "', '475', 'C2001', 'ANIL DESAI', 'FD801', '2026-04-01', '" & Date.Today.AddDays(-1).ToString("yyyy-MM-dd") & "', 1, 1, '" & org & "')", False)
         ' A second FD saved from the list that comes back: the list shows both.
         list = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
         Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewChln", BF).GetValue(list).PerformClick())
