@@ -741,7 +741,7 @@ Public Class General
                    & EmpID & ") order by ChallanSerial.SerialNumber"
             dtbView = ClsDLDataManager.getTable(SSQL, True, False)
         ElseIf EmpCheck = 7 Then
-            SSQL = "SELECT GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, CSTR(IsTDSApplicable) AS IsTDSApplicable, CSTR(IsResident) AS IsResident, CSTR(RecptType) AS RecptType FROM FDInterestUserData FDI WHERE FDI.Orgid = '" & OrgId & "' and Year(FDI.MaturityDate) >= " & sfinyear & " and " & DateTime.Now.ToString("dd/MM/yyyy") & " <= FDI.MaturityDate ORDER BY FDI.EffectiveDate, Name"
+            SSQL = "SELECT GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, CSTR(IsTDSApplicable) AS IsTDSApplicable, CSTR(IsResident) AS IsResident, CSTR(RecptType) AS RecptType FROM FDInterestUserData FDI WHERE FDI.Orgid = '" & OrgId & "' and Year(FDI.MaturityDate) >= " & sfinyear & " and CONVERT(datetime, '" & DateTime.Now.ToString("yyyy-MM-dd") & "', 120) <= FDI.MaturityDate ORDER BY FDI.EffectiveDate, Name"
             dtbView = ClsDLDataManager.getTable(SSQL, True, False)
             Dim objGeneric As New GenricClass.RecipientType
             If dtbView.Rows.Count > 0 Then
@@ -892,7 +892,7 @@ Public Class General
                 dtbView = ClsDLDataManager.getTable(SSQL, True, False)
             End If
         ElseIf EmpCheck = 7 Then
-            SSQL = "SELECT GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, CSTR(IsTDSApplicable) AS IsTDSApplicable, CSTR(IsResident) AS IsResident, CSTR(RecptType) AS RecptType FROM FDInterestUserData FDI WHERE FDI.Orgid = '" & OrgId & "' and Year(FDI.MaturityDate) >= " & sfinyear & " and " & DateTime.Now.ToString("dd/MM/yyyy") & " <= FDI.MaturityDate ORDER BY FDI.EffectiveDate, Name"
+            SSQL = "SELECT GLHeadID, CustomerNum, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, CSTR(IsTDSApplicable) AS IsTDSApplicable, CSTR(IsResident) AS IsResident, CSTR(RecptType) AS RecptType FROM FDInterestUserData FDI WHERE FDI.Orgid = '" & OrgId & "' and Year(FDI.MaturityDate) >= " & sfinyear & " and CONVERT(datetime, '" & DateTime.Now.ToString("yyyy-MM-dd") & "', 120) <= FDI.MaturityDate ORDER BY FDI.EffectiveDate, Name"
             dtbView = ClsDLDataManager.getTable(SSQL, True, False)
             Dim objGeneric As New GenricClass.RecipientType
             If dtbView.Rows.Count > 0 Then
