@@ -1197,7 +1197,7 @@ Public Class FrmTransactionParameter
                 Dim Index = Me.Dgv_Deductee.MasterTemplate.CurrentRow.Index
                 If gCurrentFinyear >= 2026 Then
                     If Not IsNothing(Dgv_Deductee.CurrentRow) Then
-                        My.Settings.G_DeducteeID = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("DeducteeID").Value)
+                        My.Settings.G_DeducteeID = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("DeducteeID").Value)
                         My.Settings.Save()
                         Dim frmOSC2026 As New frmOtherSectionCalculation2026
                         If whetherChallan = False Then
@@ -1215,13 +1215,13 @@ Public Class FrmTransactionParameter
                             frmOSC2026.Dock = DockStyle.Fill
                             frmOSC2026.ShowInTaskbar = False
                             frmOSC2026.tlsBtnSaveNext.Enabled = True
-                            If Len(Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("TransactionID").Value)) > 0 Then
+                            If Len(Convert.ToString(Dgv_Deductee.Rows(Index).Cells("TransactionID").Value)) > 0 Then
 
-                                gCurrentTransaction = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("TransactionID").Value)
+                                gCurrentTransaction = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("TransactionID").Value)
                                 If Len(gCurrentTransaction) > 0 Then
                                     SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                                 End If
-                                frmOSC2026.ChallanSerial = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("ChallanSerial").Value)
+                                frmOSC2026.ChallanSerial = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("ChallanSerial").Value)
                                 frmOSC2026.SectionFromEdit = True
                                 frmOSC2026.Newtransation = False
 
@@ -1243,7 +1243,7 @@ Public Class FrmTransactionParameter
                     End If
                 ElseIf gCurrentFinyear >= 2013 Then
                     If Not IsNothing(Dgv_Deductee.CurrentRow) Then
-                        My.Settings.G_DeducteeID = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("DeducteeID").Value)
+                        My.Settings.G_DeducteeID = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("DeducteeID").Value)
                         My.Settings.Save()
                         Dim frmGOS As New frmOtherSectionCalculation2013
                         If whetherChallan = False Then
@@ -1261,13 +1261,13 @@ Public Class FrmTransactionParameter
                             frmGOS.Dock = DockStyle.Fill
                             frmGOS.ShowInTaskbar = False
                             frmGOS.tlsBtnSaveNext.Enabled = True
-                            If Len(Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("TransactionID").Value)) > 0 Then
+                            If Len(Convert.ToString(Dgv_Deductee.Rows(Index).Cells("TransactionID").Value)) > 0 Then
 
-                                gCurrentTransaction = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("TransactionID").Value)
+                                gCurrentTransaction = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("TransactionID").Value)
                                 If Len(gCurrentTransaction) > 0 Then
                                     SetSectionCode(gCurrentTransaction, gCurrentFinyear)
                                 End If
-                                frmGOS.ChallanSerial = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("ChallanSerial").Value)
+                                frmGOS.ChallanSerial = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("ChallanSerial").Value)
                                 frmGOS.SectionFromEdit = True
                                 frmGOS.Newtransation = False
 
@@ -1289,7 +1289,7 @@ Public Class FrmTransactionParameter
                     End If
                 Else
                     If Not IsNothing(Dgv_Deductee.CurrentRow) Then
-                        My.Settings.G_DeducteeID = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("DeducteeID").Value)
+                        My.Settings.G_DeducteeID = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("DeducteeID").Value)
                         My.Settings.Save()
                         If whetherChallan = False Then
                             If Index = Me.Dgv_Deductee.RowCount - 1 Then
@@ -1298,12 +1298,12 @@ Public Class FrmTransactionParameter
                                 currentTransIndex = Index + 1
                             End If
                             frmOtherSectionCalculation.tlsBtnSaveNext.Enabled = True
-                            If Len(Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("TransactionID").Value)) > 0 Then
-                                gCurrentTransaction = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("TransactionID").Value)
+                            If Len(Convert.ToString(Dgv_Deductee.Rows(Index).Cells("TransactionID").Value)) > 0 Then
+                                gCurrentTransaction = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("TransactionID").Value)
                                 If Len(gCurrentTransaction) > 0 Then
                                     SetSectionCode(gCurrentTransaction)
                                 End If
-                                frmOtherSectionCalculation.ChallanSerial = Convert.ToString(Dgv_Deductee.ChildRows(Index).Cells("ChallanSerial").Value)
+                                frmOtherSectionCalculation.ChallanSerial = Convert.ToString(Dgv_Deductee.Rows(Index).Cells("ChallanSerial").Value)
                                 frmOtherSectionCalculation.SectionFromEdit = True
                                 frmOtherSectionCalculation.newtransation = False
                                 frmOtherSectionCalculation.ShowInTaskbar = False
@@ -1366,8 +1366,8 @@ Public Class FrmTransactionParameter
             Dim J = 0
             Dim deducteeIDArr(Dgv_Deductee.SelectedRows.Count - 1) As String
             For Each row As GridViewDataRowInfo In Dgv_Deductee.SelectedRows
-                deducteeIDArr(J) = Convert.ToString(Dgv_Deductee.ChildRows(row.Index).Cells("DeducteeID").Value)
-                transactionIDColl(J) = Convert.ToString(Dgv_Deductee.ChildRows(row.Index).Cells("TransactionID").Value)
+                deducteeIDArr(J) = Convert.ToString(row.Cells("DeducteeID").Value)
+                transactionIDColl(J) = Convert.ToString(row.Cells("TransactionID").Value)
                 J += 1
             Next
             If J > 0 Then
