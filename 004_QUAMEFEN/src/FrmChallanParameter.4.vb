@@ -136,14 +136,13 @@ Partial Public Class FrmChallanParameter
             End If
 
 
-            ' The current row's index is used against ChildRows, the rows as shown after sorting
-            ' or filtering.
+            ' The current row's index is its place in Rows, the data collection, not in the sorted or filtered view.
             Dim RowIndex As Integer = DgvOrgList.MasterTemplate.CurrentRow.Index
-            If (Not DgvOrgList.ChildRows(RowIndex).Index = -1) Then
+            If (Not DgvOrgList.Rows(RowIndex).Index = -1) Then
                 ChallanEdit = True
-                If Len(Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("Challanid").Value)) > 0 Then
-                    modCommon.gCurrentChallan = Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("Challanid").Value)
-                    My.Settings.gCurrentOrgID = Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("Orgid").Value)
+                If Len(Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("Challanid").Value)) > 0 Then
+                    modCommon.gCurrentChallan = Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("Challanid").Value)
+                    My.Settings.gCurrentOrgID = Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("Orgid").Value)
                     modCommon.gCurrentFinyear = modCommon.gCurrentFinyear
 
                     ' Years before 2013 edit in a modal dialog and also pass the serial number.
@@ -151,10 +150,10 @@ Partial Public Class FrmChallanParameter
                     ' in Finally runs straight away rather than after the edit.
                     If modCommon.gCurrentFinyear < 2026 Then
                         If modCommon.gCurrentFinyear <= 2012 Then
-                            ChallanSection = Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("SectionCode").Value)
+                            ChallanSection = Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("SectionCode").Value)
                             FrmTaxDepositTrial.Close()
 
-                            FrmTaxDepositTrial.SerialNumberForEdit = Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("SerialNumber").Value)
+                            FrmTaxDepositTrial.SerialNumberForEdit = Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("SerialNumber").Value)
 
                             FrmTaxDepositTrial.tlsBtnTaxDtOk.VisibleInStrip = False
                             FrmTaxDepositTrial.ShowInTaskbar = False
@@ -167,7 +166,7 @@ Partial Public Class FrmChallanParameter
                             FrmRegular.PnlMain.Controls.Add(FrmTaxDepositTrial2013)
                             FrmTaxDepositTrial2013.Dock = DockStyle.Fill
                             ChallanEdit = True
-                            ChallanSection = Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("SectionCode").Value)
+                            ChallanSection = Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("SectionCode").Value)
                             FrmTaxDepositTrial2013.tlsBtnTaxDtOk.VisibleInStrip = False
                             FrmTaxDepositTrial2013.ShowInTaskbar = False
                             FrmTaxDepositTrial2013.BringToFront()
@@ -180,7 +179,7 @@ Partial Public Class FrmChallanParameter
                         FrmRegular.PnlMain.Controls.Add(FrmTaxDepositTrial2026)
                         FrmTaxDepositTrial2026.Dock = DockStyle.Fill
                         ChallanEdit = True
-                        ChallanSection = Convert.ToString(DgvOrgList.ChildRows(RowIndex).Cells("SectionCode").Value)
+                        ChallanSection = Convert.ToString(DgvOrgList.Rows(RowIndex).Cells("SectionCode").Value)
                         FrmTaxDepositTrial2026.tlsBtnTaxDtOk.VisibleInStrip = False
                         FrmTaxDepositTrial2026.ShowInTaskbar = False
                         FrmTaxDepositTrial2026.BringToFront()
@@ -211,10 +210,8 @@ Partial Public Class FrmChallanParameter
             If DgvOrgList.SelectedRows.Count = 0 Then Exit Sub
             Dim selectedlen As Integer = DgvOrgList.SelectedRows.Count - 1
             ReDim Preserve selectedItems(0 To selectedlen)
-            ' Each selected row's index is read through ChildRows, so the ID comes from the row as
-            ' displayed.
             For Each row As GridViewDataRowInfo In DgvOrgList.SelectedRows
-                selectedItems(inc) = Convert.ToString(DgvOrgList.ChildRows(row.Index).Cells("Challanid").Value)
+                selectedItems(inc) = Convert.ToString(row.Cells("Challanid").Value)
                 inc += 1
 
             Next
