@@ -588,9 +588,9 @@ Partial Public Class FrmEditTransaction15GH
 
 
                         frm.Text = "Please resolve issues."
-                        frm.Visible = True
                         frm.Location = New System.Drawing.Point(x, y)
                         frm.ShowDialog()
+                        frm.Dispose()
                     End If
                 End If
                 Dim strfoldername As String
