@@ -1071,32 +1071,32 @@ Partial Public Class FrmImportExcel
                         strpan = DSOrg.Tables(0).Rows(intRowLoop).Item(0).ToString()
                         strempcode = DSOrg.Tables(0).Rows(intRowLoop).Item(1).ToString()
                         If (strpan <> "") And (strempcode <> "") Then
-                            If dtdeduct.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMPCODE"))) & "'").Length = 0 Then
+                            If dtdeduct.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))) & "' and [EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(intRowLoop, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
 
-                            Dim dr() As DataRow = dtdeduct.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMPCODE"))) & "'")
+                            Dim dr() As DataRow = dtdeduct.Select("pan = '" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))) & "' and [EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMP CODE"))) & "'")
                             If dr.Length > 0 Then
                                 If dtSalary.Select("empid = '" & dr(0).Item("DeducteeID") & "'").Length > 0 Then
                                     AddGridText(intRowLoop, "PAN", "PAN", "Salary Record already imported please delete the previous Record", dgvError)
                                 End If
                             End If
 
-                            dupdedrow4 = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMPCODE"))) & "'")
+                            dupdedrow4 = DSOrg.Tables(0).Select("PAN='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("PAN"))) & "' and [EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMP CODE"))) & "'")
                             If dupdedrow4.Length > 1 Then
                                 AddGridText(intRowLoop, "PAN", "PAN", "Duplicate PAN/EMP Sr. No. in Salary Sheet", dgvError)
                             End If
                         ElseIf strpan <> "" Then
-                            If dtdeduct.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMPCODE"))) & "'").Length = 0 Then
+                            If dtdeduct.Select("[EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMP CODE"))) & "'").Length = 0 Then
                                 AddGridText(intRowLoop, "PAN", "PAN", "PAN/EMP Sr. No. not exists in Data Bank", dgvError)
                             End If
-                            Dim dr() As DataRow = dtdeduct.Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMPCODE"))) & "'")
+                            Dim dr() As DataRow = dtdeduct.Select("[EMPCODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMP CODE"))) & "'")
                             If dr.Length > 0 Then
                                 If dtSalary.Select("empid = '" & dr(0).Item("DeducteeID") & "'").Length > 0 Then
                                     AddGridText(intRowLoop, "PAN", "PAN", "Salary Record already imported please delete the previous Record", dgvError)
                                 End If
                             End If
-                            dupdedrow4 = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMPCODE"))) & "'")
+                            dupdedrow4 = DSOrg.Tables(0).Select("[EMP CODE]='" & LTrim(RTrim(DSOrg.Tables(0).Rows(intRowLoop).Item("EMP CODE"))) & "'")
                             If dupdedrow4.Length > 1 Then
                                 AddGridText(intRowLoop, "EMP CODE", "EMP CODE", "Duplicate EMP Sr. No. in Salary Sheet", dgvError)
                             End If
