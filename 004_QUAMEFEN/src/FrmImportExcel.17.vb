@@ -244,7 +244,7 @@ Partial Public Class FrmImportExcel
                         sCode = ""
                         page = ""
 
-                        If IsDBNull(DSOrg.Tables(0).Rows(irow)(4)) Or DSOrg.Tables(0).Rows(irow)(4).ToString.Trim.Length = 0 Then DSOrg.Tables(0).Rows(irow)(4) = 0
+                        If IsDBNull(DSOrg.Tables(0).Rows(irow)(5)) Or DSOrg.Tables(0).Rows(irow)(5).ToString.Trim.Length = 0 Then DSOrg.Tables(0).Rows(irow)(5) = 0
                         sCode = IIf(IsDBNull(DSOrg.Tables(0).Rows(irow)(0).ToString), "", DSOrg.Tables(0).Rows(irow)(0).ToString)
                         page = IIf(IsDBNull(DSOrg.Tables(0).Rows(irow)(1).ToString), "", DSOrg.Tables(0).Rows(irow)(1).ToString)
                         If sCode <> "" And page <> "" Then

@@ -342,8 +342,8 @@ Partial Public Class FrmImportExcel
                         empid = ""
                         empcode = ""
                         pannnn = ""
-                        If IsDBNull(DSOrg.Tables(0).Rows(vSecRecID).Item(4)) Or DSOrg.Tables(0).Rows(vSecRecID).Item(4).ToString.Trim.Length = 0 Then
-                            DSOrg.Tables(0).Rows(vSecRecID).Item(4) = 0
+                        If IsDBNull(DSOrg.Tables(0).Rows(vSecRecID).Item(5)) Or DSOrg.Tables(0).Rows(vSecRecID).Item(5).ToString.Trim.Length = 0 Then
+                            DSOrg.Tables(0).Rows(vSecRecID).Item(5) = 0
                         End If
                         empcode = IIf(IsDBNull(DSOrg.Tables(0).Rows(vSecRecID).Item(0).ToString), "", DSOrg.Tables(0).Rows(vSecRecID).Item(0).ToString)
                         pannnn = IIf(IsDBNull(DSOrg.Tables(0).Rows(vSecRecID).Item(1).ToString), "", DSOrg.Tables(0).Rows(vSecRecID).Item(1).ToString)
