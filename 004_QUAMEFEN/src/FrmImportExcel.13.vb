@@ -1187,7 +1187,7 @@ Partial Public Class FrmImportExcel
                     Dim vSalary As Object = ""
                     Dim vSalTable As String = ""
                     Dim dupdedrow5 As DataRow() = Nothing
-                    Dim vgAllowances As Integer = 0
+                    Dim vgAllowances As Double = 0
 
                     For intRowLoop = 0 To DSOrg.Tables(0).Rows.Count - 1
                         If DSOrg.Tables(0).Rows(intRowLoop).Item(3).ToString = "" Or IsDBNull(DSOrg.Tables(0).Rows(intRowLoop).Item(3)) = True Then

@@ -352,10 +352,9 @@ Partial Public Class FrmImportExcel
                     Dim AmountID = ""
                     Dim sSQL As String = ""
                     Dim EmpDetails() As DataRow = Nothing
-                    ' Amount is an Integer, so each running sum of column 5 is rounded to a whole
-                    ' number when assigned. It must then equal the stored Allowance exactly for a
-                    ' salary record to be found.
-                    Dim Amount As Integer = 0
+                    ' The running sum of column 5 keeps its paise. It must then equal the stored
+                    ' Allowance exactly for a salary record to be found.
+                    Dim Amount As Double = 0
                     Dim SalaryIDOLD = ""
                     Dim ExemptSectionDet() As DataRow = Nothing
 

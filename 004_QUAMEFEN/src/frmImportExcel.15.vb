@@ -329,7 +329,7 @@ Partial Public Class FrmImportExcel
                     salaryid = ""
                     Dim VchNo As String = ""
                     Dim sRow() As DataRow = Nothing
-                    Dim valm As Integer = 0
+                    Dim valm As Double = 0
                     Dim vUniqueSal As String = ""
                     Dim vSelectRow() As DataRow = Nothing
 
