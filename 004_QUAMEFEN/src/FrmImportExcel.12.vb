@@ -411,7 +411,7 @@ Partial Public Class FrmImportExcel
                                 If roundoffanxflag = False Then
                                     If pattern = "^[0-9]+(\.[0-9][0-9]?)?" Then
                                         'Zero values or no values are accepted.
-                                        If dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(rowIndex).Cells(colIndex).Value) AndAlso dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
                                         Else
                                             AddGridText(rowIndex, col.HeaderText, col.FieldName, col.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
                                         End If
@@ -421,7 +421,7 @@ Partial Public Class FrmImportExcel
                                 Else
                                     If pattern = "^([0-9]|[,])*$" Then
                                         'Zero values or no values are accepted.
-                                        If dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
+                                        If IsNumeric(dgv.Rows(rowIndex).Cells(colIndex).Value) AndAlso dgv.Rows(rowIndex).Cells(colIndex).Value < 0 Then
                                         Else
                                             AddGridText(rowIndex, col.HeaderText, col.FieldName, col.HeaderText & " has invalid data. Kindly check the format of data.", dgvErrorList)
                                         End If
