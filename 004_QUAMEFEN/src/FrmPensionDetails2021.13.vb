@@ -922,10 +922,9 @@ Partial Public Class FrmPensionDetails2021
             If CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value) > CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value) Then
                 DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value = DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value
             End If
-            ' Deductible is bounded here by gross, not by qualifying. A typed deductible between
-            ' the qualifying amount and gross is kept.
-            If CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value) > CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value) Then
-                DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value
+            ' Deductible is bounded here by qualifying, which is already bounded by gross.
+            If CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value) > CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value) Then
+                DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value
             End If
 
         Next
@@ -940,6 +939,9 @@ Partial Public Class FrmPensionDetails2021
         Next
 
         ' An empty box would make the CType to Double below throw, so blanks become "0" first.
+        If TxtRebate.Text = "" Then
+            TxtRebate.Text = "0"
+        End If
         If txtAftRebate.Text = "" Then
             txtAftRebate.Text = "0"
         End If
