@@ -59,7 +59,7 @@ Partial Public Class FrmPensionDetails2021
             TxtPAN.Text = Convert.ToString(DR("PAN"))
             RecState = Convert.ToString(DR("RecState"))
             ' Blank dates fall back to 1 Jan 1900.
-            SalaryObject.DateOfjoin = IIf(Convert.ToString(DR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DR("DateOfJoining")))
+            SalaryObject.DateOfjoin = If(Convert.ToString(DR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DR("DateOfJoining")))
             DateTimePickerDOB.Value = IIf(IsDBNull(DR("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(DR("DateofBirth")).Trim <> "", DR("DateofBirth"), CDate("1-jan-1900")))
             ' The three placeholder PAN values select index 0, and any other PAN selects index 1.
             If TxtPAN.Text = "PANNOTAVBL" Or TxtPAN.Text = "PANINVALID" Or TxtPAN.Text = "PANAPPLIED" Then CmbYesNo.SelectedIndex = 0 Else CmbYesNo.SelectedIndex = 1
