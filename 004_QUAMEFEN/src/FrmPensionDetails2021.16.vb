@@ -47,7 +47,7 @@ RETRY:
                 RecState = Convert.ToString(MYDR("RecState"))
 
                 ' A blank joining date is stored as 01-01-1900.
-                Me.SalaryObject.DateOfjoin = IIf(Convert.ToString(MYDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(MYDR("DateOfJoining")))
+                Me.SalaryObject.DateOfjoin = If(Convert.ToString(MYDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(MYDR("DateOfJoining")))
 
                 ' A DBNull or blank birth date shows as 1-jan-1900.
                 Me.DateTimePickerDOB.Value = IIf(IsDBNull(MYDR("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(MYDR("DateofBirth")).Trim <> "", MYDR("DateofBirth"), CDate("1-jan-1900")))
