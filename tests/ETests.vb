@@ -793,4 +793,19 @@ Public Class ETests
         Assert.That(shown, [Is].EqualTo("15000"))
     End Sub
 
+    <Test>
+    Public Sub Job34_AnEmployeeWithoutAJoiningDateChosenOnTheSalaryOf2015KeepsHisBirthDate()
+        Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK1357M")
+        ClsDLDataManager.executequery("update DeducteeMaster set DateOfJoining = null where DeducteeID = '" & emp & "'", False)
+        Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2015)
+        ClsDLDataManager.gCurrentFinyear = 2015
+        Dim f As New QUAMEFEN.FrmSalaryDetails2013
+        Dim said = Dialogs.Answer(Sub() f.Show())
+        ' The employee is picked from the search the button opens; any message after it is answered and kept.
+        said.AddRange(Dialogs.Answer(Sub() PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick()), work:=Function(d) TypeOf d Is QUAMEFEN.FrmSearchDeductee))
+        Dim born As Date = CType(f.Controls.Find("DateTimePickerDOB", True)(0), DateTimePicker).Value
+        f.Close()
+        Assert.That(born, [Is].EqualTo(New Date(1985, 6, 1)), String.Join(" | ", said))
+    End Sub
+
 End Class
