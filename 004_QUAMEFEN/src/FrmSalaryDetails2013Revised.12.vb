@@ -59,7 +59,7 @@ Partial Public Class FrmSalaryDetails2013Revised
                 ' If RecState is not numeric this throws. The empty Catch then ends the load
                 ' silently, and the fields after it keep their earlier values.
                 RecState = Convert.ToString(DrDet("RecState"))
-                ObjSalaryRevised.DateOfjoin = IIf(Convert.ToString(DrDet("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DrDet("DateOfJoining")))
+                ObjSalaryRevised.DateOfjoin = If(Convert.ToString(DrDet("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DrDet("DateOfJoining")))
                 ' Gender codes outside 0..1 become index 0. Val turns a blank or non-numeric code
                 ' into 0 as well.
                 CmbGender.SelectedIndex = IIf((DeducteeAssessmentType < 0) Or (DeducteeAssessmentType > 1), 0, DeducteeAssessmentType)

@@ -61,7 +61,7 @@ Read_DeducteeData:
                         GoTo Read_DeducteeData
                     End Try
                     ' A blank joining date is stored as 1-Jan-1900.
-                    SalaryObject.DateOfjoin = IIf(Convert.ToString(dDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dDR("DateOfJoining")))
+                    SalaryObject.DateOfjoin = If(Convert.ToString(dDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dDR("DateOfJoining")))
 
                     ' A null or blank birth date shows as 1-Jan-1900.
                     DateTimePickerDOB.Value = IIf(IsDBNull(dDR("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(dDR("DateofBirth")).Trim <> "", dDR("DateofBirth"), CDate("1-jan-1900")))
@@ -328,7 +328,7 @@ Read_DeducteeData:
 
                         GoTo Read_DeducteeData
                     End Try
-                    SalaryObject.DateOfjoin = IIf(Convert.ToString(dDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dDR("DateOfJoining")))
+                    SalaryObject.DateOfjoin = If(Convert.ToString(dDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dDR("DateOfJoining")))
 
                     DateTimePickerDOB.Value = IIf(IsDBNull(dDR("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(dDR("DateofBirth")).Trim <> "", dDR("DateofBirth"), CDate("1-jan-1900")))
                     Me.CmbGender.SelectedIndex = IIf(gender < 0 Or gender > 1, 0, gender)

@@ -89,7 +89,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 RecState = Convert.ToString(rs("RecState"))
 
                 ' A blank joining date is stored as 1 Jan 1900.
-                ObjSalaryRevised.DateOfjoin = IIf(Convert.ToString(rs("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(rs("DateOfJoining")))
+                ObjSalaryRevised.DateOfjoin = If(Convert.ToString(rs("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(rs("DateOfJoining")))
 
 
                 DateTimePickerDOB.Value = IIf(IsDBNull(rs("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(rs("DateofBirth")).Trim <> "", rs("DateofBirth"), CDate("1-jan-1900")))

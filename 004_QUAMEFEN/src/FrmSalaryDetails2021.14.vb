@@ -73,7 +73,7 @@ Partial Public Class FrmSalaryDetails2021
             TxtPAN.Text = Convert.ToString(dr("PAN"))
             RecState = Convert.ToString(dr("RecState"))
             ' A blank joining date becomes 1-Jan-1900.
-            SalaryObject.DateOfjoin = IIf(Convert.ToString(dr("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dr("DateOfJoining")))
+            SalaryObject.DateOfjoin = If(Convert.ToString(dr("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dr("DateOfJoining")))
             ' A null or blank date of birth also becomes 1-Jan-1900.
             DateTimePickerDOB.Value = IIf(IsDBNull(dr("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(dr("DateofBirth")).Trim <> "", dr("DateofBirth"), CDate("1-jan-1900")))
             ' These placeholder PAN values select index 0; any other PAN selects index 1.

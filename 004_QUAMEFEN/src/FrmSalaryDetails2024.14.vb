@@ -60,7 +60,7 @@ Partial Public Class FrmSalaryDetails2024
             RecState = Convert.ToString(Data!RecState)
 
             ' A blank joining date is stored as 1 Jan 1900.
-            SalaryObject.DateOfjoin = IIf(Convert.ToString(Data!DateOfJoining).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(Data!DateOfJoining))
+            SalaryObject.DateOfjoin = If(Convert.ToString(Data!DateOfJoining).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(Data!DateOfJoining))
             DateTimePickerDOB.Value = IIf(IsDBNull(Data("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(Data("DateofBirth")).Trim <> "", (Data("DateofBirth")), CDate("1-jan-1900")))
             ' These placeholder tax IDs select index 0. Any other text selects index 1.
             If Me.TxtPAN.Text = "PANNOTAVBL" Or Me.TxtPAN.Text = "PANINVALID" Or Me.TxtPAN.Text = "PANAPPLIED" Then

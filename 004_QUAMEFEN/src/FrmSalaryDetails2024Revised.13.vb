@@ -67,7 +67,7 @@ Partial Public Class FrmSalaryDetails2024Revised
             TxtPAN.Text = Convert.ToString(dR.Item("PAN"))
             RecState = Convert.ToString(dR.Item("RecState"))
             ' A blank joining date is stored as 1 January 1900.
-            ObjSalaryRevised.DateOfjoin = IIf(Convert.ToString(dR.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dR.Item("DateOfJoining")))
+            ObjSalaryRevised.DateOfjoin = If(Convert.ToString(dR.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dR.Item("DateOfJoining")))
             DateTimePickerDOB.Value = IIf(IsDBNull(dR.Item("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(dR.Item("DateofBirth")).Trim <> "", dR.Item("DateofBirth"), CDate("1-jan-1900")))
             ObjSalaryRevised.DateOfBirth = DateTimePickerDOB.Value
             ' These three placeholder values mean there is no usable tax ID, so the first entry of

@@ -81,7 +81,7 @@ Partial Public Class FrmSalaryDetails2026
             RecState = Convert.ToString(dr("RecState"))
 
             ' A blank joining date becomes 1-Jan-1900 rather than raising a conversion error.
-            SalaryObject.DateOfjoin = IIf(Convert.ToString(dr("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dr("DateOfJoining")))
+            SalaryObject.DateOfjoin = If(Convert.ToString(dr("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dr("DateOfJoining")))
             DateTimePickerDOB.Value = IIf(IsDBNull(dr("DateofBirth")), CDate("1-jan-1900"), IIf(Convert.ToString(dr("DateofBirth")).Trim <> "", dr("DateofBirth"), CDate("1-jan-1900")))
 
             ' Under Option Compare Text these matches ignore case, so "pannotavbl" also selects

@@ -71,7 +71,7 @@ Partial Public Class FrmSalaryDetails2026Revised
 
             Me.RecState = System.Convert.ToString(reader.Item("RecState"))
             ' A blank joining date is stored as 1 Jan 1900 rather than failing the conversion.
-            ObjSalaryRevised.DateOfjoin = IIf(System.Convert.ToString(reader.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), System.Convert.ToDateTime(reader.Item("DateOfJoining")))
+            ObjSalaryRevised.DateOfjoin = If(System.Convert.ToString(reader.Item("DateOfJoining")).Trim = "", CDate("01-01-1900"), System.Convert.ToDateTime(reader.Item("DateOfJoining")))
 
             ' A null or blank birth date shows as 1 Jan 1900.
             DateTimePickerDOB.Value = IIf(IsDBNull(reader.Item("DateofBirth")), CDate("1-jan-1900"), _
