@@ -339,9 +339,9 @@ Partial Public Class FrmSalaryDetails2013Revised
                 End If
             End If
             sDesc = "Deduction under section 80CCH (Agnipath Scheme)"
-            ' From 2023 only the 80CCH row is tested, although the message names both sections.
+            ' From 2023 the 80CCH and 80CCD(2) rows are tested together, as the message names both.
             If (gCurrentFinyear >= 2023) Then
-                If (ObjSalaryRevised.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & sDesc & "' AND GrossAmt>0").Length > 0) Then
+                If (ObjSalaryRevised.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & sDesc & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length > 0) Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             End If

@@ -336,7 +336,7 @@ Partial Public Class FrmSalaryDetails2018
             End If
             s1 = "Deduction under section 80CCH (Agnipath Scheme)"
             If Not gCurrentFinyear < 2023 Then
-                Dim rDeductionRows As DataRow() = Me.SalaryObject.DSSalary.Tables("SalaryDeductionOthers").[Select]("Description='" & s1 & "' AND GrossAmt>0")
+                Dim rDeductionRows As DataRow() = Me.SalaryObject.DSSalary.Tables("SalaryDeductionOthers").[Select]("(Description='" & s1 & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0")
                 If rDeductionRows.Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If

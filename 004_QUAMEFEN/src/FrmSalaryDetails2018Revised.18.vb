@@ -157,10 +157,10 @@ Partial Public Class FrmSalaryDetails2018Revised
                 End If
             End If
             ' This text has no apostrophe, so no escaping is needed. From 2023 only the plain
-            ' 80CCH entry triggers the reminder, not 80CCH(1).
+            ' 80CCH entry (not 80CCH(1)) or the 80CCD(2) entry triggers the reminder.
             forchValues = "Deduction under section 80CCH (Agnipath Scheme)"
             If gCurrentFinyear >= 2023 Then
-                If (ObjSalaryRevised.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & forchValues & "' AND GrossAmt>0").Length() > 0) Then
+                If (ObjSalaryRevised.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & forchValues & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length() > 0) Then
                     'Show Pop-up message
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If

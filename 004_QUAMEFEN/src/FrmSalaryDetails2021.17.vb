@@ -332,7 +332,7 @@ Partial Public Class FrmSalaryDetails2021
             End If
             Descr = "Deduction under section 80CCH (Agnipath Scheme)"
             If gCurrentFinyear >= 2023 Then
-                If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & Descr & "' AND GrossAmt>0").Length > 0 Then
+                If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & Descr & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             End If

@@ -393,7 +393,7 @@ Partial Public Class FrmSalaryDetails2024
 
             If gCurrentFinyear >= 2023 Then
                 Dim No80CCH As DataRow()
-                No80CCH = SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & sVar & "' AND GrossAmt>0")
+                No80CCH = SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & sVar & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0")
                 If No80CCH.Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If

@@ -105,7 +105,7 @@ Partial Public Class FrmSalaryDetails2024Revised
             ' needs the same doubling as above.
             strdednaddlcheck = "Deduction under section 80CCH (Agnipath Scheme)"
             If gCurrentFinyear >= 2023 Then
-                If ObjSalaryRevised.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & strdednaddlcheck & "' AND GrossAmt>0").Length > 0 Then
+                If ObjSalaryRevised.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & strdednaddlcheck & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             End If

@@ -509,10 +509,10 @@ Partial Public Class FrmSalaryDetails2026
 
             ' This text has no apostrophe, so it goes into the filter without escaping.
             chkoth = "Deduction under section 80CCH (Agnipath Scheme)"
-            ' From 2023 only an 80CCH (Agnipath Scheme) amount triggers the reminder, although the
-            ' message names both 80CCD(2) and 80CCH.
+            ' From 2023 an 80CCH (Agnipath Scheme) or 80CCD(2) amount triggers the reminder, as the
+            ' message names both.
             If gCurrentFinyear >= 2023 Then
-                If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & chkoth & "' AND GrossAmt>0").Length > 0 Then
+                If SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & chkoth & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length > 0 Then
                     ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbNewLine &
                            "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
