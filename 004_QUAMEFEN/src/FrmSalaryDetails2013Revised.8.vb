@@ -29,9 +29,9 @@ Partial Public Class FrmSalaryDetails2013Revised
                         ' letter case, so the upper-casing on both sides changes no match.
                         Select Case .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper
                             Case "Deduction under section 80TTA".ToUpper, "Deduction under section 80TTB".ToUpper
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                             Case "Deduction under section 80GGC".ToUpper
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End Select
                     End If
                 Else

@@ -33,7 +33,7 @@ Partial Public Class FrmSalaryDetails2018
                         ' Both sides are upper-cased, so this match also ignores case.
                         Select Case .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper
                             Case "Deduction under section 80TTA".ToUpper, "Deduction under section 80TTB".ToUpper, "Deduction under section 80GGC".ToUpper
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                                 Exit Select
                         End Select
                     End If

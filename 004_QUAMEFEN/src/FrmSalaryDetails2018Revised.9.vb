@@ -34,7 +34,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                         If .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper = "Deduction under section 80TTA".ToUpper Or .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper = "Deduction under section 80TTB".ToUpper Or .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper = "Deduction under section 80GGC".ToUpper Then
                             ' For these three descriptions in a pre-2012 year, cell 4 of the row
                             ' being added is blanked.
-                            .MasterView.TableAddNewRow.Cells(4).Value = ""
+                            .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End If
                     End If
 

@@ -25,9 +25,9 @@ Partial Public Class FrmSalaryDetails2024Revised
                         ' ToString gives an empty string, which matches no case.
                         Select Case (.MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value).ToString.ToUpper
                             Case "Deduction under section 80TTA".ToUpper, "Deduction under section 80TTB".ToUpper, "Deduction under section 80GGC".ToUpper
-                                ' For these three sections, column 4 of the new row is set to
+                                ' For these three sections, the new row's section cell is set to
                                 ' an empty string.
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End Select
 
                     End If

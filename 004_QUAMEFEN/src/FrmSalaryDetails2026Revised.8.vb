@@ -24,7 +24,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                         ' compare setting.
                         Select Case UCase(.MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString)
                             Case UCase("Deduction under section 80TTA"), UCase("Deduction under section 80TTB"), UCase("Deduction under section 80GGC")
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End Select
                     End If
                 Else

@@ -21,7 +21,7 @@ Partial Public Class FrmSalaryDetailsRevised
                     If (Not IsNothing(.MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value)) Then
                         Dim v = .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper
                         If v = "Deduction under section 80TTA".ToUpper Then
-                            .MasterView.TableAddNewRow.Cells(4).Value = ""
+                            .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End If
                     End If
                 Else
