@@ -20,13 +20,13 @@ Partial Public Class FrmSalaryDetails2018
                 For Row As Integer = 0 To DgvChapterVIA80C.RowCount - 1
                     ' Select Case follows Option Compare Text, so "80c" matches "80C". Any section
                     ' other than 80C or 80CCC is added to the t80cd bucket.
-                    Select Case DgvChapterVIA80C.ChildRows(Row).Cells("ColumnSection80C").Value.ToString
+                    Select Case DgvChapterVIA80C.Rows(Row).Cells("ColumnSection80C").Value.ToString
                         Case "80C"
-                            t80c += CDbl(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value))
+                            t80c += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
-                            t80cc += CDbl(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value))
+                            t80cc += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                         Case Else
-                            t80cd += CDbl(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value))
+                            t80cd += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                     End Select
                 Next
                 ' The 80CCE warning is skipped while fetchingdata is set, so loading a saved
@@ -50,13 +50,13 @@ Partial Public Class FrmSalaryDetails2018
                 If total > 150000 Then total = 150000
             ElseIf gCurrentFinyear = 2014 Then
                 For Row As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Select Case DgvChapterVIA80C.ChildRows(Row).Cells("ColumnSection80C").Value.ToString
+                    Select Case DgvChapterVIA80C.Rows(Row).Cells("ColumnSection80C").Value.ToString
                         Case "80C"
-                            t80c += CDbl(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value))
+                            t80c += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
-                            t80cc += CDbl(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value))
+                            t80cc += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                         Case Else
-                            t80cd += CDbl(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(Row).Cells("ColumnDeductibleAmt80C").Value))
+                            t80cd += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                     End Select
                 Next
                 ' For 2014, 80CCC and the t80cd bucket are each capped at 100000, and the combined
@@ -69,7 +69,7 @@ Partial Public Class FrmSalaryDetails2018
             Else
 
                 ' Years before 2014 ignore the section and sum every row under a single 100000
-                ' cap. This loop uses Rows, while the branches above use ChildRows.
+                ' cap.
                 For Row As Integer = 0 To DgvChapterVIA80C.Rows.Count - 1
                     total += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                 Next

@@ -28,13 +28,13 @@ Partial Public Class FrmSalaryDetails2021
             If gCurrentFinyear >= 2015 Then
                 For i As Integer = 0 To DgvChapterVIA80C.RowCount - 1
                     ' Any section other than "80C" or "80CCC" is added to the 80CCD(1) bucket.
-                    Dim sec As String = DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Dim sec As String = DgvChapterVIA80C.Rows(i).Cells("ColumnSection80C").Value.ToString
                     If sec = "80C" Then
-                        s80C = s80C + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        s80C = s80C + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     ElseIf sec = "80CCC" Then
-                        s80CCC = s80CCC + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        s80CCC = s80CCC + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     Else
-                        s80CCDi = s80CCDi + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        s80CCDi = s80CCDi + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     End If
                 Next
                 ' While fetchingdata is set the 80CCE warning is skipped, so loading saved data
@@ -55,13 +55,13 @@ Partial Public Class FrmSalaryDetails2021
                 If dblAmount > 150000 Then dblAmount = 150000
             ElseIf gCurrentFinyear = 2014 Then
                 For i As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim sec As String = DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Dim sec As String = DgvChapterVIA80C.Rows(i).Cells("ColumnSection80C").Value.ToString
                     If sec = "80C" Then
-                        s80C = s80C + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        s80C = s80C + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     ElseIf sec = "80CCC" Then
-                        s80CCC = s80CCC + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        s80CCC = s80CCC + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     Else
-                        s80CCDi = s80CCDi + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        s80CCDi = s80CCDi + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     End If
                 Next
                 If s80C > 150000 Then s80C = 150000
