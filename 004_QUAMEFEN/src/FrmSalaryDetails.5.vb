@@ -33,11 +33,6 @@ Partial Public Class FrmSalaryDetails
                         Exit Select
                     End If
                 Case Else
-                    ' Amount text longer than 14 characters skips all the section rules below, but
-                    ' rounding at the end still runs.
-                    If txt.Text.Length > 14 Then
-                        Exit Select
-                    End If
                     ' Column 3 holds the section name that selects the rule, and columns 5, 6 and
                     ' 7 hold the amounts. Editing column 5 recomputes 6 and 7. Editing 6 caps it
                     ' and copies it to 7. Editing 7 only caps 7.

@@ -31,10 +31,6 @@ Partial Public Class FrmSalaryDetails2013Revised
                     If textbox.Text.Length > 6 Then
                     End If
                 Case Else
-                    ' Text longer than 14 characters skips all the capping below. The rounding
-                    ' after the Select still runs on it.
-                    If textbox.Text.Length > 14 Then
-                    Else
                         ' Columns are addressed by fixed position: 3 holds the deduction name, 5
                         ' the entered amount, and 6 and 7 the two amounts derived from it.
                         ' Reordering the grid's columns would make these branches read and write
@@ -523,7 +519,6 @@ Partial Public Class FrmSalaryDetails2013Revised
                             End Select
 
                         End If
-                    End If
             End Select
 
             ' Rounding runs for every edited column, including description and section edits. If

@@ -34,10 +34,6 @@ Partial Public Class FrmSalaryDetails2018
                     If tb.Text.Length > 6 Then
                     End If
                 Case Else
-                    ' Only amounts of at most 14 characters reach the limit rules. Longer text
-                    ' skips them but still goes through the rounding.
-                    If tb.Text.Length > 14 Then
-                    Else
                         ' Column positions used below: 3 holds the section description, 5 the
                         ' amount entered, and 6 and 7 the two amounts derived from it. Editing
                         ' column 5 recalculates 6 and 7 from scratch.
@@ -662,7 +658,6 @@ Partial Public Class FrmSalaryDetails2018
                             End Select
 
                         End If
-                    End If
             End Select
             ' Rounding runs after every edit that gets this far, whichever column was edited,
             ' including description and section edits, and it runs after the caps, so a capped

@@ -35,11 +35,6 @@ Partial Public Class FrmSalaryDetails2018Revised
                        Exit Select
                    End If
                Case Else
-                   ' Text longer than 14 characters skips every per-section limit below and goes
-                   ' straight to rounding.
-                   If stxtBox.Text.Length > 14 Then
-                       Exit Select
-                   End If
                    ' The limits are found by cell position. Cell 3 holds the deduction label,
                    ' cell 5 the amount entered, and cells 6 and 7 the amounts derived from it.
                    ' Editing column 5 fills both 6 and 7. Editing 6 caps it and copies it into 7.

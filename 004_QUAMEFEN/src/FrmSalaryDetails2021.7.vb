@@ -44,11 +44,6 @@ Partial Public Class FrmSalaryDetails2021
                     End If
 
                 Case Else
-                    ' An amount longer than 14 characters skips every section limit but still goes
-                    ' through the rounding at End1.
-                    If radtxtelm.Text.Length > 14 Then
-                        GoTo End1
-                    End If
                     ' Editing the claimed amount rebuilds both allowed columns from it, so any
                     ' value typed earlier into column 6 or 7 is overwritten.
                     If CType(dgvr.CurrentCell, GridCellElement).ColumnIndex = 5 Then
@@ -635,8 +630,7 @@ Partial Public Class FrmSalaryDetails2021
                     End If
 
             End Select
-' Reached by falling through every branch above and by the jump for over-long amounts. Only the
-' DBNull exits skip it.
+' Reached by falling through every branch above. Only the DBNull exits skip it.
 End1:
 
             ' Also runs after leaving a text column. CDbl throws if any of these amounts is still

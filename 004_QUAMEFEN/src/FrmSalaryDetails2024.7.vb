@@ -42,9 +42,6 @@ Partial Public Class FrmSalaryDetails2024
                     If lvitem.Text.Length > 6 Then
                     End If
                 Case Else
-                    ' Exit Select leaves only the column-name Select. Text over 14 characters
-                    ' skips every cap but still reaches the rounding at the end.
-                    If lvitem.Text.Length > 14 Then Exit Select
                     If CType(dgvType.CurrentCell, GridCellElement).ColumnIndex = 5 Then
                         'check the max value hit for which type of Deduction
                         If IsDBNull(dgvType.CurrentRow.Cells(3).Value) Then Exit Sub

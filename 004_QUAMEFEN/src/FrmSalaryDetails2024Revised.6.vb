@@ -39,11 +39,6 @@ Partial Public Class FrmSalaryDetails2024Revised
                     If txtbox.Text.Length > 6 Then
                     End If
                 Case Else
-                    ' Text longer than 14 characters skips every cap below, but the rounding after
-                    ' this Select still runs on it.
-                    If txtbox.Text.Length > 14 Then
-                        Exit Select
-                    End If
                     ' Columns 5, 6 and 7 are matched by index, and column 3 is read as the section
                     ' name, so every grid this handler serves must keep that layout. An edit in
                     ' column 5 recomputes both 6 and 7 from it. An edit in 6 or 7 only re-caps

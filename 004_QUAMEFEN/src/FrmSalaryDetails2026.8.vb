@@ -45,9 +45,6 @@ Partial Public Class FrmSalaryDetails2026
                     If txtBoxbase.Text.Length > 6 Then
                     End If
                 Case Else
-                    ' Amount capping runs only when the edited text is 14 characters or fewer.
-                    If txtBoxbase.Text.Length > 14 Then
-                    Else
                         ' The three ColumnIndex blocks at 5, 6 and 7 are separate Ifs, but a cell
                         ' has one index, so at most one of them runs. These indexes are
                         ' positional. Reordering the grid's columns changes which cells are
@@ -707,7 +704,6 @@ Partial Public Class FrmSalaryDetails2026
                             End If
 
                         End If
-                    End If
             End Select
 
             ' Rounding runs after the caps on all three amount columns, whichever column was

@@ -41,11 +41,6 @@ Partial Public Class FrmSalaryDetails2026Revised
                     If sender1.Text.Length > 6 Then
                     End If
                 Case Else
-                    ' Text longer than 14 characters skips all capping, but the rounding after the
-                    ' Select still runs.
-                    If sender1.Text.Length > 14 Then
-                        Exit Select
-                    End If
 
                     If dgv.CurrentCell.ColumnIndex = 5 Then
 
@@ -796,7 +791,7 @@ Partial Public Class FrmSalaryDetails2026Revised
             End Select
 
             ' Rounding runs on every path that reaches the end of the Try. That includes edits to
-            ' the description and section columns and the Exit Select for long text, so columns 5
+            ' the description and section columns, so columns 5
             ' to 7 must hold numbers at this point. CDbl on DBNull or non-numeric text throws, and
             ' the Catch reports it. Math.Round rounds halves to even: with whole units, 12500.5
             ' becomes 12500 and 12501.5 becomes 12502.

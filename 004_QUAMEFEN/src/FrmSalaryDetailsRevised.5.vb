@@ -37,11 +37,6 @@ Partial Public Class FrmSalaryDetailsRevised
                 If Edit.Text.Length > 6 Then
                 End If
             Else
-                ' Amount text longer than 14 characters skips every section cap below and goes
-                ' straight to rounding.
-                If Edit.Text.Length > 14 Then
-                    GoTo bypass
-                End If
 
                 ' Columns 5, 6 and 7 are addressed by index, so reordering the grid's columns
                 ' changes which cells each block reads and writes.
@@ -350,8 +345,8 @@ Partial Public Class FrmSalaryDetailsRevised
                     End Select
                 End If
             End If
-' Every path that does not Exit Sub reaches this point, including edits to text columns and
-' over-long amounts. Cells 5 to 7 therefore always go through CDbl, and DBNull or non-numeric text
+' Every path that does not Exit Sub reaches this point, including edits to text columns.
+' Cells 5 to 7 therefore always go through CDbl, and DBNull or non-numeric text
 ' there throws and ends in the Catch message.
 bypass:
             If roundoffsalflag = True Then
