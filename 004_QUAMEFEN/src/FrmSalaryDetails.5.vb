@@ -372,15 +372,15 @@ Partial Public Class FrmSalaryDetails
             ' leaving any cell rewrites columns 5 to 7. The Exit Sub checks on DBNull end the
             ' handler before this point. Math.Round rounds midpoints to the even value, so with
             ' whole units 12500.5 becomes 12500 and 12501.5 becomes 12502. A Nothing cell converts
-            ' to 0. A DBNull cell makes CDbl throw, and the Catch reports it.
+            ' to 0. A DBNull cell is left as it is.
             If roundoffsalflag = True Then
-                DgvCurrentView.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(5).Value), 0)
-                DgvCurrentView.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(6).Value), 0)
-                DgvCurrentView.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(DgvCurrentView.CurrentRow.Cells(5).Value) Then DgvCurrentView.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(DgvCurrentView.CurrentRow.Cells(6).Value) Then DgvCurrentView.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(DgvCurrentView.CurrentRow.Cells(7).Value) Then DgvCurrentView.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(7).Value), 0)
             Else
-                DgvCurrentView.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(5).Value), 2)
-                DgvCurrentView.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(6).Value), 2)
-                DgvCurrentView.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(DgvCurrentView.CurrentRow.Cells(5).Value) Then DgvCurrentView.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(DgvCurrentView.CurrentRow.Cells(6).Value) Then DgvCurrentView.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(DgvCurrentView.CurrentRow.Cells(7).Value) Then DgvCurrentView.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvCurrentView.CurrentRow.Cells(7).Value), 2)
             End If
         Catch ex As Exception
             ' Any exception ends processing here. Cells already changed above keep their new

@@ -374,13 +374,13 @@ Partial Public Class FrmSalaryDetails
                 ' 2.5 becomes 2 and 3.5 becomes 4. Without it, amounts keep two decimals. This
                 ' also runs when a column other than 5 to 7 was edited.
                 If roundoffsalflag = True Then
-                    .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 0)
-                    .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 0)
-                    .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 0)
+                    If Not IsDBNull(.CurrentRow.Cells(5).Value) Then .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 0)
+                    If Not IsDBNull(.CurrentRow.Cells(6).Value) Then .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 0)
+                    If Not IsDBNull(.CurrentRow.Cells(7).Value) Then .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 0)
                 Else
-                    .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 2)
-                    .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 2)
-                    .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 2)
+                    If Not IsDBNull(.CurrentRow.Cells(5).Value) Then .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 2)
+                    If Not IsDBNull(.CurrentRow.Cells(6).Value) Then .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 2)
+                    If Not IsDBNull(.CurrentRow.Cells(7).Value) Then .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 2)
                 End If
             End With
         Catch ex As Exception

@@ -374,16 +374,16 @@ Partial Public Class FrmSalaryDetails
 
                 ' This runs after every edit of columns 5 to 7, so values are rounded after
                 ' clamping. Math.Round rounds halves to the even neighbour: 2.5 gives 2, 3.5 gives
-                ' 4, and 10.125 at two places gives 10.12. CDbl throws on empty or non-numeric
-                ' text, which ends in the Catch.
+                ' 4, and 10.125 at two places gives 10.12. A DBNull cell is left as it is;
+                ' CDbl throws on non-numeric text, which ends in the Catch.
                 If roundoffsalflag = True Then
-                    .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 0)
-                    .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 0)
-                    .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 0)
+                    If Not IsDBNull(.CurrentRow.Cells(5).Value) Then .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 0)
+                    If Not IsDBNull(.CurrentRow.Cells(6).Value) Then .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 0)
+                    If Not IsDBNull(.CurrentRow.Cells(7).Value) Then .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 0)
                 Else
-                    .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 2)
-                    .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 2)
-                    .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 2)
+                    If Not IsDBNull(.CurrentRow.Cells(5).Value) Then .CurrentRow.Cells(5).Value = Math.Round(CDbl(.CurrentRow.Cells(5).Value), 2)
+                    If Not IsDBNull(.CurrentRow.Cells(6).Value) Then .CurrentRow.Cells(6).Value = Math.Round(CDbl(.CurrentRow.Cells(6).Value), 2)
+                    If Not IsDBNull(.CurrentRow.Cells(7).Value) Then .CurrentRow.Cells(7).Value = Math.Round(CDbl(.CurrentRow.Cells(7).Value), 2)
                 End If
             End With
         Catch ex As Exception

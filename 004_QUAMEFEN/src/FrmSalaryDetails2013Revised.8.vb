@@ -738,20 +738,20 @@ Partial Public Class FrmSalaryDetails2013Revised
 
             End Select
             ' This runs after every path that did not exit, edits to the text columns included. A
-            ' cell holding Nothing converts to 0. DBNull or non-numeric text throws here and goes
-            ' to the Catch. Math.Round defaults to rounding half to even, so 20000.5 becomes 20000
+            ' cell holding Nothing converts to 0. A DBNull cell is skipped; non-numeric text throws
+            ' here and goes to the Catch. Math.Round defaults to rounding half to even, so 20000.5 becomes 20000
             ' and 20001.5 becomes 20002. This matters for 80CCG, where halving an odd claim such
             ' as 40001 gives exactly 20000.5.
             If roundoffsalflag = True Then
-                dgvc.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(5).Value), 0)
-                dgvc.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(6).Value), 0)
-                dgvc.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(dgvc.CurrentRow.Cells(5).Value) Then dgvc.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(dgvc.CurrentRow.Cells(6).Value) Then dgvc.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(dgvc.CurrentRow.Cells(7).Value) Then dgvc.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(7).Value), 0)
             Else
                 ' Half to even applies at two decimals as well, so 0.125 becomes 0.12 and 0.375
                 ' becomes 0.38.
-                dgvc.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(5).Value), 2)
-                dgvc.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(6).Value), 2)
-                dgvc.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(dgvc.CurrentRow.Cells(5).Value) Then dgvc.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(dgvc.CurrentRow.Cells(6).Value) Then dgvc.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(dgvc.CurrentRow.Cells(7).Value) Then dgvc.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvc.CurrentRow.Cells(7).Value), 2)
 
             End If
 

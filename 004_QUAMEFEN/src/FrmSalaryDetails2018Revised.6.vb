@@ -620,19 +620,19 @@ Partial Public Class FrmSalaryDetails2018Revised
                        End Select
                    End If
            End Select
-           ' Rounding runs after every branch, the description and section columns included, so
-           ' cells 5 to 7 must hold numbers whenever control reaches this point. A DBNull or
-           ' non-numeric value fails CDbl and goes to the Catch. Math.Round rounds halves to the
+           ' Rounding runs after every branch, the description and section columns included, and
+           ' skips a DBNull cell among 5 to 7. A non-numeric value fails CDbl and goes to the
+           ' Catch. Math.Round rounds halves to the
            ' even neighbour here. For example, an 80CCG amount of 12345 halves to 6172.5 and
            ' becomes 6172, while 6173.5 would become 6174.
            If roundoffsalflag = True Then
-               dgr.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(5).Value), 0)
-               dgr.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(6).Value), 0)
-               dgr.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(7).Value), 0)
+               If Not IsDBNull(dgr.CurrentRow.Cells(5).Value) Then dgr.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(5).Value), 0)
+               If Not IsDBNull(dgr.CurrentRow.Cells(6).Value) Then dgr.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(6).Value), 0)
+               If Not IsDBNull(dgr.CurrentRow.Cells(7).Value) Then dgr.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(7).Value), 0)
            Else
-               dgr.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(5).Value), 2)
-               dgr.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(6).Value), 2)
-               dgr.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(7).Value), 2)
+               If Not IsDBNull(dgr.CurrentRow.Cells(5).Value) Then dgr.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(5).Value), 2)
+               If Not IsDBNull(dgr.CurrentRow.Cells(6).Value) Then dgr.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(6).Value), 2)
+               If Not IsDBNull(dgr.CurrentRow.Cells(7).Value) Then dgr.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgr.CurrentRow.Cells(7).Value), 2)
            End If
        Catch ex As Exception
            ' Any failure is reported and not rethrown. Values written to the row before the

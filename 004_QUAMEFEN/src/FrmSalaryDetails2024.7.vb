@@ -615,20 +615,19 @@ Partial Public Class FrmSalaryDetails2024
                     End If
 
             End Select
-            ' Rounding runs after every path that does not Exit Sub, text columns included, so
-            ' cells 5 to 7 must hold numbers by then. A DBNull in any of them makes CDbl throw
-            ' into the Catch. Math.Round rounds halves to even: with 0 decimals, 10.5 gives 10 and
+            ' Rounding runs after every path that does not Exit Sub, text columns included, and
+            ' skips a DBNull cell among 5 to 7. Math.Round rounds halves to even: with 0 decimals, 10.5 gives 10 and
             ' 11.5 gives 12.
             If modCommon.roundoffsalflag = True Then
-                dgvType.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(5).Value), 0)
-                dgvType.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(6).Value), 0)
-                dgvType.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(dgvType.CurrentRow.Cells(5).Value) Then dgvType.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(dgvType.CurrentRow.Cells(6).Value) Then dgvType.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(dgvType.CurrentRow.Cells(7).Value) Then dgvType.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(7).Value), 0)
             Else
                 ' With roundoffsalflag off, amounts keep two decimals, and halves are again
                 ' rounded to even.
-                dgvType.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(5).Value), 2)
-                dgvType.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(6).Value), 2)
-                dgvType.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(dgvType.CurrentRow.Cells(5).Value) Then dgvType.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(dgvType.CurrentRow.Cells(6).Value) Then dgvType.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(dgvType.CurrentRow.Cells(7).Value) Then dgvType.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgvType.CurrentRow.Cells(7).Value), 2)
             End If
         Catch ex As Exception
             ' Every failure ends here as a message box, from a bad cast of sender to non-numeric

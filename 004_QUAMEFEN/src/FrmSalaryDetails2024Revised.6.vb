@@ -585,19 +585,19 @@ Partial Public Class FrmSalaryDetails2024Revised
                         End Select
                     End If
             End Select
-            ' This rounding runs on every leave, whichever column was edited, so cells 5, 6 and 7
-            ' must each hold a number. DBNull or non-numeric text in any of them raises an error
-            ' that goes to the Catch, and the row is left unrounded. Math.Round uses banker's
+            ' This rounding runs on every leave, whichever column was edited, and skips a DBNull cell
+            ' among 5, 6 and 7. Non-numeric text in any of them raises an error that goes to the
+            ' Catch, and the row is left unrounded. Math.Round uses banker's
             ' rounding: with whole units 2.5 becomes 2 and 3.5 becomes 4, and with two decimals
             ' 0.125 becomes 0.12.
             If roundoffsalflag Then
-                dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 0)
-                dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 0)
-                dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(dgv.CurrentRow.Cells(5).Value) Then dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(dgv.CurrentRow.Cells(6).Value) Then dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(dgv.CurrentRow.Cells(7).Value) Then dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 0)
             Else
-                dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 2)
-                dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 2)
-                dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(dgv.CurrentRow.Cells(5).Value) Then dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(dgv.CurrentRow.Cells(6).Value) Then dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(dgv.CurrentRow.Cells(7).Value) Then dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 2)
             End If
         Catch ex As Exception
             ' The message only reports the error. Cells already written before it keep their new

@@ -713,19 +713,19 @@ Partial Public Class FrmSalaryDetails2026
             If roundoffsalflag = True Then
                 ' Whole-rupee mode; the caps above are all whole numbers, so rounding never lifts
                 ' a capped value past its limit.
-                rgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(5).Value), 0)
-                rgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(6).Value), 0)
-                rgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(rgvNew.CurrentRow.Cells(5).Value) Then rgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(rgvNew.CurrentRow.Cells(6).Value) Then rgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(rgvNew.CurrentRow.Cells(7).Value) Then rgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(7).Value), 0)
             Else
                 ' Two-decimal mode keeps paise; a halved 80CCG amount such as 10000.5 survives
                 ' unchanged here.
-                rgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(5).Value), 2)
-                rgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(6).Value), 2)
-                rgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(rgvNew.CurrentRow.Cells(5).Value) Then rgvNew.CurrentRow.Cells(5).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(rgvNew.CurrentRow.Cells(6).Value) Then rgvNew.CurrentRow.Cells(6).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(rgvNew.CurrentRow.Cells(7).Value) Then rgvNew.CurrentRow.Cells(7).Value = Math.Round(CDbl(rgvNew.CurrentRow.Cells(7).Value), 2)
             End If
 
         Catch ex As Exception
-            ' Any exception, including a CDbl of DBNull or non-numeric text during rounding, is
+            ' Any exception, including a CDbl of non-numeric text during rounding, is
             ' shown under the product name. Cell values already written before the failure are
             ' kept, not reverted.
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)

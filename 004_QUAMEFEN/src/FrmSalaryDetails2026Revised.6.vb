@@ -791,18 +791,18 @@ Partial Public Class FrmSalaryDetails2026Revised
             End Select
 
             ' Rounding runs on every path that reaches the end of the Try. That includes edits to
-            ' the description and section columns, so columns 5
-            ' to 7 must hold numbers at this point. CDbl on DBNull or non-numeric text throws, and
-            ' the Catch reports it. Math.Round rounds halves to even: with whole units, 12500.5
+            ' the description and section columns, and a DBNull cell
+            ' among columns 5 to 7 is skipped. CDbl on non-numeric text throws, and the Catch
+            ' reports it. Math.Round rounds halves to even: with whole units, 12500.5
             ' becomes 12500 and 12501.5 becomes 12502.
             If roundoffsalflag = True Then
-                dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 0)
-                dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 0)
-                dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(dgv.CurrentRow.Cells(5).Value) Then dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(dgv.CurrentRow.Cells(6).Value) Then dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(dgv.CurrentRow.Cells(7).Value) Then dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 0)
             Else
-                dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 2)
-                dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 2)
-                dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(dgv.CurrentRow.Cells(5).Value) Then dgv.CurrentRow.Cells(5).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(dgv.CurrentRow.Cells(6).Value) Then dgv.CurrentRow.Cells(6).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(dgv.CurrentRow.Cells(7).Value) Then dgv.CurrentRow.Cells(7).Value = Math.Round(CDbl(dgv.CurrentRow.Cells(7).Value), 2)
             End If
         Catch ex As Exception
             ' The error is passed to ShowMessage and not rethrown. Cells written before it keep

@@ -760,15 +760,15 @@ Partial Public Class FrmSalaryDetails2026Revised
             ' even neighbour. With roundoffsalflag set, 10000.5 becomes 10000 and 10001.5 becomes
             ' 10002. Without it, 2500.456 becomes 2500.46.
             If roundoffsalflag Then
-                ' CDbl throws on DBNull or non-numeric text in any of these three cells, and the
+                ' A DBNull cell is skipped. CDbl throws on non-numeric text in any of these three cells, and the
                 ' Catch below reports it.
-                Rdo.CurrentRow.Cells(5).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(5).Value), 0)
-                Rdo.CurrentRow.Cells(6).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(6).Value), 0)
-                Rdo.CurrentRow.Cells(7).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(Rdo.CurrentRow.Cells(5).Value) Then Rdo.CurrentRow.Cells(5).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(Rdo.CurrentRow.Cells(6).Value) Then Rdo.CurrentRow.Cells(6).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(Rdo.CurrentRow.Cells(7).Value) Then Rdo.CurrentRow.Cells(7).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(7).Value), 0)
             Else
-                Rdo.CurrentRow.Cells(5).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(5).Value), 2)
-                Rdo.CurrentRow.Cells(6).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(6).Value), 2)
-                Rdo.CurrentRow.Cells(7).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(Rdo.CurrentRow.Cells(5).Value) Then Rdo.CurrentRow.Cells(5).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(Rdo.CurrentRow.Cells(6).Value) Then Rdo.CurrentRow.Cells(6).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(Rdo.CurrentRow.Cells(7).Value) Then Rdo.CurrentRow.Cells(7).Value = Math.Round(CDbl(Rdo.CurrentRow.Cells(7).Value), 2)
             End If
         Catch ex As Exception
             ' The exception is passed to ShowMessage and not rethrown. The edit stays in the grid,
