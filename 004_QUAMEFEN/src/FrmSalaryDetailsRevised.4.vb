@@ -196,9 +196,11 @@ Partial Public Class FrmSalaryDetailsRevised
                 ' the Catch below.
                 SumDeducAmt += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(tmp).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(tmp).Cells("ColumnDeductibleAmt80C").Value))
             Next
-            ' The 80C total is capped here before display. For example, rows of 60000 and 50000
-            ' sum to 110000, which is shown as 100000.
-            If SumDeducAmt > 100000 Then
+            ' The 80C total is capped here before display, at 150000 from 2014. For example, before
+            ' 2014 rows of 60000 and 50000 sum to 110000, which is shown as 100000.
+            If gCurrentFinyear >= 2014 Then
+                If SumDeducAmt > 150000 Then SumDeducAmt = 150000
+            ElseIf SumDeducAmt > 100000 Then
                 SumDeducAmt = 100000
             End If
             ' Math.Round with a digit count rounds halves to even, so 1234.5 becomes 1234 and
