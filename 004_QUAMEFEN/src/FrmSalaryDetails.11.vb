@@ -59,7 +59,7 @@ Partial Public Class FrmSalaryDetails
     Sub GetDeducteeData(ByVal DeducteeId As String)
         Try
             Dim genderidx As Integer
-            Dim dr As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR("", False)
+            Dim dr As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR(DeducteeId, False)
             If dr IsNot Nothing AndAlso dr.HasRows = True Then
                 dr.Read()
                 genderidx = Val(Convert.ToString(dr("gender")))

@@ -40,7 +40,7 @@ Partial Public Class FrmSalaryDetails2018
         Dim dDR As OleDb.OleDbDataReader = Nothing
         Try
 Read_DeducteeData:
-            dDR = SalaryObject.getDeducteeDR("", False)
+            dDR = SalaryObject.getDeducteeDR(DeducteeId, False)
 
             If dDR IsNot Nothing Then
                 If dDR.HasRows Then

@@ -39,7 +39,7 @@ Partial Public Class FrmSalaryDetails2021
             ' RecState=1 and queried again. With no current deductee ID, the loop stops and the
             ' rest of the row is read anyway.
             While 1
-                dr = SalaryObject.getDeducteeDR("", False)
+                dr = SalaryObject.getDeducteeDR(DeducteeId, False)
                 If Not dr Is Nothing Then
 
                     If dr.HasRows = True Then

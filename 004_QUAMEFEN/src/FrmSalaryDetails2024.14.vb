@@ -30,7 +30,7 @@ Partial Public Class FrmSalaryDetails2024
             ' read again. With no deductee ID set, the loop ends and loading continues with the
             ' row already read.
             While 1
-                Data = SalaryObject.getDeducteeDR("", False)
+                Data = SalaryObject.getDeducteeDR(DeducteeId, False)
                 ' With no record, only the birth date and gender get defaults, and the other
                 ' fields keep their current values.
                 If Data Is Nothing OrElse Not Data.HasRows Then

@@ -39,7 +39,7 @@ Partial Public Class FrmSalaryDetails2026
             ' is written as 1 and the record is fetched again. Every other path leaves the loop
             ' after one pass.
             Do
-                dr = SalaryObject.getDeducteeDR("", False)
+                dr = SalaryObject.getDeducteeDR(DeducteeId, False)
 
                 If dr Is Nothing Then Exit Do
 
