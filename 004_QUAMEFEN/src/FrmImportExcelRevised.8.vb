@@ -340,6 +340,7 @@ Partial Public Class FrmImportExcelRevised
 
                     For c = 0 To DSOrg.Tables(0).Rows.Count - 1
                         TDSAMTTotal = 0
+                        If DSOrg.Tables(0).Rows(c).RowState = DataRowState.Deleted Then Continue For
 
                         ' The challan total check runs once for each run of rows that share a
                         ' challan serial. 999999 is only a sentinel that forces the check on the
@@ -392,8 +393,6 @@ Partial Public Class FrmImportExcelRevised
 
 
                         Dim result() As DataRow
-                        ' This check and the challan total check above run before the deleted-row
-                        ' test, so they also apply to rows marked deleted.
                         result = tbl.Select("sectioncode='" & DSOrg.Tables(0).Rows(c)("SectionCode") & "'")
                         If result.Length = 0 Then
                             AddGridText(c, "Section Code", "SectionCode", "Wrong Section Selected. Section Code in current Select Challan Serial is " & DSOrg.Tables(0).Rows(c)("SectionCode"), dgvError)
