@@ -209,6 +209,8 @@ Partial Public Class Frmfiling
             objApplication = CreateObject("Excel.Application")
             ' The version string, for example "16.0", is converted to Integer.
             CheckExcelVersion = objApplication.version
+            objApplication.Quit()
+            releaseObject(objApplication)
             objApplication = Nothing
         Catch ex As Exception
             objApplication = Nothing
