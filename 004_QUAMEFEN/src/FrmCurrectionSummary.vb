@@ -376,6 +376,8 @@ Public Class FrmCurrectionSummary
         Try
             Xapp = CreateObject("Excel.Application")
             Dim Version As Integer = Xapp.version
+            Xapp.Quit()
+            releaseObject(Xapp)
             Xapp = Nothing
             Return Version
         Catch ex As Exception
