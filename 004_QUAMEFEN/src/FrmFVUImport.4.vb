@@ -51,6 +51,7 @@ Partial Public Class FrmFVUImport
         Try
             objExcel = CreateObject("Excel.Application")
             iVer = objExcel.version
+            objExcel.Quit()
             releaseObject(objExcel)
             objExcel = Nothing
             CheckExcelVersion = iVer
