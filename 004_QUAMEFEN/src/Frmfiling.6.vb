@@ -278,7 +278,7 @@ Partial Public Class Frmfiling
                                     oSheet.Columns.AutoFit()
                             End Select
                         Next
-                        oBook.SaveAs(sLine)
+                        oBook.SaveAs(sLine, If(Val(oExcel.Version) >= 12, 56, -4143))
                         oBook.Close()
                         oExcel.Quit()
                         releaseObject(oExcel)
@@ -303,7 +303,7 @@ Partial Public Class Frmfiling
                         ExpData(DataGridViewSalary, oSheet)
                 End Select
                 oSheet.Columns.AutoFit()
-                oBook.SaveAs(sLine)
+                oBook.SaveAs(sLine, If(Val(oExcel.Version) >= 12, 56, -4143))
                 oBook.Close()
                 oExcel.Quit()
                 releaseObject(oExcel)
