@@ -455,7 +455,7 @@ Public Class FrmCurrectionSummary
                             End Select
                             objsheet.Columns.AutoFit()
                         Next
-                        objBk.SaveAs(fileName)
+                        objBk.SaveAs(fileName, If(Val(objApp.Version) >= 12, 56, -4143))
                         objBk.Close()
                         objApp.Quit()
                         releaseObject(objApp)
@@ -494,7 +494,7 @@ Public Class FrmCurrectionSummary
 
                 objsheet.Columns.AutoFit()
 
-                objBk.SaveAs(fileName)
+                objBk.SaveAs(fileName, If(Val(objApp.Version) >= 12, 56, -4143))
                 objBk.Close()
                 objApp.Quit()
                 releaseObject(objApp)
