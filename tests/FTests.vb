@@ -762,4 +762,33 @@ Public Class FTests
         Assert.That(Grid(bulk, "DgvBulk").Rows.Count, [Is].EqualTo(2))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
+
+    ' C3 (job 62): Validate on the transaction import screen (2024 26Q) lists reason C given with a real PAN, and a challan
+    ' serial that has no saved challan (the row is not matched against itself, nor its total against another challan's).
+    <Test>
+    Public Sub Job62_ImportValidateListsReasonCWithAPanAndAnUnknownChallanSerial()
+        Dim org As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'VALIDATE CO', 0)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDepositRevised (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, TotalAmount) values ('" & org & "', '" & challan & "', 2024, 2, '26Q', 1, 5000)", False)
+        ClsDLDataManager.executequery("insert into ChallanSerialRevised (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2024) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "26Q") : ClsDLDataManager.gCurrentFinyear = 2024
+        Dim sheet As New DataTable("DeducteeTransactionsRevised")
+        For Each c In {"ChallanSerial", "Deductee Name", "PAN", "DeducteeCode", "SectionCode", "PaymentAmount", "AmtPaidExeedOneCrore", "DateTaxDeducted", "DateAmountPaid", "TDSAmtUser", "SurchargeAmtUser", "ECAmtUser", "SHECAmtUser", "TotalAmtUser", "TotalTaxDeductedorCollected", "ReasonForNonDeduction", "TotalValueofPurchase", "CertificateNo", "RecordFlag"}
+            sheet.Columns.Add(c)
+        Next
+        For Each r In {({"1", "C"}), ({"7", ""})}
+            sheet.Rows.Add(r(0), "RAVI KUMAR", "ABCPK1234F", "", "94C", "10000", "0", "10/05/2024", "10/05/2024", "100", "0", "0", "0", "100", "100", r(1), "0", "", "A")
+        Next
+        sheet.AcceptChanges()
+        Dim ds As New DataSet
+        ds.Tables.Add(sheet)
+        ds.Tables.Add(ClsDLDataManager.getTable("select SerialNumber from ChallanSerialRevised where ChallnID = '" & challan & "'", True, False))
+        Dim import As New QUAMEFEN.FrmImportExcelRevised With {.DSOrg = ds, .sImpType = "TRANSACTION"}
+        Dialogs.Answer(Sub() import.Show())
+        Dim said = Dialogs.Answer(Sub() CType(Member(import, "btnValidate"), Object).PerformClick())
+        Dim errors = Grid(import, "dgvErrorList").Rows.Cast(Of Telerik.WinControls.UI.GridViewRowInfo)().Select(Function(e) Convert.ToString(e.Cells(1).Value) & ": " & Convert.ToString(e.Cells(4).Value)).ToList()
+        Assert.That(errors, [Does].Contain("1: Invalid selection Option C should only be selected when Tax is deducted at higher rate due to non availabilty of PAN").And.Contain("2: Challan Serial Number mismatch from data"), String.Join(" | ", errors.Concat(said)))
+        import.Dispose()
+    End Sub
 End Class
