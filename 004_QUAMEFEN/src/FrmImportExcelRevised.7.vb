@@ -21,7 +21,7 @@ Partial Public Class FrmImportExcelRevised
             For j As Integer = 0 To dgv.ColumnCount - 1
                 Dim column As Telerik.WinControls.UI.GridViewColumn = DirectCast(dgv.Columns(j), Telerik.WinControls.UI.GridViewColumn)
                 If column.ReadOnly Then Continue For
-                If column.ToString().Contains("DataGridViewTextBoxColumn") Then
+                If TypeOf column Is Telerik.WinControls.UI.GridViewTextBoxColumn Then
                     Dim txtcolumn As Telerik.WinControls.UI.GridViewTextBoxColumn = DirectCast(column, Telerik.WinControls.UI.GridViewTextBoxColumn)
                     Dim maxlength = txtcolumn.MaxLength
                     If maxlength > 0 Then
@@ -97,7 +97,7 @@ Partial Public Class FrmImportExcelRevised
             For j As Integer = 0 To dgv.ColumnCount - 1
                 Dim column As Telerik.WinControls.UI.GridViewColumn = DirectCast(dgv.Columns(j), Telerik.WinControls.UI.GridViewColumn)
                 If column.ReadOnly Then Continue For
-                If column.ToString().Contains("DataGridViewTextBoxColumn") Then
+                If TypeOf column Is Telerik.WinControls.UI.GridViewTextBoxColumn Then
                     Dim txtcolumn As Telerik.WinControls.UI.GridViewTextBoxColumn = DirectCast(column, Telerik.WinControls.UI.GridViewTextBoxColumn)
                     Dim maxlength = txtcolumn.MaxLength
                     If maxlength > 0 Then
