@@ -16,17 +16,17 @@ Partial Public Class FrmImportExcel
             If CheckFormat <> "" Then
                 ' A blank or Nothing cell leaves its current error text as it is. Any exception
                 ' leaves the cell unchanged.
-                If Not IsNothing(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
-                    If Convert.ToString(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) <> "" Then
+                If Not IsNothing(e.Value) Then
+                    If Convert.ToString(e.Value) <> "" Then
                         ' Cells for the PAN pattern are upper-cased before the check. The three
                         ' placeholder words are accepted in place of a real PAN, and the
                         ' comparison ignores case under Option Compare Text.
                         If CheckFormat = "^[A-Za-z]{5}[0-9]{4}[A-Za-z]{1}$" Then
                             dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = UCase(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-                            If dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "PANNOTREQD" Or dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "PANNOTAVBL" Or dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "PANAPPLIED" Then
+                            If e.Value = "PANNOTREQD" Or e.Value = "PANNOTAVBL" Or e.Value = "PANAPPLIED" Then
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
                             Else
-                                If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), CheckFormat) Then
+                                If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(e.Value), CheckFormat) Then
                                     dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = "Please check the format of data."
                                 Else
                                     dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
@@ -34,7 +34,7 @@ Partial Public Class FrmImportExcel
                             End If
 
                         Else
-                            If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), CheckFormat) Then
+                            If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(e.Value), CheckFormat) Then
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = "Please check the format of data."
                             Else
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
