@@ -31,7 +31,7 @@ Partial Public Class FrmPensionDetails2021
             ' RecState 1 and the reader is fetched again. With no ID, the loop exits and loading
             ' goes on with the current row.
             Do
-                DR = SalaryObject.getDeducteeDR("", False)
+                DR = SalaryObject.getDeducteeDR(DeducteeId, False)
                 If DR Is Nothing Then GoTo NoDeducteeData
                 If DR.HasRows = False Then GoTo NoDeducteeData
                 DR.Read()
