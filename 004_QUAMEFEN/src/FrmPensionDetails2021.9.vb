@@ -31,7 +31,7 @@ Partial Public Class FrmPensionDetails2021
                         ' Both sides are upper-cased, so the match ignores letter case.
                         Select Case .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper
                             Case "Deduction under section 80TTA".ToUpper, "Deduction under section 80TTB".ToUpper, "Deduction under section 80GGC".ToUpper
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End Select
 
                     End If
