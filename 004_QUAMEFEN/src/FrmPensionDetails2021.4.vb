@@ -22,7 +22,7 @@ Partial Public Class FrmPensionDetails2021
             If gCurrentFinyear >= 2015 Then
 
                 For intRow As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim DSection As String = DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnSection80C").Value.ToString()
+                    Dim DSection As String = DgvChapterVIA80C.Rows(intRow).Cells("ColumnSection80C").Value.ToString()
                     ' Option Compare Text makes this match ignore case. Any section other than 80C
                     ' and 80CCC, including a blank or DBNull one, falls into the third group. A
                     ' cell holding Nothing makes ToString throw, and the catch then shows the
@@ -31,11 +31,11 @@ Partial Public Class FrmPensionDetails2021
                         Case "80C"
                             ' DBNull counts as 0. A value that is not a number throws into the
                             ' catch below.
-                            dbl80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value))
+                            dbl80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
-                            dblEITotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value))
+                            dblEITotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))
                         Case Else
-                            dblpensiontotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value))
+                            dblpensiontotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))
                     End Select
                 Next
 
@@ -62,14 +62,14 @@ Partial Public Class FrmPensionDetails2021
             ElseIf gCurrentFinyear = 2014 Then
 
                 For intRow As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim DSection As String = DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnSection80C").Value.ToString()
+                    Dim DSection As String = DgvChapterVIA80C.Rows(intRow).Cells("ColumnSection80C").Value.ToString()
                     Select Case (DSection)
                         Case "80C"
-                            dbl80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value))
+                            dbl80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
-                            dblEITotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value))
+                            dblEITotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))
                         Case Else
-                            dblpensiontotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(intRow).Cells("ColumnDeductibleAmt80C").Value))
+                            dblpensiontotal += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))
                     End Select
                 Next
                 ' For 2014 only 80C may reach 150000, while 80CCC and the third group stop at
