@@ -38,8 +38,8 @@ Partial Public Class FrmPensionDetails2021
             EditorTextbox = sender
 
 
-            ' Entries over the length limit for their column skip all capping. Exit Select leaves
-            ' only this column Select, so such an entry still reaches the rounding at the end.
+            ' Description or section text over its length limit leaves only this column Select by
+            ' Exit Select, so such an entry still reaches the rounding at the end.
             Select Case DgvViaT.Columns(DgvViaT.CurrentCell.ColumnIndex).Name
                 Case "AllDesc", "Description"
                     If EditorTextbox.Text.Length > 49 Then
@@ -50,9 +50,6 @@ Partial Public Class FrmPensionDetails2021
                         Exit Select
                     End If
                 Case Else
-                    If EditorTextbox.Text.Length > 14 Then
-                        Exit Select
-                    Else
                         ' The three blocks for cells 5, 6 and 7 test the current column index, so
                         ' only one of them runs per call. Editing the claimed amount recomputes
                         ' both the qualifying and the deductible amount from it.
@@ -595,7 +592,6 @@ Partial Public Class FrmPensionDetails2021
                             End Select
                         End If
 
-                    End If
             End Select
             ' This runs after every column edit that did not leave early, including edits of the
             ' description and section columns. Capping happens before rounding, and the caps are
