@@ -599,15 +599,15 @@ Partial Public Class FrmPensionDetails2021
             ' rupees; otherwise two decimal places keep paise. Math.Round with no mode rounds a
             ' midpoint to the even neighbour: 1234.5 becomes 1234 and 1235.5 becomes 1236.
             If roundoffsalflag Then
-                ' CDbl of a DBNull or non-numeric cell throws here and ends in the Catch message.
+                ' A DBNull cell is left as is; non-numeric text makes CDbl throw into the Catch message.
                 ' Cells already rounded keep their new values.
-                DgvViaT.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(5).Value), 0)
-                DgvViaT.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(6).Value), 0)
-                DgvViaT.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(DgvViaT.CurrentRow.Cells(5).Value) Then DgvViaT.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(DgvViaT.CurrentRow.Cells(6).Value) Then DgvViaT.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(DgvViaT.CurrentRow.Cells(7).Value) Then DgvViaT.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(7).Value), 0)
             Else
-                DgvViaT.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(5).Value), 2)
-                DgvViaT.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(6).Value), 2)
-                DgvViaT.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(DgvViaT.CurrentRow.Cells(5).Value) Then DgvViaT.CurrentRow.Cells(5).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(DgvViaT.CurrentRow.Cells(6).Value) Then DgvViaT.CurrentRow.Cells(6).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(DgvViaT.CurrentRow.Cells(7).Value) Then DgvViaT.CurrentRow.Cells(7).Value = Math.Round(CDbl(DgvViaT.CurrentRow.Cells(7).Value), 2)
 
             End If
         Catch ex As Exception
