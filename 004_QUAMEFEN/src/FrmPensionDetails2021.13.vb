@@ -73,12 +73,12 @@ Partial Public Class FrmPensionDetails2021
                 BtnOpenSectionOthers.Enabled = False
             ElseIf gCurrentFinyear >= 2023 And fetchingdata = False Then
                 Dim Deduction2023 As String = "Deduction under section 80CCH (Agnipath Scheme)"
-                ' Only the plain Agnipath description triggers the reminder, not the 80CCH(1) or
-                ' 80CCD(2) text. The lookup reads SalaryObject.DSSalary rather than the grid, so
+                ' The plain Agnipath and the 80CCD(2) descriptions trigger the reminder, not the
+                ' 80CCH(1) text. The lookup reads SalaryObject.DSSalary rather than the grid, so
                 ' an unsaved grid entry does not count. The message does not stop processing, and
                 ' it can appear once for each matching row.
-                If gCurrentFinyear >= 2023 And CStr(DgvChapterVIAOthers.Rows(chkind).Cells.Item(3).Value) = "Deduction under section 80CCH (Agnipath Scheme)" Then
-                    Dim salamnt As DataRow() = SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & Deduction2023 & "' AND GrossAmt>0")
+                If gCurrentFinyear >= 2023 And (CStr(DgvChapterVIAOthers.Rows(chkind).Cells.Item(3).Value) = "Deduction under section 80CCH (Agnipath Scheme)" Or CStr(DgvChapterVIAOthers.Rows(chkind).Cells.Item(3).Value) = "Any other including 80CCD(2) [Employer's cont. to NPS]") Then
+                    Dim salamnt As DataRow() = SalaryObject.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & Deduction2023 & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0")
 
                     If salamnt.Length > 0 Then
                         ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " + vbCrLf + "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
