@@ -307,11 +307,12 @@ Partial Public Class FrmSalaryDetails
                         DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value = DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value
                     End If
                     ' The clamp to gross comes after the statutory caps, so each amount ends as
-                    ' the smallest of the entered value, the section limit and the gross. For
+                    ' the smallest of the entered value, the section limit and the gross (for
+                    ' column 7, the qualifying amount, itself bounded by the gross). For
                     ' example, 80D with gross 30000 and deductible 45000 becomes 40000 in the
                     ' third pass and 30000 here.
-                    If CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value) Then
-                        DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value = DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value
+                    If CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value) Then
+                        DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value = DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value
                     End If
                 End If
             End If

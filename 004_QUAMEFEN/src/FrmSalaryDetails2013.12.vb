@@ -711,8 +711,8 @@ Partial Public Class FrmSalaryDetails2013
             If CType(DgvChapterVIAOthers.Rows(i).Cells(6).Value, Double) > CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double) Then
                 DgvChapterVIAOthers.Rows(i).Cells(6).Value = DgvChapterVIAOthers.Rows(i).Cells(5).Value
             End If
-            If CType(DgvChapterVIAOthers.Rows(i).Cells(7).Value, Double) > CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double) Then
-                DgvChapterVIAOthers.Rows(i).Cells(7).Value = DgvChapterVIAOthers.Rows(i).Cells(5).Value
+            If CType(DgvChapterVIAOthers.Rows(i).Cells(7).Value, Double) > CType(DgvChapterVIAOthers.Rows(i).Cells(6).Value, Double) Then
+                DgvChapterVIAOthers.Rows(i).Cells(7).Value = DgvChapterVIAOthers.Rows(i).Cells(6).Value
             End If
         Next
 

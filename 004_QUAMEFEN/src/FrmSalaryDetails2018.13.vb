@@ -879,9 +879,9 @@ Partial Public Class FrmSalaryDetails2018
             End If
 
 
-            ' Same bound for cell 7. A capped value below cell 5 is left as it is.
-            If CDbl(DgvChapterVIAOthers.Rows(i).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) Then
-                DgvChapterVIAOthers.Rows(i).Cells(7).Value = DgvChapterVIAOthers.Rows(i).Cells(5).Value
+            ' Cell 7 may never exceed cell 6. A capped value below cell 6 is left as it is.
+            If CDbl(DgvChapterVIAOthers.Rows(i).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then
+                DgvChapterVIAOthers.Rows(i).Cells(7).Value = DgvChapterVIAOthers.Rows(i).Cells(6).Value
 
 
             End If

@@ -619,9 +619,9 @@ Partial Public Class FrmSalaryDetails2021
             ' Final clamp: whatever the section, columns 6 and 7 end at or below column 5. For
             ' example, take 80D in 2019 with column 5 at 60000 and column 7 typed as 90000. The
             ' cap allows up to 100000, so only this line brings it to 60000. Column 7 is bounded
-            ' by column 5 and the section cap, not by column 6.
+            ' by column 6, which is already bounded by column 5, and by the section cap.
             If CDbl(DgvChapterVIAOthers.Rows(t).Cells(6).Value) > CDbl(DgvChapterVIAOthers.Rows(t).Cells(5).Value) Then DgvChapterVIAOthers.Rows(t).Cells(6).Value = DgvChapterVIAOthers.Rows(t).Cells(5).Value
-            If CDbl(DgvChapterVIAOthers.Rows(t).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(t).Cells(5).Value) Then DgvChapterVIAOthers.Rows(t).Cells(7).Value = DgvChapterVIAOthers.Rows(t).Cells(5).Value
+            If CDbl(DgvChapterVIAOthers.Rows(t).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(t).Cells(6).Value) Then DgvChapterVIAOthers.Rows(t).Cells(7).Value = DgvChapterVIAOthers.Rows(t).Cells(6).Value
         Next
         ' Reached only when every row passed the checks above.
         ShowMsg80CCD1_ShowHide80TTA_B(1)

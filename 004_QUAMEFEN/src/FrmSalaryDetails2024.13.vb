@@ -807,8 +807,8 @@ Partial Public Class FrmSalaryDetails2024
                     If CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(6).Value) > CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(5).Value) Then
                         DgvChapterVIAOthers.Rows(cnt).Cells(6).Value = DgvChapterVIAOthers.Rows(cnt).Cells(5).Value
                     End If
-                    If CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(5).Value) Then
-                        DgvChapterVIAOthers.Rows(cnt).Cells(7).Value = DgvChapterVIAOthers.Rows(cnt).Cells(5).Value
+                    If CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(cnt).Cells(6).Value) Then
+                        DgvChapterVIAOthers.Rows(cnt).Cells(7).Value = DgvChapterVIAOthers.Rows(cnt).Cells(6).Value
                     End If
                 End If
             End If

@@ -549,7 +549,7 @@ Partial Public Class FrmSalaryDetails2026
             ' 80D in 2019 with 30000 in cell 5 and 40000 typed into cell 6 survives the 100000 cap
             ' and is cut to 30000 here.
             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(6).Value) > CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = DgvChapterVIAOthers.Rows(i).Cells(5).Value
-            If CDbl(DgvChapterVIAOthers.Rows(i).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = DgvChapterVIAOthers.Rows(i).Cells(5).Value
+            If CDbl(DgvChapterVIAOthers.Rows(i).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = DgvChapterVIAOthers.Rows(i).Cells(6).Value
 
         Next
         ' Runs only after every row has passed, since each check above exits the handler.

@@ -780,7 +780,7 @@ Partial Public Class FrmSalaryDetails2026Revised
             ' cell 5 = 30000 and an entered cell 6 of 90000. The second pass leaves 90000 because
             ' it is under the 100000 limit, and this line cuts it to 30000.
             If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) > CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = DgvChapterVIAOthers.Rows(Temp).Cells(5).Value
-            If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = DgvChapterVIAOthers.Rows(Temp).Cells(5).Value
+            If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = DgvChapterVIAOthers.Rows(Temp).Cells(6).Value
 
         Next
         ShowMsg80CCD1_ShowHide80TTA_B(1)

@@ -201,7 +201,7 @@ Partial Public Class FrmSalaryDetailsRevised
             ' 5, whatever the section cap is. Example for 80D: entered 30000, typed 45000, first
             ' capped to 40000 and then to 30000.
             If CDbl(DgvChapterVIAOthers.Rows(R).Cells(6).Value) > CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) Then DgvChapterVIAOthers.Rows(R).Cells(6).Value = DgvChapterVIAOthers.Rows(R).Cells(5).Value
-            If CDbl(DgvChapterVIAOthers.Rows(R).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) Then DgvChapterVIAOthers.Rows(R).Cells(7).Value = DgvChapterVIAOthers.Rows(R).Cells(5).Value
+            If CDbl(DgvChapterVIAOthers.Rows(R).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(R).Cells(6).Value) Then DgvChapterVIAOthers.Rows(R).Cells(7).Value = DgvChapterVIAOthers.Rows(R).Cells(6).Value
         Next
         ' The panel is hidden only after every row has passed the error checks.
         PnlChapterVIAOthers.Visible = False

@@ -759,8 +759,8 @@ Partial Public Class FrmSalaryDetails2013Revised
             If CDbl(DgvChapterVIAOthers.Rows(k).Cells(6).Value) > CDbl(DgvChapterVIAOthers.Rows(k).Cells(5).Value) Then
                 DgvChapterVIAOthers.Rows(k).Cells(6).Value = DgvChapterVIAOthers.Rows(k).Cells(5).Value
             End If
-            If CDbl(DgvChapterVIAOthers.Rows(k).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(k).Cells(5).Value) Then
-                DgvChapterVIAOthers.Rows(k).Cells(7).Value = DgvChapterVIAOthers.Rows(k).Cells(5).Value
+            If CDbl(DgvChapterVIAOthers.Rows(k).Cells(7).Value) > CDbl(DgvChapterVIAOthers.Rows(k).Cells(6).Value) Then
+                DgvChapterVIAOthers.Rows(k).Cells(7).Value = DgvChapterVIAOthers.Rows(k).Cells(6).Value
             End If
         Next
         ShowMsg80CCD1_ShowHide80TTA_B(1)
