@@ -631,7 +631,8 @@ Partial Public Class FrmSalaryDetails2021
             Total80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIAOthers.Rows(i).Cells("ColumnDeductibleAmtOther").Value), 0, DgvChapterVIAOthers.Rows(i).Cells("ColumnDeductibleAmtOther").Value))
 
         Next
-        ' CDbl below throws on empty text, so these two fields start as "0".
+        ' CDbl below throws on empty text, so these three fields start as "0".
+        If TxtRebate.Text = "" Then TxtRebate.Text = "0"
         If txtAftRebate.Text = "" Then txtAftRebate.Text = "0"
         If TxtSurcharge.Text = "" Then TxtSurcharge.Text = "0"
         ' Math.Round with no MidpointRounding rounds halves to the even neighbour, so 12344.5

@@ -825,8 +825,9 @@ Partial Public Class FrmSalaryDetails2024
             Total = Total + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIAOthers.Rows(cnt1).Cells("ColumnDeductibleAmtOther").Value) = True, 0, DgvChapterVIAOthers.Rows(cnt1).Cells("ColumnDeductibleAmtOther").Value))
         Next
         ' CDbl("") throws, so empty fields become "0" before the round-off branch converts them.
-        ' This runs whether or not roundoffsalflag is set, so both fields show "0" afterwards
+        ' This runs whether or not roundoffsalflag is set, so all three fields show "0" afterwards
         ' either way.
+        If TxtRebate.Text = "" Then TxtRebate.Text = "0"
         If txtAftRebate.Text = "" Then txtAftRebate.Text = "0"
         If TxtSurcharge.Text = "" Then TxtSurcharge.Text = "0"
         If roundoffsalflag Then

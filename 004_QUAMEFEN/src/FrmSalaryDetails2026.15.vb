@@ -565,6 +565,7 @@ Partial Public Class FrmSalaryDetails2026
             VIATotGross += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIAOthers.Rows(i).Cells("ColumnDeductibleAmtOther").Value), 0, DgvChapterVIAOthers.Rows(i).Cells("ColumnDeductibleAmtOther").Value))
         Next
         ' Empty boxes become "0" so the CDbl calls below do not throw on an empty string.
+        If TxtRebate.Text = "" Then TxtRebate.Text = "0"
         If txtAftRebate.Text = "" Then txtAftRebate.Text = "0"
         If TxtSurcharge.Text = "" Then TxtSurcharge.Text = "0"
         If roundoffsalflag = True Then
