@@ -107,6 +107,28 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job34_AChapterVIADeductibleTypedAboveItsQualifyingAmountIsCutToIt()
+        NewEmployee("LEELA NAIR", "ABMPN8642Q")
+        Dim f As New QUAMEFEN.FrmSalaryDetails2026
+        f.Show()
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "1500000"
+        Dim said = Dialogs.Answer(Sub() CType(f.Controls.Find("BtnOpenSectionOthers", True)(0), Button).PerformClick())
+        ' An employer's NPS row: gross 50000, qualifying 30000, deductible typed as 40000, then the panel's OK.
+        Dim grid = CType(f.Controls.Find("DgvChapterVIAOthers", True)(0), DataGridView)
+        For Each c In {({"ColumnDescriptionOther", "Any other including 80CCD(2) [Employer's cont. to NPS]"}), ({"ColumnGrossAmtOther", "50000"}), ({"ColumnQualifyingAmtOther", "30000"}), ({"ColumnDeductibleAmtOther", "40000"})}
+            grid.CurrentCell = grid.Rows(0).Cells(c(0))
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = c(1)
+        Next
+        grid.CurrentCell = grid.Rows(1).Cells("ColumnDescriptionOther")
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button11", True)(0), Button).PerformClick()))
+        Dim shown = {CStr(grid.Rows(0).Cells("ColumnDeductibleAmtOther").Value), f.Controls.Find("TxtFld9II", True)(0).Text}
+        f.Close()
+        Assert.That(shown, [Is].EqualTo({"30000", "30000"}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job34_TheOldRegimeChosenFromTheListIsTaxedOnItsSlabs()
         Dim emp As String = NewEmployee("KAVITA IYER", "ABMPI2468L")
         Dim f As New QUAMEFEN.FrmSalaryDetails2026
