@@ -38,9 +38,9 @@ Partial Public Class FrmPensionDetails2021Revised
                         ' "deduction under section 80d" still selects the 80D rules.
                         Select Case .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value.ToString.ToUpper
                             Case "Deduction under section 80TTA".ToUpper, "Deduction under section 80TTB".ToUpper, "Deduction under section 80GGC".ToUpper
-                                ' On the new-row line, column 4 is blanked and the description in
-                                ' column 3 is left as chosen.
-                                .MasterView.TableAddNewRow.Cells(4).Value = ""
+                                ' On the new-row line, the chosen description in column 3 itself
+                                ' is blanked.
+                                .MasterView.TableAddNewRow.Cells(e.ColumnIndex).Value = ""
                         End Select
                     End If
                 Else
