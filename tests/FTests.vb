@@ -608,6 +608,42 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
+    ' Pension (job 64): a pensioner with no joining date (none is asked of a pensioner) picked on
+    ' the pension screen gets the rest of their details filled in, the gender among them.
+    <Test>
+    Public Sub Job64_PensionerWithoutJoiningDateIsFilledWhenPicked()
+        Dim revised As Form = OpenCorrection("PNEC64642A", "PENSION TWO")
+        Assert.That(OpenStep(revised, "RadToggleButton8").Count, [Is].EqualTo(1))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC64642A'")
+        ClsDLDataManager.executequery("update DeducteeMaster set Gender = 1, DateofJoining = NULL where OrgId = '" & org & "' and PAN = 'ABCPK1234F'", False)
+        Dim gender As Integer = -1
+        Dim watcher As New Timer With {.Interval = 200}
+        AddHandler watcher.Tick, Sub()
+                                     Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Name = "FrmPensionDetails2021Revised")
+                                     If f Is Nothing OrElse gender <> -1 Then Return
+                                     gender = -2
+                                     Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
+                                     Try
+                                         Dialogs.Answer(Sub()
+                                                            For Each ch As Char In "RAM"
+                                                                GetType(Control).GetMethod("OnKeyDown", BF).Invoke(c("txtName"), New Object() {New KeyEventArgs(CType(AscW(ch), Keys))})
+                                                                c("txtName").Text &= ch
+                                                            Next
+                                                        End Sub, work:=Function(x) x Is f)
+                                         CType(c("lstviewDeductee"), ListView).Items(0).Selected = True
+                                         Dialogs.Answer(Sub() f.GetType().GetMethod("Lstvalue", BF).Invoke(f, Nothing), work:=Function(x) x Is f)
+                                         gender = CType(c("CmbGender"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex
+                                     Finally
+                                         f.BeginInvoke(New MethodInvoker(Sub() f.Close()))
+                                     End Try
+                                 End Sub
+        watcher.Start()
+        Dialogs.Answer(Sub() CType(Member(DefaultForm("ShowPensioners"), "btnNew"), Object).PerformClick(), work:=Function(x) x.Name = "FrmPensionDetails2021Revised")
+        watcher.Stop()
+        Assert.That(gender, [Is].EqualTo(1))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
     Private Function Grid(f As Form, name As String) As Telerik.WinControls.UI.RadGridView
         Return CType(Member(f, name), Telerik.WinControls.UI.RadGridView)
     End Function
