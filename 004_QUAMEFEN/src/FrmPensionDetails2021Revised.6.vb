@@ -42,10 +42,6 @@ Partial Public Class FrmPensionDetails2021Revised
                     Else
                     End If
                 Case Else
-                    ' A numeric entry longer than 14 characters skips all the capping below, but
-                    ' the rounding at the end still runs on it.
-                    If txt.Text.Length > 14 Then
-                    Else
 
                         ' Columns are chosen here by position while the outer Select chooses by
                         ' name. Only one of the three blocks for indexes 5, 6 and 7 runs on a
@@ -711,7 +707,6 @@ Partial Public Class FrmPensionDetails2021Revised
                         End If
 
 
-                    End If
 
             End Select
 
