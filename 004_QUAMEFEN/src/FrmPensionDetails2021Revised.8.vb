@@ -823,16 +823,15 @@ Partial Public Class FrmPensionDetails2021Revised
             ' Description and Section columns. Math.Round with no mode rounds halves to even. With
             ' roundoffsalflag set, 12500.5 becomes 12500 and 12501.5 becomes 12502. Otherwise
             ' amounts keep two decimals, so 10000.125 becomes 10000.12. A DBNull in any of columns
-            ' 5 to 7 makes CDbl throw, and the Catch reports it. A cell holding Nothing is written
-            ' back as 0.
+            ' 5 to 7 is left as is. A cell holding Nothing is written back as 0.
             If roundoffsalflag = True Then
-                CType(dgv, RadGridView).CurrentRow.Cells(5).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(5).Value), 0)
-                CType(dgv, RadGridView).CurrentRow.Cells(6).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(6).Value), 0)
-                CType(dgv, RadGridView).CurrentRow.Cells(7).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(7).Value), 0)
+                If Not IsDBNull(CType(dgv, RadGridView).CurrentRow.Cells(5).Value) Then CType(dgv, RadGridView).CurrentRow.Cells(5).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(5).Value), 0)
+                If Not IsDBNull(CType(dgv, RadGridView).CurrentRow.Cells(6).Value) Then CType(dgv, RadGridView).CurrentRow.Cells(6).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(6).Value), 0)
+                If Not IsDBNull(CType(dgv, RadGridView).CurrentRow.Cells(7).Value) Then CType(dgv, RadGridView).CurrentRow.Cells(7).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(7).Value), 0)
             Else
-                CType(dgv, RadGridView).CurrentRow.Cells(5).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(5).Value), 2)
-                CType(dgv, RadGridView).CurrentRow.Cells(6).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(6).Value), 2)
-                CType(dgv, RadGridView).CurrentRow.Cells(7).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(7).Value), 2)
+                If Not IsDBNull(CType(dgv, RadGridView).CurrentRow.Cells(5).Value) Then CType(dgv, RadGridView).CurrentRow.Cells(5).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(5).Value), 2)
+                If Not IsDBNull(CType(dgv, RadGridView).CurrentRow.Cells(6).Value) Then CType(dgv, RadGridView).CurrentRow.Cells(6).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(6).Value), 2)
+                If Not IsDBNull(CType(dgv, RadGridView).CurrentRow.Cells(7).Value) Then CType(dgv, RadGridView).CurrentRow.Cells(7).Value = Math.Round(CDbl(CType(dgv, RadGridView).CurrentRow.Cells(7).Value), 2)
             End If
 
         Catch Exx As Exception
