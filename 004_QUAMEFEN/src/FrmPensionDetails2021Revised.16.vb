@@ -415,8 +415,8 @@ Partial Public Class FrmPensionDetails2021Revised
                 ' Doubles the apostrophe in "Employer's" so the DataTable.Select filter literal
                 ' does not end early. The 80CCH text below has no apostrophe, so it is used as is.
                 aColumnname = Replace(aColumnname, "'", "''")
-                ' FY 2018 to 2022 check the 80CCD(2) row against total pension. From FY 2023 only
-                ' the 80CCH row is checked, although the message names both sections.
+                ' FY 2018 to 2022 check the 80CCD(2) row against total pension. From FY 2023 the
+                ' 80CCH and the 80CCD(2) rows are checked, as the message names both sections.
                 If gCurrentFinyear > 2017 And gCurrentFinyear < 2023 Then
                     If ObjPensionRevised.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & aColumnname & "' AND GrossAmt>0").Length > 0 Then
                         ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2) " & vbCrLf & "[Employer's cont. to NPS] is included in 'Total amount of Pension'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -425,7 +425,7 @@ Partial Public Class FrmPensionDetails2021Revised
 
                 aColumnname = "Deduction under section 80CCH (Agnipath Scheme)"
                 If gCurrentFinyear >= 2023 Then
-                    If ObjPensionRevised.DSSalary.Tables("SalaryDeductionOthers").Select("Description='" & aColumnname & "' AND GrossAmt>0").Length > 0 Then
+                    If ObjPensionRevised.DSSalary.Tables("SalaryDeductionOthers").Select("(Description='" & aColumnname & "' OR Description='Any other including 80CCD(2) [Employer''s cont. to NPS]') AND GrossAmt>0").Length > 0 Then
                         ShowMessage("Please ensure that 'Gross amount' entered in 80CCD(2)/80CCH " & vbCrLf & "is included in 'Total amount of salary'", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                     End If
                 End If
