@@ -172,13 +172,13 @@ Partial Public Class FrmPensionDetails2021Revised
                 For i As Integer = 0 To Me.DgvChapterVIA80C.RowCount - 1
                     ' A row whose section cell holds Nothing throws here. The catch then shows the
                     ' message, and TxtFld9I keeps its old value.
-                    Dim ssection As String = DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Dim ssection As String = DgvChapterVIA80C.Rows(i).Cells("ColumnSection80C").Value.ToString
                     If ssection = "80C" Then
-                        Grand80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        Grand80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     ElseIf ssection = "80CCC" Then
-                        Grand80ccc += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        Grand80ccc += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     Else
-                        Grand80ccd1 += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        Grand80ccd1 += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     End If
                 Next
 
@@ -209,13 +209,13 @@ Partial Public Class FrmPensionDetails2021Revised
                 Dim intMaxLimitAmount As Double = 150000
 
                 For i As Integer = 0 To Me.DgvChapterVIA80C.RowCount - 1
-                    Dim ssection As String = DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Dim ssection As String = DgvChapterVIA80C.Rows(i).Cells("ColumnSection80C").Value.ToString
                     If ssection = "80C" Then
-                        Grand80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        Grand80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     ElseIf ssection = "80CCC" Then
-                        Grand80ccc += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        Grand80ccc += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     Else
-                        Grand80ccd1 += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
+                        Grand80ccd1 += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(i).Cells("ColumnDeductibleAmt80C").Value))
                     End If
                 Next
                 If Grand80c > intMaxLimitAmount Then Grand80c = intMaxLimitAmount
