@@ -263,7 +263,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                                     DGVAllowances.CurrentRow.Cells(6).ReadOnly = True
                                     DGVAllowances.CurrentRow.Cells(7).Value = "Death cum retirement gratuity under section 10(10)"
                                     DGVAllowances.CurrentRow.Cells(7).ReadOnly = True
-                                Case "Commuted value of pension under section 10(10A). (Col. No. 342)".ToUpper
+                                Case "Commuted value of pension under section 10(10A)".ToUpper
                                     DGVAllowances.CurrentRow.Cells(6).Value = "Section 10(10A)"
                                     DGVAllowances.CurrentRow.Cells(6).ReadOnly = True
                                     DGVAllowances.CurrentRow.Cells(7).Value = "Commuted value of pension under section 10(10A)"

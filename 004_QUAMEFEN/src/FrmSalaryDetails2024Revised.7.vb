@@ -268,7 +268,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                                     .CurrentRow.Cells(6).ReadOnly = True
                                     .CurrentRow.Cells(7).Value = "Death cum retirement gratuity under section 10(10)"
                                     .CurrentRow.Cells(7).ReadOnly = True
-                                Case "Commuted value of pension under section 10(10A). (Col. No. 342)".ToUpper()
+                                Case "Commuted value of pension under section 10(10A)".ToUpper()
                                     .CurrentRow.Cells(6).Value = "Section 10(10A)"
                                     .CurrentRow.Cells(6).ReadOnly = True
                                     .CurrentRow.Cells(7).Value = "Commuted value of pension under section 10(10A)"
