@@ -72,7 +72,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                         Case Is >= 2019
                             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 150000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 150000
-                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
                             Else
                                 ' For 80EEA and 80EEB at or under 150000, cells 6 and 7 are
                                 ' overwritten with cell 5 even when they already hold values. Most
@@ -93,7 +93,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                         Case Is >= 2019
                             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 150000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 150000
-                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
                             Else
                                 DgvChapterVIAOthers.Rows(i).Cells(6).Value = Val(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                                 DgvChapterVIAOthers.Rows(i).Cells(7).Value = Val(DgvChapterVIAOthers.Rows(i).Cells(5).Value)

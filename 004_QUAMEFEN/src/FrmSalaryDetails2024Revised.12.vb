@@ -90,7 +90,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                             ' the 80GGC and 80GGA branches, returns 0 instead.
                             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 150000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 150000
-                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
                             Else
                                 DgvChapterVIAOthers.Rows(i).Cells(6).Value = Val(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                                 DgvChapterVIAOthers.Rows(i).Cells(7).Value = Val(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
@@ -108,7 +108,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                             ' before it.
                             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 150000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 150000
-                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 150000
                             Else
                                 DgvChapterVIAOthers.Rows(i).Cells(6).Value = Val(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                                 DgvChapterVIAOthers.Rows(i).Cells(7).Value = Val(DgvChapterVIAOthers.Rows(i).Cells(5).Value)

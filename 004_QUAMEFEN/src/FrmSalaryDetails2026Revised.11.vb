@@ -87,7 +87,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                             If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value) > 150000 Then
 
                                 If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = 150000
-                                If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = 150000
+                                If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(7).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = 150000
 
                             Else
                                 DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = Val(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value)
@@ -114,7 +114,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                             If CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value) > 150000 Then
 
                                 If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = 150000
-                                If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = 150000
+                                If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(7).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = 150000
 
                             Else
                                 DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = Val(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value)
