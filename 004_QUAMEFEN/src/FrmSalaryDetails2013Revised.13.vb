@@ -242,6 +242,7 @@ Partial Public Class FrmSalaryDetails2013Revised
 #End Region
 
     Private Sub Lstvalue()
+        If Me.lstviewDeductee.SelectedItems.Count = 0 Then Exit Sub
         If Dt80C.Rows.Count > 0 Then
             Dt80C.Rows.Clear()
         End If
@@ -261,6 +262,8 @@ Partial Public Class FrmSalaryDetails2013Revised
             Orgid = My.Settings.gCurrentOrgID
             Me.lstviewDeductee.Visible = False
         Catch ex As Exception
+            Call modCommon.ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
         End Try
         If bAddNewRevised Then
             Dim Obj As New DataAccessLayer.ClsDLSalaryDetails(empid, gCurrentFinyear, True)
