@@ -21,8 +21,8 @@ Partial Public Class FrmSalaryDetails2013Revised
                 Dim Th As New PAN
                 ' A blank PAN is accepted; only a non-blank value must pass the lender format
                 ' check. VB's Or evaluates both sides, so both read the cell text.
-                Dim ironet As Boolean = Th.LenderPanformatcheck(DgvLender.Rows(i).Cells(5).Value.ToString) Or
-    Convert.ToBoolean(IIf(Trim(DgvLender.Rows(i).Cells(5).Value.ToString) = "", True, False))
+                Dim ironet As Boolean = Th.LenderPanformatcheck(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) Or
+    Convert.ToBoolean(IIf(Trim(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) = "", True, False))
                 ' The first invalid row stops the loop and reopens the panel so the user can
                 ' correct it; rows after it are not checked on this pass.
                 If ironet = False Then
@@ -42,8 +42,8 @@ Partial Public Class FrmSalaryDetails2013Revised
             PanelHousingLoan.Visible = False
             For i = 0 To DgvLender.RowCount - 1
                 Dim Th As New PAN
-                Dim ironet As Boolean = Th.LenderPanformatcheck(DgvLender.Rows(i).Cells(5).Value.ToString) Or
-    Convert.ToBoolean(IIf(Trim(DgvLender.Rows(i).Cells(5).Value.ToString) = "", True, False))
+                Dim ironet As Boolean = Th.LenderPanformatcheck(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) Or
+    Convert.ToBoolean(IIf(Trim(Convert.ToString(DgvLender.Rows(i).Cells(5).Value)) = "", True, False))
                 If ironet = False Then
                     ShowMessage("Invalid PAN Format", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, Nothing)
                     PanelHousingLoan.Visible = True
