@@ -680,6 +680,10 @@ Partial Public Class FrmSalaryDetails2013Revised
 
                     If ClsDLDataManager.executeTransaction(oblist) = True Then
                         ShowMessage("Record Saved Successfully..", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                        SalaryidRevised = ObjSalaryRevised.Salaryid
+                        SalaryRecordFlag = "A"
+                        Button1.Text = "Update"
+                        txtName.Enabled = False
                     End If
 
             End Select
