@@ -83,6 +83,7 @@ Partial Public Class FrmSalaryDetails2013Revised
                             Case 5, 6, 7
                                 txtSalaryDetailsElement.TextAlign = HorizontalAlignment.Right
                             Case Else
+                                txtSalaryDetailsElement.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' Same remove-then-add pattern as the dropdown, so
                         ' txtBoxSalarydetails_KeyPress runs once per key however often the editor
