@@ -162,6 +162,7 @@ Partial Public Class FrmSalaryDetails2018
                         ' columns changes which cells are compared and cleared. The = comparison
                         ' is case-insensitive under Option Compare Text.
                         If Convert.ToString(DGVAllowances.ChildRows(Row).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(Row).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
+                            total -= CDbl(IIf(IsDBNull(DGVAllowances.ChildRows(Row).Cells(8).Value), 0, DGVAllowances.ChildRows(Row).Cells(8).Value))
                             DGVAllowances.ChildRows(Row).Cells(8).Value = 0
                             ' Shows one message per offending row, but the panel reopens only
                             ' once, after the loop.
