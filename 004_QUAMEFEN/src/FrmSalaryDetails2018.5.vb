@@ -108,16 +108,16 @@ Partial Public Class FrmSalaryDetails2018
         End If
       
 
-        ' Taxable salary is gross plus the previous employer's amount, less TxtFld2, TxtFld4b,
-        ' TxtFld4c and the standard deduction, with a floor of 0.
-        fld11 = (Val(TxtFld1a.text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text)) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
-        If fld11 < 0 Then fld11 = 0
-
         If Val(TxtFld4b.Text) > 5000 Then
             TxtFld4b.Text = 5000
             TxtFld4b.Focus()
             TxtFld4b.SelectAll()
         End If
+
+        ' Taxable salary is gross plus the previous employer's amount, less TxtFld2, TxtFld4b,
+        ' TxtFld4c and the standard deduction, with a floor of 0.
+        fld11 = (Val(TxtFld1a.text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text)) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
+        If fld11 < 0 Then fld11 = 0
 
         fld10 = Format(fld11, "0.00")
         TxtFld6.Text = fld10
