@@ -55,13 +55,15 @@ Partial Public Class FrmSalaryDetails2018
                                     Case "Amount of any other exemption under section 10".ToUpper
                                         dDGVAllowances.CurrentRow.Cells(6).ReadOnly = False
                                         dDGVAllowances.CurrentRow.Cells(7).ReadOnly = False
-                                    ' Only the add-new row has its section and description cleared
-                                    ' for an unlisted choice; existing rows keep their values and
-                                    ' are just unlocked.
+                                    ' Only the add-new row has a filled-in section and description
+                                    ' pair cleared for an unlisted choice; existing rows keep their
+                                    ' values and are just unlocked.
                                     Case Else
-                                        dDGVAllowances.CurrentRow.Cells(6).Value = ""
+                                        If Convert.ToString(dDGVAllowances.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(dDGVAllowances.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(dDGVAllowances.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                            dDGVAllowances.CurrentRow.Cells(6).Value = ""
+                                            dDGVAllowances.CurrentRow.Cells(7).Value = ""
+                                        End If
                                         dDGVAllowances.CurrentRow.Cells(6).ReadOnly = False
-                                        dDGVAllowances.CurrentRow.Cells(7).Value = ""
                                         dDGVAllowances.CurrentRow.Cells(7).ReadOnly = False
                                 End Select
                             End If
