@@ -121,8 +121,8 @@ Partial Public Class FrmSalaryDetails2018Revised
             DgvChapterVIA80C.DataSource = Nothing
             DgvChapterVIAOthers.DataSource = Nothing
             DGVAllowances.DataSource = Nothing
-            ' Any exception while loading is swallowed, so the regime and button steps below still
-            ' run on whatever ObjSalaryRevised holds.
+            ' Any exception while loading is shown and the remaining steps are skipped, so the
+            ' regime and button are not set from the previous deductee's record.
             Try
                 ' Column 0 is the hidden Deducteeid column filled by AddLstViewData.
                 empid = lstviewDeductee.Items(lstviewDeductee.SelectedItems(0).Index).SubItems(0).Text
@@ -132,7 +132,8 @@ Partial Public Class FrmSalaryDetails2018Revised
                 FillSalaryTextBox(empid)
 
             Catch ex As Exception
-
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                Exit Sub
             End Try
             If bAddNewRevised Then
                 Dim obj As DataAccessLayer.ClsDLSalaryDetails = New DataAccessLayer.ClsDLSalaryDetails(empid, gCurrentFinyear, True)
