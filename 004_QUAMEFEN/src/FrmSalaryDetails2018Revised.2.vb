@@ -13,11 +13,14 @@ Partial Public Class FrmSalaryDetails2018Revised
     End Sub
 
     Private Sub FrmSalaryDetails2018Revised_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Fields are cleared before disposal, and the list on the opening screen is refreshed
-        ' after it, so that list shows the saved salary details.
+        ' Fields are cleared and the list on the opening screen is refreshed, so that list shows
+        ' the saved salary details. Disposal follows once the form has closed.
         Call ClearTextField()
-        Me.Dispose()
         ShowDeductee.fillgrid()
+    End Sub
+
+    Private Sub FrmSalaryDetails2018Revised_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
     End Sub
 
     Private Sub FrmSalaryDetails2018Revised_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
