@@ -441,6 +441,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                     Dim blnCheckAllowancesValidation As Boolean = False
                     For par As Integer = 0 To DGVAllowances.ChildRows.Count - 1
                         If Convert.ToString(DGVAllowances.ChildRows(par).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(par).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
+                            Total -= Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(par).Cells("AllAmt").Value) = True, 0, DGVAllowances.ChildRows(par).Cells("AllAmt").Value))
                             DGVAllowances.ChildRows(par).Cells(8).Value = 0
                             ShowMessage("Not allowed for '" & Convert.ToString(DGVAllowances.ChildRows(par).Cells(5).Value) & "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                             blnCheckAllowancesValidation = True
@@ -452,7 +453,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 Catch ex As Exception
                 End Try
             End If
-            ' TxtFld2 is set from the total summed before the regime check above.
+            ' TxtFld2 is set from the total, less any rows zeroed by the regime check above.
             If roundoffsalflag = True Then
                 TxtFld2.Text = Math.Round(Total, 0)
             Else
