@@ -419,6 +419,7 @@ Partial Public Class FrmSalaryDetails2021
      Handles CmbIsNewResimeYesNo.SelectedIndexChanging, CmbIsNewResimeNoYes.SelectedIndexChanging
 
         Dim No As Boolean = True
+        If gCurrentFinyear >= 2023 AndAlso sender Is CmbIsNewResimeYesNo Then Exit Sub
         ' LoadType suppresses the prompts and data changes while the form is being filled.
         If LoadType = False Then
 
@@ -510,6 +511,7 @@ Partial Public Class FrmSalaryDetails2021
         Handles CmbIsNewResimeYesNo.SelectedIndexChanged, CmbIsNewResimeNoYes.SelectedIndexChanged
 
 
+        If gCurrentFinyear >= 2023 AndAlso sender Is CmbIsNewResimeYesNo Then Exit Sub
         ' fetchingdata keeps loading from recalculating and rewriting the regime.
         If fetchingdata = False Then
             If gCurrentFinyear >= 2023 Then
