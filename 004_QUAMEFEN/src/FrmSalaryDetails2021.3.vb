@@ -268,7 +268,7 @@ Partial Public Class FrmSalaryDetails2021
                 Dim table1 As DataTable = getTable(QTable1, True, False)
 
                 ' When ScheduleSSalaryDetail rows exist for this salary id, fields 1a, 1b, 1c and
-                ' 4b are locked. This overrides the org-type setting of 4b made above.
+                ' 4b are locked. When rows exist, this overrides the org-type setting of 4b made above.
                 If table1.Rows.Count > 0 Then
                     TxtFld1a.Enabled = False
                     TxtFld1b.Enabled = False
@@ -278,7 +278,7 @@ Partial Public Class FrmSalaryDetails2021
                     TxtFld1a.Enabled = True
                     TxtFld1b.Enabled = True
                     TxtFld1c.Enabled = True
-                    TxtFld4b.Enabled = True
+                    TxtFld4b.Enabled = (orgtype = "A" Or orgtype = "S") And Not (SalaryObject.regime115BAC And gCurrentFinyear >= 2020)
                 End If
 
                 TxtFld1b.Text = SalaryObject.fld1b
