@@ -101,6 +101,7 @@ Partial Public Class FrmSalaryDetails2021
                 End If
             End If
         Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -171,6 +172,7 @@ Partial Public Class FrmSalaryDetails2021
                         ' adding or reordering grid columns changes which cells are read and
                         ' zeroed. Option Compare Text makes these equality tests case-insensitive.
                         If Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
+                            dblAmount = dblAmount - Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(i).Cells(8).Value), 0, DGVAllowances.ChildRows(i).Cells(8).Value))
                             DGVAllowances.ChildRows(i).Cells(8).Value = 0
                             openAllowance = True
                             lblmsg = "Not allowed for '" + Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) + "' in new Tax Regime."
