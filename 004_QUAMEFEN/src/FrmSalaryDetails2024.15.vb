@@ -29,9 +29,8 @@ Partial Public Class FrmSalaryDetails2024
                 TxtFld12.Text = SalaryObject.fld12 + SalaryObject.Rebate87A
             End If
             If roundoffsalflag = True Then
-                ' Math.Round without a mode rounds halves to even (2.5 becomes 2). The total below
-                ' rounds halves away from zero.
-                TxtFld12.Text = Math.Round(CDbl(TxtFld12.Text), 0)
+                ' Halves are rounded away from zero (2.5 becomes 3), as in the total below.
+                TxtFld12.Text = Math.Round(CDbl(TxtFld12.Text), 0, MidpointRounding.AwayFromZero)
             End If
             '5d. Rebate under section 87A.
             '5e. Balance of tax payable (including deferred tax) (5c-5d)
