@@ -294,7 +294,7 @@ Partial Public Class FrmSalaryDetails2024
                     Me.TxtFld1a.Enabled = True
                     Me.TxtFld1b.Enabled = True
                     Me.TxtFld1c.Enabled = True
-                    Me.TxtFld4b.Enabled = True
+                    Me.TxtFld4b.Enabled = (str1 = "A" Or str1 = "S") And Not (SalaryObject.regime115BAC And gCurrentFinyear >= 2020)
 
                 End If
                 TxtFld1b.Text = SalaryObject.fld1b
