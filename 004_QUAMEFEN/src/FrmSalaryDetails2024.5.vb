@@ -104,16 +104,16 @@ Partial Public Class FrmSalaryDetails2024
                 TxtFld337A.Text = "0"
         End Select
 
-        ' Taxable salary is gross salary plus previous-employer salary, less TxtFld2, TxtFld4b,
-        ' TxtFld4c and the standard deduction, floored at 0.
-        Dim dTaxableIncome = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - _
-                   (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
-        If dTaxableIncome < 0 Then dTaxableIncome = 0
         If Val(TxtFld4b.Text) > 5000 Then
             TxtFld4b.Text = 5000
             TxtFld4b.Focus()
             TxtFld4b.SelectAll()
         End If
+        ' Taxable salary is gross salary plus previous-employer salary, less TxtFld2, TxtFld4b,
+        ' TxtFld4c and the standard deduction, floored at 0.
+        Dim dTaxableIncome = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - _
+                   (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
+        If dTaxableIncome < 0 Then dTaxableIncome = 0
         dTotCB = Format(CDbl(dTaxableIncome), "0.00")
         TxtFld6.Text = dTotCB
         If Val(TxtFld6.Text) < 0 Then TxtFld6.Text = "0"
@@ -395,10 +395,10 @@ Partial Public Class FrmSalaryDetails2024
         If roundoffsalflag = True Then
             ' Math.Round without a mode rounds half to even, and the rounded values are written
             ' back into the boxes.
-            TxtFld12.Text = Math.Round(CDbl(TxtFld12.Text), 0)
-            TxtRebate.Text = Math.Round(CDbl(TxtRebate.Text), 0)
-            txtAftRebate.Text = Math.Round(CDbl(txtAftRebate.Text), 0)
-            TxtSurcharge.Text = Math.Round(CDbl(TxtSurcharge.Text), 0)
+            TxtFld12.Text = Math.Round(Val(TxtFld12.Text), 0)
+            TxtRebate.Text = Math.Round(Val(TxtRebate.Text), 0)
+            txtAftRebate.Text = Math.Round(Val(txtAftRebate.Text), 0)
+            TxtSurcharge.Text = Math.Round(Val(TxtSurcharge.Text), 0)
             ' Each tax component is rounded away from zero before summing, but TxtFld13III is
             ' subtracted as typed.
             dTotCB = Math.Round(Val(txtAftRebate.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtSurcharge.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtEcess.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(TxtSHEC.Text), 0, MidpointRounding.AwayFromZero) - Val(TxtFld13III.Text)
