@@ -67,13 +67,11 @@ Partial Public Class FrmSalaryDetails2024
                                         Case "Amount of any other exemption under section 10".ToUpper
                                             .CurrentRow.Cells(6).ReadOnly = False
                                             .CurrentRow.Cells(7).ReadOnly = False
-                                        ' For the add-new row, an unlisted exemption clears any
-                                        ' section and description filled in earlier. The Case Else
-                                        ' for existing rows below keeps their text.
+                                        ' For the add-new row, an unlisted exemption keeps any
+                                        ' section and description filled in earlier, as the Case
+                                        ' Else for existing rows below does.
                                         Case Else
-                                            .CurrentRow.Cells(6).Value = ""
                                             .CurrentRow.Cells(6).ReadOnly = False
-                                            .CurrentRow.Cells(7).Value = ""
                                             .CurrentRow.Cells(7).ReadOnly = False
                                     End Select
                                 End If
@@ -128,8 +126,11 @@ Partial Public Class FrmSalaryDetails2024
                 ' Any exception in the regime check is discarded. The section and description fill
                 ' below still runs after it.
                 Try
+                    If DGVAllowances.MasterView.TableAddNewRow.IsCurrent Then
+                        DGVAllowances.MasterView.TableAddNewRow.Cells(8).Value = 0
+                    End If
                     ' With no data rows, the only row with a value is the add-new row. In that
-                    ' case the warning is shown but no amount is zeroed.
+                    ' case the warning is shown and its amount was zeroed above.
                     If DGVAllowances.Rows.Count = 0 Then
                         ShowMessage("Not allowed for '" + Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) + "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                     Else
