@@ -28,7 +28,6 @@ Partial Public Class FrmSalaryDetails2024Revised
             ObjSalaryRevised.calculateSalaryDetails(roundoffsalflag, RecState)
 
             '-- for calculatng non rounded off annexture-II
-            If Val(txtAftRebate.Text) = 0 Then ObjSalaryRevised.Ecess = 0
 
             ' Held True while the rebate boxes are rewritten. It is cleared after the year
             ' branches and again in the Catch so it cannot stay set after an error.
@@ -254,6 +253,7 @@ Partial Public Class FrmSalaryDetails2024Revised
 
             pauseUpdate = False
 
+            If Val(txtAftRebate.Text) = 0 Then ObjSalaryRevised.Ecess = 0
             TxtSurcharge.Text = ObjSalaryRevised.surcharge
             TxtEcess.Text = ObjSalaryRevised.Ecess
             TxtSHEC.Text = ObjSalaryRevised.SHEC
