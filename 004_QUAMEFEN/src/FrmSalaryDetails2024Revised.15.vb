@@ -32,7 +32,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                         Case "VS"
                             IExemptLimit = 500001
                         Case "S"
-                            IExemptLimit = 300001
+                            IExemptLimit = 500001
                         Case Else
                             IExemptLimit = 500001
                     End Select
