@@ -290,7 +290,8 @@ Partial Public Class FrmSalaryDetails2024Revised
                 GetDeducteeData(empid)
                 FillSalaryTextBox(empid)
             Catch ex As Exception
-
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                Exit Sub
             End Try
             If (bAddNewRevised = True) Then
                 Dim objSalaryLookup As ClsDLSalaryDetails = New ClsDLSalaryDetails(empid, gCurrentFinyear, True)
