@@ -445,11 +445,11 @@ Partial Public Class FrmSalaryDetails2024Revised
                 Dim ExistingSalaryid As String = GetScalarValue("select salaryid from EmployeesalaryDetails where salaryid = '" & ObjSalaryRevised.Salaryid & "'")
                 Dim actualSlno As Double
                 If Not IsNothing(ExistingSalaryid) Or Len(ExistingSalaryid) > 0 Then
-                    Dim NewSalaryid As String = GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                    Dim NewSalaryid As String = GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
                     NewSalaryid = CInt(IIf(Len(NewSalaryid) < 1, 0, NewSalaryid)) + 1
                     actualSlno = NewSalaryid
                 Else
-                    Dim NewSalaryid As String = GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                    Dim NewSalaryid As String = GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
                     NewSalaryid = CInt(IIf(Len(NewSalaryid) < 1, 0, NewSalaryid)) + 1
                     actualSlno = NewSalaryid
                 End If
