@@ -270,7 +270,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                     ' Only "80C" and "80CCC" are matched by name; every other section value falls
                     ' into the 80CCD(1) total. These strings must stay identical to the column
                     ' list set in the Load handler.
-                    Dim str As String = DgvChapterVIA80C.ChildRows.Item(i).Cells.Item("ColumnSection80C").Value.ToString()
+                    Dim str As String = Convert.ToString(DgvChapterVIA80C.ChildRows.Item(i).Cells.Item("ColumnSection80C").Value)
                     Select Case str
                         Case "80C"
                             Totalamt_Sec80C = Totalamt_Sec80C + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows.Item(i).Cells.Item("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows.Item(i).Cells.Item("ColumnDeductibleAmt80C").Value))
