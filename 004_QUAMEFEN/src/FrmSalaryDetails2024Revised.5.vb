@@ -189,10 +189,10 @@ Partial Public Class FrmSalaryDetails2024Revised
 
         If roundoffsalflag = True Then
             ' Rounds to tens using the remainder after dividing by ten, fraction included. A
-            ' remainder up to 5 rounds down and anything above rounds up: 12345.00 gives 12340,
-            ' 12345.50 gives 12350 and 12346 gives 12350. A rounded result is written as a plain
+            ' remainder below 5 rounds down and 5 or above rounds up: 12345.00 gives 12350,
+            ' 12344.50 gives 12340 and 12346 gives 12350. A rounded result is written as a plain
             ' number without the "0.00" format, but a value already ending in 0 keeps it.
-            s = IIf(Val(s) Mod 10 = 0, s, IIf(Val(s) Mod 10 > 0 And Val(s) Mod 10 <= 5, Val(s) - Val(s) Mod 10, Val(s) - Val(s) Mod 10 + 10))
+            s = IIf(Val(s) Mod 10 = 0, s, IIf(Val(s) Mod 10 > 0 And Val(s) Mod 10 < 5, Val(s) - Val(s) Mod 10, Val(s) - Val(s) Mod 10 + 10))
         End If
         Me.TxtFld11.Text = s
 
