@@ -33,9 +33,8 @@ Partial Public Class FrmSalaryDetails2026
             End If
 
             If roundoffsalflag Then
-                ' Math.Round with no mode rounds halves to even (2.5 gives 2). The net total below
-                ' rounds halves away from zero.
-                TxtFld12.Text = Math.Round(CDbl(TxtFld12.Text))
+                ' Halves round away from zero (2.5 gives 3), the same as the net total below.
+                TxtFld12.Text = Math.Round(CDbl(TxtFld12.Text), 0, MidpointRounding.AwayFromZero)
             End If
 
             Dim RecStateSal As String = ClsDLDataManager.GetScalarValue("Select RecState From DeducteeMaster Where OrgID = '" & CStr(My.Settings.gCurrentOrgID).Replace("'", "''") & "' AND DeducteeID = '" & CStr(My.Settings.G_DeducteeID).Replace("'", "''") & "'")
