@@ -29,6 +29,7 @@ Partial Public Class FrmSalaryDetails2026
             ' Sending Tab moves focus to the next control in tab order, so the tab order sets the
             ' data-entry sequence.
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
 
     End Sub
