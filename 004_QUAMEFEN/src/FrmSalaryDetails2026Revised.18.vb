@@ -190,7 +190,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                     If sTempCalAmount > 50000 Then
                         TxtFld337A.Text = "50000"
                     Else
-                        TxtFld337A.Text = System.Convert.ToString(sTempCalAmount)
+                        TxtFld337A.Text = System.Convert.ToString(NonNegativeValue(sTempCalAmount))
                     End If
                 Else
 
@@ -206,7 +206,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                     If sTempCalAmount > 50000 Then
                         TxtFld337A.Text = "50000"
                     Else
-                        TxtFld337A.Text = System.Convert.ToString(sTempCalAmount)
+                        TxtFld337A.Text = System.Convert.ToString(NonNegativeValue(sTempCalAmount))
                     End If
                 Else
 
@@ -218,7 +218,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                     If sTempCalAmount > 40000 Then
                         TxtFld337A.Text = "40000"
                     Else
-                        TxtFld337A.Text = System.Convert.ToString(sTempCalAmount)
+                        TxtFld337A.Text = System.Convert.ToString(NonNegativeValue(sTempCalAmount))
                     End If
                 Else
 
