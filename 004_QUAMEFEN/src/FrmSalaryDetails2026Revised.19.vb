@@ -13,8 +13,8 @@ Partial Public Class FrmSalaryDetails2026Revised
 
         GetDeducteeData(empid)
         ' Fields are zeroed using the enabled state left by the previous run, because the enable
-        ' and disable step comes later. A regime switch therefore clears these fields only on the
-        ' next call.
+        ' and disable step comes later. That step also zeroes the fields it disables, so a regime
+        ' switch clears them in the same call.
         If TxtFld4c.Enabled = False Then
             TxtFld4c.Text = "0"
         End If
@@ -40,6 +40,9 @@ Partial Public Class FrmSalaryDetails2026Revised
                 TxtFld337A.Enabled = False
                 TxtFld4c.Enabled = False
                 TxtFld4b.Enabled = False
+                TxtFld337A.Text = "0"
+                TxtFld4c.Text = "0"
+                TxtFld4b.Text = "0"
             End If
 
         End If
