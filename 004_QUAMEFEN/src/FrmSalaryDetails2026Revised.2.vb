@@ -6,8 +6,8 @@ Partial Public Class FrmSalaryDetails2026Revised
     Inherits Telerik.WinControls.UI.RadForm
 
     ''' <summary>
-    ''' Me.Close raises FormClosing, which already clears the fields, disposes the form and
-    ''' refreshes the deductee grid; the Dispose call then runs on the closed form.
+    ''' Me.Close raises FormClosing, which already clears the fields and refreshes the deductee
+    ''' grid, and FormClosed, which disposes the form; the Dispose call then runs on the closed form.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Me.Close()
@@ -17,10 +17,12 @@ Partial Public Class FrmSalaryDetails2026Revised
     ''' Runs on every close path, including the title-bar close button.
     ''' </summary>
     Private Sub FrmSalaryDetails2026Revised_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Fields are cleared before disposal, and the deductee grid is refilled afterwards.
+        ' Fields are cleared and the deductee grid is refilled; disposal follows in FormClosed.
         ClearTextField()
-        Me.Dispose()
         ShowDeductee.fillgrid()
+    End Sub
+    Private Sub FrmSalaryDetails2026Revised_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
     End Sub
     Private Sub FrmSalaryDetails2026Revised_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         Try
