@@ -216,7 +216,7 @@ Partial Public Class FrmSalaryDetails2026Revised
             ' As per section 80CCE Total deduction allowed under section 80C+80CCC+80CCD(1) should not exceed Rs.150000.
             If gCurrentFinyear >= 2015 Then
                 For i As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim sectioncast As String = DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Dim sectioncast As String = Convert.ToString(DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value)
                     If sectioncast = "80C" Then
                         tot_80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
                     ElseIf sectioncast = "80CCC" Then
@@ -250,7 +250,7 @@ Partial Public Class FrmSalaryDetails2026Revised
 
             ElseIf gCurrentFinyear = 2014 Then
                 For i As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim sectioncast As String = DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Dim sectioncast As String = Convert.ToString(DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value)
                     If sectioncast = "80C" Then
                         tot_80c += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
                     ElseIf sectioncast = "80CCC" Then
@@ -382,6 +382,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                     ' Reordering the grid columns breaks it.
                     For v As Integer = 0 To DGVAllowances.ChildRows.Count - 1
                         If Convert.ToString(DGVAllowances.ChildRows(v).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(v).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
+                            Tot -= Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(v).Cells(8).Value), 0, DGVAllowances.ChildRows(v).Cells(8).Value))
                             DGVAllowances.ChildRows(v).Cells(8).Value = 0
                             ' One message is shown per offending row, but the panel is reopened
                             ' only once after the loop.
