@@ -175,6 +175,8 @@ Partial Public Class FrmSalaryDetails2026Revised
                             ' editor's default alignment.
                             Case 5, 6, 7
                                 txtBoxElmnt.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtBoxElmnt.TextAlign = HorizontalAlignment.Left
                         End Select
 
                         ' The handler is detached and re-attached further down, so it is never
