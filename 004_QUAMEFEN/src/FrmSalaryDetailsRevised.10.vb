@@ -36,7 +36,7 @@ Partial Public Class FrmSalaryDetailsRevised
 
     End Sub
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
-        Dim dr As OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             dr = SalaryObject.getDeducteeDR(DeducteeId, True)
             If Not dr Is Nothing AndAlso dr.HasRows = True Then
@@ -66,6 +66,10 @@ Partial Public Class FrmSalaryDetailsRevised
         Catch ex As Exception
 
 
+        Finally
+            If Not dr Is Nothing Then
+                dr.Close()
+            End If
         End Try
 
     End Sub
