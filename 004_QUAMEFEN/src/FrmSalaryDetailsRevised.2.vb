@@ -14,9 +14,12 @@ Partial Public Class FrmSalaryDetailsRevised
     End Sub
 
     Private Sub FrmSalaryDetailsRevised_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Dispose()
         ShowDeductee.fillgrid()
 
+    End Sub
+
+    Private Sub FrmSalaryDetailsRevised_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
     End Sub
 
     Private Sub FrmSalaryDetailsRevised_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
