@@ -327,7 +327,7 @@ Partial Public Class FrmSalaryDetailsRevised
                 ' RowNo is one past the current maximum: a maximum of 41 gives 42, and no rows
                 ' gives an empty result that counts as 0, giving 1. When the lookup above returns
                 ' nothing, rowno keeps its default of 0.
-                Dim lStrSal As String = GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo)FROM EmployeesalaryDetails")
+                Dim lStrSal As String = GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo)FROM EmployeesalaryDetailsRevised")
                 lStrSal = CInt(IIf(Len(lStrSal) < 1, 0, lStrSal)) + 1
                 rowno = CDbl(lStrSal)
             Else
