@@ -34,6 +34,9 @@ Partial Public Class FrmSalaryDetailsRevised
                             Case 5, 6, 7
                                 dgvtextedit.TextAlign = HorizontalAlignment.Right
                                 Exit Select
+                            Case Else
+                                dgvtextedit.TextAlign = HorizontalAlignment.Left
+                                Exit Select
                         End Select
 
                         RemoveHandler dgvtextedit.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
