@@ -59,8 +59,8 @@ Partial Public Class FrmSalaryDetailsRevised
                         If IsDBNull(DgvChapterVIAOthers.Rows(R).Cells(6).Value) Then DgvChapterVIAOthers.Rows(R).Cells(6).Value = 100000 'grossamt
                         If IsDBNull(DgvChapterVIAOthers.Rows(R).Cells(7).Value) Then DgvChapterVIAOthers.Rows(R).Cells(7).Value = 100000 'qualiamt
                     Else
-                        DgvChapterVIAOthers.Rows(R).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) 'grossamt
-                        DgvChapterVIAOthers.Rows(R).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) 'qualiamt
+                        If IsDBNull(DgvChapterVIAOthers.Rows(R).Cells(6).Value) Then DgvChapterVIAOthers.Rows(R).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) 'grossamt
+                        If IsDBNull(DgvChapterVIAOthers.Rows(R).Cells(7).Value) Then DgvChapterVIAOthers.Rows(R).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(R).Cells(5).Value) 'qualiamt
                     End If
                 ' 80DDB has no cap. Its blank cells are filled from column 5 after the Select, and
                 ' the final clamp limits them to the entered amount.
