@@ -203,7 +203,7 @@ Partial Public Class FrmTaxDepositTrial2013
                 ObjChallan.ChallanMonth = 4
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 5
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 6
             End If
         ElseIf gCurrentQuarter = "3" Then
@@ -211,7 +211,7 @@ Partial Public Class FrmTaxDepositTrial2013
                 ObjChallan.ChallanMonth = 7
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 8
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 9
             End If
         ElseIf gCurrentQuarter = "4" Then
@@ -219,7 +219,7 @@ Partial Public Class FrmTaxDepositTrial2013
                 ObjChallan.ChallanMonth = 10
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 11
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 12
             End If
         ElseIf gCurrentQuarter = "1" Then
@@ -227,7 +227,7 @@ Partial Public Class FrmTaxDepositTrial2013
                 ObjChallan.ChallanMonth = 1
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 2
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 3
             End If
         End If
