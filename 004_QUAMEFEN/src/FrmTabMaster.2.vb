@@ -142,6 +142,7 @@ Partial Public Class FrmTabMaster
             End If
             ChangeDtFormat()
         Catch ex As Exception
+            Gmdi_visible = True
             ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Clslogger.LogInfo(ex)
         End Try
@@ -160,10 +161,13 @@ Partial Public Class FrmTabMaster
             If ShowMessage(sProdName & " require DD/MM/YYYY format. " & vbCrLf & "Do you wish to change the Format of Date ", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 ' These write the current user's regional settings. This running instance does not
                 ' pick up the new format, which is why the user is asked to restart.
-                WriteValue(CurrentUser, "Control Panel\International", "sDate", "/")
-                WriteValue(CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy")
-                ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                Application.Exit()
+                If WriteValue(CurrentUser, "Control Panel\International", "sDate", "/") AndAlso
+                   WriteValue(CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy") Then
+                    ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                    Application.Exit()
+                Else
+                    ShowMessage("Date format could not be changed.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                End If
             End If
         End If
     End Sub
@@ -215,6 +219,8 @@ Partial Public Class FrmTabMaster
             If Not rk Is Nothing Then sAns = CStr(rk.GetValue(ValueName))
         Catch ex As Exception
             ErrInfo = ex.Message
+        Finally
+            If Not rk Is Nothing Then rk.Close()
         End Try
 
         Return sAns
@@ -233,7 +239,7 @@ Partial Public Class FrmTabMaster
         '*** Creates REG key if it does not exist.
         '*** Returns True if success.
 
-        Dim RegKey As RegistryKey
+        Dim RegKey As RegistryKey = Nothing
         Try
             ' The key is opened writable. If it is absent, it is created, and any exception makes
             ' the function return False.
@@ -245,6 +251,8 @@ Partial Public Class FrmTabMaster
             Return True
         Catch
             Return False
+        Finally
+            If Not RegKey Is Nothing Then RegKey.Close()
         End Try
 
     End Function  'WriteValue
