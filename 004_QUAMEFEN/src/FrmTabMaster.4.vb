@@ -258,6 +258,8 @@ Partial Public Class FrmTabMaster
                     Me.Cursor = Cursors.Default
                     ShowMessage("Action Not completed Successfully", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
                 End If
+            Else
+                Me.Cursor = Cursors.Default
             End If
 
         Catch ex As Exception
@@ -279,7 +281,7 @@ Partial Public Class FrmTabMaster
 
     Private Sub ImportMultipleFVUToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportMultipleFVUToolStripMenuItem.Click
         Try
-            FolderBrowserDialog1.ShowDialog()
+            If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
             ' An empty selected path also fails this check, so no import is attempted with it.
             If Not Directory.Exists(FolderBrowserDialog1.SelectedPath) Then
@@ -299,6 +301,7 @@ Partial Public Class FrmTabMaster
             frmImportExcelErrorList.ShowRichTextBox("Old_application")
 
         Catch ex As Exception
+            getErrorMsg()
         End Try
     End Sub
 
