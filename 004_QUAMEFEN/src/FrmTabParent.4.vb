@@ -677,7 +677,7 @@ Partial Public Class frmTabParent
             Try
                 If isRetry Then Throw ex
                 Call Shell("regsvr32 -s """ & Glpath & "\PolarZIPLight.dll""", AppWinStyle.MinimizedFocus)
-                BackUp(True)
+                glbackupfile = BackUp(True)
             Catch ex2 As Exception
                 Clslogger.LogInfo(ex)
                 getErrorMsg()
