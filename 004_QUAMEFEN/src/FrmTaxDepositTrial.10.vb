@@ -54,12 +54,12 @@ Partial Public Class FrmTaxDepositTrial
                             e.Cancel = True
                         End If
                 End Select
-                ' 194DA and 194LBA(1) are refused for 26Q in every year and month.
-                If Mid(CboSection.Items(e.Position).Text, 1, 5).Trim.ToUpper = "194DA".ToUpper Then
+                ' 194DA and 194LBA(1) are refused for 26Q for months before October 2014.
+                If Mid(CboSection.Items(e.Position).Text, 1, 5).Trim.ToUpper = "194DA".ToUpper AndAlso IsBeforeOct2014() Then
                     ShowMessage("Section " & Mid(CboSection.Items(e.Position).Text, 1, 5).Trim.ToUpper & " is applicable from 01-Oct-2014", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                     e.Cancel = True
                 End If
-                If Mid(CboSection.Items(e.Position).Text, 1, 9).Trim.ToUpper = "194LBA(1)".ToUpper Then
+                If Mid(CboSection.Items(e.Position).Text, 1, 9).Trim.ToUpper = "194LBA(1)".ToUpper AndAlso IsBeforeOct2014() Then
                     ShowMessage("Section " & Mid(CboSection.Items(e.Position).Text, 1, 9).Trim.ToUpper & " is applicable from 01-Oct-2014", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                     e.Cancel = True
                 End If
@@ -82,7 +82,7 @@ Partial Public Class FrmTaxDepositTrial
                                 End If
                         End Select
                 End Select
-                If Mid(CboSection.Items(e.Position).Text, 1, 9).Trim.ToUpper = "194LBA(2)".ToUpper Then
+                If Mid(CboSection.Items(e.Position).Text, 1, 9).Trim.ToUpper = "194LBA(2)".ToUpper AndAlso IsBeforeOct2014() Then
                     ShowMessage("Section " & Mid(CboSection.Items(e.Position).Text, 1, 9).Trim.ToUpper & " is applicable from 01-Oct-2014", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                     e.Cancel = True
                 End If
@@ -105,10 +105,28 @@ Partial Public Class FrmTaxDepositTrial
         FrmIntCalLateFee24.txtTaxAmt.Text = CStr(Val(txtDtIncomeTax.Text) + Val(txtDtEducationCess.Text) + Val(txtDtSurcharge.Text))
         FrmIntCalLateFee24.ShowDialog(Me)
         ' The dates are read back so that changes made in the calculator apply the next time it
-        ' opens. CDate then reparses the dd/MM/yyyy text by the current culture.
-        duedtOfPymt = FrmIntCalLateFee24.dtduedtOfPymt
-        duedtOfDedu = FrmIntCalLateFee24.dtduedtOfDedu
+        ' opens. The dd/MM/yyyy text is turned into the current culture's form for CDate.
+        duedtOfPymt = FromCalcDate(FrmIntCalLateFee24.dtduedtOfPymt)
+        duedtOfDedu = FromCalcDate(FrmIntCalLateFee24.dtduedtOfDedu)
     End Sub
+
+    Private Function FromCalcDate(ByVal sDate As String) As String
+        Dim dt As Date
+        If Date.TryParseExact(sDate, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+            Return CStr(dt)
+        End If
+        Return sDate
+    End Function
+
+    Private Function IsBeforeOct2014() As Boolean
+        If gCurrentFinyear < 2014 Then Return True
+        If gCurrentFinyear > 2014 Then Return False
+        Select Case cmbTaxDepositMonthValue.Text.Trim.ToUpper
+            Case "APRIL 2014", "MAY 2014", "JUNE 2014", "JULY 2014", "AUG 2014", "SEP 2014"
+                Return True
+        End Select
+        Return False
+    End Function
 
     Private Sub CommandBarButton1_Click(sender As Object, e As EventArgs) Handles CommandBarButton1.Click
         ' Attachments need a stored challan row. Quotes in the ID are doubled for the SQL literal.
