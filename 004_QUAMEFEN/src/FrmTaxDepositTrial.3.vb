@@ -304,7 +304,7 @@ Partial Public Class FrmTaxDepositTrial
                     txtDtOthers.Text = challanobject.Others
                     txtPenalty.Text = challanobject.Penalty
 
-                    cmbTaxDepositMonthValue.SelectedIndex = (challanobject.ChallanMonth) - 1
+                    cmbTaxDepositMonthValue.SelectedIndex = ((challanobject.ChallanMonth) - 1) Mod 3
 
                     cmbTaxDepositMonthValue.Enabled = False
                     CboSection.SelectedValue = challanobject.SectionCode
