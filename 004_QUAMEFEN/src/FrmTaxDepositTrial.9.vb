@@ -253,6 +253,8 @@ Partial Public Class FrmTaxDepositTrial
     ' timeout.
     If System.Convert.ToString(newgetcap.captchacodepath) = "4.0" Then
       ShowMessage(".Net framework is older than required or Internet Explorer need to update. " & vbCrLf & "Please update .net 4.5 or update latest version of internet explorer on this machine.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+      newgetcap.Dispose()
+      frmobj.Dispose()
       Exit Sub
     ElseIf String.IsNullOrEmpty(newgetcap.captchacodepath) Then
       ShowMessage("The operation has timed out, Please try again after sometime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -270,6 +272,8 @@ Partial Public Class FrmTaxDepositTrial
     ' means no captcha was entered, and verification stops.
     captchaname = frmGetCaptcha.captchacode
     If String.IsNullOrEmpty(captchaname) Then
+      newgetcap.Dispose()
+      frmobj.Dispose()
       Exit Sub
     End If
 
@@ -289,6 +293,8 @@ Partial Public Class FrmTaxDepositTrial
     frmobj.CaptchaCode = System.Convert.ToString(captchaname)
 
     frmobj.ShowDialog(Me)
+    newgetcap.Dispose()
+    frmobj.Dispose()
 
   End Sub
 
