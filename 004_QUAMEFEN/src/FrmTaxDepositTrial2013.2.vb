@@ -12,8 +12,8 @@ Partial Public Class FrmTaxDepositTrial2013
     ''' </summary>
     Private Sub FrmTaxDepositTrial2013_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ChangeBackGroundImage(Me)
-        ' Any exception here is logged and the remaining steps are skipped, so the form can still
-        ' open partly initialised.
+        ' Any exception here is logged, the remaining steps are skipped, the user is told and the
+        ' form is closed rather than left partly initialised.
         Try
             TextChangeFormWise()
             SetTextBoxes()
@@ -98,6 +98,8 @@ Partial Public Class FrmTaxDepositTrial2013
             If ChallanEdit = True Then FillChallanEdit()
         Catch ex As Exception
             Clslogger.LogInfo(ex)
+            ShowMessage("The challan form could not be loaded. Please try again.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
 
     End Sub
