@@ -20,9 +20,9 @@ Partial Public Class FrmTaxDepositTrial2013
     ''' </summary>
     Private Sub SaveAndNext()
         Try
-            If My.Settings.GsVerifyChallan Then
-                ' With verification turned on, a missing connection stops the whole save, not just
-                ' the online check.
+            If My.Settings.GsVerifyChallan AndAlso CHKBookEntry.Checked = False Then
+                ' With verification turned on for a deposit that is not a book entry, a missing
+                ' connection stops the whole save, not just the online check.
                 If IsConnectionAvailable() = False Then Exit Sub
 
                 If CHKBookEntry.Checked = True Then Exit Sub
@@ -44,6 +44,8 @@ Partial Public Class FrmTaxDepositTrial2013
                 ' old; the save stops here.
                 If objfrmCaptch.captchacodepath = "4.0" Then
                     ShowMessage(".Net framework is older than required or Internet Explorer need to update. " & vbCrLf & "Please update .net 4.5 or update latest version of internet explorer on this machine.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    objfrmCaptch.Dispose()
+                    Objverify.Dispose()
                     Exit Sub
                 End If
 
@@ -52,6 +54,7 @@ Partial Public Class FrmTaxDepositTrial2013
                 If String.IsNullOrEmpty(objfrmCaptch.captchacodepath) = False Then
                     objfrmCaptch.ShowDialog(Me)
                     strCaptchaCode = frmGetCaptcha.captchacode
+                    objfrmCaptch.Dispose()
                     ' If the user closes the captcha form without a code, verification is skipped
                     ' and the save still goes on.
                     If String.IsNullOrEmpty(strCaptchaCode) = False Then
@@ -88,10 +91,12 @@ Partial Public Class FrmTaxDepositTrial2013
                         ' user declines to continue.
                         If Objverify.ShowDialog(Me) = Windows.Forms.DialogResult.No Then
                             If ShowMessage("Your challan is not matched with OLTAS." & vbCrLf & "So do you want to continue ?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.No Then
+                                Objverify.Dispose()
                                 Exit Sub
                             End If
                         End If
                     End If
+                    Objverify.Dispose()
                 Else
                     objfrmCaptch.Dispose()
                     Objverify.Dispose()
@@ -392,9 +397,10 @@ Partial Public Class FrmTaxDepositTrial2013
                 End If
             End If
         Catch ex As Exception
-            ' Errors after validation are only logged; SaveDone keeps whatever value it had when
-            ' the error occurred.
+            ' Errors after validation are logged and reported, and SaveDone is cleared.
             Clslogger.LogInfo(ex)
+            SaveDone = False
+            ShowMessage("Error in Saving", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
 
