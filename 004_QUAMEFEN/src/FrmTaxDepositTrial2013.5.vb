@@ -222,6 +222,7 @@ Partial Public Class FrmTaxDepositTrial2013
             objfrmReports.crv1.DisplayGroupTree = False
             objfrmReports.crv1.ShowGroupTreeButton = False
             objfrmReports.ShowDialog(Me)
+            objfrmReports.Dispose()
 
         Catch ex As Exception
             ' The command bar is shown again after any failure while building or showing the
