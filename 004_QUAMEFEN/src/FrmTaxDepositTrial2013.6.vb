@@ -70,7 +70,7 @@ Partial Public Class FrmTaxDepositTrial2013
     ' Book-entry challans are never checked online; the click is ignored without a message.
     If CHKBookEntry.Checked Then Exit Sub
     Dim iChallanNo As Integer = CInt(Val(txtDtChallanNo.Text))
-    If Trim(txtDtDateDeposit.Text).Length = 0 Then
+    If Trim(txtDtDateDeposit.Text).Length = 0 OrElse Not IsDate(txtDtDateDeposit.Text) Then
       ShowMessage("Please enter the Date of deposit", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
     Else
       Dim sCaptchaCode As String = ""
@@ -90,6 +90,8 @@ Partial Public Class FrmTaxDepositTrial2013
       ' browser. An empty result is reported as a timeout.
       If Convert.ToString(ObjCaptcha.captchacodepath) = "4.0" Then
         ShowMessage(".Net framework is older than required or Internet Explorer need to update. " & vbCrLf & "Please update .net 4.5 or update latest version of internet explorer on this machine.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+        ObjCaptcha.Dispose()
+        ObjVerify.Dispose()
       Else
         If Not String.IsNullOrEmpty(ObjCaptcha.captchacodepath) Then
           ObjCaptcha.ShowDialog(Me)
@@ -130,6 +132,8 @@ Partial Public Class FrmTaxDepositTrial2013
             End If
             ObjVerify.ShowDialog(Me)
           End If
+          ObjCaptcha.Dispose()
+          ObjVerify.Dispose()
         Else
           ShowMessage("The operation has timed out, Please try again after sometime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
         End If
