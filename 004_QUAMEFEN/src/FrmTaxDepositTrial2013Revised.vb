@@ -545,7 +545,10 @@ Public Class FrmTaxDepositTrial2013Revised
             ' brings the error providers up to date before ErrorFlag reads them.
             Geterror()
 
-            If ErrorFlag(Errprov) = True Then Exit Sub
+            If ErrorFlag(Errprov) = True Then
+                SaveDone = False
+                Exit Sub
+            End If
 
             CheckDateformat()
             Dim str As String = String.Empty
@@ -743,7 +746,8 @@ Public Class FrmTaxDepositTrial2013Revised
             frmDeducteeinfo.FillChallanGrid(GetFilterRecord)
 
         Catch ex As Exception
-
+            SaveDone = False
+            ShowMessage("Error in Saving", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
 
             Clslogger.LogInfo(ex)
 
@@ -1051,16 +1055,16 @@ Public Class FrmTaxDepositTrial2013Revised
         ' its type name. The list is not loaded in that state.
         If Convert.ToString(CboSection.SelectedValue) = "System.Data.DataRowView" Then Exit Sub
 
-        ' Uses the same arithmetic as the month-list handler, so quarter 2 with index 2 gives 6.
+        ' Converts the selected month to its calendar month, so quarter 2 with index 2 gives 9.
         ' The query matches this number against month(dateamountpaid).
         If gCurrentQuarter = 1 Then
-            dtpaycode = cmbTaxDepositMonthValue.SelectedIndex + 1
-        ElseIf gCurrentQuarter = 2 Then
             dtpaycode = cmbTaxDepositMonthValue.SelectedIndex + 4
-        ElseIf gCurrentQuarter = 3 Then
+        ElseIf gCurrentQuarter = 2 Then
             dtpaycode = cmbTaxDepositMonthValue.SelectedIndex + 7
-        ElseIf gCurrentQuarter = 4 Then
+        ElseIf gCurrentQuarter = 3 Then
             dtpaycode = cmbTaxDepositMonthValue.SelectedIndex + 10
+        ElseIf gCurrentQuarter = 4 Then
+            dtpaycode = cmbTaxDepositMonthValue.SelectedIndex + 1
         End If
 
         Dim stE As String
@@ -1079,7 +1083,7 @@ Public Class FrmTaxDepositTrial2013Revised
         Do While Obj.Read = True
             Dim LV As ListViewItem
             LV = New ListViewItem
-            LV.SubItems.Add(Convert.ToString(Obj.Item("EmployeeName")).Replace("'", "''"))
+            LV.SubItems.Add(Convert.ToString(Obj.Item("EmployeeName")))
             LV.SubItems.Add(Convert.ToString(Obj.Item("TotalTaxDeductedorCollected")))
             LV.SubItems.Add(Convert.ToString(Obj.Item("PAN")))
             ' Shows the date alone, in the culture's short date form, e.g. "05/03/2024".
@@ -1096,6 +1100,7 @@ Public Class FrmTaxDepositTrial2013Revised
             clearflag = False
 
         Loop
+        Obj.Close()
         clearflag = True
         If Me.txtDtChallanNo.Text = "0" Then
             Me.txtDtChallanNo.Text = ""
