@@ -248,7 +248,7 @@ Partial Public Class FrmTaxDepositTrial2026
     ''' <summary>
     ''' Maps the quarter and the month drop-down index to a calendar month number. Quarter "2" gives
     ''' 4, 5 and 6; "3" gives 7 to 9; "4" gives 10 to 12; "1" gives 1 to 3. For example, quarter "3"
-    ''' with index 1 sets ChallanMonth to 8. Only indexes 0, 1 and 3 are matched. Any other quarter
+    ''' with index 1 sets ChallanMonth to 8. Only indexes 0, 1 and 2 are matched. Any other quarter
     ''' or index leaves ChallanMonth as it was.
     ''' </summary>
     Private Sub GetChallanMonth(ByVal gCurrentQuarter As String)
@@ -258,7 +258,7 @@ Partial Public Class FrmTaxDepositTrial2026
                 ObjChallan.ChallanMonth = 4
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 5
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 6
             End If
         ElseIf gCurrentQuarter = "3" Then
@@ -266,7 +266,7 @@ Partial Public Class FrmTaxDepositTrial2026
                 ObjChallan.ChallanMonth = 7
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 8
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 9
             End If
         ElseIf gCurrentQuarter = "4" Then
@@ -274,7 +274,7 @@ Partial Public Class FrmTaxDepositTrial2026
                 ObjChallan.ChallanMonth = 10
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 11
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 12
             End If
         ElseIf gCurrentQuarter = "1" Then
@@ -282,7 +282,7 @@ Partial Public Class FrmTaxDepositTrial2026
                 ObjChallan.ChallanMonth = 1
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallan.ChallanMonth = 2
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 ObjChallan.ChallanMonth = 3
             End If
         End If
