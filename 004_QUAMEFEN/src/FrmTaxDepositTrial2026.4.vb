@@ -11,15 +11,14 @@ Partial Public Class FrmTaxDepositTrial2026
     ''' <summary>
     ''' Checks, optionally verifies online, then saves the challan and offers to add deductee
     ''' transactions. Any failure in the first Try is reported as a bad date; any failure in the
-    ''' second Try is only logged.
+    ''' second Try is logged and reported as a save error.
     ''' </summary>
     Private Sub SaveAndNext()
         Try
-            If My.Settings.GsVerifyChallan Then
+            If My.Settings.GsVerifyChallan AndAlso CHKBookEntry.Checked = False Then
                 ' With no connection, the method exits with nothing saved; verification is not
                 ' skipped.
                 If IsConnectionAvailable() = False Then Exit Sub
-                If CHKBookEntry.Checked = True Then Exit Sub
                 Dim captchacode As String
                 captchacode = ""
                 ' ChTemp is recreated empty before every verification, so nothing from an earlier
@@ -64,9 +63,9 @@ Partial Public Class FrmTaxDepositTrial2026
                         iverifynsdl.CaptchaCode = Convert.ToString(captchacode)
                         If gCurrentFinyear < 2022 Then
                             If (cboMinorHead.SelectedIndex = 0) Then
-                                ObjChallan.MinorHead = 200
+                                iverifynsdl.MinorHead = 200
                             Else
-                                ObjChallan.MinorHead = 400
+                                iverifynsdl.MinorHead = 400
                             End If
                         Else
                             ' Combo index to minor head: 0 is 200, 1 is 400, 2 is 100, and
@@ -87,10 +86,14 @@ Partial Public Class FrmTaxDepositTrial2026
                         ' any other result goes on to save.
                         If iverifynsdl.ShowDialog(Me) = Windows.Forms.DialogResult.No Then
                             If modCommon.ShowMessage("Your challan is not matched with OLTAS." & vbCrLf & "So do you want to continue ?", MessageBoxButtons.YesNo, modCommon.sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, Nothing) = DialogResult.No Then
+                                objfrmGetCaptcha.Dispose()
+                                iverifynsdl.Dispose()
                                 Exit Sub
                             End If
                         End If
                     End If
+                    objfrmGetCaptcha.Dispose()
+                    iverifynsdl.Dispose()
                 Else
                     objfrmGetCaptcha.Dispose()
                     iverifynsdl.Dispose()
@@ -384,6 +387,8 @@ Partial Public Class FrmTaxDepositTrial2026
             End If
         Catch ex As Exception
             Clslogger.LogInfo(ex)
+            SaveDone = False
+            modCommon.ShowMessage("Error in Saving", MessageBoxButtons.OK, modCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
     ''' <summary>
