@@ -11,19 +11,19 @@ Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Clic
     If gCurrentFormCode = "27EQ" Then
         FrmIntCalTCS24.sfrmObj = "FrmTaxDepositTrial2026"
 
-        ' Empty dates are skipped because CDate fails on an empty string. The rest are parsed with
-        ' the current culture and passed on as dd/MM/yyyy.
+        ' Empty dates are skipped because CDate fails on an empty string. Text already in dd/MM/yyyy
+        ' is read as such, the rest is parsed with the current culture, and all are passed on as dd/MM/yyyy.
         If duedtOfPymt <> "" Then
-            FrmIntCalTCS24.dtduedtOfPymt = Format(CDate(duedtOfPymt), "dd/MM/yyyy")
+            FrmIntCalTCS24.dtduedtOfPymt = ToDayFirst(duedtOfPymt)
         End If
         If duedtOfDedu <> "" Then
-            FrmIntCalTCS24.dtduedtOfDedu = Format(CDate(duedtOfDedu), "dd/MM/yyyy")
+            FrmIntCalTCS24.dtduedtOfDedu = ToDayFirst(duedtOfDedu)
         End If
         If duedtOfDepo <> "" Then
-            FrmIntCalTCS24.dtduedtOfDepo = Format(CDate(duedtOfDepo), "dd/MM/yyyy")
+            FrmIntCalTCS24.dtduedtOfDepo = ToDayFirst(duedtOfDepo)
         End If
         If actdtOfDepo <> "" Then
-            FrmIntCalTCS24.dtactdtOfDepo = Format(CDate(actdtOfDepo), "dd/MM/yyyy")
+            FrmIntCalTCS24.dtactdtOfDepo = ToDayFirst(actdtOfDepo)
         End If
 
         ' Val treats empty or non-numeric text as 0, so "1000", "40" and "" give 1040.
@@ -44,16 +44,16 @@ Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Clic
         FrmIntCalTDS24.sfrmObj = "FrmTaxDepositTrial2026"
 
         If duedtOfPymt <> "" Then
-            FrmIntCalTDS24.dtduedtOfPymt = Format(CDate(duedtOfPymt), "dd/MM/yyyy")
+            FrmIntCalTDS24.dtduedtOfPymt = ToDayFirst(duedtOfPymt)
         End If
         If duedtOfDedu <> "" Then
-            FrmIntCalTDS24.dtduedtOfDedu = Format(CDate(duedtOfDedu), "dd/MM/yyyy")
+            FrmIntCalTDS24.dtduedtOfDedu = ToDayFirst(duedtOfDedu)
         End If
         If duedtOfDepo <> "" Then
-            FrmIntCalTDS24.dtduedtOfDepo = Format(CDate(duedtOfDepo), "dd/MM/yyyy")
+            FrmIntCalTDS24.dtduedtOfDepo = ToDayFirst(duedtOfDepo)
         End If
         If actdtOfDepo <> "" Then
-            FrmIntCalTDS24.dtactdtOfDepo = Format(CDate(actdtOfDepo), "dd/MM/yyyy")
+            FrmIntCalTDS24.dtactdtOfDepo = ToDayFirst(actdtOfDepo)
         End If
 
         FrmIntCalTDS24.txtTaxAmt.Text = Val(txtDtIncomeTax.Text) + Val(txtDtEducationCess.Text) + Val(txtDtSurcharge.Text)
@@ -84,6 +84,7 @@ Private Sub CommandBarButton1_Click(ByVal sender As System.Object, ByVal e As Sy
         objForm.iQtr = ObjChallan.Ch_Qtr
         objForm.iFrmCode = ObjChallan.FormCode
         objForm.ShowDialog(Me)
+        objForm.Dispose()
 
 End Sub
 Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -104,4 +105,11 @@ Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Clic
     duedtOfDedu = FrmIntCalLateFee24.dtduedtOfDedu
 
 End Sub
+Private Function ToDayFirst(ByVal sDate As String) As String
+    Dim dtValue As Date
+    If Date.TryParseExact(sDate, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, dtValue) Then
+        Return Format(dtValue, "dd/MM/yyyy")
+    End If
+    Return Format(CDate(sDate), "dd/MM/yyyy")
+End Function
 End Class
