@@ -73,7 +73,7 @@ Partial Public Class FrmTracesAccount
                 Do
                     requestEx = Nothing
                     Try
-                        response = Await client.PostAsync(sServiceUrl, content)
+                        response = Await client.PostAsync(sServiceUrl, If(retryCount = 0, content, New StringContent(jsonData, Encoding.UTF8, "application/json")))
                     Catch ex As HttpRequestException
                         requestEx = ex
                     End Try
@@ -272,7 +272,7 @@ Partial Public Class FrmTracesAccount
                 Do
                     requestEx = Nothing
                     Try
-                        response = Await client.PostAsync(strServiceUrl, content)
+                        response = Await client.PostAsync(strServiceUrl, If(retryCount = 0, content, New StringContent(jsonData, Encoding.UTF8, "application/json")))
                     Catch ex As HttpRequestException
                         requestEx = ex
                     End Try
