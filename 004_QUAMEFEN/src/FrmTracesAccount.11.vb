@@ -116,7 +116,7 @@ Partial Public Class FrmTracesAccount
                 Do
                     ex = Nothing
                     Try
-                        response = Await client.PostAsync(tracesBaseUrl, content)
+                        response = Await client.PostAsync(tracesBaseUrl, New StringContent(jsonBody, Encoding.UTF8, "application/json"))
                     Catch exx As HttpRequestException
                         ex = exx
                     End Try
@@ -234,7 +234,7 @@ Partial Public Class FrmTracesAccount
                     Try
                         ' The same retry rule applies as in the conso file request: 15 tries with
                         ' one second between them, retrying only connection errors.
-                        response = Await client.PostAsync(tracesBaseUrl, content)
+                        response = Await client.PostAsync(tracesBaseUrl, New StringContent(jsonBody, Encoding.UTF8, "application/json"))
                     Catch exx As HttpRequestException
                         ex = exx
                     End Try
