@@ -132,6 +132,7 @@ Partial Public Class FrmTracesAccount
                 Do
                     lastEx = Nothing
                     Try
+                        If attempt > 0 Then content = New StringContent(sData, System.Text.UTF8Encoding.UTF8, "application/json")
                         response = Await httpClient.PostAsync(sUrl, content)
 
                     Catch ex As HttpRequestException
@@ -297,6 +298,7 @@ Partial Public Class FrmTracesAccount
                 Do
                     lastEx = Nothing
                     Try
+                        If attempt > 0 Then content = New StringContent(sData, System.Text.UTF8Encoding.UTF8, "application/json")
                         response = Await httpClient.PostAsync(sUrl, content)
 
                     Catch ex As HttpRequestException
