@@ -125,8 +125,8 @@ Partial Public Class FrmTracesAccount
         End Using
 
         ' header csv change on 27/08/2024
-        Dim sTracesServiceUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
         Try
+            Dim sTracesServiceUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
             Using client As New HttpClient()
                 ' One call may wait up to ten minutes for the portal run. A timeout raises
                 ' TaskCanceledException, which is not retried and goes to the outer Catch.
@@ -157,7 +157,7 @@ Partial Public Class FrmTracesAccount
                 While response Is Nothing AndAlso retryCount < 15
                     lastError = Nothing
                     Try
-                        response = Await client.PostAsync(sTracesServiceUrl, content)
+                        response = Await client.PostAsync(sTracesServiceUrl, New StringContent(json, Encoding.UTF8, "application/json"))
                     Catch ex As HttpRequestException
                         lastError = ex
                     End Try
