@@ -157,6 +157,7 @@ RetryRequest:
             frmTrcAcc.Pwd = txtPwd.Text
             frmTrcAcc.PrnNo = txtPRN.Text
             frmTrcAcc.ShowDialog(Me)
+            frmTrcAcc.Dispose()
             If FrmTracesNew.IsFormShownError Then
                 GoTo RetryRequest
             End If
@@ -266,6 +267,7 @@ RetryRequest:
                     End If
                     srrXmlDocument = Nothing
                 End If
+                Exit Sub
             End If
             ChkRemember.Checked = True
         End If
