@@ -184,7 +184,11 @@ Partial Public Class FrmTracesAccount
         FTS.ProcessFor = "Traces Conso File Request"
         ' The dialog is modal, so this form is brought back to the front only after the dialog
         ' closes.
-        FTS.ShowDialog(Me)
+        Try
+            FTS.ShowDialog(Me)
+        Finally
+            FTS.Dispose()
+        End Try
         Me.BringToFront()
         Me.Activate()
     End Sub
