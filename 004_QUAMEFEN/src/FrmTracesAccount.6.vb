@@ -169,6 +169,7 @@ Partial Public Class FrmTracesAccount
             ' reports an error through the shared IsFormShownError flag.
             FrmBulkPan.ShowDialog(Me)
         Loop While FrmTracesNewSelenium.IsFormShownError
+        FrmBulkPan.Dispose()
 
         ' This screen is brought back to the front once the automation window has finished.
         Me.BringToFront()
