@@ -127,6 +127,7 @@ Partial Public Class FrmTracesAccount
         fTrcX.PrnNo = txtPRN.Text
         fTrcX.ProcessFor = "Bulk Form 16_16a_27d File"
         fTrcX.ShowDialog(Me)
+        fTrcX.Dispose()
         Me.BringToFront()
         Me.Activate()
     End Sub
