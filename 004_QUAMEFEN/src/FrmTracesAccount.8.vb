@@ -147,6 +147,7 @@ Partial Public Class FrmTracesAccount
         fTraces.ProcessFor = "Dashboard"
         ' The dashboard window is modal; this form is raised and activated again once it closes.
         fTraces.ShowDialog(Me)
+        fTraces.Dispose()
         Me.BringToFront()
         Me.Activate()
 
