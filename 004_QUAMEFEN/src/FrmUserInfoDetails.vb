@@ -58,11 +58,11 @@ Public Class FrmUserInfoDetails
                 txtCountry.Text = GetInfoNodeOtherInfoXML(Me.strUserInformationPath, "//UserRegistrationInfo", "Country")
                 txtstd.Text = GetInfoNodeOtherInfoXML(Me.strUserInformationPath, "//UserRegistrationInfo", "STD")
                 txtisd.Text = GetInfoNodeOtherInfoXML(Me.strUserInformationPath, "//UserRegistrationInfo", "ISD")
-                txtBusPh.Text = GetInfoNodeOtherInfoXML(Me.strUserInformationPath, "//UserRegistrationInfo", "Business")
+                txtBusPh.Text = IIf(IsDBNull(dt.Rows(0)("busphone")), "", dt.Rows(0)("busphone").ToString)
                 ' The mobile number is read from the table, not the XML file.
                 txtmobph.Text = IIf(IsDBNull(dt.Rows(0)("mobphone")), "", UCase(dt.Rows(0)("mobphone")))
                 txtFax.Text = ""
-                txtEMail.Text = GetInfoNodeOtherInfoXML(Me.strUserInformationPath, "//UserRegistrationInfo", "Mobile")
+                txtEMail.Text = IIf(IsDBNull(dt.Rows(0)("EMail")), "", dt.Rows(0)("EMail").ToString)
                 ' The table column only decides whether the XML date is shown; quotes are stripped
                 ' before CDate, and a value it cannot parse ends loading here.
                 If Not IsDBNull(dt.Rows(0)("aniversary")) Then
