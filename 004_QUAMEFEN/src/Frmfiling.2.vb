@@ -55,7 +55,7 @@ Partial Public Class Frmfiling
             Me.Width = FrmTabMaster.DisplayRectangle.Width - 5
 
             Dim myHeight As Integer = (IIf(FrmTabMaster.MenuStrip.Visible = True, FrmTabMaster.MenuStrip.Height, 0))
-            Me.Height = FrmTabMaster.DisplayRectangle.Height - FrmTabMaster.MenuStrip.Height - 30
+            Me.Height = FrmTabMaster.DisplayRectangle.Height - myHeight - 30
             ' The page is looked up by name. If it is missing, the result is Nothing and nothing
             ' is removed. When found, it stays in TPANX2 after being taken off the tab control.
             TPANX2 = CType(TabControl1.Pages("TabPage4"), Telerik.WinControls.UI.RadPageViewPage)
