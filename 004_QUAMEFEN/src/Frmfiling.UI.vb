@@ -267,6 +267,11 @@ Partial Public Class Frmfiling
                 releaseObject(xlwSt)
             Catch ex As Exception
                 getErrorMsg()
+                Try
+                    If xlwb IsNot Nothing Then xlwb.Close(False)
+                    If xlapp IsNot Nothing Then xlapp.Quit()
+                Catch
+                End Try
                 releaseObject(xlwSt)
                 releaseObject(xlwb)
                 releaseObject(xlapp)
@@ -300,7 +305,9 @@ Partial Public Class Frmfiling
             Next
             ' The whole block is written with one Range.Value assignment instead of one COM call
             ' per cell. For example, 3 rows and 4 columns fill A2:D4.
-            .Range(.Cells(2, 1), .Cells(dt.Rows.Count + 1, dt.Columns.Count)).Value = data
+            If dt.Rows.Count > 0 Then
+                .Range(.Cells(2, 1), .Cells(dt.Rows.Count + 1, dt.Columns.Count)).Value = data
+            End If
         End With
     End Sub
 
