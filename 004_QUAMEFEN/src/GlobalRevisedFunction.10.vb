@@ -199,7 +199,7 @@ Partial Module GlobalRevisedFunction
         ResiStatus = Convert.ToString(sRecstate)
         CitizenStatus = sGender
         ' The window runs from 1 April of FinYear-79 to 31 March of FinYear-59; 2024 gives
-        ' 01/04/1945 to 31/03/1965. Years without a case keep Date's default for both bounds. The
+        ' 01/04/1945 to 31/03/1965. Years before 2011 keep Date's default for both bounds. The
         ' literals are converted with the current culture, so a day-first date format is needed.
         Select Case FinYear
             Case 2011
@@ -248,6 +248,9 @@ Partial Module GlobalRevisedFunction
             Case 2025
                 dFrom = "01/04/1946"
                 dTo = "31/03/1966"
+            Case Is > 2025
+                dFrom = New Date(FinYear - 79, 4, 1)
+                dTo = New Date(FinYear - 59, 3, 31)
         End Select
 
         Select Case FinYear
