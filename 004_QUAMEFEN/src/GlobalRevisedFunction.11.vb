@@ -240,7 +240,8 @@ Partial Module GlobalRevisedFunction
     Public Sub ChangeBackGroundImage(ByVal ctr As Control)
         If TypeOf ctr Is Panel Or TypeOf ctr Is RadPageView Or _
            TypeOf ctr Is Panel Or TypeOf ctr Is RadForm Or _
-           TypeOf ctr Is Panel Or TypeOf ctr Is RadPanel Or TypeOf ctr Is RadGroupBox Then
+           TypeOf ctr Is Panel Or TypeOf ctr Is RadPanel Or TypeOf ctr Is RadGroupBox Or _
+           TypeOf ctr Is RadScrollablePanel Then
             For Each ctrItem As Control In ctr.Controls
                 If TypeOf ctrItem Is RadButton Then
                     Try
