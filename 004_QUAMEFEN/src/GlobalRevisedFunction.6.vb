@@ -150,6 +150,7 @@ Partial Module GlobalRevisedFunction
             sectioncode = Replace(sectioncode, "'", "''")
             challanid = Replace(challanid, "'", "''")
             Qry = "update deducteetransactionsRevised set sectioncode = '" & sectioncode & "' where challanid = '" & challanid & "'"
+            str.Add(Qry)
 
             Qry = "update deducteetransactions set sectioncode = '" & sectioncode & "' where challanid = '" & challanid & "'"
             str.Add(Qry)
@@ -290,7 +291,7 @@ Partial Module GlobalRevisedFunction
 
         ' Quarter is stored as text here, so qtr 3 is matched as 'Q3'.
         strQuery = "delete from TDSRevisedDataFile where Orgid='" & orgid & "' and FinYear =" & finyear & " and Quarter = '" & sqty & "' and FormCode='" & formcode & "' " _
-                      & "and TanNo='" & tan & "' and orgdate=CONVERT(datetime, '" & Format(orgfiledate, "MM/dd/yyyy") & "', 120) "
+                      & "and TanNo='" & tan & "' and orgdate=CONVERT(datetime, '" & Format(orgfiledate, "yyyy-MM-dd") & "', 120) "
         str.Add(strQuery)
 
 
