@@ -394,10 +394,9 @@ Partial Module GlobalRevisedFunction
                             DG.Columns.Insert(0, txtClmns)
                             DG.Columns.Insert(1, cstatusclmn)
                             sboolCheck = True
-                        End If
-                        ' Both branches of this If insert Select and Status, so for 2013 onward
-                        ' the insert here happens whatever the count.
-                        If (DG.ColumnCount = 39) Then
+                        ' Each branch inserts Select and Status once, so for 2013 onward the
+                        ' insert here happens whatever the count.
+                        ElseIf (DG.ColumnCount = 39) Then
                             DG.Columns.Insert(0, txtClmns)
                             DG.Columns.Insert(1, cstatusclmn)
                             sboolCheck = True
@@ -773,14 +772,14 @@ Partial Module GlobalRevisedFunction
                                 DG.Rows(i).Cells(j).Style.CustomizeFill = True
                             Next
                             DG.Rows(i).Cells(0).Value = "ADD"
-                        ' "U" rows get the GreenYellow fill but the same "ADD" label as "A" rows.
+                        ' "U" rows get the GreenYellow fill and the "UPDATE" label.
                         Case "U"
                             For j = 0 To DG.ColumnCount - 1
                                 DG.Rows(i).Cells(j).Style.BackColor = Color.GreenYellow
                                 DG.Rows(i).Cells(j).Style.ForeColor = Color.Black
                                 DG.Rows(i).Cells(j).Style.CustomizeFill = True
                             Next
-                            DG.Rows(i).Cells(0).Value = "ADD"
+                            DG.Rows(i).Cells(0).Value = "UPDATE"
                         Case "D"
                             For j = 0 To DG.ColumnCount - 1
                                 DG.Rows(i).Cells(j).Style.BackColor = Color.Azure
@@ -826,6 +825,7 @@ Partial Module GlobalRevisedFunction
                         If (DG.ColumnCount = 27) Then
 
                             DG.Columns.RemoveAt(0)
+                            DG.Columns.RemoveAt(0)
                         End If
                         If (DG.ColumnCount = 25) Then
 
@@ -837,6 +837,7 @@ Partial Module GlobalRevisedFunction
                     Case Else
                         If (DG.ColumnCount = 26) Then
 
+                            DG.Columns.RemoveAt(0)
                             DG.Columns.RemoveAt(0)
                         End If
                         If (DG.ColumnCount = 24) Then
