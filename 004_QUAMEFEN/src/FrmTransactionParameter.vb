@@ -89,7 +89,7 @@ Public Class FrmTransactionParameter
         Me.Width = FrmTabMaster.DisplayRectangle.Width - 5
         Dim menuHeight As Integer = IIf(FrmTabMaster.MenuStrip.Visible, FrmTabMaster.MenuStrip.Height, 0)
 
-        Me.Height = FrmTabMaster.DisplayRectangle.Height - FrmTabMaster.MenuStrip.Height - 30
+        Me.Height = FrmTabMaster.DisplayRectangle.Height - menuHeight - 30
         Dgv_Deductee.MasterView.TableHeaderRow.Height = 50
 
 
@@ -182,8 +182,15 @@ Public Class FrmTransactionParameter
 
 
                 dt = ds.Tables(0)
+                summaryAmountPaid = Nothing
+                summaryEducationCess = Nothing
+                summarySHEC = Nothing
+                summarySurcharge = Nothing
+                summaryTDS = Nothing
+                summaryTotalTaxDeducted = Nothing
+                summaryTotalTaxDeposited = Nothing
                 ' Each total is read in its own Try, so a missing column, or a DBNull that cannot
-                ' be assigned to a String, leaves only that field at its previous value.
+                ' be assigned to a String, leaves only that field empty.
                 Try
                     summaryAmountPaid = dt.Rows(0)("SummaryAmountPaid")
                 Catch ex As Exception
@@ -356,8 +363,8 @@ Public Class FrmTransactionParameter
     End Sub
     Private Sub TstrBtnExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TstrBtnExport.Click
         GetRecpIDtoExport()
-        ' RecptID stays Nothing only until an ID collection finds at least one grid row. Without
-        ' IDs the blank sheet is exported instead.
+        ' RecptID is Nothing when the ID collection finds no grid rows. Without IDs the blank
+        ' sheet is exported instead.
         If IsNothing(RecptID) Then
             ExportFile("TRANSACTIONSHEET.xls", "")
             Exit Sub
@@ -370,6 +377,7 @@ Public Class FrmTransactionParameter
     ''' at a time. The array grows one slot per row.
     ''' </summary>
     Public Sub GetRecpIDtoExport()
+        RecptID = Nothing
         For i As Int16 = 0 To Dgv_Deductee.Rows.Count - 1
             ReDim Preserve RecptID(i)
             RecptID(i) = Dgv_Deductee.Rows(i).Cells("deducteeID").Value
@@ -584,6 +592,8 @@ Public Class FrmTransactionParameter
 
                                 frmOSC2026G.Show()
                                 frmOSC2026G.BringToFront()
+                            Else
+                                frmOSC2026G.Dispose()
                             End If
                         Else
                             frmOSC2026G.ShowInTaskbar = False
@@ -805,7 +815,7 @@ Public Class FrmTransactionParameter
             BindingSource1.Position += 1
         ElseIf Asc(e.KeyChar) = 45 Then
             BindingSource1.Position -= 1
-        ElseIf Asc(e.KeyChar) = Keys.Enter Then
+        ElseIf Asc(e.KeyChar) = Keys.Enter AndAlso Dgv_Deductee.SelectedRows.Count > 0 Then
             Dgv_Deductee_CellDoubleClick(sender, New GridViewCellEventArgs(Dgv_Deductee.SelectedRows(0), Dgv_Deductee.Columns(0), Nothing))
         End If
     End Sub
@@ -1368,6 +1378,7 @@ Public Class FrmTransactionParameter
             For Each row As GridViewDataRowInfo In Dgv_Deductee.SelectedRows
                 deducteeIDArr(J) = Convert.ToString(row.Cells("DeducteeID").Value)
                 transactionIDColl(J) = Convert.ToString(row.Cells("TransactionID").Value)
+                arraylistTransactionID.Add(deducteeIDArr(J))
                 J += 1
             Next
             If J > 0 Then
@@ -1480,13 +1491,14 @@ Public Class FrmTransactionParameter
     ''' Re-saves every entry of the quarter. Pages from 0 are read with the current pageSize and no
     ''' search until an empty page comes back. Each row is opened in a hidden editor and saved
     ''' through tlsBtnSaveClose_Click with messages suppressed. All years before 2026 use the 2013
-    ''' editor here. An error on a row abandons the rest of that page, and the loop goes on with the
-    ''' next page.
+    ''' editor here. An error on a row is logged and the loop goes on with the next row; the
+    ''' success message is shown only when every row was saved.
     ''' </summary>
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         If MsgBox("This process may take time to perform. Do you want to proceed?", MsgBoxStyle.OkCancel, sProdName) = MsgBoxResult.Ok Then
             Dim ds As New DataSet
             Dim pageno As Int16
+            Dim allSaved As Boolean = True
 
             pageno = 0
             While (True)
@@ -1495,8 +1507,8 @@ Public Class FrmTransactionParameter
                 If ds.Tables(0).Rows.Count <= 0 Then
                     Exit While
                 End If
-                Try
-                    For Each row As DataRow In ds.Tables(0).Rows
+                For Each row As DataRow In ds.Tables(0).Rows
+                    Try
                         Debug.Print(row(0))
                         My.Settings.G_DeducteeID = Convert.ToString(row("DeducteeID"))
                         My.Settings.Save()
@@ -1561,14 +1573,19 @@ Public Class FrmTransactionParameter
                             End If
                         End If
 
-                    Next
-                Catch ex As Exception
-
-                End Try
+                    Catch ex As Exception
+                        allSaved = False
+                        Clslogger.LogInfo(ex)
+                    End Try
+                Next
 
                 pageno += 1
             End While
-            MsgBox("Data has been updated successfully.", MsgBoxStyle.Information, sProdName)
+            If allSaved Then
+                MsgBox("Data has been updated successfully.", MsgBoxStyle.Information, sProdName)
+            Else
+                getErrorMsg()
+            End If
         End If
     End Sub
 
