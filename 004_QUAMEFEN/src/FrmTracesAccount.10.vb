@@ -39,9 +39,8 @@ Partial Public Class FrmTracesAccount
 
         KillTracesapp()
 
-        sServiceUrl = Await EnsureTracesServiceRunningAndGetUrlAsync()
-
         Try
+            sServiceUrl = Await EnsureTracesServiceRunningAndGetUrlAsync()
 
             Using client As New HttpClient()
 
@@ -237,9 +236,8 @@ Partial Public Class FrmTracesAccount
 
         KillTracesapp()
 
-        strServiceUrl = Await EnsureTracesServiceRunningAndGetUrlAsync()
-
         Try
+            strServiceUrl = Await EnsureTracesServiceRunningAndGetUrlAsync()
             Using client As New HttpClient()
 
                 client.Timeout = TimeSpan.FromMinutes(10)

@@ -81,9 +81,9 @@ Partial Public Class FrmTracesAccount
         End If
         ' ==================================================
         '  2. START / ENSURE SERVICE
-        Dim tracesBaseUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
         ' ==================================================
         Try
+            Dim tracesBaseUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
             Using client As New HttpClient()
                 ' This limit applies to each attempt separately, not to the whole retry loop.
                 client.Timeout = TimeSpan.FromMinutes(10)
@@ -201,10 +201,10 @@ Partial Public Class FrmTracesAccount
 
         ' ==================================================
         '  2. START / ENSURE SERVICE
-        Dim tracesBaseUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
         ' ==================================================
 
         Try
+            Dim tracesBaseUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
 
             Using client As New HttpClient()
                 client.Timeout = TimeSpan.FromMinutes(10)

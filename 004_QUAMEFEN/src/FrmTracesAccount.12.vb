@@ -92,11 +92,8 @@ Partial Public Class FrmTracesAccount
         End If
 
 
-        ' The URL comes back before the Try block. A failure while starting the service is
-        ' therefore not logged here.
-        Dim sUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
-
         Try
+            Dim sUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
 
             Using httpClient As New HttpClient()
                 ' The ten-minute limit applies to each attempt. A timeout surfaces as a
@@ -268,9 +265,8 @@ Partial Public Class FrmTracesAccount
         End If
         'end new code
 
-        Dim sUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
-
         Try
+            Dim sUrl As String = Await EnsureTracesServiceRunningAndGetUrlAsync()
             Using httpClient As New HttpClient()
 
                 httpClient.Timeout = TimeSpan.FromMinutes(10)
