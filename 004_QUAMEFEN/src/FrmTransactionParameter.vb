@@ -642,6 +642,8 @@ Public Class FrmTransactionParameter
 
                                 frmGOSG.Show()
                                 frmGOSG.BringToFront()
+                            Else
+                                frmGOSG.Dispose()
                             End If
                         Else
                             frmGOSG.ShowInTaskbar = False
