@@ -314,6 +314,40 @@ Public Class DTests
     End Sub
 
     <Test>
+    Public Sub Job30_A24QDeductionDeletedFromTheListLeavesTheEmployeesTaxDeductedInAnnexureII()
+        Dim org As String = NewOrganisation("Salary Delete Co")
+        Dim dedId As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'ANIL KUMAR', 'ABCPK1234A', 0)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 2, '24Q', 1, 0, 5000, 5000, '00012', '0510002', '2026-06-06')", False)
+        For Each tax In {3000, 2000}
+            Dim tran As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1001', 2026, '24Q', 1, " & tax * 10 & ", " & tax & ", " & tax & ", " & tax & ", " & tax & ", '2026-05-10', '2026-05-10')", False)
+            ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        Next
+        ' Annexure II of the employee: tax payable 9000, deducted 5000 (both deductions).
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Orgid, Empid, Salaryid, FinYear, fld15, fld16, fld17, TotTaxDed) values ('" & org & "', '" & dedId & "', '" & Guid.NewGuid.ToString & "', 2026, 9000, 5000, 4000, 5000)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction("24Q")
+                       End Sub)
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dim grid As DataGridView = CType(list.Controls.Find("Dgv_Deductee", True)(0), DataGridView)
+        ' A press on the first row's header, then Delete > Yes.
+        Dim r = grid.GetCellDisplayRectangle(-1, 0, False)
+        For Each m In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(m, BF).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + r.Height \ 2, 0)})
+        Next
+        Dim kept As Integer = 5000 - CInt(grid.CurrentRow.Cells("TDS").Value)
+        Dim said = Dialogs.Answer(Sub() list.GetType().GetField("_TlsDeleteTrns", BF).GetValue(list).PerformClick(), DialogResult.Yes)
+        Dim annexure As DataTable = ClsDLDataManager.getTable("select fld16, fld17 from EmployeeSalaryDetails where Orgid = '" & org & "'", True, False)
+        Dialogs.Answer(Sub() regular.Dispose())
+        Assert.That({CInt(annexure.Rows(0)("fld16")), CInt(annexure.Rows(0)("fld17"))}, [Is].EqualTo({kept, 9000 - kept}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
         Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString
