@@ -18,8 +18,8 @@ Partial Public Class FrmSalaryDetails2026
     ''' </summary>
     Private Sub DgvChapterVIAOthers_CellEndEdit(sender As Object, e As GridViewCellEventArgs) Handles DgvChapterVIAOthers.CellEndEdit
         ' This runs before the amount checks and only when column 3 is edited for a year before
-        ' 2012. 80TTA, 80TTB and 80GGC are then cleared. In the add-new row, column 4 is blanked.
-        ' In an existing row, the section name in column 3 is blanked, which sends the row to Case
+        ' 2012. 80TTA, 80TTB and 80GGC are then cleared. In the add-new row and in an existing
+        ' row, the section name in column 3 is blanked, which sends the row to Case
         ' Else below.
         If e.ColumnIndex = 3 And gCurrentFinyear < 2012 Then
             With Me.DgvChapterVIAOthers
@@ -617,6 +617,12 @@ Partial Public Class FrmSalaryDetails2026
                             dgvCurRow.CurrentRow.Cells(7).Value = 0
                         End If
 
+                    Case "Deduction under section 80TTB"
+                        If gCurrentFinyear >= 2018 Then
+                            If dgvCurRow.CurrentRow.Cells(7).Value > 50000 Then
+                                dgvCurRow.CurrentRow.Cells(7).Value = (50000)
+                            End If
+                        End If
                     ' For 80GGC, column 7 is reset from column 5 and not from the typed value.
                     Case "Deduction under section 80GGC"
                         If gCurrentFinyear >= 2018 Then
