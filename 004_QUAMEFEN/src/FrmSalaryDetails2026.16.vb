@@ -32,11 +32,12 @@ Partial Public Class FrmSalaryDetails2026
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
 
         Dim dr As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
 
 
             ' Reads RecState first; if that read throws and a global deductee ID is set, RecState
-            ' is written as 1 and the record is fetched again. Every other path leaves the loop
+            ' is written as 1 and the record is fetched again once. Every other path leaves the loop
             ' after one pass.
             Do
                 dr = SalaryObject.getDeducteeDR(DeducteeId, False)
@@ -49,7 +50,8 @@ Partial Public Class FrmSalaryDetails2026
                         RecState = Convert.ToString(dr("RecState"))
                         Exit Do
                     Catch ex As Exception
-                        If My.Settings.G_DeducteeID <> "" Then
+                        If My.Settings.G_DeducteeID <> "" AndAlso Not retried Then
+                            retried = True
                             dr.Close()
                             ' Single quotes are doubled so the ID stays inside the SQL string
                             ' literal.
