@@ -230,7 +230,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                     If totalAmount > 50000 Then
                         TxtFld337A.Text = "50000"
                     Else
-                        TxtFld337A.Text = Convert.ToString(totalAmount)
+                        TxtFld337A.Text = Convert.ToString(NonNegativeValue(totalAmount))
                     End If
                 Else
                     TxtFld337A.Text = IIf(Val(TxtFld337A.Text) > 50000, 50000, TxtFld337A.Text)
@@ -244,7 +244,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                     If totalAmount > 50000 Then
                         TxtFld337A.Text = "50000"
                     Else
-                        TxtFld337A.Text = Convert.ToString(totalAmount)
+                        TxtFld337A.Text = Convert.ToString(NonNegativeValue(totalAmount))
                     End If
                 Else
                     TxtFld337A.Text = IIf(Val(TxtFld337A.Text) > 50000, 50000, TxtFld337A.Text)
@@ -255,7 +255,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                     If totalAmount > 40000 Then
                         TxtFld337A.Text = "40000"
                     Else
-                        TxtFld337A.Text = Convert.ToString(totalAmount)
+                        TxtFld337A.Text = Convert.ToString(NonNegativeValue(totalAmount))
                     End If
                 Else
                     TxtFld337A.Text = IIf(Val(TxtFld337A.Text) > 40000, 40000, TxtFld337A.Text)
