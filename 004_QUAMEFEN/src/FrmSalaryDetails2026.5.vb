@@ -147,8 +147,8 @@ Partial Public Class FrmSalaryDetails2026
                 End If
                 ' A blank description gets the catch-all text.
                 If IsDBNull(DGVAllowances.Rows(Ctr).Cells("AllDesc").Value) = True Or DGVAllowances.Rows(Ctr).Cells("AllDesc").Value Is Nothing Then DGVAllowances.Rows(Ctr).Cells("AllDesc").Value = "Amount of any other exemption under section 10"
-                ' TotBuilt is summed before the new-regime zeroing below, so TxtFld2 reflects the
-                ' amounts as they stood at this point.
+                ' TotBuilt is summed before the new-regime zeroing below, which takes the zeroed
+                ' amounts off it again.
                 TotBuilt += Convert.ToDouble(IIf(IsDBNull(DGVAllowances.Rows(Ctr).Cells("AllAmt").Value) = True, 0, DGVAllowances.Rows(Ctr).Cells("AllAmt").Value))
             Next
 
@@ -163,6 +163,7 @@ Partial Public Class FrmSalaryDetails2026
                         ' columns changes which value is tested and which one is zeroed. The text
                         ' match is case-insensitive because of Option Compare Text.
                         If Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
+                            TotBuilt -= Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(i).Cells(8).Value), 0, DGVAllowances.ChildRows(i).Cells(8).Value))
                             DGVAllowances.ChildRows(i).Cells(8).Value = 0
                             openAllowance = True
                             messagesList.Add("Not allowed for '" & Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) & "' in new Tax Regime.")
