@@ -27,6 +27,7 @@ Partial Public Class FrmPensionDetails2021Revised
             ' Tab moves focus along the form's tab order, so the next field is decided by
             ' TabIndex.
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 

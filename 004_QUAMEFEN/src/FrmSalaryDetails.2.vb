@@ -18,6 +18,7 @@ Partial Public Class FrmSalaryDetails
         ' starts with RadTextBox.
         If CStr(e.KeyChar) = vbCr And ActiveControl.ToString().StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             System.Windows.Forms.SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 

@@ -22,6 +22,7 @@ Partial Public Class FrmSalaryDetails2013
         ' its name prefix.
         If e.KeyChar = vbCr And ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 

@@ -25,6 +25,7 @@ Partial Public Class FrmSalaryDetails2013Revised
         ' full type name, so other controls keep their usual Enter handling.
         If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 End Class

@@ -19,6 +19,7 @@ Partial Public Class FrmSalaryDetails2018
         ' name.
         If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 

@@ -24,6 +24,7 @@ Partial Public Class FrmSalaryDetails2021
         ' so only that exact type and types whose names start with it are affected.
         If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             System.Windows.Forms.SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 

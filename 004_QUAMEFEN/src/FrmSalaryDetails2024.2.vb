@@ -22,6 +22,7 @@ Partial Public Class FrmSalaryDetails2024
         ' their normal Enter handling.
         If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 

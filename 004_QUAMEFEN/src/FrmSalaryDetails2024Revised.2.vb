@@ -31,6 +31,7 @@ Partial Public Class FrmSalaryDetails2024Revised
             ' other controls keep their normal Enter handling.
             If e.KeyChar = vbCr And Me.ActiveControl.ToString().StartsWith("Telerik.WinControls.UI.RadTextBox") Then
                 SendKeys.Send(vbTab)
+                e.Handled = True
             End If
         Catch ex As Exception
         End Try

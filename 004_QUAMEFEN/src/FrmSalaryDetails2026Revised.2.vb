@@ -32,6 +32,7 @@ Partial Public Class FrmSalaryDetails2026Revised
             If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
                 ' Tab moves focus to the next control in tab order.
                 SendKeys.Send(vbTab)
+                e.Handled = True
             End If
         Catch ex As Exception
         End Try
