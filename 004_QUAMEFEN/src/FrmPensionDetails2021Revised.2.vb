@@ -12,11 +12,14 @@ Partial Public Class FrmPensionDetails2021Revised
     End Sub
 
     Private Sub FrmPensionDetails2021Revised_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Fields are cleared before the form is disposed.
+        ' Fields are cleared here; the form is disposed once closed (FormClosed).
         ClearTextField()
-        Me.Dispose()
         ' The pensioner list is refreshed on every close, so changes entered here show there.
         ShowPensioners.fillgrid()
+    End Sub
+
+    Private Sub FrmPensionDetails2021Revised_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
     End Sub
 
     Private Sub FrmPensionDetails2021Revised_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress

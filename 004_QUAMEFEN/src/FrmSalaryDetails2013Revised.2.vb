@@ -15,9 +15,12 @@ Partial Public Class FrmSalaryDetails2013Revised
     End Sub
 
     Private Sub FrmSalaryDetails2013Revised_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Me.Dispose()
         ' Refresh the deductee list so it shows the details entered here.
         ShowDeductee.fillgrid()
+    End Sub
+
+    Private Sub FrmSalaryDetails2013Revised_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
     End Sub
 
     Private Sub FrmSalaryDetails2013Revised_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress

@@ -15,13 +15,15 @@ Partial Public Class FrmSalaryDetails2024Revised
     End Sub
 
     ''' <summary>
-    ''' Entries are cleared before Dispose, while the controls still exist. The grid is refilled on
-    ''' every close, whatever the close reason.
+    ''' Entries are cleared while the controls still exist; the form is disposed in FormClosed. The
+    ''' grid is refilled on every close, whatever the close reason.
     ''' </summary>
     Private Sub FrmSalaryDetails2024Revised_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ClearTextField()
-        Me.Dispose()
         ShowDeductee.fillgrid()
+    End Sub
+    Private Sub FrmSalaryDetails2024Revised_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
     End Sub
     Private Sub FrmSalaryDetails2024Revised_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' And does not short-circuit, so ActiveControl.ToString runs on every key press. With no
