@@ -78,8 +78,8 @@ Partial Public Class FrmSalaryDetails2013
                             End If
                         Else
                             If DgvChapterVIA80C.CurrentCell.ColumnIndex = 5 Then
-                                DgvChapterVIA80C.CurrentRow.Cells(6).Value = Math.Min(Val(Math.Round(CDbl(IIf(IsDBNull(DgvChapterVIA80C.CurrentRow.Cells(5).Value), 0, DgvChapterVIA80C.CurrentRow.Cells(5).Value)), 2)), Val(IIf(gCurrentFinyear >= 2015, 150000, 100000)))
-                                DgvChapterVIA80C.CurrentRow.Cells(7).Value = Math.Min(Val(Math.Round(CDbl(IIf(IsDBNull(DgvChapterVIA80C.CurrentRow.Cells(5).Value), 0, DgvChapterVIA80C.CurrentRow.Cells(5).Value)), 2)), Val(IIf(gCurrentFinyear >= 2015, 150000, 100000)))
+                                DgvChapterVIA80C.CurrentRow.Cells(6).Value = Math.Min(Val(Math.Round(CDbl(IIf(IsDBNull(DgvChapterVIA80C.CurrentRow.Cells(5).Value), 0, DgvChapterVIA80C.CurrentRow.Cells(5).Value)), 2)), Val(IIf(gCurrentFinyear >= 2015, 150000, 150000)))
+                                DgvChapterVIA80C.CurrentRow.Cells(7).Value = Math.Min(Val(Math.Round(CDbl(IIf(IsDBNull(DgvChapterVIA80C.CurrentRow.Cells(5).Value), 0, DgvChapterVIA80C.CurrentRow.Cells(5).Value)), 2)), Val(IIf(gCurrentFinyear >= 2015, 150000, 150000)))
                             ElseIf DgvChapterVIA80C.CurrentCell.ColumnIndex = 6 Then
                                 DgvChapterVIA80C.CurrentRow.Cells(7).Value = Math.Min(Val(DgvChapterVIA80C.CurrentRow.Cells(6).Value), Val(IIf(gCurrentFinyear >= 2015, 150000, 150000)))
                             End If
