@@ -15,9 +15,8 @@ Partial Public Class FrmSalaryDetails2026
             PnlChapVIA80C.Visible = False
             If gCurrentFinyear >= 2015 Then
                 For Ctr = 0 To DgvChapterVIA80C.RowCount - 1
-                    ' A row whose Section value is Nothing throws here. The empty Catch then
-                    ' leaves TxtFld9I unchanged and shows no message.
-                    Dim Section80C As String = DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnSection80C").Value.ToString
+                    ' A row whose Section value is Nothing gives "" and matches no section.
+                    Dim Section80C As String = Convert.ToString(DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnSection80C").Value)
                     Select Case Section80C
                         Case "80C"
                             DedSecC += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnDeductibleAmt80C").Value) = True, 0, DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnDeductibleAmt80C").Value))
@@ -49,7 +48,7 @@ Partial Public Class FrmSalaryDetails2026
                 If TotDed > 150000 Then TotDed = 150000
             ElseIf gCurrentFinyear = 2014 Then
                 For Ctr = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim Section80C As String = DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnSection80C").Value.ToString
+                    Dim Section80C As String = Convert.ToString(DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnSection80C").Value)
                     Select Case Section80C
                         Case "80C"
                             DedSecC += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnDeductibleAmt80C").Value) = True, 0, DgvChapterVIA80C.ChildRows(Ctr).Cells("ColumnDeductibleAmt80C").Value))
