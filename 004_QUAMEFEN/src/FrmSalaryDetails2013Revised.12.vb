@@ -44,8 +44,8 @@ Partial Public Class FrmSalaryDetails2013Revised
     End Sub
 
     Public Sub GetDeducteeData(DeducteeId As String)
+        Dim DrDet As OleDbDataReader = Nothing
         Try
-            Dim DrDet As OleDbDataReader
             Dim DeducteeAssessmentType As Integer
             DrDet = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
             If DrDet IsNot Nothing AndAlso DrDet.HasRows = True Then
@@ -56,8 +56,8 @@ Partial Public Class FrmSalaryDetails2013Revised
                 DeducteeAssessmentType = Val(Convert.ToString(DrDet("gender")))
                 txtName.Text = Convert.ToString(DrDet("FirstName").ToString)
                 TxtPAN.Text = Convert.ToString(DrDet("PAN"))
-                ' If RecState is not numeric this throws. The empty Catch then ends the load
-                ' silently, and the fields after it keep their earlier values.
+                ' If RecState is not numeric this throws. The Catch then reports the error and
+                ' ends the load, and the fields after it keep their earlier values.
                 RecState = Convert.ToString(DrDet("RecState"))
                 ObjSalaryRevised.DateOfjoin = If(Convert.ToString(DrDet("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(DrDet("DateOfJoining")))
                 ' Gender codes outside 0..1 become index 0. Val turns a blank or non-numeric code
@@ -75,7 +75,9 @@ Partial Public Class FrmSalaryDetails2013Revised
                 Exit Sub
             End If
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+        Finally
+            If DrDet IsNot Nothing AndAlso Not DrDet.IsClosed Then DrDet.Close()
         End Try
     End Sub
 
