@@ -129,6 +129,10 @@ Partial Public Class FrmSalaryDetailsRevised
                                     dgv.CurrentRow.Cells(6).Value = dgv.CurrentRow.Cells(5).Value
                                     dgv.CurrentRow.Cells(7).Value = dgv.CurrentRow.Cells(5).Value
                                 End If
+                            Else
+                                dgv.CurrentRow.Cells(5).Value = 0
+                                dgv.CurrentRow.Cells(6).Value = 0
+                                dgv.CurrentRow.Cells(7).Value = 0
                             End If
                         Case "Deduction under section 80CCF"
                             ' From 2012 this section always yields 0 in 6 and 7, while the entered
