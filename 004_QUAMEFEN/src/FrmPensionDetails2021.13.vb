@@ -96,7 +96,7 @@ Partial Public Class FrmPensionDetails2021
                 Case "Deduction under section 80EEA"
                     ' First pass. It fills qualifying (cell 6) and deductible (cell 7) from gross
                     ' (cell 5) under each section's cap for gCurrentFinyear. For 80EEA, 80EEB,
-                    ' 80EE, 80GGC and 80GGA, an under-cap gross overwrites both cells even when
+                    ' 80GGC and 80GGA, an under-cap gross overwrites both cells even when
                     ' the user typed them. Every other section only fills cells that are DBNull
                     ' and keeps typed values.
                     Select Case gCurrentFinyear
@@ -193,8 +193,8 @@ Partial Public Class FrmPensionDetails2021
                                     DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = 50000
                                 End If
                             Else
-                                DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
-                                DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value) Then DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value) Then DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
                             End If
                         Case Else
                             '100000max
@@ -206,8 +206,8 @@ Partial Public Class FrmPensionDetails2021
                                     DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = 100000
                                 End If
                             Else
-                                DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
-                                DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value) Then DgvChapterVIAOthers.Rows(chkind).Cells.Item(6).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value) Then DgvChapterVIAOthers.Rows(chkind).Cells.Item(7).Value = CDbl(DgvChapterVIAOthers.Rows(chkind).Cells.Item(5).Value)
                             End If
 
                     End Select

@@ -156,8 +156,8 @@ Partial Public Class FrmPensionDetails2021Revised
 							DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value = 0
 					End Select
 				Case "Deduction under section 80EE"
-					' 80EE has a single cap of 100000 for every year. Below the cap, both columns
-					' are overwritten with the amount.
+					' 80EE has a single cap of 100000 for every year. Below the cap, blank columns
+					' take the amount.
 					If CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value) > 100000 Then
 						If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then
 							DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value = 100000
@@ -166,8 +166,8 @@ Partial Public Class FrmPensionDetails2021Revised
 							DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value = 100000
 						End If
 					Else
-						DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value)
-						DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value)
+						If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value) Then DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value)
+						If IsDBNull(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value) Then DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(GrdLoopSumDeductibleEntOther).Cells(5).Value)
 					End If
 				Case "Deduction under section 80DDB"
 					' For 80DDB the cap is 100000 from 2018 and 80000 for 2015 to 2017. For

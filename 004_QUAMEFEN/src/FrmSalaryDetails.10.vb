@@ -57,9 +57,8 @@ Partial Public Class FrmSalaryDetails
                             DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value = 0
                         End If
                     Case "Deduction under section 80EE"
-                        ' Unlike the other capped sections, a gross at or below 100000 overwrites
-                        ' both amounts even if they were already entered. Above it, only blank
-                        ' cells take the cap.
+                        ' As in the other capped sections, only blank cells are filled: with the
+                        ' gross at or below 100000, with the cap above it.
                         If CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value) > 100000 Then
                             If IsDBNull(DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value) = True Then
                                 DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value = 100000
@@ -69,8 +68,8 @@ Partial Public Class FrmSalaryDetails
                                 DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value = 100000
                             End If
                         Else
-                            DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value)
-                            DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value)
+                            If IsDBNull(DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value) Then DgvChapterVIAOthers.Rows(IntRow).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value)
+                            If IsDBNull(DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value) Then DgvChapterVIAOthers.Rows(IntRow).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(IntRow).Cells(5).Value)
                         End If
 
                     ' 80DDB gets no default and no section cap here. Its blank qualifying amount

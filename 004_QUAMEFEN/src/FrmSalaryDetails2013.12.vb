@@ -103,15 +103,14 @@ Partial Public Class FrmSalaryDetails2013
                                     End If
 
                                 Else
-                                    ' Unlike the other capped sections, 80EE overwrites cells 6
-                                    ' and 7 with cell 5 whenever cell 5 is within the cap, so
-                                    ' anything typed there is lost.
-                                    DgvChapterVIAOthers.Rows(i).Cells(6).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
-                                    DgvChapterVIAOthers.Rows(i).Cells(7).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
+                                    ' Within the cap, blank cells 6 and 7 take cell 5; values
+                                    ' already typed there are kept.
+                                    If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
+                                    If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
                                 End If
                             Case Else
-                                ' Before 2016 the 80EE cap is 100000 instead of 50000. The same
-                                ' overwrite applies below the cap.
+                                ' Before 2016 the 80EE cap is 100000 instead of 50000. Blank
+                                ' cells are filled the same way below the cap.
                                 If CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double) > 100000 Then
                                     If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then
                                         DgvChapterVIAOthers.Rows(i).Cells(6).Value = 100000
@@ -120,8 +119,8 @@ Partial Public Class FrmSalaryDetails2013
                                         DgvChapterVIAOthers.Rows(i).Cells(7).Value = 100000
                                     End If
                                 Else
-                                    DgvChapterVIAOthers.Rows(i).Cells(6).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
-                                    DgvChapterVIAOthers.Rows(i).Cells(7).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
+                                    If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
+                                    If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CType(DgvChapterVIAOthers.Rows(i).Cells(5).Value, Double)
                                 End If
                         End Select
 

@@ -74,7 +74,7 @@ Partial Public Class FrmSalaryDetails2018
                     ' First pass. Over the cap, cells 6 and 7 get the cap only when they are
                     ' blank, so a value already typed there survives until the later passes cap
                     ' it. Under the cap, most sections fill only blank cells from cell 5. The
-                    ' exceptions are 80EEA, 80EEB, 80GGC, 80GGA and 80EE, which overwrite cells 6
+                    ' exceptions are 80EEA, 80EEB, 80GGC and 80GGA, which overwrite cells 6
                     ' and 7 even when they already hold a value. Matching is on the whole text,
                     ' ignoring case, so "...80D" never catches "...80DD" or "...80DDB".
                     Select Case CStr(DgvChapterVIAOthers.Rows(i).Cells(3).Value)
@@ -187,8 +187,8 @@ Partial Public Class FrmSalaryDetails2018
                                         End If
 
                                     Else
-                                        DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
-                                        DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                                     End If
                                 Case Else
                                     If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 100000 Then
@@ -201,8 +201,8 @@ Partial Public Class FrmSalaryDetails2018
                                         End If
 
                                     Else
-                                        DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
-                                        DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                                     End If
                             End Select
 
