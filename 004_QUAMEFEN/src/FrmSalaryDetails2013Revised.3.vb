@@ -467,7 +467,7 @@ Partial Public Class FrmSalaryDetails2013Revised
                     Dim str As String = ClsDLDataManager.GetScalarValue("select salaryid from EmployeesalaryDetails where salaryid = '" & ObjSalaryRevised.Salaryid & "'")
 
                     If IsNothing(str) = False Or Len(str) > 0 Then
-                        rowno = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                        rowno = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
 
                         ' The next RowNo is the current maximum plus one. A maximum of 41 gives
                         ' 42. An empty table returns a blank or Nothing result, whose Len is 0,
@@ -477,7 +477,7 @@ Partial Public Class FrmSalaryDetails2013Revised
 
 
                     Else
-                        rowno = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                        rowno = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
 
                         rowno = CStr(CInt(IIf((Len(rowno) < 1), 0, rowno)) + 1)
                         count = CDbl(rowno)

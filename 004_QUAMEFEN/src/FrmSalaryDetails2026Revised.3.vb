@@ -590,14 +590,14 @@ Partial Public Class FrmSalaryDetails2026Revised
                 Dim fu As String = ClsDLDataManager.GetScalarValue("select salaryid from EmployeesalaryDetails where salaryid = '" & ObjSalaryRevised.Salaryid & "'")
                 Dim acnvv As Double
                 If Not (IsNothing(fu)) Or Len(fu) > 0 Then
-                    ' RowNo is the highest RowNo in EmployeesalaryDetails plus one, read before
+                    ' RowNo is the highest RowNo in EmployeesalaryDetailsRevised plus one, read before
                     ' the batch runs. If the query returns nothing, Len gives 0 and numbering
                     ' starts at 1. A maximum of 41 gives 42. Both branches compute the same value.
-                    Dim acn As String = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                    Dim acn As String = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
                     acn = CInt(IIf(Len(acn) < 1, 0, acn)) + 1
                     acnvv = acn
                 Else
-                    Dim acn As String = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                    Dim acn As String = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
                     acn = CInt(IIf(Len(acn) < 1, 0, acn)) + 1
                     acnvv = acn
                 End If
