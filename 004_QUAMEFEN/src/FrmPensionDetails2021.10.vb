@@ -100,9 +100,11 @@ Partial Public Class FrmPensionDetails2021
 
                         Select Case e.ColumnIndex
                             ' Columns 5 to 7 hold amounts and are right-aligned. Other text
-                            ' columns keep their alignment.
+                            ' columns are set back to left.
                             Case 5, 6, 7
                                 editorelement.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                editorelement.TextAlign = HorizontalAlignment.Left
                         End Select
 
                         ' Same pattern as the combo handler. Detach here and re-attach after the

@@ -297,6 +297,8 @@ Partial Public Class FrmPensionDetails2021
                             ' columns keep the default alignment.
                             Case 5, 6, 7
                                 x1.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                x1.TextAlign = HorizontalAlignment.Left
                         End Select
                         RemoveHandler CType(x1, RadItem).KeyPress, AddressOf txtBoxSalarydetails_KeyPress
                         If DgvChapterVIAOthers.MasterView.TableAddNewRow.IsCurrent = True Then

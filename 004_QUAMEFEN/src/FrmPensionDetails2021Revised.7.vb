@@ -26,6 +26,8 @@ Partial Public Class FrmPensionDetails2021Revised
             ' Only the AllAmt column is right-aligned in this grid.
             If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                 txtBoxEditor.TextAlign = HorizontalAlignment.Right
+            Else
+                txtBoxEditor.TextAlign = HorizontalAlignment.Left
             End If
 
 
@@ -327,6 +329,8 @@ Partial Public Class FrmPensionDetails2021Revised
                     Select Case e.ColumnIndex
                         Case 5, 6, 7
                             txtBoxEditor.TextAlign = HorizontalAlignment.Right
+                        Case Else
+                            txtBoxEditor.TextAlign = HorizontalAlignment.Left
                     End Select
 
                     ' This is the same single-subscription pattern as in DGVAllowances: remove,

@@ -165,6 +165,8 @@ Partial Public Class FrmPensionDetails2021Revised
                             ' amounts and are right-aligned while being edited.
                             Case 5, 6, 7
                                 txtboxSlary1.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtboxSlary1.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' Removed here and added back below so the text box never carries more
                         ' than one KeyPress subscription, and setting the text in between does not

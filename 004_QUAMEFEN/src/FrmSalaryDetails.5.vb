@@ -407,6 +407,8 @@ Partial Public Class FrmSalaryDetails
                 ' alignment.
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     txt.TextAlign = HorizontalAlignment.Right
+                Else
+                    txt.TextAlign = HorizontalAlignment.Left
                 End If
                 ' Removing the handler before adding it keeps a single KeyPress subscription when
                 ' the same editor element is initialized again. Removing a handler that is not

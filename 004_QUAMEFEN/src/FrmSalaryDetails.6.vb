@@ -33,6 +33,8 @@ Partial Public Class FrmSalaryDetails
                             ' amounts, so they are right-aligned.
                             Case 5, 6, 7
                                 banktxt.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                banktxt.TextAlign = HorizontalAlignment.Left
                         End Select
                         RemoveHandler banktxt.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
                         ' The add-new row is not part of Rows, so its cell has to be read through

@@ -15,6 +15,8 @@ Partial Public Class FrmSalaryDetails2013
 
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     textbox.TextAlign = HorizontalAlignment.Right
+                Else
+                    textbox.TextAlign = HorizontalAlignment.Left
                 End If
 
                 ' The grid reuses editors, so the old KeyPress handler is detached before it is
@@ -88,6 +90,8 @@ Partial Public Class FrmSalaryDetails2013
                     ' default alignment.
                     Case 5, 6, 7
                         textbox.TextAlign = HorizontalAlignment.Right
+                    Case Else
+                        textbox.TextAlign = HorizontalAlignment.Left
                 End Select
 
                 RemoveHandler textbox.KeyPress, AddressOf txtBoxSalarydetails_KeyPress

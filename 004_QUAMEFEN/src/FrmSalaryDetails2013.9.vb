@@ -97,6 +97,8 @@ Partial Public Class FrmSalaryDetails2013
                         ' Columns 5 to 7 hold amounts and are right-aligned.
                         Case 5, 6, 7
                             editorElement.TextAlign = HorizontalAlignment.Right
+                        Case Else
+                            editorElement.TextAlign = HorizontalAlignment.Left
                     End Select
                     ' Removing before the add below keeps exactly one key filter on a reused
                     ' editor.

@@ -19,6 +19,8 @@ Partial Public Class FrmSalaryDetails2013Revised
                 RDrpTextBoxElement = TryCast(RDrpTextBox.EditorElement, RadTextBoxEditorElement)
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     RDrpTextBoxElement.TextAlign = HorizontalAlignment.Right
+                Else
+                    RDrpTextBoxElement.TextAlign = HorizontalAlignment.Left
                 End If
 
                 ' Grid editors are reused between cells, so the handler is removed before it is
@@ -92,6 +94,7 @@ Partial Public Class FrmSalaryDetails2013Revised
                             Case 5, 6, 7
                                 RDrpTextBoxElement.TextAlign = HorizontalAlignment.Right
                             Case Else
+                                RDrpTextBoxElement.TextAlign = HorizontalAlignment.Left
                         End Select
 
                         RemoveHandler RDrpTextBoxElement.KeyPress, AddressOf txtBoxSalarydetails_KeyPress

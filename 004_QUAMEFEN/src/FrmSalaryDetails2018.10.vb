@@ -77,6 +77,8 @@ Partial Public Class FrmSalaryDetails2018
                             ' Columns 5 to 7 hold amounts, so they are right-aligned.
                             Case 5, 6, 7
                                 txtEditorElement.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtEditorElement.TextAlign = HorizontalAlignment.Left
                         End Select
                         RemoveHandler txtEditorElement.KeyPress, AddressOf txtBoxSalarydetails_KeyPress
 

@@ -115,6 +115,8 @@ Partial Public Class FrmSalaryDetails2018Revised
                         Select Case e.ColumnIndex
                             Case 5, 6, 7
                                 txtEditorElem.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtEditorElem.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' Same remove-then-add pattern, so each key press reaches
                         ' txtBoxSalarydetails_KeyPress once.

@@ -33,6 +33,8 @@ Partial Public Class FrmSalaryDetails2018Revised
                             ' Columns 5 to 7 hold amounts and are right-aligned while editing.
                             Case 5, 6, 7
                                 txtBoxEditorElement.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtBoxEditorElement.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' KeyPress is detached here and re-attached below, so repeated
                         ' initializations leave exactly one subscription.

@@ -177,6 +177,8 @@ Partial Public Class FrmSalaryDetails2021
                     ' Columns 5 to 7 hold amounts and are right-aligned.
                     Case 5, 6, 7
                         editer.TextAlign = HorizontalAlignment.Right
+                    Case Else
+                        editer.TextAlign = HorizontalAlignment.Left
                 End Select
                 ' Detached here and reattached below, so repeated edits never stack a second
                 ' KeyPress handler.

@@ -21,6 +21,8 @@ Partial Public Class FrmSalaryDetails2021
                 ' the default alignment.
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     textBoxElement.TextAlign = HorizontalAlignment.Right
+                Else
+                    textBoxElement.TextAlign = HorizontalAlignment.Left
                 End If
                 ' Removing before adding keeps txtBoxSalarydetails_KeyPress attached once, even
                 ' when the same editor element is initialized again. Removing a handler that is
@@ -304,6 +306,8 @@ Partial Public Class FrmSalaryDetails2021
                             ' the allowances grid.
                             Case 5, 6, 7
                                 textBoxElement.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                textBoxElement.TextAlign = HorizontalAlignment.Left
                         End Select
                         RemoveHandler DirectCast(textBoxElement, RadItem).KeyPress, AddressOf txtBoxSalarydetails_KeyPress
 

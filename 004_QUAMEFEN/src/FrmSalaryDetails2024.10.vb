@@ -77,6 +77,8 @@ Partial Public Class FrmSalaryDetails2024
                             ' edited.
                             Case 5, 6, 7
                                 editorElement.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                editorElement.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' Same remove-then-add pattern, so repeated edits never stack KeyPress
                         ' handlers on a reused editor.

@@ -138,6 +138,8 @@ Partial Public Class FrmSalaryDetails2024Revised
                             ' Columns 5 to 7 hold amounts, so they are right-aligned.
                             Case 5 To 7
                                 txtEdit.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtEdit.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' The same remove-then-add pairing stops KeyPress from firing once per
                         ' earlier edit.

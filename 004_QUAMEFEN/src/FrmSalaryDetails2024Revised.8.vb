@@ -34,6 +34,8 @@ Partial Public Class FrmSalaryDetails2024Revised
                             ' Columns 5 to 7 hold amounts and are right-aligned.
                             Case 5, 6, 7
                                 txtBoxEditorElement.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtBoxEditorElement.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' Removed first and re-added after the text is loaded, so repeated edits
                         ' attach only one key filter.

@@ -153,10 +153,12 @@ Partial Public Class FrmSalaryDetails2026
                         Dim obj As RadTextBoxEditor = DirectCast(e.ActiveEditor, Telerik.WinControls.UI.RadTextBoxEditor)
                         Dim objtxt As RadTextBoxEditorElement = TryCast(obj.EditorElement, RadTextBoxEditorElement)
                         Select Case (CType(e, Telerik.WinControls.UI.GridViewCellEventArgs).ColumnIndex)
-                            ' Only columns 5 to 7 are right-aligned. The other text columns keep
-                            ' the editor's current alignment.
+                            ' Only columns 5 to 7 are right-aligned. The other text columns are
+                            ' set back to left, as the grid reuses the editor.
                             Case 5 To 7
                                 objtxt.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                objtxt.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' The handler is detached before the text is preloaded and attached again
                         ' afterwards, so each initialization ends with exactly one KeyPress

@@ -73,6 +73,8 @@ Partial Public Class FrmSalaryDetails2026
                         ' Columns 5 to 7 hold amounts and are right-aligned.
                         Case 5, 6, 7
                             TxtElement.TextAlign = HorizontalAlignment.Right
+                        Case Else
+                            TxtElement.TextAlign = HorizontalAlignment.Left
                     End Select
 
                     ' Same remove-then-add pattern as the dropdown, so the key filter is attached

@@ -30,6 +30,8 @@ Partial Public Class FrmSalaryDetails2026
                     ' Amounts are right-aligned while editing. Other text columns keep their
                     ' default alignment.
                     CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Right
+                Else
+                    CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Left
                 End If
                 ' The grid reuses editor elements, so the KeyPress handler is removed before it is
                 ' added again at the end; without the removal each new edit would stack another
@@ -122,6 +124,8 @@ Partial Public Class FrmSalaryDetails2026
 
                 If e.ColumnIndex = DGVGratuity.Columns("AllAmt").Index Then
                     CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Right
+                Else
+                    CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Left
                 End If
                 ' Removed before being added again below, so the reused editor never carries more
                 ' than one KeyPress handler.

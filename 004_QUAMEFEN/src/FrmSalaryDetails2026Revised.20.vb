@@ -22,6 +22,8 @@ Partial Public Class FrmSalaryDetails2026Revised
 
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Right
+                Else
+                    CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Left
                 End If
                 RemoveHandler CType(textBoxElement, Telerik.WinControls.RadItem).KeyPress, AddressOf txtBoxSalarydetails_KeyPress
                 If DGVAllowances.MasterView.TableAddNewRow.IsCurrent = True Then
@@ -89,6 +91,8 @@ Partial Public Class FrmSalaryDetails2026Revised
 
                 If e.ColumnIndex = DGVGratuity.Columns("AllAmt").Index Then
                     CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Right
+                Else
+                    CType(textBoxElement, Telerik.WinControls.UI.RadTextBoxElement).TextAlign = HorizontalAlignment.Left
                 End If
                 RemoveHandler CType(textBoxElement, Telerik.WinControls.RadItem).KeyPress, AddressOf txtBoxSalarydetails_KeyPress
                 If DGVGratuity.MasterView.TableAddNewRow.IsCurrent = True Then

@@ -85,6 +85,8 @@ Partial Public Class FrmSalaryDetails2026Revised
                             ' columns keep their default alignment.
                             Case 5 To 7
                                 txtBoxEditorelmntdtlnew.TextAlign = HorizontalAlignment.Right
+                            Case Else
+                                txtBoxEditorelmntdtlnew.TextAlign = HorizontalAlignment.Left
                         End Select
                         ' Same remove-then-add pattern for KeyPress, so keystrokes are not handled
                         ' twice.

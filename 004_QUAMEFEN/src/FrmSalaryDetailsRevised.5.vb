@@ -384,6 +384,8 @@ bypass:
                 Dim textBoxElement As RadTextBoxEditorElement = TryCast(textBoxEditor.EditorElement, RadTextBoxEditorElement)
                 If e.ColumnIndex = DGVAllowances.Columns("AllAmt").Index Then
                     textBoxElement.TextAlign = HorizontalAlignment.Right
+                Else
+                    textBoxElement.TextAlign = HorizontalAlignment.Left
                 End If
 
                 ' Removing the handler first keeps a single KeyPress subscription when the same

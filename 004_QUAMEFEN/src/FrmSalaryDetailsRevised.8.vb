@@ -70,6 +70,7 @@ Partial Public Class FrmSalaryDetailsRevised
                         Case 5, 6, 7
                             editor.TextAlign = HorizontalAlignment.Right
                         Case Else
+                            editor.TextAlign = HorizontalAlignment.Left
                     End Select
                     ' Removed and added again for the same reason as the combo handler, so each
                     ' key is checked once.
