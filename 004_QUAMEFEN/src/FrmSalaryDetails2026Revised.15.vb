@@ -389,10 +389,12 @@ Partial Public Class FrmSalaryDetails2026Revised
                 My.Settings.Save()
                 GetDeducteeData(empid)
 
-                ' Any exception while loading is swallowed, so the code below still runs with
-                ' whatever was loaded before the failure.
+                ' Any exception while loading is shown and the steps below are skipped, so they do
+                ' not run with whatever was loaded before the failure.
                 FillSalaryTextBox(empid)
             Catch ex As Exception
+                ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                Exit Sub
             End Try
 
             ' In add-new mode, a Salaryid already saved for this deductee is copied onto the

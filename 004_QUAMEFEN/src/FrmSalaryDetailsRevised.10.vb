@@ -353,6 +353,7 @@ Partial Public Class FrmSalaryDetailsRevised
     End Sub
 
     Private Sub Lstvalue()
+        If lstviewDeductee.SelectedItems.Count = 0 Then Exit Sub
         If Dt80C.Rows.Count > 0 Then
             Dt80C.Rows.Clear()
         End If
@@ -366,8 +367,8 @@ Partial Public Class FrmSalaryDetailsRevised
         DgvChapterVIAOthers.DataSource = Nothing
         DGVAllowances.DataSource = Nothing
 
-        ' This needs a selected item, or SelectedItems(0) throws. SubItems(0) holds the hidden
-        ' Deducteeid.
+        ' A selected item is checked above, as SelectedItems(0) needs one. SubItems(0) holds the
+        ' hidden Deducteeid.
         empid = lstviewDeductee.Items.Item(lstviewDeductee.SelectedItems(0).Index).SubItems(0).Text
 
 
