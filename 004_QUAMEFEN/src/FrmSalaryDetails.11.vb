@@ -57,9 +57,10 @@ Partial Public Class FrmSalaryDetails
     End Sub
 
     Sub GetDeducteeData(ByVal DeducteeId As String)
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             Dim genderidx As Integer
-            Dim dr As OleDb.OleDbDataReader = SalaryObject.getDeducteeDR(DeducteeId, False)
+            dr = SalaryObject.getDeducteeDR(DeducteeId, False)
             If dr IsNot Nothing AndAlso dr.HasRows = True Then
                 dr.Read()
                 genderidx = Val(Convert.ToString(dr("gender")))
@@ -82,6 +83,8 @@ Partial Public Class FrmSalaryDetails
             End If
         Catch ex As Exception
 
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
     End Sub
     Private Sub DateTimePickerDOB_LostFocus(sender As Object, e As EventArgs) Handles DateTimePickerDOB.LostFocus
