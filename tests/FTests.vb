@@ -441,6 +441,8 @@ Public Class FTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC63631A'")
         Dim rows = ClsDLDataManager.getTable("select D.FirstName, S.fld1a, S.RecordFlag, S.fld16 from EmployeeSalaryDetailsRevised S join DeducteeMaster D on D.DeducteeID = S.Empid where S.Orgid = '" & org & "' order by D.FirstName", True, False)
         Assert.That(String.Join(" ", rows.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & CDbl(r(1)) & ":" & r(2) & ":" & CDbl(r(3)))), [Is].EqualTo("LATA SINGH:450000:A:500 RAMESH KUMAR:600000:A:1000"))
+        ' Each salary added is numbered on from the corrections' highest RowNo, so the two differ.
+        Assert.That(ClsDLDataManager.getTable("select distinct RowNo from EmployeeSalaryDetailsRevised where Orgid = '" & org & "'", True, False).Rows.Count, [Is].EqualTo(2))
         ' RAMESH's gratuity and allowance rows, each typed and left by Enter twice past its last cell (the second in the blank row), are saved alone.
         Dim typed = ClsDLDataManager.getTable("select AllDesc, [Section], AllAmt from GratuityAllowancesRevised where Orgid = '" & org & "' union all select AllDesc, [Section], AllAmt from EmployeeAllowancesRevised where Orgid = '" & org & "'", True, False)
         Assert.That(typed.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1) & "/" & CDbl(r(2))), [Is].EqualTo({"Gratuity under section 19(1)/[Table: Sl. No. 3,4,5,6]/150000", "Other special allowances under section 10(14)/Section 10(14)/20000"}))
