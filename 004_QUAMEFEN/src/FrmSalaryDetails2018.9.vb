@@ -589,6 +589,13 @@ Partial Public Class FrmSalaryDetails2018
                                 DgvChildGrid.CurrentRow.Cells(6).Value = 0
                                 DgvChildGrid.CurrentRow.Cells(7).Value = 0
                         End Select
+                    Case "Deduction under section 80TTB"
+                        Select Case gCurrentFinyear
+                            Case Is >= 2018
+                                If CDbl(DgvChildGrid.CurrentRow.Cells(7).Value) > 50000 Then
+                                    DgvChildGrid.CurrentRow.Cells(7).Value = 50000
+                                End If
+                        End Select
 
                     Case "Deduction under section 80GGC"
                         Select Case gCurrentFinyear
