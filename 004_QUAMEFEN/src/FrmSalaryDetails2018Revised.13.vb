@@ -56,6 +56,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 rs = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
                 ' An empty ID always takes the no-record path, even though the query has already
                 ' run.
+                If DeducteeId = "" AndAlso rs IsNot Nothing Then rs.Close()
                 If DeducteeId = "" Then rs = Nothing
                 If rs Is Nothing Then Exit While
                 If Not rs.HasRows Then Exit While
