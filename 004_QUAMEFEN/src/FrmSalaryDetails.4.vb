@@ -63,13 +63,13 @@ Partial Public Class FrmSalaryDetails
         ' Taxable salary is 1a+1b+1c minus (2+4b+4c), floored at 0. For example, 300000 - (20000 +
         ' 2500) = 277500.
         l_taxablepg = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) -
-                      (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text))
+                      (Val(TxtFld2.Text) + System.Math.Min(Val(TxtFld4b.Text), 5000) + Val(TxtFld4c.Text))
 
         If l_taxablepg < 0 Then
             l_taxablepg = 0
         End If
 
-        ' Writing the capped 5000 re-raises TextChanged, which recomputes with the capped value.
+        ' TxtFld4b counts at most 5000 in the total above; the field itself is capped here.
         If Val(TxtFld4b.Text) > 5000 Then
             TxtFld4b.Text = 5000
             TxtFld4b.Focus()

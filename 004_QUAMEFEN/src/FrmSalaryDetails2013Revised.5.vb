@@ -66,11 +66,10 @@ Partial Public Class FrmSalaryDetails2013Revised
 
         ' Negative results clamp to zero. For example, 100000 + 20000 + 0 + 0 - (10000 + 5000 +
         ' 2500) = 102500.
-        CalcValueDbl = Val(Me.TxtFld1a.Text) + Val(Me.TxtFld1b.Text) + Val(Me.TxtFld1c.Text) + Val(Me.txtTaxSal.Text) - (Val(Me.TxtFld2.Text) + Val(Me.TxtFld4b.Text) + Val(Me.TxtFld4c.Text))
+        CalcValueDbl = Val(Me.TxtFld1a.Text) + Val(Me.TxtFld1b.Text) + Val(Me.TxtFld1c.Text) + Val(Me.txtTaxSal.Text) - (Val(Me.TxtFld2.Text) + System.Math.Min(Val(Me.TxtFld4b.Text), 5000) + Val(Me.TxtFld4c.Text))
         If CalcValueDbl < 0 Then CalcValueDbl = 0
 
-        ' Assigning Text raises TextChanged, so the handler re-enters and recalculates with the
-        ' capped value of 5000.
+        ' TxtFld4b counts at most 5000 in the total above; the field itself is capped here.
         If Val(Me.TxtFld4b.Text) > 5000 Then
             Me.TxtFld4b.Text = 5000
             Me.TxtFld4b.Focus()

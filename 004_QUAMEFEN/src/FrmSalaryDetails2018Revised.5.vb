@@ -178,12 +178,11 @@ Partial Public Class FrmSalaryDetails2018Revised
         CheckStandardDeductionCal()
         ' Gross (1a + 1b + 1c + txtTaxSal) less the deductions (2 + 4b + 4c + 337A), floored at
         ' zero. For example, 500000 - (2400 + 40000) = 457600.
-        l = (Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text)) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
+        l = (Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text)) - (Val(TxtFld2.Text) + System.Math.Min(Val(TxtFld4b.Text), 5000) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
         If (l < 0) Then l = 0
 
-        ' TxtFld4b is capped at 5000 only after the total above was computed from the uncapped
-        ' value. Writing 5000 raises TextChanged again, and that pass recomputes with the capped
-        ' figure. Selecting the text shows the user the value was clamped.
+        ' TxtFld4b counts at most 5000 in the total above; the field itself is capped here.
+        ' Selecting the text shows the user the value was clamped.
         If (Val(TxtFld4b.Text) > 5000) Then
             TxtFld4b.Text = 5000
             TxtFld4b.Focus()

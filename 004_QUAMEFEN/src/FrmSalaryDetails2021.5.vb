@@ -106,12 +106,11 @@ Partial Public Class FrmSalaryDetails2021
         End Select
         ' Taxable salary is gross plus previous employer salary, less TxtFld2, 4b, 4c and the
         ' standard deduction, floored at 0. Example: 600000 - (20000 + 50000) = 530000.
-        dblFld5 = Val(Me.TxtFld1a.Text) + Val(Me.TxtFld1b.Text) + Val(Me.TxtFld1c.Text) + Val(Me.txtTaxSal.Text) - (Val(Me.TxtFld2.Text) + Val(Me.TxtFld4b.Text) + Val(Me.TxtFld4c.Text) + Val(Me.TxtFld337A.Text))
+        dblFld5 = Val(Me.TxtFld1a.Text) + Val(Me.TxtFld1b.Text) + Val(Me.TxtFld1c.Text) + Val(Me.txtTaxSal.Text) - (Val(Me.TxtFld2.Text) + System.Math.Min(Val(Me.TxtFld4b.Text), 5000) + Val(Me.TxtFld4c.Text) + Val(Me.TxtFld337A.Text))
         If dblFld5 < 0 Then
             dblFld5 = 0
         End If
-        ' This cap runs after dblFld5 is computed, so this pass still uses 4b as entered. The
-        ' capped value counts only when the figures are recalculated again.
+        ' TxtFld4b counts at most 5000 in dblFld5 above; the field itself is capped here.
         If Val(Me.TxtFld4b.Text) > 5000 Then
             Me.TxtFld4b.Text = 5000
             Me.TxtFld4b.Focus()

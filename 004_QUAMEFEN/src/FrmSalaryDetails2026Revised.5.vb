@@ -304,12 +304,10 @@ Partial Public Class FrmSalaryDetails2026Revised
         ' Gross salary items (1a, 1b, 1c and txtTaxSal) minus the exempt and deduction fields (2,
         ' 4b, 4c and 337A), floored at zero. For example, 500000 + 20000 + 0 + 30000 - (10000 +
         ' 2500 + 0 + 50000) gives 487500.
-        total337 = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + Val(TxtFld4b.Text) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
+        total337 = Val(TxtFld1a.Text) + Val(TxtFld1b.Text) + Val(TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(TxtFld2.Text) + System.Math.Min(Val(TxtFld4b.Text), 5000) + Val(TxtFld4c.Text) + Val(TxtFld337A.Text))
 
         If total337 < 0 Then total337 = 0
-        ' Field 4b is capped at 5000. Writing the capped value raises TextChanged again, because
-        ' TxtFld4b is in this handler's list, and that pass recomputes with the capped figure.
-        ' This pass has already used the uncapped value.
+        ' Field 4b counts at most 5000 in total337 above; the field itself is capped here.
         If Val(TxtFld4b.Text) > 5000 Then
             TxtFld4b.Text = 5000
             TxtFld4b.Focus()
