@@ -173,8 +173,7 @@ Partial Public Class FrmSalaryDetails2024
                             DGVAllowances.Rows(k).Cells("AllDesc").Value Is Nothing Then
                     DGVAllowances.Rows(k).Cells("AllDesc").Value = "Amount of any other exemption under section 10"
                 End If
-                ' DBNull amounts count as zero. The total is taken before the new-regime loop
-                ' below zeroes any row.
+                ' DBNull amounts count as zero. The new-regime loop below takes off the rows it zeroes.
                 x = x + Convert.ToDouble(IIf(IsDBNull(DGVAllowances.Rows(k).Cells("AllAmt").Value), 0,
                             DGVAllowances.Rows(k).Cells("AllAmt").Value))
             Next
@@ -191,6 +190,7 @@ Partial Public Class FrmSalaryDetails2024
                             "Travel concession or assistance under section 10(5)" Or
                             Convert.ToString(DGVAllowances.ChildRows(k).Cells(5).Value) =
                             "House rent allowance under section 10(13A)") Then
+                            x -= Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(k).Cells(8).Value), 0, DGVAllowances.ChildRows(k).Cells(8).Value))
                             DGVAllowances.ChildRows(k).Cells(8).Value = 0
                             ' Under the new regime from 2019 on, travel concession and HRA rows
                             ' are zeroed and the grid is reopened to show them.
