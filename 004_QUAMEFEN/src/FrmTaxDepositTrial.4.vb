@@ -8,8 +8,8 @@ Partial Public Class FrmTaxDepositTrial
     Private Sub txtdtinterest_keyup(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDtInterest.KeyUp
         Dim numabovetax As Long = 0
 
-        ' Penalty is left out of this sum, while txttaxdeposittotaltax1_keyup includes it.
-        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtFeeDep.Text)
+        ' Penalty is included in this sum, as in txttaxdeposittotaltax1_keyup.
+        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtPenalty.Text) + Val(txtDtOthers.Text) + Val(txtFeeDep.Text)
 
         ' Others takes up the gap in both directions, then is clamped at zero. Example: target
         ' 1000, income tax 900, interest 50, others 80 gives total 1030 and excess 30, so others
@@ -20,7 +20,7 @@ Partial Public Class FrmTaxDepositTrial
             txtDtOthers.Text = 0
         End If
         ' The total has to be recomputed because Others may have changed.
-        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtFeeDep.Text)
+        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtPenalty.Text) + Val(txtDtOthers.Text) + Val(txtFeeDep.Text)
     End Sub
 
     Private Sub txtdtinterest_lostfocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDtInterest.LostFocus
@@ -306,8 +306,8 @@ Partial Public Class FrmTaxDepositTrial
             item.SubItems.Add(Convert.ToString(reader.Item("EmployeeName")))
             item.SubItems.Add(Convert.ToString(reader.Item("TotalTaxDeductedorCollected")))
             item.SubItems.Add(Convert.ToString(reader.Item("PAN")))
-            ' CDate throws on DBNull. The date alone is shown, in the culture's short date form.
-            item.SubItems.Add(CDate(reader.Item("DateTaxDeducted")).ToShortDateString())
+            ' A null date shows as empty; otherwise the date alone, in the culture's short date form.
+            item.SubItems.Add(If(IsDBNull(reader.Item("DateTaxDeducted")), "", CDate(reader.Item("DateTaxDeducted")).ToShortDateString()))
             item.SubItems.Add(Convert.ToString(reader.Item("TDSAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("SurchargeAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("ECessAmt")))
@@ -381,7 +381,7 @@ Partial Public Class FrmTaxDepositTrial
             item.SubItems.Add(Convert.ToString(reader.Item("EmployeeName")))
             item.SubItems.Add(Convert.ToString(reader.Item("TotalTaxDeductedorCollected")))
             item.SubItems.Add(Convert.ToString(reader.Item("PAN")))
-            item.SubItems.Add(CDate(reader.Item("DateTaxDeducted")).ToShortDateString())
+            item.SubItems.Add(If(IsDBNull(reader.Item("DateTaxDeducted")), "", CDate(reader.Item("DateTaxDeducted")).ToShortDateString()))
             item.SubItems.Add(Convert.ToString(reader.Item("TDSAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("SurchargeAmt")))
             item.SubItems.Add(Convert.ToString(reader.Item("ECessAmt")))
