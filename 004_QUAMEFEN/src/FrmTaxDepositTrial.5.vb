@@ -17,7 +17,8 @@ Partial Public Class FrmTaxDepositTrial
 
         Dim nvalue As Integer
         ' The month number is the list position plus the quarter's offset, the same April = 1
-        ' numbering as SetChallanMonth. For example, quarter 2 with index 1 gives 5.
+        ' numbering as SetChallanMonth. For example, quarter 2 with index 1 gives 5, which the
+        ' query below turns into calendar month 8.
         If gCurrentQuarter = 1 Then
             nvalue = cmbTaxDepositMonthValue.SelectedIndex + 1
         ElseIf gCurrentQuarter = 2 Then
@@ -31,7 +32,7 @@ Partial Public Class FrmTaxDepositTrial
         ' An empty Challanid means the deduction is not yet tied to a deposit. Rows with no tax
         ' deducted or collected are left out.
         strsql = "Select DM.firstname as EmployeeName ,DT.TDSAmtUser + DT.TDSAmtUserLessPres AS  TDSAmt ,DT.SurchargeAmtUser + DT.SurAmtUserLessPres as SurchargeAmt, DT.ECAmtUser + DT.EcessAmtUserLessPres as ECessAmt,DT.SHECAmtUser + DT.SHECAmtUserLessPres as SHECAmt,DT.*,DM.PAN from  DeducteeMaster DM inner join DeducteeTransactions DT on DM.Deducteeid= Dt.DeducteeId " & _
-            " where DT.SectionCode='" & Convert.ToString(CboSection.SelectedValue).Replace("'", "''") & "' and DT.Orgid='" & My.Settings.gCurrentOrgID.Replace("'", "''") & "' and DT.Challanid='' and month(dt.dateamountpaid)=" & nvalue & " and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0"
+            " where DT.SectionCode='" & Convert.ToString(CboSection.SelectedValue).Replace("'", "''") & "' and DT.Orgid='" & My.Settings.gCurrentOrgID.Replace("'", "''") & "' and DT.Challanid='' and month(dt.dateamountpaid)=" & ((nvalue + 2) Mod 12) + 1 & " and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0"
 
         objrd = DataAccessLayer.ClsDLDataManager.getDataReader(strsql)
         ' clearflag is set back to True on exit, so every call clears the list unless a caller
@@ -46,7 +47,7 @@ Partial Public Class FrmTaxDepositTrial
             ' The item's own text stays blank, so the data columns start at SubItems(1): name,
             ' total, PAN, date, TDS, surcharge, cess, SHEC, transaction, org, deductee, payment.
             Dim litm As New ListViewItem
-            litm.SubItems.Add(Convert.ToString(objrd("EmployeeName")).Replace("'", "''"))
+            litm.SubItems.Add(Convert.ToString(objrd("EmployeeName")))
             litm.SubItems.Add(Convert.ToString(objrd("TotalTaxDeductedorCollected")))
             litm.SubItems.Add(Convert.ToString(objrd("PAN")))
             ' Shows the date alone, in the culture's short date form.
@@ -66,6 +67,7 @@ Partial Public Class FrmTaxDepositTrial
             clearflag = False
 
         Loop
+        objrd.Close()
         lblSection.Text = CboSection.Text
         clearflag = True
         ' Clears the "0" placeholder that blankvalue puts in the challan number.
@@ -313,14 +315,15 @@ Partial Public Class FrmTaxDepositTrial
 
         ' For an unchecked row the ByRef values are left exactly as the caller passed them in.
         If lstTaxDepositDetail.Items(rowcount).Checked = True Then
-            Dim dr As OleDbDataReader = DataAccessLayer.ClsDLDataManager.getDataReader("select surcharge from section192 where empid='" & lstTaxDepositDetail.Items(rowcount).SubItems(6).Text.Replace("'", "''") & "' and finyear=" & finyear + 1 & " ")
-            dr.Read()
-            If Val(Convert.ToString(dr(0))) > 0 Then
+            Dim dr As OleDbDataReader = DataAccessLayer.ClsDLDataManager.getDataReader("select surcharge from section192 where empid='" & lstTaxDepositDetail.Items(rowcount).SubItems(11).Text.Replace("'", "''") & "' and finyear=" & finyear + 1 & " ")
+            Dim hasSurcharge As Boolean = dr.Read() AndAlso Val(Convert.ToString(dr(0))) > 0
+            dr.Close()
+            If hasSurcharge Then
 
                 ' 1.133 is 1.1 for the 10% surcharge times 1.03 for the 3% cess, so the gross
                 ' amount is split back into its parts. For example, 1133 gives tds 1000, surcharge
                 ' 100, ecess 22 and shec 11.
-                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text) / 1.133, 0)
+                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text) / 1.133, 0)
 
                 ttds = ttds + tds
                 surcharge = round1(tds * 0.1, 0)
@@ -329,18 +332,18 @@ Partial Public Class FrmTaxDepositTrial
                 tecess = tecess + ecess
                 ' SHEC is taken as the remainder rather than computed, so the four parts always
                 ' add up to the rounded gross amount and any rounding difference lands here.
-                shec = round1((Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text)), 0) - (tds + surcharge + ecess)
+                shec = round1((Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text)), 0) - (tds + surcharge + ecess)
                 tshec = tshec + shec
 
             Else
                 ' Without surcharge, 1.03 covers only the cess. For example, 1030 gives tds 1000,
                 ' ecess 20 and shec 10.
-                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text) / 1.03, 0)
+                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text) / 1.03, 0)
                 ttds = ttds + tds
                 surcharge = 0
                 ecess = round1(tds * 0.02, 0)
                 tecess = tecess + ecess
-                shec = round1((Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text)), 0) - (tds + surcharge + ecess)
+                shec = round1((Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text)), 0) - (tds + surcharge + ecess)
                 tshec = tshec + shec
             End If
         End If
