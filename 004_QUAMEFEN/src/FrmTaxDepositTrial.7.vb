@@ -13,9 +13,9 @@ Partial Public Class FrmTaxDepositTrial
 
     Private Sub SaveAndNext()
         Try
-            If My.Settings.GsVerifyChallan = True Then
+            If My.Settings.GsVerifyChallan = True AndAlso CHKBookEntry.Checked = False Then
                 ' When verification is switched on, having no connection ends the whole save, not
-                ' just the online check. A checked book entry also returns here without saving.
+                ' just the online check. A checked book entry skips verification and goes on to save.
                 If Not IsConnectionAvailable() Then Exit Sub
                 If CHKBookEntry.Checked = True Then Exit Sub
                 Dim capstr As String = ""
@@ -62,10 +62,10 @@ Partial Public Class FrmTaxDepositTrial
                         ' Val drops trailing zeros, so "1500.00" is sent as "1500".
                         frmVer.ChallanAmount = Convert.ToString(Val(txtDtTotalAmount.Text))
                         frmVer.CaptchaCode = Convert.ToString(capstr)
-                        frmVer.ShowDialog(Me)
+                        Dim verResult As Windows.Forms.DialogResult = frmVer.ShowDialog(Me)
                         ' A No result means the receipt did not match OLTAS. The user can still
                         ' choose to continue saving.
-                        If frmVer.ShowDialog(Me) = Windows.Forms.DialogResult.No Then
+                        If verResult = Windows.Forms.DialogResult.No Then
                             If ShowMessage("Your challan is not matched with OLTAS." & vbCrLf & "So do you want to continue ?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.No Then
                                 Exit Sub
                             End If
@@ -358,9 +358,9 @@ Partial Public Class FrmTaxDepositTrial
                     ShowMessage("Deductee wise break-up of TDS can be entered later on by Clicking Annexure I and selecting the relevant challan", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 End If
             End If
-            ' This line runs only when no earlier Exit Sub fired. It still runs when saving
-            ' reported an error.
-            txtChlnSrNumber.Text = Val(txtChlnSrNumber.Text) + 1
+            ' This line runs only when no earlier Exit Sub fired. It increments only when the
+            ' save succeeded.
+            If SaveDone Then txtChlnSrNumber.Text = Val(txtChlnSrNumber.Text) + 1
             'to increment the challan serial number
         Catch ex As Exception
             ' Failures after the first validation block are logged, reported to the user and
