@@ -210,7 +210,7 @@ Partial Public Class FrmTaxDepositTrial2026
         While detailReader.Read
             clearflag = False
             liRow = New ListViewItem
-            liRow.SubItems.Add(Convert.ToString(detailReader.Item("EmployeeName")).Replace("'", "''"))
+            liRow.SubItems.Add(Convert.ToString(detailReader.Item("EmployeeName")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("TotalTaxDeductedorCollected")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("PAN")))
             liRow.SubItems.Add(CDate(detailReader.Item("DateTaxDeducted")).ToShortDateString())
@@ -224,6 +224,7 @@ Partial Public Class FrmTaxDepositTrial2026
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("PaymentAmount")))
             lstTaxDepositDetail.Items.Add(liRow)
         End While
+        detailReader.Close()
         clearflag = True
         ' A challan number of "0" is shown as blank.
         If txtDtChallanNo.Text = "0" Then
