@@ -85,13 +85,13 @@ Partial Public Class FrmTaxDepositTrial2013
         Dim detailReader As OleDb.OleDbDataReader
         Dim selectedMonth As Integer
         If gCurrentQuarter = 1 Then
-            selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 1
-        ElseIf gCurrentQuarter = 2 Then
             selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 4
-        ElseIf gCurrentQuarter = 3 Then
+        ElseIf gCurrentQuarter = 2 Then
             selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 7
-        ElseIf gCurrentQuarter = 4 Then
+        ElseIf gCurrentQuarter = 3 Then
             selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 10
+        ElseIf gCurrentQuarter = 4 Then
+            selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 1
         End If
         strSql = "Select DM.firstname as EmployeeName ,DT.TDSAmtUser AS  TDSAmt ,DT.SurchargeAmtUser  as SurchargeAmt, DT.ECAmtUser  as ECessAmt,DT.SHECAmtUser  as SHECAmt,DT.*,DM.PAN from  DeducteeMaster DM inner join DeducteeTransactions2013 DT on DM.Deducteeid= Dt.DeducteeId  where DT.Orgid='" & Replace(My.Settings.gCurrentOrgID, "'", "''") & "' and DT.Challanid='' and month(dt.dateamountpaid)=" & selectedMonth & " and finyear=" & finyear & " and DT.TotalTaxDeductedorCollected>0"
 

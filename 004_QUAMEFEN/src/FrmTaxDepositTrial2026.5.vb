@@ -185,14 +185,14 @@ Partial Public Class FrmTaxDepositTrial2026
         If gCurrentQuarter = 1 Then
             ' The month list holds the three months of the current quarter, so the offset turns
             ' the position into a calendar month. For example, quarter 2 with the second entry
-            ' (index 1) gives 1 + 4 = 5.
-            selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 1
-        ElseIf gCurrentQuarter = 2 Then
+            ' (index 1) gives 1 + 7 = 8, August.
             selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 4
-        ElseIf gCurrentQuarter = 3 Then
+        ElseIf gCurrentQuarter = 2 Then
             selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 7
-        ElseIf gCurrentQuarter = 4 Then
+        ElseIf gCurrentQuarter = 3 Then
             selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 10
+        ElseIf gCurrentQuarter = 4 Then
+            selectedMonth = cmbTaxDepositMonthValue.SelectedIndex + 1
         End If
         ' Lists only transactions not yet linked to a challan, paid in the chosen month of
         ' finyear, and with tax above zero. Apostrophes in the org id are doubled.
