@@ -105,7 +105,7 @@ Partial Public Class FrmTaxDepositTrial2013
         While detailReader.Read
             clearflag = False
             liRow = New ListViewItem
-            liRow.SubItems.Add(Convert.ToString(detailReader.Item("EmployeeName")).Replace("'", "''"))
+            liRow.SubItems.Add(Convert.ToString(detailReader.Item("EmployeeName")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("TotalTaxDeductedorCollected")))
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("PAN")))
             liRow.SubItems.Add(CDate(detailReader.Item("DateTaxDeducted")).ToShortDateString())
@@ -119,6 +119,7 @@ Partial Public Class FrmTaxDepositTrial2013
             liRow.SubItems.Add(Convert.ToString(detailReader.Item("PaymentAmount")))
             lstTaxDepositDetail.Items.Add(liRow)
         End While
+        detailReader.Close()
         clearflag = True
         If txtDtChallanNo.Text = "0" Then
             txtDtChallanNo.Text = ""
