@@ -383,7 +383,7 @@ Partial Public Class FrmTaxDepositTrial
     End Sub
     ''' <summary>
     ''' Quarter 2 maps to months 4 to 6, quarter 3 to 7 to 9, quarter 4 to 10 to 12, and quarter 1
-    ''' to 1 to 3. Combo indices 0, 1 and 3 pick the first, second and third month of the quarter.
+    ''' to 1 to 3. Combo indices 0, 1 and 2 pick the first, second and third month of the quarter.
     ''' Any other index or quarter leaves ChallanMonth unchanged.
     ''' </summary>
     Private Sub setmonth(ByVal gCurrentQuarter As String)
@@ -392,7 +392,7 @@ Partial Public Class FrmTaxDepositTrial
                 challanobject.ChallanMonth = 4
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 5
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 6
             End If
         ElseIf gCurrentQuarter = "3" Then
@@ -400,7 +400,7 @@ Partial Public Class FrmTaxDepositTrial
                 challanobject.ChallanMonth = 7
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 8
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 9
             End If
         ElseIf gCurrentQuarter = "4" Then
@@ -408,7 +408,7 @@ Partial Public Class FrmTaxDepositTrial
                 challanobject.ChallanMonth = 10
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 11
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 12
             End If
         ElseIf gCurrentQuarter = "1" Then
@@ -416,7 +416,7 @@ Partial Public Class FrmTaxDepositTrial
                 challanobject.ChallanMonth = 1
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 challanobject.ChallanMonth = 2
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
                 challanobject.ChallanMonth = 3
             End If
         End If

@@ -482,7 +482,7 @@ Public Class FrmTaxDepositTrial2013Revised
         End If
     End Sub
     ''' <summary>
-    ''' Only indices 0, 1 and 3 have branches. Any other index, or a quarter outside "1" to "4",
+    ''' Only indices 0, 1 and 2 have branches. Any other index, or a quarter outside "1" to "4",
     ''' leaves ChallanMonth as the month-list handler set it.
     ''' </summary>
     Private Sub GetChallanMonth(ByVal gCurrentQuarter As String)
@@ -493,7 +493,7 @@ Public Class FrmTaxDepositTrial2013Revised
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallanRevised.ChallanMonth = 5
 
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
 
                 ObjChallanRevised.ChallanMonth = 6
             End If
@@ -504,7 +504,7 @@ Public Class FrmTaxDepositTrial2013Revised
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallanRevised.ChallanMonth = 8
 
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
 
                 ObjChallanRevised.ChallanMonth = 9
             End If
@@ -515,7 +515,7 @@ Public Class FrmTaxDepositTrial2013Revised
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallanRevised.ChallanMonth = 11
 
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
 
                 ObjChallanRevised.ChallanMonth = 12
             End If
@@ -527,7 +527,7 @@ Public Class FrmTaxDepositTrial2013Revised
             ElseIf cmbTaxDepositMonthValue.SelectedIndex = 1 Then
                 ObjChallanRevised.ChallanMonth = 2
 
-            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 3 Then
+            ElseIf cmbTaxDepositMonthValue.SelectedIndex = 2 Then
 
                 ObjChallanRevised.ChallanMonth = 3
             End If
