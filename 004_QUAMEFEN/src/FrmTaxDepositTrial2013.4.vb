@@ -72,9 +72,9 @@ Partial Public Class FrmTaxDepositTrial2013
                         Objverify.CaptchaCode = Convert.ToString(strCaptchaCode)
                         If gCurrentFinyear < 2022 Then
                             If cboMinorHead.SelectedIndex = 0 Then ' Income tAx
-                                ObjChallan.MinorHead = 200
+                                Objverify.MinorHead = 200
                             Else ' rest all sections
-                                ObjChallan.MinorHead = 400
+                                Objverify.MinorHead = 400
                             End If
                         Else
                             If cboMinorHead.SelectedIndex = 0 Then ' Income tAx
