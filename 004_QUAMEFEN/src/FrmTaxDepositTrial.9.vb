@@ -229,7 +229,7 @@ Partial Public Class FrmTaxDepositTrial
     If Not IsConnectionAvailable() Then Exit Sub
     ' Book entries are not verified online.
     If CHKBookEntry.Checked = True Then Exit Sub
-    If Trim(txtDtDateDeposit.Text).Length = 0 Then
+    If Trim(txtDtDateDeposit.Text).Length = 0 OrElse Not IsDate(txtDtDateDeposit.Text) Then
       ShowMessage("Please enter the Date of deposit", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
       Exit Sub
     End If

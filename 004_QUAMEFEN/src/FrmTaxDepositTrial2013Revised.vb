@@ -1618,7 +1618,7 @@ Public Class FrmTaxDepositTrial2013Revised
         ' checked.
         If CHKBookEntry.Checked Then
         Else
-            If Trim(txtDtDateDeposit.Text).Length = 0 Then
+            If Trim(txtDtDateDeposit.Text).Length = 0 OrElse Not IsDate(txtDtDateDeposit.Text) Then
                 ShowMessage("Please enter the Date of deposit", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                 Exit Sub
             End If

@@ -455,7 +455,7 @@ Partial Public Class FrmTaxDepositTrial2026
         Dim ChallanNo As Integer
         ' Val drops leading zeros and gives 0 for empty text, so "00123" is sent as "123".
         ChallanNo = Val(txtDtChallanNo.Text)
-        If Trim(txtDtDateDeposit.Text).Length = 0 Then
+        If Trim(txtDtDateDeposit.Text).Length = 0 OrElse Not IsDate(txtDtDateDeposit.Text) Then
             ShowMessage("Please enter the Date of deposit", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
