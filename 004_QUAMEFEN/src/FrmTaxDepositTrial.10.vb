@@ -140,6 +140,7 @@ Partial Public Class FrmTaxDepositTrial
             FrmAttch.iQtr = challanobject.Ch_Qtr
             FrmAttch.iFrmCode = challanobject.FormCode
             FrmAttch.ShowDialog(Me)
+            FrmAttch.Dispose()
         End If
     End Sub
 End Class

@@ -199,6 +199,7 @@ Partial Public Class FrmTaxDepositTrial2013
     FrmAttachment.iQtr = ObjChallan.Ch_Qtr
     FrmAttachment.iFrmCode = ObjChallan.FormCode
     FrmAttachment.ShowDialog(Me)
+    FrmAttachment.Dispose()
   End Sub
 
 #End Region
