@@ -1347,6 +1347,7 @@ Public Class FrmTaxDepositTrial2013Revised
             rptobj.crv1.DisplayGroupTree = False
             rptobj.crv1.ShowGroupTreeButton = False
             rptobj.ShowDialog()
+            rptobj.Dispose()
 
         Catch ex As Exception
 
@@ -1636,6 +1637,7 @@ Public Class FrmTaxDepositTrial2013Revised
             frmvrfynsdl.BsrCode = Trim(txtDtBankCode.Text)
             frmvrfynsdl.ChallanAmount = Convert.ToString(Val(txtDtTotalAmount.Text))
             frmvrfynsdl.ShowDialog()
+            frmvrfynsdl.Dispose()
         End If
 
     End Sub

@@ -158,6 +158,7 @@ Partial Public Class FrmTaxDepositTrial2026
             OBJ.crv1.DisplayGroupTree = False
             OBJ.crv1.ShowGroupTreeButton = False
             OBJ.ShowDialog(Me)
+            OBJ.Dispose()
         Catch ex As Exception
             RadCommandBar1.Visible = True
             getErrorMsg()
