@@ -110,6 +110,8 @@ Partial Public Class FrmTaxDepositTrial2026
             End If
         Catch ex As Exception
             Clslogger.LogInfo(ex)
+            ShowMessage("The challan form could not be loaded. Please try again.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 
