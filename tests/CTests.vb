@@ -86,6 +86,28 @@ Public Class CTests
     End Sub
 
     <Test>
+    Public Sub Job23_ChallanFormListsTheUnlinkedDeductionsOfTheChosenMonth()
+        Dim org As String = OpenReturn("Challan Month Co", 2026, 1, "26Q")
+        ' Two deductions not yet on a challan: one paid in April 2026, one in January 2027 (same tax year).
+        For Each d In {({"APRIL PAYEE", "2026-04-15"}), ({"JANUARY PAYEE", "2027-01-15"})}
+            Dim ded As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, '" & d(0) & "', 'ABCPK1111K')", False)
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, PaymentAmount, TotalTaxDeductedorCollected, DateAmountPaid, DateTaxDeducted) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '', '" & ded & "', '1027', 2026, '26Q', 10000, 1000, '" & d(1) & "', '" & d(1) & "')", False)
+        Next
+        Dim regular As Form = ProgramForm("FrmRegular")
+        regular.Show()
+        Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+        Dialogs.Answer(Sub() CType(Member(ProgramForm("FrmChallanParameter"), "_TlsNewChln"), ToolStripItem).PerformClick())
+        Dim entry As Form = ProgramForm("FrmTaxDepositTrial2026")
+        ' The user picks May, then April, in the month list.
+        CType(Member(entry, "_cmbTaxDepositMonthValue"), Object).SelectedIndex = 1
+        CType(Member(entry, "_cmbTaxDepositMonthValue"), Object).SelectedIndex = 0
+        Dim listed As ListView = CType(Member(entry, "_lstTaxDepositDetail"), ListView)
+        Assert.That(listed.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text), [Is].EqualTo({"APRIL PAYEE"}))
+        regular.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job27_ChallanReportListsTheChallansAndFillsTheITNS281Form()
         Dim org As String = OpenReturn("Challan Report Co", 2026, 1, "26Q", "PNER12345E")
         For Each c In {({"00091", "2600"}), ({"00092", "700"})}
