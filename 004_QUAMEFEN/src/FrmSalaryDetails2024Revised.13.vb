@@ -40,8 +40,9 @@ Partial Public Class FrmSalaryDetails2024Revised
         Dim dR As OleDb.OleDbDataReader = Nothing
         Try
 1000:       dR = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
-            ' An empty ID discards the reader, so the form falls through to the default birth date
-            ' and gender below.
+            ' An empty ID closes and discards the reader, so the form falls through to the default
+            ' birth date and gender below.
+            If DeducteeId = "" AndAlso dR IsNot Nothing Then dR.Close()
             If DeducteeId = "" Then dR = Nothing
 
             If dR Is Nothing Then GoTo exitFn
