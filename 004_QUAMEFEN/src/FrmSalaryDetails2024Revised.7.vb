@@ -172,6 +172,7 @@ Partial Public Class FrmSalaryDetails2024Revised
             If ObjSalaryRevised.regime115BAC = True And modCommon.gCurrentFinyear >= 2019 Then
                 If Convert.ToString(DGVAllowances.MasterView.TableAddNewRow.Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.MasterView.TableAddNewRow.Cells(5).Value) = "House rent allowance under section 10(13A)" Then
                     Try
+                        DGVAllowances.MasterView.TableAddNewRow.Cells(8).Value = 0
                         If DGVAllowances.Rows.Count = 0 Then
                             modCommon.ShowMessage("Not allowed for '" & Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) & "' in new Tax Regime.", MessageBoxButtons.OK, modCommon.sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                         Else
