@@ -17,12 +17,6 @@ Partial Public Class FrmSalaryDetails2018Revised
             GetDeducteeData(empid)
             UpdateTDSDetails = False
             ObjSalaryRevised.calculateSalaryDetails(roundoffsalflag, RecState)
-
-            ' This reads the after-rebate box as it stands before this call works out the rebate
-            ' below. A zero left there by an earlier pass therefore clears the cess.
-            If Val(txtAftRebate.Text) = 0.0 Then
-                ObjSalaryRevised.Ecess = 0.0
-            End If
             ' Held True only while the rebate boxes are rewritten. It is cleared after that span
             ' and again in the Catch, so a failure does not leave it set.
             pauseUpdate = True
@@ -209,7 +203,8 @@ Partial Public Class FrmSalaryDetails2018Revised
 
             pauseUpdate = False
             ' Surcharge, Ecess and SHEC are taken as computed at the start. The rebate step
-            ' changes none of them; Ecess changes only through the zeroing above.
+            ' changes none of them; Ecess is cleared when the tax after rebate is zero.
+            If Val(txtAftRebate.Text) = 0.0 Then ObjSalaryRevised.Ecess = 0.0
             TxtSurcharge.Text = ObjSalaryRevised.surcharge
             TxtEcess.Text = ObjSalaryRevised.Ecess
             TxtSHEC.Text = ObjSalaryRevised.SHEC

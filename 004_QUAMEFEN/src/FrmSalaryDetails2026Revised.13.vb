@@ -24,14 +24,6 @@ Partial Public Class FrmSalaryDetails2026Revised
             ObjSalaryRevised.calculateSalaryDetails(modCommon.roundoffsalflag, RecState)
 
 
-            ' txtAftRebate still holds the figure from the previous run here, because it is only
-            ' rewritten inside the Select below. A zero there drops the education cess that
-            ' calculateSalaryDetails has just produced.
-            If Val(txtAftRebate.Text) = 0 Then
-                ObjSalaryRevised.Ecess = 0
-            End If
-
-
             ' Set only while the rebate fields are rewritten. The Catch block also clears it so a
             ' failure never leaves it set.
             pauseUpdate = True
@@ -369,6 +361,8 @@ Partial Public Class FrmSalaryDetails2026Revised
             End Select
 
             pauseUpdate = False
+            ' A tax of zero after the rebate just worked out carries no education cess.
+            If Val(txtAftRebate.Text) = 0 Then ObjSalaryRevised.Ecess = 0
             TxtSurcharge.Text = ObjSalaryRevised.surcharge
             TxtEcess.Text = ObjSalaryRevised.Ecess
             TxtSHEC.Text = ObjSalaryRevised.SHEC
