@@ -19,7 +19,7 @@ Partial Public Class FrmPensionDetails2021
                         Case "VS"
                             limA = 500001 '5 Lakh
                         Case "S"
-                            limA = 300001 '3 Lakh
+                            limA = 500001 '5 Lakh
                         Case Else
                             limA = 500001 '5 Lakh
                     End Select

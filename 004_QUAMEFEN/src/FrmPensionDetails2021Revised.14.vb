@@ -25,14 +25,14 @@ Partial Public Class FrmPensionDetails2021Revised
             ' Option Compare Text makes "Male" match in any case; any other text counts as 1.
             sEmpCategory = GetEmpCategory(gCurrentFinyear, DateTimePickerDOB.Value, sRecState, IIf(CmbGender.Text = "Male", 0, 1))
 
-            ' From 2019 only "S" gets the lower limit; "VS" and every other category share 500001.
+            ' From 2019 every category shares 500001.
             If gCurrentFinyear >= 2019 Then
 
                 Select Case sEmpCategory
                     Case "VS"
                         d20percentlimit = 500001
                     Case "S"
-                        d20percentlimit = 300001
+                        d20percentlimit = 500001
                     Case Else
                         d20percentlimit = 500001
                 End Select

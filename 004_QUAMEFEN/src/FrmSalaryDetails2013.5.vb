@@ -379,7 +379,7 @@ Partial Public Class FrmSalaryDetails2013
 
             Dim iSlab As Double
 
-            ' From 2019 only category "S" differs; "VS" and all others use 500001.
+            ' From 2019 every category uses 500001.
             If gCurrentFinyear >= 2019 Then
 
                 Select Case sEmpCategory
@@ -388,7 +388,7 @@ Partial Public Class FrmSalaryDetails2013
                         iSlab = 500001
 
                     Case "S"
-                        iSlab = 300001
+                        iSlab = 500001
 
                     Case Else
                         iSlab = 500001

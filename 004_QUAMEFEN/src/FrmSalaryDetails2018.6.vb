@@ -27,7 +27,7 @@ Partial Public Class FrmSalaryDetails2018
                         Case "VS"
                             EMPTAXSLAB = 500001
                         Case "S"
-                            EMPTAXSLAB = 300001
+                            EMPTAXSLAB = 500001
                         Case Else
                             ' From 2019 the general category uses the same 500001 threshold as
                             ' "VS".

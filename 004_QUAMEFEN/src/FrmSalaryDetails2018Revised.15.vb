@@ -32,7 +32,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 Case Is >= 2019
                     Select Case EmpCategory
                         Case "VS" : dblFld11 = 500001
-                        Case "S" : dblFld11 = 300001
+                        Case "S" : dblFld11 = 500001
                         Case Else : dblFld11 = 500001
                     End Select
                 Case 2014 To 2018

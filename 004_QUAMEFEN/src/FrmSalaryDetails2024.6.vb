@@ -33,7 +33,7 @@ Partial Public Class FrmSalaryDetails2024
 
                         Case "S"
 
-                            exempt = 300001
+                            exempt = 500001
 
                         Case Else
                             exempt = 500001

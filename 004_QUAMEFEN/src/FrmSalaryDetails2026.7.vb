@@ -25,15 +25,15 @@ Partial Public Class FrmSalaryDetails2026
             ' Only "Male" (any case, under Option Compare Text) maps to 0; every other gender text
             ' maps to 1.
             Dim emptype As String = GetEmpCategory(gCurrentFinyear, DateTimePickerDOB.Value, PanState, IIf(CmbGender.Text = "Male", 0, 1))
-            ' The thresholds are one above the exemption limit. For example, from 2019 a category
-            ' other than "S" needs 500001, and before 2014 every category needs 200001.
+            ' The thresholds are one above the exemption limit. For example, from 2019 every category
+            ' needs 500001, and before 2014 every category needs 200001.
             Select Case gCurrentFinyear
                 Case Is >= 2019
                     Select emptype
                         Case "VS"
                             elginamt = 500001
                         Case "S"
-                            elginamt = 300001
+                            elginamt = 500001
                         Case Else
                             elginamt = 500001
                     End Select

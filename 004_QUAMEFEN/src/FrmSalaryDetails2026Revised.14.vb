@@ -36,7 +36,7 @@ Partial Public Class FrmSalaryDetails2026Revised
                         Case "VS"
                             lLimit = 500001
                         Case "S"
-                            lLimit = 300001
+                            lLimit = 500001
                         Case Else
                             lLimit = 500001
                     End Select

@@ -31,7 +31,7 @@ Partial Public Class FrmSalaryDetails2021
                         Case "VS"
                             LimitIncome = 500001
                         Case "S"
-                            LimitIncome = 300001
+                            LimitIncome = 500001
                         Case Else
                             LimitIncome = 500001
                     End Select
