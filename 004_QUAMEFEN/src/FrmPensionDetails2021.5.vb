@@ -119,10 +119,10 @@ Partial Public Class FrmPensionDetails2021
         TmpDeduction = Format(CareFractTaxableIncome, "0.00")
         If roundoffsalflag = True Then
 
-            ' Rounds to a multiple of 10. A remainder up to 5 rounds down and anything above 5
-            ' rounds up, so 522505 becomes 522500, 522505.5 and 522506 become 522510, and an exact
+            ' Rounds to a multiple of 10. A remainder below 5 rounds down and 5 or above
+            ' rounds up, so 522504.5 becomes 522500, 522505 and 522506 become 522510, and an exact
             ' multiple is kept.
-            TmpDeduction = IIf(Val(TmpDeduction) Mod 10 = 0, TmpDeduction, IIf((Val(TmpDeduction) Mod 10 > 0) And (Val(TmpDeduction) Mod 10 <= 5), Val(TmpDeduction) - (Val(TmpDeduction) Mod 10), Val(TmpDeduction) - (Val(TmpDeduction) Mod 10) + 10))
+            TmpDeduction = IIf(Val(TmpDeduction) Mod 10 = 0, TmpDeduction, IIf((Val(TmpDeduction) Mod 10 > 0) And (Val(TmpDeduction) Mod 10 < 5), Val(TmpDeduction) - (Val(TmpDeduction) Mod 10), Val(TmpDeduction) - (Val(TmpDeduction) Mod 10) + 10))
         End If
         TxtFld11.Text = TmpDeduction
         ' Single quotes are doubled so the IDs stay inside the SQL string literals. A rebate is

@@ -151,11 +151,11 @@ Partial Public Class FrmPensionDetails2021Revised
         End If
         sVal = Format(dt, "0.00")
         If roundoffsalflag Then
-            ' Rounds to the nearest ten, with a remainder of exactly 5 rounding down. For example,
-            ' 1234.00 becomes 1230, 1235.00 becomes 1230, 1236.00 becomes 1240, and 1235.50
-            ' becomes 1240 because its remainder of 5.5 is above 5. The rounded result loses the
+            ' Rounds to the nearest ten, with a remainder of exactly 5 rounding up. For example,
+            ' 1234.00 becomes 1230, 1235.00 becomes 1240, 1236.00 becomes 1240, and 1234.50
+            ' becomes 1230 because its remainder of 4.5 is below 5. The rounded result loses the
             ' "0.00" format.
-            sVal = IIf(Val(sVal) Mod 10 = 0, sVal, IIf(Val(sVal) Mod 10 > 0 And Val(sVal) Mod 10 <= 5, Val(sVal) - Val(sVal) Mod 10, Val(sVal) - Val(sVal) Mod 10 + 10))
+            sVal = IIf(Val(sVal) Mod 10 = 0, sVal, IIf(Val(sVal) Mod 10 > 0 And Val(sVal) Mod 10 < 5, Val(sVal) - Val(sVal) Mod 10, Val(sVal) - Val(sVal) Mod 10 + 10))
         End If
         TxtFld11.Text = sVal
         ' TxtFld12 minus TxtRebate, floored at zero. For example, 12000 - 12500 gives 0. This

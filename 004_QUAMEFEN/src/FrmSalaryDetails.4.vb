@@ -102,11 +102,11 @@ Partial Public Class FrmSalaryDetails
 
 
         If roundoffsalflag = True Then
-            ' With round-off on, total income goes to a multiple of 10. A remainder up to 5 rounds
-            ' down and anything above 5 rounds up. For example, 12345.00 becomes 12340 and
-            ' 12346.00 becomes 12350. A fractional remainder also counts, so 12345.50 becomes
-            ' 12350. A value already ending in 0 keeps its two-decimal text.
-            tmpstr = IIf(Val(tmpstr) Mod 10 = 0, tmpstr, IIf(Val(tmpstr) Mod 10 > 0 And Val(tmpstr) Mod 10 <= 5, Val(tmpstr) - Val(tmpstr) Mod 10, (Val(tmpstr) - Val(tmpstr) Mod 10) + 10))
+            ' With round-off on, total income goes to a multiple of 10. A remainder below 5 rounds
+            ' down and 5 or above rounds up. For example, 12344.00 becomes 12340 and
+            ' 12345.00 becomes 12350. A fractional remainder also counts, so 12344.50 becomes
+            ' 12340. A value already ending in 0 keeps its two-decimal text.
+            tmpstr = IIf(Val(tmpstr) Mod 10 = 0, tmpstr, IIf(Val(tmpstr) Mod 10 > 0 And Val(tmpstr) Mod 10 < 5, Val(tmpstr) - Val(tmpstr) Mod 10, (Val(tmpstr) - Val(tmpstr) Mod 10) + 10))
         End If
 
         TxtFld11.Text = tmpstr

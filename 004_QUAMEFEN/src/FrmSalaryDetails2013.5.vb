@@ -114,10 +114,10 @@ Partial Public Class FrmSalaryDetails2013
 
         sTempStr = Format(dATotChap4, "0.00")
         If roundoffsalflag = True Then
-            ' Rounds to a multiple of ten: a remainder up to 5 goes down and above 5 goes up. For
-            ' example 123455 becomes 123450 and 123455.5 becomes 123460. The rounded value loses
+            ' Rounds to a multiple of ten: a remainder below 5 goes down and 5 or above goes up. For
+            ' example 123454.5 becomes 123450 and 123455 becomes 123460. The rounded value loses
             ' the "0.00" format.
-            sTempStr = IIf((Val(sTempStr) Mod 10) = 0, sTempStr, IIf((Val(sTempStr) Mod 10) > 0 And (Val(sTempStr) Mod 10) <= 5, Val(sTempStr) - (Val(sTempStr) Mod 10), Val(sTempStr) - Val(sTempStr) Mod 10 + 10))
+            sTempStr = IIf((Val(sTempStr) Mod 10) = 0, sTempStr, IIf((Val(sTempStr) Mod 10) > 0 And (Val(sTempStr) Mod 10) < 5, Val(sTempStr) - (Val(sTempStr) Mod 10), Val(sTempStr) - Val(sTempStr) Mod 10 + 10))
         End If
         TxtFld11.Text = sTempStr
 

@@ -96,10 +96,10 @@ Partial Public Class FrmSalaryDetails2013Revised
         If CalcValueDbl < 0 Then CalcValueDbl = 0
         CalcValueStr = Format(CalcValueDbl, "0.00")
         If roundoffsalflag Then
-            ' Rounds to the nearest ten, with a remainder of exactly 5 going down. For example,
-            ' 12344 becomes 12340, 12345 becomes 12340, and 12346 becomes 12350. The remainder
-            ' check uses the whole value, so 12345.50 has remainder 5.5 and rounds up to 12350.
-            CalcValueStr = IIf(Val(CalcValueStr) Mod 10 = 0, CalcValueStr, IIf(Val(CalcValueStr) Mod 10 > 0 And Val(CalcValueStr) Mod 10 <= 5, Val(CalcValueStr) - Val(CalcValueStr) Mod 10, Val(CalcValueStr) - Val(CalcValueStr) Mod 10 + 10))
+            ' Rounds to the nearest ten, with a remainder of exactly 5 going up. For example,
+            ' 12344 becomes 12340, 12345 becomes 12350, and 12346 becomes 12350. The remainder
+            ' check uses the whole value, so 12344.50 has remainder 4.5 and rounds down to 12340.
+            CalcValueStr = IIf(Val(CalcValueStr) Mod 10 = 0, CalcValueStr, IIf(Val(CalcValueStr) Mod 10 > 0 And Val(CalcValueStr) Mod 10 < 5, Val(CalcValueStr) - Val(CalcValueStr) Mod 10, Val(CalcValueStr) - Val(CalcValueStr) Mod 10 + 10))
         End If
         Me.TxtFld11.Text = CalcValueStr
 

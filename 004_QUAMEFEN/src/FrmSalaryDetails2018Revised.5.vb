@@ -206,12 +206,12 @@ Partial Public Class FrmSalaryDetails2018Revised
         If (l < 0) Then l = 0
         s = Format(l, "0.00")
         ' With rounding on, taxable income goes to the nearest ten, and a remainder of exactly 5
-        ' rounds down. For example, 12345 becomes 12340 and 12346 becomes 12350. Mod also works on
-        ' the fraction, so 12345.50 (remainder 5.5) rounds up to 12350, and 12340.40 (remainder
+        ' rounds up. For example, 12344 becomes 12340 and 12345 becomes 12350. Mod also works on
+        ' the fraction, so 12344.50 (remainder 4.5) rounds down to 12340, and 12340.40 (remainder
         ' 0.4) rounds down to 12340.
         If roundoffsalflag = True Then
             'Modified Formula as on 09july2012
-            s = IIf(Val(s) Mod 10 = 0, s, IIf(Val(s) Mod 10 > 0 And Val(s) Mod 10 <= 5, Val(s) - (Val(s) Mod 10), Val(s) - (Val(s) Mod 10) + 10))
+            s = IIf(Val(s) Mod 10 = 0, s, IIf(Val(s) Mod 10 > 0 And Val(s) Mod 10 < 5, Val(s) - (Val(s) Mod 10), Val(s) - (Val(s) Mod 10) + 10))
         End If
         TxtFld11.Text = s
 

@@ -134,9 +134,9 @@ Partial Public Class FrmSalaryDetails2021
         strTaxRes = Format(dblFld11, "0.00")
 
         If roundoffsalflag = True Then
-            ' Rounds to a multiple of 10: a remainder above 0 and up to 5 rounds down, anything
-            ' above 5 rounds up. Example: 523454.50 becomes 523450, and 523456.78 becomes 523460.
-            strTaxRes = IIf(Val(strTaxRes) Mod 10 = 0, strTaxRes, IIf((Val(strTaxRes) Mod 10 > 0) And (Val(strTaxRes) Mod 10 <= 5), Val(strTaxRes) - (Val(strTaxRes) Mod 10), Val(strTaxRes) - (Val(strTaxRes) Mod 10) + 10))
+            ' Rounds to a multiple of 10: a remainder above 0 and below 5 rounds down, 5 or
+            ' above rounds up. Example: 523454.50 becomes 523450, and 523455 becomes 523460.
+            strTaxRes = IIf(Val(strTaxRes) Mod 10 = 0, strTaxRes, IIf((Val(strTaxRes) Mod 10 > 0) And (Val(strTaxRes) Mod 10 < 5), Val(strTaxRes) - (Val(strTaxRes) Mod 10), Val(strTaxRes) - (Val(strTaxRes) Mod 10) + 10))
         End If
 
         Me.TxtFld11.Text = strTaxRes

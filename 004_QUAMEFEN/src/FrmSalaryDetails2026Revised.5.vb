@@ -331,10 +331,10 @@ Partial Public Class FrmSalaryDetails2026Revised
         stdval = Format(totalTown, "0.00")
         If roundoffsalflag = True Then
             ' With the round-off flag set, taxable income is rounded to a multiple of ten, and a
-            ' remainder of exactly 5 or less rounds down. For example, 1234 becomes 1230, 1235
-            ' becomes 1230, 1236 becomes 1240 and 1235.5 becomes 1240. Mod on a Double keeps the
-            ' fraction, which is why 5.5 rounds up.
-            stdval = IIf(Val(stdval) Mod 10 = 0, stdval, IIf(Val(stdval) Mod 10 > 0 And Val(stdval) Mod 10 <= 5, Val(stdval) - (Val(stdval) Mod 10), Val(stdval) - (Val(stdval) Mod 10) + 10))
+            ' remainder below 5 rounds down. For example, 1234 becomes 1230, 1235
+            ' becomes 1240, 1236 becomes 1240 and 1234.5 becomes 1230. Mod on a Double keeps the
+            ' fraction, which is why 4.5 rounds down.
+            stdval = IIf(Val(stdval) Mod 10 = 0, stdval, IIf(Val(stdval) Mod 10 > 0 And Val(stdval) Mod 10 < 5, Val(stdval) - (Val(stdval) Mod 10), Val(stdval) - (Val(stdval) Mod 10) + 10))
         End If
 
         TxtFld11.Text = stdval

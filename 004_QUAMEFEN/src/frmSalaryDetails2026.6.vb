@@ -128,11 +128,11 @@ Partial Public Class FrmSalaryDetails2026
         Tmp2 = Val(TxtFld8.Text) - Val(TxtFld10.Text)
         If Tmp2 < 0 Then Tmp2 = 0
         TmpStr = Format(Tmp2, "0.00")
-        ' This rounds to a multiple of 10. A remainder above 0 and up to 5 rounds down, and
-        ' anything above 5 rounds up. Example: 123455 becomes 123450, 123456 becomes 123460 and
-        ' 123455.50 becomes 123460.
+        ' This rounds to a multiple of 10. A remainder above 0 and below 5 rounds down, and
+        ' 5 or above rounds up. Example: 123454 becomes 123450, 123455 becomes 123460 and
+        ' 123454.50 becomes 123450.
         If roundoffsalflag _
-            Then TmpStr = IIf(Val(TmpStr) Mod 10 = 0, TmpStr, IIf((Val(TmpStr) Mod 10) > 0 And (Val(TmpStr) Mod 10) <= 5, Val(TmpStr) - (Val(TmpStr) Mod 10), Val(TmpStr) - (Val(TmpStr) Mod 10) + 10))
+            Then TmpStr = IIf(Val(TmpStr) Mod 10 = 0, TmpStr, IIf((Val(TmpStr) Mod 10) > 0 And (Val(TmpStr) Mod 10) < 5, Val(TmpStr) - (Val(TmpStr) Mod 10), Val(TmpStr) - (Val(TmpStr) Mod 10) + 10))
         TxtFld11.Text = TmpStr
         Dim vl As String
         ' A rebate is given only when this deductee's RecState is 0 or 1. Single quotes in the IDs
