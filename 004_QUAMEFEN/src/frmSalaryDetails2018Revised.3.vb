@@ -488,12 +488,12 @@ Partial Public Class FrmSalaryDetails2018Revised
 
                 If IsNothing(sSqlCheck) = False Or Len(sSqlCheck) > 0 Then
                     Dim sSrNo As String
-                    sSrNo = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                    sSrNo = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
                     sSrNo = CInt(IIf(Len(sSrNo) < 1, 0, sSrNo)) + 1
                     SrNo = sSrNo
                 Else
                     Dim sSrNo As String
-                    sSrNo = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetails.RowNo) FROM EmployeesalaryDetails")
+                    sSrNo = ClsDLDataManager.GetScalarValue("SELECT max(EmployeesalaryDetailsRevised.RowNo) FROM EmployeesalaryDetailsRevised")
                     sSrNo = CInt(IIf(Len(sSrNo) < 1, 0, sSrNo)) + 1
                     SrNo = sSrNo
                 End If
