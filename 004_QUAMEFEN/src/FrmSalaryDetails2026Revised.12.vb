@@ -45,6 +45,7 @@ Partial Public Class FrmSalaryDetails2026Revised
             While (True)
                 reader = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
 
+                If DeducteeId = "" AndAlso reader IsNot Nothing Then reader.Close()
                 If DeducteeId = "" Then reader = Nothing
                 If reader Is Nothing Then GoTo lnxt
                 If reader.HasRows = False Then GoTo lnxt
