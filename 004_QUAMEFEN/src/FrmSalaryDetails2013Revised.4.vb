@@ -184,7 +184,7 @@ Partial Public Class FrmSalaryDetails2013Revised
                     ' Option Compare Text makes these string cases case-insensitive. Any section
                     ' other than 80C or 80CCC, including an unexpected one, is counted as
                     ' 80CCD(1).
-                    Select Case Me.DgvChapterVIA80C.ChildRows(cnt).Cells("ColumnSection80C").Value.ToString()
+                    Select Case Convert.ToString(Me.DgvChapterVIA80C.ChildRows(cnt).Cells("ColumnSection80C").Value)
                         Case "80C"
 
                             ' A DBNull amount counts as 0. A non-numeric value or a row with no
@@ -218,7 +218,7 @@ Partial Public Class FrmSalaryDetails2013Revised
 
             ElseIf gCurrentFinyear = 2014 Then
                 For cnt As Integer = 0 To Me.DgvChapterVIA80C.RowCount - 1
-                    Select Case Me.DgvChapterVIA80C.ChildRows(cnt).Cells("ColumnSection80C").Value.ToString()
+                    Select Case Convert.ToString(Me.DgvChapterVIA80C.ChildRows(cnt).Cells("ColumnSection80C").Value)
                         Case "80C"
 
                             dblSection80C += Convert.ToDouble(IIf(IsDBNull(Me.DgvChapterVIA80C.ChildRows(cnt).Cells("ColumnDeductibleAmt80C").Value), 0, Me.DgvChapterVIA80C.ChildRows(cnt).Cells("ColumnDeductibleAmt80C").Value))
