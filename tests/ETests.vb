@@ -107,6 +107,27 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job34_ARoundedTaxableIncomeEndingInFiveGoesUpToTheNextTen()
+        Dim emp As String = NewEmployee("MEERA JOSHI", "ABMPJ1357M")
+        ' The organisation rounds salary figures off (FrmMDI sets this from its ORoundOffSal).
+        Dim round = Program.GetType("QUAMEFEN.modCommon").GetField("roundoffsalflag", BF)
+        round.SetValue(Nothing, True)
+        Try
+            Dim f As New QUAMEFEN.FrmSalaryDetails2026
+            f.Show()
+            PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+            ' 15,00,005 less the standard deduction of 75,000 is 14,25,005: section 288A takes it up to 14,25,010.
+            f.Controls.Find("TxtFld1a", True)(0).Text = "1500005"
+            Dim said = Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+            f.Close()
+            Dim row As DataRow = ClsDLDataManager.ReturnDT("select * from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").Rows(0)
+            Assert.That(CDbl(row("fld11")), [Is].EqualTo(1425010.0), String.Join(" | ", said))
+        Finally
+            round.SetValue(Nothing, False)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub Job34_AChapterVIADeductibleTypedAboveItsQualifyingAmountIsCutToIt()
         NewEmployee("LEELA NAIR", "ABMPN8642Q")
         Dim f As New QUAMEFEN.FrmSalaryDetails2026
