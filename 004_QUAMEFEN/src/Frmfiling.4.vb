@@ -117,7 +117,7 @@ ReDownload:
 
                 If ShowMessage("Do you wish to choose CSI file", System.Windows.Forms.MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes Then
 
-                    Dim op As OpenFileDialog = New OpenFileDialog
+                    Using op As OpenFileDialog = New OpenFileDialog
 
                     op.Filter = "Csi Files(*.csi)|*.csi"
                     op.FileName = gCurrentTaNNo & "*"
@@ -128,10 +128,12 @@ ReDownload:
                         If op.FileName.IndexOf(".csi", StringComparison.OrdinalIgnoreCase) < 1 Then
                             If op.FileName = "" Then
                                 Cursor = Cursors.Default
+                                RadCommandBar1.Enabled = True
                                 Exit Sub
                             Else
                                 Cursor = Cursors.Default
                                 ShowMessage("Wrong file selected, Please select Correct file with .csi extension", System.Windows.Forms.MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
+                                RadCommandBar1.Enabled = True
                                 Exit Sub
                             End If
                         End If
@@ -139,6 +141,7 @@ ReDownload:
                         FillingObject.GenerateFiles(id, screatedtextfile, op.FileName, "")
                         filepath = screatedtextfile
                     End If
+                    End Using
                 Else
                     Try
                         FillingObject.GenerateFiles(id, screatedtextfile, "", "")
@@ -207,10 +210,10 @@ GoToFROMDATE:
                     csifilename = frmCSIDownload.CSIFileName
                     fromdateReSet = frmCSIDownload.fromdateReSet
                     todateReSet = frmCSIDownload.todateReSet
+                    csiForm.Dispose()
                     ' The download dialog reports a date-range reset through fromdateReSet. It is
                     ' reopened until it closes with that value empty.
                     If fromdateReSet <> "" Then
-                        csiForm.Dispose()
                         System.Threading.Thread.Sleep(200)
                         GoTo GoToFROMDATE
                     End If
@@ -249,7 +252,7 @@ CsiSelected:
                             IO.File.Delete(csifile)
                         End If
                     Catch ex1 As Exception
-                        Clslogger.LogInfo(ex)
+                        Clslogger.LogInfo(ex1)
                     End Try
                 End Try
 
