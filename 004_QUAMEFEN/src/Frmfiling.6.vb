@@ -312,6 +312,14 @@ Partial Public Class Frmfiling
                 ShowMessage("File Saved !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             Catch Exp As Exception
                 getErrorMsg()
+                Try
+                    If oBook IsNot Nothing Then oBook.Close(False)
+                Catch
+                End Try
+                Try
+                    If oExcel IsNot Nothing Then oExcel.Quit()
+                Catch
+                End Try
                 releaseObject(oSheet)
                 releaseObject(oBook)
                 releaseObject(oExcel)
