@@ -360,11 +360,13 @@ Partial Public Class frmTabParent
             If strSDate <> "/" Or strSShortDate <> "dd/MM/yyyy" Then
 
                 If ShowMessage(sProdName & " require DD/MM/YYYY format. " & vbNewLine & "Do you wish to change the Format of Date ", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing) = Windows.Forms.DialogResult.Yes Then
-                    WriteValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\International", "sDate", "/")
-                    WriteValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy")
-                    ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
-                    ablnY = True
-                    Application.Exit()
+                    If WriteValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\International", "sDate", "/") AndAlso WriteValue(Microsoft.Win32.Registry.CurrentUser, "Control Panel\International", "sShortDate", "dd/MM/yyyy") Then
+                        ShowMessage("Date format has been succesfully changed, Kindly restart the application", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                        ablnY = True
+                        Application.Exit()
+                    Else
+                        ShowMessage("Date format could not be changed.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+                    End If
                 Else
 
                 End If
