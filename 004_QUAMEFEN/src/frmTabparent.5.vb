@@ -316,11 +316,10 @@ Partial Public Class frmTabParent
             Try
                 Dim mMultipleSelect As DataAccessLayer.ClsDLImportFvu
 
-                FolderBrowserDialog1.ShowDialog()
+                If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 Dim sFolderBasePath As String = FolderBrowserDialog1.SelectedPath
 
-                ' Directory.Exists returns False for an empty path, so closing the dialog with
-                ' nothing selected stops here.
+                ' Directory.Exists returns False for an empty path.
                 If Not Directory.Exists(sFolderBasePath) Then
                     ShowMessage("Selected Directory Doesnot Exists")
                     Exit Sub

@@ -56,9 +56,8 @@ Public Class import_Dialog
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnStart.Click
         Try
             If CmbFileType.SelectedIndex = 1 Then
-                FolderBrowserDialog1.ShowDialog(Me)
-                ' A cancelled folder dialog leaves SelectedPath empty or unchanged; an empty path
-                ' fails this check.
+                If FolderBrowserDialog1.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                ' An empty path fails this check.
                 If Not Directory.Exists(FolderBrowserDialog1.SelectedPath) Then
                     ShowMessage("Selected Directory Doesnot Exists", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                     Exit Sub
