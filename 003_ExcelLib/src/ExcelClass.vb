@@ -21,6 +21,7 @@ Public Class ExcelClass
             oExcel = CreateObject("Excel.Application")
             Dim iVersion As Int32
             iVersion = oExcel.version
+            oExcel.Quit()
 
             'Release Excel object created above
             releaseObject(oExcel)
