@@ -321,6 +321,7 @@ Partial Module modCommon
 
             'Write the passed value with the passed valueName
             OpenKey.SetValue(ValueName, Value)
+            OpenKey.Close()
 
             WriteValue = True
         Catch exx As Exception
