@@ -148,7 +148,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                         If dblTotalIncome > 75000 Then
                             TxtFld337A.Text = "75000"
                         Else
-                            ' Only the 2024+ branch clamps a negative total to 0.
+                            ' A negative total (exemption above salary) is clamped to 0.
                             TxtFld337A.Text = Convert.ToString(NonNegativeValue(dblTotalIncome))
                         End If
                     Else
@@ -172,7 +172,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                     If dblTotalIncome > 50000 Then
                         TxtFld337A.Text = "50000"
                     Else
-                        TxtFld337A.Text = Convert.ToString(dblTotalIncome)
+                        TxtFld337A.Text = Convert.ToString(NonNegativeValue(dblTotalIncome))
                     End If
                 Else
                     TxtFld337A.Text = IIf(Val(TxtFld337A.Text) > 50000, 50000, TxtFld337A.Text)
@@ -187,7 +187,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                         If dblTotalIncome > 50000 Then
                             TxtFld337A.Text = "50000"
                         Else
-                            TxtFld337A.Text = Convert.ToString(dblTotalIncome)
+                            TxtFld337A.Text = Convert.ToString(NonNegativeValue(dblTotalIncome))
                         End If
                     Else
                         TxtFld337A.Text = IIf(Val(TxtFld337A.Text) > 50000, 50000, TxtFld337A.Text)
@@ -199,7 +199,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                     If dblTotalIncome > 40000 Then
                         TxtFld337A.Text = "40000"
                     Else
-                        TxtFld337A.Text = Convert.ToString(dblTotalIncome)
+                        TxtFld337A.Text = Convert.ToString(NonNegativeValue(dblTotalIncome))
                     End If
                 Else
                     TxtFld337A.Text = IIf(Val(TxtFld337A.Text) > 40000, 40000, TxtFld337A.Text)
