@@ -32,6 +32,7 @@ Partial Public Class FrmSalaryDetails2018Revised
             ' handling.
             If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
                 SendKeys.Send(vbTab)
+                e.Handled = True
             End If
         Catch ex As Exception
         End Try

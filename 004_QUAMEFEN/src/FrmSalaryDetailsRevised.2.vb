@@ -27,6 +27,7 @@ Partial Public Class FrmSalaryDetailsRevised
         ' into Tab; Enter in other controls keeps its normal action.
         If e.KeyChar = vbCr And Me.ActiveControl.ToString.StartsWith("Telerik.WinControls.UI.RadTextBox") Then
             SendKeys.Send(vbTab)
+            e.Handled = True
         End If
     End Sub
 End Class
