@@ -142,10 +142,10 @@ Partial Public Class FrmSalaryDetails2018Revised
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 100000
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 100000
                     Else
-                        ' Both cells are overwritten here regardless of content. Unlike Val, CDbl
+                        ' Only blank cells take the amount. Unlike Val, CDbl
                         ' throws on text that is not a number.
-                        DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
-                        DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                     End If
                 Case "Deduction under section 80DDB"
                     Select Case gCurrentFinyear

@@ -77,7 +77,7 @@ Partial Public Class FrmSalaryDetails2024Revised
 
             ' The first pass fills cells 6 and 7 only where they are DBNull, using the cap when
             ' cell 5 exceeds it. Values the user typed survive this pass and are capped in the
-            ' next two. 80EEA, 80EEB, 80EE, 80GGC and 80GGA differ: they overwrite cells 6 and 7
+            ' next two. 80EEA, 80EEB, 80GGC and 80GGA differ: they overwrite cells 6 and 7
             ' with cell 5 whenever cell 5 is within the cap.
             Select Case CStr(DgvChapterVIAOthers.Rows(i).Cells(3).Value)
                 Case "Deduction under section 80EEA"
@@ -160,8 +160,8 @@ Partial Public Class FrmSalaryDetails2024Revised
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 100000
                         If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 100000
                     Else
-                        DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
-                        DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                        If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                     End If
                 Case "Deduction under section 80DDB"
                     ' 80DDB is capped at 100,000 from 2018 and 80,000 for 2015 to 2017. Before

@@ -135,21 +135,21 @@ Partial Public Class FrmSalaryDetails2026
                     Select Case gCurrentFinyear
                         Case Is < 2016
                             ' 80EE caps at 100000 before 2016 and at 50000 from 2016. At or under
-                            ' the cap, both cells are overwritten with cell 5 even if typed in.
+                            ' the cap, blank cells take cell 5 and typed values are kept.
                             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 100000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 100000
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 100000
                             Else
-                                DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
-                                DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                             End If
                         Case Else
                             If CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value) > 50000 Then
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = 50000
                                 If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = 50000
                             Else
-                                DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
-                                DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(6).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
+                                If IsDBNull(DgvChapterVIAOthers.Rows(i).Cells(7).Value) = True Then DgvChapterVIAOthers.Rows(i).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(i).Cells(5).Value)
                             End If
 
                     End Select

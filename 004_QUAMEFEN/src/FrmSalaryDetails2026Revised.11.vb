@@ -184,8 +184,8 @@ Partial Public Class FrmSalaryDetails2026Revised
                         If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(7).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = 100000
 
                     Else
-                        DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value)
-                        DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value)
+                        If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(6).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(6).Value = CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value)
+                        If IsDBNull(DgvChapterVIAOthers.Rows(Temp).Cells(7).Value) Then DgvChapterVIAOthers.Rows(Temp).Cells(7).Value = CDbl(DgvChapterVIAOthers.Rows(Temp).Cells(5).Value)
 
 
                     End If
