@@ -478,6 +478,7 @@ Partial Public Class FrmSalaryDetails2024Revised
                         ' this file.
                         If Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
 
+                            dTemp = dTemp - Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(i).Cells(8).Value), 0, DGVAllowances.ChildRows(i).Cells(8).Value))
                             DGVAllowances.ChildRows(i).Cells(8).Value = 0
                             ShowMessage("Not allowed for '" + Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) + "' in new Tax Regime.", MessageBoxButtons.OK,
                                                          sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)

@@ -156,17 +156,15 @@ Partial Public Class FrmSalaryDetails2024Revised
         If fetchingdata = True Then Exit Sub
         If pauseUpdate = True Then Exit Sub
         CheckStandardDeductionCal()
-        ' Net salary is 1a + 1b + 1c + txtTaxSal - (2 + 4b + 4c + 337A), floored at zero. For
-        ' example 500000 + 20000 - (10000 + 2500) gives 507500.
-        sSalNum = Val(Me.TxtFld1a.Text) + Val(Me.TxtFld1b.Text) + Val(Me.TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(Me.TxtFld2.Text) + Val(Me.TxtFld4b.Text) + Val(Me.TxtFld4c.Text) + Val(TxtFld337A.Text))
-        If sSalNum < 0 Then sSalNum = 0
         If Val(Me.TxtFld4b.Text) > 5000 Then
-            ' The net salary above was already worked out with the uncapped value. Writing the
-            ' capped value raises this handler again, which recomputes with 5000.
             Me.TxtFld4b.Text = 5000
             Me.TxtFld4b.Focus()
             Me.TxtFld4b.SelectAll()
         End If
+        ' Net salary is 1a + 1b + 1c + txtTaxSal - (2 + 4b + 4c + 337A), floored at zero. For
+        ' example 500000 + 20000 - (10000 + 2500) gives 507500.
+        sSalNum = Val(Me.TxtFld1a.Text) + Val(Me.TxtFld1b.Text) + Val(Me.TxtFld1c.Text) + Val(txtTaxSal.Text) - (Val(Me.TxtFld2.Text) + Val(Me.TxtFld4b.Text) + Val(Me.TxtFld4c.Text) + Val(TxtFld337A.Text))
+        If sSalNum < 0 Then sSalNum = 0
         s = Format(sSalNum, "0.00")
         Me.TxtFld6.Text = s
 
