@@ -73,12 +73,15 @@ Partial Public Class FrmSalaryDetails2018Revised
                                             .CurrentRow.Cells(6).ReadOnly = False
                                             .CurrentRow.Cells(7).ReadOnly = False
                                         ' For an unlisted type on the new row, both cells are
-                                        ' cleared and unlocked. Existing rows in the Else below
+                                        ' unlocked, and cleared when they hold a filled-in section
+                                        ' and description pair. Existing rows in the Else below
                                         ' are only unlocked and keep their text.
                                         Case Else
-                                            .CurrentRow.Cells(6).Value = ""
+                                            If Convert.ToString(.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                                .CurrentRow.Cells(6).Value = ""
+                                                .CurrentRow.Cells(7).Value = ""
+                                            End If
                                             .CurrentRow.Cells(6).ReadOnly = False
-                                            .CurrentRow.Cells(7).Value = ""
                                             .CurrentRow.Cells(7).ReadOnly = False
                                     End Select
                                 End If

@@ -73,13 +73,15 @@ Partial Public Class FrmSalaryDetails2026
                                         Case "Amount of any other exemption under section 10".ToUpper
                                             .CurrentRow.Cells(6).ReadOnly = False
                                             .CurrentRow.Cells(7).ReadOnly = False
-                                        ' In the add-new row, any other type blanks and unlocks
-                                        ' section and description, so text left from an earlier
-                                        ' type choice does not remain.
+                                        ' In the add-new row, any other type unlocks section and
+                                        ' description and blanks them when they are the pair filled
+                                        ' in for an earlier type choice, so that text does not remain.
                                         Case Else
-                                            .CurrentRow.Cells(6).Value = ""
+                                            If Convert.ToString(.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                                .CurrentRow.Cells(6).Value = ""
+                                                .CurrentRow.Cells(7).Value = ""
+                                            End If
                                             .CurrentRow.Cells(6).ReadOnly = False
-                                            .CurrentRow.Cells(7).Value = ""
                                             .CurrentRow.Cells(7).ReadOnly = False
                                     End Select
                                 End If
