@@ -34,8 +34,8 @@ Partial Public Class FrmSalaryDetails2018Revised
                         DirectCast(textEditor, Telerik.WinControls.RadItem).Text = DirectCast(DGVAllowances.MasterView.TableAddNewRow, GridViewRowInfo).Cells(e.ColumnIndex).Value.ToString
                     End If
                 Else
-                    If (DirectCast(DGVAllowances.Rows(e.RowIndex), GridViewRowInfo).Cells(e.ColumnIndex).Value IsNot Nothing) Then
-                        DirectCast(textEditor, Telerik.WinControls.RadItem).Text = DirectCast(DGVAllowances.Rows(e.RowIndex), GridViewRowInfo).Cells(e.ColumnIndex).Value.ToString
+                    If (DirectCast(DGVAllowances.ChildRows(e.RowIndex), GridViewRowInfo).Cells(e.ColumnIndex).Value IsNot Nothing) Then
+                        DirectCast(textEditor, Telerik.WinControls.RadItem).Text = DirectCast(DGVAllowances.ChildRows(e.RowIndex), GridViewRowInfo).Cells(e.ColumnIndex).Value.ToString
                     End If
                 End If
                 Select Case e.ColumnIndex 'Radgrid AllPartValid=5,[TypeHead=6],AllPartHead=7
@@ -179,6 +179,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 ' Same rejection as above, keyed on the type in the new row.
                 If Convert.ToString(DirectCast(DGVAllowances.MasterView.TableAddNewRow, GridViewRowInfo).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DirectCast(DGVAllowances.MasterView.TableAddNewRow, GridViewRowInfo).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
                     Try
+                        DirectCast(DGVAllowances.MasterView.TableAddNewRow, GridViewRowInfo).Cells(8).Value = 0
                         If DGVAllowances.Rows.Count = 0 Then
                             ShowMessage("Not allowed for '" + Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) + "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                         Else
