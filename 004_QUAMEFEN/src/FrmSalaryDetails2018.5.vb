@@ -135,9 +135,9 @@ Partial Public Class FrmSalaryDetails2018
         fld10 = Format(fld6, "0.00")
 
         If roundoffsalflag Then
-            ' Rounds to a multiple of 10. A remainder up to 5 rounds down and anything above
-            ' rounds up, so 123455 becomes 123450 and 123455.50 becomes 123460.
-            fld10 = IIf(Val(fld10) Mod 10 = 0, fld10, IIf(Val(fld10) Mod 10 > 0 And Val(fld10) Mod 10 <= 5, Val(fld10) - Val(fld10) Mod 10, Val(fld10) - Val(fld10) Mod 10 + 10))
+            ' Rounds to a multiple of 10. A remainder below 5 rounds down and 5 or above
+            ' rounds up, so 123454.50 becomes 123450 and 123455 becomes 123460.
+            fld10 = IIf(Val(fld10) Mod 10 = 0, fld10, IIf(Val(fld10) Mod 10 > 0 And Val(fld10) Mod 10 < 5, Val(fld10) - Val(fld10) Mod 10, Val(fld10) - Val(fld10) Mod 10 + 10))
         End If
 
         TxtFld11.text = fld10
