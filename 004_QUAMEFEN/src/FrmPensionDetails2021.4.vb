@@ -22,11 +22,10 @@ Partial Public Class FrmPensionDetails2021
             If gCurrentFinyear >= 2015 Then
 
                 For intRow As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim DSection As String = DgvChapterVIA80C.Rows(intRow).Cells("ColumnSection80C").Value.ToString()
+                    Dim DSection As String = Convert.ToString(DgvChapterVIA80C.Rows(intRow).Cells("ColumnSection80C").Value)
                     ' Option Compare Text makes this match ignore case. Any section other than 80C
-                    ' and 80CCC, including a blank or DBNull one, falls into the third group. A
-                    ' cell holding Nothing makes ToString throw, and the catch then shows the
-                    ' message without updating TxtFld9I.
+                    ' and 80CCC, including a blank, DBNull or Nothing one, falls into the third
+                    ' group.
                     Select Case (DSection)
                         Case "80C"
                             ' DBNull counts as 0. A value that is not a number throws into the
@@ -62,7 +61,7 @@ Partial Public Class FrmPensionDetails2021
             ElseIf gCurrentFinyear = 2014 Then
 
                 For intRow As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Dim DSection As String = DgvChapterVIA80C.Rows(intRow).Cells("ColumnSection80C").Value.ToString()
+                    Dim DSection As String = Convert.ToString(DgvChapterVIA80C.Rows(intRow).Cells("ColumnSection80C").Value)
                     Select Case (DSection)
                         Case "80C"
                             dbl80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(intRow).Cells("ColumnDeductibleAmt80C").Value))

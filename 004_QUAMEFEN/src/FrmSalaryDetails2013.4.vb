@@ -21,7 +21,7 @@ Partial Public Class FrmSalaryDetails2013
                     ' Option Compare Text makes these section matches case-insensitive. Any
                     ' section other than 80C or 80CCC, including a blank one, is added to the
                     ' 80CCD total.
-                    Select Case DgvChapterVIA80C.Rows(RowI).Cells("ColumnSection80C").Value.ToString
+                    Select Case Convert.ToString(DgvChapterVIA80C.Rows(RowI).Cells("ColumnSection80C").Value)
                         Case "80C"
                             ' DBNull amounts count as zero, so empty deductible cells do not stop
                             ' the total.
@@ -51,7 +51,7 @@ Partial Public Class FrmSalaryDetails2013
                 End If
             ElseIf gCurrentFinyear = 2014 Then
                 For RowI As Integer = 0 To DgvChapterVIA80C.Rows.Count - 1
-                    Select Case DgvChapterVIA80C.Rows(RowI).Cells("ColumnSection80C").Value.ToString
+                    Select Case Convert.ToString(DgvChapterVIA80C.Rows(RowI).Cells("ColumnSection80C").Value)
                         Case "80C"
                             Section80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(RowI).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"

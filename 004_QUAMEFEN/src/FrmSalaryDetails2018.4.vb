@@ -20,7 +20,7 @@ Partial Public Class FrmSalaryDetails2018
                 For Row As Integer = 0 To DgvChapterVIA80C.RowCount - 1
                     ' Select Case follows Option Compare Text, so "80c" matches "80C". Any section
                     ' other than 80C or 80CCC is added to the t80cd bucket.
-                    Select Case DgvChapterVIA80C.Rows(Row).Cells("ColumnSection80C").Value.ToString
+                    Select Case Convert.ToString(DgvChapterVIA80C.Rows(Row).Cells("ColumnSection80C").Value)
                         Case "80C"
                             t80c += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"
@@ -50,7 +50,7 @@ Partial Public Class FrmSalaryDetails2018
                 If total > 150000 Then total = 150000
             ElseIf gCurrentFinyear = 2014 Then
                 For Row As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Select Case DgvChapterVIA80C.Rows(Row).Cells("ColumnSection80C").Value.ToString
+                    Select Case Convert.ToString(DgvChapterVIA80C.Rows(Row).Cells("ColumnSection80C").Value)
                         Case "80C"
                             t80c += CDbl(IIf(IsDBNull(DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value), 0, DgvChapterVIA80C.Rows(Row).Cells("ColumnDeductibleAmt80C").Value))
                         Case "80CCC"

@@ -233,7 +233,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 For counter As Integer = 0 To DgvChapterVIA80C.RowCount - 1
                     ' These must match the section names given to column 3 in the load event
                     ' exactly. Any other section, including 80CCD(1), falls into the third bucket.
-                    Select Case DgvChapterVIA80C.Rows(counter).Cells("ColumnSection80C").Value.ToString()
+                    Select Case Convert.ToString(DgvChapterVIA80C.Rows(counter).Cells("ColumnSection80C").Value)
                         Case "80C"
                             TotalFor80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(counter).Cells("ColumnDeductibleAmt80C").Value) = True, 0, DgvChapterVIA80C.Rows(counter).Cells("ColumnDeductibleAmt80C").Value))
                             Exit Select
@@ -288,7 +288,7 @@ Partial Public Class FrmSalaryDetails2018Revised
                 ' 100000 each. The combined figure is still capped at 150000.
                 For counterF As Integer = 0 To DgvChapterVIA80C.RowCount - 1
 
-                    Select Case DgvChapterVIA80C.Rows(counterF).Cells("ColumnSection80C").Value.ToString()
+                    Select Case Convert.ToString(DgvChapterVIA80C.Rows(counterF).Cells("ColumnSection80C").Value)
                         Case "80C"
                             TotalFor80C += Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.Rows(counterF).Cells("ColumnDeductibleAmt80C").Value) = True, 0, DgvChapterVIA80C.Rows(counterF).Cells("ColumnDeductibleAmt80C").Value))
                             Exit Select

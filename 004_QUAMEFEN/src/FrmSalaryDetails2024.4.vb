@@ -25,7 +25,7 @@ Partial Public Class FrmSalaryDetails2024
             PnlChapVIA80C.Visible = False
             If gCurrentFinyear >= 2015 Then
                 For i As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Select Case DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Select Case Convert.ToString(DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value)
                         Case "80C"
                             C80 = C80 + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value),
                         0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
@@ -64,7 +64,7 @@ Partial Public Class FrmSalaryDetails2024
                 'end
             ElseIf gCurrentFinyear = 2014 Then
                 For i As Integer = 0 To DgvChapterVIA80C.RowCount - 1
-                    Select Case DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value.ToString
+                    Select Case Convert.ToString(DgvChapterVIA80C.ChildRows(i).Cells("ColumnSection80C").Value)
                         Case "80C"
                             C80 = C80 + Convert.ToDouble(IIf(IsDBNull(DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value),
                         0, DgvChapterVIA80C.ChildRows(i).Cells("ColumnDeductibleAmt80C").Value))
