@@ -29,7 +29,7 @@ Partial Public Class FrmTaxDepositTrial
     End Sub
 
     Private Sub txtdtothers_keyup(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDtOthers.KeyUp
-        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtFeeDep.Text)
+        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtPenalty.Text) + Val(txtDtOthers.Text) + Val(txtFeeDep.Text)
     End Sub
 
     Private Sub txtdtchequedate_keydown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDtChequeDate.KeyDown

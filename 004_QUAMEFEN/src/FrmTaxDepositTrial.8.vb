@@ -160,7 +160,7 @@ Partial Public Class FrmTaxDepositTrial
     End Sub
     Private Sub txtPenalty_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPenalty.KeyUp
         Dim val1 As Long = 0
-        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtPenalty.Text)
+        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtPenalty.Text) + Val(txtFeeDep.Text)
         val1 = Val(txtDtTotalAmount.Text) - Val(txtTaxDepositTotalTax1.Text)
         ' The sum above still includes a negative penalty. Resetting the box to 0 fires
         ' TextChanged, which stores the penalty and recomputes, and the sum below repeats that.
@@ -168,7 +168,7 @@ Partial Public Class FrmTaxDepositTrial
         If Val(txtPenalty.Text) < 0 Then
             txtPenalty.Text = 0
         End If
-        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtPenalty.Text)
+        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtPenalty.Text) + Val(txtFeeDep.Text)
     End Sub
     ''' <summary>
     ''' Val keeps only the leading number, so "" becomes "0" and "12abc" becomes "12".
@@ -307,11 +307,11 @@ Partial Public Class FrmTaxDepositTrial
     End Sub
 
     ''' <summary>
-    ''' Sums the six components with Val, so an empty or non-numeric box counts as 0; 1000 + 0 + 30
-    ''' + 0 + 0 + 0 gives 1030.
+    ''' Sums the seven components with Val, so an empty or non-numeric box counts as 0; 1000 + 0 + 30
+    ''' + 0 + 0 + 0 + 0 gives 1030.
     ''' </summary>
     Private Sub addTotal()
-        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtPenalty.Text)
+        txtDtTotalAmount.Text = Val(txtDtIncomeTax.Text) + Val(txtDtSurcharge.Text) + Val(txtDtEducationCess.Text) + Val(txtDtInterest.Text) + Val(txtDtOthers.Text) + Val(txtPenalty.Text) + Val(txtFeeDep.Text)
     End Sub
     Private Sub HLP1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HLP1.Click
         Dialog1.TextBox1.Text = "If Transfer Voucher Number is provided this is mandatory and need to be selected. If Bank Challan Number is provided , no need to select the option. However, for a Nil Statement -  value can be either selected/not selected."
