@@ -127,26 +127,49 @@ Public Class ETests
         End Try
     End Sub
 
-    <Test>
-    Public Sub Job34_AChapterVIADeductibleTypedAboveItsQualifyingAmountIsCutToIt()
-        NewEmployee("LEELA NAIR", "ABMPN8642Q")
+    ''' <summary>The Chapter VI-A others panel of a new employee's salary (gross 1500000) under the regime asked, the first row's cells typed
+    ''' as the user types them, then the panel's OK; the messages shown gathered in Said.</summary>
+    Private Function OthersRowTypedThenOK(ByVal name As String, ByVal pan As String, ByVal oldRegime As Boolean, ByVal cells As String()()) As (Salary As Form, Grid As DataGridView, Said As List(Of String))
+        NewEmployee(name, pan)
         Dim f As New QUAMEFEN.FrmSalaryDetails2026
         f.Show()
         PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
         f.Controls.Find("TxtFld1a", True)(0).Text = "1500000"
-        Dim said = Dialogs.Answer(Sub() CType(f.Controls.Find("BtnOpenSectionOthers", True)(0), Button).PerformClick())
-        ' An employer's NPS row: gross 50000, qualifying 30000, deductible typed as 40000, then the panel's OK.
+        Dim said As New List(Of String)
+        If oldRegime Then
+            Dim regime = CType(f.Controls.Find("CmbIsNewResimeNoYes", True)(0), ComboBox)
+            regime.DroppedDown = True
+            said.AddRange(Dialogs.Answer(Sub() regime.SelectedIndex = regime.FindStringExact("Yes")))
+        End If
+        said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("BtnOpenSectionOthers", True)(0), Button).PerformClick()))
         Dim grid = CType(f.Controls.Find("DgvChapterVIAOthers", True)(0), DataGridView)
-        For Each c In {({"ColumnDescriptionOther", "Any other including 80CCD(2) [Employer's cont. to NPS]"}), ({"ColumnGrossAmtOther", "50000"}), ({"ColumnQualifyingAmtOther", "30000"}), ({"ColumnDeductibleAmtOther", "40000"})}
+        For Each c In cells
             grid.CurrentCell = grid.Rows(0).Cells(c(0))
             grid.BeginEdit(True)
             grid.EditingControl.Text = c(1)
         Next
         grid.CurrentCell = grid.Rows(1).Cells("ColumnDescriptionOther")
         said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("Button11", True)(0), Button).PerformClick()))
-        Dim shown = {CStr(grid.Rows(0).Cells("ColumnDeductibleAmtOther").Value), f.Controls.Find("TxtFld9II", True)(0).Text}
-        f.Close()
-        Assert.That(shown, [Is].EqualTo({"30000", "30000"}), String.Join(" | ", said))
+        Return (f, grid, said)
+    End Function
+
+    <Test>
+    Public Sub Job34_AChapterVIADeductibleTypedAboveItsQualifyingAmountIsCutToIt()
+        ' An employer's NPS row: gross 50000, qualifying 30000, deductible typed as 40000, then the panel's OK.
+        Dim typed = OthersRowTypedThenOK("LEELA NAIR", "ABMPN8642Q", False, {({"ColumnDescriptionOther", "Any other including 80CCD(2) [Employer's cont. to NPS]"}), ({"ColumnGrossAmtOther", "50000"}), ({"ColumnQualifyingAmtOther", "30000"}), ({"ColumnDeductibleAmtOther", "40000"})})
+        Dim shown = {CStr(typed.Grid.Rows(0).Cells("ColumnDeductibleAmtOther").Value), typed.Salary.Controls.Find("TxtFld9II", True)(0).Text}
+        typed.Salary.Close()
+        Assert.That(shown, [Is].EqualTo({"30000", "30000"}), String.Join(" | ", typed.Said))
+    End Sub
+
+    <Test>
+    Public Sub Job34_An80EERowKeepsTheQualifyingAndDeductibleAmountsTyped()
+        ' The old regime, where 80EE counts: interest of 40000 under the 50000 cap, of which 30000 is typed as qualifying and
+        ' deductible, then the panel's OK.
+        Dim typed = OthersRowTypedThenOK("NEHA KAPOOR", "ABMPK9753S", True, {({"ColumnDescriptionOther", "Deduction under section 80EE"}), ({"ColumnGrossAmtOther", "40000"}), ({"ColumnQualifyingAmtOther", "30000"}), ({"ColumnDeductibleAmtOther", "30000"})})
+        Dim shown = {CStr(typed.Grid.Rows(0).Cells("ColumnQualifyingAmtOther").Value), CStr(typed.Grid.Rows(0).Cells("ColumnDeductibleAmtOther").Value), typed.Salary.Controls.Find("TxtFld9II", True)(0).Text}
+        typed.Salary.Close()
+        Assert.That(shown, [Is].EqualTo({"30000", "30000", "30000"}), String.Join(" | ", typed.Said))
     End Sub
 
     <Test>
