@@ -83,6 +83,7 @@ Partial Public Class FrmSalaryDetails2024
             End If
 
         Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
             Return
         Finally
             If Data IsNot Nothing AndAlso Not Data.IsClosed Then Data.Close()
