@@ -89,6 +89,7 @@ NoDeductee:
             DateTimePickerDOB.Value = CDate("01-01-1900")
             CmbGender.SelectedIndex = 0
         Catch ex As Exception
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
         Finally
             If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
