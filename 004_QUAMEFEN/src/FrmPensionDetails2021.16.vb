@@ -255,6 +255,7 @@ NOTAVBL:
 
     Private Sub CmbIsNewResimeYesNo_SelectedIndexChanging(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangingCancelEventArgs) Handles CmbIsNewResimeYesNo.SelectedIndexChanging, CmbIsNewResimeNoYes.SelectedIndexChanging
         Dim NewRegime As Boolean = True
+        If gCurrentFinyear >= 2023 AndAlso sender Is CmbIsNewResimeYesNo Then Exit Sub
         ' Ignores index changes made while the form is loading.
         If LoadType = True Then Exit Sub
         ' From 2023 on, CmbIsNewResimeNoYes supplies the choice and is copied into

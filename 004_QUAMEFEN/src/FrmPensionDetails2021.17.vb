@@ -28,6 +28,7 @@ Partial Public Class FrmPensionDetails2021
     ''' copied into the YesNo list, which the rest of the method reads.
     ''' </summary>
     Private Sub CmbIsNewResimeYesNo_SelectedIndexChanged(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles CmbIsNewResimeYesNo.SelectedIndexChanged, CmbIsNewResimeNoYes.SelectedIndexChanged
+        If gCurrentFinyear >= 2023 AndAlso sender Is CmbIsNewResimeYesNo Then Exit Sub
         If fetchingdata = False Then
             If gCurrentFinyear >= 2023 Then
                 CmbIsNewResimeYesNo.SelectedIndex = CmbIsNewResimeNoYes.SelectedIndex

@@ -39,6 +39,7 @@ Partial Public Class FrmSalaryDetails2024
 
     Private Sub CmbIsNewResimeYesNo_SelectedIndexChanging(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangingCancelEventArgs) Handles CmbIsNewResimeYesNo.SelectedIndexChanging, CmbIsNewResimeNoYes.SelectedIndexChanging
         Dim NewregimeConfirmation As Boolean = True
+        If gCurrentFinyear >= 2023 AndAlso sender Is CmbIsNewResimeYesNo Then Exit Sub
 
         If LoadType = False Then
 
@@ -117,6 +118,7 @@ Partial Public Class FrmSalaryDetails2024
     End Sub
 
     Private Sub CmbIsNewResimeYesNo_SelectedIndexChanged(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles CmbIsNewResimeYesNo.SelectedIndexChanged, CmbIsNewResimeNoYes.SelectedIndexChanged
+        If gCurrentFinyear >= 2023 AndAlso sender Is CmbIsNewResimeYesNo Then Exit Sub
         If fetchingdata = False Then
             If gCurrentFinyear >= 2023 Then
                 CmbIsNewResimeYesNo.SelectedIndex = CmbIsNewResimeNoYes.SelectedIndex
