@@ -376,12 +376,11 @@ Partial Public Class FrmPensionDetails2021
         End If
         If roundoffsalflag = True Then
             ' Math.Round without a MidpointRounding argument rounds halves to even, so 2.5 becomes
-            ' 2. The sum below rounds halves away from zero. CDbl throws on non-numeric text where
-            ' Val would give 0, so these fields must hold a number while rounding is on.
-            TxtFld12.Text = Math.Round(CDbl(TxtFld12.Text), 0)
-            TxtRebate.Text = Math.Round(CDbl(TxtRebate.Text), 0)
-            txtAftRebate.Text = Math.Round(CDbl(txtAftRebate.Text), 0)
-            TxtSurcharge.Text = Math.Round(CDbl(TxtSurcharge.Text), 0)
+            ' 2. The sum below rounds halves away from zero. Val reads an empty box as 0.
+            TxtFld12.Text = Math.Round(Val(TxtFld12.Text), 0)
+            TxtRebate.Text = Math.Round(Val(TxtRebate.Text), 0)
+            txtAftRebate.Text = Math.Round(Val(txtAftRebate.Text), 0)
+            TxtSurcharge.Text = Math.Round(Val(TxtSurcharge.Text), 0)
 
             ' Ecess and SHEC are rounded only inside this sum and their text boxes keep the
             ' unrounded values. TxtFld13III is subtracted unrounded.

@@ -325,14 +325,13 @@ Partial Public Class FrmSalaryDetails2021
                     Me.txtAftRebate.Text = Me.TxtFld12.Text
                 End If
         End Select
-        ' CDbl, unlike Val, throws on empty or non-numeric text, so these four fields must hold
-        ' numbers when rounding is on. Math.Round without a mode rounds halves to even, but the
+        ' Val reads an empty box as 0. Math.Round without a mode rounds halves to even, but the
         ' total below rounds halves away from zero.
         If roundoffsalflag = True Then
-            Me.TxtFld12.Text = Math.Round(CDbl(Me.TxtFld12.Text), 0)
-            Me.TxtRebate.Text = Math.Round(CDbl(Me.TxtRebate.Text), 0)
-            Me.txtAftRebate.Text = Math.Round(CDbl(Me.txtAftRebate.Text), 0)
-            Me.TxtSurcharge.Text = Math.Round(CDbl(Me.TxtSurcharge.Text), 0)
+            Me.TxtFld12.Text = Math.Round(Val(Me.TxtFld12.Text), 0)
+            Me.TxtRebate.Text = Math.Round(Val(Me.TxtRebate.Text), 0)
+            Me.txtAftRebate.Text = Math.Round(Val(Me.txtAftRebate.Text), 0)
+            Me.TxtSurcharge.Text = Math.Round(Val(Me.TxtSurcharge.Text), 0)
 
             ' TxtFld13III is subtracted unrounded, while the other four terms are each rounded
             ' first.
