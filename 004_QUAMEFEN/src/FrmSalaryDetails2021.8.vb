@@ -61,12 +61,15 @@ Partial Public Class FrmSalaryDetails2021
                                             .CurrentRow.Cells(6).ReadOnly = False
                                             .CurrentRow.Cells(7).ReadOnly = False
                                         ' Only the add-new row clears cells 6 and 7 for an
-                                        ' unrecognised exemption. Existing rows keep their text
-                                        ' and are just unlocked.
+                                        ' unrecognised exemption, and only when they hold the pair
+                                        ' filled in for an earlier choice. Existing rows keep their
+                                        ' text and are just unlocked.
                                         Case Else
-                                            .CurrentRow.Cells(6).Value = ""
+                                            If Convert.ToString(.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                                .CurrentRow.Cells(6).Value = ""
+                                                .CurrentRow.Cells(7).Value = ""
+                                            End If
                                             .CurrentRow.Cells(6).ReadOnly = False
-                                            .CurrentRow.Cells(7).Value = ""
                                             .CurrentRow.Cells(7).ReadOnly = False
                                     End Select
 

@@ -51,9 +51,11 @@ Partial Public Class FrmSalaryDetails2026Revised
                                             .CurrentRow.Cells(6).ReadOnly = False
                                             .CurrentRow.Cells(7).ReadOnly = False
                                         Case Else
-                                            .CurrentRow.Cells(6).Value = ""
+                                            If Convert.ToString(.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                                .CurrentRow.Cells(6).Value = ""
+                                                .CurrentRow.Cells(7).Value = ""
+                                            End If
                                             .CurrentRow.Cells(6).ReadOnly = False
-                                            .CurrentRow.Cells(7).Value = ""
                                             .CurrentRow.Cells(7).ReadOnly = False
                                     End Select
                                 End If
