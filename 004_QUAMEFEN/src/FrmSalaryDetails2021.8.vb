@@ -127,7 +127,9 @@ Partial Public Class FrmSalaryDetails2021
         If SalaryObject.regime115BAC And gCurrentFinyear >= 2019 Then
             If Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) = "House rent allowance under section 10(13A)" Then
                 Try
-
+                    If DGVAllowances.MasterView.TableAddNewRow.IsCurrent Then
+                        DGVAllowances.MasterView.TableAddNewRow.Cells(8).Value = 0
+                    End If
 
                     If DGVAllowances.Rows.Count() = 0 Then
                         ShowMessage("Not allowed for '" & Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) & "' in new Tax Regime.", System.Windows.Forms.MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)

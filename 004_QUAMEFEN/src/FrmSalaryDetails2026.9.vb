@@ -172,8 +172,11 @@ Partial Public Class FrmSalaryDetails2026
             ' regardless of letter case.
             If Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) = "House rent allowance under section 10(13A)" Then
                 Try
-                    ' When the grid has no rows, only the warning is shown and no amount is
-                    ' changed.
+                    If DGVAllowances.MasterView.TableAddNewRow.IsCurrent Then
+                        DGVAllowances.MasterView.TableAddNewRow.Cells(8).Value = 0
+                    End If
+                    ' When the grid has no rows, only the warning is shown; the add-new row's
+                    ' amount was zeroed above.
                     If DGVAllowances.Rows.Count = 0 Then
                         ShowMessage("Not allowed for '" & Convert.ToString(DGVAllowances.CurrentRow.Cells(5).Value) & "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                     Else
