@@ -12,7 +12,8 @@ Partial Public Class FrmSalaryDetails2021
         Dim dtdetails1 As DataTable = ClsDLDataManager.getTable(strSql1, True, False)
 
         ' When itemised salary rows exist for this return, these four fields are locked so they
-        ' cannot be edited here; with no rows they stay editable.
+        ' cannot be edited here; with no rows they stay editable, 4b only for org types A and S
+        ' outside the new regime.
         If dtdetails1.Rows.Count > 0 Then
             TxtFld1a.Enabled = False
             TxtFld1b.Enabled = False
@@ -22,7 +23,7 @@ Partial Public Class FrmSalaryDetails2021
             TxtFld1a.Enabled = True
             TxtFld1b.Enabled = True
             TxtFld1c.Enabled = True
-            TxtFld4b.Enabled = True
+            TxtFld4b.Enabled = (ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False) = "A" Or ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False) = "S") And Not (SalaryObject.regime115BAC And gCurrentFinyear >= 2020)
 
         End If
 

@@ -9,7 +9,8 @@ Partial Public Class FrmSalaryDetails2024
         Dim DtTable As DataTable = ClsDLDataManager.getTable(strSalSql, True, False)
 
         ' Detail rows for this salary id lock fields 1a, 1b, 1c and 4b. With no rows they stay
-        ' editable, so the lock follows the stored rows each time this runs.
+        ' editable (4b only for org types A and S outside the new regime), so the lock follows
+        ' the stored rows each time this runs.
         If DtTable.Rows.Count > 0 Then
             Me.TxtFld1a.Enabled = False
             TxtFld1b.Enabled = False
@@ -19,7 +20,7 @@ Partial Public Class FrmSalaryDetails2024
             Me.TxtFld1a.Enabled = True
             TxtFld1b.Enabled = True
             TxtFld1c.Enabled = True
-            TxtFld4b.Enabled = True
+            TxtFld4b.Enabled = (ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False) = "A" Or ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False) = "S") And Not (SalaryObject.regime115BAC And gCurrentFinyear >= 2020)
         End If
         TxtFld1b.Text = Convert.ToString(SalaryObject.fld1b)
         TxtFld1c.Text = Convert.ToString(SalaryObject.fld1c)

@@ -39,7 +39,8 @@ Partial Public Class FrmSalaryDetails2026
     End Function
     ''' <summary>
     ''' If ScheduleSSalaryDetail has any rows for this salary id, TxtFld1a, 1b, 1c and 4b are
-    ''' locked. With no rows they stay editable.
+    ''' locked. With no rows they stay editable, 4b only for org types A and S outside the new
+    ''' regime.
     ''' </summary>
     Public Sub UpdateSalaryData()
         TxtFld1a.Text = CStr(SalaryObject.fld1a)
@@ -55,7 +56,7 @@ Partial Public Class FrmSalaryDetails2026
             TxtFld1a.Enabled = True
             TxtFld1b.Enabled = True
             TxtFld1c.Enabled = True
-            TxtFld4b.Enabled = True
+            TxtFld4b.Enabled = (ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False) = "A" Or ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False) = "S") And Not (SalaryObject.regime115BAC And gCurrentFinyear >= 2020)
         End If
         TxtFld1b.Text = CStr(SalaryObject.fld1b)
         TxtFld1c.Text = CStr(SalaryObject.fld1c)
