@@ -860,6 +860,20 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job34_ACompanysSalaryEditedKeepsField4bShut()
+        Dim emp As String = NewEmployee("NEHA GUPTA", "ABMPG1357N")
+        Dim org As String = CStr(Settings("gCurrentOrgID"))
+        ClsDLDataManager.executequery("update OrganizationMaster set OrgType = 'C' where OrgId = '" & org & "'", False)
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld4b, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & Guid.NewGuid.ToString & "', '" & org & "', '" & emp & "', 2026, 600000, 0, 0, 0, 0, 0, 0, 0, 0, 1, 'N')", False)
+        ' Only a government's (A) or state's (S) employees may enter 4b (entertainment allowance): Edit of a company's
+        ' salary leaves the box shut.
+        Dim opened = EditHeldSalary()
+        Dim open As Boolean = opened.Salary.Controls.Find("TxtFld4b", True)(0).Enabled
+        Dialogs.Answer(Sub() opened.Workspace.Dispose())
+        Assert.That(open, [Is].False)
+    End Sub
+
+    <Test>
     Public Sub Job34_AnEmployeeWithoutAJoiningDateChosenOnTheSalaryOf2015KeepsHisBirthDate()
         Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK1357M")
         ClsDLDataManager.executequery("update DeducteeMaster set DateOfJoining = null where DeducteeID = '" & emp & "'", False)
