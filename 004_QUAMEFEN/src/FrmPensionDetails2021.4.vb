@@ -184,6 +184,7 @@ Partial Public Class FrmPensionDetails2021
                         ' zeroing depend on the grid's column order. Under Option Compare Text
                         ' this comparison ignores case. One message is shown per matching row.
                         If Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "Travel concession or assistance under section 10(5)" Or Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) = "House rent allowance under section 10(13A)" Then
+                            Total -= Convert.ToDouble(IIf(IsDBNull(DGVAllowances.ChildRows(i).Cells(8).Value), 0, DGVAllowances.ChildRows(i).Cells(8).Value))
                             DGVAllowances.ChildRows(i).Cells(8).Value = 0
                             ShowMessage("Not allowed for '" + Convert.ToString(DGVAllowances.ChildRows(i).Cells(5).Value) + "' in new Tax Regime.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                             boolresult = True
