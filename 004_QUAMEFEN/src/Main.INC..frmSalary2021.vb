@@ -60,6 +60,7 @@ Partial Public Class frmSalary2021
 
 
         EnableDisableAllowanceFields(txtEntertainAllowanceReceived, ClientAllowanceDetails.IsEAAllowanceComputed)
+        EnableDisableAllowanceFields(txtEntertainmentExemptedAllowance, ClientAllowanceDetails.IsEAAllowanceComputed)
         txtEntertainAllowanceReceived.Text = ClientAllowanceDetails.txtAllowanceEntertainmentReceived
         txtEntertainmentExemptedAllowance.Text = ClientAllowanceDetails.txtAllowanceEntertainmentExempted
         txtEntertainmentTaxableAllowance.Text = ClientAllowanceDetails.txtAllowanceEntertainmentTaxableAllowance
