@@ -432,7 +432,7 @@ Partial Friend Class MyApplication
                 ZipExtractTheme()
             Catch ex As Exception
                 Try
-                    ExtractTheme()
+                    ZipExtractTheme()
                 Catch ex1 As Exception
                     Clslogger.LogInfo(ex)
                     getErrorMsg()
@@ -560,10 +560,12 @@ Partial Friend Class MyApplication
                 startInfo.RedirectStandardOutput = True
                 startInfo.Arguments = "-install"
 
-                Dim proc As Process = Process.Start(startInfo)
-                proc.WaitForExit()
-                Dim stdErr As String = proc.StandardError.ReadToEnd()
-                Dim stdOut As String = proc.StandardOutput.ReadToEnd()
+                Using proc As Process = Process.Start(startInfo)
+                    Dim stdErrTask As System.Threading.Tasks.Task(Of String) = proc.StandardError.ReadToEndAsync()
+                    Dim stdOut As String = proc.StandardOutput.ReadToEnd()
+                    Dim stdErr As String = stdErrTask.Result
+                    proc.WaitForExit()
+                End Using
                 Dim svc As New ServiceProcess.ServiceController("eTDSSyncService")
                 Try
                     If svc.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Or svc.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then svc.Start()
@@ -583,10 +585,11 @@ Partial Friend Class MyApplication
         For Each newlyAddedfile As FileInfo In listAllFilesNameWithN
             Try
                 If (newlyAddedfile.Name.ToLower() = "etdssyncservice_n.exe") Then UnInstallSyncronizationService(path)
-                System.IO.File.Copy(newlyAddedfile.FullName, newlyAddedfile.FullName.Replace("_N", ""), True)
-                System.IO.File.Copy(newlyAddedfile.FullName, newlyAddedfile.FullName.Replace("_N", ""), True)
-                System.IO.File.SetCreationTime(newlyAddedfile.FullName.Replace("_N", ""), System.IO.File.GetCreationTime(newlyAddedfile.FullName))
-                System.IO.File.SetLastWriteTime(newlyAddedfile.FullName.Replace("_N", ""), System.IO.File.GetLastWriteTime(newlyAddedfile.FullName))
+                Dim targetPath As String = System.IO.Path.Combine(newlyAddedfile.DirectoryName, newlyAddedfile.Name.Replace("_N", ""))
+                System.IO.File.Copy(newlyAddedfile.FullName, targetPath, True)
+                System.IO.File.Copy(newlyAddedfile.FullName, targetPath, True)
+                System.IO.File.SetCreationTime(targetPath, System.IO.File.GetCreationTime(newlyAddedfile.FullName))
+                System.IO.File.SetLastWriteTime(targetPath, System.IO.File.GetLastWriteTime(newlyAddedfile.FullName))
                 System.IO.File.Delete(newlyAddedfile.FullName)
                 My.Application.DoEvents()
             Catch ex As Exception
@@ -601,7 +604,9 @@ Partial Friend Class MyApplication
                 Dim startInfo As ProcessStartInfo = New ProcessStartInfo()
                 startInfo.FileName = sourcePath + "\eTDS2021SyncService.exe"
                 startInfo.Arguments = "-uninstall"
-                Process.Start(startInfo)
+                Using proc As Process = Process.Start(startInfo)
+                    proc.WaitForExit()
+                End Using
             End If
         Catch ex As Exception
 
