@@ -36,7 +36,7 @@ Partial Public Class MyDataGridView
         EnableHeadersVisualStyles = False
         ColumnHeadersDefaultCellStyle.BackColor = Color.Transparent
         RowHeadersDefaultCellStyle.BackColor = Color.Transparent
-        GridColor = Color.Transparent
+        CellBorderStyle = DataGridViewCellBorderStyle.None
         For Each Column As DataGridViewColumn In Me.Columns
             Column.DefaultCellStyle.BackColor = Color.Transparent
             Column.DefaultCellStyle.ForeColor = Color.Black
