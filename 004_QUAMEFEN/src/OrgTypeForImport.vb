@@ -503,7 +503,7 @@ Public Class OrgTypeForImport
     ''' <summary>
     ''' Returns True when the number fails, like the other checks here. The last digit must equal
     ''' (rest of the number) mod 7, so valid check digits are 0 to 6. Example: 1234564 gives
-    ''' 123456.4, rounded to 123456, and 123456 mod 7 = 4, which matches the last 4, so the result
+    ''' 123456, and 123456 mod 7 = 4, which matches the last 4, so the result
     ''' is False. Zero, including all zeros, always fails.
     ''' </summary>
     Private Function isValidRrrNumber(ByVal RRR_No As String) As Boolean
@@ -518,9 +518,8 @@ Public Class OrgTypeForImport
             Return True
         Else
             RRR = Convert.ToInt64(RRR_No)
-            ' RRR / 10 is Double division, and Math.Round brings it back to a whole number before
-            ' the mod.
-            ModCheck = Math.Round(RRR / 10)
+            ' RRR \ 10 is integer division, so the check digit is dropped before the mod.
+            ModCheck = RRR \ 10
             CheckDigt = Fix(RRR Mod 10)
             RemainderCheck = Fix(ModCheck Mod 7)
 
