@@ -90,35 +90,35 @@ Partial Public Class ReturnType
                 CmbQuarter.SelectedIndex = My.Settings.GQuarter
             Else
                 If CmbQuarter.SelectedIndex = 0 Then
-                    DateTimePickerFrom.Value = CDate("01/04/" & gCurrentFinyear)
-                    DateTimePickerTo.Value = CDate("30/06/" & gCurrentFinyear)
+                    DateTimePickerFrom.Value = New Date(gCurrentFinyear, 4, 1)
+                    DateTimePickerTo.Value = New Date(gCurrentFinyear, 6, 30)
                 ElseIf CmbQuarter.SelectedIndex = 1 Then
-                    DateTimePickerFrom.Value = CDate("01/07/" & gCurrentFinyear)
-                    DateTimePickerTo.Value = CDate("30/09/" & gCurrentFinyear)
+                    DateTimePickerFrom.Value = New Date(gCurrentFinyear, 7, 1)
+                    DateTimePickerTo.Value = New Date(gCurrentFinyear, 9, 30)
                 ElseIf CmbQuarter.SelectedIndex = 2 Then
-                    DateTimePickerFrom.Value = CDate("01/10/" & gCurrentFinyear)
-                    DateTimePickerTo.Value = CDate("31/12/" & gCurrentFinyear)
+                    DateTimePickerFrom.Value = New Date(gCurrentFinyear, 10, 1)
+                    DateTimePickerTo.Value = New Date(gCurrentFinyear, 12, 31)
                 ElseIf CmbQuarter.SelectedIndex = 3 Then
-                    ' & binds looser than +, so the year is incremented before it is joined. With
+                    ' The fourth quarter falls in the next calendar year. With
                     ' gCurrentFinyear 2024, index 3 gives 01/01/2025 to 31/03/2025.
-                    DateTimePickerFrom.Value = CDate("01/01/" & gCurrentFinyear + 1)
-                    DateTimePickerTo.Value = CDate("31/03/" & gCurrentFinyear + 1)
+                    DateTimePickerFrom.Value = New Date(gCurrentFinyear + 1, 1, 1)
+                    DateTimePickerTo.Value = New Date(gCurrentFinyear + 1, 3, 31)
 
                 End If
             End If
         ElseIf IndexChanged = True Then
             If CmbQuarter.SelectedIndex = 0 Then
-                DateTimePickerFrom.Value = CDate("01/04/" & gCurrentFinyear)
-                DateTimePickerTo.Value = CDate("30/06/" & gCurrentFinyear)
+                DateTimePickerFrom.Value = New Date(gCurrentFinyear, 4, 1)
+                DateTimePickerTo.Value = New Date(gCurrentFinyear, 6, 30)
             ElseIf CmbQuarter.SelectedIndex = 1 Then
-                DateTimePickerFrom.Value = CDate("01/07/" & gCurrentFinyear)
-                DateTimePickerTo.Value = CDate("30/09/" & gCurrentFinyear)
+                DateTimePickerFrom.Value = New Date(gCurrentFinyear, 7, 1)
+                DateTimePickerTo.Value = New Date(gCurrentFinyear, 9, 30)
             ElseIf CmbQuarter.SelectedIndex = 2 Then
-                DateTimePickerFrom.Value = CDate("01/10/" & gCurrentFinyear)
-                DateTimePickerTo.Value = CDate("31/12/" & gCurrentFinyear)
+                DateTimePickerFrom.Value = New Date(gCurrentFinyear, 10, 1)
+                DateTimePickerTo.Value = New Date(gCurrentFinyear, 12, 31)
             ElseIf CmbQuarter.SelectedIndex = 3 Then
-                DateTimePickerFrom.Value = CDate("01/01/" & gCurrentFinyear + 1)
-                DateTimePickerTo.Value = CDate("31/03/" & gCurrentFinyear + 1)
+                DateTimePickerFrom.Value = New Date(gCurrentFinyear + 1, 1, 1)
+                DateTimePickerTo.Value = New Date(gCurrentFinyear + 1, 3, 31)
             End If
         End If
     End Sub
