@@ -113,9 +113,9 @@ Partial Public Class SelectPersonResponsible
     End Sub
     Private Sub DataGridViewPersonResponsible_CellDoubleClick(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.GridViewCellEventArgs) Handles DataGridViewPersonResponsible.CellDoubleClick
         If Not TypeOf e.Row Is GridViewTableHeaderRowInfo Then
-            ' Double-click closes without SaveAckNo and without saving GsAutoCsi.
-            PRID = DataGridViewPersonResponsible.Rows(e.RowIndex).Cells("ResponPersonID").Value.ToString
-            Me.Close()
+            ' Double-click takes the same path as OK for the clicked row.
+            e.Row.IsSelected = True
+            ToolstripButtonOK_Click(sender, EventArgs.Empty)
         End If
     End Sub
     Private Sub DataGridViewPersonResponsible_ContextMenuOpening(ByVal sender As Object, ByVal e As Telerik.WinControls.UI.ContextMenuOpeningEventArgs) Handles DataGridViewPersonResponsible.ContextMenuOpening
@@ -168,11 +168,17 @@ Partial Public Class SelectPersonResponsible
     Private Sub FlashLabel()
         Dim col As Color = Color.Maroon
         Do While Blinklabel3
-            If Label3.ForeColor.Equals(col) Then
-                Label3.ForeColor = Color.Black
-            Else
-                Label3.ForeColor = Color.Maroon
-            End If
+            Try
+                Me.BeginInvoke(New MethodInvoker(Sub()
+                                                     If Label3.ForeColor.Equals(col) Then
+                                                         Label3.ForeColor = Color.Black
+                                                     Else
+                                                         Label3.ForeColor = Color.Maroon
+                                                     End If
+                                                 End Sub))
+            Catch ex As InvalidOperationException
+                Exit Do
+            End Try
             ' Closing sets IsApplicationShutdown, so the loop ends within about 500 ms of the
             ' dialog closing.
             If IsApplicationShutdown = True Then
@@ -212,14 +218,13 @@ Partial Public Class SelectPersonResponsible
             If Trim(txttokenno.Text) = "" Then
                 txttokenno.Text = " "
             End If
-            ' For "Y", an existing row is deleted before the insert, so that key keeps a single
-            ' row.
+            ' An existing row is deleted before the insert, so that key keeps a single row.
             strPayTOno = ClsDLDataManager.GetScalarValue("Select TokenNo from PreviousTokenNo where Orgid='" & oid & "' and FormCode='" & sFormCode & "' and Finyear=" & iFinyear & "  and Quarter='Q" & gCurrentQuarter & "' ")
+            strDelete = "Delete from PreviousTokenNo where "
+            strDelete = strDelete & " Orgid='" & oid & "' and FormCode='" & sFormCode & "' "
+            strDelete = strDelete & " and Finyear=" & iFinyear & "  and Quarter='Q" & gCurrentQuarter & "' "
             If bChkAckNo = "Y" Then
                 If strPayTOno.Trim <> "" Then
-                    strDelete = "Delete from PreviousTokenNo where "
-                    strDelete = strDelete & " Orgid='" & oid & "' and FormCode='" & sFormCode & "' "
-                    strDelete = strDelete & " and Finyear=" & iFinyear & "  and Quarter='Q" & gCurrentQuarter & "' "
                     ClsDLDataManager.executequery(strDelete, True)
                     str1 = "Insert into PreviousTokenNo (OrgId,Tokenno,FormCode,SelFlag,Finyear,Quarter)"
                     str1 = str1 & " values('" & oid & "','" & txttokenno.Text.Replace("'", "''") & "', "
@@ -232,6 +237,7 @@ Partial Public Class SelectPersonResponsible
                     ClsDLDataManager.executequery(str1, True)
                 End If
             Else
+                ClsDLDataManager.executequery(strDelete, True)
                 str1 = "Insert into PreviousTokenNo (OrgId,Tokenno,FormCode,SelFlag,Finyear,Quarter)"
                 str1 = str1 & " values('" & oid & "','" & txttokenno.Text.Replace("'", "''") & "', "
                 str1 = str1 & " '" & sFormCode & "','" & bChkAckNo & "' , " & iFinyear & " , 'Q" & gCurrentQuarter & "') "
