@@ -55,6 +55,7 @@ Public Class ServerCredentials
                     If instance.ToLower.Contains("etds2021") Then iseTDSInstancePresent = True
                     ' The scan uses Windows authentication, not the login typed in the form.
                     Dim connectionString As String = "Data Source=" & instance & "; Integrated Security=True;"
+                    Try
                     Using connection As SqlConnection = New SqlConnection(connectionString)
                         If (connection.State = ConnectionState.Closed) Then
                             connection.Open()
@@ -82,18 +83,21 @@ Public Class ServerCredentials
 
                         End Using
                     End Using
+                    Catch instanceEx As Exception
+                        Clslogger.LogInfo(instanceEx.Message)
+                    End Try
 
                 Next
             Catch ex As Exception
-                ' Any instance that fails to open stops the scan of the rest and clears both
+                ' An error outside the per-instance checks clears both
                 ' flags.
+                Clslogger.LogInfo(ex.Message)
                 isetdsDbPresent = False
                 IsInstanceAvailable = False
             End Try
 
-            ' The message also appears when the database was found, if some instance name contains
-            ' etds2021.
-            If isetdsDbPresent = False Or iseTDSInstancePresent = True Then
+            ' The message appears only when the database was not found.
+            If isetdsDbPresent = False Then
                 MsgBox("There is some database connection issue. Please proceed ahead by clicking OK to connect the Database.", MsgBoxStyle.OkOnly, sProdName)
             End If
 
@@ -151,7 +155,7 @@ Public Class ServerCredentials
         Dim isConnectionSuccessfull As Boolean = False
         Try
             Using cn As New OleDbConnection(strConn)
-                If conn.State = ConnectionState.Closed Then
+                If cn.State = ConnectionState.Closed Then
                     cn.Open()
                 End If
 
@@ -243,9 +247,8 @@ Public Class ServerCredentials
         txtPassword.Text = fPwd
 
 
-        ' This replaces the mask set above. When no instance held the database, the box ends up
-        ' empty.
-        ddlServer.Text = etdsDatabaseInstanceName
+        ' This replaces the mask set above only when an instance holding the database was found.
+        If etdsDatabaseInstanceName <> "" Then ddlServer.Text = etdsDatabaseInstanceName
 
         ' Set last so that filling txtPassword above does not overwrite lastVerifiedPwd.
         isFormShown = True
