@@ -266,7 +266,7 @@ Public Class ShowPensioners
         If DgvEmpSalary.MasterTemplate.CurrentRow Is Nothing Then
             iRowNo = -1
         Else
-            iRowNo = DgvEmpSalary.MasterTemplate.CurrentRow.Index
+            iRowNo = DgvEmpSalary.ChildRows.IndexOf(DgvEmpSalary.MasterTemplate.CurrentRow)
         End If
 
         If iRowNo <> -1 Then
