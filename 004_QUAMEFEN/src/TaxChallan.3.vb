@@ -19,10 +19,9 @@ Partial Public Class TaxChallan
         ' The organisation is always the one saved in settings, not one passed to the form.
         D_OrgCode = My.Settings.gCurrentOrgID
         dr = rp.getOrganisationInfo(D_OrgCode)
-        dr.Read()
         Dim c As Integer
 
-        If Not IsDBNull(dr) Then
+        If dr.Read() Then
             tan = dr.Item("TAN")
 
             Assofficer = IIf(IsDBNull(dr.Item("AssessingOfficer")) = True, "", dr.Item("AssessingOfficer"))
@@ -427,6 +426,7 @@ Partial Public Class TaxChallan
 
             ' Each pincode character fills one of the six boxes, left to right.
             For l = 0 To pin.Length - 1
+                If l > 5 Then Exit For
                 pins(l).Text = pin(l)
             Next
 
@@ -449,9 +449,8 @@ Partial Public Class TaxChallan
             End If
 
 
-            dr.Read()
-
-            If Not IsDBNull(dr) Then
+            Try
+            If dr.Read() Then
                 ' Only the first ten characters of the deposit date text are kept.
                 dateDeposit = Microsoft.VisualBasic.Left(Trim(dr.Item("dateDeposit").ToString), 10)
 
@@ -553,7 +552,7 @@ Partial Public Class TaxChallan
                     Penalty = 0
 
                     If FeeDep = "" Then FeeDep = 0
-                    Other = rZero(dr.Item("Others") + Val(FeeDep))
+                    Other = rZero(IIf(IsDBNull(dr.Item("Others")) = True, 0, dr.Item("Others")) + Val(FeeDep))
                 Else
                     Penalty = rZero(dr.Item("Penalty"))
                     Other = rZero(dr.Item("Others"))
@@ -691,6 +690,9 @@ Partial Public Class TaxChallan
                 Next
 
             End If
+            Finally
+                If Not dr.IsClosed Then dr.Close()
+            End Try
 
             ' The words for the total are split on ";". Segments are read from the end, so the
             ' last segment always goes to the tens and units labels, whatever the number of
