@@ -62,7 +62,11 @@ Partial Public Class TaxChallan
         ' Convert.ToInt32 throws if a head holds a non-digit character or exceeds 2147483647,
         ' which ten typed digits can do. Total is a String, so the integer sum is stored here as
         ' its decimal digits.
-        Total = Convert.ToInt32(rZero(sum)) + Convert.ToInt32(rZero(sumB)) + Convert.ToInt32(rZero(sumC)) + Convert.ToInt32(rZero(sumB1)) + Convert.ToInt32(rZero(sumA)) + Convert.ToInt32(rZero(sumC1))
+        Try
+            Total = Convert.ToInt32(rZero(sum)) + Convert.ToInt32(rZero(sumB)) + Convert.ToInt32(rZero(sumC)) + Convert.ToInt32(rZero(sumB1)) + Convert.ToInt32(rZero(sumA)) + Convert.ToInt32(rZero(sumC1))
+        Catch ex As FormatException
+            Exit Sub
+        End Try
 
         ' Clearing first is needed because a shorter total writes fewer boxes and would otherwise
         ' leave the old high digits showing.
