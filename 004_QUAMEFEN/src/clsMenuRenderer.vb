@@ -20,6 +20,7 @@ Public Class clsMenuRenderer
         bgBrush = New System.Drawing.Drawing2D.LinearGradientBrush(e.AffectedBounds, clsColors.clrHorBG_GrayBlue, clsColors.clrHorBG_White, Drawing2D.LinearGradientMode.Vertical)
 
         e.Graphics.FillRectangle(bgBrush, e.AffectedBounds)
+        bgBrush.Dispose()
 
     End Sub
     Protected Overrides Sub OnRenderImageMargin(ByVal e As System.Windows.Forms.ToolStripRenderEventArgs)
@@ -52,6 +53,11 @@ Public Class clsMenuRenderer
         e.Graphics.FillRectangle(strLine, rectImageMargin)
         e.Graphics.FillRectangle(strHighlight, rectMarginHighlight)
         e.Graphics.DrawRectangle(penBorder, rect)
+        bg.Dispose()
+        bgBrush.Dispose()
+        strLine.Dispose()
+        strHighlight.Dispose()
+        penBorder.Dispose()
     End Sub
     Protected Overrides Sub OnRenderItemCheck(ByVal e As System.Windows.Forms.ToolStripItemImageRenderEventArgs)
         MyBase.OnRenderItemCheck(e)
@@ -68,6 +74,8 @@ Public Class clsMenuRenderer
             Dim fillBrush1 As New SolidBrush(clsColors.clrCheckBG)
             e.Graphics.FillRectangle(fillBrush, rectIC)
             e.Graphics.FillRectangle(fillBrush1, rectICFill)
+            fillBrush.Dispose()
+            fillBrush1.Dispose()
 
             e.Graphics.DrawImage(e.Image, New Point(5, 3))
         Else
@@ -80,6 +88,8 @@ Public Class clsMenuRenderer
             Dim fillBrush1 As New SolidBrush(clsColors.clrCheckBG)
             e.Graphics.FillRectangle(fillBrush, rectIC)
             e.Graphics.FillRectangle(fillBrush1, rectICFill)
+            fillBrush.Dispose()
+            fillBrush1.Dispose()
 
             e.Graphics.DrawImage(e.Image, New Point(5, 3))
         End If
@@ -97,6 +107,8 @@ Public Class clsMenuRenderer
 
         e.Graphics.FillRectangle(strLine, rectLine)
         e.Graphics.FillRectangle(strHighlight, rectHighlight)
+        strLine.Dispose()
+        strHighlight.Dispose()
 
     End Sub
     Protected Overrides Sub OnRenderArrow(ByVal e As System.Windows.Forms.ToolStripArrowRenderEventArgs)
@@ -120,6 +132,8 @@ Public Class clsMenuRenderer
                 Dim selBrush1 As New SolidBrush(clsColors.clrToolstripBtn_Border)
 
                 e.Graphics.FillRectangle(selBrush, rectBackground)
+                selBrush.Dispose()
+                selBrush1.Dispose()
                 ' The outline is shifted one pixel up and left and is one pixel taller than
                 ' the fill. Top-level items pass 6 where drop-down items pass 4.
                 clsColors.DrawRoundedRectangle(e.Graphics, rectBackground.Left - 1, rectBackground.Top - 1, rectBackground.Width, rectBackground.Height + 1, 6, clsColors.clrToolstripBtn_Border)
@@ -136,6 +150,8 @@ Public Class clsMenuRenderer
                 Dim selBrush1 As New SolidBrush(clsColors.clrSelectedBG_Border)
 
                 e.Graphics.FillRectangle(selBrush, rectBackground)
+                selBrush.Dispose()
+                selBrush1.Dispose()
                 clsColors.DrawRoundedRectangle(e.Graphics, rectBackground.Left - 1, rectBackground.Top - 1, rectBackground.Width, rectBackground.Height + 1, 4, clsColors.clrSelectedBG_Border)
                 e.Item.ForeColor = Color.FromArgb(254, 254, 254)
             Else
@@ -152,6 +168,8 @@ Public Class clsMenuRenderer
                 Dim brushDropBase As New Drawing2D.LinearGradientBrush(rectDropBase, clsColors.clrSelectedBG_White, clsColors.clrSelectedBG_Drop_Blue, Drawing2D.LinearGradientMode.Vertical)
                 Dim pDropBorder As New SolidBrush(clsColors.clrSelectedBG_Drop_Border)
                 e.Graphics.FillRectangle(brushDropBase, rectDropBase)
+                brushDropBase.Dispose()
+                pDropBorder.Dispose()
                 clsColors.DrawRoundedRectangle(e.Graphics, rectDropBase.Left - 1, rectDropBase.Top - 1, rectDropBase.Width, rectDropBase.Height + 1, 6, clsColors.clrSelectedBG_Drop_Border)
 
                 e.Item.ForeColor = System.Drawing.Color.White
