@@ -45,13 +45,13 @@ Public Class clsProgress
         A.ShowDialog()
     End Sub
     Public Sub stopProgress()
-        ' th is Nothing once stopped, so a second call does nothing.
+        ' th is Nothing once stopped, so a second call does not abort again.
+        Try
+            ' A failure here is ignored so the thread is still aborted.
+            A.Dispose()
+        Catch ex As Exception
+        End Try
         If th IsNot Nothing Then
-            Try
-                ' A failure here is ignored so the thread is still aborted.
-                A.Dispose()
-            Catch ex As Exception
-            End Try
             th.Abort()
             th = Nothing
         End If
@@ -145,12 +145,15 @@ Public Class clsThread
                                     Dim mySize As SizeF
                                     Dim aGraphic As Graphics = nTestes.CreateGraphics
                                     mySize = aGraphic.MeasureString(sDesc, nfont)
+                                    aGraphic.Dispose()
 
                                     ' Wrapped lines are estimated at 30 px each plus 14 px, e.g. a
                                     ' measured width of 380 gives 380/190*30+14 = 74.
                                     .Height = ((mySize.Width / 190) * 30) + 14
                                     nTotHeight += ((mySize.Width / 190) * 30) + 14
                                     .Text = sDesc
+                                    nTestes.Dispose()
+                                    nfont.Dispose()
                                 End With
                                 m_FeedDesc = sDesc
                                 m_Ishyper = bIsHyper
