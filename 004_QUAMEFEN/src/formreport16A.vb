@@ -109,9 +109,15 @@ Public Class formreport16A
                         EMPList.Add(String.Format("{0}", empName & "_" & empPan))
                     Next
                     ' A fresh ReportDocument is loaded here, so formula values set on the earlier
-                    ' instance, such as the series, do not carry into this export.
+                    ' instance do not carry over, and the series is set again on it.
+                    rCryAnnexure2.Dispose()
                     rCryAnnexure2 = New ReportDocument
                     rCryAnnexure2.Load(Report12APath)
+                    If gCurrentFinyear > 2009 Then
+                        rCryAnnexure2.DataDefinition.FormulaFields("nseries").Text = "'" & America & "'"
+                    Else
+                        rCryAnnexure2.DataDefinition.FormulaFields("series").Text = "'" & America & "'"
+                    End If
                     rCryAnnexure2.SetDataSource(rdsAnnexure2)
                     rCryAnnexure2 = setReportConnection(rCryAnnexure2)
                     rCryAnnexure2.Refresh()
@@ -143,6 +149,8 @@ Public Class formreport16A
                     Catch ex As Exception
                         Me.Cursor = Cursors.Default
                         getErrorMsg()
+                        rCryAnnexure2.Dispose()
+                        conn.Close()
                         Exit Sub
                     Finally
                     End Try
@@ -246,10 +254,10 @@ Public Class formreport16A
                         Exit Sub
                     End If
                     rCryform16A.Load(rptPath)
-                    rCryform16A.DataDefinition.FormulaFields("place").Text = "'" & frmAuthorisedReportInfo.txt24QPlace.Text & "'"
-                    rCryform16A.DataDefinition.FormulaFields("date").Text = "'" & frmAuthorisedReportInfo.txt24QDate.Text & "'"
-                    rCryform16A.DataDefinition.FormulaFields("type").Text = "'" & frmAuthorisedReportInfo.cmbType.Text & "'"
-                    rCryform16A.DataDefinition.FormulaFields("certificateNo").Text = "'" & frmAuthorisedReportInfo.txtamedmend.Text & "'"
+                    rCryform16A.DataDefinition.FormulaFields("place").Text = "'" & Replace(frmAuthorisedReportInfo.txt24QPlace.Text, "'", "''") & "'"
+                    rCryform16A.DataDefinition.FormulaFields("date").Text = "'" & Replace(frmAuthorisedReportInfo.txt24QDate.Text, "'", "''") & "'"
+                    rCryform16A.DataDefinition.FormulaFields("type").Text = "'" & Replace(frmAuthorisedReportInfo.cmbType.Text, "'", "''") & "'"
+                    rCryform16A.DataDefinition.FormulaFields("certificateNo").Text = "'" & Replace(frmAuthorisedReportInfo.txtamedmend.Text, "'", "''") & "'"
                     rCryform16A = setReportConnection(rCryform16A)
                     .ReportSource = rCryform16A
                     .Refresh()
