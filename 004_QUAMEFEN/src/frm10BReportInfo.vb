@@ -222,6 +222,9 @@ Public Class frm10BReportInfo
             frmrptorganisation.Text = ""
             frmrptorganisation.crv1.ShowGroupTreeButton = True
             frmrptorganisation.ShowDialog(Me)
+            frmrptorganisation.Dispose()
+            selrpt.Close()
+            selrpt.Dispose()
 
             ' This runs only after the modal viewer closes, so the dialog goes away once the
             ' report has been viewed.
@@ -327,6 +330,7 @@ Public Class frm10BReportInfo
             While rdrOrg.Read
                 sOrgName = rdrOrg(0).ToString()
             End While
+            rdrOrg.Close()
         Catch ex As Exception
             sOrgName = ""
         End Try
