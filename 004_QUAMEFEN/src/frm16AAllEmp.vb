@@ -10,6 +10,7 @@ Public Class frm16AAllEmp
     Dim rp As New clsReport
     Dim D_OrgCode As String = ""
     Dim SelectedEmp As Integer = 0
+    Dim bSkipMonthReload As Boolean = False
     Public findText As String
     Sub New()
 
@@ -292,6 +293,7 @@ Public Class frm16AAllEmp
     End Sub
 
     Private Sub cmbmonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbmonth.SelectedIndexChanged
+        If bSkipMonthReload Then Exit Sub
         D_OrgCode = My.Settings.gCurrentOrgID
         RecpLV.Rows.Clear()
         Dim cmbqtr As String = ""
@@ -512,8 +514,8 @@ Public Class frm16AAllEmp
                     Exit Sub
                 End If
                 rpt.Load(Rpath)
-                rpt.DataDefinition.FormulaFields.Item("place").Text = "'" & frmAuthorisedReportInfo.txt24QPlace.Text & "'"
-                rpt.DataDefinition.FormulaFields.Item("date").Text = "'" & frmAuthorisedReportInfo.txt24QDate.Text & "'"
+                rpt.DataDefinition.FormulaFields.Item("place").Text = "'" & QReplace(frmAuthorisedReportInfo.txt24QPlace.Text) & "'"
+                rpt.DataDefinition.FormulaFields.Item("date").Text = "'" & QReplace(frmAuthorisedReportInfo.txt24QDate.Text) & "'"
                 If cmbmonth.Text <> "For all months" Then
                     rpt.RecordSelectionFormula = "datepart(""m"", {DeducteeTransactions.DateAmountPaid})=" & DatePart(DateInterval.Month, CDate("01 " & cmbmonth.Text & " 09")) & " and {DeducteeTransactions.FinYear}=" & finyear & ""
                 Else
@@ -594,8 +596,8 @@ Public Class frm16AAllEmp
                     Exit Sub
                 End If
                 rpt.Load(Rpath)
-                rpt.DataDefinition.FormulaFields.Item("place").Text = "'" & frmAuthorisedReportInfo.txt24QPlace.Text & "'"
-                rpt.DataDefinition.FormulaFields.Item("date").Text = "'" & frmAuthorisedReportInfo.txt24QDate.Text & "'"
+                rpt.DataDefinition.FormulaFields.Item("place").Text = "'" & QReplace(frmAuthorisedReportInfo.txt24QPlace.Text) & "'"
+                rpt.DataDefinition.FormulaFields.Item("date").Text = "'" & QReplace(frmAuthorisedReportInfo.txt24QDate.Text) & "'"
                 If cmbmonth.Text <> "For all months" Then
                     rpt.RecordSelectionFormula = "datepart(""m"", {DeducteeTransactions.DateAmountPaid})=" & DatePart(DateInterval.Month, CDate("01 " & cmbmonth.Text & " 09")) & " and {DeducteeTransactions.FinYear}=" & finyear & ""
                 Else
@@ -680,12 +682,15 @@ Public Class frm16AAllEmp
             Dim y As String
             Dim paidamt As Double
             Dim serial As String = ""
+            Dim seriesIndex As Integer = 0
             For i = 0 To RecpLV.RowCount - 1
+                If Not RecpLV.Rows(i).Cells(0).Value = True Then Continue For
                 If RecpLV.Rows(i).Cells(0).Value = True Then
                     rp16.createtemp_16A()
                     If cmbseries.Text <> "None" Then
-                        rp16.UpdateSeries16A(CInt(txtSeries.Text) + i, D_OrgCode, cmbseries.Text)
-                        serial = cmbseries.Text & " 000" & CStr(CInt(txtSeries.Text) + i)
+                        rp16.UpdateSeries16A(CInt(txtSeries.Text) + seriesIndex, D_OrgCode, cmbseries.Text)
+                        serial = cmbseries.Text & " 000" & CStr(CInt(txtSeries.Text) + seriesIndex)
+                        seriesIndex = 1 + seriesIndex
                     End If
                     er = RecpLV.Rows(i).Cells(3).Value.ToString
                     rp16.UpdateStatus(D_OrgCode, er, cmbsection.Text, CStr(giv_FinYear))
@@ -788,6 +793,7 @@ Public Class frm16AAllEmp
                     rpt.Subreports.Item("Summary_of_Tds_in_respect_of_deductee").DataDefinition.FormulaFields.Item("acknowlege").Text = "'" & QReplace(acknow) & "'"
 
                     Dim strQrtr19A As String = ""
+                    bSkipMonthReload = True
                     If gCurrentQuarter = 1 Then
                         cmbmonth.Text = "April"
                         strQrtr19A = "April"
@@ -801,6 +807,7 @@ Public Class frm16AAllEmp
                         cmbmonth.Text = "January"
                         strQrtr19A = "January"
                     End If
+                    bSkipMonthReload = False
                     rpt.DataDefinition.FormulaFields.Item("Month").Text = "'" & Trim(strQrtr19A) & "'"
                 Else
                     rpt.DataDefinition.FormulaFields.Item("Month").Text = "'" & Trim(cmbmonth.Text) & "'"
@@ -992,6 +999,7 @@ Public Class frm16AAllEmp
 
 
                             Dim strQrtr19A As String = ""
+                            bSkipMonthReload = True
                             If gCurrentQuarter = 1 Then
                                 cmbmonth.Text = "April"
                                 strQrtr19A = "April"
@@ -1005,6 +1013,7 @@ Public Class frm16AAllEmp
                                 cmbmonth.Text = "January"
                                 strQrtr19A = "January"
                             End If
+                            bSkipMonthReload = False
                             rpt.DataDefinition.FormulaFields.Item("Month").Text = "'" & Trim(strQrtr19A) & "'"
                         Else
                             rpt.DataDefinition.FormulaFields.Item("Month").Text = "'" & Trim(cmbmonth.Text) & "'"
@@ -1326,13 +1335,14 @@ Public Class frm16AAllEmp
             cmbseries.Items.Add("None")
             Try
                 While dr.Read
-                    If Trim(CStr(dr("Series16A"))) <> "" Then
+                    If Trim(dr("Series16A").ToString) <> "" Then
                         cmbseries.Items.Add(CStr(dr("Series16A")))
                     End If
                 End While
                 dr.Close()
             Catch ex As Exception
-
+                If Not dr.IsClosed Then dr.Close()
+                Clslogger.LogInfo(ex)
             End Try
 
             cmbseries.Text = "None"
@@ -1612,6 +1622,7 @@ Public Class frm16AAllEmp
 
 
                         Dim strQrtr19A As String = ""
+                        bSkipMonthReload = True
                         If gCurrentQuarter = 1 Then
                             cmbmonth.Text = "April"
                             strQrtr19A = "April"
@@ -1625,6 +1636,7 @@ Public Class frm16AAllEmp
                             cmbmonth.Text = "January"
                             strQrtr19A = "January"
                         End If
+                        bSkipMonthReload = False
                         rpt.DataDefinition.FormulaFields.Item("Month").Text = "'" & Trim(strQrtr19A) & "'"
                     Else
                         rpt.DataDefinition.FormulaFields.Item("Month").Text = "'" & Trim(cmbmonth.Text) & "'"
@@ -1670,6 +1682,8 @@ Public Class frm16AAllEmp
             export16ARpttoPDF = True
         Catch ex As Exception
             export16ARpttoPDF = False
+            getErrorMsg()
+            Clslogger.LogInfo(ex)
         End Try
         Return export16ARpttoPDF
     End Function
