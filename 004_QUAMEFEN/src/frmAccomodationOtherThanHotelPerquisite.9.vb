@@ -516,6 +516,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
         frm.MaximizeBox = False
         frm.IsRFAAuto = chkIsRFAAuto.Checked
         frm.ShowDialog()
+        frm.Dispose()
         ' The refresh runs however the dialog was closed. Unlike ImplimentCheckChange, nothing is
         ' saved first, so the form is reloaded without saving its current entries.
         If EmployerType <> "Govt" Then
