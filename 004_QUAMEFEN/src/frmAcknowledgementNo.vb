@@ -11,7 +11,7 @@ Public Class FrmAcknowledgementNo
             CompareFilePath = txtFilePath.Text.Trim()
             RETURNACKNOWLEDGEMENTNO(CompareFilePath, True)
             ' True means the file did not match the stored revision data; a match returns False
-            ' and has already closed the form.
+            ' and leaves the form open.
             Dim fileexists As Boolean = CheckCompareImportsFileExits()
             If fileexists = True Then
                 ShowMessage("Please select a valid cosolidated file.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
@@ -25,9 +25,9 @@ Public Class FrmAcknowledgementNo
                 Return
             End If
 
-            ' A TextBox1 value that is not 15 numeric characters clears both flags and leaves the
+            ' A TextBox1 or TextBox2 value that is not 15 numeric characters clears both flags and leaves the
             ' dialog open without a message.
-            If ((Len(TextBox1.Text) <> 15) Or (Len(TextBox1.Text) <> 15)) Or (Not (((IsNumeric(TextBox1.Text)) And (IsNumeric(TextBox1.Text))))) Then
+            If ((Len(TextBox1.Text) <> 15) Or (Len(TextBox2.Text) <> 15)) Or (Not (((IsNumeric(TextBox1.Text)) And (IsNumeric(TextBox2.Text))))) Then
                 FrmRevisedFilling.AcknowledgePassed = False
                 frmRevisedMaster.AcknowledgePassed = False
             Else
@@ -46,6 +46,7 @@ Public Class FrmAcknowledgementNo
                 FrmRevisedFilling.AcknowledgePassed = True
                 frmRevisedMaster.AcknowledgePassed = True
                 Me.DialogResult = DialogResult.OK
+                Me.Close()
             End If
         End If
     End Sub
@@ -107,7 +108,6 @@ Public Class FrmAcknowledgementNo
                     If OleReader.Item(4).ToString() = ChkQtr1 And CDate(Trim(FormatDate_ddmmyyyy(sOFilingDate))) = CDate(Trim(FormatDate_ddmmyyyy(OleReader.Item(0).ToString))) And CDate(Trim(FormatDate_ddmmyyyy(sPFilingDate))) = CDate(Trim(FormatDate_ddmmyyyy(OleReader.Item(1).ToString()))) Then
                             sRevisedAckno = OleReader.Item(2).ToString()
                             ExistsFile = False
-                            Me.Close()
                     Else
                         ExistsFile = True
                     End If
