@@ -251,6 +251,11 @@ Public NotInheritable Class frmAddNew
                         dstemp = clsObj.FetchExcelData2013(ofdChallan.FileName, "DeducteeTransactions", 1, 2013, "")
                     End If
 
+                    If IsNothing(dstemp) Then
+                        ShowMessage("Problem While Importing Data, Kindly check the Excel file Format", Windows.Forms.MessageBoxButtons.OK, sProdName, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
+                        Exit Sub
+                    End If
+
                     ' The right join keeps challans that have no serial row; their SerialNumber
                     ' comes back null.
                     Dim sqlQuery As String = "select ChallanSerialRevised.SerialNumber from ChallanSerialRevised right join HeadEntryTaxDepositRevised HET on HET.challanid = ChallanSerialRevised.ChallnID where HET.orgid = '" & Replace(My.Settings.gCurrentOrgID.ToString, "'", "''") & "' and FormCode = '" & Replace(gCurrentFormCode, "'", "''") & "' and FinYear = " & gCurrentFinyear & " and ChallanMonth in " & ch_month & ""
@@ -352,7 +357,7 @@ Public NotInheritable Class frmAddNew
         Catch ex As Exception
             getErrorMsg()
             Clslogger.LogInfo(ex)
-            dstemp.Dispose()
+            If Not IsNothing(dstemp) Then dstemp.Dispose()
         End Try
     End Sub
 
@@ -393,7 +398,7 @@ Public NotInheritable Class frmAddNew
                 FrmTaxDepositTrial2013Revised.ShowInTaskbar = False
                 FrmTaxDepositTrial2013Revised.formcode = gCurrentFormCode
                 FrmTaxDepositTrial2013Revised.BringToFront()
-                FrmTaxDepositTrial2013Revised.ShowDialog(Me)
+                FrmTaxDepositTrial2013Revised.ShowDialog()
 
             Case Else
                 FrmCreateChallan.Close()
