@@ -79,7 +79,7 @@ Partial Public Class frmAuthorisedReportInfo
                 chkChoice.Visible = True
                 cmbSeries.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
 
-                Dim dr As OleDb.OleDbDataReader = rp.getSeriesDetail(D_OrgCode, "16")
+                Using dr As OleDb.OleDbDataReader = rp.getSeriesDetail(D_OrgCode, "16")
                 cmbSeries.Items.Clear()
                 cmbSeries.Items.Add("None")
                 While dr.Read
@@ -89,6 +89,7 @@ Partial Public Class frmAuthorisedReportInfo
                         cmbSeries.Items.Add(dr(0).ToString)
                     End If
                 End While
+                End Using
                 If CStr(gCurrentFinyear) = "2010" Or CStr(gCurrentFinyear) = "2011" Or CStr(gCurrentFinyear) = "2012" Then
                     chknewformat.Visible = True
                     chknewformat.Checked = True
@@ -103,12 +104,13 @@ Partial Public Class frmAuthorisedReportInfo
             End If
 
             If gCurrentFormCode = "16A" Or gCurrentFormCode = "27D" Then
-                Dim dr As OleDb.OleDbDataReader = rp.getSeriesDetail(D_OrgCode, "16A")
+                Using dr As OleDb.OleDbDataReader = rp.getSeriesDetail(D_OrgCode, "16A")
                 cmbSeries.Items.Clear()
                 cmbSeries.Items.Add("None")
                 While dr.Read
                     cmbSeries.Items.Add(dr(0).ToString)
                 End While
+                End Using
                 cmbSeries.Text = "None"
                 cmbSeries.SelectedIndex = 0
 
