@@ -1089,9 +1089,9 @@ Partial Public Class frmAuthorisedReportInfo
                     While authReader.Read
 
 
-                        FullName = authReader("NameSignatory").ToString.Replace("'", "''")
+                        FullName = authReader("NameSignatory").ToString
 
-                        Designation = authReader("PRDesignation").ToString.Replace("'", "''")
+                        Designation = authReader("PRDesignation").ToString
 
                     End While
                     authReader.Close()
@@ -1377,14 +1377,15 @@ Partial Public Class frmAuthorisedReportInfo
                             End With
 
                             Try
-                                ' An export failure here is absorbed by the inner handler, which
-                                ' only closes the connection. Progress still advances and the loop
-                                ' moves to the next employee.
+                                ' An export failure here closes the connection in the inner
+                                ' handler and is passed on to the outer handler, which stops the
+                                ' run.
                                 rptdoc.ExportToDisk(ExportFormatType.PortableDocFormat, ExportPath)
 
                                 conn.Close()
                             Catch ex As Exception
                                 conn.Close()
+                                Throw
                             End Try
 
 
