@@ -60,6 +60,7 @@ Partial Public Class frmAuthorisedReportInfo
                     lblSeriesNo.Visible = False
                     txtSeriesNo.Visible = False
                 End If
+                dr.Close()
 
             End If
 
@@ -163,6 +164,8 @@ Partial Public Class frmAuthorisedReportInfo
             txtamedmend.Visible = False
 
         Else
+            cmbType.Visible = True
+            lblType.Visible = True
             If cmbType.Text <> "Single" Then
                 If cmbType.Text = "Yes" Or cmbType.Text = "Amended" Then
                     Label2.Visible = True
@@ -313,6 +316,7 @@ Partial Public Class frmAuthorisedReportInfo
             Do While dtr.Read
                 sText = dtr(0).ToString
             Loop
+            dtr.Close()
 
 
         Catch ex As Exception
