@@ -218,9 +218,9 @@ Partial Public Class frmBackupRestore
     End Sub
     Private Sub BackupToDropbox()
         If ChkDrop.Tag.ToString <> "NA" Then
-            ' The copy keeps the backup's file name. File.Copy without overwrite throws if the
-            ' sync folder already holds a file of that name.
-            System.IO.File.Copy(BckPath, ChkDrop.Tag.ToString & "\" & System.IO.Path.GetFileName(BckPath))
+            ' The copy keeps the backup's file name. A file of that name already in the sync
+            ' folder is replaced.
+            System.IO.File.Copy(BckPath, ChkDrop.Tag.ToString & "\" & System.IO.Path.GetFileName(BckPath), True)
         Else
 
         End If
