@@ -13,6 +13,8 @@ Imports Scripting
 Partial Public Class frmBackupRestore
     Inherits Telerik.WinControls.UI.RadForm
 
+    Private blnRestoreRetried As Boolean = False
+
     Private Sub tlsBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlsBackup.Click
         Clslogger.LogInfo(tlsBackup.Text)
         ' The button caption selects the action, so a caption change must match these Case
@@ -148,7 +150,7 @@ Partial Public Class frmBackupRestore
                 Dim dsUsrInfo As DataSet
                 ' Registration, version and live-update rows are read from the current live
                 ' database before it is replaced, so they survive the restore.
-                dsUsrInfo = Get_UserInfo_Bf_Restore(Application.StartupPath & "\ValrelixeData\Etds2012.mdb", "BaseVersion,etdsLiveUpdate,UserRegistrationInfo")
+                dsUsrInfo = Get_UserInfo_Bf_Restore(Glpath & "\ValrelixeData\Etds2012.mdb", "BaseVersion,etdsLiveUpdate,UserRegistrationInfo")
                 If execute_transaction(Restore_UserInfo(dsUsrInfo), Glpath & "\ValrelixeData\Etds2012_temp.mdb") Then
                     If My.Settings.App_Single_User = False Then
                         ' The timers are stopped only in multi-user mode and restarted below under
@@ -169,7 +171,7 @@ Partial Public Class frmBackupRestore
                     Dim dtProps As DataTable = getTable(strSQL, blnGetSchema, bError)
                     ' The live file is replaced only after the merge into the temp copy returned
                     ' True.
-                    System.IO.File.Copy(Glpath & "\ValrelixeData\Etds2012_temp.mdb", Application.StartupPath & "\ValrelixeData\Etds2012.mdb", True)
+                    System.IO.File.Copy(Glpath & "\ValrelixeData\Etds2012_temp.mdb", Glpath & "\ValrelixeData\Etds2012.mdb", True)
 
                     System.IO.File.Delete(Glpath & "\ValrelixeData\Etds2012_temp.mdb")
                     open_connect()
@@ -264,12 +266,20 @@ Partial Public Class frmBackupRestore
             Clslogger.LogInfo(ex.StackTrace)
             Try
                 ' Any exception silently re-registers scrrun.dll, which provides FileSystemObject,
-                ' and then re-runs the whole restore. The re-run shows the file dialog again.
-                Shell("regsvr32 scrrun.dll /s", 2)
-                Restore()
+                ' and then re-runs the whole restore once. The re-run shows the file dialog again.
+                If Not blnRestoreRetried Then
+                    blnRestoreRetried = True
+                    Shell("regsvr32 scrrun.dll /s", 2)
+                    Restore()
+                Else
+                    lblProcessing.Text = ""
+                    ShowMessage("Error in restoring database. ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+                End If
             Catch
                 lblProcessing.Text = ""
                 ShowMessage("Unable to register scrrun.dll", MessageBoxButtons.OK, "", MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+            Finally
+                blnRestoreRetried = False
             End Try
         End Try
         ' This sits outside the Try, so it runs only when the Sub reaches its end. Every Exit Sub
@@ -394,9 +404,12 @@ Partial Public Class frmBackupRestore
                 End If
             End If
         Catch ex As Exception
-            ' Errors are only logged here, and the user gets no message.
+            ' Errors are logged, the user is told, and the connection is reopened.
             Clslogger.LogInfo(ex.Message)
             Clslogger.LogInfo(ex.StackTrace)
+            lblProcessing.Text = ""
+            ShowMessage("Error in restoring database. ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+            open_connect()
         End Try
     End Sub
     ''' <summary>
@@ -459,6 +472,9 @@ Partial Public Class frmBackupRestore
         Catch ex As Exception
             Clslogger.LogInfo(ex.Message)
             Clslogger.LogInfo(ex.StackTrace)
+            lblProcessing.Text = ""
+            ShowMessage("Error in restoring database. ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+            open_connect()
         End Try
     End Sub
 End Class
