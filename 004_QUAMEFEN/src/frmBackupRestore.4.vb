@@ -110,7 +110,7 @@ Partial Public Class frmBackupRestore
             Try
                 ' The version is read from the database that is attached now, before the restore
                 ' replaces it. On a local install an empty BaseVersion table gets a seed row and
-                ' is read again. Any exception ends the check silently.
+                ' is read again. Any exception is logged and the restore stops with a message.
                 While (True)
                     strVersion = DataAccessLayer.ClsDLDataManager.GetScalarValue(strVersionDetl)
                     If strVersion = "" Then
@@ -128,8 +128,12 @@ Partial Public Class frmBackupRestore
                     Exit While
                 End While
             Catch ex As Exception
-
+                Clslogger.LogInfo(ex.Message)
             End Try
+            If strVersion = "" Then
+                ShowMessage("Unable to read the database version.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                Exit Sub
+            End If
             If CInt(strVersion) < CurrentBaseVersion Then
                 ShowMessage("Please Select the current year/Previous year backup only", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                 lblProcessing.Text = "Please Select the 2021 onwards backup only ."
@@ -174,9 +178,11 @@ Partial Public Class frmBackupRestore
                     ' If this fails, the database has already been replaced; only the re-applied
                     ' user data is in question.
                     If DataAccessLayer.General.execute_transaction(DataAccessLayer.General.Restore_UserInfo(ds), Glpath & "\ValrelixeData\Etds2012_temp.mdb") = True Then
+                        Dim blnUpgradeFailed As Boolean = False
                         Try
                             ' Post-restore upgrades run on local installs only. Any exception here
-                            ' is swallowed, so the schema, index and user steps below still run.
+                            ' is logged and reported at the end; the schema, index and user steps
+                            ' below still run.
                             If iUserClient = 1 Then
                                 UpdateDatabaseForPrimaryKey()
                                 Dim strstring As String = DataAccessLayer.ClsDLDataManager.GetScalarValue(GetLastQuery())
@@ -205,7 +211,8 @@ Partial Public Class frmBackupRestore
                             End If
 
                         Catch ex As Exception
-
+                            Clslogger.LogInfo(ex.Message)
+                            blnUpgradeFailed = True
                         End Try
 
                         UpdateDatabaseSQL()
@@ -225,6 +232,11 @@ Partial Public Class frmBackupRestore
                         End Try
 
 
+                        If blnUpgradeFailed Then
+                            lblProcessing.Text = ""
+                            ShowMessage("Database restored but some issue in database.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+                            Exit Sub
+                        End If
                         lblProcessing.Text = " " & "Restoring Backup done."
                         Application.DoEvents()
                         ShowMessage("You have Successfully restore your data.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
@@ -247,7 +259,7 @@ Partial Public Class frmBackupRestore
     End Sub
     ''' <summary>
     ''' Returns True only when the RESTORE batch ran without an exception; errors are shown to the
-    ''' user. The 120-second CommandTimeout also bounds the restore itself.
+    ''' user. CommandTimeout is 0, so the restore is not cut off by a time limit.
     ''' </summary>
     Public Function CreateRestoreProcedure(ByVal backfilepath As String) As Boolean
         Dim strRestoreProcedure As String = ""
@@ -281,13 +293,16 @@ Partial Public Class frmBackupRestore
             strRestoreProcedure = "EXEC('USE [master]; ALTER DATABASE [eTDS2021] SET SINGLE_USER WITH ROLLBACK IMMEDIATE; DECLARE @SqlMdfPath as varchar(Max)='''';  DECLARE @SqlLogPath as varchar(Max)='''';  SET @SqlMdfPath = Convert(varchar(max), (SELECT SERVERPROPERTY(''InstanceDefaultDataPath''))) + ''etds2021.mdf''; SET @SqlLogPath = Convert(varchar(max), (SELECT SERVERPROPERTY(''InstanceDefaultDataPath''))) + ''etds2021_log.ldf''; RESTORE DATABASE [eTDS2021] FROM  DISK = ''" & safeBackFilePath & "'' WITH  FILE = 1,  MOVE N''etds2021'' TO @SqlMdfPath, MOVE N''etds2021_log'' TO @SqlLogPath, NOUNLOAD,  STATS = 5, REPLACE; USE [master]; ALTER DATABASE [eTDS2021] SET MULTI_USER WITH ROLLBACK IMMEDIATE;')"
 
             objcm = New OleDb.OleDbCommand(strRestoreProcedure, objConnection)
-            objcm.CommandTimeout = 120
+            objcm.CommandTimeout = 0
 
             Try
                 objcm.ExecuteNonQuery()
             Catch ex As Exception
                 ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
                 Return False
+            Finally
+                objcm.Dispose()
+                objConnection.Dispose()
             End Try
 
             ' A failure to launch the updater is ignored and does not change the True result.
