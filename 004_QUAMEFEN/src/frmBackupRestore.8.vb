@@ -258,6 +258,7 @@ Partial Public Class frmBackupRestore
 
 
         Dim dt As DataTable
+        Dim blnTableFailed As Boolean = False
 
         ' Every table in the backup is inserted into the database table of the same name, except
         ' etdsLiveUpdate.
@@ -319,10 +320,10 @@ Partial Public Class frmBackupRestore
                 If dt.TableName = "DeducteeTransactions2013" Then
                     ' ToList is needed because ForEach is defined on List, not on the enumerable.
                     dt.AsEnumerable().ToList().ForEach(Sub(nrow)
-                                                           nrow("SurCheck4") = IIf(nrow("SurCheck4") = "", False, nrow("SurCheck4"))
+                                                           nrow("SurCheck4") = IIf(nrow("SurCheck4").ToString() = "", False, nrow("SurCheck4"))
                                                        End Sub)
                     dt.AsEnumerable().ToList().ForEach(Sub(nrow)
-                                                           nrow("SurCheck5") = IIf(nrow("SurCheck5") = "", False, nrow("SurCheck5"))
+                                                           nrow("SurCheck5") = IIf(nrow("SurCheck5").ToString() = "", False, nrow("SurCheck5"))
                                                        End Sub)
                 End If
             Catch ex As Exception
@@ -330,12 +331,13 @@ Partial Public Class frmBackupRestore
             End Try
             Try
                 ' Update inserts the table's Added rows through the InsertCommand built above. An
-                ' error is ignored, so the loop moves on to the next table and the success message
-                ' still appears.
+                ' error is shown to the user, the loop goes on with the next table and the success
+                ' message is not shown.
                 Dim irows2 As Integer = cn.Update(dt)
                 GC.Collect()
             Catch ex As Exception
-
+                ShowMessage("Restore of """ + dt.TableName.ToString + """ failed: " + ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, Nothing)
+                blnTableFailed = True
             End Try
 
         Next
@@ -349,7 +351,9 @@ Partial Public Class frmBackupRestore
         ' point.
         rDs = Nothing
         UpdatePanRefNo()
-        ShowMessage("Restore organization(s) successfully !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+        If Not blnTableFailed Then
+            ShowMessage("Restore organization(s) successfully !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+        End If
         ' The organization grid on the main form is refilled so it shows the restored
         ' organizations before this form closes.
         With fTab
