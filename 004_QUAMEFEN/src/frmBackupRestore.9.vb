@@ -84,7 +84,7 @@ Partial Class frmBackupRestore
     End Sub
 
     ''' <summary>
-    ''' Every toggle of the box rewrites the credentials file.
+    ''' Every toggle of the box rewrites the credentials file, unless the user confirms clearing it.
     ''' </summary>
     Private Sub ChkRemember_ToggleStateChanged(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles ChkRemember.ToggleStateChanged
         SaveDrpData()
@@ -100,10 +100,11 @@ Partial Class frmBackupRestore
                 If System.IO.File.Exists(Application.StartupPath & "\DrpDetails.Xml") Then
                     System.IO.File.Delete(Application.StartupPath & "\DrpDetails.Xml")
                 End If
+                Exit Sub
             End If
             ' Setting Checked back to True changes the toggle state, which raises
             ' ToggleStateChanged and runs this method again. The file is therefore written again
-            ' whether or not the user answered Yes.
+            ' when the user answered No.
             ChkRemember.Checked = True
         End If
         Dim xmlDoc As New XmlDocument()
