@@ -593,6 +593,7 @@ Public Class frmCSIDownload
                 pRequest.Referer = "https://tin.tin.nsdl.com/oltas/index.html"
                 pRequest.CookieContainer = New CookieContainer
                 Dim pResponse As HttpWebResponse = pRequest.GetResponse()
+                pResponse.Close()
                 Cookies = New CookieContainer
                 For Each item As Cookie In pResponse.Cookies
                     Cookies.Add(item)
@@ -624,8 +625,12 @@ Public Class frmCSIDownload
                 Dim responseStream As Stream = pResponse.GetResponseStream()
                 Dim webImage As Image = Image.FromStream(responseStream)
                 webImage.Save(Application.StartupPath.ToString & "\Temp\CreateCaptcha.png")
+                responseStream.Close()
+                pResponse.Close()
                 Dim fs As New FileStream(Application.StartupPath + "\Temp\CreateCaptcha.png", FileMode.Open, FileAccess.Read)
-                PictureBox1.Image = Image.FromStream(fs)
+                Using tmpImage As Image = Image.FromStream(fs)
+                    PictureBox1.Image = New Bitmap(tmpImage)
+                End Using
                 fs.Close()
                 PnlCaptcha.Visible = True
                 StopProgress()
@@ -749,13 +754,13 @@ Public Class frmCSIDownload
         pRequest.Headers.Add(String.Format("Cookie: captch = {0}; JSESSIONID = {1}; TRACKIT = {2}; tin.tin_cookie = {3}", _
                                             strPCookies(0, 1), strPCookies(1, 1), strPCookies(2, 1), strPCookies(3, 1)))
         pRequest.Referer = "https://tin.tin.nsdl.com/oltas/servlet/TanSearch?firstTime=yes&submit=+++++TAN+Based+View++++++"
+        Try
         Using requestStream As Stream = pRequest.GetRequestStream()
             Dim Data As Byte() = System.Text.Encoding.UTF8.GetBytes(httppath)
             requestStream.Write(Data, 0, Data.Length)
         End Using
         Dim BrowseResult As String = String.Empty
 
-        Try
             Dim pResponse As HttpWebResponse = pRequest.GetResponse()
             'Webresponse reading
             Using streamReader3 As StreamReader = New StreamReader(pResponse.GetResponseStream())
@@ -783,10 +788,14 @@ Public Class frmCSIDownload
             Panel2.Visible = True
             Application.DoEvents()
         Else
+            ' A From date moved before 01/07/2022 after load starts the captcha session, as Load
+            ' does; this handler runs before dtpTocsi_ValueChanged, which then sees no change.
+            Dim blnStartCaptcha As Boolean = IsFormLoaded And IsFromValrelixAPI
             IsFromValrelixAPI = False
             Panel1.Visible = True
             Panel2.Visible = False
             Application.DoEvents()
+            If blnStartCaptcha Then DefaultBrowserRequest(IsSameTokenYear)
         End If
     End Sub
 
