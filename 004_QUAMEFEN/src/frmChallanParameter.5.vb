@@ -171,13 +171,14 @@ Partial Public Class FrmChallanParameter
                             _ds.Tables(0).TableName = "HeadEntryTaxDeposit"
                         End If
 
-                        ' Errors from the import dialog are swallowed, so the zero-fill and the
-                        ' grid refresh still run.
+                        ' Errors from the import dialog are passed to the outer handler, so the
+                        ' zero-fill and the grid refresh do not run.
                         Try
                             FrmImportExcel.DSOrg = _ds
                             FrmImportExcel.sImpType = "DEPOSIT"
                             FrmImportExcel.ShowDialog(Me)
                         Catch ex As Exception
+                            Throw
                         End Try
 
                         Try
