@@ -285,6 +285,12 @@ Public Class frmChallaninfo
             ShowMessage("Challan amount is less than total transaction amount", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             Exit Sub
         End If
+        Dim dDateDeposit As Date
+        If Not Date.TryParseExact(Replace(txtDateofDeposit.Text, " ", ""), "d/M/yyyy", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, dDateDeposit) Then
+            ShowMessage("Invalid Date Format ,enter Date in correct format[dd/mm/yyyy] eg:-11/12/1900", MessageBoxButtons.OK, "", MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
+            txtDateofDeposit.Focus()
+            Exit Sub
+        End If
         Select Case gCurrentFinyear
             Case Is >= 2013
                 ' Every corrected field (the txt... named boxes) is compared with the original
@@ -392,9 +398,9 @@ Public Class frmChallaninfo
         arrsql(0) = arrsql(0) & " TaxActuallyDeposited = " & Val(txtTotalAmount.Text) & " , "
         arrsql(0) = arrsql(0) & " Others = " & Val(txtOthers.Text) & " , "
         ' The month is spelled out so the database cannot read the day and the month the other way
-        ' round. CDate parses the box with the current culture, after the Validated check has
-        ' looked at the format.
-        arrsql(0) = arrsql(0) & " DateDeposit = '" & Format(CDate(txtDateofDeposit.Text), "dd/MMM/yyyy") & "' , "
+        ' round. The box is read as day/month/year whatever the current culture, after the
+        ' Validated check has looked at the format.
+        arrsql(0) = arrsql(0) & " DateDeposit = '" & Format(dDateDeposit, "dd/MMM/yyyy") & "' , "
         arrsql(0) = arrsql(0) & " BookEntry = " & IIf(Chkcorrectbook.Checked = True, 1, 0) & " , "
         ' FeeDep and Penalty both receive the fees box. Penalty is the column read back into
         ' txtFees and txtFee10.
@@ -561,6 +567,7 @@ Public Class frmChallaninfo
             sSql = sSql & " and het.Challanid='" & Challanid.ToString & "' "
 
             Dim dr As OleDbDataReader = ClsDLDataManager.getDataReader(sSql)
+            Try
             ' Read is called before HasRows is checked. With no matching row the Else branch
             ' copies the original values instead.
             dr.Read()
@@ -635,7 +642,7 @@ Public Class frmChallaninfo
                         txtOthers1.Text = Val(txt14.Text)
                         txtSurchargeAmt.Text = Val(txt15.Text)
                         txtFees.Text = Val(txtFee10.Text)
-                        CmbCorr_MinorHead.SelectedText = CmbSub_minorhead.SelectedText
+                        CmbCorr_MinorHead.SelectedIndex = CmbSub_minorhead.SelectedIndex
                     Case Else
                         txt12.Text = txt1.Text
                         txtChallanno.Text = txt2.Text
@@ -662,6 +669,9 @@ Public Class frmChallaninfo
                         If gCurrentFinyear >= 2012 Then txtFees.Text = Val(txtFee10.Text)
                 End Select
             End If
+            Finally
+                dr.Close()
+            End Try
         Else
             Select Case gCurrentFinyear
                 Case Is >= 2013
@@ -729,10 +739,9 @@ Public Class frmChallaninfo
                                 sSql += " '' AS [Cheque Date], "
                                 sSql += " het.BSRCode AS [BSR Code], het.DateDeposit AS [Date of Deposit], het.BookEntry AS [Book Entry],"
                                 sSql += " het.TaxActuallyDeposited AS [Tax Actual Deposited], "
-                                ' The cess total is rounded to whole units in the list but not in
-                                ' FillModifyData. For example, 20.4 + 10.2 shows here as 31 but
-                                ' loads there as 30.6, which then counts as a difference on save.
-                                sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, Round((het.EducationCess + het.SHEC),0) as [EducationCess + SHEC],"
+                                ' The cess total is shown unrounded, as in FillModifyData. For
+                                ' example, 20.4 + 10.2 shows here and loads there as 30.6.
+                                sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, (het.EducationCess + het.SHEC) as [EducationCess + SHEC],"
                                 sSql += " het.Interest, het.Others, het.Penalty, het.TotalAmount, het.Challanid , het.challan_status_indic , "
                                 sSql += " isnull(het.Interest1,0) as Interest1, isnull(het.Others1,0) as Others1 , "
                                 sSql += " isnull(het.TDSFileBookEntry,'') as TDSFileBookEntry ,Het.MinorHead "
@@ -752,7 +761,7 @@ Public Class frmChallaninfo
                                 sSql += " het.BSRCode AS [BSR Code], het.DateDeposit AS [Date of Deposit], "
                                 sSql += " het.BookEntry AS [Book Entry], het.TaxActuallyDeposited AS [Tax Actual Deposited], "
                                 sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, "
-                                sSql += " Round((het.EducationCess + het.SHEC),0) as [EducationCess + SHEC], het.Interest, het.Others, "
+                                sSql += " (het.EducationCess + het.SHEC) as [EducationCess + SHEC], het.Interest, het.Others, "
                                 sSql += " het.Penalty, het.TotalAmount, het.Challanid , het.challan_status_indic , "
                                 sSql += " isnull(het.Interest1,0) as Interest1, isnull(het.Others1,0) as Others1 , "
                                 sSql += " isnull(het.TDSFileBookEntry,'') as TDSFileBookEntry FROM "
@@ -773,7 +782,7 @@ Public Class frmChallaninfo
                                 sSql += " '' AS [Cheque Date] , "
                                 sSql += " het.BSRCode AS [BSR Code], het.DateDeposit AS [Date of Deposit], het.BookEntry AS [Book Entry],"
                                 sSql += " het.TaxActuallyDeposited AS [Tax Actual Deposited], het.IncomeTax AS [Income Tax], het.Surcharge,"
-                                sSql += " Round((het.EducationCess + het.SHEC),0) as [EducationCess + SHEC], het.Interest, het.Others, "
+                                sSql += " (het.EducationCess + het.SHEC) as [EducationCess + SHEC], het.Interest, het.Others, "
                                 sSql += " het.Penalty, het.TotalAmount, het.Challanid , het.challan_status_indic , "
                                 sSql += " isnull(het.Interest1,0) as Interest1, isnull(het.Others1,0) as Others1 , "
                                 sSql += " isnull(het.TDSFileBookEntry,'') as TDSFileBookEntry ,Het.MinorHead "
@@ -791,7 +800,7 @@ Public Class frmChallaninfo
                                 sSql += " iif(het.ChequeDate='01/01/1900','',het.ChequeDate) AS [Cheque Date], "
                                 sSql += " het.BSRCode AS [BSR Code], het.DateDeposit AS [Date of Deposit], het.BookEntry AS [Book Entry], "
                                 sSql += " het.TaxActuallyDeposited AS [Tax Actual Deposited], "
-                                sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, Round((het.EducationCess + het.SHEC),0) as [EducationCess + SHEC],"
+                                sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, (het.EducationCess + het.SHEC) as [EducationCess + SHEC],"
                                 sSql += " het.Interest, het.Others, het.Penalty, het.TotalAmount, het.Challanid , het.challan_status_indic , "
                                 sSql += " isnull(het.Interest1,0) as Interest1, isnull(het.Others1,0) as Others1 , "
                                 sSql += " isnull(het.TDSFileBookEntry,'') as TDSFileBookEntry  "
@@ -814,7 +823,7 @@ Public Class frmChallaninfo
                         sSql += " '' AS [Cheque Date] , het.BSRCode AS [BSR Code], "
                         sSql += " het.DateDeposit AS [Date of Deposit], het.BookEntry AS [Book Entry], "
                         sSql += " het.TaxActuallyDeposited AS [Tax Actual Deposited], "
-                        sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, Round((het.EducationCess + het.SHEC),0) as [EducationCess + SHEC], "
+                        sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, (het.EducationCess + het.SHEC) as [EducationCess + SHEC], "
                         sSql += " het.Interest, het.Others, "
                         sSql += " het.Penalty, het.TotalAmount, het.Challanid ,het.challan_status_indic , "
                         sSql += " isnull(het.Interest1,0) as Interest1, isnull(het.Others1,0) as Others1 , "
@@ -833,7 +842,7 @@ Public Class frmChallaninfo
                         sSql += " iif(het.ChequeDate='01/01/1900','',het.ChequeDate) AS [Cheque Date], het.BSRCode AS [BSR Code], "
                         sSql += " het.DateDeposit AS [Date of Deposit], het.BookEntry AS [Book Entry], "
                         sSql += " het.TaxActuallyDeposited AS [Tax Actual Deposited], "
-                        sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, Round((het.EducationCess + het.SHEC),0) as [EducationCess + SHEC], "
+                        sSql += " het.IncomeTax AS [Income Tax], het.Surcharge, (het.EducationCess + het.SHEC) as [EducationCess + SHEC], "
                         sSql += " het.Interest, het.Others, "
                         sSql += " het.Penalty, het.TotalAmount, het.Challanid ,het.challan_status_indic , "
                         sSql += " isnull(het.Interest1,0) as Interest1, isnull(het.Others1,0) as Others1 , "
