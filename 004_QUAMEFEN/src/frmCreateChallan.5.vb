@@ -17,13 +17,13 @@ Partial Public Class FrmCreateChallan
         Dim dread As OleDbDataReader
         Dim p3 As Integer
         If gCurrentQuarter = 1 Then
-            p3 = cmbTaxDepositMonthValue.SelectedIndex + 1
-        ElseIf gCurrentQuarter = 2 Then
             p3 = cmbTaxDepositMonthValue.SelectedIndex + 4
-        ElseIf gCurrentQuarter = 3 Then
+        ElseIf gCurrentQuarter = 2 Then
             p3 = cmbTaxDepositMonthValue.SelectedIndex + 7
-        ElseIf gCurrentQuarter = 4 Then
+        ElseIf gCurrentQuarter = 3 Then
             p3 = cmbTaxDepositMonthValue.SelectedIndex + 10
+        ElseIf gCurrentQuarter = 4 Then
+            p3 = cmbTaxDepositMonthValue.SelectedIndex + 1
         End If
         mquery = "Select DM.firstname as EmployeeName " & _
             ",DT.TDSAmtUser + DT.TDSAmtUserLessPres AS  TDSAmt " & _
@@ -46,7 +46,7 @@ Partial Public Class FrmCreateChallan
             ' index 1: name 1, total tax 2, PAN 3, date 4, TDS 5, surcharge 6, ecess 7, SHEC 8,
             ' transaction 9, org 10, deductee 11, payment 12.
             objList = New System.Windows.Forms.ListViewItem
-            objList.SubItems.Add(Convert.ToString(dread("EmployeeName")).Replace("'", "''"))
+            objList.SubItems.Add(Convert.ToString(dread("EmployeeName")))
             objList.SubItems.Add(Convert.ToString(dread("TotalTaxDeductedorCollected")))
             objList.SubItems.Add(Convert.ToString(dread("PAN")))
             objList.SubItems.Add(CDate(dread("DateTaxDeducted")).ToShortDateString())
@@ -61,6 +61,7 @@ Partial Public Class FrmCreateChallan
             lstTaxDepositDetail.Items.Add(objList)
             clearflag = False
         End While
+        dread.Close()
 
 
         lblSection.Text = CboSection.Text
@@ -317,31 +318,31 @@ Partial Public Class FrmCreateChallan
         If lstTaxDepositDetail.Items(rowcount).Checked Then
 
             Dim dread As OleDbDataReader
-            dread = ClsDLDataManager.getDataReader("select surcharge from section192 where empid='" & Replace(lstTaxDepositDetail.Items(rowcount).SubItems(6).Text, "'", "''") & "' and finyear=" & (finyear + 1) & " ")
-            dread.Read()
-            If Val(Convert.ToString(dread(0))) > 0 Then
+            dread = ClsDLDataManager.getDataReader("select surcharge from section192 where empid='" & Replace(lstTaxDepositDetail.Items(rowcount).SubItems(11).Text, "'", "''") & "' and finyear=" & (finyear + 1) & " ")
+            If dread.Read() AndAlso Val(Convert.ToString(dread(0))) > 0 Then
                 ' Parts are rebuilt from the row total: 1.133 is 1.1 times 1.03. For a total of
                 ' 11330: tds 10000, surcharge 1000, ecess 220 (2% of 11000), and shec 110 takes
                 ' what is left, so the four always add up to the rounded total.
-                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text) / 1.133, 0)
+                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text) / 1.133, 0)
                 tdstotal = tdstotal + tds
                 surcharge = round1(tds * 0.1, 0)
                 Surchargetotal = Surchargetotal + surcharge
                 ecess = round1((tds + surcharge) * 0.02, 0)
                 Ecesstotal = Ecesstotal + ecess
-                shec = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text), 0) - (tds + surcharge + ecess)
+                shec = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text), 0) - (tds + surcharge + ecess)
                 SHECtotal = SHECtotal + shec
             Else
                 ' Without surcharge the divisor is 1.03. For 10300: tds 10000, ecess 200, shec
                 ' 100.
-                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text) / 1.03, 0)
+                tds = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text) / 1.03, 0)
                 tdstotal = tdstotal + tds
                 surcharge = 0
                 ecess = round1(tds * 0.02, 0)
                 Ecesstotal = Ecesstotal + ecess
-                shec = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(3).Text), 0) - (tds + surcharge + ecess)
+                shec = round1(Val(lstTaxDepositDetail.Items(rowcount).SubItems(2).Text), 0) - (tds + surcharge + ecess)
                 SHECtotal = SHECtotal + shec
             End If
+            dread.Close()
 
         End If
 
