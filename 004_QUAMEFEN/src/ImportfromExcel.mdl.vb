@@ -22,7 +22,7 @@ Partial Public Class FrmImportExcel
                         ' placeholder words are accepted in place of a real PAN, and the
                         ' comparison ignores case under Option Compare Text.
                         If CheckFormat = "^[A-Za-z]{5}[0-9]{4}[A-Za-z]{1}$" Then
-                            dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = UCase(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+                            dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = UCase(Convert.ToString(e.Value))
                             If e.Value = "PANNOTREQD" Or e.Value = "PANNOTAVBL" Or e.Value = "PANAPPLIED" Then
                                 dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).ErrorText = ""
                             Else
@@ -147,12 +147,13 @@ Partial Public Class FrmImportExcel
         ' The Int16 counter limits one import to 32,768 rows. A larger sheet overflows outside the
         ' row-level Try.
         For i As Int16 = 0 To DT.Rows.Count - 1
+            Dim rowsBefore As Integer = tbl.Rows.Count, codeBefore As Long = CurrentDeducteeCode
             Try
                 ' Rows whose trimmed PAN is not exactly 10 characters are skipped without any
                 ' message.
                 If DT.Rows(i)("PAN").ToString().Trim().Length() = 10 Then
                     Try
-                        Dim dr() As DataRow = tbl.Select("PAN='" + DT.Rows(i)("PAN").ToString().Replace("'", "''") + "' AND FirstName='" + DT.Rows(i)("Name").ToString().Replace("'", "''") + "'")
+                        Dim dr() As DataRow = tbl.Select("PAN='" + DT.Rows(i)("PAN").ToString().Replace("'", "''") + "' AND FirstName='" + DT.Rows(i)(If(sImpType = "FDUSERSDATA", "Name", "Deductee Name")).ToString().Replace("'", "''") + "'")
                         If dr.Count > 0 Then Continue For
                     Catch ex As Exception
                     End Try
@@ -173,18 +174,9 @@ Partial Public Class FrmImportExcel
                     If DeducteePAN.Trim() = "" Then
 
                         DataAccessLayer.ModCommon.AddRowWithPrimaryKey(tbl, "DeducteeID")
-                        ' For these forms the code comes from the sheet's "Deductee Code" column.
-                        ' If that value cannot be converted, the code from the previous row is
-                        ' kept.
-                        If gCurrentFinyear >= 2023 And (gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ") Then
-                            Try
-                                CurrentDeducteeCode = CInt(DT.Rows(i)("Deductee Code"))
-                            Catch ex As Exception
-
-                            End Try
-                        Else
-                            CurrentDeducteeCode = CurrentDeducteeCode + 1
-                        End If
+                        ' Codes are numbered in sequence for every form. For 27Q and 27EQ from 2023
+                        ' the sheet's "Deductee Code" column holds the recipient type, not a code.
+                        CurrentDeducteeCode = CurrentDeducteeCode + 1
 
 
 
@@ -297,6 +289,10 @@ Partial Public Class FrmImportExcel
                 End If
 
             Catch ex As Exception
+                If tbl.Rows.Count > rowsBefore Then
+                    tbl.Rows.RemoveAt(tbl.Rows.Count - 1)
+                    CurrentDeducteeCode = codeBefore
+                End If
             End Try
         Next
 
