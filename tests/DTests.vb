@@ -469,6 +469,54 @@ Public Class DTests
     End Sub
 
     <Test>
+    Public Sub Job32_RecipientsMissingFromA27QSheetAreCreatedWithCodesOfTheirOwn()
+        Dim org As String = NewOrganisation("Import Recipients Co")
+        Dim dedId As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'JOHN MILLER', 'ABCPM1234J', 0)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "27Q") : ClsDLDataManager.gCurrentFinyear = 2026
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub() regular.Show())
+        ' Two 27Q deductions on one challan, exported to the sheet.
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit, SectionCode) values ('" & org & "', '" & challan & "', 2026, 2, '27Q', 1, 0, 7000, 7000, '00041', '0510002', '2026-06-07', '1040')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        For Each t In {({"40000", "4000", "2026-05-12"}), ({"30000", "3000", "2026-05-20"})}
+            Dim tran As String = Guid.NewGuid.ToString
+            ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, Challanid, DeducteeId, SectionCode, Finyear, FormCode, DDqtr, PaymentAmount, TDSAmtUser, SurchargeAmtUser, ECAmtUser, SHECAmtUser, TotalAmtUser, TotalTaxDeductedorCollected, TotalTaxdeposited, DateAmountPaid, DateTaxDeducted, TDSDTAARate, Natureofremittance, CountryMade, IsNewRegime, IsGrossedUp) values ('" & org & "', '" & tran & "', '" & challan & "', '" & dedId & "', '1040', 2026, '27Q', 1, " & t(0) & ", " & t(1) & ", 0, 0, 0, " & t(1) & ", " & t(1) & ", " & t(1) & ", '" & t(2) & "', '" & t(2) & "', 'A', '2', '1', 0, 0)", False)
+            ClsDLDataManager.executequery("insert into ChallanTranSerial (ChallanID, ChallanSerial, TransactionID) values ('" & challan & "', 1, '" & tran & "')", False)
+        Next
+        Dim list As New QUAMEFEN.FrmTransactionParameter
+        Dialogs.Answer(Sub() list.Show())
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "RecipientsExport27Q")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "27Q"}))
+        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET27Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
+        ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
+        ' The rows are paid to two recipients not yet in the data bank; the sheet's Deductee Code column holds their type, as text.
+        Assert.That(sheet.Rows.Count, [Is].EqualTo(2))
+        Dim exported As DataTable = sheet, ds As DataSet = sheet.DataSet
+        sheet = exported.Clone() : sheet.Columns("Deductee Code").DataType = GetType(String)
+        For Each r As DataRow In exported.Rows
+            sheet.ImportRow(r)
+        Next
+        ds.Tables.Remove(exported) : ds.Tables.Add(sheet)
+        For Each r In {({"0", "RAJ KAPUR", "ABCPK1234K"}), ({"1", "ASHA LAL", "ABCPL5678L"})}
+            sheet.Rows(CInt(r(0)))("Deductee Name") = r(1) : sheet.Rows(CInt(r(0)))("PAN") = r(2) : sheet.Rows(CInt(r(0)))("Deductee Code") = "02 - Individual"
+        Next
+        sheet.TableName = "DeducteeTransactions2013"
+        sheet.DataSet.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '27Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
+        ' Opening the import screen asks to create the missing recipients first: Yes.
+        Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = sheet.DataSet, .sImpType = "TRANSACTION"}
+        Dim said = Dialogs.Answer(Sub() import.Show(), DialogResult.Yes)
+        Dim codes = ClsDLDataManager.getTable("select FirstName, DeducteeCode from DeducteeMaster where OrgId = '" & org & "' order by DeducteeCode", True, False).Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(0)) & " " & Convert.ToString(r(1)))
+        Assert.That(codes, [Is].EquivalentTo({"JOHN MILLER 1", "RAJ KAPUR 2", "ASHA LAL 3"}), String.Join(" | ", said))
+        import.Dispose() : list.Dispose()
+        regular.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job33_FDInterestPageOpensTheUsersListAndSavesAnFD()
         Dim org As String = NewOrganisation("Zaltarel Bank Pune")
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
