@@ -30,7 +30,7 @@ Partial Public Class FrmImportExcelRevised
                         ' Tax ID columns are recognised by this exact pattern: five letters, four
                         ' digits, one letter.
                         If strFieldFormat = "^[A-Za-z]{5}[0-9]{4}[A-Za-z]{1}$" Then
-                            dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = UCase(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+                            dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = UCase(Convert.ToString(e.Value))
                             ' These placeholders are accepted in place of a tax ID. Option Compare
                             ' Text makes this comparison case-insensitive.
                             If e.Value = "PANNOTREQD" Or e.Value = "PANNOTAVBL" Or e.Value = "PANAPPLIED" Then
