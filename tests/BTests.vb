@@ -340,6 +340,24 @@ Public Class BTests
     End Sub
 
     <Test>
+    Public Sub Job67_TheDeductorTypeAskedOnAnImportTakesAPaoRegistrationNumberEndingIn5()
+        ' A central government deductor of a return imported from Excel: 123457 mod 7 = 5, so 1234575 is a valid PAO registration number.
+        Dim f As New QUAMEFEN.OrgTypeForImport With {.ExcImport = True}
+        Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
+        Dim errors As Telerik.WinControls.UI.RadGridView = c("LstError")
+        Dim said = Dialogs.Answer(Sub()
+                                      f.Show()
+                                      c("cmbOrgType").SelectedIndex = 0
+                                      c("txtPaoCode").Text = "123456" : c("txtDDOCode").Text = "DDO1234" : c("txtPAORegNum").Text = "1234575"
+                                      c("cmdOk1").PerformClick()
+                                  End Sub)
+        Dim listed = Enumerable.Range(0, errors.RowCount).Select(Function(i) Convert.ToString(errors.Rows(i).Cells(0).Value))
+        ' No error is listed, and OK closes the dialog.
+        Assert.That({String.Join(" | ", listed), f.Visible}, [Is].EqualTo(New Object() {"", False}), String.Join(" | ", said))
+        f.Dispose()
+    End Sub
+
+    <Test>
     Public Sub Job67_AReturnImportedAgainIsSavedWithItsPensioners()
         ' "Import again" (CheckImportsFileExits) saves through the revised branch of SaveData; a 94P line adds a pensioner.
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
