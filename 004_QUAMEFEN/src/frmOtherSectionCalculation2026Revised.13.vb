@@ -161,11 +161,11 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             SetHtmlText(Label38, "J. Dividend income")
             Label38.Visible = True
 
-            Label39.Text = " (i) Dividend income from IFSC unit- Caption change, no any other changes"
+            Label39.Text = " (i) Dividend income from IFSC unit"
             Label39.Visible = True
             RadioButton38.Visible = True
 
-            Label40.Text = "(ii) Dividend income from other than IFSC unit - New filed to be inserted"
+            Label40.Text = "(ii) Dividend income from other than IFSC unit"
             Label40.Visible = True
             RadioButton39.Visible = True
         End If
