@@ -1101,8 +1101,8 @@ Public Class Form16A
                 rptdoc.Load(rptfile)
                 ' Place and date are wrapped in single quotes, making them string formulas in the
                 ' report.
-                rptdoc.DataDefinition.FormulaFields("place").Text = "'" & frmAuthorisedReportInfo.txt24QPlace.Text & "'"
-                rptdoc.DataDefinition.FormulaFields("date").Text = "'" & frmAuthorisedReportInfo.txt24QDate.Text & "'"
+                rptdoc.DataDefinition.FormulaFields("place").Text = "'" & Replace(frmAuthorisedReportInfo.txt24QPlace.Text, "'", "''") & "'"
+                rptdoc.DataDefinition.FormulaFields("date").Text = "'" & Replace(frmAuthorisedReportInfo.txt24QDate.Text, "'", "''") & "'"
                 If frmAuthorisedReportInfo.FormType = "16A" Then
                     ExportPDF_sendEMail(Application.StartupPath & "\ExportReport16A.pdf", "Report 16A", rptdoc, empcode)
                 Else
