@@ -138,7 +138,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
                 ' Lowercase letters and every non-word character but the decimal point are stripped before the value is
                 ' normalised, so "1,200" becomes "1200".
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' CInt of a Boolean gives -1 for a checked box and 0 otherwise.
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(0) = CInt(chkIsEmployer1.Checked)
@@ -180,7 +180,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtHireCharge2.TextChanged, txtRent2.TextChanged, txtFurniture2.TextChanged, txtPerquisiteValue2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(1) = CInt(chkIsEmployer2.Checked)
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationFurnishedMonthly(1) = CInt(chkIfFunished2.Checked)
