@@ -30,7 +30,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
                 ' separators and signs are dropped before CheckNumericValue sees
                 ' the text: "1,250.50" becomes "1250.50" and "-400" becomes "400". If the text
                 ' changes, assigning it back raises TextChanged again and re-enters this handler.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Handler N writes only slot N-1 of every monthly array (suffix 3 goes to index 2,
             ' suffix 7 to index 6). The NonGovt call instead receives N itself as its last
@@ -102,7 +102,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
 
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("chkIsEmployer") And Not sender.name.ToString.Contains("chkIfFunished") And Not sender.name.ToString.Contains("ddCityPopulation") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Column 4 owns slot 3, while the NonGovt call below passes 4.
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(3) = chkIsEmployer4.Checked
@@ -147,7 +147,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
                                                   txtPerquisiteValue5.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("chkIsEmployer") And Not sender.name.ToString.Contains("chkIfFunished") And Not sender.name.ToString.Contains("ddCityPopulation") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Column 5 owns slot 4, while the NonGovt call below passes 5.
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(4) = chkIsEmployer5.Checked
@@ -192,7 +192,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
                                    txtPerquisiteValue6.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("chkIsEmployer") And Not sender.name.ToString.Contains("chkIfFunished") And Not sender.name.ToString.Contains("ddCityPopulation") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Column 6 owns slot 5, while the NonGovt call below passes 6.
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(5) = chkIsEmployer6.Checked
@@ -234,7 +234,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
                                        txtPerquisiteValue7.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("chkIsEmployer") And Not sender.name.ToString.Contains("chkIfFunished") And Not sender.name.ToString.Contains("ddCityPopulation") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Column 7 owns slot 6, the last slot written by this form, while the NonGovt call
             ' below passes 7.
