@@ -23,7 +23,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
                 ' Writing back to sender.Text raises TextChanged on that box again when the
                 ' cleaned text differs from what was typed.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' All of the month's inputs are stored before the calculation, so the arrays hold this
             ' month's entries even when EmployerType matches neither branch below.
@@ -66,7 +66,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
         ' Follows the same steps as month 8. Boxes numbered 9 use slot 8 and pass month 9.
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(8) = chkIsEmployer9.Checked
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationFurnishedMonthly(8) = chkIfFunished9.Checked
@@ -93,7 +93,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
         ' Boxes numbered 10 use slot 9 and pass month 10.
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(9) = chkIsEmployer10.Checked
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationFurnishedMonthly(9) = chkIfFunished10.Checked
@@ -120,7 +120,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
         ' Boxes numbered 11 use slot 10 and pass month 11.
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(10) = chkIsEmployer11.Checked
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationFurnishedMonthly(10) = chkIfFunished11.Checked
@@ -147,7 +147,7 @@ Partial Public Class frmAccomodationOtherThanHotelPerquisite
         ' Boxes numbered 12 use slot 11 and pass month 12.
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("chkIsEmployer") = False And sender.name.ToString.Contains("chkIfFunished") = False And sender.name.ToString.Contains("ddCityPopulation") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationOwnedByEmployerMonthly(11) = chkIsEmployer12.Checked
             AccomoOtherThanHotelPerquisiteDetails.IsAccomodationFurnishedMonthly(11) = chkIfFunished12.Checked
