@@ -278,8 +278,8 @@ Partial Public Class frmAutomotiveConveyancePerquisite
 
 
             ' The pattern removes lowercase letters and every non-word character except '.', including
-            ' ',' and '-'. "1,200" becomes 1200 and "12.50" becomes 12.5. Any text still not numeric after this becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            ' ',' and '-'. "1,200" becomes 1200. A clean number is left as typed, so "12." stays. Any text still not numeric after this becomes 0.
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(0) = CheckNumericValue(txtExpenditureEmployer1.Text)
@@ -308,7 +308,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
         If IsFormLoaded Then
 
 
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(1) = CheckNumericValue(txtExpenditureEmployer2.Text)
             AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(1) = CheckNumericValue(txtOfficialExpenditure2.Text)
