@@ -13,7 +13,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
             ' is removed as well, so "1,250.50" reaches CheckNumericValue as "1250.50". When the
             ' cleaned text differs, this assignment raises TextChanged again and re-enters this
             ' handler.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(2) = CheckNumericValue(Me.txtExpenditureEmployer3.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(2) = CheckNumericValue(Me.txtOfficialExpenditure3.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(2) = CheckNumericValue(Me.txtAmoRec3.Text)
@@ -34,7 +34,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
     ''' </summary>
     Private Sub txtOfficialExpenditure4_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite4.TextChanged, txtAmoRec4.TextChanged, txtOfficialExpenditure4.TextChanged, txtExpenditureEmployer4.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(3) = CheckNumericValue(Me.txtExpenditureEmployer4.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(3) = CheckNumericValue(Me.txtOfficialExpenditure4.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(3) = CheckNumericValue(Me.txtAmoRec4.Text)
@@ -46,7 +46,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
 
     Private Sub txtOfficialExpenditure5_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite5.TextChanged, txtAmoRec5.TextChanged, txtOfficialExpenditure5.TextChanged, txtExpenditureEmployer5.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(4) = CheckNumericValue(Me.txtExpenditureEmployer5.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(4) = CheckNumericValue(Me.txtOfficialExpenditure5.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(4) = CheckNumericValue(Me.txtAmoRec5.Text)
@@ -58,7 +58,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
 
     Private Sub txtOfficialExpenditure6_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite6.TextChanged, txtAmoRec6.TextChanged, txtOfficialExpenditure6.TextChanged, txtExpenditureEmployer6.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(5) = CheckNumericValue(Me.txtExpenditureEmployer6.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(5) = CheckNumericValue(Me.txtOfficialExpenditure6.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(5) = CheckNumericValue(Me.txtAmoRec6.Text)
@@ -70,7 +70,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
 
     Private Sub txtOfficialExpenditure7_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite7.TextChanged, txtAmoRec7.TextChanged, txtOfficialExpenditure7.TextChanged, txtExpenditureEmployer7.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(6) = CheckNumericValue(Me.txtExpenditureEmployer7.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(6) = CheckNumericValue(Me.txtOfficialExpenditure7.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(6) = CheckNumericValue(Me.txtAmoRec7.Text)
@@ -81,7 +81,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
     End Sub
     Private Sub txtOfficialExpenditure8_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite8.TextChanged, txtAmoRec8.TextChanged, txtOfficialExpenditure8.TextChanged, txtExpenditureEmployer8.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(7) = CheckNumericValue(Me.txtExpenditureEmployer8.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(7) = CheckNumericValue(Me.txtOfficialExpenditure8.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(7) = CheckNumericValue(Me.txtAmoRec8.Text)
@@ -92,7 +92,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
     End Sub
     Private Sub txtOfficialExpenditure9_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite9.TextChanged, txtAmoRec9.TextChanged, txtOfficialExpenditure9.TextChanged, txtExpenditureEmployer9.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(8) = CheckNumericValue(Me.txtExpenditureEmployer9.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(8) = CheckNumericValue(Me.txtOfficialExpenditure9.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(8) = CheckNumericValue(Me.txtAmoRec9.Text)
@@ -103,7 +103,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
     End Sub
     Private Sub txtOfficialExpenditure10_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite10.TextChanged, txtAmoRec10.TextChanged, txtOfficialExpenditure10.TextChanged, txtExpenditureEmployer10.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(9) = CheckNumericValue(Me.txtExpenditureEmployer10.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(9) = CheckNumericValue(Me.txtOfficialExpenditure10.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(9) = CheckNumericValue(Me.txtAmoRec10.Text)
@@ -114,7 +114,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
     End Sub
     Private Sub txtOfficialExpenditure11_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite11.TextChanged, txtAmoRec11.TextChanged, txtOfficialExpenditure11.TextChanged, txtExpenditureEmployer11.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(10) = CheckNumericValue(Me.txtExpenditureEmployer11.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(10) = CheckNumericValue(Me.txtOfficialExpenditure11.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(10) = CheckNumericValue(Me.txtAmoRec11.Text)
@@ -125,7 +125,7 @@ Partial Public Class frmAutomotiveConveyancePerquisite
     End Sub
     Private Sub txtOfficialExpenditure12_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPerquisite12.TextChanged, txtAmoRec12.TextChanged, txtOfficialExpenditure12.TextChanged, txtExpenditureEmployer12.TextChanged
         If Me.IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureIncurredByEmployer(11) = CheckNumericValue(Me.txtExpenditureEmployer12.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyExpenditureForOfficialPurpose(11) = CheckNumericValue(Me.txtOfficialExpenditure12.Text)
             Me.AutomotiveConveyancePerquisiteDetails.MonthlyAmountRecoveredFromEmployee(11) = CheckNumericValue(Me.txtAmoRec12.Text)
