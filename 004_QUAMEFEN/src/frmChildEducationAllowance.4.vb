@@ -15,7 +15,7 @@ Partial Public Class frmChildEducationAllowance
                 ' CheckNumericValue sees the text. Writing Text here can raise this handler again
                 ' with the cleaned text, and the steps below then run a second time for the same
                 ' row.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' The stored amount is read back from the box after cleaning, not from the raw typed
             ' text.
@@ -50,7 +50,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived2.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(1) = CheckNumericValue(txtAllowanceReceived2.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(1) = ddlNoOfChildren2.SelectedIndex
@@ -72,7 +72,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived3.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(2) = CheckNumericValue(txtAllowanceReceived3.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(2) = ddlNoOfChildren3.SelectedIndex
@@ -94,7 +94,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived4.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(3) = CheckNumericValue(txtAllowanceReceived4.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(3) = ddlNoOfChildren4.SelectedIndex
@@ -116,7 +116,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived5.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(4) = CheckNumericValue(txtAllowanceReceived5.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(4) = ddlNoOfChildren5.SelectedIndex
@@ -138,7 +138,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived6.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(5) = CheckNumericValue(txtAllowanceReceived6.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(5) = ddlNoOfChildren6.SelectedIndex
@@ -160,7 +160,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived7.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(6) = CheckNumericValue(txtAllowanceReceived7.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(6) = ddlNoOfChildren7.SelectedIndex
@@ -182,7 +182,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived8_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived8.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(7) = CheckNumericValue(txtAllowanceReceived8.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(7) = ddlNoOfChildren8.SelectedIndex
@@ -204,7 +204,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived9_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived9.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(8) = CheckNumericValue(txtAllowanceReceived9.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(8) = ddlNoOfChildren9.SelectedIndex
@@ -226,7 +226,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived10_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived10.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString.Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(9) = CheckNumericValue(txtAllowanceReceived10.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(9) = ddlNoOfChildren10.SelectedIndex
