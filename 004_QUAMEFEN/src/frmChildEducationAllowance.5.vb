@@ -18,7 +18,7 @@ Partial Public Class frmChildEducationAllowance
                 ' includes commas and spaces; "1,250.75" becomes "1250.75".
                 ' Writing the result back raises TextChanged again when the text changes, so the
                 ' rest of this body runs again inside that nested call.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Month 11 lives at index 10: the arrays are zero-based and each box number is one
             ' more than its index.
@@ -52,7 +52,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived12_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived12.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(11) = CheckNumericValue(txtAllowanceReceived12.Text)
             ChildrenEducationAllowanceDetails2021.MonthlyNumberOfChildren(11) = CDbl(ddlNoOfChildren12.SelectedIndex)
@@ -73,7 +73,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived13_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived13.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(12) = CheckNumericValue(txtAllowanceReceived13.Text)
@@ -96,7 +96,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived14_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived14.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
 
@@ -119,7 +119,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived15_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived15.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(14) = CheckNumericValue(txtAllowanceReceived15.Text)
@@ -142,7 +142,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived16_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived16.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(15) = CheckNumericValue(txtAllowanceReceived16.Text)
@@ -165,7 +165,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived17_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived17.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(16) = CheckNumericValue(txtAllowanceReceived17.Text)
@@ -188,7 +188,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived18_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived18.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(17) = CheckNumericValue(txtAllowanceReceived18.Text)
@@ -211,7 +211,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived19_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived19.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(18) = CheckNumericValue(txtAllowanceReceived19.Text)
@@ -234,7 +234,7 @@ Partial Public Class frmChildEducationAllowance
     Private Sub txtAllowanceReceived20_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived20.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(19) = CheckNumericValue(txtAllowanceReceived20.Text)
