@@ -27,7 +27,7 @@ Partial Public Class frmChildEducationAllowance
                 ' Assigning Text here can raise this handler again; the second pass finds the text
                 ' already reduced to a number, so it settles. Text with nothing numeric left
                 ' becomes 0.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' Box N writes slot N-1 of the monthly arrays: box 21 goes to slot 20, and box 24 to
@@ -63,7 +63,7 @@ Partial Public Class frmChildEducationAllowance
 
             ' Same steps as box 21, using slot 21.
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(21) = CheckNumericValue(txtAllowanceReceived22.Text)
@@ -88,7 +88,7 @@ Partial Public Class frmChildEducationAllowance
 
             ' Same steps as box 21, using slot 22.
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(22) = CheckNumericValue(txtAllowanceReceived23.Text)
@@ -113,7 +113,7 @@ Partial Public Class frmChildEducationAllowance
 
             ' Same steps as box 21, using slot 23.
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ChildrenEducationAllowanceDetails2021.MonthlyAllowanceReceived(23) = CheckNumericValue(txtAllowanceReceived24.Text)
