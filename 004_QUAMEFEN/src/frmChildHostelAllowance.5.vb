@@ -20,7 +20,7 @@ Partial Public Class frmChildHostelAllowance
                 ' "1,250.50" becomes "1250.50" because the decimal point stays. Uppercase
                 ' letters, digits and underscores are kept, because [a-z] is case-sensitive here
                 ' and [^\w.] does not match them.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' The received amount is stored after cleaning, so the array never holds the raw typed
             ' text.
@@ -61,7 +61,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived2.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(1) = CheckNumericValue(txtAllowanceReceived2.Text)
@@ -87,7 +87,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived3.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(2) = CheckNumericValue(txtAllowanceReceived3.Text)
@@ -113,7 +113,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived4.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(3) = CheckNumericValue(txtAllowanceReceived4.Text)
@@ -140,7 +140,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived5.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(4) = CheckNumericValue(txtAllowanceReceived5.Text)
@@ -169,7 +169,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived6.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(5) = CheckNumericValue(txtAllowanceReceived6.Text)
@@ -195,7 +195,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived7.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(6) = CheckNumericValue(txtAllowanceReceived7.Text)
@@ -222,7 +222,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived8_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived8.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(7) = CheckNumericValue(txtAllowanceReceived8.Text)
@@ -249,7 +249,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived9_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived9.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(8) = CheckNumericValue(txtAllowanceReceived9.Text)
@@ -278,7 +278,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived10_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived10.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not sender.name.ToString.Contains("ddlNoOfChildren") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             With ChildrenHostelAllowanceDetails2021
                 .MonthlyAllowanceReceived(9) = CheckNumericValue(txtAllowanceReceived10.Text)
