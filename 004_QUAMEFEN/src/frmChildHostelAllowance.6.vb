@@ -18,7 +18,7 @@ Partial Public Class frmChildHostelAllowance
                 ' before CheckNumericValue sees it. Uppercase letters, digits and underscores pass
                 ' through. Writing the result back to sender.Text can raise this handler again
                 ' whenever the text changes.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' This is read after the write-back above, so the stored amount comes from the cleaned
             ' text, not from what was typed.
@@ -58,7 +58,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived12_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived12.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 11 is box 12 minus one.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(11) = CheckNumericValue(txtAllowanceReceived12.Text)
@@ -86,7 +86,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived13_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived13.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 12 is box 13 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(12) = CheckNumericValue(txtAllowanceReceived13.Text)
@@ -115,7 +115,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived14_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived14.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 13 is box 14 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(13) = CheckNumericValue(txtAllowanceReceived14.Text)
@@ -144,7 +144,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived15_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived15.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 14 is box 15 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(14) = CheckNumericValue(txtAllowanceReceived15.Text)
@@ -173,7 +173,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived16_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived16.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 15 is box 16 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(15) = CheckNumericValue(txtAllowanceReceived16.Text)
@@ -202,7 +202,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived17_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived17.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 16 is box 17 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(16) = CheckNumericValue(txtAllowanceReceived17.Text)
@@ -231,7 +231,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived18_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived18.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 17 is box 18 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(17) = CheckNumericValue(txtAllowanceReceived18.Text)
@@ -259,7 +259,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived19_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived19.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 18 is box 19 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(18) = CheckNumericValue(txtAllowanceReceived19.Text)
@@ -288,7 +288,7 @@ Partial Public Class frmChildHostelAllowance
     Private Sub txtAllowanceReceived20_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived20.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddlNoOfChildren") = False And sender.name.ToString().Contains("ddlNoOfChildren") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Slot 19 is box 20 minus one. Every array index in this handler must match it.
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(19) = CheckNumericValue(txtAllowanceReceived20.Text)
