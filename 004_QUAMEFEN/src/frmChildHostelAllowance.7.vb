@@ -12,7 +12,7 @@ Partial Public Class frmChildHostelAllowance
                 ' Reassigning Text raises TextChanged again, but the cleaned value has nothing
                 ' left to strip, so the second pass leaves the text unchanged and the handler
                 ' stops. Unreadable input becomes "0".
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Text box N maps to array slot N-1, so month 21 is slot 20. The other handlers follow
             ' the same offset.
@@ -40,7 +40,7 @@ Partial Public Class frmChildHostelAllowance
         If IsFormLoaded = True Then
             'Changing Allowance Amount Cannot Enable/Disable Children dropdown
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not (sender.name.ToString.Contains("ddlNoOfChildren")) Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(21) = CheckNumericValue(txtAllowanceReceived22.Text)
             ChildrenHostelAllowanceDetails2021.MonthlyNumberOfChildren(21) = ddlNoOfChildren22.SelectedIndex
@@ -61,7 +61,7 @@ Partial Public Class frmChildHostelAllowance
         If IsFormLoaded = True Then
             'Changing Allowance Amount Cannot Enable/Disable Children dropdown
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not (sender.name.ToString.Contains("ddlNoOfChildren")) Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(22) = CheckNumericValue(txtAllowanceReceived23.Text)
             ChildrenHostelAllowanceDetails2021.MonthlyNumberOfChildren(22) = ddlNoOfChildren23.SelectedIndex
@@ -82,7 +82,7 @@ Partial Public Class frmChildHostelAllowance
         If IsFormLoaded = True Then
             'Changing Allowance Amount Cannot Enable/Disable Children dropdown
             If Not sender.name.ToString.Contains("ddlNoOfChildren") And Not (sender.name.ToString.Contains("ddlNoOfChildren")) Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ChildrenHostelAllowanceDetails2021.MonthlyAllowanceReceived(23) = CheckNumericValue(txtAllowanceReceived24.Text)
             ChildrenHostelAllowanceDetails2021.MonthlyNumberOfChildren(23) = ddlNoOfChildren24.SelectedIndex
