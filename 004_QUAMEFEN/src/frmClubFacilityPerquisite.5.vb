@@ -19,7 +19,7 @@ Partial Public Class frmClubFacilityPerquisite
                 ' spaces, commas and a minus sign are all dropped. Only digits, points,
                 ' underscores and uppercase letters reach CheckNumericValue. Assigning a different
                 ' string re-raises TextChanged and runs this handler again.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' Slot 0 is month 1. The official-use amount comes from txtSalary1.
@@ -59,7 +59,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, NOP2.TextChanged, txtAmountSpent2.TextChanged, txtAmoRec2.TextChanged, txtTP2.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(1) = CheckNumericValue(txtSalary2.Text)
@@ -88,7 +88,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, NOP3.TextChanged, txtAmountSpent3.TextChanged, txtAmoRec3.TextChanged, txtTP3.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(2) = CheckNumericValue(txtSalary3.Text)
@@ -117,7 +117,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, NOP4.TextChanged, txtAmountSpent4.TextChanged, txtAmoRec4.TextChanged, txtTP4.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(3) = CheckNumericValue(txtSalary4.Text)
@@ -146,7 +146,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, NOP5.TextChanged, txtAmountSpent5.TextChanged, txtAmoRec5.TextChanged, txtTP5.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(4) = CheckNumericValue(txtSalary5.Text)
@@ -175,7 +175,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, NOP6.TextChanged, txtAmountSpent6.TextChanged, txtAmoRec6.TextChanged, txtTP6.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(5) = CheckNumericValue(txtSalary6.Text)
@@ -204,7 +204,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, NOP7.TextChanged, txtAmountSpent7.TextChanged, txtAmoRec7.TextChanged, txtTP7.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(6) = CheckNumericValue(txtSalary7.Text)
@@ -233,7 +233,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, NOP8.TextChanged, txtAmountSpent8.TextChanged, txtAmoRec8.TextChanged, txtTP8.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(7) = CheckNumericValue(txtSalary8.Text)
@@ -262,7 +262,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, NOP9.TextChanged, txtAmountSpent9.TextChanged, txtAmoRec9.TextChanged, txtTP9.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(8) = CheckNumericValue(txtSalary9.Text)
@@ -291,7 +291,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, NOP10.TextChanged, txtAmountSpent10.TextChanged, txtAmoRec10.TextChanged, txtTP10.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(9) = CheckNumericValue(txtSalary10.Text)
@@ -320,7 +320,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, NOP11.TextChanged, txtAmountSpent11.TextChanged, txtAmoRec11.TextChanged, txtTP11.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(10) = CheckNumericValue(txtSalary11.Text)
