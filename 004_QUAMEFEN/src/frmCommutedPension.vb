@@ -75,7 +75,7 @@ Public Class frmCommutedPension
             ' Option Compare Text does not apply to Regex, so [a-z] removes only lowercase
             ' letters; [^\w.] removes every non-word character but the point, so "1,250" becomes "1250". Anything
             ' still non-numeric becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CommutedPension = New ClsCommutedPension(ParentRefID, False, My.Settings.gCurrentUserID, False)
             CommutedPension.IsGratutyReceived = IsGratutyReceived.Checked
             CommutedPension.CommutedPensionReceived = CheckNumericValue(txtCommutedPensionReceived.Text)
