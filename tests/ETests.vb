@@ -663,6 +663,61 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job35_ConveyanceMonthKeepsAnAmountTypedWithPaise()
+        Dim emp As String = NewEmployee("RAVI RAO", "ABMPR2468R")
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
+        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        ' The month-wise view of the conveyance perquisite; April's employer expenditure typed key by key as 1250.75.
+        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), shown As String = ""
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                ticks += 1
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible OrElse Not d.Modal Then Continue For
+                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)))
+                    If ticks > 300 Then
+                        d.DialogResult = DialogResult.Cancel : d.Close()
+                    ElseIf TypeOf d Is QUAMEFEN.frmAutomotiveConveyancePerquisite Then
+                        If stage <> 1 OrElse Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Continue For
+                        stage = 2
+                        CType(d.Controls.Find("RadioAnnually", True)(0), RadioButton).PerformClick()
+                        Dim box = CType(d.Controls.Find("txtExpenditureEmployer1", True)(0), Telerik.WinControls.UI.RadTextBox)
+                        Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
+                        typed.Focus() : typed.SelectAll()
+                        For Each key As Char In "1250.75"
+                            typed.SelectedText = key
+                        Next
+                        shown = box.Text
+                        click("save_grid_changes_and_exit")
+                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
+                        If stage = 0 AndAlso d.Controls.Find("btnPerquisiteAutomativeConveyance", True)(0).Visible Then stage = 1 : click("btnPerquisiteAutomativeConveyance")
+                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmAutomotiveConveyancePerquisite)().Any() Then stage = 3 : click("SavePerquisiteCloseBtn")
+                    ElseIf d IsNot f Then
+                        said.Add(TextsOf(d)) : d.DialogResult = DialogResult.Yes
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
+        watcher.Stop() : watcher.Dispose()
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Dim stored = ClsDLDataManager.GetScalarValue("select c.ExpenditureIncurredByEmployer from PerquisiteAutomativeConveyance c inner join PerquisiteAutomativeConveyanceSummary s on c.PerquisiteAutomativeConveyanceSummaryId = s.ID where s.ParentRefId = '" & salaryId & "' and c.PeriodTypeID = 1")
+        Assert.That({shown, CStr(stage)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", said))
+        Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job35_SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
         Dim emp As String = NewEmployee("NEHA JOSHI", "ABMPJ1357J")
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
