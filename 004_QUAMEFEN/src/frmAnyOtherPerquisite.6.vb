@@ -17,7 +17,7 @@ Partial Class frmAnyOtherPerquisite
             ' The pattern drops lowercase letters and every non-word character but the point, so "1,250" becomes
             ' "1250" and "-50" becomes "50". Writing Text back raises TextChanged and re-enters
             ' this handler; the loop settles once the cleaned text stops changing.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(0) = CheckNumericValue(txtSalary1.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(0) = NOP1.Text
@@ -45,7 +45,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary2.TextChanged, txtTP2.TextChanged, txtAmoRec2.TextChanged, NOP2.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtSalary2.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(1) = NOP2.Text
@@ -65,7 +65,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary3.TextChanged, txtTP3.TextChanged, txtAmoRec3.TextChanged, NOP3.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtSalary3.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(2) = NOP3.Text
@@ -85,7 +85,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary4.TextChanged, txtTP4.TextChanged, txtAmoRec4.TextChanged, NOP4.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtSalary4.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(3) = NOP4.Text
@@ -105,7 +105,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary5.TextChanged, txtTP5.TextChanged, txtAmoRec5.TextChanged, NOP5.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtSalary5.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(4) = NOP5.Text
@@ -125,7 +125,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary6.TextChanged, txtTP6.TextChanged, txtAmoRec6.TextChanged, NOP6.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(5) = CheckNumericValue(txtSalary6.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(5) = NOP6.Text
@@ -145,7 +145,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary7.TextChanged, txtTP7.TextChanged, txtAmoRec7.TextChanged, NOP7.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(txtSalary7.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(6) = NOP7.Text
@@ -165,7 +165,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary8.TextChanged, txtTP8.TextChanged, txtAmoRec8.TextChanged, NOP8.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(7) = CheckNumericValue(txtSalary8.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(7) = NOP8.Text
@@ -185,7 +185,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary9.TextChanged, txtTP9.TextChanged, txtAmoRec9.TextChanged, NOP9.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(txtSalary9.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(8) = NOP9.Text
@@ -205,7 +205,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary10.TextChanged, txtTP10.TextChanged, txtAmoRec10.TextChanged, NOP10.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(txtSalary10.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(9) = NOP10.Text
@@ -225,7 +225,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary11.TextChanged, txtTP11.TextChanged, txtAmoRec11.TextChanged, NOP11.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(10) = CheckNumericValue(txtSalary11.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(10) = NOP11.Text
@@ -245,7 +245,7 @@ Partial Class frmAnyOtherPerquisite
     Private Sub txtSalary12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary12.TextChanged, txtTP12.TextChanged, txtAmoRec12.TextChanged, NOP12.TextChanged
         If Me.IsFormLoaded = False Then Exit Sub
         If Not (sender.name.ToString.Contains("NOP") Or sender.name.ToString.Contains("ddFacilityProvided")) Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(11) = CheckNumericValue(txtSalary12.Text)
         AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(11) = NOP12.Text

@@ -18,7 +18,7 @@ Partial Public Class frmAnyOtherPerquisite
                 ' commas and minus signs. For example, "1,250" becomes "1250" and "-300"
                 ' becomes "300". Assigning the cleaned text raises TextChanged on the same box
                 ' again, and that pass finds nothing left to strip.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Row 13 controls map to array slot 12. Each handler below keeps this one-less offset,
             ' ending with row 24 at slot 23.
@@ -49,7 +49,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary14_TextChanged(sender As System.Object, e As System.EventArgs) Handles NOP14.TextChanged, txtSalary14.TextChanged, txtAmoRec14.TextChanged, txtTP14.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(13) = CheckNumericValue(txtSalary14.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(13) = NOP14.Text
@@ -70,7 +70,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary15_TextChanged(sender As System.Object, e As System.EventArgs) Handles NOP15.TextChanged, txtSalary15.TextChanged, txtAmoRec15.TextChanged, txtTP15.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(14) = CheckNumericValue(txtSalary15.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(14) = NOP15.Text
@@ -89,7 +89,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary16_TextChanged(sender As System.Object, e As System.EventArgs) Handles NOP16.TextChanged, txtSalary16.TextChanged, txtAmoRec16.TextChanged, txtTP16.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(15) = CheckNumericValue(txtSalary16.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(15) = NOP16.Text
@@ -108,7 +108,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary17_TextChanged(sender As System.Object, e As System.EventArgs) Handles NOP17.TextChanged, txtSalary17.TextChanged, txtAmoRec17.TextChanged, txtTP17.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(16) = CheckNumericValue(txtSalary17.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(16) = NOP17.Text
@@ -128,7 +128,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary18_TextChanged(sender As System.Object, e As System.EventArgs) Handles NOP18.TextChanged, txtSalary18.TextChanged, txtAmoRec18.TextChanged, txtTP18.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(17) = CheckNumericValue(txtSalary18.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(17) = NOP18.Text
@@ -148,7 +148,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary19_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtTP19.TextChanged, txtAmoRec19.TextChanged, txtSalary19.TextChanged, NOP19.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(18) = CheckNumericValue(txtSalary19.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(18) = NOP19.Text
@@ -167,7 +167,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary20_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtTP20.TextChanged, txtAmoRec20.TextChanged, txtSalary20.TextChanged, NOP20.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(19) = CheckNumericValue(txtSalary20.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(19) = NOP20.Text
@@ -186,7 +186,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary21_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtTP21.TextChanged, txtAmoRec21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(20) = CheckNumericValue(txtSalary21.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(20) = NOP21.Text
@@ -205,7 +205,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary22_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary22.TextChanged, txtTP22.TextChanged, txtAmoRec22.TextChanged, NOP22.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(21) = CheckNumericValue(txtSalary22.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(21) = NOP22.Text
@@ -224,7 +224,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary23_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary23.TextChanged, txtTP23.TextChanged, txtAmoRec23.TextChanged, NOP23.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(22) = CheckNumericValue(txtSalary23.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(22) = NOP23.Text
@@ -244,7 +244,7 @@ Partial Public Class frmAnyOtherPerquisite
     Private Sub txtSalary24_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             AnyOtherPerquisiteDetails2021.MonthlyAmountSpentByEmployer(23) = CheckNumericValue(txtSalary24.Text)
             AnyOtherPerquisiteDetails2021.MonthlyPerquisiteName(23) = NOP24.Text
