@@ -23,7 +23,7 @@ Partial Public Class frmCreditCardPerquisite
                 ' becomes "1250.75" before CheckNumericValue sees it. Uppercase letters and
                 ' underscores are word characters and stay. Writing sender.Text raises TextChanged
                 ' again when the text changed, and that second pass finds nothing left to strip.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(0) = CheckNumericValue(txtSalary1.Text)
@@ -58,7 +58,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary2_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary2.TextChanged, NOP2.TextChanged, txtTP2.TextChanged, txtAmountSpent2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(1) = CheckNumericValue(txtSalary2.Text)
@@ -85,7 +85,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary3_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary3.TextChanged, NOP3.TextChanged, txtTP3.TextChanged, txtAmountSpent3.TextChanged, txtAmoRec3.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(2) = CheckNumericValue(txtSalary3.Text)
@@ -111,7 +111,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary4_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary4.TextChanged, NOP4.TextChanged, txtTP4.TextChanged, txtAmountSpent4.TextChanged, txtAmoRec4.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(3) = CheckNumericValue(txtSalary4.Text)
@@ -136,7 +136,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary5_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary5.TextChanged, NOP5.TextChanged, txtTP5.TextChanged, txtAmountSpent5.TextChanged, txtAmoRec5.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(4) = CheckNumericValue(txtSalary5.Text)
@@ -162,7 +162,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary6_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary6.TextChanged, NOP6.TextChanged, txtTP6.TextChanged, txtAmountSpent6.TextChanged, txtAmoRec6.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(5) = CheckNumericValue(txtSalary6.Text)
@@ -186,7 +186,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary7_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary7.TextChanged, NOP7.TextChanged, txtTP7.TextChanged, txtAmountSpent7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(6) = CheckNumericValue(txtSalary7.Text)
@@ -211,7 +211,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary8_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary8.TextChanged, NOP8.TextChanged, txtTP8.TextChanged, txtAmountSpent8.TextChanged, txtAmoRec8.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(7) = CheckNumericValue(txtSalary8.Text)
@@ -235,7 +235,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary9_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary9.TextChanged, NOP9.TextChanged, txtTP9.TextChanged, txtAmountSpent9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(8) = CheckNumericValue(txtSalary9.Text)
@@ -259,7 +259,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary10_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary10.TextChanged, NOP10.TextChanged, txtTP10.TextChanged, txtAmountSpent10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(9) = CheckNumericValue(txtSalary10.Text)
@@ -284,7 +284,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary11_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary11.TextChanged, NOP11.TextChanged, txtTP11.TextChanged, txtAmountSpent11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(10) = CheckNumericValue(txtSalary11.Text)

@@ -11,7 +11,7 @@ Partial Public Class frmCreditCardPerquisite
             ' lower-case letters and non-word characters but the point, and becomes 0 when what remains is not
             ' numeric.
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' Row 23 is stored at index 22. The txtSalary box of a row holds its official-use
@@ -47,7 +47,7 @@ Partial Public Class frmCreditCardPerquisite
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged, txtAmountSpent24.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(23) = CheckNumericValue(txtSalary24.Text)

@@ -251,7 +251,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary1_TextChanged(sender As Object, e As EventArgs) Handles txtSalary1.TextChanged, txtAmoRec1.TextChanged, txtTP1.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' Salary and recovered amount are stored before the taxable value is derived, so the
             ' details object always has the inputs behind it.
@@ -272,7 +272,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtAmoRec2.TextChanged, txtTP2.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(1) = CheckNumericValue(txtSalary2.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(1) = CheckNumericValue(txtAmoRec2.Text)
@@ -288,7 +288,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, txtAmoRec3.TextChanged, txtTP3.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(2) = CheckNumericValue(txtSalary3.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(2) = CheckNumericValue(txtAmoRec3.Text)
@@ -304,7 +304,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, txtAmoRec4.TextChanged, txtTP4.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(3) = CheckNumericValue(txtSalary4.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(3) = CheckNumericValue(txtAmoRec4.Text)
@@ -320,7 +320,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, txtAmoRec5.TextChanged, txtTP5.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(4) = CheckNumericValue(txtSalary5.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(4) = CheckNumericValue(txtAmoRec5.Text)
@@ -336,7 +336,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, txtAmoRec6.TextChanged, txtTP6.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(5) = CheckNumericValue(txtSalary6.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(5) = CheckNumericValue(txtAmoRec6.Text)
@@ -352,7 +352,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, txtAmoRec7.TextChanged, txtTP7.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(6) = CheckNumericValue(txtSalary7.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(6) = CheckNumericValue(txtAmoRec7.Text)
@@ -368,7 +368,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, txtAmoRec8.TextChanged, txtTP8.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(7) = CheckNumericValue(txtSalary8.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(7) = CheckNumericValue(txtAmoRec8.Text)
@@ -384,7 +384,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, txtAmoRec9.TextChanged, txtTP9.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(8) = CheckNumericValue(txtSalary9.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(8) = CheckNumericValue(txtAmoRec9.Text)
@@ -400,7 +400,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, txtAmoRec10.TextChanged, txtTP10.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(9) = CheckNumericValue(txtSalary10.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(9) = CheckNumericValue(txtAmoRec10.Text)
@@ -416,7 +416,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, txtAmoRec11.TextChanged, txtTP11.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(10) = CheckNumericValue(txtSalary11.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(10) = CheckNumericValue(txtAmoRec11.Text)
@@ -432,7 +432,7 @@ ByVal e As System.EventArgs) Handles _
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtSalary12.TextChanged, txtAmoRec12.TextChanged, txtTP12.TextChanged
         If IsFormLoaded Then
             ' for alphanumeric and decimal point only
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             DomesticServantInfoPerquisiteDetails.MonthlySalaryToServant(11) = CheckNumericValue(txtSalary12.Text)
             DomesticServantInfoPerquisiteDetails.MonthlyAmountRecovered(11) = CheckNumericValue(txtAmoRec12.Text)

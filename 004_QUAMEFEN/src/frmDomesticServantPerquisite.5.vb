@@ -19,7 +19,7 @@ Partial Public Class frmDomesticServantPerquisite
             ' underscores still reach it. sender is an Object, so Name and Text are resolved at
             ' run time. Writing the cleaned text back can raise TextChanged again for the same
             ' box.
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Salary and amount recovered are parsed from their boxes on every event, whichever
             ' box raised it, so the whole row is rewritten each time.
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(0) = CheckNumericValue(txtSalary1.Text)
@@ -45,7 +45,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtTP2.TextChanged, txtAmoRec2.TextChanged, txtSalary2.TextChanged, NOP2.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(1) = CheckNumericValue(txtSalary2.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(1) = NOP2.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(1) = CheckNumericValue(txtAmoRec2.Text)
@@ -61,7 +61,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtTP3.TextChanged, txtAmoRec3.TextChanged, txtSalary3.TextChanged, NOP3.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(2) = CheckNumericValue(txtSalary3.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(2) = NOP3.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(2) = CheckNumericValue(txtAmoRec3.Text)
@@ -77,7 +77,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtTP4.TextChanged, txtAmoRec4.TextChanged, txtSalary4.TextChanged, NOP4.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(3) = CheckNumericValue(txtSalary4.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(3) = NOP4.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(3) = CheckNumericValue(txtAmoRec4.Text)
@@ -93,7 +93,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtTP5.TextChanged, txtAmoRec5.TextChanged, txtSalary5.TextChanged, NOP5.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(4) = CheckNumericValue(txtSalary5.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(4) = NOP5.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(4) = CheckNumericValue(txtAmoRec5.Text)
@@ -109,7 +109,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtTP6.TextChanged, txtAmoRec6.TextChanged, txtSalary6.TextChanged, NOP6.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(5) = CheckNumericValue(txtSalary6.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(5) = NOP6.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(5) = CheckNumericValue(txtAmoRec6.Text)
@@ -125,7 +125,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtTP7.TextChanged, txtAmoRec7.TextChanged, txtSalary7.TextChanged, NOP7.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(6) = CheckNumericValue(txtSalary7.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(6) = NOP7.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(6) = CheckNumericValue(txtAmoRec7.Text)
@@ -141,7 +141,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtTP8.TextChanged, txtAmoRec8.TextChanged, txtSalary8.TextChanged, NOP8.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(7) = CheckNumericValue(txtSalary8.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(7) = NOP8.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(7) = CheckNumericValue(txtAmoRec8.Text)
@@ -157,7 +157,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtTP9.TextChanged, txtAmoRec9.TextChanged, txtSalary9.TextChanged, NOP9.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(8) = CheckNumericValue(txtSalary9.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(8) = NOP9.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(8) = CheckNumericValue(txtAmoRec9.Text)
@@ -173,7 +173,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtTP10.TextChanged, txtAmoRec10.TextChanged, txtSalary10.TextChanged, NOP10.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(9) = CheckNumericValue(txtSalary10.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(9) = NOP10.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(9) = CheckNumericValue(txtAmoRec10.Text)
@@ -189,7 +189,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtTP11.TextChanged, txtAmoRec11.TextChanged, txtSalary11.TextChanged, NOP11.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(10) = CheckNumericValue(txtSalary11.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(10) = NOP11.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(10) = CheckNumericValue(txtAmoRec11.Text)
@@ -205,7 +205,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtTP12.TextChanged, txtAmoRec12.TextChanged, txtSalary12.TextChanged, NOP12.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(11) = CheckNumericValue(txtSalary12.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(11) = NOP12.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(11) = CheckNumericValue(txtAmoRec12.Text)
@@ -221,7 +221,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtSalary13.TextChanged, NOP13.TextChanged, txtAmoRec13.TextChanged, txtTP13.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(12) = CheckNumericValue(txtSalary13.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(12) = NOP13.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(12) = CheckNumericValue(txtAmoRec13.Text)
@@ -237,7 +237,7 @@ Partial Public Class frmDomesticServantPerquisite
     ''' </summary>
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles NOP14.TextChanged, txtSalary14.TextChanged, txtAmoRec14.TextChanged, txtTP14.TextChanged
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(13) = CheckNumericValue(txtSalary14.Text)
             DomesticServantPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text
             DomesticServantPerquisiteDetails.MonthlyAmountRecovered(13) = CheckNumericValue(txtAmoRec14.Text)

@@ -23,7 +23,7 @@ Partial Public Class frmDomesticServantPerquisite
                 ' Lowercase letters and every non-word character but the point are removed, and that includes a
                 ' comma or minus sign. Anything still not numeric, such as text
                 ' with capitals, becomes 0, and an empty box also becomes 0.
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             ' Row 15 on screen is slot 14 in the record, because slots are zero-based. Each
@@ -52,7 +52,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary16_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP16.TextChanged, txtSalary16.TextChanged, txtAmoRec16.TextChanged, txtTP16.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(15) = CheckNumericValue(txtSalary16.Text())
@@ -68,7 +68,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary17_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP17.TextChanged, txtSalary17.TextChanged, txtAmoRec17.TextChanged, txtTP17.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(16) = CheckNumericValue(txtSalary17.Text())
@@ -84,7 +84,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP18.TextChanged, txtSalary18.TextChanged, txtAmoRec18.TextChanged, txtTP18.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(17) = CheckNumericValue(txtSalary18.Text())
@@ -104,7 +104,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary19_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP19.TextChanged, txtAmoRec19.TextChanged, txtSalary19.TextChanged, NOP19.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(18) = CheckNumericValue(txtSalary19.Text())
@@ -120,7 +120,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary20_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP20.TextChanged, txtAmoRec20.TextChanged, txtSalary20.TextChanged, NOP20.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(19) = CheckNumericValue(txtSalary20.Text())
@@ -136,7 +136,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary21_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP21.TextChanged, txtAmoRec21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(20) = CheckNumericValue(txtSalary21.Text())
@@ -152,7 +152,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary22_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary22.TextChanged, txtTP22.TextChanged, txtAmoRec22.TextChanged, NOP22.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(21) = CheckNumericValue(txtSalary22.Text())
@@ -168,7 +168,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary23_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary23.TextChanged, txtTP23.TextChanged, txtAmoRec23.TextChanged, NOP23.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(22) = CheckNumericValue(txtSalary23.Text())
@@ -184,7 +184,7 @@ Partial Public Class frmDomesticServantPerquisite
     Private Sub txtSalary24_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text()) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text(), "[a-z]|[^\w.]+") Then sender.Text() = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text(), "[a-z]|[^\w.]+", ""))
             End If
 
             DomesticServantPerquisiteDetails.MonthlySalaryToServant(23) = CheckNumericValue(txtSalary24.Text())

@@ -24,7 +24,7 @@ Partial Public Class frmESOPPerquisite
             ' characters but the point removed by the pattern, then goes through CheckNumericValue. sender is
             ' Object, so .name and .Text are late-bound. Assigning Text raises TextChanged again,
             ' so this handler re-enters until the cleaned text equals what the box already holds.
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All four inputs of the row are stored on every edit, whichever control raised the
             ' event, so the arrays always mirror the whole row.
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(0) = CheckNumericValue(txtSalary1.Text)
@@ -57,7 +57,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(1) = CheckNumericValue(txtSalary2.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(1) = NOP2.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(1) = CheckNumericValue(txtAmountSpent2.Text)
@@ -80,7 +80,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(2) = CheckNumericValue(txtSalary3.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(2) = NOP3.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(2) = CheckNumericValue(txtAmountSpent3.Text)
@@ -103,7 +103,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(3) = CheckNumericValue(txtSalary4.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(3) = NOP4.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(3) = CheckNumericValue(txtAmountSpent4.Text)
@@ -127,7 +127,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(4) = CheckNumericValue(txtSalary5.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(4) = NOP5.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(4) = CheckNumericValue(txtAmountSpent5.Text)
@@ -151,7 +151,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(5) = CheckNumericValue(txtSalary6.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(5) = NOP6.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(5) = CheckNumericValue(txtAmountSpent6.Text)
@@ -175,7 +175,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(6) = CheckNumericValue(txtSalary7.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(6) = NOP7.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(6) = CheckNumericValue(txtAmountSpent7.Text)
@@ -198,7 +198,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(7) = CheckNumericValue(txtSalary8.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(7) = NOP8.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(7) = CheckNumericValue(txtAmountSpent8.Text)
@@ -221,7 +221,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(8) = CheckNumericValue(txtSalary9.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(8) = NOP9.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(8) = CheckNumericValue(txtAmountSpent9.Text)
@@ -244,7 +244,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(9) = CheckNumericValue(txtSalary10.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(9) = NOP10.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(9) = CheckNumericValue(txtAmountSpent10.Text)
@@ -267,7 +267,7 @@ Partial Public Class frmESOPPerquisite
         If Me.IsFormLoaded Then
 
 
-            If sender.name.ToString.Contains("NOP") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ESOPPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(10) = CheckNumericValue(txtSalary11.Text)
             ESOPPerquisiteDetailss.MonthlyPerquisiteName(10) = NOP11.Text
             ESOPPerquisiteDetailss.MonthlyNumberOfShareIssuedByEmployer(10) = CheckNumericValue(txtAmountSpent11.Text)

@@ -23,8 +23,8 @@ Partial Public Class frmESOPPerquisite
             If sender.name.ToString().Contains("NOP") = False Then
                 ' Strips lowercase letters and non-word characters but the point, then normalizes the rest
                 ' through CheckNumericValue. Assigning Text here can raise TextChanged again for
-                ' the same box, and the nested pass sees text that is already cleaned.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                ' the same box, and the nested pass sees text that is already cleaned. A clean number is left as typed, so "12." stays.
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' All inputs are read back from the boxes, not taken from the event. The arrays
@@ -65,7 +65,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(12) = CheckNumericValue(txtSalary13.Text)
@@ -95,7 +95,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(13) = CheckNumericValue(txtSalary14.Text)
@@ -125,7 +125,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(14) = CheckNumericValue(txtSalary15.Text)
@@ -154,7 +154,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(15) = CheckNumericValue(txtSalary16.Text)
             EsopPerquisiteDetailss.MonthlyPerquisiteName(15) = NOP16.Text
@@ -182,7 +182,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(16) = CheckNumericValue(txtSalary17.Text)
@@ -211,7 +211,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(17) = CheckNumericValue(txtSalary18.Text)
@@ -240,7 +240,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(18) = CheckNumericValue(txtSalary19.Text)
@@ -269,7 +269,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(19) = CheckNumericValue(txtSalary20.Text)
@@ -298,7 +298,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(20) = CheckNumericValue(txtSalary21.Text)
@@ -326,7 +326,7 @@ Partial Public Class frmESOPPerquisite
 
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             EsopPerquisiteDetailss.MonthlyPricePerShareGivenToEmployee(21) = CheckNumericValue(txtSalary22.Text)
             EsopPerquisiteDetailss.MonthlyPerquisiteName(21) = NOP22.Text

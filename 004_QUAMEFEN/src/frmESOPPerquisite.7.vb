@@ -23,7 +23,7 @@ Partial Class frmESOPPerquisite
                 ' point, the minus sign included, so "-12.5" becomes "12.5". Uppercase letters are
                 ' kept, because Option Compare Text does not apply to Regex, and they make the
                 ' text non-numeric, so it reads back as 0. Writing Text raises this handler again.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             '== Value transfer code block starts ===========================================
@@ -68,7 +68,7 @@ Partial Class frmESOPPerquisite
         If IsFormLoaded = True Then
             'Check for Text field changed events and make sure that if elemant is not other perquisite name do number check
             If sender.name.ToString().Contains("NOP") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '== Value transfer code block starts ===========================================
             'Transfer UI data to class object so that it can be saved later

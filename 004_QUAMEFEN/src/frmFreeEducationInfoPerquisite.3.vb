@@ -350,7 +350,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
                 ' Removes lower-case letters and non-word characters but the point, e.g. "1,200" becomes "1200".
                 ' Upper-case letters and underscores stay, which makes the value non-numeric, so
                 ' it becomes 0.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' The entered values are written into the month 1 slot before the perk value is worked
             ' out.
@@ -378,7 +378,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtTP2.TextChanged, txtAmoRec2.TextChanged, txtSalary2.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(1) = ddFacilityProvided2.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(1) = CheckNumericValue(txtSalary2.Text)
@@ -398,7 +398,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtTP3.TextChanged, txtAmoRec3.TextChanged, txtSalary3.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(2) = ddFacilityProvided3.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(2) = CheckNumericValue(txtSalary3.Text)

@@ -16,7 +16,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
                 ' Removes lowercase letters and every run of non-word characters but '.', which includes
                 ' ',', '-' and spaces. For example, "12a,500" becomes "12500". Uppercase
                 ' letters are not matched by [a-z].
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' The facility type is stored as the dropdown position. Position 0 is the choice that
             ' disables and zeroes the month's inputs.
@@ -40,7 +40,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtTP5.TextChanged, txtAmoRec5.TextChanged, txtsalary5.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(4) = ddFacilityProvided5.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(4) = CheckNumericValue(txtsalary5.Text)
@@ -57,7 +57,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtTP6.TextChanged, txtAmoRec6.TextChanged, txtSalary6.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(5) = ddFacilityProvided6.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(5) = CheckNumericValue(txtSalary6.Text)
@@ -74,7 +74,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtTP7.TextChanged, txtAmoRec7.TextChanged, txtSalary7.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(6) = ddFacilityProvided7.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(6) = CheckNumericValue(txtSalary7.Text)
@@ -92,7 +92,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtTP8.TextChanged, txtAmoRec8.TextChanged, txtSalary8.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(7) = ddFacilityProvided8.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(7) = CheckNumericValue(txtSalary8.Text)
@@ -110,7 +110,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtTP9.TextChanged, txtAmoRec9.TextChanged, txtSalary9.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(8) = ddFacilityProvided9.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(8) = CheckNumericValue(txtSalary9.Text)
@@ -128,7 +128,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtTP10.TextChanged, txtAmoRec10.TextChanged, txtsalary10.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(9) = ddFacilityProvided10.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(9) = CheckNumericValue(txtsalary10.Text)
@@ -146,7 +146,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtTP11.TextChanged, txtAmoRec11.TextChanged, txtSalary11.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(10) = ddFacilityProvided11.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(10) = CheckNumericValue(txtSalary11.Text)
@@ -164,7 +164,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtTP12.TextChanged, txtAmoRec12.TextChanged, txtSalary12.TextChanged
         If Me.IsFormLoaded Then
             If Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationInfoPerquisiteDetails.MonthlyEducationFacilityTypeId(11) = ddFacilityProvided12.SelectedIndex
             FreeEducationInfoPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(11) = CheckNumericValue(txtSalary12.Text)

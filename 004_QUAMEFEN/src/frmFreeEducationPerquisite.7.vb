@@ -20,7 +20,7 @@ Partial Public Class frmFreeEducationPerquisite
         ' "12". sender is late bound, so each handled control must expose Name and Text at run
         ' time. Writing Text back can raise this handler again, as can the txtTP1 write below, so
         ' every step here has to give the same result on a repeat pass.
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(0) = CheckNumericValue(txtSalary1.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(0) = NOP1.Text
         ' The index is stored, not the item text, so the order of the drop-down items fixes what
@@ -44,7 +44,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, NOP2.TextChanged, txtTP2.TextChanged, txtAmoRec2.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(1) = CheckNumericValue(txtSalary2.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(1) = NOP2.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(1) = ddFacilityProvided2.SelectedIndex
@@ -61,7 +61,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, NOP3.TextChanged, txtTP3.TextChanged, txtAmoRec3.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(2) = CheckNumericValue(txtSalary3.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(2) = NOP3.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(2) = ddFacilityProvided3.SelectedIndex
@@ -78,7 +78,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, NOP4.TextChanged, txtTP4.TextChanged, txtAmoRec4.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(3) = CheckNumericValue(txtSalary4.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(3) = NOP4.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(3) = ddFacilityProvided4.SelectedIndex
@@ -95,7 +95,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, NOP5.TextChanged, txtTP5.TextChanged, txtAmoRec5.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(4) = CheckNumericValue(txtSalary5.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(4) = NOP5.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(4) = ddFacilityProvided5.SelectedIndex
@@ -112,7 +112,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, NOP6.TextChanged, txtTP6.TextChanged, txtAmoRec6.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(5) = CheckNumericValue(txtSalary6.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(5) = NOP6.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(5) = ddFacilityProvided6.SelectedIndex
@@ -129,7 +129,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, NOP7.TextChanged, txtTP7.TextChanged, txtAmoRec7.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(6) = CheckNumericValue(txtSalary7.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(6) = NOP7.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(6) = ddFacilityProvided7.SelectedIndex
@@ -146,7 +146,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, NOP8.TextChanged, txtTP8.TextChanged, txtAmoRec8.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(7) = CheckNumericValue(txtSalary8.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(7) = NOP8.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(7) = ddFacilityProvided8.SelectedIndex
@@ -163,7 +163,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, NOP9.TextChanged, txtTP9.TextChanged, txtAmoRec9.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(8) = CheckNumericValue(txtSalary9.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(8) = NOP9.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(8) = ddFacilityProvided9.SelectedIndex
@@ -180,7 +180,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, NOP10.TextChanged, txtTP10.TextChanged, txtAmoRec10.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(9) = CheckNumericValue(txtSalary10.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(9) = NOP10.Text
         FreeEducationPerquisiteDetails.MonthlyEducationFacilityTypeId(9) = ddFacilityProvided10.SelectedIndex
@@ -198,7 +198,7 @@ Partial Public Class frmFreeEducationPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, NOP11.TextChanged, txtTP11.TextChanged, txtAmoRec11.TextChanged
 
         If Not IsFormLoaded Then Return
-        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
         FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(10) = CheckNumericValue(txtSalary11.Text)
         FreeEducationPerquisiteDetails.MonthlyPerquisiteName(10) = NOP11.Text

@@ -23,7 +23,7 @@ Partial Public Class frmFreeEducationPerquisite
             ' removes lower-case letters and every non-word character but the point, so "1,200" becomes "1200"
             ' before CheckNumericValue sees it, and a decimal point is kept. Writing
             ' sender.Text inside TextChanged raises the event again if the text differs.
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' The arrays are filled before the value is computed. The array index is the row
             ' number minus one.
@@ -60,7 +60,7 @@ Partial Public Class frmFreeEducationPerquisite
         NOP13.TextChanged, txtAmoRec13.TextChanged, txtTP13.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(12) = CheckNumericValue(txtSalary13.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(12) = NOP13.Text
@@ -85,7 +85,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtSalary14.TextChanged, txtAmoRec14.TextChanged, txtTP14.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(13) = CheckNumericValue(txtSalary14.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text
@@ -110,7 +110,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtSalary15.TextChanged, txtAmoRec15.TextChanged, txtTP15.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(14) = CheckNumericValue(txtSalary15.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(14) = NOP15.Text
@@ -135,7 +135,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtSalary16.TextChanged, txtAmoRec16.TextChanged, txtTP16.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(15) = CheckNumericValue(txtSalary16.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(15) = NOP16.Text
@@ -160,7 +160,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtSalary17.TextChanged, txtAmoRec17.TextChanged, txtTP17.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(16) = CheckNumericValue(txtSalary17.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(16) = NOP17.Text
@@ -185,7 +185,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtSalary18.TextChanged, txtAmoRec18.TextChanged, txtTP18.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(17) = CheckNumericValue(txtSalary18.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
@@ -210,7 +210,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtAmoRec19.TextChanged, txtSalary19.TextChanged, NOP19.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(18) = CheckNumericValue(txtSalary19.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(18) = NOP19.Text
@@ -235,7 +235,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtAmoRec20.TextChanged, txtSalary20.TextChanged, NOP20.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(19) = CheckNumericValue(txtSalary20.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(19) = NOP20.Text
@@ -260,7 +260,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtAmoRec21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(20) = CheckNumericValue(txtSalary21.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(20) = NOP21.Text
@@ -285,7 +285,7 @@ Partial Public Class frmFreeEducationPerquisite
         txtTP22.TextChanged, txtAmoRec22.TextChanged, NOP22.TextChanged
 
         If IsFormLoaded = True Then
-            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If (sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False) AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(21) = CheckNumericValue(txtSalary22.Text)
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(21) = NOP22.Text

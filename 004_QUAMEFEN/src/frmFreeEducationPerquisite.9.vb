@@ -13,7 +13,7 @@ Partial Public Class frmFreeEducationPerquisite
             ' text. Writing sender.Text here raises TextChanged again, and the nested pass returns
             ' the same text, so the scrubbing settles.
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' The arrays are zero-based, so row 23 is stored at index 22 and row N at N-1.
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(22) = CheckNumericValue(txtSalary23.Text) ' convert text to numeric 
@@ -36,7 +36,7 @@ Partial Public Class frmFreeEducationPerquisite
         If IsFormLoaded = True Then
             ' Same rules as row 23. This row uses index 23 of each array.
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeEducationPerquisiteDetails.MonthlyCostOfEducationOrAmountOfExpenditure(23) = CheckNumericValue(txtSalary24.Text) ' convert text to numeric 
             FreeEducationPerquisiteDetails.MonthlyPerquisiteName(23) = NOP24.Text

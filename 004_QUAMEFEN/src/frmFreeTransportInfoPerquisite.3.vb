@@ -109,7 +109,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
             ' every other sender, lowercase letters and every run of non-word characters but the point are
             ' removed. A minus sign goes too, so "-12.50" becomes 12.5. If
             ' anything non-numeric is left, the box is reset to 0.
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(0) = CheckNumericValue(txtSalary1.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(0) = CheckNumericValue(txtAmoRec1.Text)
             ' The flag is saved before the taxable figure is worked out, so the stored month
@@ -140,7 +140,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     ''' </summary>
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtTP2.TextChanged, txtAmoRec2.TextChanged, txtSalary2.TextChanged
         If Me.IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtSalary2.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(1) = CheckNumericValue(txtAmoRec2.Text)
             FreeTransportInfoPerquisiteDetails.IsRailwayAirlineEmployer(1) = ChkIsRailAir2.Checked
@@ -159,7 +159,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     ''' </summary>
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtTP3.TextChanged, txtAmoRec3.TextChanged, txtSalary3.TextChanged
         If Me.IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtSalary3.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(2) = CheckNumericValue(txtAmoRec3.Text)
             FreeTransportInfoPerquisiteDetails.IsRailwayAirlineEmployer(2) = ChkIsRailAir3.Checked
@@ -178,7 +178,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     ''' </summary>
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtTP4.TextChanged, txtAmoRec4.TextChanged, txtSalary4.TextChanged
         If Me.IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtSalary4.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(3) = CheckNumericValue(txtAmoRec4.Text)
             FreeTransportInfoPerquisiteDetails.IsRailwayAirlineEmployer(3) = ChkIsRailAir4.Checked
@@ -197,7 +197,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     ''' </summary>
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtTP5.TextChanged, txtAmoRec5.TextChanged, txtSalary5.TextChanged
         If Me.IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtSalary5.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(4) = CheckNumericValue(txtAmoRec5.Text)
             FreeTransportInfoPerquisiteDetails.IsRailwayAirlineEmployer(4) = ChkIsRailAir5.Checked
@@ -216,7 +216,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     ''' </summary>
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtTP6.TextChanged, txtAmoRec6.TextChanged, txtSalary6.TextChanged
         If Me.IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(5) = CheckNumericValue(txtSalary6.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(5) = CheckNumericValue(txtAmoRec6.Text)
             FreeTransportInfoPerquisiteDetails.IsRailwayAirlineEmployer(5) = ChkIsRailAir6.Checked
@@ -235,7 +235,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     ''' </summary>
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtTP7.TextChanged, txtAmoRec7.TextChanged, txtSalary7.TextChanged
         If Me.IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(txtSalary7.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(6) = CheckNumericValue(txtAmoRec7.Text)
             FreeTransportInfoPerquisiteDetails.IsRailwayAirlineEmployer(6) = ChkIsRailAir7.Checked

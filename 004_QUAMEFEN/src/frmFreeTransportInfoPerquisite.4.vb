@@ -17,7 +17,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
                 ' The pattern strips lowercase letters and any character that is not a letter,
                 ' digit, underscore or point. A minus sign is among them, so a typed "-500" is cleaned to
                 ' "500".
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' The details arrays are refreshed from the boxes on every change. Save writes these
             ' arrays, not the text boxes.
@@ -47,7 +47,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, txtTP9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(txtSalary9.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(8) = CheckNumericValue(txtAmoRec9.Text)
@@ -67,7 +67,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, txtTP10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(txtSalary10.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(9) = CheckNumericValue(txtAmoRec10.Text)
@@ -87,7 +87,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, txtTP11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(10) = CheckNumericValue(txtSalary11.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(10) = CheckNumericValue(txtAmoRec11.Text)
@@ -107,7 +107,7 @@ Partial Public Class frmFreeTransportInfoPerquisite
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtSalary12.TextChanged, txtTP12.TextChanged, txtAmoRec12.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(11) = CheckNumericValue(txtSalary12.Text)
             FreeTransportInfoPerquisiteDetails.MonthlyAmountRecovered(11) = CheckNumericValue(txtAmoRec12.Text)

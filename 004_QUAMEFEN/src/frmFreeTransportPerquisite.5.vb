@@ -18,7 +18,7 @@ Partial Public Class frmFreeTransportPerquisite
                 ' "-300" becomes "300" before CheckNumericValue sees it. Uppercase letters and
                 ' underscores stay. Writing sender.Text can raise this same handler again for that
                 ' box.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Amounts are read from the boxes rather than from sender, so the stored result is the
             ' same whichever box fired.
@@ -49,7 +49,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtAmoRec2.TextChanged, txtTP2.TextChanged, NOP2.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtSalary2.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(1) = NOP2.Text
@@ -68,7 +68,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, txtAmoRec3.TextChanged, txtTP3.TextChanged, NOP3.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtSalary3.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(2) = NOP3.Text
@@ -87,7 +87,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, txtAmoRec4.TextChanged, txtTP4.TextChanged, NOP4.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtSalary4.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(3) = NOP4.Text
@@ -106,7 +106,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, txtAmoRec5.TextChanged, txtTP5.TextChanged, NOP5.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtSalary5.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(4) = NOP5.Text
@@ -125,7 +125,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, txtAmoRec6.TextChanged, txtTP6.TextChanged, NOP6.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(5) = CheckNumericValue(txtSalary6.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(5) = NOP6.Text
@@ -144,7 +144,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, txtAmoRec7.TextChanged, txtTP7.TextChanged, NOP7.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(txtSalary7.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(6) = NOP7.Text
@@ -163,7 +163,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, txtAmoRec8.TextChanged, txtTP8.TextChanged, NOP8.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(7) = CheckNumericValue(txtSalary8.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(7) = NOP8.Text
@@ -182,7 +182,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, txtAmoRec9.TextChanged, txtTP9.TextChanged, NOP9.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(txtSalary9.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(8) = NOP9.Text
@@ -201,7 +201,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, txtAmoRec10.TextChanged, txtTP10.TextChanged, NOP10.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(txtSalary10.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(9) = NOP10.Text
@@ -220,7 +220,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, txtAmoRec11.TextChanged, txtTP11.TextChanged, NOP11.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(10) = CheckNumericValue(txtSalary11.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(10) = NOP11.Text

@@ -19,7 +19,7 @@ Partial Public Class frmFreeTransportPerquisite
                 ' The pattern drops lowercase a-z and every non-word character but the point, so "1,250 "
                 ' becomes "1250" and a leading minus sign is removed as well. Writing the cleaned
                 ' text back can raise TextChanged again for the same box.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' All inputs in the row are read again on every edit, so the slot reflects the whole
@@ -57,7 +57,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtSalary13.TextChanged, txtTP13.TextChanged, NOP13.TextChanged, txtAmoRec13.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(12) = CheckNumericValue(txtSalary13.Text)
@@ -83,7 +83,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles txtSalary14.TextChanged, txtTP14.TextChanged, NOP14.TextChanged, txtAmoRec14.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(13) = CheckNumericValue(txtSalary14.Text)
@@ -109,7 +109,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary15_TextChanged(sender As Object, e As EventArgs) Handles txtSalary15.TextChanged, txtTP15.TextChanged, NOP15.TextChanged, txtAmoRec15.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(14) = CheckNumericValue(txtSalary15.Text)
@@ -135,7 +135,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles txtSalary16.TextChanged, txtTP16.TextChanged, NOP16.TextChanged, txtAmoRec16.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(15) = CheckNumericValue(txtSalary16.Text)
@@ -161,7 +161,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles txtSalary17.TextChanged, txtTP17.TextChanged, NOP17.TextChanged, txtAmoRec17.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(16) = CheckNumericValue(txtSalary17.Text)
@@ -188,7 +188,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles txtSalary18.TextChanged, txtTP18.TextChanged, NOP18.TextChanged, txtAmoRec18.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(17) = CheckNumericValue(txtSalary18.Text)
             FreeTransportPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
@@ -213,7 +213,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtSalary19.TextChanged, txtTP19.TextChanged, NOP19.TextChanged, txtAmoRec19.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(18) = CheckNumericValue(txtSalary19.Text)
@@ -239,7 +239,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtSalary20.TextChanged, txtTP20.TextChanged, NOP20.TextChanged, txtAmoRec20.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(19) = CheckNumericValue(txtSalary20.Text)
@@ -265,7 +265,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary21_TextChanged(sender As Object, e As EventArgs) Handles txtSalary21.TextChanged, txtTP21.TextChanged, NOP21.TextChanged, txtAmoRec21.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(20) = CheckNumericValue(txtSalary21.Text)
@@ -291,7 +291,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary22_TextChanged(sender As Object, e As EventArgs) Handles txtSalary22.TextChanged, txtTP22.TextChanged, NOP22.TextChanged, txtAmoRec22.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(21) = CheckNumericValue(txtSalary22.Text)

@@ -13,7 +13,7 @@ Partial Public Class frmFreeTransportPerquisite
                 ' The regex removes lowercase letters and every non-word character but the point.
                 ' CheckNumericValue then turns anything still not numeric into 0. The name box is
                 ' skipped because it holds free text.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' Arrays are zero-based, so row 23 on screen is stored at index 22; the row-24 handler
@@ -46,7 +46,7 @@ Partial Public Class frmFreeTransportPerquisite
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ChkIsRailAir") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             FreeTransportPerquisiteDetails.MonthlyAmountSpentByEmployer(23) = CheckNumericValue(txtSalary24.Text)

@@ -305,7 +305,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
             ' runs of non-word characters but the point go. Commas and signs are non-word, so
             ' "1,200" becomes 1200 and "-50" becomes 50. Uppercase letters stay and make the value
             ' 0 through CheckNumericValue. Changing sender.Text raises this handler again.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         ' The provider is stored as the list position, not the ValueMember ID, and
         ' GasWaterElectricityInfoFill restores it as SelectedIndex. Stored values only point to
@@ -325,7 +325,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtTP2.TextChanged, txtAmoRec2.TextChanged, txtSalary2.TextChanged
         If IsFormLoaded = False Then Exit Sub
         If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(1) = CDbl(ddFacilityProvided2.SelectedIndex)
         GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(1) = CheckNumericValue(CType(txtSalary2, Telerik.WinControls.UI.RadTextBoxBase).Text)
@@ -337,7 +337,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtTP3.TextChanged, txtAmoRec3.TextChanged, txtSalary3.TextChanged
         If IsFormLoaded = False Then Exit Sub
         If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         End If
         GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(2) = CDbl(ddFacilityProvided3.SelectedIndex)
         GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(2) = CheckNumericValue(CType(txtSalary3, Telerik.WinControls.UI.RadTextBoxBase).Text)

@@ -21,7 +21,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
             ' lowercase letters and every non-word character but the point, including "-". For example,
             ' "12.50" stays "12.50" and "-5" becomes "5" before CheckNumericValue runs.
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' Array slots are the row number minus one. The facility index is stored here because
             ' a dropdown change reaches the arrays only through this handler.
@@ -46,7 +46,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP5.TextChanged, txtAmoRec5.TextChanged, txtsalary5.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(4) = ddFacilityProvided5.SelectedIndex
             GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(4) = _
@@ -64,7 +64,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP6.TextChanged, txtAmoRec6.TextChanged, txtSalary6.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(5) = ddFacilityProvided6.SelectedIndex
             GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(5) = _
@@ -82,7 +82,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP7.TextChanged, txtAmoRec7.TextChanged, txtSalary7.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(6) = ddFacilityProvided7.SelectedIndex
             GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(6) = _
@@ -100,7 +100,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP8.TextChanged, txtAmoRec8.TextChanged, txtSalary8.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(7) = ddFacilityProvided8.SelectedIndex
             GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(7) = _
@@ -118,7 +118,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP9.TextChanged, txtAmoRec9.TextChanged, txtSalary9.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(8) = ddFacilityProvided9.SelectedIndex
             GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(8) = _
@@ -136,7 +136,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP10.TextChanged, txtAmoRec10.TextChanged, txtsalary10.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(9) = ddFacilityProvided10.SelectedIndex
             GasWaterElectricityInfoPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(9) = _
@@ -154,7 +154,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP11.TextChanged, txtAmoRec11.TextChanged, txtSalary11.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = _
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(10) =
                 ddFacilityProvided11.SelectedIndex
@@ -173,7 +173,7 @@ Partial Public Class frmGasWaterElectricityInfoPerquisite
         Handles txtTP12.TextChanged, txtAmoRec12.TextChanged, txtSalary12.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") =
-                False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             GasWaterElectricityInfoPerquisiteDetails.MonthlyFacilityProviderId(11) =
                 ddFacilityProvided12.SelectedIndex

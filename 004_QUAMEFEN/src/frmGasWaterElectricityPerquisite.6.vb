@@ -29,7 +29,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                 ' example, "1,200" becomes "1200" and "-300" becomes "300", so a negative amount
                 ' cannot be entered. Writing the cleaned text back raises TextChanged again when
                 ' it differs from what was typed.
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' Every amount field is read through CheckNumericValue, because only the sender was
@@ -62,7 +62,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtTP2.TextChanged, txtAmoRec2.TextChanged, txtSalary2.TextChanged, NOP2.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(1) = Me.CheckNumericValue(Me.txtSalary2.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(1) = Me.NOP2.Text
@@ -85,7 +85,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtTP3.TextChanged, txtAmoRec3.TextChanged, txtSalary3.TextChanged, NOP3.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(2) = Me.CheckNumericValue(Me.txtSalary3.Text)
@@ -108,7 +108,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtTP4.TextChanged, txtAmoRec4.TextChanged, txtSalary4.TextChanged, NOP4.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(3) = Me.CheckNumericValue(Me.txtSalary4.Text)
@@ -131,7 +131,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtTP5.TextChanged, txtAmoRec5.TextChanged, txtSalary5.TextChanged, NOP5.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(4) = Me.CheckNumericValue(Me.txtSalary5.Text)
@@ -154,7 +154,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtTP6.TextChanged, txtAmoRec6.TextChanged, txtSalary6.TextChanged, NOP6.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(5) = Me.CheckNumericValue(Me.txtSalary6.Text)
@@ -177,7 +177,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtTP7.TextChanged, txtAmoRec7.TextChanged, txtSalary7.TextChanged, NOP7.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(6) = Me.CheckNumericValue(Me.txtSalary7.Text)
@@ -200,7 +200,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtTP8.TextChanged, txtAmoRec8.TextChanged, txtSalary8.TextChanged, NOP8.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(7) = Me.CheckNumericValue(Me.txtSalary8.Text)
@@ -223,7 +223,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtTP9.TextChanged, txtAmoRec9.TextChanged, txtSalary9.TextChanged, NOP9.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(8) = Me.CheckNumericValue(Me.txtSalary9.Text)
@@ -246,7 +246,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtTP10.TextChanged, txtAmoRec10.TextChanged, txtSalary10.TextChanged, NOP10.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(9) = Me.CheckNumericValue(Me.txtSalary10.Text)
@@ -269,7 +269,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtTP11.TextChanged, txtAmoRec11.TextChanged, txtSalary11.TextChanged, NOP11.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(10) = Me.CheckNumericValue(Me.txtSalary11.Text)
@@ -293,7 +293,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtTP12.TextChanged, txtAmoRec12.TextChanged, txtSalary12.TextChanged, NOP12.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = Me.CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(11) = Me.CheckNumericValue(Me.txtSalary12.Text)

@@ -24,7 +24,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                 ' comma, minus sign or space goes too. "12.50" reaches
                 ' CheckNumericValue as "12.50" and "-300" as "300". Writing the cleaned text back
                 ' can raise this handler again.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             ' All fields of the row are re-read on every call, whichever one changed, so the
             ' stored row always matches the screen.
@@ -55,7 +55,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles txtSalary14.TextChanged, NOP14.TextChanged, txtTP14.TextChanged, txtAmoRec14.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(13) = CheckNumericValue(txtSalary14.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text
@@ -74,7 +74,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary15_TextChanged(sender As Object, e As EventArgs) Handles txtSalary15.TextChanged, NOP15.TextChanged, txtTP15.TextChanged, txtAmoRec15.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
 
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(14) = CheckNumericValue(txtSalary15.Text)
@@ -94,7 +94,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles txtSalary16.TextChanged, NOP16.TextChanged, txtTP16.TextChanged, txtAmoRec16.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(15) = CheckNumericValue(txtSalary16.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(15) = NOP16.Text
@@ -113,7 +113,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles txtSalary17.TextChanged, NOP17.TextChanged, txtTP17.TextChanged, txtAmoRec17.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(16) = CheckNumericValue(txtSalary17.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(16) = NOP17.Text
@@ -132,7 +132,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles txtSalary18.TextChanged, NOP18.TextChanged, txtTP18.TextChanged, txtAmoRec18.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(17) = CheckNumericValue(txtSalary18.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
@@ -151,7 +151,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtSalary19.TextChanged, NOP19.TextChanged, txtTP19.TextChanged, txtAmoRec19.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(18) = CheckNumericValue(txtSalary19.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(18) = NOP19.Text
@@ -170,7 +170,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtSalary20.TextChanged, NOP20.TextChanged, txtTP20.TextChanged, txtAmoRec20.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(19) = CheckNumericValue(txtSalary20.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(19) = NOP20.Text
@@ -189,7 +189,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary21_TextChanged(sender As Object, e As EventArgs) Handles txtSalary21.TextChanged, NOP21.TextChanged, txtTP21.TextChanged, txtAmoRec21.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(20) = CheckNumericValue(txtSalary21.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(20) = NOP21.Text
@@ -208,7 +208,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary22_TextChanged(sender As Object, e As EventArgs) Handles txtSalary22.TextChanged, NOP22.TextChanged, txtTP22.TextChanged, txtAmoRec22.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(21) = CheckNumericValue(txtSalary22.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(21) = NOP22.Text
@@ -227,7 +227,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary23_TextChanged(sender As Object, e As EventArgs) Handles txtSalary23.TextChanged, NOP23.TextChanged, txtTP23.TextChanged, txtAmoRec23.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(22) = CheckNumericValue(txtSalary23.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(22) = NOP23.Text
@@ -247,7 +247,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles txtSalary24.TextChanged, NOP24.TextChanged, txtTP24.TextChanged, txtAmoRec24.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then ' using for validation in numeric fields
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", "")) ' not allow to enter any alphabet or special character but the point
             End If
             GasWaterElectricityPerquisiteDetails.MonthlyAmountPaidOrManufacturingCost(23) = CheckNumericValue(txtSalary24.Text)
             GasWaterElectricityPerquisiteDetails.MonthlyPerquisiteName(23) = NOP24.Text

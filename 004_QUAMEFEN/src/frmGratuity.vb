@@ -272,7 +272,7 @@ Public Class frmGratuity
             ' Lowercase letters and every non-word character but '.' are stripped, including ',' and
             ' '-'. So "1,25,000" becomes 125000, "12.5" stays 12.5, and uppercase letters make
             ' the value 0. Assigning Text re-enters this handler once with the cleaned text.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             GratuityBenefitsDetails.GratuityReceived = CheckNumericValue(txtInputRent1.Text)
             GratuityBenefitsDetails.IsCoveredUnderPaymentOfGratuityAct1972 = IsCoveredUnderPaymentOfGratuityAct1972.Checked
             GratuityBenefitsDetails.IsSeasonalEstablishment = IsSeasonalEstablishment.Checked
@@ -526,7 +526,7 @@ Public Class frmGratuity
     End Function
 
     Private Sub GratuityLastDrawnSalaryDetails_TextChanged(sender As Object, e As EventArgs) Handles GratuityLastDrawnSalaryDetails.TextChanged
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         txtlast3month.Text = Math.Round(CheckNumericValue(GratuityLastDrawnSalaryDetails.Text) / 3)
     End Sub
 
@@ -583,6 +583,6 @@ Public Class frmGratuity
 
     Private Sub Last10MonthAvgSalary_TextChanged(sender As Object, e As EventArgs) Handles Last10MonthAvgSalary.TextChanged
         ' Only cleans the text. Nothing is stored or recalculated here.
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
     End Sub
 End Class

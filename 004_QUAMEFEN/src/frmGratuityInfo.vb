@@ -114,7 +114,7 @@ Public Class frmGratuityInfo
             ' then falls back to 0 when the rest is not numeric. For example, "1,500" becomes
             ' "1500". Writing the cleaned value back can raise TextChanged again, but cleaning
             ' "1500" gives "1500", so repeated passes settle on the same text.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three fields of the month are re-read, not just the sender, so the record always
             ' matches all three boxes of the row.
             ClientGratuityInfoDetails2021.BasicSalaryMonth1 = CheckNumericValue(txtBasicM1.Text)
@@ -127,7 +127,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
        txtBasicM2.TextChanged, txtDA2.TextChanged, txtCom2M.TextChanged, txtTotSal2M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth2 = CheckNumericValue(txtBasicM2.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth2 = CheckNumericValue(txtDA2.Text)
             ClientGratuityInfoDetails2021.CommissionMonth2 = CheckNumericValue(txtCom2M.Text)
@@ -137,7 +137,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
        txtBasicM3.TextChanged, txtDA3.TextChanged, txtCom3M.TextChanged, txtTotSal3M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth3 = CheckNumericValue(txtBasicM3.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth3 = CheckNumericValue(txtDA3.Text)
             ClientGratuityInfoDetails2021.CommissionMonth3 = CheckNumericValue(txtCom3M.Text)
@@ -147,7 +147,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived4_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
        txtBasicM4.TextChanged, txtDA4.TextChanged, txtCom4M.TextChanged, txtTotSal4M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth4 = CheckNumericValue(txtBasicM4.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth4 = CheckNumericValue(txtDA4.Text)
             ClientGratuityInfoDetails2021.CommissionMonth4 = CheckNumericValue(txtCom4M.Text)
@@ -157,7 +157,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived5_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
       txtBasicM5.TextChanged, txtDA5.TextChanged, txtCom5M.TextChanged, txtTotSal5M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth5 = CheckNumericValue(txtBasicM5.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth5 = CheckNumericValue(txtDA5.Text)
             ClientGratuityInfoDetails2021.CommissionMonth5 = CheckNumericValue(txtCom5M.Text)
@@ -167,7 +167,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived6_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
     txtBasicM6.TextChanged, txtDA6.TextChanged, txtCom6M.TextChanged, txtTotSal6M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth6 = CheckNumericValue(txtBasicM6.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth6 = CheckNumericValue(txtDA6.Text)
             ClientGratuityInfoDetails2021.CommissionMonth6 = CheckNumericValue(txtCom6M.Text)
@@ -177,7 +177,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived7_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
        txtBasicM7.TextChanged, txtDA7.TextChanged, txtCom7M.TextChanged, txtTotSal7M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth7 = CheckNumericValue(txtBasicM7.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth7 = CheckNumericValue(txtDA7.Text)
             ClientGratuityInfoDetails2021.CommissionMonth7 = CheckNumericValue(txtCom7M.Text)
@@ -187,7 +187,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived8_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
        txtBasicM8.TextChanged, txtDA8.TextChanged, txtCom8M.TextChanged, txtTotSal8M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth8 = CheckNumericValue(txtBasicM8.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth8 = CheckNumericValue(txtDA8.Text)
             ClientGratuityInfoDetails2021.CommissionMonth8 = CheckNumericValue(txtCom8M.Text)
@@ -197,7 +197,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived9_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
      txtBasicM9.TextChanged, txtDA9.TextChanged, txtCom9M.TextChanged, txtTotSal9M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth9 = CheckNumericValue(txtBasicM9.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth9 = CheckNumericValue(txtDA9.Text)
             ClientGratuityInfoDetails2021.CommissionMonth9 = CheckNumericValue(txtCom9M.Text)
@@ -207,7 +207,7 @@ Public Class frmGratuityInfo
     Private Sub txtAllowanceReceived10_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
       txtBasicM10.TextChanged, txtDA10.TextChanged, txtCom10M.TextChanged, txtTotSal10M.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientGratuityInfoDetails2021.BasicSalaryMonth10 = CheckNumericValue(txtBasicM10.Text)
             ClientGratuityInfoDetails2021.DearnessAllowanceMonth10 = CheckNumericValue(txtDA10.Text)
             ClientGratuityInfoDetails2021.CommissionMonth10 = CheckNumericValue(txtCom10M.Text)

@@ -213,7 +213,7 @@ Partial Public Class frmHouseRentAllowance
                 ' parses what is left; for example "12,500" becomes "12500". Option Compare Text
                 ' does not reach Regex, so "[a-z]" matches lowercase only. When cleaning changes
                 ' the text, this assignment raises TextChanged again and re-enters this handler.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim AllowanceObj As New ClsSalaryCalculation.AllowancesCalculation
             Dim HraCalc As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -253,7 +253,7 @@ Partial Public Class frmHouseRentAllowance
             If sender.name.ToString.Contains("ddlistCitytypes") Then
 
             Else
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim AllowanceObj As New ClsSalaryCalculation.AllowancesCalculation
             Dim HraCalc As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -285,7 +285,7 @@ Partial Public Class frmHouseRentAllowance
             If sender.name.ToString.Contains("ddlistCitytypes") Then
 
             Else
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim AllowanceObj As New ClsSalaryCalculation.AllowancesCalculation
             Dim HraCalc As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -316,7 +316,7 @@ Partial Public Class frmHouseRentAllowance
             If sender.name.ToString.Contains("ddlistCitytypes") Then
 
             Else
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim AllowanceObj As New ClsSalaryCalculation.AllowancesCalculation
             Dim HraCalc As New ClsSalaryCalculation.AllowancesCalculation.HRAValues

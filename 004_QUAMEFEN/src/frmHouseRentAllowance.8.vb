@@ -27,7 +27,7 @@ Partial Public Class frmHouseRentAllowance
                 ' becomes "12000". Uppercase letters and underscores are kept and left to
                 ' CheckNumericValue. Writing Text back raises this handler again for the same
                 ' box.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -73,7 +73,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -105,7 +105,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -137,7 +137,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -169,7 +169,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -201,7 +201,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -233,7 +233,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues
@@ -266,7 +266,7 @@ Partial Public Class frmHouseRentAllowance
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("ddlistCitytypes") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim tt As New ClsSalaryCalculation.AllowancesCalculation
             Dim tt1 As New ClsSalaryCalculation.AllowancesCalculation.HRAValues

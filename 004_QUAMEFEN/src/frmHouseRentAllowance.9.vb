@@ -21,7 +21,7 @@ Partial Public Class frmHouseRentAllowance
                 ' Strips lowercase letters and every run of non-word characters but the point, so "12,500"
                 ' becomes "12500". The decimal point stays, so "1500.75" stays "1500.75".
                 ' Uppercase letters are not matched.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Dim Allowances As New AllowancesCalculation
             Dim HRA As New AllowancesCalculation.HRAValues

@@ -142,7 +142,7 @@ Public Class frmLeaveSalaryBenefitInfo
             ' and space, so "1,250" becomes 1250 and "12.5" stays 12.5. Anything left
             ' that is not numeric becomes 0. Setting Text here raises this handler again with text
             ' that is already clean.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three inputs of the month are copied back into the object on every change,
             ' whichever box raised the event.
             ClientLeaveBenefitInfo.BasicSalaryMonth1 = CheckNumericValue(Me.txtBasicM1.Text)
@@ -157,7 +157,7 @@ Public Class frmLeaveSalaryBenefitInfo
     ''' </summary>
     Private Sub txtAllowanceReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtDA2.TextChanged, txtCom2M.TextChanged, txtBasicM2.TextChanged, txtTotSal2M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth2 = CheckNumericValue(Me.txtBasicM2.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth2 = CheckNumericValue(Me.txtDA2.Text)
             ClientLeaveBenefitInfo.CommissionMonth2 = CheckNumericValue(Me.txtCom2M.Text)
@@ -166,7 +166,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtDA3.TextChanged, txtCom3M.TextChanged, txtBasicM3.TextChanged, txtTotSal3M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth3 = CheckNumericValue(Me.txtBasicM3.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth3 = CheckNumericValue(Me.txtDA3.Text)
             ClientLeaveBenefitInfo.CommissionMonth3 = CheckNumericValue(Me.txtCom3M.Text)
@@ -175,7 +175,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtDA4.TextChanged, txtCom4M.TextChanged, txtBasicM4.TextChanged, txtTotSal4M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth4 = CheckNumericValue(Me.txtBasicM4.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth4 = CheckNumericValue(Me.txtDA4.Text)
             ClientLeaveBenefitInfo.CommissionMonth4 = CheckNumericValue(Me.txtCom4M.Text)
@@ -184,7 +184,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtDA5.TextChanged, txtCom5M.TextChanged, txtBasicM5.TextChanged, txtTotSal5M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth5 = CheckNumericValue(Me.txtBasicM5.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth5 = CheckNumericValue(Me.txtDA5.Text)
             ClientLeaveBenefitInfo.CommissionMonth5 = CheckNumericValue(Me.txtCom5M.Text)
@@ -193,7 +193,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtDA6.TextChanged, txtCom6M.TextChanged, txtBasicM6.TextChanged, txtTotSal6M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth6 = CheckNumericValue(Me.txtBasicM6.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth6 = CheckNumericValue(Me.txtDA6.Text)
             ClientLeaveBenefitInfo.CommissionMonth6 = CheckNumericValue(Me.txtCom6M.Text)
@@ -202,7 +202,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtDA7.TextChanged, txtCom7M.TextChanged, txtBasicM7.TextChanged, txtTotSal7M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth7 = CheckNumericValue(Me.txtBasicM7.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth7 = CheckNumericValue(Me.txtDA7.Text)
             ClientLeaveBenefitInfo.CommissionMonth7 = CheckNumericValue(Me.txtCom7M.Text)
@@ -211,7 +211,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived8_TextChanged(sender As Object, e As EventArgs) Handles txtDA8.TextChanged, txtCom8M.TextChanged, txtBasicM8.TextChanged, txtTotSal8M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth8 = CheckNumericValue(Me.txtBasicM8.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth8 = CheckNumericValue(Me.txtDA8.Text)
             ClientLeaveBenefitInfo.CommissionMonth8 = CheckNumericValue(Me.txtCom8M.Text)
@@ -220,7 +220,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived9_TextChanged(sender As Object, e As EventArgs) Handles txtDA9.TextChanged, txtCom9M.TextChanged, txtBasicM9.TextChanged, txtTotSal9M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth9 = CheckNumericValue(Me.txtBasicM9.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth9 = CheckNumericValue(Me.txtDA9.Text)
             ClientLeaveBenefitInfo.CommissionMonth9 = CheckNumericValue(Me.txtCom9M.Text)
@@ -229,7 +229,7 @@ Public Class frmLeaveSalaryBenefitInfo
     End Sub
     Private Sub txtAllowanceReceived10_TextChanged(sender As Object, e As EventArgs) Handles txtDA10.TextChanged, txtCom10M.TextChanged, txtBasicM10.TextChanged, txtTotSal10M.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientLeaveBenefitInfo.BasicSalaryMonth10 = CheckNumericValue(Me.txtBasicM10.Text)
             ClientLeaveBenefitInfo.DearnessAllowanceMonth10 = CheckNumericValue(Me.txtDA10.Text)
             ClientLeaveBenefitInfo.CommissionMonth10 = CheckNumericValue(Me.txtCom10M.Text)

@@ -165,7 +165,7 @@ Public Class frmLeaveSalaryBenfits
             ' The pattern removes lower-case letters and every non-word character but the point, including the
             ' minus sign, so "-12.5" becomes 12.5. Anything left that is not
             ' numeric becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Each change starts from a freshly loaded object, then copies every box value into
             ' it.
             LeaveSalaryBenfits = New ClsLeaveSalaryBenfits(ParentRefID, False, My.Settings.gCurrentUserID, False)

@@ -258,7 +258,7 @@ Public Class frmLeaveTravelConcessionPerquisite
 
                 ' Strips lowercase letters and every non-word character but the point, so "1,250.50" becomes
                 ' 1250.5; any other text left over makes the value 0.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             LeaveTravelPerquisiteDetails.YearlyAmountSpentByEmployer = CheckNumericValue(txtAmountSpent.Text)

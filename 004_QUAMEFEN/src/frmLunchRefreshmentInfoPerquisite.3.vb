@@ -211,8 +211,8 @@ Partial Class frmLunchRefreshmentInfoPerquisite
                 ' Letters and non-word characters but the point are stripped, and the result is normalised
                 ' through CheckNumericValue. Assigning Text inside the box's own TextChanged
                 ' handler can raise the event again; the second pass then sees text that is
-                ' already clean.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                ' already clean. A clean number is left as typed, so "12." stays.
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' All three monthly values are written back on every keystroke in either box, so the
             ' details object never holds a stale spend or recovery next to a fresh one.
@@ -243,7 +243,7 @@ Partial Class frmLunchRefreshmentInfoPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(1) = ddFacilityProvided2.SelectedIndex
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtSalary2.Text)
@@ -264,7 +264,7 @@ Partial Class frmLunchRefreshmentInfoPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, txtAmoRec3.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(2) = ddFacilityProvided3.SelectedIndex
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtSalary3.Text)
@@ -286,7 +286,7 @@ Partial Class frmLunchRefreshmentInfoPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, txtAmoRec4.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(3) = ddFacilityProvided4.SelectedIndex
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtSalary4.Text)
@@ -307,7 +307,7 @@ Partial Class frmLunchRefreshmentInfoPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtsalary5.TextChanged, txtAmoRec5.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(4) = ddFacilityProvided5.SelectedIndex
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtsalary5.Text)

@@ -13,7 +13,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
             ' Strips lowercase letters and every run of non-word characters but '.', so ',' and '-'
             ' are removed too: "1,250.75" becomes "1250.75". The name test skips this when a
             ' dropdown handler forwards its own control as sender.
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Arrays are zero-based, so month 6 lives at index 5. The stored facility type is the
             ' dropdown position, so the list order must stay in step with the type ids.
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(5) = Me.ddFacilityProvided6.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
@@ -38,7 +38,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
     ''' </summary>
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec7.TextChanged, txtSalary7.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(6) = Me.ddFacilityProvided7.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(Me.txtSalary7.Text) ' Monthly Amount Spent By Employer
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(6) = CheckNumericValue(Me.txtAmoRec7.Text) ' Monthly Amount Recovered From Employee
@@ -56,7 +56,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
     ''' </summary>
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec8.TextChanged, txtSalary8.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(7) = Me.ddFacilityProvided8.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(7) = CheckNumericValue(Me.txtSalary8.Text) ' Monthly Amount Spent By Employer
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(7) = CheckNumericValue(Me.txtAmoRec8.Text) ' Monthly Amount Recovered From Employee
@@ -74,7 +74,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
     ''' </summary>
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec9.TextChanged, txtSalary9.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(8) = Me.ddFacilityProvided9.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(Me.txtSalary9.Text) ' Monthly Amount Spent By Employer
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(8) = CheckNumericValue(Me.txtAmoRec9.Text) ' Monthly Amount Recovered From Employee
@@ -92,7 +92,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
     ''' </summary>
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec10.TextChanged, txtsalary10.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(9) = Me.ddFacilityProvided10.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(Me.txtsalary10.Text) ' Monthly Amount Spent By Employer
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(9) = CheckNumericValue(Me.txtAmoRec10.Text) ' Monthly Amount Recovered From Employee
@@ -110,7 +110,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
     ''' </summary>
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec11.TextChanged, txtSalary11.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(10) = Me.ddFacilityProvided11.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(10) = CheckNumericValue(Me.txtSalary11.Text) ' Monthly Amount Spent By Employer
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(10) = CheckNumericValue(Me.txtAmoRec11.Text) ' Monthly Amount Recovered From Employee
@@ -128,7 +128,7 @@ Partial Public Class frmLunchRefreshmentInfoPerquisite
     ''' </summary>
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec12.TextChanged, txtSalary12.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("ddFacilityProvided") = False Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("ddFacilityProvided") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             LunchRefreshmentInfoPerquisiteDetails.MonthlyLunchRefreshmentFacilityTypeId(11) = Me.ddFacilityProvided12.SelectedIndex ' Monthly Lunch Refreshment Facility TypeId
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(11) = CheckNumericValue(Me.txtSalary12.Text) ' Monthly Amount Spent By Employer
             LunchRefreshmentInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(11) = CheckNumericValue(Me.txtAmoRec12.Text) ' Monthly Amount Recovered From Employee

@@ -19,7 +19,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
                 ' uppercase letters, underscore and the point stay and go on to CheckNumericValue. Writing
                 ' the result back to sender.Text can raise TextChanged again when the text
                 ' changes.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Every field of the row is written on each keystroke in any of its boxes, so the
             ' arrays always match what is on screen.
@@ -53,7 +53,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtAmoRec2.TextChanged, NOP2.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtSalary2.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(1) = NOP2.text
@@ -76,7 +76,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, txtAmoRec3.TextChanged, NOP3.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtSalary3.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(2) = NOP3.text
@@ -99,7 +99,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, txtAmoRec4.TextChanged, NOP4.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtSalary4.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(3) = NOP4.text
@@ -122,7 +122,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, txtAmoRec5.TextChanged, NOP5.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtSalary5.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(4) = NOP5.text
@@ -145,7 +145,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, txtAmoRec6.TextChanged, NOP6.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(5) = CheckNumericValue(txtSalary6.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(5) = NOP6.text
@@ -168,7 +168,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, txtAmoRec7.TextChanged, NOP7.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(txtSalary7.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(6) = NOP7.text
@@ -191,7 +191,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, txtAmoRec8.TextChanged, NOP8.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(7) = CheckNumericValue(txtSalary8.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(7) = NOP8.text
@@ -214,7 +214,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, txtAmoRec9.TextChanged, NOP9.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(txtSalary9.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(8) = NOP9.text
@@ -237,7 +237,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, txtAmoRec10.TextChanged, NOP10.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString().Contains("NOP") = False And sender.name.ToString().Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(txtSalary10.text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(9) = NOP10.text

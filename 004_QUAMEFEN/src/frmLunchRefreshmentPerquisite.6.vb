@@ -18,7 +18,7 @@ Partial Class frmLunchRefreshmentPerquisite
                 ' Removes lowercase letters and every non-word character but the point, so "1,250" becomes
                 ' "1250" and a minus sign is dropped. Writing Text here raises TextChanged again
                 ' and re-enters this handler, and the nested pass sees text that is already clean.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Both amounts are read from their own boxes, not from sender, so an edit in any box
             ' of the row refreshes the whole slot.
@@ -52,7 +52,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtSalary12.TextChanged, txtAmoRec12.TextChanged, NOP12.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(11) = CheckNumericValue(txtSalary12.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(11) = NOP12.Text
@@ -78,7 +78,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtSalary13.TextChanged, NOP13.TextChanged, txtAmoRec13.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(12) = CheckNumericValue(txtSalary13.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(12) = NOP13.Text
@@ -103,7 +103,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles txtSalary14.TextChanged, NOP14.TextChanged, txtAmoRec14.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(13) = CheckNumericValue(txtSalary14.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text
@@ -128,7 +128,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary15_TextChanged(sender As Object, e As EventArgs) Handles txtSalary15.TextChanged, NOP15.TextChanged, txtAmoRec15.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(14) = CheckNumericValue(txtSalary15.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(14) = NOP15.Text
@@ -153,7 +153,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles txtSalary16.TextChanged, NOP16.TextChanged, txtAmoRec16.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(15) = CheckNumericValue(txtSalary16.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(15) = NOP16.Text
@@ -178,7 +178,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles txtSalary17.TextChanged, NOP17.TextChanged, txtAmoRec17.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(16) = CheckNumericValue(txtSalary17.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(16) = NOP17.Text
@@ -203,7 +203,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles txtSalary18.TextChanged, NOP18.TextChanged, txtAmoRec18.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(17) = CheckNumericValue(txtSalary18.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
@@ -228,7 +228,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtSalary19.TextChanged, NOP19.TextChanged, txtAmoRec19.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(18) = CheckNumericValue(txtSalary19.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(18) = NOP19.Text
@@ -253,7 +253,7 @@ Partial Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtSalary20.TextChanged, NOP20.TextChanged, txtAmoRec20.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(19) = CheckNumericValue(txtSalary20.Text)
             LunchRefreshmentPerquisiteDetails.MonthlyPerquisiteName(19) = NOP20.Text

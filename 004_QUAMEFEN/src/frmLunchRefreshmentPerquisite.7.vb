@@ -19,7 +19,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
                 ' commas, spaces and minus signs. For example, "1,200" becomes 1200.
                 ' Whatever is still not numeric becomes 0. Option Compare Text does not affect
                 ' Regex, so upper-case letters survive this step and then fail the numeric check.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' The model is updated from the boxes before the taxable value is worked out, so the
@@ -56,7 +56,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
         If IsFormLoaded = True Then
 
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(21) = CheckNumericValue(txtSalary22.Text)
@@ -80,7 +80,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary23_TextChanged(sender As Object, e As EventArgs) Handles txtSalary23.TextChanged, NOP23.TextChanged, txtAmoRec23.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(22) = CheckNumericValue(txtSalary23.Text)
@@ -104,7 +104,7 @@ Partial Public Class frmLunchRefreshmentPerquisite
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles txtSalary24.TextChanged, txtAmoRec24.TextChanged, NOP24.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             LunchRefreshmentPerquisiteDetails.MonthlyAmountSpentByEmployer(23) = CheckNumericValue(txtSalary24.Text)

@@ -113,7 +113,7 @@ Public Class frmMedicalFacilityIndiaPerquisite
         If IsFormLoaded = True Then
             ' Strips lower-case letters and symbols but the point, so "12,000" becomes 12000. Anything still not
             ' numeric, such as upper-case letters, becomes 0.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             MedicalIndiaPerquisiteDetails.YearlyAmountEmployerHospital = CheckNumericValue(Me.txtEmployerHospital.Text)
             MedicalIndiaPerquisiteDetails.YearlyAmountGovtHospital = CheckNumericValue(Me.txtGovernmentHospital.Text)

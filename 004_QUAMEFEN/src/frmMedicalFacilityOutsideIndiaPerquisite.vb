@@ -107,7 +107,7 @@ Public Class frmMedicalFacilityOutsideIndiaPerquisite
             If sender.name.ToString.Contains("chkIfGrossTotalExceeds") = False Then
                 ' The pattern removes lowercase letters and every non-word character but the point, so signs and
                 ' separators are dropped before the numeric check: "1,500" becomes 1500.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MedicalOutsideIndiaPerquisiteDetails2021.MonthlyAmountSpentByEmployerOnMedicalTreatmentAbroad(0) = CheckNumericValue(txtMedicalTreatmentAbroad.Text)
             MedicalOutsideIndiaPerquisiteDetails2021.MonthlyAmountSpentOnStayAbroad(0) = CheckNumericValue(txtExpenditureAbroadStay.Text)

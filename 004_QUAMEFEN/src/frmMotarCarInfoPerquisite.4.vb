@@ -316,7 +316,7 @@ Partial Public Class frmMotarCarInfoPerquisite
 
             ' Regex matching is case-sensitive whatever Option Compare says, so "[a-z]" removes
             ' only lowercase letters. "[^\w.]+" also removes "-" but keeps ".", so "12.50" stays "12.50".
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(0) = 0
             ' Hire charges take priority. The cost of the car is used only when the hire charges
             ' are zero.

@@ -54,7 +54,7 @@ Partial Public Class frmMotarCarInfoPerquisite
             ' Removes lowercase letters and every non-word character but the decimal point, including the
             ' comma and minus sign. For example, "1,250.50" becomes "1250.50" and "-500" becomes
             ' "500".
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Cleared first so that when both hire charges and car cost are zero, no earlier
             ' amount stays in the details.
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(1) = 0
@@ -111,7 +111,7 @@ Partial Public Class frmMotarCarInfoPerquisite
     ''' </summary>
     Private Sub txtCostofCar3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtExpendiure3.TextChanged, txtAmountRecovered3.TextChanged, txtOfficialExpenditure3.TextChanged, txtHireCharges3.TextChanged, txtWearTear3.TextChanged, txtRunAndMaintain3.TextChanged, txtSalaryofDriver3.TextChanged, txtValueofPerquisite3.TextChanged, txtCostofCar3.TextChanged
         If IsFormLoaded = True Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Cleared first so that when both hire charges and car cost are zero, no earlier
             ' amount stays in the details.
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(2) = 0

@@ -19,7 +19,7 @@ Partial Public Class frmMotarCarInfoPerquisite
             ' CheckNumericValue, so "1,200 rs" becomes "1200". Writing the cleaned text back
             ' raises TextChanged on the same box again, and that second pass finds nothing left to
             ' remove.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Cleared first so that no earlier amount stays stored when neither hire charges nor
             ' cost is above zero. In that case IsHiredApplicable keeps whatever it held before.
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(3) = 0
@@ -85,7 +85,7 @@ Partial Public Class frmMotarCarInfoPerquisite
     ''' </summary>
     Private Sub txtCostofCar5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHireCharges5.TextChanged, txtRunAndMaintain5.TextChanged, txtSalaryofDriver5.TextChanged, txtAmountRecovered5.TextChanged, txtCostofCar5.TextChanged, txtOfficialExpenditure5.TextChanged, txtExpendiure5.TextChanged, txtWearTear5.TextChanged, txtValueofPerquisite5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(4) = 0
             If CheckNumericValue(txtHireCharges5.Text) > 0 Then
                 CarInfoPerquisiteDetails.IsHiredApplicable(4) = True
@@ -135,7 +135,7 @@ Partial Public Class frmMotarCarInfoPerquisite
     ''' </summary>
     Private Sub txtCostofCar6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHireCharges6.TextChanged, txtRunAndMaintain6.TextChanged, txtSalaryofDriver6.TextChanged, txtAmountRecovered6.TextChanged, txtCostofCar6.TextChanged, txtOfficialExpenditure6.TextChanged, txtExpendiure6.TextChanged, txtWearTear6.TextChanged, txtValueofPerquisite6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(5) = 0
             If CheckNumericValue(txtHireCharges6.Text) > 0 Then
                 CarInfoPerquisiteDetails.IsHiredApplicable(5) = True
@@ -185,7 +185,7 @@ Partial Public Class frmMotarCarInfoPerquisite
     ''' </summary>
     Private Sub txtCostofCar7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHireCharges7.TextChanged, txtRunAndMaintain7.TextChanged, txtSalaryofDriver7.TextChanged, txtAmountRecovered7.TextChanged, txtCostofCar7.TextChanged, txtOfficialExpenditure7.TextChanged, txtExpendiure7.TextChanged, txtWearTear7.TextChanged, txtValueofPerquisite7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(6) = 0
             If CheckNumericValue(txtHireCharges7.Text) > 0 Then
                 CarInfoPerquisiteDetails.IsHiredApplicable(6) = True
@@ -235,7 +235,7 @@ Partial Public Class frmMotarCarInfoPerquisite
     ''' </summary>
     Private Sub txtCostofCar8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHireCharges8.TextChanged, txtRunAndMaintain8.TextChanged, txtSalaryofDriver8.TextChanged, txtAmountRecovered8.TextChanged, txtCostofCar8.TextChanged, txtOfficialExpenditure8.TextChanged, txtExpendiure8.TextChanged, txtWearTear8.TextChanged, txtValueofPerquisite8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(7) = 0
             If CheckNumericValue(txtHireCharges8.Text) > 0 Then
                 CarInfoPerquisiteDetails.IsHiredApplicable(7) = True

@@ -21,7 +21,7 @@ Partial Public Class frmMotarCarInfoPerquisite
             ' "12500" and a "." is kept. Uppercase letters and underscores are not
             ' matched by this pattern. Writing Text here can raise TextChanged again for the same
             ' control.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' Slot 8 holds car 9, because slots are numbered from zero. The reset means that when
             ' both cost and hire charges are zero, no earlier amount is left in the slot.
@@ -104,7 +104,7 @@ Partial Public Class frmMotarCarInfoPerquisite
         txtWearTear10.TextChanged, txtOfficialExpenditure10.TextChanged, txtExpendiure10.TextChanged
         If (IsFormLoaded) Then
             ' Same steps as car 9, using slot 9 for car 10.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(9) = 0
             If (CheckNumericValue(txtHireCharges10.Text) > 0) Then
                 CarInfoPerquisiteDetails.IsHiredApplicable(9) = True
@@ -161,7 +161,7 @@ Partial Public Class frmMotarCarInfoPerquisite
         txtWearTear11.TextChanged, txtOfficialExpenditure11.TextChanged, txtExpendiure11.TextChanged
         If (IsFormLoaded) Then
             ' Same steps as car 9, using slot 10 for car 11.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(10) = 0
 
@@ -223,7 +223,7 @@ Partial Public Class frmMotarCarInfoPerquisite
         txtWearTear12.TextChanged, txtOfficialExpenditure12.TextChanged, txtExpendiure12.TextChanged
         If (IsFormLoaded) Then
             ' Same steps as car 9, using slot 11 for car 12.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             CarInfoPerquisiteDetails.CostOfCarOrHireCharges(11) = 0
 

@@ -22,7 +22,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
                 ' "150000.75" and "-500" becomes "500". When the text changes, assigning it raises
                 ' TextChanged again and re-enters this handler, which then finds nothing left to
                 ' strip.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Inputs are taken from all of the row's boxes, not only the sender, so the slot
             ' always reflects the whole row as shown.
@@ -65,7 +65,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles NOP2.TextChanged, txtTP2.TextChanged, txtNoOfYears2.TextChanged, txtRentPaid2.TextChanged, txtAssetCostEmployer2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(1) = CheckNumericValue(Me.txtNoOfYears2.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(1) = CheckNumericValue(Me.txtAssetCostEmployer2.Text)
@@ -92,7 +92,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles NOP3.TextChanged, txtTP3.TextChanged, txtNoOfYears3.TextChanged, txtRentPaid3.TextChanged, txtAssetCostEmployer3.TextChanged, txtAmoRec3.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(2) = CheckNumericValue(Me.txtNoOfYears3.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(2) = CheckNumericValue(Me.txtAssetCostEmployer3.Text)
@@ -119,7 +119,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles NOP4.TextChanged, txtTP4.TextChanged, txtNoOfYears4.TextChanged, txtRentPaid4.TextChanged, txtAssetCostEmployer4.TextChanged, txtAmoRec4.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(3) = CheckNumericValue(Me.txtNoOfYears4.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(3) = CheckNumericValue(Me.txtAssetCostEmployer4.Text)
@@ -146,7 +146,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles NOP5.TextChanged, txtTP5.TextChanged, txtNoOfYears5.TextChanged, txtRentPaid5.TextChanged, txtAssetCostEmployer5.TextChanged, txtAmoRec5.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(4) = CheckNumericValue(Me.txtNoOfYears5.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(4) = CheckNumericValue(Me.txtAssetCostEmployer5.Text)
@@ -173,7 +173,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles NOP6.TextChanged, txtTP6.TextChanged, txtNoOfYears6.TextChanged, txtRentPaid6.TextChanged, txtAssetCostEmployer6.TextChanged, txtAmoRec6.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(5) = CheckNumericValue(Me.txtNoOfYears6.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(5) = CheckNumericValue(Me.txtAssetCostEmployer6.Text)
@@ -202,7 +202,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles NOP7.TextChanged, txtTP7.TextChanged, txtNoOfYears7.TextChanged, txtRentPaid7.TextChanged, txtAssetCostEmployer7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(6) = CheckNumericValue(Me.txtNoOfYears7.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(6) = CheckNumericValue(Me.txtAssetCostEmployer7.Text)

@@ -19,7 +19,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
                 ' rest to CheckNumericValue. For example, "1,20,000" becomes "120000". Uppercase
                 ' letters, digits and underscores are left in. The NOP box is skipped so the
                 ' perquisite name keeps its spaces and punctuation.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' 8 - 1 = 7: rows 8 to 14 fill zero-based slots 7 to 13 of each array, so every array
             ' needs at least 14 entries. All inputs of the row are copied, not only the one that
@@ -64,7 +64,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtAssetCostEmployer9.TextChanged, txtNoOfYears9.TextChanged, txtAmoRec9.TextChanged, txtRentPaid9.TextChanged, txtTP9.TextChanged, NOP9.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString().Contains("NOP") And Not sender.name.ToString().Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(9 - 1) = CheckNumericValue(txtNoOfYears9.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(9 - 1) = CheckNumericValue(txtAssetCostEmployer9.Text)
@@ -89,7 +89,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtAssetCostEmployer10.TextChanged, txtNoOfYears10.TextChanged, txtAmoRec10.TextChanged, txtRentPaid10.TextChanged, txtTP10.TextChanged, NOP10.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString().Contains("NOP") And Not sender.name.ToString().Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(10 - 1) = CheckNumericValue(txtNoOfYears10.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(10 - 1) = CheckNumericValue(txtAssetCostEmployer10.Text)
@@ -114,7 +114,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtAssetCostEmployer11.TextChanged, txtNoOfYears11.TextChanged, txtAmoRec11.TextChanged, txtRentPaid11.TextChanged, txtTP11.TextChanged, NOP11.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString().Contains("NOP") And Not sender.name.ToString().Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(11 - 1) = CheckNumericValue(txtNoOfYears11.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(11 - 1) = CheckNumericValue(txtAssetCostEmployer11.Text)
@@ -139,7 +139,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtAssetCostEmployer12.TextChanged, txtNoOfYears12.TextChanged, txtAmoRec12.TextChanged, txtRentPaid12.TextChanged, txtTP12.TextChanged, NOP12.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString().Contains("NOP") And Not sender.name.ToString().Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(12 - 1) = CheckNumericValue(txtNoOfYears12.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(12 - 1) = CheckNumericValue(txtAssetCostEmployer12.Text)
@@ -164,7 +164,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtAssetCostEmployer13.TextChanged, txtNoOfYears13.TextChanged, txtAmoRec13.TextChanged, txtRentPaid13.TextChanged, txtTP13.TextChanged, NOP13.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString().Contains("NOP") And Not sender.name.ToString().Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(13 - 1) = CheckNumericValue(txtNoOfYears13.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(13 - 1) = CheckNumericValue(txtAssetCostEmployer13.Text)
@@ -189,7 +189,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles txtAssetCostEmployer14.TextChanged, txtNoOfYears14.TextChanged, txtAmoRec14.TextChanged, txtRentPaid14.TextChanged, txtTP14.TextChanged, NOP14.TextChanged
         If IsFormLoaded = True Then
             If Not sender.name.ToString().Contains("NOP") And Not sender.name.ToString().Contains("ddFacilityProvided") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' 14 - 1 = 13 is the highest index used, which is why each array needs at least 14
             ' entries.

@@ -18,7 +18,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
                 ' "12500", while digits, uppercase letters, underscores and points stay. When the cleaned
                 ' text differs, the assignment raises TextChanged and this handler re-enters with
                 ' the cleaned value.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' Row 15 writes to index 14, and each row handler uses its suffix minus one. Inputs
@@ -66,7 +66,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles NOP16.TextChanged, txtNoOfYears16.TextChanged, txtAmoRec16.TextChanged, txtTP16.TextChanged, txtRentPaid16.TextChanged, txtAssetCostEmployer16.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(15) = CheckNumericValue(txtNoOfYears16.Text)
@@ -98,7 +98,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles NOP17.TextChanged, txtNoOfYears17.TextChanged, txtAmoRec17.TextChanged, txtTP17.TextChanged, txtRentPaid17.TextChanged, txtAssetCostEmployer17.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(16) = CheckNumericValue(txtNoOfYears17.Text)
@@ -130,7 +130,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles NOP18.TextChanged, txtNoOfYears18.TextChanged, txtAmoRec18.TextChanged, txtTP18.TextChanged, txtRentPaid18.TextChanged, txtAssetCostEmployer18.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(17) = CheckNumericValue(txtNoOfYears18.Text)
@@ -162,7 +162,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtTP19.TextChanged, txtAmoRec19.TextChanged, txtNoOfYears19.TextChanged, NOP19.TextChanged, txtRentPaid19.TextChanged, txtAssetCostEmployer19.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(18) = CheckNumericValue(txtNoOfYears19.Text)
@@ -194,7 +194,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtTP20.TextChanged, txtAmoRec20.TextChanged, txtNoOfYears20.TextChanged, NOP20.TextChanged, txtRentPaid20.TextChanged, txtAssetCostEmployer20.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(19) = CheckNumericValue(txtNoOfYears20.Text)
@@ -227,7 +227,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
     Private Sub txtSalary21_TextChanged(sender As Object, e As EventArgs) Handles txtTP21.TextChanged, txtAmoRec21.TextChanged, txtNoOfYears21.TextChanged, NOP21.TextChanged, txtRentPaid21.TextChanged, txtAssetCostEmployer21.TextChanged
         If IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(20) = CheckNumericValue(txtNoOfYears21.Text)

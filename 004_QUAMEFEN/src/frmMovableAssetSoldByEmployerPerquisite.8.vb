@@ -21,8 +21,8 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
         If IsFormLoaded Then
             ' The name box (NOP) keeps free text. Other boxes lose lower-case letters and non-word
             ' characters but the point and are rewritten as a number, so "1,200" becomes "1200" and a blank
-            ' becomes "0".
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            ' becomes "0". A clean number is left as typed, so "12." stays.
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ' Inputs are stored before the calculation so the row data passed to SaveDT matches
@@ -61,7 +61,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
        txtNoOfYears23.TextChanged, txtAssetCostEmployer23.TextChanged, txtAmoRec23.TextChanged, txtRentPaid23.TextChanged, _
        txtTP23.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(22) = CheckNumericValue(txtNoOfYears23.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(22) = CheckNumericValue(txtAssetCostEmployer23.Text)
@@ -90,7 +90,7 @@ Partial Public Class frmMovableAssetSoldByEmployerPerquisite
         txtNoOfYears24.TextChanged, txtAssetCostEmployer24.TextChanged, txtAmoRec24.TextChanged, txtRentPaid24.TextChanged, _
         txtTP24.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") And Not sender.name.ToString.Contains("ddFacilityProvided") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             MovableAssetPerquisiteDetails.MonthlyNoOfYearsAssetUsed(23) = CheckNumericValue(txtNoOfYears24.Text)
             MovableAssetPerquisiteDetails.MonthlyCostOfAsset(23) = CheckNumericValue(txtAssetCostEmployer24.Text)

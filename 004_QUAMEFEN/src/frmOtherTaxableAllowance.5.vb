@@ -15,7 +15,7 @@ Partial Class frmOtherTaxableAllowance
             ' removes ',' and '-' along with spaces and symbols, but keeps '.'. Uppercase letters and '_'
             ' are left for CheckNumericValue to deal with. For example, "1,500 php" is reduced to
             ' "1500" before CheckNumericValue sees it.
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' Received and exempt are stored from the box text after cleaning. When the sender is
             ' the name box, they are stored from the current, uncleaned text of the amount boxes.
@@ -44,7 +44,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA2.TextChanged, txtAllowanceReceived2.TextChanged, NOA2.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(1) = CheckNumericValue(Me.txtAllowanceReceived2.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(1) = Me.NOA2.Text
@@ -62,7 +62,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA3.TextChanged, txtAllowanceReceived3.TextChanged, NOA3.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(2) = CheckNumericValue(Me.txtAllowanceReceived3.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(2) = Me.NOA3.Text
@@ -82,7 +82,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA4.TextChanged, txtAllowanceReceived4.TextChanged, NOA4.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(3) = CheckNumericValue(Me.txtAllowanceReceived4.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(3) = Me.NOA4.Text
@@ -100,7 +100,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA5.TextChanged, txtAllowanceReceived5.TextChanged, NOA5.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(4) = CheckNumericValue(Me.txtAllowanceReceived5.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(4) = Me.NOA5.Text
@@ -118,7 +118,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA6.TextChanged, txtAllowanceReceived6.TextChanged, NOA6.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(5) = CheckNumericValue(Me.txtAllowanceReceived6.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(5) = Me.NOA6.Text
@@ -136,7 +136,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA7.TextChanged, txtAllowanceReceived7.TextChanged, NOA7.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(6) = CheckNumericValue(Me.txtAllowanceReceived7.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(6) = Me.NOA7.Text
@@ -154,7 +154,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA8.TextChanged, txtAllowanceReceived8.TextChanged, NOA8.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(7) = CheckNumericValue(Me.txtAllowanceReceived8.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(7) = Me.NOA8.Text
@@ -172,7 +172,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA9.TextChanged, txtAllowanceReceived9.TextChanged, NOA9.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(8) = CheckNumericValue(Me.txtAllowanceReceived9.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(8) = Me.NOA9.Text
@@ -190,7 +190,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA10.TextChanged, txtAllowanceReceived10.TextChanged, NOA10.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(9) = CheckNumericValue(Me.txtAllowanceReceived10.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(9) = Me.NOA10.Text
@@ -208,7 +208,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA11.TextChanged, txtAllowanceReceived11.TextChanged, NOA11.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(10) = CheckNumericValue(Me.txtAllowanceReceived11.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(10) = Me.NOA11.Text
@@ -226,7 +226,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEA12.TextChanged, txtAllowanceReceived12.TextChanged, NOA12.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(11) = CheckNumericValue(Me.txtAllowanceReceived12.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(11) = Me.NOA12.Text
@@ -245,7 +245,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived13_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAllowanceReceived13.TextChanged, NOA13.TextChanged, txtEA13.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(12) = CheckNumericValue(Me.txtAllowanceReceived13.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(12) = Me.NOA13.Text
@@ -264,7 +264,7 @@ Partial Class frmOtherTaxableAllowance
     ''' </summary>
     Private Sub txtAllowanceReceived14_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOA14.TextChanged, txtAllowanceReceived14.TextChanged, txtEA14.TextChanged
         If Me.IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOA") = False Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOA") = False AndAlso (Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(13) = CheckNumericValue(Me.txtAllowanceReceived14.Text)
             OtherTaxableAllowanceDetails.MonthlyAllowanceName(13) = Me.NOA14.Text

@@ -21,7 +21,7 @@ Partial Public Class frmOtherTaxableAllowance
             If sender.name.ToString.Contains("NOA") = False Then
                 ' Assigning Text here raises TextChanged again for the same box, so the handler
                 ' runs a second time on the already cleaned value.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' All three boxes of the row are read again, not only the sender, so the stored row
@@ -51,7 +51,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived16_TextChanged(sender As Object, e As EventArgs) Handles NOA16.TextChanged, txtAllowanceReceived16.TextChanged, txtEA16.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(15) = CheckNumericValue(txtAllowanceReceived16.Text)
@@ -71,7 +71,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived17_TextChanged(sender As Object, e As EventArgs) Handles NOA17.TextChanged, txtAllowanceReceived17.TextChanged, txtEA17.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(16) = CheckNumericValue(txtAllowanceReceived17.Text)
@@ -91,7 +91,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived18_TextChanged(sender As Object, e As EventArgs) Handles NOA18.TextChanged, txtAllowanceReceived18.TextChanged, txtEA18.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(17) = CheckNumericValue(txtAllowanceReceived18.Text)
@@ -111,7 +111,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived19_TextChanged(sender As Object, e As EventArgs) Handles txtEA19.TextChanged, txtAllowanceReceived19.TextChanged, NOA19.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(18) = CheckNumericValue(txtAllowanceReceived19.Text)
@@ -131,7 +131,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived20_TextChanged(sender As Object, e As EventArgs) Handles txtEA20.TextChanged, txtAllowanceReceived20.TextChanged, NOA20.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(19) = CheckNumericValue(txtAllowanceReceived20.Text)
@@ -150,7 +150,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived21_TextChanged(sender As Object, e As EventArgs) Handles txtEA21.TextChanged, txtAllowanceReceived21.TextChanged, NOA21.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(20) = CheckNumericValue(txtAllowanceReceived21.Text)
@@ -169,7 +169,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived22_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived22.TextChanged, txtEA22.TextChanged, NOA22.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(21) = CheckNumericValue(txtAllowanceReceived22.Text)
@@ -188,7 +188,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived23_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived23.TextChanged, txtEA23.TextChanged, NOA23.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(22) = CheckNumericValue(txtAllowanceReceived23.Text)
@@ -207,7 +207,7 @@ Partial Public Class frmOtherTaxableAllowance
     Private Sub txtAllowanceReceived24_TextChanged(sender As Object, e As EventArgs) Handles txtEA24.TextChanged, txtAllowanceReceived24.TextChanged, NOA24.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOA") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             OtherTaxableAllowanceDetails.MonthlyOtherTaxableReceived(23) = CheckNumericValue(txtAllowanceReceived24.Text)

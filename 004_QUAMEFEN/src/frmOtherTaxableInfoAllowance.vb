@@ -254,7 +254,7 @@ Public Class frmOtherTaxableInfoAllowance
         If IsFormLoaded Then
             ' Every character other than a digit or decimal point is stripped. A minus sign goes
             ' with them, so "-300" becomes 300. Anything still not numeric becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(0) = CheckNumericValue(txtAllowanceReceived1.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(0) = CheckNumericValue(txtEA1.Text)
             ' Taxable is received minus exempt, passed through NonNegativeValue. For example,
@@ -268,7 +268,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived2.TextChanged, txtEA2.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(1) = CheckNumericValue(txtAllowanceReceived2.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(1) = CheckNumericValue(txtEA2.Text)
             txtTA2.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived2.Text) - CheckNumericValue(txtEA2.Text))
@@ -278,7 +278,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived3.TextChanged, txtEA3.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(2) = CheckNumericValue(txtAllowanceReceived3.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(2) = CheckNumericValue(txtEA3.Text)
             txtTA3.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived3.Text) - CheckNumericValue(txtEA3.Text))
@@ -288,7 +288,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived4.TextChanged, txtEA4.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(3) = CheckNumericValue(txtAllowanceReceived4.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(3) = CheckNumericValue(txtEA4.Text)
             txtTA4.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived4.Text) - CheckNumericValue(txtEA4.Text))
@@ -298,7 +298,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived5.TextChanged, txtEA5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(4) = CheckNumericValue(txtAllowanceReceived5.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(4) = CheckNumericValue(txtEA5.Text)
             txtTA5.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived5.Text) - CheckNumericValue(txtEA5.Text))
@@ -308,7 +308,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived6.TextChanged, txtEA6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(5) = CheckNumericValue(txtAllowanceReceived6.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(5) = CheckNumericValue(txtEA6.Text)
             txtTA6.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived6.Text) - CheckNumericValue(txtEA6.Text))
@@ -318,7 +318,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived7.TextChanged, txtEA7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(6) = CheckNumericValue(txtAllowanceReceived7.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(6) = CheckNumericValue(txtEA7.Text)
             txtTA7.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived7.Text) - CheckNumericValue(txtEA7.Text))
@@ -328,7 +328,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived8_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived8.TextChanged, txtEA8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(7) = CheckNumericValue(txtAllowanceReceived8.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(7) = CheckNumericValue(txtEA8.Text)
             txtTA8.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived8.Text) - CheckNumericValue(txtEA8.Text))
@@ -338,7 +338,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived9_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived9.TextChanged, txtEA9.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(8) = CheckNumericValue(txtAllowanceReceived9.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(8) = CheckNumericValue(txtEA9.Text)
             txtTA9.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived9.Text) - CheckNumericValue(txtEA9.Text))
@@ -348,7 +348,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived10_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived10.TextChanged, txtEA10.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(9) = CheckNumericValue(txtAllowanceReceived10.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(9) = CheckNumericValue(txtEA10.Text)
             txtTA10.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived10.Text) - CheckNumericValue(txtEA10.Text))
@@ -358,7 +358,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived11_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived11.TextChanged, txtEA11.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(10) = CheckNumericValue(txtAllowanceReceived11.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(10) = CheckNumericValue(txtEA11.Text)
             txtTA11.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived11.Text) - CheckNumericValue(txtEA11.Text))
@@ -368,7 +368,7 @@ Public Class frmOtherTaxableInfoAllowance
     End Sub
     Private Sub txtAllowanceReceived12_TextChanged(sender As Object, e As EventArgs) Handles txtAllowanceReceived12.TextChanged, txtEA12.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[^0-9.]") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[^0-9.]", ""))
             OtherTaxableInfoAllowanceDetails.MonthlyHRAReceived(11) = CheckNumericValue(txtAllowanceReceived12.Text)
             OtherTaxableInfoAllowanceDetails.MonthlyExemptedAllowance(11) = CheckNumericValue(txtEA12.Text)
             txtTA12.Text = NonNegativeValue(CheckNumericValue(txtAllowanceReceived12.Text) - CheckNumericValue(txtEA12.Text))

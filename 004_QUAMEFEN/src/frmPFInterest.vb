@@ -50,7 +50,7 @@ Public Class frmPFInterest
         If IsFormLoaded = True Then
             Select Case sender.name.ToString.ToLower
                 Case "employerscontributionrecognized", "interestonemployerscontributionrecognized"
-                    sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                    If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End Select
             ' Reloaded from the database on every edit, then overwritten with the on-screen
             ' values, so PFInterest always holds exactly what is typed.

@@ -66,7 +66,7 @@ Public Class frmRetrenchmentCompensation
             ' Strips lowercase letters and non-word characters other than the decimal point, then
             ' falls back to 0 if the rest is not numeric. For example, "1,50,000" becomes "150000"
             ' and "abc" becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CalculateGratuity()
             RetrenchmentCompensation = New ClsRetrenchmentCompensation(ParentRefID, False, My.Settings.gCurrentUserID, False)
             RetrenchmentCompensation.AmountReceived = CheckNumericValue(txtAmountReceived.Text)

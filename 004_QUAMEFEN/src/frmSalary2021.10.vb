@@ -121,7 +121,7 @@ Partial Public Class frmSalary2021
         ' "1250.50" and "-300" becomes "300". Digits, uppercase letters and underscores pass through to
         ' CheckNumericValue unchanged. sender is typed Object, so .Text is late-bound and compiles
         ' only with Option Strict Off.
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ' The sender is cleaned before anything is copied, so the record receives the cleaned
         ' text. All three boxes of the row are copied, not only the one that changed, which keeps
         ' the row's record fields in step with the screen.
@@ -137,7 +137,7 @@ Partial Public Class frmSalary2021
 
     Private Sub txtEntertainAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEntertainAllowanceReceived.TextChanged, txtEntertainmentExemptedAllowance.TextChanged, txtEntertainmentTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceEntertainmentReceived = CheckNumericValue(txtEntertainAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceEntertainmentExempted = CheckNumericValue(txtEntertainmentExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceEntertainmentTaxableAllowance = CheckNumericValue(txtEntertainmentTaxableAllowance.Text)
@@ -145,7 +145,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtTranspAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTranspAllowanceReceived.TextChanged, txtTranspExemptedAllowance.TextChanged, txtTranspTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceTransportReceived = CheckNumericValue(txtTranspAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceTransportExempted = CheckNumericValue(txtTranspExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceTransportTaxableAllowance = CheckNumericValue(txtTranspTaxableAllowance.Text)
@@ -153,7 +153,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtConveyAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtConveyAllowanceReceived.TextChanged, txtConveyExemptedAllowance.TextChanged, txtConveyTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceConveyanceReceived = CheckNumericValue(txtConveyAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceConveyanceExempted = CheckNumericValue(txtConveyExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceConveyanceTaxableAllowance = CheckNumericValue(txtConveyTaxableAllowance.Text)
@@ -161,7 +161,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtResProAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResProAllowanceReceived.TextChanged, txtResProExemptedAllowance.TextChanged, txtResProTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceResearchReceived = CheckNumericValue(txtResProAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceResearchExempted = CheckNumericValue(txtResProExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceResearchTaxableAllowance = CheckNumericValue(txtResProTaxableAllowance.Text)
@@ -169,7 +169,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtHelperAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtHelperAllowanceReceived.TextChanged, txtHelperExemptedAllowance.TextChanged, txtHelperTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceHelperReceived = CheckNumericValue(txtHelperAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceHelperExempted = CheckNumericValue(txtHelperExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceHelperTaxableAllowance = CheckNumericValue(txtHelperTaxableAllowance.Text)
@@ -177,7 +177,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtUniformAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUniformAllowanceReceived.TextChanged, txtUniformExemptedAllowance.TextChanged, txtUniformTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceUniformReceived = CheckNumericValue(txtUniformAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceUniformExempted = CheckNumericValue(txtUniformExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceUniformTaxableAllowance = CheckNumericValue(txtUniformTaxableAllowance.Text)
@@ -185,7 +185,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtHillyAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtHillyAllowanceReceived.TextChanged, txtHillyExemptedAllowance.TextChanged, txtHillyTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceHillyAreaReceived = CheckNumericValue(txtHillyAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceHillyAreaExempted = CheckNumericValue(txtHillyExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceHillyAreaTaxableAllowance = CheckNumericValue(txtHillyTaxableAllowance.Text)
@@ -193,7 +193,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtSplCompAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSplCompAllowanceReceived.TextChanged, txtSplCompExemptedAllowance.TextChanged, txtSplCompTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceSpecialCompensatoryReceived = CheckNumericValue(txtSplCompAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceSpecialCompensatoryExempted = CheckNumericValue(txtSplCompExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceSpecialCompensatoryTaxableAllowance = CheckNumericValue(txtSplCompTaxableAllowance.Text)
@@ -205,7 +205,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtGrantedTranspoAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGrantedTranspoAllowanceReceived.TextChanged, txtGrantedTranspoExemptedAllowance.TextChanged, txtGrantedTranspoTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceTransportEmployeeReceived = CheckNumericValue(txtGrantedTranspoAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceTransportEmployeeExempted = CheckNumericValue(txtGrantedTranspoExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceTransportEmployeeTaxableAllowance = CheckNumericValue(txtGrantedTranspoTaxableAllowance.Text)
@@ -213,7 +213,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtChildEduAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtChildEduAllowanceReceived.TextChanged, txtChildEduExemptedAllowance.TextChanged, txtChildEduTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceChildrenEducationReceived = CheckNumericValue(txtChildEduAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceChildrenEducationExempted = CheckNumericValue(txtChildEduExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceChildrenEducationTaxableAllowance = CheckNumericValue(txtChildEduTaxableAllowance.Text)
@@ -221,7 +221,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtChildHostelAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtChildHostelAllowanceReceived.TextChanged, txtChildHostelExemptedAllowance.TextChanged, txtChildHostelTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceChildernHostelReceived = CheckNumericValue(txtChildHostelAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceChildernHostelExempted = CheckNumericValue(txtChildHostelExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceChildernHostelTaxableAllowance = CheckNumericValue(txtChildHostelTaxableAllowance.Text)
@@ -229,7 +229,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtCompAreaAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCompAreaAllowanceReceived.TextChanged, txtCompAreaExemptedAllowance.TextChanged, txtCompAreaTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceCompensatoryFieldAreaReceived = CheckNumericValue(txtCompAreaAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceCompensatoryFieldAreaExempted = CheckNumericValue(txtCompAreaExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceCompensatoryFieldAreaTaxableAllowance = CheckNumericValue(txtCompAreaTaxableAllowance.Text)
@@ -237,7 +237,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtCompModifiedAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCompModifiedAllowanceReceived.TextChanged, txtCompModifiedExemptedAllowance.TextChanged, txtCompModifiedTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceCompensatoryModifiedFieldAreaReceived = CheckNumericValue(txtCompModifiedAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceCompensatoryModifiedFieldAreaExempted = CheckNumericValue(txtCompModifiedExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceCompensatoryModifiedFieldAreaTaxableAllowance = CheckNumericValue(txtCompModifiedTaxableAllowance.Text)
@@ -246,7 +246,7 @@ Partial Public Class frmSalary2021
 
     Private Sub txtCounterAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCounterAllowanceReceived.TextChanged, txtCounterExemptedAllowance.TextChanged, txtCounterTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceCounterInsurgencyReceived = CheckNumericValue(txtCounterAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceCounterInsurgencyExempted = CheckNumericValue(txtCounterExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceCounterInsurgencyTaxableAllowance = CheckNumericValue(txtCounterTaxableAllowance.Text)
@@ -254,7 +254,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtUndergroundAllowanceReceived_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUndergroundAllowanceReceived.TextChanged, txtUndergroundExemptedAllowance.TextChanged, txtUndergroundTaxableAllowance.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceUnderGroundReceived = CheckNumericValue(txtUndergroundAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceUnderGroundExempted = CheckNumericValue(txtUndergroundExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceUnderGroundTaxableAllowance = CheckNumericValue(txtUndergroundTaxableAllowance.Text)

@@ -20,7 +20,7 @@ Partial Public Class frmSalary2021
 
         ' Writing Text back raises TextChanged again whenever the value changes, so this handler
         ' re-enters once with the cleaned text before the lines below run for the first call.
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ' All three values of the row are copied on a change to any one of them. After this
         ' handler, ClientAllowanceDetails matches the whole row, not only the box that changed.
         ClientAllowanceDetails.txtAllowanceHighAltitudeReceived = CheckNumericValue(txtHAltitudeAllowanceReceived.Text)
@@ -34,7 +34,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceHighlyActiveAreaReceived = CheckNumericValue(txtHActiveAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceHighlyActiveAreaExempted = CheckNumericValue(txtHActiveExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceHighlyActiveAreaTaxableAllowance = CheckNumericValue(txtHActiveTaxableAllowance.Text)
@@ -45,7 +45,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceIslandDutyReceived = CheckNumericValue(txtIslandAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceIslandDutyExempted = CheckNumericValue(txtIslandExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceIslandDutyTaxableAllowance = CheckNumericValue(txtIslandTaxableAllowance.Text)
@@ -56,7 +56,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceDailyReceived = CheckNumericValue(txtDailyAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceDailyExempted = CheckNumericValue(txtDailyExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceDailyTaxableAllowance = CheckNumericValue(txtDailyTaxableAllowance.Text)
@@ -67,7 +67,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceBorderAreaReceived = CheckNumericValue(txtBorderAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceBorderAreaExempted = CheckNumericValue(txtBorderExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceBorderAreaTaxableAllowance = CheckNumericValue(txtBorderTaxableAllowance.Text)
@@ -78,7 +78,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded = False Then Exit Sub
 
-        sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ClientAllowanceDetails.txtAllowanceOtherTaxableReceived = CheckNumericValue(txtOtherAllowanceReceived.Text)
         ClientAllowanceDetails.txtAllowanceOtherTaxableExempted = CheckNumericValue(txtOtherExemptedAllowance.Text)
         ClientAllowanceDetails.txtAllowanceOtherTaxableTaxableAllowance = CheckNumericValue(txtOtherTaxableAllowance.Text)

@@ -51,7 +51,7 @@ Partial Public Class frmSalary2021
             ' Text is reached by late binding, so every control in Handles must expose Text.
             ' Assigning Text here, inside the control's own TextChanged, can raise this event
             ' again.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three boxes are read again, not just the sender, so the stored expense,
             ' recovered amount and taxable value always match what the row shows, whichever box
             ' changed.
@@ -71,7 +71,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtOtherThanHotelExp_TextChanged(sender As Object, e As EventArgs) Handles txtOtherThanHotelExp.TextChanged, txtOtherThanHotelAR.TextChanged, txtOtherThanHotelTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteAccomodationOtherThanHotelSummary = CheckNumericValue(txtOtherThanHotelExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteAccomodationOtherThanHotelSummary = CheckNumericValue(txtOtherThanHotelAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteAccomodationOtherThanHotelSummary = CheckNumericValue(txtOtherThanHotelTP.Text)
@@ -80,7 +80,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtDomesticServantExp_TextChanged(sender As Object, e As EventArgs) Handles txtDomesticServantExp.TextChanged, txtDomesticServantAR.TextChanged, txtDomesticServantTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteDomesticServantSummary = CheckNumericValue(txtDomesticServantExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteDomesticServantSummary = CheckNumericValue(txtDomesticServantAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteDomesticServantSummary = CheckNumericValue(txtDomesticServantTP.Text)
@@ -89,7 +89,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtGasWaterElecExp_TextChanged(sender As Object, e As EventArgs) Handles txtGasWaterElecExp.TextChanged, txtGasWaterElecAR.TextChanged, txtGasWaterElecTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteGasWaterElectricitySummary = CheckNumericValue(txtGasWaterElecExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteGasWaterElectricitySummary = CheckNumericValue(txtGasWaterElecAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteGasWaterElectricitySummary = CheckNumericValue(txtGasWaterElecTP.Text)
@@ -98,7 +98,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtEducationExp_TextChanged(sender As Object, e As EventArgs) Handles txtEducationExp.TextChanged, txtEducationAR.TextChanged, txtEducationTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteEducationSummary = CheckNumericValue(txtEducationExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteEducationSummary = CheckNumericValue(txtEducationAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteEducationSummary = CheckNumericValue(txtEducationTP.Text)
@@ -107,7 +107,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtTravelExp_TextChanged(sender As Object, e As EventArgs) Handles txtTravelExp.TextChanged, txtTravelAR.TextChanged, txtTravelTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteLeaveTravelConcessionSummary = CheckNumericValue(txtTravelExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteLeaveTravelConcessionSummary = CheckNumericValue(txtTravelAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteLeaveTravelConcessionSummary = CheckNumericValue(txtTravelTP.Text)
@@ -116,7 +116,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtObligationExp_TextChanged(sender As Object, e As EventArgs) Handles txtObligationExp.TextChanged, txtObligationAR.TextChanged, txtObligationTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteEmployerObligationSummary = CheckNumericValue(txtObligationExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteEmployerObligationSummary = CheckNumericValue(txtObligationAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteEmployerObligationSummary = CheckNumericValue(txtObligationTP.Text)
@@ -125,7 +125,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtAssuranceExp_TextChanged(sender As Object, e As EventArgs) Handles txtAssuranceExp.TextChanged, txtAssuranceAR.TextChanged, txtAssuranceTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteEmployeeAssuranceSummary = CheckNumericValue(txtAssuranceExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteEmployeeAssuranceSummary = CheckNumericValue(txtAssuranceAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteEmployeeAssuranceSummary = CheckNumericValue(txtAssuranceTP.Text)
@@ -134,7 +134,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtLoanExp_TextChanged(sender As Object, e As EventArgs) Handles txtLoanExp.TextChanged, txtLoanAR.TextChanged, txtLoanTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteInterestFreeConcessionalLoanSummary = CheckNumericValue(txtLoanExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteInterestFreeConcessionalLoanSummary = CheckNumericValue(txtLoanAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteInterestFreeConcessionalLoanSummary = CheckNumericValue(txtLoanTP.Text)
@@ -143,7 +143,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtMovAssExp_TextChanged(sender As Object, e As EventArgs) Handles txtMovAssExp.TextChanged, txtMovAssAR.TextChanged, txtMovAssTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteUseOfMovableAssetSummary = CheckNumericValue(txtMovAssExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteUseOfMovableAssetSummary = CheckNumericValue(txtMovAssAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteUseOfMovableAssetSummary = CheckNumericValue(txtMovAssTP.Text)
@@ -152,7 +152,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtMovAssSoldExp_TextChanged(sender As Object, e As EventArgs) Handles txtMovAssSoldExp.TextChanged, txtMovAssSoldAR.TextChanged, txtMovAssSoldTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteMovableAssetSummary = CheckNumericValue(txtMovAssSoldExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteMovableAssetSummary = CheckNumericValue(txtMovAssSoldAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteMovableAssetSummary = CheckNumericValue(txtMovAssSoldTP.Text)
@@ -165,7 +165,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtMedIndiaExp_TextChanged(sender As Object, e As EventArgs) Handles txtMedIndiaExp.TextChanged, txtMedIndiaAR.TextChanged, txtMedIndiaTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteMedicalIndiaSummary = CheckNumericValue(txtMedIndiaExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteMedicalIndiaSummary = CheckNumericValue(txtMedIndiaAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteMedicalIndiaSummary = CheckNumericValue(txtMedIndiaTP.Text)
@@ -174,7 +174,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtMedOutExp_TextChanged(sender As Object, e As EventArgs) Handles txtMedOutExp.TextChanged, txtMedOutAR.TextChanged, txtMedOutTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteMedicalOutsideIndiaSummary = CheckNumericValue(txtMedOutExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteMedicalOutsideIndiaSummary = CheckNumericValue(txtMedOutAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteMedicalOutsideIndiaSummary = CheckNumericValue(txtMedOutTP.Text)
@@ -183,7 +183,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtMoCarExp_TextChanged(sender As Object, e As EventArgs) Handles txtMoCarExp.TextChanged, txtMoCarAR.TextChanged, txtMoCarTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteCarSummary = CheckNumericValue(txtMoCarExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteCarSummary = CheckNumericValue(txtMoCarAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteCarSummary = CheckNumericValue(txtMoCarTP.Text)
@@ -192,7 +192,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtConveyanceExp_TextChanged(sender As Object, e As EventArgs) Handles txtConveyanceExp.TextChanged, txtConveyanceAR.TextChanged, txtConveyanceTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteAutomativeConveyanceSummary = CheckNumericValue(txtConveyanceExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteAutomativeConveyanceSummary = CheckNumericValue(txtConveyanceAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteAutomativeConveyanceSummary = CheckNumericValue(txtConveyanceTP.Text)
@@ -201,7 +201,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtFreeTransExp_TextChanged(sender As Object, e As EventArgs) Handles txtFreeTransExp.TextChanged, txtFreeTransAR.TextChanged, txtFreeTransTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteFreeTransportSummary = CheckNumericValue(txtFreeTransExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteFreeTransportSummary = CheckNumericValue(txtFreeTransAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteFreeTransportSummary = CheckNumericValue(txtFreeTransTP.Text)
@@ -210,7 +210,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtLunchExp_TextChanged(sender As Object, e As EventArgs) Handles txtLunchExp.TextChanged, txtLunchAR.TextChanged, txtLunchTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteLunchRefreshmentSummary = CheckNumericValue(txtLunchExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteLunchRefreshmentSummary = CheckNumericValue(txtLunchAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteLunchRefreshmentSummary = CheckNumericValue(txtLunchTP.Text)
@@ -219,7 +219,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtTraTouExp_TextChanged(sender As Object, e As EventArgs) Handles txtTraTouExp.TextChanged, txtTraTouAR.TextChanged, txtTraTouTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteTravelTourAccomodationSummary = CheckNumericValue(txtTraTouExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteTravelTourAccomodationSummary = CheckNumericValue(txtTraTouAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteTravelTourAccomodationSummary = CheckNumericValue(txtTraTouTP.Text)
@@ -234,7 +234,7 @@ Partial Public Class frmSalary2021
         If IsFormLoaded Then
             ' The same cleaning applies as in the other rows. The sender can only be txtGiftExp or
             ' txtGiftAR.
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteGiftInKindSummary = CheckNumericValue(txtGiftExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteGiftInKindSummary = CheckNumericValue(txtGiftAR.Text)
             ' The taxable value is the part of the employer's expense above 5,000. For example,
@@ -251,7 +251,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtCardExp_TextChanged(sender As Object, e As EventArgs) Handles txtCardExp.TextChanged, txtCardAR.TextChanged, txtCardTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteCreditCardSummary = CheckNumericValue(txtCardExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteCreditCardSummary = CheckNumericValue(txtCardAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteCreditCardSummary = CheckNumericValue(txtCardTP.Text)
@@ -260,7 +260,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtClubExp_TextChanged(sender As Object, e As EventArgs) Handles txtClubExp.TextChanged, txtClubAR.TextChanged, txtClubTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteClubFacilitySummary = CheckNumericValue(txtClubExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteClubFacilitySummary = CheckNumericValue(txtClubAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteClubFacilitySummary = CheckNumericValue(txtClubTP.Text)
@@ -273,7 +273,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtTaxPerExp_TextChanged(sender As Object, e As EventArgs) Handles txtTaxPerExp.TextChanged, txtTaxPerAR.TextChanged, txtTaxPerTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteTaxOnPerquisitePaidByEmployerSummary = CheckNumericValue(txtTaxPerExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteTaxOnPerquisitePaidByEmployerSummary = CheckNumericValue(txtTaxPerAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteTaxOnPerquisitePaidByEmployerSummary = CheckNumericValue(txtTaxPerTP.Text)
@@ -286,7 +286,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtESOPExp_TextChanged(sender As Object, e As EventArgs) Handles txtESOPExp.TextChanged, txtESOPAR.TextChanged, txtESOPTP.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteEsopSummary = CheckNumericValue(txtESOPExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteEsopSummary = CheckNumericValue(txtESOPAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteEsopSummary = CheckNumericValue(txtESOPTP.Text)

@@ -18,7 +18,7 @@ Partial Public Class frmSalary2021
         If (IsFormLoaded) Then
             ' Same cleanup as the retirement handlers: lower-case letters and non-word characters
             ' other than "." are stripped, so "1,200.75" becomes "1200.75".
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three perquisite boxes are read on every change, whichever one raised the event.
             ClientPerquisiteDetails.EmpExpPerquisiteOtherSummary = CheckNumericValue(txtOtherPerExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteOtherSummary = CheckNumericValue(txtOtherPerAR.Text)
@@ -29,7 +29,7 @@ Partial Public Class frmSalary2021
 
     Private Sub txtFundExp_TextChanged(sender As Object, e As EventArgs) Handles txtFundExp.TextChanged, txtFundAR.TextChanged, txtFundTP.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteProfitInLieuOfSalarySummary = CheckNumericValue(txtFundExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteProfitInLieuOfSalarySummary = CheckNumericValue(txtFundAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteProfitInLieuOfSalarySummary = CheckNumericValue(txtFundTP.Text)
@@ -43,7 +43,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtAnnuAccExp_TextChanged(sender As Object, e As EventArgs) Handles txtAnnuAccExp.TextChanged, txtAnnuAccAR.TextChanged, txtAnnuAccTP.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientPerquisiteDetails.EmpExpPerquisiteAnnualAccretionSalarySummary = CheckNumericValue(txtAnnuAccExp.Text)
             ClientPerquisiteDetails.AmoRecPerquisiteAnnualAccretionSalarySummary = CheckNumericValue(txtAnnuAccAR.Text)
             ClientPerquisiteDetails.TaxPerPerquisiteAnnualAccretionSalarySummary = CheckNumericValue(txtAnnuAccTP.Text)
@@ -209,7 +209,7 @@ Partial Public Class frmSalary2021
             ' including "-". So "1,250.50" becomes "1250.50" and "-300" becomes "300". Upper-case letters,
             ' digits, "_" and "." pass through to CheckNumericValue. Writing Text here raises this
             ' handler again for the same box.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' All three boxes are copied back, not just the sender, so the three summary values
             ' always match the screen after any one edit.
             ClientRetirementDetails.RetirementBenefitReceivedGratuitySummary = CheckNumericValue(txtRetirmentBenefitReceived1.Text)
@@ -222,7 +222,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived2_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable2.TextChanged, txtRetirmentBenefitExempted2.TextChanged, txtRetirmentBenefitReceived2.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedUncommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitReceived2.Text)
             ClientRetirementDetails.RetirementBenefitExemptedUncommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitExempted2.Text)
             ClientRetirementDetails.RetirementBenefitTaxableUncommutedPensionSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable2.Text)
@@ -231,7 +231,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived3_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable3.TextChanged, txtRetirmentBenefitExempted3.TextChanged, txtRetirmentBenefitReceived3.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedCommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitReceived3.Text)
             ClientRetirementDetails.RetirementBenefitExemptedCommutedPensionSummary = CheckNumericValue(txtRetirmentBenefitExempted3.Text)
             ClientRetirementDetails.RetirementBenefitTaxableCommutedPensionSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable3.Text)
@@ -240,7 +240,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived4_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable4.TextChanged, txtRetirmentBenefitExempted4.TextChanged, txtRetirmentBenefitReceived4.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedLeaveSalarySummary = CheckNumericValue(txtRetirmentBenefitReceived4.Text)
             ClientRetirementDetails.RetirementBenefitExemptedLeaveSalarySummary = CheckNumericValue(txtRetirmentBenefitExempted4.Text)
             ClientRetirementDetails.RetirementBenefitTaxableLeaveSalarySummary = CheckNumericValue(txtRetirmentsBenefitsTaxable4.Text)
@@ -249,7 +249,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived5_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable5.TextChanged, txtRetirmentBenefitExempted5.TextChanged, txtRetirmentBenefitReceived5.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedVoluntarySummary = CheckNumericValue(txtRetirmentBenefitReceived5.Text)
             ClientRetirementDetails.RetirementBenefitExemptedVoluntarySummary = CheckNumericValue(txtRetirmentBenefitExempted5.Text)
             ClientRetirementDetails.RetirementBenefitTaxableVoluntarySummary = CheckNumericValue(txtRetirmentsBenefitsTaxable5.Text)
@@ -258,7 +258,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived6_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable6.TextChanged, txtRetirmentBenefitExempted6.TextChanged, txtRetirmentBenefitReceived6.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedRetrenchmentCompensionSummary = CheckNumericValue(txtRetirmentBenefitReceived6.Text)
             ClientRetirementDetails.RetirementBenefitExemptedRetrenchmentCompensionSummary = CheckNumericValue(txtRetirmentBenefitExempted6.Text)
             ClientRetirementDetails.RetirementBenefitTaxableRetrenchmentCompensionSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable6.Text)
@@ -267,7 +267,7 @@ Partial Public Class frmSalary2021
     End Sub
     Private Sub txtRetirmentBenefitReceived7_TextChanged(sender As Object, e As EventArgs) Handles txtRetirmentsBenefitsTaxable7.TextChanged, txtRetirmentBenefitExempted7.TextChanged, txtRetirmentBenefitReceived7.TextChanged
         If (IsFormLoaded) Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientRetirementDetails.RetirementBenefitReceivedProvidentFundSummary = CheckNumericValue(txtRetirmentBenefitReceived7.Text)
             ClientRetirementDetails.RetirementBenefitExemptedProvidentFundSummary = CheckNumericValue(txtRetirmentBenefitExempted7.Text)
             ClientRetirementDetails.RetirementBenefitTaxableProvidentFundSummary = CheckNumericValue(txtRetirmentsBenefitsTaxable7.Text)

@@ -182,7 +182,7 @@ Partial Public Class frmSalary2021
             ' letters are not matched, because Option Compare Text does not affect Regex. Any text
             ' still non-numeric becomes 0. Assigning Text re-enters this handler. On the second
             ' pass the text is already clean, so it maps to the same value.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ClientSalaryObject.txtBasicSalary(0) = CheckNumericValue(txtBasicSalary1.Text)
             ClientSalaryObject.txtDearnessAllowance(0) = CheckNumericValue(txtDearnessAllowance1.Text)
@@ -211,7 +211,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(1) = CheckNumericValue(txtBasicSalary2.Text)
@@ -241,7 +241,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(2) = CheckNumericValue(txtBasicSalary3.Text)
@@ -269,7 +269,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(3) = CheckNumericValue(txtBasicSalary4.Text)
@@ -297,7 +297,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(4) = CheckNumericValue(txtBasicSalary5.Text)
@@ -325,7 +325,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(5) = CheckNumericValue(txtBasicSalary6.Text)
@@ -353,7 +353,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ClientSalaryObject.txtBasicSalary(6) = CheckNumericValue(txtBasicSalary7.Text)
             ClientSalaryObject.txtDearnessAllowance(6) = CheckNumericValue(txtDearnessAllowance7.Text)
@@ -380,7 +380,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ClientSalaryObject.txtBasicSalary(7) = CheckNumericValue(txtBasicSalary8.Text)
             ClientSalaryObject.txtDearnessAllowance(7) = CheckNumericValue(txtDearnessAllowance8.Text)
@@ -409,7 +409,7 @@ Partial Public Class frmSalary2021
 
         If IsFormLoaded Then
             ' Same cleaning rule as the first month column.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
 
             ClientSalaryObject.txtBasicSalary(8) = CheckNumericValue(txtBasicSalary9.Text)

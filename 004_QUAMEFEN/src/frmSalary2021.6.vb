@@ -19,7 +19,7 @@ Partial Public Class frmSalary2021
             ' characters and are left for CheckNumericValue. Writing Text back can raise
             ' TextChanged again. This step must run before the copies below so they read the
             ' stripped text.
-            sender.text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Index is the month suffix minus one. Suffix 10 (January) goes to slot 9, and April
             ' is slot 0.
             Me.ClientSalaryObject.txtBasicSalary(9) = CheckNumericValue(txtBasicSalary10.Text)
@@ -44,7 +44,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtBasicSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtBasicSalary11.TextChanged, txtDearnessAllowance11.TextChanged, txtDearnessAllowanceNotInTermsOf11.TextChanged, txtCommissionTurnoverPercentage11.TextChanged, txtCommissionFixed11.TextChanged, txtBonus11.TextChanged, txtAdvanceSalary11.TextChanged, txtArrearsOfSalary11.TextChanged, txtLeaveSalaryBeforeRetirement11.TextChanged, txtAnyOtherSalary11.TextChanged, txtTotal11.TextChanged
         If IsFormLoaded Then
-            sender.text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.ClientSalaryObject.txtBasicSalary(10) = CheckNumericValue(txtBasicSalary11.Text)
             Me.ClientSalaryObject.txtDearnessAllowance(10) = CheckNumericValue(txtDearnessAllowance11.Text)
             Me.ClientSalaryObject.txtDearnessAllowanceNotInTermsOf(10) = CheckNumericValue(txtDearnessAllowanceNotInTermsOf11.Text)
@@ -64,7 +64,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtBasicSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtBasicSalary12.TextChanged, txtDearnessAllowance12.TextChanged, txtDearnessAllowanceNotInTermsOf12.TextChanged, txtCommissionTurnoverPercentage12.TextChanged, txtCommissionFixed12.TextChanged, txtBonus12.TextChanged, txtAdvanceSalary12.TextChanged, txtArrearsOfSalary12.TextChanged, txtLeaveSalaryBeforeRetirement12.TextChanged, txtAnyOtherSalary12.TextChanged, txtTotal12.TextChanged
         If IsFormLoaded Then
-            sender.text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             Me.ClientSalaryObject.txtBasicSalary(11) = CheckNumericValue(txtBasicSalary12.Text)
             Me.ClientSalaryObject.txtDearnessAllowance(11) = CheckNumericValue(txtDearnessAllowance12.Text)
             Me.ClientSalaryObject.txtDearnessAllowanceNotInTermsOf(11) = CheckNumericValue(txtDearnessAllowanceNotInTermsOf12.Text)
@@ -85,7 +85,7 @@ Partial Public Class frmSalary2021
     ''' </summary>
     Private Sub txtBasicSalaryAnnually0_TextChanged(sender As Object, e As EventArgs) Handles txtBasicSalaryAnnually0.TextChanged, txtDearnessAllowanceAnnually0.TextChanged, txtDearnessAllowanceNotInTermsOfAnnually0.TextChanged, txtCommissionTurnoverPercentageAnnually0.TextChanged, txtCommissionFixedAnnually0.TextChanged, txtBonusAnnually0.TextChanged, txtAdvanceSalaryAnnually0.TextChanged, txtArrearsOfSalaryAnnually0.TextChanged, txtLeaveSalaryBeforeRetirementAnnually0.TextChanged, txtAnyOtherSalaryAnnually0.TextChanged, txtTotal0.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' A component that is not numeric is stored as 0. A numeric one is stored as the box's
             ' text. IIf evaluates both branches before choosing one.
             Me.ClientSalaryObject.txtBasicSalaryAnnually = IIf(IsNumeric(txtBasicSalaryAnnually0.Text), txtBasicSalaryAnnually0.Text, 0)

@@ -165,7 +165,7 @@ Partial Public Class frmSalaryRFACalculation
             ' Removes lowercase letters and every run of non-word characters other than '.',
             ' including ',' and '-'. For example, "1,250.50" becomes 1250.5 and "-300" becomes 300. Uppercase
             ' letters remain, which makes the text non-numeric, so it becomes 0.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Box n maps to zero-based slot n-1. Box 1 is April.
             ClientSalaryObject.txtTaxableEntAllowance(0) = CheckNumericValue(txtTaxableEntAllowance1.Text)
             SumFieldsMonthApril()
@@ -176,7 +176,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance2_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance2.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(1) = CheckNumericValue(txtTaxableEntAllowance2.Text)
             SumFieldsMonthMay()
         End If
@@ -185,7 +185,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance3_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance3.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(2) = CheckNumericValue(txtTaxableEntAllowance3.Text)
             SumFieldsMonthJune()
         End If
@@ -194,7 +194,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance4_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance4.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(3) = CheckNumericValue(txtTaxableEntAllowance4.Text)
             SumFieldsMonthJuly()
         End If
@@ -203,7 +203,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance5_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(4) = CheckNumericValue(txtTaxableEntAllowance5.Text)
             SumFieldsMonthAugust()
         End If
@@ -212,7 +212,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance6_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(5) = CheckNumericValue(txtTaxableEntAllowance6.Text)
             SumFieldsMonthSeptember()
         End If
@@ -221,7 +221,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance7_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(6) = CheckNumericValue(txtTaxableEntAllowance7.Text)
             SumFieldsMonthOctober()
         End If
@@ -230,7 +230,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance8_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(7) = CheckNumericValue(txtTaxableEntAllowance8.Text)
             SumFieldsMonthNovember()
         End If
@@ -239,7 +239,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance9_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance9.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(8) = CheckNumericValue(txtTaxableEntAllowance9.Text)
             SumFieldsMonthDecember()
         End If
@@ -248,7 +248,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance10_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance10.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(9) = CheckNumericValue(txtTaxableEntAllowance10.Text)
             SumFieldsMonthJanuary()
         End If
@@ -257,7 +257,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance11_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance11.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(10) = CheckNumericValue(txtTaxableEntAllowance11.Text)
             SumFieldsMonthFebruary()
         End If
@@ -266,7 +266,7 @@ Partial Public Class frmSalaryRFACalculation
 
     Private Sub txtTaxableEntAllowance12_TextChanged(sender As Object, e As EventArgs) Handles txtTaxableEntAllowance12.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClientSalaryObject.txtTaxableEntAllowance(11) = CheckNumericValue(txtTaxableEntAllowance12.Text)
             SumFieldsMonthMarch()
         End If

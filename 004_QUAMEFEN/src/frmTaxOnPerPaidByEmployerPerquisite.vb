@@ -98,7 +98,7 @@ Partial Public Class frmTaxOnPerPaidByEmployerPerquisite
         If IsFormLoaded Then
             ' Writing Text here raises TextChanged again. Stripping non-word characters other than
             ' the decimal point removes a minus sign, so entries cannot go negative.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             TaxOnPerquisitePaidByEmployerPerquisiteDetails.YearlyTaxPaidByEmployer = CheckNumericValue(txtEmployerTaxPaid.Text)
             TaxOnPerquisitePaidByEmployerPerquisiteDetails.YearlyExemptionUS10CC = CheckNumericValue(txtExemption10CC.Text)
             SUMFunc()

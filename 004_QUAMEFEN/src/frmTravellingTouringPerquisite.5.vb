@@ -24,7 +24,7 @@ Partial Public Class frmTravellingTouringPerquisite
                 ' spaces, commas and minus signs, so "-1,200" becomes "1200" before
                 ' CheckNumericValue sees it. Writing Text from inside TextChanged can raise this
                 ' handler again with the cleaned text.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             ' Values are read back from the boxes rather than from sender, so an edit to any one
             ' box resyncs all three stored values for the month.
@@ -49,7 +49,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, NOP2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(1) = CheckNumericValue(txtSalary2.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(1) = NOP2.Text
@@ -66,7 +66,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, NOP3.TextChanged, txtAmoRec3.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(2) = CheckNumericValue(txtSalary3.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(2) = NOP3.Text
@@ -83,7 +83,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, NOP4.TextChanged, txtAmoRec4.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(3) = CheckNumericValue(txtSalary4.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(3) = NOP4.Text
@@ -100,7 +100,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, NOP5.TextChanged, txtAmoRec5.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(4) = CheckNumericValue(txtSalary5.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(4) = NOP5.Text
@@ -117,7 +117,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, NOP6.TextChanged, txtAmoRec6.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(5) = CheckNumericValue(txtSalary6.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(5) = NOP6.Text
@@ -134,7 +134,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, NOP7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(6) = CheckNumericValue(txtSalary7.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(6) = NOP7.Text
@@ -151,7 +151,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, NOP8.TextChanged, txtAmoRec8.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(7) = CheckNumericValue(txtSalary8.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(7) = NOP8.Text
@@ -168,7 +168,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, NOP9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(8) = CheckNumericValue(txtSalary9.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(8) = NOP9.Text
@@ -185,7 +185,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, NOP10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(9) = CheckNumericValue(txtSalary10.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(9) = NOP10.Text
@@ -202,7 +202,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, NOP11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(10) = CheckNumericValue(txtSalary11.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(10) = NOP11.Text
@@ -219,7 +219,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary12_TextChanged(sender As Object, e As EventArgs) Handles txtSalary12.TextChanged, NOP12.TextChanged, txtAmoRec12.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(11) = CheckNumericValue(txtSalary12.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(11) = NOP12.Text
@@ -236,7 +236,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtSalary13.TextChanged, NOP13.TextChanged, txtAmoRec13.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(12) = CheckNumericValue(txtSalary13.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(12) = NOP13.Text
@@ -254,7 +254,7 @@ Partial Public Class frmTravellingTouringPerquisite
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles txtSalary14.TextChanged, NOP14.TextChanged, txtAmoRec14.TextChanged
         If IsFormLoaded Then
             If Not sender.name.ToString.Contains("NOP") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             TravellingTouringPerquisiteDetails.MonthlyGrossValue(13) = CheckNumericValue(txtSalary14.Text)
             TravellingTouringPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text

@@ -185,7 +185,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount2_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount2.TextChanged, txtTaxableRetirementBenefit2.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(1) = CheckNumericValue(txtPensionAmount2.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(1) = CheckNumericValue(txtTaxableRetirementBenefit2.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -198,7 +198,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount3_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount3.TextChanged, txtTaxableRetirementBenefit3.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(2) = CheckNumericValue(txtPensionAmount3.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(2) = CheckNumericValue(txtTaxableRetirementBenefit3.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -211,7 +211,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount4_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount4.TextChanged, txtTaxableRetirementBenefit4.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(3) = CheckNumericValue(txtPensionAmount4.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(3) = CheckNumericValue(txtTaxableRetirementBenefit4.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -224,7 +224,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount5_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount5.TextChanged, txtTaxableRetirementBenefit5.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(4) = CheckNumericValue(txtPensionAmount5.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(4) = CheckNumericValue(txtTaxableRetirementBenefit5.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -237,7 +237,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount6_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount6.TextChanged, txtTaxableRetirementBenefit6.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(5) = CheckNumericValue(txtPensionAmount6.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(5) = CheckNumericValue(txtTaxableRetirementBenefit6.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -250,7 +250,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount7_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount7.TextChanged, txtTaxableRetirementBenefit7.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(6) = CheckNumericValue(txtPensionAmount7.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(6) = CheckNumericValue(txtTaxableRetirementBenefit7.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -263,7 +263,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount8_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount8.TextChanged, txtTaxableRetirementBenefit8.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(7) = CheckNumericValue(txtPensionAmount8.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(7) = CheckNumericValue(txtTaxableRetirementBenefit8.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -276,7 +276,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount9_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount9.TextChanged, txtTaxableRetirementBenefit9.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(8) = CheckNumericValue(txtPensionAmount9.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(8) = CheckNumericValue(txtTaxableRetirementBenefit9.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -289,7 +289,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount10_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount10.TextChanged, txtTaxableRetirementBenefit10.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(9) = CheckNumericValue(txtPensionAmount10.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(9) = CheckNumericValue(txtTaxableRetirementBenefit10.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -302,7 +302,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount11_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount11.TextChanged, txtTaxableRetirementBenefit11.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(10) = CheckNumericValue(txtPensionAmount11.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(10) = CheckNumericValue(txtTaxableRetirementBenefit11.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()
@@ -315,7 +315,7 @@ Public Class frmUncommutedPension
     End Sub
     Private Sub txtPensionAmount12_TextChanged(sender As Object, e As EventArgs) Handles txtPensionAmount12.TextChanged, txtTaxableRetirementBenefit12.TextChanged
         If IsFormLoaded Then
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             UncommutedPensionDetails.PensionAmount(11) = CheckNumericValue(txtPensionAmount12.Text)
             UncommutedPensionDetails.TaxableRetirementBenefit(11) = CheckNumericValue(txtTaxableRetirementBenefit12.Text)
             Dim retirement As New DataAccessLayer.ClsSalaryCalculation.RetirementBenefits()

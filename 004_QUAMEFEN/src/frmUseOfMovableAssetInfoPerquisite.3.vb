@@ -209,7 +209,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite : Inherits Telerik.WinCo
                 ' Strips lowercase ASCII letters and every run of non-word characters other than
                 ' the decimal point before CheckNumericValue. The pattern is case-sensitive and unaffected by Option
                 ' Compare Text, so "ab1,250" becomes "1250", while digits, underscores and the decimal point stay.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             End If
             ' CheckBox1 and ddFacilityProvided1 are not in the Handles list, so changing only the
@@ -257,7 +257,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite : Inherits Telerik.WinCo
             If Not sender.name.ToString().Contains("NOP") And
                 Not sender.name.ToString().Contains("ddFacilityProvided") And
                 Not sender.name.ToString().Contains("CheckBox") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             End If
             Me.UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(1) = Me.ddFacilityProvided2.SelectedIndex
@@ -292,7 +292,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite : Inherits Telerik.WinCo
             If Not sender.name.ToString().Contains("NOP") And
                 Not sender.name.ToString().Contains("ddFacilityProvided") And
                 Not sender.name.ToString().Contains("CheckBox") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             End If
             Me.UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(2) = Me.ddFacilityProvided3.SelectedIndex
@@ -327,7 +327,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite : Inherits Telerik.WinCo
             If Not sender.name.ToString().Contains("NOP") And
                 Not sender.name.ToString().Contains("ddFacilityProvided") And
                 Not sender.name.ToString().Contains("CheckBox") Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             End If
             Me.UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(3) = Me.ddFacilityProvided4.SelectedIndex

@@ -39,7 +39,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
                 ' point, so "12,500" becomes
                 ' "12500". Writing Text back raises TextChanged again when the cleaned text
                 ' differs, and on that second pass the regex finds nothing left to strip.
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             ' The list position is stored as the asset type id, so the dropdown's item order must
@@ -83,7 +83,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid6.TextChanged, txtAmoRec6.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(5) = ddFacilityProvided6.SelectedIndex
@@ -115,7 +115,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(6) = ddFacilityProvided7.SelectedIndex
@@ -146,7 +146,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid8.TextChanged, txtAmoRec8.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(7) = ddFacilityProvided8.SelectedIndex
@@ -177,7 +177,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(8) = ddFacilityProvided9.SelectedIndex
@@ -208,7 +208,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(9) = ddFacilityProvided10.SelectedIndex
@@ -239,7 +239,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(10) = ddFacilityProvided11.SelectedIndex
@@ -270,7 +270,7 @@ Partial Public Class frmUseOfMovableAssetInfoPerquisite
     Private Sub txtSalary12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRentPaid12.TextChanged, txtAmoRec12.TextChanged
         If IsFormLoaded Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False And sender.name.ToString.Contains("CheckBox") = False Then
-                sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetInfoPerquisiteDetails.MonthlyMovableAssetTypeId(11) = ddFacilityProvided12.SelectedIndex

@@ -19,7 +19,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
                 ' for CheckNumericValue. Writing Text here raises TextChanged again, so the
                 ' handler runs a second time on the cleaned text, and the cleaning has to leave
                 ' its own output unchanged for the rewriting to stop.
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
 
@@ -46,7 +46,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary15_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP15.TextChanged, txtSalary15.TextChanged, txtAmoRec15.TextChanged, txtTP15.TextChanged, txtRentPaid15.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(14) = CheckNumericValue(txtSalary15.Text)
@@ -66,7 +66,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary16_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP16.TextChanged, txtSalary16.TextChanged, txtAmoRec16.TextChanged, txtTP16.TextChanged, txtRentPaid16.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(15) = CheckNumericValue(txtSalary16.Text)
@@ -86,7 +86,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary17_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP17.TextChanged, txtSalary17.TextChanged, txtAmoRec17.TextChanged, txtTP17.TextChanged, txtRentPaid17.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(16) = CheckNumericValue(txtSalary17.Text)
@@ -106,7 +106,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NOP18.TextChanged, txtSalary18.TextChanged, txtAmoRec18.TextChanged, txtTP18.TextChanged, txtRentPaid18.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
 
@@ -128,7 +128,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary19_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP19.TextChanged, txtAmoRec19.TextChanged, txtSalary19.TextChanged, NOP19.TextChanged, txtRentPaid19.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(18) = CheckNumericValue(txtSalary19.Text)
@@ -148,7 +148,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary20_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP20.TextChanged, txtAmoRec20.TextChanged, txtSalary20.TextChanged, NOP20.TextChanged, txtRentPaid20.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(19) = CheckNumericValue(txtSalary20.Text)
@@ -168,7 +168,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary21_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP21.TextChanged, txtAmoRec21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged, txtRentPaid21.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(20) = CheckNumericValue(txtSalary21.Text)
@@ -188,7 +188,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary22_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary22.TextChanged, txtTP22.TextChanged, txtAmoRec22.TextChanged, NOP22.TextChanged, txtRentPaid22.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(21) = CheckNumericValue(txtSalary22.Text)
@@ -208,7 +208,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary23_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary23.TextChanged, txtTP23.TextChanged, txtAmoRec23.TextChanged, NOP23.TextChanged, txtRentPaid23.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(22) = CheckNumericValue(txtSalary23.Text)
@@ -228,7 +228,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub txtSalary24_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged, txtRentPaid24.TextChanged
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(23) = CheckNumericValue(txtSalary24.Text)

@@ -7,7 +7,7 @@ Partial Public Class frmUseOfMovableAssetPerquisite
     Private Sub RowTextChanged(ByVal sender As Object, ByVal slot As Integer, ByVal NOP As Telerik.WinControls.UI.RadTextBox, ByVal ddFacility As Telerik.WinControls.UI.RadDropDownList, ByVal txtSalary As Telerik.WinControls.UI.RadTextBox, ByVal txtRentPaid As Telerik.WinControls.UI.RadTextBox, ByVal txtAmoRec As Telerik.WinControls.UI.RadTextBox, ByVal txtTP As Telerik.WinControls.UI.RadTextBox)
         If Me.IsFormLoaded = True Then
             If sender.name.ToString.Contains("NOP") = False And sender.name.ToString.Contains("ddFacilityProvided") = False Then
-                sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+                If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             UseOfMovableAssetPerquisiteDetails.MonthlyActualCostOfAsset(slot) = CheckNumericValue(txtSalary.Text)
             UseOfMovableAssetPerquisiteDetails.MonthlyPerquisiteName(slot) = NOP.Text

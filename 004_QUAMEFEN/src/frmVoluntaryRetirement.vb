@@ -60,7 +60,7 @@ Public Class frmVoluntaryRetirement
         If IsFormLoaded = True Then
             ' Replacing the text puts 0 in an empty or non-numeric box, so the amount never stays
             ' blank.
-            sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             VoluntaryRetirement = New ClsVoluntaryRetirement(ParentRefID, False, My.Settings.gCurrentUserID, False)
             VoluntaryRetirement.IsReliefUnderSection89 = IsReliefUnderSection89.Checked
             VoluntaryRetirement.IsFallingUnderRule2BA = IsFallingUnderRule2BA.Checked
