@@ -451,12 +451,7 @@ Public Class DTests
         ' Exported to the sheet and imported back as the import screen's Validate does.
         Dim list As New QUAMEFEN.FrmTransactionParameter
         Dialogs.Answer(Sub() list.Show())
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DeductionExport27Q")
-        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
-        IO.Directory.CreateDirectory(folder)
-        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "27Q"}))
-        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET27Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
-        ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
+        Dim sheet As DataTable = TransactionSheet27Q(org, "DeductionExport27Q")
         sheet.TableName = "DeducteeTransactions2013"
         sheet.DataSet.Tables.Add(ClsDLDataManager.getTable("SELECT ChallanSerial.SerialNumber from ChallanSerial right join HeadEntryTaxDeposit2013 HET on HET.challanid = ChallanSerial.ChallnID where HET.orgid = '" & org & "' and FormCode = '27Q' and FinYear = 2026 and Ch_Qtr= 1", True, False))
         Dim import As New QUAMEFEN.FrmImportExcel With {.DSOrg = sheet.DataSet, .sImpType = "TRANSACTION"}
@@ -467,6 +462,18 @@ Public Class DTests
         import.Dispose() : list.Dispose()
         regular.Dispose()
     End Sub
+
+    ' The organisation's 27Q deductions of 2026 exported to TRANSACTIONSHEET27Q.xls in a fresh folder of that name under
+    ' the temporary folder, read back as the import screen reads the sheet, and then deleted.
+    Private Function TransactionSheet27Q(org As String, folderName As String) As DataTable
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), folderName)
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "27Q"}))
+        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET27Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
+        ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
+        Return sheet
+    End Function
 
     <Test>
     Public Sub Job32_RecipientsMissingFromA27QSheetAreCreatedWithCodesOfTheirOwn()
@@ -488,12 +495,7 @@ Public Class DTests
         Next
         Dim list As New QUAMEFEN.FrmTransactionParameter
         Dialogs.Answer(Sub() list.Show())
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "RecipientsExport27Q")
-        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
-        IO.Directory.CreateDirectory(folder)
-        Dialogs.Answer(Sub() Program.GetType("QUAMEFEN.modCommon").GetMethod("FillEmpinExcel").Invoke(Nothing, New Object() {"TRANSACTIONSHEET.xls", Nothing, folder, 3, 2026, "27Q"}))
-        Dim sheet As DataTable = New ClsDLDataManager().FetchExcelData2013(IO.Path.Combine(folder, "TRANSACTIONSHEET27Q.xls"), "DeducteeTransactions", 1, 2026, "").Tables(0)
-        ClsDLDataManager.executequery("delete from DeducteeTransactions2013 where Orgid = '" & org & "'", False)
+        Dim sheet As DataTable = TransactionSheet27Q(org, "RecipientsExport27Q")
         ' The rows are paid to two recipients not yet in the data bank; the sheet's Deductee Code column holds their type, as text.
         Assert.That(sheet.Rows.Count, [Is].EqualTo(2))
         Dim exported As DataTable = sheet, ds As DataSet = sheet.DataSet

@@ -608,65 +608,56 @@ Public Class ETests
 
     <Test>
     Public Sub Job35_GasElectricityRowIsTypedAndSavedIntoThePerquisites()
-        Dim emp As String = NewEmployee("ARJUN MENON", "ABMPM2468N")
-        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
-        Dim workspace As Form = defaultForm("FrmRegular")
-        Dialogs.Answer(Sub() workspace.Show())
-        Dim list As Form = defaultForm("FrmEditSalary")
-        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
-        Dim f As Form = defaultForm("FrmSalaryDetails2026")
-        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
-        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
-        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
-        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
-        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
         ' Electricity bought from outside at 24,000, 4,000 recovered; keys pressed while the row's particulars are still empty.
-        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), inside As Boolean = False
-        Dim watcher As New Timer With {.Interval = 100}
-        AddHandler watcher.Tick,
-            Sub()
-                ticks += 1
-                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If Not d.Visible OrElse Not d.Modal Then Continue For
-                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)))
-                    If ticks > 300 Then
-                        d.DialogResult = DialogResult.Cancel : d.Close()
-                    ElseIf TypeOf d Is QUAMEFEN.frmGasWaterElectricityPerquisite Then
-                        ' Shown has given each row its error provider.
-                        If stage <> 1 OrElse CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) Is Nothing Then Continue For
-                        stage = 2
-                        Dim panel = d.Controls.Find("Panel2", True)(0)
-                        inside = {"NOP1", "ddFacilityProvided1", "txtSalary1", "txtAmoRec1", "txtTP1"}.All(Function(n) panel.ClientRectangle.Contains(d.Controls.Find(n, True)(0).Bounds))
-                        For k As Integer = 1 To 2
-                            d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.E)})
-                        Next
-                        d.Controls.Find("NOP1", True)(0).Text = "Electricity"
-                        CType(d.Controls.Find("ddFacilityProvided1", True)(0), Object).SelectedIndex = 2
-                        d.Controls.Find("txtSalary1", True)(0).Text = "24000"
-                        d.Controls.Find("txtAmoRec1", True)(0).Text = "4000"
-                        click("save_grid_changes_and_exit")
-                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
-                        If stage = 0 AndAlso d.Controls.Find("btnPerquisiteGasWaterElectricity", True)(0).Visible Then stage = 1 : click("btnPerquisiteGasWaterElectricity")
-                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmGasWaterElectricityPerquisite)().Any() Then stage = 3 : click("SavePerquisiteCloseBtn")
-                    ElseIf d IsNot f Then
-                        said.Add(TextsOf(d)) : d.DialogResult = DialogResult.Yes
-                    End If
+        Dim inside As Boolean = False
+        Dim saved = PerquisiteRowSaved("ARJUN MENON", "ABMPM2468N", "btnPerquisiteGasWaterElectricity", GetType(QUAMEFEN.frmGasWaterElectricityPerquisite),
+            Function(d As Form)
+                ' Shown has given each row its error provider.
+                If CType(d.GetType().GetField("ErrProv", BF).GetValue(d), Array).GetValue(0) Is Nothing Then Return False
+                Dim panel = d.Controls.Find("Panel2", True)(0)
+                inside = {"NOP1", "ddFacilityProvided1", "txtSalary1", "txtAmoRec1", "txtTP1"}.All(Function(n) panel.ClientRectangle.Contains(d.Controls.Find(n, True)(0).Bounds))
+                For k As Integer = 1 To 2
+                    d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.E)})
                 Next
-            End Sub
-        watcher.Start()
-        CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
-        watcher.Stop() : watcher.Dispose()
-        Dialogs.Answer(Sub() workspace.Dispose())
-        Assert.That({inside, stage}, [Is].EqualTo({True, 3}), String.Join(" | ", said))
-        Assert.That(CDbl(ClsDLDataManager.GetScalarValue("select fld1b from EmployeeSalaryDetails where Salaryid = '" & salaryId & "'")), [Is].EqualTo(20000.0), String.Join(" | ", said))
+                d.Controls.Find("NOP1", True)(0).Text = "Electricity"
+                CType(d.Controls.Find("ddFacilityProvided1", True)(0), Object).SelectedIndex = 2
+                d.Controls.Find("txtSalary1", True)(0).Text = "24000"
+                d.Controls.Find("txtAmoRec1", True)(0).Text = "4000"
+                Return True
+            End Function)
+        Assert.That({inside, saved.Item2}, [Is].EqualTo({True, 3}), String.Join(" | ", saved.Item3))
+        Assert.That(CDbl(ClsDLDataManager.GetScalarValue("select fld1b from EmployeeSalaryDetails where Salaryid = '" & saved.Item1 & "'")), [Is].EqualTo(20000.0), String.Join(" | ", saved.Item3))
     End Sub
 
     <Test>
     Public Sub Job35_ConveyanceMonthKeepsAnAmountTypedWithPaise()
-        Dim emp As String = NewEmployee("RAVI RAO", "ABMPR2468R")
+        ' The month-wise view of the conveyance perquisite; April's employer expenditure typed key by key as 1250.75.
+        Dim shown As String = ""
+        Dim saved = PerquisiteRowSaved("RAVI RAO", "ABMPR2468R", "btnPerquisiteAutomativeConveyance", GetType(QUAMEFEN.frmAutomotiveConveyancePerquisite),
+            Function(d As Form)
+                If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
+                CType(d.Controls.Find("RadioAnnually", True)(0), RadioButton).PerformClick()
+                Dim box = CType(d.Controls.Find("txtExpenditureEmployer1", True)(0), Telerik.WinControls.UI.RadTextBox)
+                Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
+                typed.Focus() : typed.SelectAll()
+                For Each key As Char In "1250.75"
+                    typed.SelectedText = key
+                Next
+                shown = box.Text
+                Return True
+            End Function)
+        Dim stored = ClsDLDataManager.GetScalarValue("select c.ExpenditureIncurredByEmployer from PerquisiteAutomativeConveyance c inner join PerquisiteAutomativeConveyanceSummary s on c.PerquisiteAutomativeConveyanceSummaryId = s.ID where s.ParentRefId = '" & saved.Item1 & "' and c.PeriodTypeID = 1")
+        Assert.That({shown, CStr(saved.Item2)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", saved.Item3))
+        Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", saved.Item3))
+    End Sub
+
+    ' A 2026 salary of 600,000 saved for a new employee; on its perquisite screen the row form behind button is opened,
+    ' filled by fill once that returns True (False: not ready yet) and saved, then the screen is saved. Returns the
+    ' salary's ID, the stage reached (3: both saved) and the messages answered.
+    Private Function PerquisiteRowSaved(name As String, pan As String, button As String, rowForm As Type, fill As Func(Of Form, Boolean)) As Tuple(Of String, Integer, List(Of String))
+        Dim emp As String = NewEmployee(name, pan)
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
         Dim workspace As Form = defaultForm("FrmRegular")
         Dialogs.Answer(Sub() workspace.Show())
         Dim list As Form = defaultForm("FrmEditSalary")
@@ -677,32 +668,24 @@ Public Class ETests
         Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
         Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
         ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
-        ' The month-wise view of the conveyance perquisite; April's employer expenditure typed key by key as 1250.75.
-        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), shown As String = ""
+        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
             Sub()
                 ticks += 1
                 For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not d.Visible OrElse Not d.Modal Then Continue For
-                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)))
+                    Dim click = Sub(control As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(control, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(control, True)(0), Nothing)))
                     If ticks > 300 Then
                         d.DialogResult = DialogResult.Cancel : d.Close()
-                    ElseIf TypeOf d Is QUAMEFEN.frmAutomotiveConveyancePerquisite Then
-                        If stage <> 1 OrElse Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Continue For
+                    ElseIf rowForm.IsInstanceOfType(d) Then
+                        If stage <> 1 Then Continue For
                         stage = 2
-                        CType(d.Controls.Find("RadioAnnually", True)(0), RadioButton).PerformClick()
-                        Dim box = CType(d.Controls.Find("txtExpenditureEmployer1", True)(0), Telerik.WinControls.UI.RadTextBox)
-                        Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
-                        typed.Focus() : typed.SelectAll()
-                        For Each key As Char In "1250.75"
-                            typed.SelectedText = key
-                        Next
-                        shown = box.Text
+                        If Not fill(d) Then stage = 1 : Continue For
                         click("save_grid_changes_and_exit")
                     ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
-                        If stage = 0 AndAlso d.Controls.Find("btnPerquisiteAutomativeConveyance", True)(0).Visible Then stage = 1 : click("btnPerquisiteAutomativeConveyance")
-                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmAutomotiveConveyancePerquisite)().Any() Then stage = 3 : click("SavePerquisiteCloseBtn")
+                        If stage = 0 AndAlso d.Controls.Find(button, True)(0).Visible Then stage = 1 : click(button)
+                        If stage = 2 AndAlso Not Application.OpenForms.Cast(Of Form)().Any(Function(o) rowForm.IsInstanceOfType(o)) Then stage = 3 : click("SavePerquisiteCloseBtn")
                     ElseIf d IsNot f Then
                         said.Add(TextsOf(d)) : d.DialogResult = DialogResult.Yes
                     End If
@@ -712,10 +695,8 @@ Public Class ETests
         CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
         watcher.Stop() : watcher.Dispose()
         Dialogs.Answer(Sub() workspace.Dispose())
-        Dim stored = ClsDLDataManager.GetScalarValue("select c.ExpenditureIncurredByEmployer from PerquisiteAutomativeConveyance c inner join PerquisiteAutomativeConveyanceSummary s on c.PerquisiteAutomativeConveyanceSummaryId = s.ID where s.ParentRefId = '" & salaryId & "' and c.PeriodTypeID = 1")
-        Assert.That({shown, CStr(stage)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", said))
-        Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", said))
-    End Sub
+        Return Tuple.Create(salaryId, stage, said)
+    End Function
 
     <Test>
     Public Sub Job35_SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
