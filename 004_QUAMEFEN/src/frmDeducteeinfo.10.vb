@@ -16,6 +16,7 @@ Partial Public Class frmDeducteeinfo
     ''' without a message and leaves the fields filled so far as they are.
     ''' </summary>
     Private Sub FillData(sTranid As String, Optional ByVal supdate As Boolean = False)
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             If bfill = True Then
                 Dim StrDeducteeType As Integer = 1
@@ -97,7 +98,6 @@ Partial Public Class frmDeducteeinfo
                         sSql = sSql & " and DT.FormCode = '" & Replace(StrCmbFormCode, "'", "''") & "'  and DT.Transactionid='" & Replace(sTranid, "'", "''") & "'"
                     End If
 
-                    Dim dr As OleDb.OleDbDataReader
                     dr = getDataReader(sSql)
                     ' Only the first matching row is used. If nothing matches, HasRows is
                     ' False and the screen values are copied instead.
@@ -363,9 +363,9 @@ Partial Public Class frmDeducteeinfo
                         txtTotaltax.Text = CDbl(IIf(txt5.Text = "", 0, txt5.Text))
                         txtDeductionDate.Text = CDate(IIf(txt6.Text = "", Now.Date.ToShortDateString().ToString(), txt6.Text))
 
-                        ' Tests the section already in the combo. It is replaced from
-                        ' txtSection10 only further down.
-                        Select Case CboC3Section.Text
+                        ' Tests the submitted section, which is copied into the combo
+                        ' further down.
+                        Select Case If(gCurrentFinyear >= 2013, txtSection10.Text, "")
                             Case "4BP", "4AP", "4RP", "4SP", "94BP", "94RP", "94SP"
                                 txtDeductionDate.Text = ""
                         End Select
@@ -507,6 +507,8 @@ Partial Public Class frmDeducteeinfo
             End If
         Catch ex As Exception
 
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
     End Sub
 End Class
