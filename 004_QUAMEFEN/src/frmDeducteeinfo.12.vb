@@ -22,7 +22,7 @@ Partial Public Class frmDeducteeinfo
 
         ' From 2013 the challan header comes from HeadEntryTaxDeposit2013, and the query also
         ' selects section code, Option1, the regime, grossed-up and deposited flags and
-        ' UniqueIdForm121. The earlier query selects none of these.
+        ' UniqueIdForm121. The earlier query selects neither section code nor Option1.
         If iYear >= 2013 Then
             sSql = "SELECT DeducteeMasterRevised.PanRefNumber,DT.RecordFlag as [Record Flag], "
             ' A transaction sequence number of 0 means none was assigned, so the challan's own
@@ -95,6 +95,9 @@ Partial Public Class frmDeducteeinfo
             sSql = sSql & " isnull(DeducteeMasterRevised.PermanentEstablishment,'') as  PermanentEstablishment "
             sSql = sSql & " , DT.AmtPaidExeedOneCrore "
             sSql = sSql & " , DT.AmtPaidExeedTwentyLakh "
+            sSql = sSql & " , ISNULL(DT.IsNewRegime,0) AS IsNewRegime "
+            sSql = sSql & " , ISNULL(DT.IsGrossedUp,0) AS IsGrossedUp "
+            sSql = sSql & " , ISNULL(DT.IsTotalAmountDeposited, 'N') AS IsTotalAmountDeposited, DT.UniqueIdForm121 "
             sSql = sSql & " FROM ((DeducteeTransactionsRevised AS DT "
             sSql = sSql & " INNER JOIN ChallanTranSerial AS cts ON DT.Transactionid = cts.TransactionID ) "
             sSql = sSql & " INNER JOIN DeducteeMasterRevised ON DT.DeducteeId = DeducteeMasterRevised.DeducteeID) "
@@ -110,6 +113,7 @@ Partial Public Class frmDeducteeinfo
         ' Only the first row is read. HasRows decides which comparison runs, so a missing
         ' transaction goes to the original-value comparison.
         rs = getDataReader(sSql)
+        Try
         rs.Read()
 
         If rs.HasRows Then
@@ -361,6 +365,9 @@ Partial Public Class frmDeducteeinfo
             End If
 
         End If
+        Finally
+            rs.Close()
+        End Try
         Return CheckSamevalue
     End Function
 End Class
