@@ -102,8 +102,8 @@ Partial Public Class frmDeducteeinfo
                 txtrateTax.Text <> IIf(DSDataSet.Item("Rate").ToString = "", "0.0000", DSDataSet.Item("Rate").ToString).ToString Or _
                 txtReason.Text <> Trim(DSDataSet.Item("Reason for Lower").ToString) Or _
                 Val(txtTotaltaxDeposited.Text) <> CDbl(IIf(Val(DSDataSet.Item("TotalTaxDeposited").ToString) = 0, 0, DSDataSet.Item("TotalTaxDeposited").ToString)) Or _
-                Chkcorrectbook.Checked = Chksubbook.Checked Or _
-                CDate(txtDatePaymentDate.Text) = CDate(IIf(System.Convert.ToString(FormatDate_ddmmyyyy(CDate(DSDataSet.Item("Date of Payment")))) = "", Now.Date.ToShortDateString().ToString(), System.Convert.ToString(FormatDate_ddmmyyyy(CDate(DSDataSet.Item("Date of Payment")))))) Then
+                Chkcorrectbook.Checked <> Chksubbook.Checked Or _
+                CDate(txtDatePaymentDate.Text) <> CDate(IIf(System.Convert.ToString(FormatDate_ddmmyyyy(CDate(DSDataSet.Item("Date of Payment")))) = "", Now.Date.ToShortDateString().ToString(), System.Convert.ToString(FormatDate_ddmmyyyy(CDate(DSDataSet.Item("Date of Payment")))))) Then
 
                 ' "TU" and "U" mark the transaction amounts as updated for the revised return.
                 DTAmtFlg = "TU"
@@ -114,30 +114,30 @@ Partial Public Class frmDeducteeinfo
                 ' this row is not lost.
                 DTAmtFlg = IIf(IsDBNull(DSDataSet.Item("DTAmtFlag").ToString), "", DSDataSet.Item("DTAmtFlag").ToString)
                 DTARecordFlag = DSDataSet.Item("Record Flag").ToString
-                isChanged = True
+                isChanged = False
             End If
         Else
             ' There is no stored revised row, so the comparison below uses the form's own boxes.
             ' Blank boxes become 0 first because CDbl of empty text throws InvalidCastException.
             If txtAmtpayment.Text = "" Then
                 txtAmtpayment.Text = 0
-                If txtAmtpaymentA.Text = "" Then
-                    txtAmtpaymentA.Text = 0
-                End If
+            End If
+            If txtAmtpaymentA.Text = "" Then
+                txtAmtpaymentA.Text = 0
             End If
 
             If txtAmtpaymentB.Text = "" Then
                 txtAmtpaymentB.Text = 0
-                If txtTotaltax.Text = "" Then
-                    txtTotaltax.Text = 0
-                End If
+            End If
+            If txtTotaltax.Text = "" Then
+                txtTotaltax.Text = 0
             End If
 
             If txtSurcharge.Text = "" Then
                 txtSurcharge.Text = 0
-                If txtTdsamt.Text = "" Then
-                    txtTdsamt.Text = 0
-                End If
+            End If
+            If txtTdsamt.Text = "" Then
+                txtTdsamt.Text = 0
             End If
 
             If txt4.Text = "" Then
@@ -170,6 +170,15 @@ Partial Public Class frmDeducteeinfo
             If txt15.Text = "" Then
                 txt15.Text = 0
             End If
+            If txt3.Text = "" Then
+                txt3.Text = 0
+            End If
+            If txtEcessShec.Text = "" Then
+                txtEcessShec.Text = 0
+            End If
+            If txtTotaltaxDeposited.Text = "" Then
+                txtTotaltaxDeposited.Text = 0
+            End If
 
             ' txt10 is compared as text and txt11 is trimmed; the other boxes are compared as
             ' numbers or dates.
@@ -185,13 +194,14 @@ Partial Public Class frmDeducteeinfo
                    txtReason.Text <> Trim(txt11.Text) Or _
                    CDbl(txtTotaltaxDeposited.Text) <> CDbl(txt12.Text) Or _
                    Chksubbook.Checked <> Chkcorrectbook.Checked Or _
-                   CDate(txtDatePaymentDate.Text) = CDate(txt13.Text) Then
+                   CDate(txtDatePaymentDate.Text) <> CDate(txt13.Text) Then
 
                 DTAmtFlg = "TU"
                 DTARecordFlag = "U"
                 isChanged = True
             End If
         End If
+        DSDataSet.Close()
         Return isChanged
     End Function
 
@@ -263,7 +273,7 @@ Partial Public Class frmDeducteeinfo
                 ' When nothing differs, the stored name flag and record flag are kept.
                 DNameFlg = IIf(IsDBNull(DSDataSet.Item("DNameFlag").ToString), "", DSDataSet.Item("DNameFlag").ToString)
                 DNRecordFlag = DSDataSet.Item("Record Flag").ToString
-                isChanged = True
+                isChanged = False
             End If
         Else
             ' The type code in txt7 is trimmed before it is compared with the first character of
@@ -274,6 +284,7 @@ Partial Public Class frmDeducteeinfo
                 isChanged = True
             End If
         End If
+        DSDataSet.Close()
         Return isChanged
     End Function
 
