@@ -292,10 +292,17 @@ Partial Public Class frmDeducteeinfo
                     ' cmbIsResStatus is set only for 27EQ and is -1 for other forms. So outside
                     ' 27EQ, only 27Q shows the grossed-up and new-regime flags.
                     If cmbIsResStatus.SelectedIndex = 1 Or gCurrentFormCode = "27Q" Then
-                        chkGrossedUp.Checked = Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsGrossedUp").Value)
-                        chkNewRegime.Checked = Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsNewRegime").Value)
-                        chkGrossedUpUser.Checked = Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsGrossedUp").Value)
-                        chkNewRegimeUser.Checked = Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsNewRegime").Value)
+                        chkGrossedUp.Visible = True
+                        chkNewRegime.Visible = True
+                        chkGrossedUpUser.Visible = True
+                        chkNewRegimeUser.Visible = True
+                        RadLabel38.Visible = True
+                        RadLabel31.Visible = True
+                        RadLabel39.Visible = True
+                        chkGrossedUp.Checked = Not IsDBNull(DGDeducteeC3.ChildRows(keyIndex).Cells("IsGrossedUp").Value) AndAlso Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsGrossedUp").Value)
+                        chkNewRegime.Checked = Not IsDBNull(DGDeducteeC3.ChildRows(keyIndex).Cells("IsNewRegime").Value) AndAlso Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsNewRegime").Value)
+                        chkGrossedUpUser.Checked = Not IsDBNull(DGDeducteeC3.ChildRows(keyIndex).Cells("IsGrossedUp").Value) AndAlso Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsGrossedUp").Value)
+                        chkNewRegimeUser.Checked = Not IsDBNull(DGDeducteeC3.ChildRows(keyIndex).Cells("IsNewRegime").Value) AndAlso Convert.ToBoolean(DGDeducteeC3.ChildRows(keyIndex).Cells("IsNewRegime").Value)
                     Else
                         chkGrossedUp.Visible = False
                         chkNewRegime.Visible = False
@@ -351,7 +358,7 @@ Partial Public Class frmDeducteeinfo
         End If
         ' Runs even when no deductee was loaded above.
         GetCertificateNumber()
-        If gCurrentFinyear >= 2026 Then
+        If gCurrentFinyear >= 2026 AndAlso keyIndex <> -1 Then
             If Not IsDBNull(DGDeducteeC3.ChildRows(keyIndex).Cells("UniqueIdForm121").Value) Then
                 txtUniqueIdForm121A.Text = DGDeducteeC3.ChildRows(keyIndex).Cells("UniqueIdForm121").Value
                 txtUniqueIdForm121C.Enabled = False
