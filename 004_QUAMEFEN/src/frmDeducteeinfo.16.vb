@@ -253,10 +253,9 @@ Partial Public Class frmDeducteeinfo
             If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
 
 
-                ' String.IndexOf here is case-sensitive whatever Option Compare says, so
-                ' "transactionsheet.xls" is rejected. FileName is a full path, so a match is never
+                ' The name match ignores case. FileName is a full path, so a match is never
                 ' at index 0.
-                If ofd.FileName.IndexOf("TRANSACTIONSHEET") < 1 Then
+                If ofd.FileName.IndexOf("TRANSACTIONSHEET", StringComparison.OrdinalIgnoreCase) < 1 Then
                     If ofd.FileName = "" Then
                         Me.Cursor = Cursors.Default
                         Exit Sub
