@@ -134,7 +134,9 @@ Partial Public Class frmDeducteeinfo
 
         ' This is reached by every branch except the prosecution exit, so the enabled settings
         ' below override those made in the branches above.
-        Enabledcontrol(GroupBox1)
+        If Not (txt2.Text.Trim().ToUpper() = "PANNOTAVBL" Or txt2.Text.Trim().ToUpper() = "PANAPPLIED" Or txt2.Text.Trim().ToUpper() = "PANINVALID") Then
+            Enabledcontrol(GroupBox1)
+        End If
         txtDeductionDate.Enabled = True
         btnAdd.Enabled = False
         btnaddTransaction.Enabled = False
@@ -222,12 +224,12 @@ Partial Public Class frmDeducteeinfo
         Catch ex As Exception
 
         End Try
-        ' These run on every path, so the correction fields end enabled whatever the year check in
-        ' the 27Q block decided.
-        txtDedContactNoCorrection.Enabled = True
-        txtDedAddressCorrection.Enabled = True
-        txtDedTINCorrection.Enabled = True
-        txtDedEmailIDCorrection.Enabled = True
+        ' These run on every path and apply the same form, flag and year check as the 27Q block.
+        Dim bCorrectionEdit As Boolean = StrCmbFormCode = "27Q" And gCurrentFinyear > 2015 And txt11.Text.Trim().ToUpper() = "C"
+        txtDedContactNoCorrection.Enabled = bCorrectionEdit
+        txtDedAddressCorrection.Enabled = bCorrectionEdit
+        txtDedTINCorrection.Enabled = bCorrectionEdit
+        txtDedEmailIDCorrection.Enabled = bCorrectionEdit
 
         ' In F mode on forms other than 27Q, the PAN, section, amount, date and total tax are
         ' locked, and only the TDS amount stays in focus for editing.
