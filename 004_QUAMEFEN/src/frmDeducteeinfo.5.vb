@@ -116,10 +116,12 @@ Partial Public Class frmDeducteeinfo
                 If Val(txtAmtpaymentA.Text) > Val(txtAmtpayment.Text) Then
                     Call ShowMessage("Amount of cash withdrawal in excess of Rs. 1 crore can not be greater than Payment Amount.", , sProdName, MessageBoxIcon.Information)
                     txtAmtpaymentA.Focus()
+                    Exit Sub
                 End If
                 If Val(txtAmtpaymentB.Text) > Val(txtAmtpayment.Text) Then
                     Call ShowMessage("Amount of cash withdrawal in excess of Rs. 20 lakhs can not be greater than Payment Amount.", , sProdName, MessageBoxIcon.Information)
                     txtAmtpaymentB.Focus()
+                    Exit Sub
                 End If
             End If
             ' The certificate number must be 10 to 15 letters or digits with no spaces or symbols.
@@ -145,7 +147,7 @@ Partial Public Class frmDeducteeinfo
 
                     Else
                         Call ShowMessage("Permanent establishment is mandatory", , sProdName, MessageBoxIcon.Information)
-                        cmbPermanentestablishment.Focusable = True
+                        cmbtxtPermanentestablishment.Focus()
                         Exit Sub
                     End If
                 ElseIf cmbtxtIsResStatus.SelectedIndex = 1 Then
