@@ -91,6 +91,7 @@ Partial Public Class frmDeducteeinfo
                     End Select
 
                     Dim dr As OleDb.OleDbDataReader = DataAccessLayer.ClsDLDataManager.getDataReader(sSql)
+                    Try
                     dr.Read()
                     If dr.HasRows = True Then
                         sDeducteeId = dr("DeducteeId").ToString()
@@ -104,8 +105,8 @@ Partial Public Class frmDeducteeinfo
                                 sSQLUpd = sSQLUpd + " DateAmountPaid='" & IIf(Convert.ToString(ConvertDateForSQL(dr("Date of Payment"))) = "", (ConvertDateForSQL((Now).Date.ToShortDateString().ToString())), Convert.ToString(ConvertDateForSQL(dr("Date of Payment")))) & "' , "
                                 sSQLUpd = sSQLUpd + " TDSAmtUser=" & CDbl(IIf(dr("TDS").ToString() = "", 0, dr("TDS").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " SurchargeAmtUser=" & CDbl(IIf(dr("Surcharge").ToString() = "", 0, dr("Surcharge").ToString())) & " , "
-                                sSQLUpd = sSQLUpd + " ECAmtUser= " & CDbl(dr("Education Cess")) & " , "
-                                sSQLUpd = sSQLUpd + " SHECAmtUser= " & CDbl(dr("SHEC")) & " , "
+                                sSQLUpd = sSQLUpd + " ECAmtUser= " & CDbl(IIf(dr("Education Cess").ToString() = "", 0, dr("Education Cess").ToString())) & " , "
+                                sSQLUpd = sSQLUpd + " SHECAmtUser= " & CDbl(IIf(dr("SHEC").ToString() = "", 0, dr("SHEC").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " TotalAmtUser= " & CDbl(IIf(dr("TotalTaxDeducted").ToString() = "", 0, dr("TotalTaxDeducted").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " TotalTaxDeductedorCollected=" & CDbl(IIf(dr("TotalTaxDeducted").ToString() = "", 0, dr("TotalTaxDeducted").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " TotalTaxDeposited=" & CDbl(IIf(dr("TotalTaxDeposited").ToString() = "", 0, dr("TotalTaxDeposited").ToString())) & " , "
@@ -114,8 +115,8 @@ Partial Public Class frmDeducteeinfo
 
                                 sSQLUpd = sSQLUpd + " RecordFlag ='O' , "
 
-                                sSQLUpd = sSQLUpd + " TOrgRate =" & dr("Rate") & " , "
-                                sSQLUpd = sSQLUpd + " DDTypeT =" & dr("DeducteeType") & " , "
+                                sSQLUpd = sSQLUpd + " TOrgRate =" & IIf(IsDBNull(dr("Rate")), "NULL", dr("Rate")) & " , "
+                                sSQLUpd = sSQLUpd + " DDTypeT =" & IIf(IsDBNull(dr("DeducteeType")), "NULL", dr("DeducteeType")) & " , "
                                 sSQLUpd = sSQLUpd + " DDNameT ='" & dr("Name").ToString().Replace("'", "''") & "' , "
 
                                 sSQLUpd = sSQLUpd + " SectionCode ='" & IIf(IsDBNull(dr("SectionCode")), "", dr("SectionCode").ToString().Replace("'", "''")) & "' , "
@@ -128,7 +129,7 @@ Partial Public Class frmDeducteeinfo
 
                                 strUpd1 = "Update DeducteeTransactions2013 Set RecordFlag = 'O',DTAmtFlag ='' , "
 
-                                strUpd1 = strUpd1 & " DDTypeT =" & dr("DeducteeType") & ", "
+                                strUpd1 = strUpd1 & " DDTypeT =" & IIf(IsDBNull(dr("DeducteeType")), "NULL", dr("DeducteeType")) & ", "
                                 strUpd1 = strUpd1 & " DDNameT ='" & dr("Name").ToString().Replace("'", "''") & "' ,"
 
                                 strUpd1 = strUpd1 & " BulkUpdFlag = 1 "
@@ -140,14 +141,14 @@ Partial Public Class frmDeducteeinfo
                             Case Else
                                 sSQLUpd = "Update DeducteeTransactionsRevised Set "
                                 sSQLUpd = sSQLUpd + " PaymentAmount=" & CDbl(IIf(dr("Amount Paid").ToString() = "", 0, dr("Amount Paid").ToString())) & " , "
-                                sSQLUpd = sSQLUpd + " DateTaxDeducted='" & IIf(Convert.ToString(ConvertDateForSQL(dr("Date of Deduction"))) = "", (Now).Date.ToShortDateString().ToString(), Convert.ToString(ConvertDateForSQL(dr("Date of Deduction")))) & "' , "
+                                sSQLUpd = sSQLUpd + " DateTaxDeducted='" & IIf(Convert.ToString(ConvertDateForSQL(dr("Date of Deduction"))) = "", (ConvertDateForSQL((Now).Date.ToShortDateString().ToString())), Convert.ToString(ConvertDateForSQL(dr("Date of Deduction")))) & "' , "
 
 
-                                sSQLUpd = sSQLUpd + " DateAmountPaid='" & IIf(Convert.ToString(ConvertDateForSQL(dr("Date of Payment"))) = "", (Now).Date.ToShortDateString().ToString(), Convert.ToString(ConvertDateForSQL(dr("Date of Payment")))) & "' , "
+                                sSQLUpd = sSQLUpd + " DateAmountPaid='" & IIf(Convert.ToString(ConvertDateForSQL(dr("Date of Payment"))) = "", (ConvertDateForSQL((Now).Date.ToShortDateString().ToString())), Convert.ToString(ConvertDateForSQL(dr("Date of Payment")))) & "' , "
                                 sSQLUpd = sSQLUpd + " TDSAmtUser=" & CDbl(IIf(dr("TDS").ToString() = "", 0, dr("TDS").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " SurchargeAmtUser=" & CDbl(IIf(dr("Surcharge").ToString() = "", 0, dr("Surcharge").ToString())) & " , "
-                                sSQLUpd = sSQLUpd + " ECAmtUser= " & CDbl(dr("Education Cess")) & " , "
-                                sSQLUpd = sSQLUpd + " SHECAmtUser= " & CDbl(dr("SHEC")) & " , "
+                                sSQLUpd = sSQLUpd + " ECAmtUser= " & CDbl(IIf(dr("Education Cess").ToString() = "", 0, dr("Education Cess").ToString())) & " , "
+                                sSQLUpd = sSQLUpd + " SHECAmtUser= " & CDbl(IIf(dr("SHEC").ToString() = "", 0, dr("SHEC").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " TotalAmtUser= " & CDbl(IIf(dr("TotalTaxDeducted").ToString() = "", 0, dr("TotalTaxDeducted").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " TotalTaxDeductedorCollected=" & CDbl(IIf(dr("TotalTaxDeducted").ToString() = "", 0, dr("TotalTaxDeducted").ToString())) & " , "
                                 sSQLUpd = sSQLUpd + " TotalTaxDeposited=" & CDbl(IIf(dr("TotalTaxDeposited").ToString() = "", 0, dr("TotalTaxDeposited").ToString())) & " , "
@@ -156,8 +157,8 @@ Partial Public Class frmDeducteeinfo
 
                                 sSQLUpd = sSQLUpd + " RecordFlag ='O' , "
 
-                                sSQLUpd = sSQLUpd + " TOrgRate =" & dr("Rate") & " , "
-                                sSQLUpd = sSQLUpd + " DDTypeT =" & dr("DeducteeType") & " , "
+                                sSQLUpd = sSQLUpd + " TOrgRate =" & IIf(IsDBNull(dr("Rate")), "NULL", dr("Rate")) & " , "
+                                sSQLUpd = sSQLUpd + " DDTypeT =" & IIf(IsDBNull(dr("DeducteeType")), "NULL", dr("DeducteeType")) & " , "
                                 sSQLUpd = sSQLUpd + " DDNameT ='" & dr("Name").ToString().Replace("'", "''") & "' , "
                                 sSQLUpd = sSQLUpd + " DTAmtFlag = '' "
 
@@ -169,7 +170,7 @@ Partial Public Class frmDeducteeinfo
 
                                 strUpd1 = "Update DeducteeTransactions Set RecordFlag = 'O',DTAmtFlag ='' , "
 
-                                strUpd1 = strUpd1 & " DDTypeT =" & dr("DeducteeType") & ", "
+                                strUpd1 = strUpd1 & " DDTypeT =" & IIf(IsDBNull(dr("DeducteeType")), "NULL", dr("DeducteeType")) & ", "
                                 strUpd1 = strUpd1 & " DDNameT ='" & dr("Name").ToString().Replace("'", "''") & "' ,"
                                 strUpd1 = strUpd1 & " BulkUpdFlag = 1 "
 
@@ -195,7 +196,9 @@ Partial Public Class frmDeducteeinfo
                     End If
 
 
-                    dr.Close()
+                    Finally
+                        dr.Close()
+                    End Try
 
                 End If
             End If
