@@ -20,7 +20,7 @@ Partial Public Class frmDeducteeinfo
                         Case Is >= 2013
                             sSql = " Select * from ("
                             sSql = sSql & " SELECT DeducteeMaster.PanRefNumber,iif(isnull(DT.RecordFlag,'')='',DeducteeMaster.RecordFlag,DT.RecordFlag) as [Record Flag], "
-                            sSql = sSql & " iif(DT.DD_FVU_ch_Sequenceno=0,HeadEntryTaxDeposit2013.rowno,DT.DD_FVU_ch_Sequenceno) as [Challan No], "
+                            sSql = sSql & " iif(isnull(DT.DD_FVU_ch_Sequenceno,0)=0,HeadEntryTaxDeposit2013.rowno,DT.DD_FVU_ch_Sequenceno) as [Challan No], "
                             sSql = sSql & " DT.DD_FVU_DD_Sequenceno as [DD Record No], iif(isnull(DT.DDNameT,'')='',DeducteeMaster.FirstName,DT.DDNameT) as [Name], DeducteeMaster.PAN, "
                             sSql = sSql & " DT.DateTaxDeducted AS [Date of Deduction], DT.PaymentAmount AS [Amount Paid], DT.TDSAmtUser AS TDS, "
                             sSql = sSql & " DT.SurchargeAmtUser AS Surcharge, DT.ECAmtUser AS [Education Cess], DT.SHECAmtUser AS SHEC, "
@@ -318,7 +318,7 @@ Partial Public Class frmDeducteeinfo
                         Case Else
                             sSql = " Select * from ("
                             sSql = sSql & " SELECT DeducteeMaster.PanRefNumber,"
-                            sSql = sSql & " iif(isnull(DT.RecordFlag,0)=0,DeducteeMaster.RecordFlag,DT.RecordFlag) as [Record Flag], "
+                            sSql = sSql & " iif(isnull(DT.RecordFlag,'')='',DeducteeMaster.RecordFlag,DT.RecordFlag) as [Record Flag], "
                             sSql = sSql & " iif(isnull(DT.DD_FVU_ch_Sequenceno,0)=0,HeadEntryTaxDeposit.rowno,DT.DD_FVU_ch_Sequenceno)  as [Challan Seq.No.], "
                             sSql = sSql & " DT.DD_FVU_DD_Sequenceno as [DD Record No], "
                             sSql = sSql & " iif(isnull(DT.DDNameT,'')='',DeducteeMaster.FirstName,DT.DDNameT) as [Name], DeducteeMaster.PAN, "
