@@ -72,7 +72,8 @@ Public Class frmDigitalSignature
                 CreateDir(Application.StartupPath & "\" & "DgSign")
             End If
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
+            Exit Sub
         End Try
         Dim Dgsrc As String = ""
         Dim dgsign As Boolean = False
@@ -126,12 +127,13 @@ Public Class frmDigitalSignature
                 Next
             End If
             If dgsign = True Then
+                MsgBox(Dgsrc, MsgBoxStyle.Information, sProdName)
                 Try
                     Dim bdata As Byte()
                     bdata = File.ReadAllBytes(DGsource)
                     Dim sig As Byte() = Nothing
                     Dim cert As X509Certificate2 = Nothing
-                    Dim rsa As RSACryptoServiceProvider = TryCast(cert.PrivateKey, RSACryptoServiceProvider)
+                    Dim rsa As RSACryptoServiceProvider = If(cert Is Nothing, Nothing, TryCast(cert.PrivateKey, RSACryptoServiceProvider))
                     Dim hash As Byte()
                     Using sha As SHA256 = SHA256.Create()
                         hash = sha.ComputeHash(bdata)
@@ -180,12 +182,13 @@ Public Class frmDigitalSignature
                 Next
             End If
             If dgsign = True Then
+                MsgBox(Dgsrc, MsgBoxStyle.Information, sProdName)
                 Try
                     Dim bdata As Byte()
                     bdata = File.ReadAllBytes(DGsource)
                     Dim sig As Byte() = Nothing
                     Dim cert As X509Certificate2 = Nothing
-                    Dim rsa As RSACryptoServiceProvider = TryCast(cert.PrivateKey, RSACryptoServiceProvider)
+                    Dim rsa As RSACryptoServiceProvider = If(cert Is Nothing, Nothing, TryCast(cert.PrivateKey, RSACryptoServiceProvider))
                     Dim hash As Byte()
                     Using sha As SHA256 = SHA256.Create()
                         hash = sha.ComputeHash(bdata)
@@ -230,12 +233,13 @@ Public Class frmDigitalSignature
                 Next
             End If
             If dgsign = True Then
+                MsgBox(Dgsrc, MsgBoxStyle.Information, sProdName)
                 Try
                     Dim bdata As Byte()
                     bdata = File.ReadAllBytes(DGsource)
                     Dim sig As Byte() = Nothing
                     Dim cert As X509Certificate2 = Nothing
-                    Dim rsa As RSACryptoServiceProvider = TryCast(cert.PrivateKey, RSACryptoServiceProvider)
+                    Dim rsa As RSACryptoServiceProvider = If(cert Is Nothing, Nothing, TryCast(cert.PrivateKey, RSACryptoServiceProvider))
                     Dim hash As Byte()
                     Using sha As SHA256 = SHA256.Create()
                         hash = sha.ComputeHash(bdata)
@@ -392,6 +396,7 @@ Public Class frmDigitalSignature
     Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton3.CheckedChanged
         If RadioButton3.Checked = True Then
             Checkredio()
+            sSelectDGName()
         End If
     End Sub
 
