@@ -113,10 +113,10 @@ Public Class frmEntertainmentAllowance
             txtAnnuallyEA0.Text = EntertainmentAllowance.ExemptedAllowance
             txtAnnuallyTA0.Text = EntertainmentAllowance.TaxableAllowance
 
-            ' Writing the normalized text back raises TextChanged again, so this handler runs once
+            ' Writing 0 back over non-numeric text raises TextChanged again, so this handler runs once
             ' more; "" becomes "0".
-            txtARAnnually0.Text = CheckNumericValue(txtARAnnually0.Text)
-            txtBasicSalary0.Text = CheckNumericValue(txtBasicSalary0.Text)
+            If Not IsNumeric(txtARAnnually0.Text) Then txtARAnnually0.Text = CheckNumericValue(txtARAnnually0.Text)
+            If Not IsNumeric(txtBasicSalary0.Text) Then txtBasicSalary0.Text = CheckNumericValue(txtBasicSalary0.Text)
             MonthlyARTotal.Text = CheckNumericValue(txtARAnnually0.Text)
             MonthlyBasicSalaryTotal.Text = CheckNumericValue(txtBasicSalary0.Text)
             MonthlyEATotal.Text = CheckNumericValue(txtAnnuallyEA0.Text)
