@@ -177,13 +177,13 @@ Partial Public Class frmFDICalculation
             challanAutoID = "" ' challan table return autoid of the selected challan id next field is from challan table
 
             If Len(gCurrentTransaction) Then
+                FetchDataToEdit()
                 For IDX As Integer = 0 To FrmFDIGrid.DgvOrgList.RowCount - 2
                     If FrmFDIGrid.DgvOrgList.Rows(IDX).Cells("ItemID").Value = gCurrentTransaction Then
                         ChallanSerial = cmbChlnSerial.Text
                         Exit For
                     End If
                 Next
-                FetchDataToEdit()
 
                 If Len(ChallanSerial) Then
 
@@ -231,10 +231,9 @@ Partial Public Class frmFDICalculation
             strQuery = "SELECT ItemID, GLHeadID, CustomerNum, DeducteeID, RecptType, Name, PAN, EffectiveDate, FDPeriod, MaturityDate, Address, ROI, FDAmount, MaturityValue, FDRNum, ModOfInterest, InterestPayablePeriod, InterestPaid, Status, IsTDSApplicable, IsResident, ChallanAttachedID, OrgID, IsSeniorCitizen, CreatedBy, CreatedDate, UpdatedBy, UpdatedDate FROM FDInterestUserData where Orgid = '" & My.Settings.gCurrentOrgID.ToString & "' and ItemID='" & gCurrentTransaction & "'"
             ObjTransaction = ClsDLDataManager.getTable(strQuery, True, False)
 
-            strQuery = "SELECT * FROM FDIChallanAnnexureDetails WHERE ChallanAttachedID='" & ObjTransaction.Rows(0)("ChallanAttachedID").ToString & "' AND FinYear=" & gCurrentFinyear & " AND Quarter='" & gCurrentQuarter & "'"
-            ObjChallanDetail = ClsDLDataManager.getTable(strQuery, True, False)
-
             If ObjTransaction.Rows.Count > 0 Then
+                strQuery = "SELECT * FROM FDIChallanAnnexureDetails WHERE ChallanAttachedID='" & ObjTransaction.Rows(0)("ChallanAttachedID").ToString & "' AND FinYear=" & gCurrentFinyear & " AND Quarter='" & gCurrentQuarter & "'"
+                ObjChallanDetail = ClsDLDataManager.getTable(strQuery, True, False)
                 CurrentTransactionID = ObjTransaction.Rows(0)("ItemID")
 
                 challanAutoID = ObjTransaction.Rows(0)("ChallanAttachedID")
@@ -294,7 +293,6 @@ Partial Public Class frmFDICalculation
 
                 End Try
 
-            End If
 
             CheckBox1.Checked = If(IsDBNull(ObjTransaction.Rows(0).Item("IsResident")), 0, ObjTransaction.Rows(0).Item("IsResident"))
 
@@ -305,6 +303,7 @@ Partial Public Class frmFDICalculation
                 cmbIsAnnexEntry.SelectedIndex = 1
             End If
             CreateAnnexuresLinks(ObjTransaction.Rows(0).Item("DeducteeID").ToString)
+            End If
             Fatcheditdata = False
         Catch ex As Exception
             Call getErrorMsg()
@@ -316,7 +315,7 @@ Partial Public Class frmFDICalculation
 
     Sub CreateAnnexuresLinks(ByVal strDeducteeId As String)
         Dim DTAnn As New DataTable
-        DTAnn = ClsDLDataManager.getTable("SELECT TransactionID FROM DeducteeTransactions2013 WHERE TransactionID IN(SELECT DISTINCT TransactionID FROM FDIChallanAnnexureDetails WHERE ChallanAttachedID='" & sChallanAttachedID & "' and  OrgID='" & My.Settings.gCurrentOrgID & "' AND FinYear=" & gCurrentFinyear & " AND Quarter='" & gCurrentQuarter & "') AND Orgid = '" & My.Settings.gCurrentOrgID & "' AND DeducteeID = '" & CboDeducteeCode.SelectedValue & "' AND Finyear = " & gCurrentFinyear & " AND FormCode = '" & cmbFormCode.Text & "' AND DDqtr = " & gCurrentQuarter & "", True, False)
+        DTAnn = ClsDLDataManager.getTable("SELECT TransactionID FROM DeducteeTransactions2013 WHERE TransactionID IN(SELECT DISTINCT TransactionID FROM FDIChallanAnnexureDetails WHERE ChallanAttachedID='" & sChallanAttachedID & "' and  OrgID='" & My.Settings.gCurrentOrgID & "' AND FinYear=" & gCurrentFinyear & " AND Quarter='" & gCurrentQuarter & "') AND Orgid = '" & My.Settings.gCurrentOrgID & "' AND DeducteeID = '" & strDeducteeId & "' AND Finyear = " & gCurrentFinyear & " AND FormCode = '" & cmbFormCode.Text & "' AND DDqtr = " & gCurrentQuarter & "", True, False)
         If DTAnn.Rows.Count > 0 Then
             Dim ctrCount As Long = 0
             lblNote.Text = "Please ensure to check all details in Annexure-1 entries before generation. Link to entries are given below:"
@@ -336,7 +335,8 @@ Partial Public Class frmFDICalculation
                 Application.DoEvents()
             Next
         Else
-            For Each ctr As Control In pnlAttachedItems.Controls
+            For iCtr As Integer = pnlAttachedItems.Controls.Count - 1 To 0 Step -1
+                Dim ctr As Control = pnlAttachedItems.Controls(iCtr)
                 If ctr.Name.ToLower.Contains("lnk") Then
                     ctr.Dispose()
                     lblNote.Visible = False
