@@ -30,7 +30,7 @@ Partial Public Class frmFDICalculation
             SSql = DataAccessLayer.ClsDLDataManager.ReturnQueryStr("DeducteeType", DeType, My.Settings.gCurrentOrgID, "", "", "", False, "")
 
             dttempDed = dttemp
-            Me.ssqlDed = ssqlDed
+            Me.ssqlDed = SSql
             Clslogger.LogInfo("Query is" & vbNewLine & SSql)
             If dttemp.Rows.Count > 0 Then
                 CboDeDeducteeName.DataSource = Nothing
