@@ -323,6 +323,7 @@ Partial Public Class frmFDICalculation
             If CboDeducteeCode.Text <> "System.Data.DataRowView" And Len(CboDeducteeCode.Text) > 0 Then
                 Dim drobj As DataRow()
                 drobj = dttempDed.Select("[DeducteeID]='" & CboDeducteeCode.SelectedValue & "'")
+                If drobj.Length = 0 Then Exit Sub
 
                 Try
                     ' A blank resident flag is written back as "N" into the cached dttempDed row,
@@ -350,7 +351,7 @@ Partial Public Class frmFDICalculation
                 End If
                 ' Called directly because ToggleStateChanged does not fire when Checked is set to
                 ' the value it already has. cmbFormCode and gCurrentFormCode still get synced.
-                CheckBox1_CheckedChanged(sender, e)
+                CheckBox1_CheckedChanged(sender, CType(Nothing, Telerik.WinControls.UI.StateChangedEventArgs))
             End If
         End If
     End Sub
