@@ -29,7 +29,7 @@ Partial Public Class frmFDICalculation
                 Application.DoEvents()
             End If
         Catch ex As Exception
-            Clslogger.LogInfo(" CboDeDeducteeName loading data frmFDICalculation")
+            Clslogger.LogInfo(" CboDeDeducteeName loading data frmFDICalculation: " & ex.ToString)
         End Try
 
 
