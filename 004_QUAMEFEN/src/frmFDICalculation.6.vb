@@ -186,9 +186,9 @@ Partial Public Class frmFDICalculation
                     ' 2023 to 2025 gives three passes.
                     For yearCount = 0 To CDate(Me.dtMaturity.Text).Year - CDate(Me.dtOpening.Text).Year
                         ' Exit Function returns whatever GenerateApplicaleForThisPeriod already
-                        ' holds, so an earlier match still yields True. Only the year is compared,
-                        ' so dates after maturity but within its year are still checked.
-                        If CDate(RecordsCreatedTillDate).Year > CDate(dtMaturity.Text).Year Then Exit Function
+                        ' holds, so an earlier match still yields True. The walk ends at the first
+                        ' date after maturity.
+                        If CDate(RecordsCreatedTillDate) > CDate(dtMaturity.Text) Then Exit Function
                         ' Matches when the date text contains one of the quarter's months and its
                         ' calendar year equals CurrentFinyear. After the first step the text is
                         ' the Date's default string form, not dd/MM/yyyy.
@@ -207,7 +207,7 @@ Partial Public Class frmFDICalculation
                 ElseIf Me.cmbModOfInt.Text = "On Maturity" Then
                     ' Steps a year at a time, the same as Yearly.
                     For yearCount = 0 To CDate(Me.dtMaturity.Text).Year - CDate(Me.dtOpening.Text).Year
-                        If CDate(RecordsCreatedTillDate).Year > CDate(dtMaturity.Text).Year Then Exit Function
+                        If CDate(RecordsCreatedTillDate) > CDate(dtMaturity.Text) Then Exit Function
                         If Array.FindIndex(GetMonthsOfQuarter(), Function(sMonth) RecordsCreatedTillDate.Contains(sMonth)) >= 0 And CDate(RecordsCreatedTillDate).Year = CurrentFinyear Then
                             'Application created now lets insert bank record if it is not there
                             GenerateApplicaleForThisPeriod = True
@@ -221,7 +221,7 @@ Partial Public Class frmFDICalculation
                 ElseIf Me.cmbModOfInt.Text = "Half Yearly" Then
                     For yearCount = 0 To CDate(Me.dtMaturity.Text).Year - CDate(Me.dtOpening.Text).Year
                         For monthsCount = 0 To 1
-                            If CDate(RecordsCreatedTillDate).Year > CDate(dtMaturity.Text).Year Then Exit Function
+                            If CDate(RecordsCreatedTillDate) > CDate(dtMaturity.Text) Then Exit Function
                             If Array.FindIndex(GetMonthsOfQuarter(), Function(sMonth) RecordsCreatedTillDate.Contains(sMonth)) >= 0 And CDate(RecordsCreatedTillDate).Year = CurrentFinyear Then
                                 'Application created now lets insert bank record if it is not there
                                 GenerateApplicaleForThisPeriod = True
@@ -242,7 +242,7 @@ Partial Public Class frmFDICalculation
                         ' Four steps of three months per pass. With opening 15/01/2023 the dates
                         ' are 15/01, 15/04, 15/07 and 15/10.
                         For monthsCount = 0 To 3
-                            If CDate(RecordsCreatedTillDate).Year > CDate(dtMaturity.Text).Year Then Exit Function
+                            If CDate(RecordsCreatedTillDate) > CDate(dtMaturity.Text) Then Exit Function
                             If Array.FindIndex(GetMonthsOfQuarter(), Function(sMonth) RecordsCreatedTillDate.Contains(sMonth)) >= 0 And CDate(RecordsCreatedTillDate).Year = CurrentFinyear Then
                                 'Application created now lets insert bank record if it is not there
                                 GenerateApplicaleForThisPeriod = True
@@ -257,7 +257,7 @@ Partial Public Class frmFDICalculation
                 ElseIf Me.cmbModOfInt.Text = "Monthly" Then
                     For yearCount = 0 To CDate(Me.dtMaturity.Text).Year - CDate(Me.dtOpening.Text).Year
                         For monthsCount = 0 To 11
-                            If CDate(RecordsCreatedTillDate).Year > CDate(dtMaturity.Text).Year Then Exit Function
+                            If CDate(RecordsCreatedTillDate) > CDate(dtMaturity.Text) Then Exit Function
                             If Array.FindIndex(GetMonthsOfQuarter(), Function(sMonth) RecordsCreatedTillDate.Contains(sMonth)) >= 0 And CDate(RecordsCreatedTillDate).Year = CurrentFinyear Then
                                 'Application created now lets insert bank record if it is not there
                                 GenerateApplicaleForThisPeriod = True
@@ -275,8 +275,9 @@ Partial Public Class frmFDICalculation
             End If
 
         Catch ex As Exception
+            ShowMessage("Error in generating entries: " & ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
-        ' Any parse failure lands in the empty Catch and the current value is returned, which is
+        ' Any parse failure lands in the Catch, which shows a message, and the current value is returned, which is
         ' False unless a match was already found.
         Return GenerateApplicaleForThisPeriod
     End Function
