@@ -10,9 +10,11 @@ Partial Public Class frmFDICalculation
             txtPayablePeriod.Text = 0
             txtInterestPaid.Text = 0
             If dtMaturity.Text <> "" And dtOpening.Text <> "" Then
-                txtFDPeriod.Value = (CDate(dtMaturity.Text).Year - CDate(dtOpening.Text).Year) * 12 + _
-                       CDate(dtMaturity.Text).Month - CDate(dtOpening.Text).Month & "." & _
-                       (CDate(dtMaturity.Text).Day - CDate(dtOpening.Text).Day).ToString("00")
+                Dim iMonths As Integer = (CDate(dtMaturity.Text).Year - CDate(dtOpening.Text).Year) * 12 + _
+                       CDate(dtMaturity.Text).Month - CDate(dtOpening.Text).Month
+                If CDate(dtOpening.Text).AddMonths(iMonths) > CDate(dtMaturity.Text) Then iMonths -= 1
+                txtFDPeriod.Value = iMonths & "." & _
+                       (CDate(dtMaturity.Text) - CDate(dtOpening.Text).AddMonths(iMonths)).Days.ToString("00")
             End If
             Label5.Text = String.Format("({0} Month, {1} Days)", txtFDPeriod.Value.ToString().Split(".")(0).ToString(), txtFDPeriod.Value.ToString().Split(".")(1).ToString())
             Label5.Left = txtFDPeriod.Left - Label5.Width
@@ -46,7 +48,7 @@ Partial Public Class frmFDICalculation
                     End If
                 ElseIf cmbModOfInt.Text = "On Maturity" Then
                     If cmbGLHeadID.Text = "490" Then
-                        txtMaturityAmt.Text = sFDAmount * 2
+                        txtMaturityAmt.Text = sFDAmount * (1 + (sRateofIn / 100) / 1) ^ (1 * (CDate(dtMaturity.Text).Year - CDate(dtOpening.Text).Year))
                         If GenerateApplicaleForThisPeriod(False) = True Then
                             If (CurrentFinyear - CDate(dtOpening.Text).Year) > 1 Then
                                 iDegree = Convert.ToDecimal((sFDAmount * (1 + (sRateofIn / 100) / 1) ^ (1 * (CurrentFinyear - CDate(dtOpening.Text).Year) - 1)) - sFDAmount)
@@ -138,7 +140,7 @@ Partial Public Class frmFDICalculation
 
         Dim lblAlreadyInterestPayment As Double = 0
         Try
-            Dim strSQL As String = "SELECT Sum(InterestPayablePeriod) FROM FDInterestUserData WHERE OrgID='" & My.Settings.gCurrentOrgID.ToString & "' AND CustomerNum='" & Replace(txtCustNumb.Text, "'", "''") & "' AND ItemID<>'" & CurrentTransactionID & "' AND Year(MaturityDate) >= " & CurrentFinyear & " and " & DateTime.Now.ToString("dd/MM/yyyy") & " <= MaturityDate"
+            Dim strSQL As String = "SELECT Sum(InterestPayablePeriod) FROM FDInterestUserData WHERE OrgID='" & My.Settings.gCurrentOrgID.ToString & "' AND CustomerNum='" & Replace(txtCustNumb.Text, "'", "''") & "' AND ItemID<>'" & CurrentTransactionID & "' AND Year(MaturityDate) >= " & CurrentFinyear & " and CONVERT(datetime, '" & DateTime.Now.ToString("yyyy-MM-dd") & "', 120) <= MaturityDate"
             lblAlreadyInterestPayment = DataAccessLayer.ClsDLDataManager.GetScalarValue(strSQL)
         Catch ex As Exception
             lblAlreadyInterestPayment = 0
