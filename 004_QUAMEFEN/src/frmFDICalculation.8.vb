@@ -181,6 +181,7 @@ Partial Public Class frmFDICalculation
             ECRateOriginal = 0
             SHECRAteUser = 0
         End If
+        dr.Close()
     End Sub
 
     Public Function GetCovid19Rates(ByVal CRate As Double, ByVal SectionCodeApplicable As String, ByVal DateTaxDeducted As String, ByVal sectionOption As String, Optional ByVal IsResident As Boolean = False) As Double
@@ -329,6 +330,7 @@ Partial Public Class frmFDICalculation
                 dr = getDataReader(ReturnQueryStr("MasterOtherTaxRate", sectionCode, SelectOption2, FinY))
                 dr.Read()
                 dTaxRateCheck = dr("TaxRate")
+                dr.Close()
                 Call CalcSurECSHEC(Val(dTaxRateCheck), "")
                 ' For 195 the incoming rate is returned unchanged. The master row only drives
                 ' CalcSurECSHEC.
