@@ -138,8 +138,8 @@ Partial Public Class frmFDICalculation
 
     ''' <summary>
     ''' One handler serves all four boxes, so leaving any of them reformats every box.
-    ''' Convert.ToDecimal throws on empty or non-numeric text. When that happens, only the rate is
-    ''' reset to 0, and the boxes after the failing one stay unformatted.
+    ''' Convert.ToDecimal throws on empty or non-numeric text. When that happens, the rate is reset
+    ''' to 0 only if the rate itself is not a number, and the boxes after the failing one stay unformatted.
     ''' </summary>
     Private Sub txtROIn_LostFocus(sender As Object, e As EventArgs) Handles txtFDAmount.LostFocus, txtMaturityAmt.LostFocus, txtInterestPaid.LostFocus, txtROIn.LostFocus
         Try
@@ -156,7 +156,7 @@ Partial Public Class frmFDICalculation
             If Val(txtFDAmount.Text) < 1 Then txtMaturityAmt.Text = 0
 
         Catch ex As Exception
-            txtROIn.Text = 0
+            If Not IsNumeric(txtROIn.Text) Then txtROIn.Text = 0
         End Try
     End Sub
 
