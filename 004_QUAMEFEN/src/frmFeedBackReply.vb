@@ -30,11 +30,13 @@ Public Class frmFeedBackReply
       strFeedbackid = MyReader("FeedbackId").ToString
       strStatus = MyReader("Status")
       ReferenceNo = MyReader("ReferenceNo")
+      MyReader.Close()
       MyReader = fdb.getUserRegistrationInfo()
       MyReader.Read()
 
       txtName = MyReader("Fname")
       StrCDKeyNo = MyReader("CDKey")
+      MyReader.Close()
     Catch ex As Exception
       Call getErrorMsg()
     End Try
