@@ -77,7 +77,7 @@ Public Class frmFillingOption
             frmRevisedMaster.Show()
             Me.Close()
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
     End Sub
@@ -221,7 +221,7 @@ Public Class frmFillingOption
 
     Private Sub TstrCmbOrgName_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TstrCmbOrgName.SelectedIndexChanged
         If TstrCmbOrgID.Items.Count > 0 Then
-            My.Settings.gCurrentOrgID = TstrCmbOrgID.ValueMember
+            My.Settings.gCurrentOrgID = TstrCmbOrgName.SelectedValue
             My.Settings.Save()
         End If
     End Sub
