@@ -207,7 +207,7 @@ Partial Public Class frmFreeTransportPerquisite
             ' bulk delete.
             For Each ctl As Control In Panel2.Controls
                 If TypeOf ctl Is CheckBox Then
-                    If CType(ctl, CheckBox).Visible = True Then
+                    If CType(ctl, CheckBox).Visible = True And ctl.Name.Contains("ChkIsRailAir") = False Then
                         CType(ctl, CheckBox).Checked = True
                     End If
                 End If
