@@ -156,7 +156,7 @@ Public Class FrmBulkUpdate
             sSql = " Select * from ("
             sSql = sSql & " SELECT DeducteeMaster.PanRefNumber,"
             sSql = sSql & " iif((isnull(DT.RecordFlag,''))='',DeducteeMaster.RecordFlag,DT.RecordFlag) as [Record Flag], "
-            sSql = sSql & " iif(DT.DD_FVU_ch_Sequenceno=0,HeadEntryTaxDeposit2013.rowno,DT.DD_FVU_ch_Sequenceno)  as [Challan SrNo], "
+            sSql = sSql & " iif(isnull(DT.DD_FVU_ch_Sequenceno,0)=0,HeadEntryTaxDeposit2013.rowno,DT.DD_FVU_ch_Sequenceno)  as [Challan SrNo], "
             sSql = sSql & " DT.DD_FVU_DD_Sequenceno as [DD Record No], "
             sSql = sSql & " iif((isnull(DT.DDNameT,'')=''),DeducteeMaster.FirstName,DT.DDNameT) as [Name], "
             sSql = sSql & " DeducteeMaster.PAN, "
