@@ -784,6 +784,34 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
+    ' C3 (job 62): a cash withdrawal in excess of Rs. 1 crore larger than the amount paid (26Q from 2019) is refused
+    ' on Save, and the deduction stays as it was.
+    <Test>
+    Public Sub Job62_CashWithdrawalAboveTheAmountPaidIsNotSaved()
+        Dim revised As Form = OpenCorrection("PNEC62623A", "CASH CO")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62623A'")
+        Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, AmtPaidExeedOneCrore from DeducteeTransactionsRevised where OrgId = '" & org & "' order by PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
+        Dim before As String = rows()
+        Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
+        Dim info As Form = DefaultForm("frmDeducteeinfo")
+        Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
+        Dim bulk As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of Form)().First(Function(f) f.Name = "FrmBulkUpdate")
+        Grid(bulk, "DgvChSelect").Rows(0).Cells(0).Value = True
+        CType(Member(bulk, "TbConMain"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(bulk, "TbpTransaction"), Telerik.WinControls.UI.RadPageViewPage)
+        Grid(bulk, "DgvBulk").Rows(0).Cells(0).Value = True
+        Assert.That(Dialogs.Answer(Sub() CType(Member(bulk, "btnClose"), Object).PerformClick()), [Is].Empty)
+        Dim deductions = Grid(info, "DGDeducteeC3")
+        deductions.CurrentRow = deductions.Rows(0)
+        info.GetType().GetMethod("SelectDeducteeDoubleClick", BF).Invoke(info, Nothing)
+        GetType(Control).GetMethod("OnKeyDown", BF).Invoke(deductions, New Object() {New KeyEventArgs(Keys.Enter)})
+        CType(Member(info, "btnModify"), Object).PerformClick()
+        CType(Member(info, "txtAmtpaymentA"), Control).Text = "20000"
+        Dim said = Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick())
+        Assert.That(said.Count, [Is].EqualTo(1), String.Join(" | ", said))
+        Assert.That(rows(), [Is].EqualTo(before))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
     ' C3 (job 62): bulk update's search by date of payment (30/04/2026, day first) finds the challan's two deductions.
     <Test>
     Public Sub Job62_BulkUpdateFindsDeductionsByDateOfPayment()
