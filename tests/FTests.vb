@@ -784,14 +784,8 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): a cash withdrawal in excess of Rs. 1 crore larger than the amount paid (26Q from 2019) is refused
-    ' on Save, and the deduction stays as it was.
-    <Test>
-    Public Sub Job62_CashWithdrawalAboveTheAmountPaidIsNotSaved()
-        Dim revised As Form = OpenCorrection("PNEC62623A", "CASH CO")
-        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62623A'")
-        Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, AmtPaidExeedOneCrore from DeducteeTransactionsRevised where OrgId = '" & org & "' order by PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
-        Dim before As String = rows()
+    ' C3 (job 62): Deductee Details, Bulk Update picks the first challan's first deduction, which opens in Modify.
+    Private Function FirstDeductionInModify(revised As Form) As Form
         Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
         Dim info As Form = DefaultForm("frmDeducteeinfo")
         Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
@@ -805,10 +799,34 @@ Public Class FTests
         info.GetType().GetMethod("SelectDeducteeDoubleClick", BF).Invoke(info, Nothing)
         GetType(Control).GetMethod("OnKeyDown", BF).Invoke(deductions, New Object() {New KeyEventArgs(Keys.Enter)})
         CType(Member(info, "btnModify"), Object).PerformClick()
+        Return info
+    End Function
+
+    ' C3 (job 62): a cash withdrawal in excess of Rs. 1 crore larger than the amount paid (26Q from 2019) is refused
+    ' on Save, and the deduction stays as it was.
+    <Test>
+    Public Sub Job62_CashWithdrawalAboveTheAmountPaidIsNotSaved()
+        Dim revised As Form = OpenCorrection("PNEC62623A", "CASH CO")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62623A'")
+        Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, AmtPaidExeedOneCrore from DeducteeTransactionsRevised where OrgId = '" & org & "' order by PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
+        Dim before As String = rows()
+        Dim info As Form = FirstDeductionInModify(revised)
         CType(Member(info, "txtAmtpaymentA"), Control).Text = "20000"
         Dim said = Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick())
         Assert.That(said.Count, [Is].EqualTo(1), String.Join(" | ", said))
         Assert.That(rows(), [Is].EqualTo(before))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    ' C3 (job 62): a deduction whose deductee name alone is corrected keeps its amounts unflagged (DTAmtFlag not "TU").
+    <Test>
+    Public Sub Job62_NameCorrectionLeavesTheAmountsUnflagged()
+        Dim revised As Form = OpenCorrection("PNEC62624A", "NAME ONLY CO")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62624A'")
+        Dim info As Form = FirstDeductionInModify(revised)
+        CType(Member(info, "txtDeducteeName"), Control).Text = "RAMESH KUMAR SHARMA"
+        Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select RecordFlag + ':' + isnull(DTAmtFlag, '') from DeducteeTransactionsRevised where OrgId = '" & org & "' and PaymentAmount = 10000"), [Is].EqualTo("U:"))
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
