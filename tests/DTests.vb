@@ -587,4 +587,36 @@ Public Class DTests
         Dim shown = CType(list.Controls.Find("DgvOrgList", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("FDRNum").Value)
         Assert.That(shown, [Is].EquivalentTo({"FD778", "FD779"}))
     End Sub
+    ' Opens the FD-interest users list of a new bank organisation (quarter 1 of 2026) that has one deductee, MEERA IYER.
+    Private Function OpenFDInterestList(bank As String, ByRef regular As Object) As Form
+        Dim org As String = NewOrganisation(bank)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.GroupName = bank.ToUpper
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 1, 'MEERA IYER', 'ABCPI1234M', 1)", False)
+        ClsDLDataManager.executequery("insert into FDInterestUserData (ItemID, GLHeadID, CustomerNum, Name, FDRNum, EffectiveDate, MaturityDate, IsTDSApplicable, IsResident, OrgID) values ('" & Guid.NewGuid.ToString & "', '475', 'C3001', 'MEERA IYER', 'FD901', '2026-04-01', '" & Date.Today.AddYears(1).ToString("yyyy-MM-dd") & "', 1, 1, '" & org & "')", False)
+        Dim r As Object = DefaultForm("FrmRegular")
+        regular = r
+        Dialogs.Answer(Sub()
+                           r.Show()
+                           r.UpdateFDInterestMenu()
+                       End Sub)
+        Dim tree As TreeView = r.RadTreeView9
+        Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes(0), MouseButtons.Left, 1, 0, 0)}))
+        Return CType(r.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
+    End Function
+
+    <Test>
+    Public Sub Job33_PickingTheFDDeducteeSetsTheFormCodeItsResidenceGives()
+        Dim regular As Object = Nothing
+        Dim list As Form = OpenFDInterestList("Zaltarel Bank Nashik", regular)
+        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewChln", BF).GetValue(list).PerformClick())
+        Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+        Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
+        ' 27Q chosen first; MEERA IYER has no resident flag, which gives 26Q (the resident box stays checked).
+        Dialogs.Answer(Sub() c("cmbFormCode").SelectedIndex = 1)
+        Dialogs.Answer(Sub() c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact("MEERA IYER"))
+        Assert.That(c("cmbFormCode").Text, [Is].EqualTo("26Q"))
+        regular.Dispose()
+    End Sub
 End Class
