@@ -619,4 +619,14 @@ Public Class DTests
         Assert.That(c("cmbFormCode").Text, [Is].EqualTo("26Q"))
         regular.Dispose()
     End Sub
+
+    <Test>
+    Public Sub Job33_EditingAnFDDeletedSinceTheListWasShownShowsNoError()
+        Dim regular As Object = Nothing
+        Dim list As Form = OpenFDInterestList("Zaltarel Bank Satara", regular)
+        ' Another user deletes the FD while this list still shows it.
+        ClsDLDataManager.executequery("delete from FDInterestUserData where FDRNum = 'FD901' and OrgID = '" & QUAMEFEN.My.MySettings.Default.gCurrentOrgID & "'", False)
+        Assert.That(Dialogs.Answer(Sub() list.GetType().GetField("_TlsEditChln", BF).GetValue(list).PerformClick()), [Is].Empty)
+        regular.Dispose()
+    End Sub
 End Class
