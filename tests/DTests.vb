@@ -606,12 +606,17 @@ Public Class DTests
         Return CType(r.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
     End Function
 
+    ' A blank FD form, from New on that list.
+    Private Function BlankFDForm(bank As String, ByRef regular As Object) As Form
+        Dim list As Form = OpenFDInterestList(bank, regular)
+        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewChln", BF).GetValue(list).PerformClick())
+        Return CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+    End Function
+
     <Test>
     Public Sub Job33_PickingTheFDDeducteeSetsTheFormCodeItsResidenceGives()
         Dim regular As Object = Nothing
-        Dim list As Form = OpenFDInterestList("Zaltarel Bank Nashik", regular)
-        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewChln", BF).GetValue(list).PerformClick())
-        Dim fd As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+        Dim fd As Form = BlankFDForm("Zaltarel Bank Nashik", regular)
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
         ' 27Q chosen first; MEERA IYER has no resident flag, which gives 26Q (the resident box stays checked).
         Dialogs.Answer(Sub() c("cmbFormCode").SelectedIndex = 1)
@@ -627,6 +632,36 @@ Public Class DTests
         ' Another user deletes the FD while this list still shows it.
         ClsDLDataManager.executequery("delete from FDInterestUserData where FDRNum = 'FD901' and OrgID = '" & QUAMEFEN.My.MySettings.Default.gCurrentOrgID & "'", False)
         Assert.That(Dialogs.Answer(Sub() list.GetType().GetField("_TlsEditChln", BF).GetValue(list).PerformClick()), [Is].Empty)
+        regular.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job33_FDMaturingOnAnEarlierDayOfTheMonthStillGetsItsInterest()
+        Dim regular As Object = Nothing
+        Dim fd As Form = BlankFDForm("Zaltarel Bank Pune", regular)
+        Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                           c("txtCustNumb").Text = "C3003" : c("cmbGLHeadID").Text = "475"
+                           c("dtOpening").Value = New Date(2026, 4, 15) : c("dtMaturity").Value = New Date(2027, 3, 10)
+                           c("txtFDAmount").Text = "100000" : c("txtROIn").Text = "7"
+                       End Sub)
+        ' 10 months and 23 days; 7% of 100000 paid yearly falls in this quarter.
+        Assert.That({c("txtFDPeriod").Value, c("txtPayablePeriod").Text}, [Is].EqualTo(New Object() {10.23D, "7,000.00"}))
+        regular.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job33_FDMaturedBeforeTheQuarterHasNoInterestInIt()
+        Dim regular As Object = Nothing
+        Dim fd As Form = BlankFDForm("Zaltarel Bank Nagpur", regular)
+        Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                           c("txtCustNumb").Text = "C3002" : c("cmbGLHeadID").Text = "475" : c("cmbModOfInt").SelectedIndex = 3
+                           c("dtOpening").Value = New Date(2025, 12, 20) : c("dtMaturity").Value = New Date(2026, 1, 10)
+                           c("txtFDAmount").Text = "100000" : c("txtROIn").Text = "7"
+                       End Sub)
+        ' Monthly interest of a deposit that matured on 10/01/2026: none is payable in April-June 2026.
+        Assert.That({c("cmbModOfInt").Text, c("txtPayablePeriod").Text}, [Is].EqualTo({"Monthly", "0"}))
         regular.Dispose()
     End Sub
 End Class
