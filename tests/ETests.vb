@@ -353,6 +353,60 @@ Public Class ETests
         Assert.That({CDbl(shown), CDbl(salary("fld1a")), CDbl(salary("fld2"))}, [Is].EqualTo({607000.0, 607000.0, 3200.0}))
     End Sub
 
+    <Test>
+    Public Sub Job35_EntertainmentAllowanceKeepsAnAmountTypedWithPaise()
+        ' The entertainment allowance's amount received typed key by key as 1250.75, then saved.
+        Dim emp As String = NewEmployee("ASHA PILLAI", "ABMPP1357P")
+        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
+        Dim workspace As Form = defaultForm("FrmRegular")
+        Dialogs.Answer(Sub() workspace.Show())
+        Dim list As Form = defaultForm("FrmEditSalary")
+        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
+        Dim f As Form = defaultForm("FrmSalaryDetails2026")
+        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
+        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
+        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
+        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
+        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), shown As String = ""
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick,
+            Sub()
+                ticks += 1
+                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not d.Visible OrElse Not d.Modal Then Continue For
+                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)))
+                    If ticks > 300 Then
+                        d.DialogResult = DialogResult.Cancel : d.Close()
+                    ElseIf TypeOf d Is QUAMEFEN.frmEntertainmentAllowance Then
+                        If stage <> 1 OrElse Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Continue For
+                        stage = 2
+                        Dim box = CType(d.Controls.Find("txtARAnnually0", True)(0), Telerik.WinControls.UI.RadTextBox)
+                        Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
+                        typed.Focus() : typed.SelectAll()
+                        For Each key As Char In "1250.75"
+                            typed.SelectedText = key
+                        Next
+                        shown = box.Text
+                        click("save_grid_changes_and_exit")
+                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
+                        If stage = 0 AndAlso d.Controls.Find("btnEntertAllowance", True)(0).Visible Then stage = 1 : click("btnEntertAllowance")
+                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmEntertainmentAllowance)().Any() Then stage = 3 : click("btnAllowanceSaveClose")
+                    ElseIf d IsNot f Then
+                        said.Add(d.Text) : d.DialogResult = DialogResult.Yes
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        CType(f.Controls.Find("btnAllowances", True)(0), Button).PerformClick()
+        watcher.Stop() : watcher.Dispose()
+        Dialogs.Answer(Sub() workspace.Dispose())
+        Dim stored = ClsDLDataManager.GetScalarValue("select AllowanceReceived from AllowanceEntertainmentSummary where ParentRefId = '" & salaryId & "'")
+        Assert.That({shown, CStr(stage)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", said))
+        Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", said))
+    End Sub
+
     ' The salary screen opened by its button: 5,000 typed for April, then the Allowances page picked and the switch without saving
     ' agreed to (nothing stored); 1000.50 pasted for April and saved; on the Retirement page the retrenchment compensation's
     ' form, 3,00,000 as per the industrial dispute act and 8,00,000 received saved: 3,00,000 exempt, 5,00,000 taxable; on the
