@@ -586,6 +586,12 @@ Public Class DTests
         list = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.FrmFDIGrid)().Single()
         Dim shown = CType(list.Controls.Find("DgvOrgList", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("FDRNum").Value)
         Assert.That(shown, [Is].EquivalentTo({"FD778", "FD779"}))
+        ' A saved FD opens for editing with its recipient type and amounts, and no error dialog.
+        Dim saved As DataGridView = CType(list.Controls.Find("DgvOrgList", True)(0), DataGridView)
+        saved.CurrentCell = saved.Rows.Cast(Of DataGridViewRow)().First(Function(r) Equals(r.Cells("FDRNum").Value, "FD778")).Cells("FDRNum")
+        Assert.That(Dialogs.Answer(Sub() list.GetType().GetField("_TlsEditChln", BF).GetValue(list).PerformClick()), [Is].Empty)
+        fd = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmFDICalculation)().Single()
+        Assert.That({c("txtFDRNumDeductee").Text, c("CmbRecipientType").Text, c("txtFDAmount").Text, c("txtPayablePeriod").Text}, [Is].EqualTo({"FD778", "Individual", "100000", "7,000.00"}))
     End Sub
     ' Opens the FD-interest users list of a new bank organisation (quarter 1 of 2026) that has one deductee, MEERA IYER.
     Private Function OpenFDInterestList(bank As String, ByRef regular As Object) As Form

@@ -329,7 +329,8 @@ Namespace Telerik.WinControls.UI
                 Return If(it Is Nothing, Nothing, it.Value)
             End Get
             Set(value As Object)
-                If DataSource IsNot Nothing Then
+                ' With no ValueMember a bound item's value is the item itself (Wrap), found below.
+                If DataSource IsNot Nothing AndAlso Not String.IsNullOrEmpty(ValueMember) Then
                     MyBase.SelectedValue = value
                     Return
                 End If
