@@ -356,55 +356,22 @@ Public Class ETests
     <Test>
     Public Sub Job35_EntertainmentAllowanceKeepsAnAmountTypedWithPaise()
         ' The entertainment allowance's amount received typed key by key as 1250.75, then saved.
-        Dim emp As String = NewEmployee("ASHA PILLAI", "ABMPP1357P")
-        Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
-        Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
-        Dim workspace As Form = defaultForm("FrmRegular")
-        Dialogs.Answer(Sub() workspace.Show())
-        Dim list As Form = defaultForm("FrmEditSalary")
-        list.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(list, {Nothing, EventArgs.Empty})
-        Dim f As Form = defaultForm("FrmSalaryDetails2026")
-        PickFirstEmployee(Sub() CType(f.Controls.Find("Button3", True)(0), Button).PerformClick())
-        f.Controls.Find("TxtFld1a", True)(0).Text = "600000"
-        Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
-        Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
-        ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
-        Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String), shown As String = ""
-        Dim watcher As New Timer With {.Interval = 100}
-        AddHandler watcher.Tick,
-            Sub()
-                ticks += 1
-                For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If Not d.Visible OrElse Not d.Modal Then Continue For
-                    Dim click = Sub(name As String) d.BeginInvoke(New Action(Sub() CType(d.Controls.Find(name, True)(0), Control).GetType().GetMethod("PerformClick").Invoke(d.Controls.Find(name, True)(0), Nothing)))
-                    If ticks > 300 Then
-                        d.DialogResult = DialogResult.Cancel : d.Close()
-                    ElseIf TypeOf d Is QUAMEFEN.frmEntertainmentAllowance Then
-                        If stage <> 1 OrElse Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Continue For
-                        stage = 2
-                        Dim box = CType(d.Controls.Find("txtARAnnually0", True)(0), Telerik.WinControls.UI.RadTextBox)
-                        Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
-                        typed.Focus() : typed.SelectAll()
-                        For Each key As Char In "1250.75"
-                            typed.SelectedText = key
-                        Next
-                        shown = box.Text
-                        click("save_grid_changes_and_exit")
-                    ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
-                        If stage = 0 AndAlso d.Controls.Find("btnEntertAllowance", True)(0).Visible Then stage = 1 : click("btnEntertAllowance")
-                        If stage = 2 AndAlso Not Application.OpenForms.OfType(Of QUAMEFEN.frmEntertainmentAllowance)().Any() Then stage = 3 : click("btnAllowanceSaveClose")
-                    ElseIf d IsNot f Then
-                        said.Add(d.Text) : d.DialogResult = DialogResult.Yes
-                    End If
+        Dim shown As String = ""
+        Dim saved = PerquisiteRowSaved("ASHA PILLAI", "ABMPP1357P", "btnEntertAllowance", GetType(QUAMEFEN.frmEntertainmentAllowance),
+            Function(d As Form)
+                If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
+                Dim box = CType(d.Controls.Find("txtARAnnually0", True)(0), Telerik.WinControls.UI.RadTextBox)
+                Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
+                typed.Focus() : typed.SelectAll()
+                For Each key As Char In "1250.75"
+                    typed.SelectedText = key
                 Next
-            End Sub
-        watcher.Start()
-        CType(f.Controls.Find("btnAllowances", True)(0), Button).PerformClick()
-        watcher.Stop() : watcher.Dispose()
-        Dialogs.Answer(Sub() workspace.Dispose())
-        Dim stored = ClsDLDataManager.GetScalarValue("select AllowanceReceived from AllowanceEntertainmentSummary where ParentRefId = '" & salaryId & "'")
-        Assert.That({shown, CStr(stage)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", said))
-        Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", said))
+                shown = box.Text
+                Return True
+            End Function, "btnAllowances", "btnAllowanceSaveClose")
+        Dim stored = ClsDLDataManager.GetScalarValue("select AllowanceReceived from AllowanceEntertainmentSummary where ParentRefId = '" & saved.Item1 & "'")
+        Assert.That({shown, CStr(saved.Item2)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", saved.Item3))
+        Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", saved.Item3))
     End Sub
 
     ' The salary screen opened by its button: 5,000 typed for April, then the Allowances page picked and the switch without saving
@@ -705,10 +672,10 @@ Public Class ETests
         Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", saved.Item3))
     End Sub
 
-    ' A 2026 salary of 600,000 saved for a new employee; on its perquisite screen the row form behind button is opened,
-    ' filled by fill once that returns True (False: not ready yet) and saved, then the screen is saved. Returns the
-    ' salary's ID, the stage reached (3: both saved) and the messages answered.
-    Private Function PerquisiteRowSaved(name As String, pan As String, button As String, rowForm As Type, fill As Func(Of Form, Boolean)) As Tuple(Of String, Integer, List(Of String))
+    ' A 2026 salary of 600,000 saved for a new employee; on its perquisite screen (or the one behind page, saved by
+    ' pageSave) the row form behind button is opened, filled by fill once that returns True (False: not ready yet) and
+    ' saved, then the screen is saved. Returns the salary's ID, the stage reached (3: both saved) and the messages answered.
+    Private Function PerquisiteRowSaved(name As String, pan As String, button As String, rowForm As Type, fill As Func(Of Form, Boolean), Optional page As String = "btnPerquisite", Optional pageSave As String = "SavePerquisiteCloseBtn") As Tuple(Of String, Integer, List(Of String))
         Dim emp As String = NewEmployee(name, pan)
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
@@ -739,14 +706,14 @@ Public Class ETests
                         click("save_grid_changes_and_exit")
                     ElseIf TypeOf d Is QUAMEFEN.frmSalary2021 Then
                         If stage = 0 AndAlso d.Controls.Find(button, True)(0).Visible Then stage = 1 : click(button)
-                        If stage = 2 AndAlso Not Application.OpenForms.Cast(Of Form)().Any(Function(o) rowForm.IsInstanceOfType(o)) Then stage = 3 : click("SavePerquisiteCloseBtn")
+                        If stage = 2 AndAlso Not Application.OpenForms.Cast(Of Form)().Any(Function(o) rowForm.IsInstanceOfType(o)) Then stage = 3 : click(pageSave)
                     ElseIf d IsNot f Then
                         said.Add(TextsOf(d)) : d.DialogResult = DialogResult.Yes
                     End If
                 Next
             End Sub
         watcher.Start()
-        CType(f.Controls.Find("btnPerquisite", True)(0), Button).PerformClick()
+        CType(f.Controls.Find(page, True)(0), Button).PerformClick()
         watcher.Stop() : watcher.Dispose()
         Dialogs.Answer(Sub() workspace.Dispose())
         Return Tuple.Create(salaryId, stage, said)

@@ -666,21 +666,9 @@ Public Class FTests
         Dim revised As Form = OpenCorrection("PNEC62621A", "DEDUCTION CO")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62621A'")
         Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, TotalTaxDeposited from DeducteeTransactionsRevised where OrgId = '" & org & "' order by RecordFlag, PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
-        Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
-        Dim info As Form = DefaultForm("frmDeducteeinfo")
-        Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
-        Dim bulk As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of Form)().First(Function(f) f.Name = "FrmBulkUpdate")
-        Grid(bulk, "DgvChSelect").Rows(0).Cells(0).Value = True
-        CType(Member(bulk, "TbConMain"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(bulk, "TbpTransaction"), Telerik.WinControls.UI.RadPageViewPage)
-        Grid(bulk, "DgvBulk").Rows(0).Cells(0).Value = True
-        Assert.That(Dialogs.Answer(Sub() CType(Member(bulk, "btnClose"), Object).PerformClick()), [Is].Empty)
-        Dim deductions = Grid(info, "DGDeducteeC3")
-        Assert.That(deductions.Rows.Count, [Is].EqualTo(1))
         ' The row is picked (as a click does), Enter enables Modify; 10000 paid (TDS 1000) becomes 8000 (TDS 800).
-        deductions.CurrentRow = deductions.Rows(0)
-        info.GetType().GetMethod("SelectDeducteeDoubleClick", BF).Invoke(info, Nothing)
-        GetType(Control).GetMethod("OnKeyDown", BF).Invoke(deductions, New Object() {New KeyEventArgs(Keys.Enter)})
-        CType(Member(info, "btnModify"), Object).PerformClick()
+        Dim info As Form = FirstDeductionInModify(revised)
+        Assert.That(Grid(info, "DGDeducteeC3").Rows.Count, [Is].EqualTo(1))
         Dim box = Function(n As String) CType(Member(info, n), Control)
         box("txtAmtpayment").Text = "8000" : box("txtTdsamt").Text = "800" : box("txtTotaltax").Text = "800" : box("txtTotaltaxDeposited").Text = "1000"
         Assert.That(Dialogs.Answer(Sub() CType(Member(info, "btnSave"), Object).PerformClick()).Count, [Is].EqualTo(1))
@@ -784,7 +772,8 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): Deductee Details, Bulk Update picks the first challan's first deduction, which opens in Modify.
+    ' C3 (job 62): Deductee Details, Bulk Update picks the first challan's first deduction; picked as a click does, Enter
+    ' enables Modify, which opens it.
     Private Function FirstDeductionInModify(revised As Form) As Form
         Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
         Dim info As Form = DefaultForm("frmDeducteeinfo")
