@@ -360,13 +360,7 @@ Public Class ETests
         Dim saved = PerquisiteRowSaved("ASHA PILLAI", "ABMPP1357P", "btnEntertAllowance", GetType(QUAMEFEN.frmEntertainmentAllowance),
             Function(d As Form)
                 If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
-                Dim box = CType(d.Controls.Find("txtARAnnually0", True)(0), Telerik.WinControls.UI.RadTextBox)
-                Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
-                typed.Focus() : typed.SelectAll()
-                For Each key As Char In "1250.75"
-                    typed.SelectedText = key
-                Next
-                shown = box.Text
+                shown = TypedKeyByKey(CType(d.Controls.Find("txtARAnnually0", True)(0), Telerik.WinControls.UI.RadTextBox), "1250.75")
                 Return True
             End Function, "btnAllowances", "btnAllowanceSaveClose")
         Dim stored = ClsDLDataManager.GetScalarValue("select AllowanceReceived from AllowanceEntertainmentSummary where ParentRefId = '" & saved.Item1 & "'")
@@ -658,19 +652,23 @@ Public Class ETests
             Function(d As Form)
                 If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
                 CType(d.Controls.Find("RadioAnnually", True)(0), RadioButton).PerformClick()
-                Dim box = CType(d.Controls.Find("txtExpenditureEmployer1", True)(0), Telerik.WinControls.UI.RadTextBox)
-                Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
-                typed.Focus() : typed.SelectAll()
-                For Each key As Char In "1250.75"
-                    typed.SelectedText = key
-                Next
-                shown = box.Text
+                shown = TypedKeyByKey(CType(d.Controls.Find("txtExpenditureEmployer1", True)(0), Telerik.WinControls.UI.RadTextBox), "1250.75")
                 Return True
             End Function)
         Dim stored = ClsDLDataManager.GetScalarValue("select c.ExpenditureIncurredByEmployer from PerquisiteAutomativeConveyance c inner join PerquisiteAutomativeConveyanceSummary s on c.PerquisiteAutomativeConveyanceSummaryId = s.ID where s.ParentRefId = '" & saved.Item1 & "' and c.PeriodTypeID = 1")
         Assert.That({shown, CStr(saved.Item2)}, [Is].EqualTo({"1250.75", "3"}), String.Join(" | ", saved.Item3))
         Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", saved.Item3))
     End Sub
+
+    ' Types text into box key by key, as a user does, and returns what the box then shows.
+    Private Function TypedKeyByKey(box As Telerik.WinControls.UI.RadTextBox, text As String) As String
+        Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
+        typed.Focus() : typed.SelectAll()
+        For Each key As Char In text
+            typed.SelectedText = key
+        Next
+        Return box.Text
+    End Function
 
     ' A 2026 salary of 600,000 saved for a new employee; on its perquisite screen (or the one behind page, saved by
     ' pageSave) the row form behind button is opened, filled by fill once that returns True (False: not ready yet) and

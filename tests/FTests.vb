@@ -772,15 +772,22 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): Deductee Details, Bulk Update picks the first challan's first deduction; picked as a click does, Enter
-    ' enables Modify, which opens it.
-    Private Function FirstDeductionInModify(revised As Form) As Form
+    ' C3 (job 62): Deductee Details' Bulk Update with the first challan ticked, on its deductions page; info: Deductee Details.
+    Private Function BulkUpdateOnFirstChallan(revised As Form, ByRef info As Form) As Form
         Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
-        Dim info As Form = DefaultForm("frmDeducteeinfo")
-        Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
+        Dim details As Form = DefaultForm("frmDeducteeinfo")
+        info = details
+        Dialogs.Answer(Sub() CType(Member(details, "btnBulkUpdate"), Object).PerformClick())
         Dim bulk As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of Form)().First(Function(f) f.Name = "FrmBulkUpdate")
         Grid(bulk, "DgvChSelect").Rows(0).Cells(0).Value = True
         CType(Member(bulk, "TbConMain"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(bulk, "TbpTransaction"), Telerik.WinControls.UI.RadPageViewPage)
+        Return bulk
+    End Function
+
+    ' C3 (job 62): there the first deduction is ticked and picked as a click does; Enter enables Modify, which opens it.
+    Private Function FirstDeductionInModify(revised As Form) As Form
+        Dim info As Form = Nothing
+        Dim bulk As Form = BulkUpdateOnFirstChallan(revised, info)
         Grid(bulk, "DgvBulk").Rows(0).Cells(0).Value = True
         Assert.That(Dialogs.Answer(Sub() CType(Member(bulk, "btnClose"), Object).PerformClick()), [Is].Empty)
         Dim deductions = Grid(info, "DGDeducteeC3")
@@ -823,12 +830,7 @@ Public Class FTests
     <Test>
     Public Sub Job62_BulkUpdateFindsDeductionsByDateOfPayment()
         Dim revised As Form = OpenCorrection("PNEC62622A", "DATE SEARCH CO")
-        Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
-        Dim info As Form = DefaultForm("frmDeducteeinfo")
-        Dialogs.Answer(Sub() CType(Member(info, "btnBulkUpdate"), Object).PerformClick())
-        Dim bulk As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of Form)().First(Function(f) f.Name = "FrmBulkUpdate")
-        Grid(bulk, "DgvChSelect").Rows(0).Cells(0).Value = True
-        CType(Member(bulk, "TbConMain"), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(Member(bulk, "TbpTransaction"), Telerik.WinControls.UI.RadPageViewPage)
+        Dim bulk As Form = BulkUpdateOnFirstChallan(revised, Nothing)
         CType(Member(bulk, "CboSearchType"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 5
         CType(Member(bulk, "txtSearch"), Control).Text = "30/04/2026"
         Assert.That(Dialogs.Answer(Sub() CType(Member(bulk, "btnGo"), Object).PerformClick()), [Is].Empty)
