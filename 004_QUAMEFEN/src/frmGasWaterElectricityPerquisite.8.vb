@@ -146,7 +146,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
                 ' This runs after the detail rows are saved, so the summary follows them. The
                 ' salary id has its single quotes doubled before it goes into the SQL text. A
                 ' non-numeric total is written as 0.
-                ClsDLDataManager.executequery("UPDATE PerquisiteGasWaterElectricitySummary SET  TaxablePerquisites=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text) & ", IsPerquisiteComputed=1, IsYearly=0 WHERE ParentRefId='" & Replace(SalaryObject.Salaryid, "'", "''") & "'", True)
+                ClsDLDataManager.executequery("UPDATE PerquisiteGasWaterElectricitySummary SET  TaxablePerquisites=" & CheckNumericValue(txtTaxablePerquisiteTotal.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ", IsPerquisiteComputed=1, IsYearly=0 WHERE ParentRefId='" & Replace(SalaryObject.Salaryid, "'", "''") & "'", True)
             End If
             SaveData = True
             ShowMessage("Records saved/updated successfully.", MessageBoxButtons.OK, modCommon.sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
