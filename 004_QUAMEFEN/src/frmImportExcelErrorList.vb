@@ -40,12 +40,12 @@ Public Class frmImportExcelErrorList
                 End If
             End If
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, "", MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        ' Once one page is drawn, later PrintPage calls in the same job draw nothing.
+        ' Once the last page is drawn, later PrintPage calls in the same job draw nothing.
         If PrintDone = True Then Exit Sub
         ' Setup Font
         Dim printFont As Font = New System.Drawing.Font("Arial", 10)
@@ -77,8 +77,11 @@ Public Class frmImportExcelErrorList
         ' 1-based, hence bw + 1.
         e.Graphics.MeasureString(Mid(RichTextBox1.Text, bw + 1), printFont, New System.Drawing.SizeF(pWdth, pHght), sf, charsfitted, linesFilled)
         e.Graphics.DrawString(Mid(RichTextBox1.Text, bw + 1), printFont, System.Drawing.Brushes.Black, PrintArea, sf)
+        printFont.Dispose()
+        sf.Dispose()
         bw = bw + charsfitted
-        PrintDone = True
+        e.HasMorePages = charsfitted > 0 AndAlso bw < RichTextBox1.Text.Length
+        PrintDone = Not e.HasMorePages
         If e.HasMorePages Then
             Exit Sub
         Else
@@ -98,9 +101,8 @@ Public Class frmImportExcelErrorList
                 If .ShowDialog = DialogResult.OK Then
                     ' Kept so the next save proposes the last chosen path.
                     FileName = .FileName
-                    ' Copies the log file on disk, not the box text; True overwrites an existing
-                    ' file.
-                    System.IO.File.Copy(My.Application.Info.DirectoryPath & "\Errorlog\Importerrorlog.txt", FileName, True)
+                    ' Writes the box text as plain text; an existing file is overwritten.
+                    RichTextBox1.SaveFile(FileName, RichTextBoxStreamType.PlainText)
                 End If
             End With
         Catch ex As Exception
