@@ -18,17 +18,17 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 sender.Text = "0"
             End If
 
-            ' Removes runs of letters along with the character just before them, unless that
-            ' character is '@' or '.'. Assigning the result raises TextChanged again.
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            ' Removes runs of letters that follow a character other than '@' or '.'. Assigning
+            ' the result raises TextChanged again.
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             ' Only an edit to the outstanding balance recalculates interest, recovery and taxable
             ' value from the reference rate. Edits to interest or recovered take the subtraction
             ' branch instead.
             If sender.name = "txtMaxMonOut8" Or sender.name = "txtInterestRecovered" Then
                 ' Set before the three assignments below. Each assignment re-enters this handler,
                 ' and with Calculating True the re-entry skips the subtraction, so the computed
-                ' taxable value stays. This method never clears the flag, so later interest or
-                ' recovered edits also skip the subtraction while it stays True.
+                ' taxable value stays. The flag is cleared once they finish, so later interest or
+                ' recovered edits take the subtraction.
                 Calculating = True
                 Dim clsInterestFree As New DataAccessLayer.ClsSalaryCalculation.Perquisites
                 Dim PerquisiteResults As New DataAccessLayer.ClsSalaryCalculation.Perquisites.PerquisiteInterestFreeConcessionalLoanValuesResults
@@ -38,6 +38,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt8.Text = PerquisiteResults.Monthlyinterest
                 txtAmoRec8.Text = PerquisiteResults.Amountrecoveredfromemployee
                 txtTP8.Text = PerquisiteResults.Taxablevalueofperquisite
+                Calculating = False
 
             ElseIf (Not Calculating) Then
                 ' Taxable value is interest minus amount recovered, e.g. 1500 - 500 = 1000.
@@ -65,7 +66,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 sender.Text = "0"
             End If
 
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut9" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim clsInterestFree As New DataAccessLayer.ClsSalaryCalculation.Perquisites
@@ -74,6 +75,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt9.Text = PerquisiteResults.Monthlyinterest
                 txtAmoRec9.Text = PerquisiteResults.Amountrecoveredfromemployee
                 txtTP9.Text = PerquisiteResults.Taxablevalueofperquisite
+                Calculating = False
             ElseIf (Not Calculating) Then
                 txtTP9.Text = CheckNumericValue(txtMonInt9.Text) - CheckNumericValue(txtAmoRec9.Text)
             End If
@@ -94,7 +96,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 sender.Text = "0"
             End If
 
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut10" Or sender.name = "txtInterestRecovered" Then
 
                 Calculating = True
@@ -104,6 +106,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt10.Text = PerquisiteResults.Monthlyinterest
                 txtAmoRec10.Text = PerquisiteResults.Amountrecoveredfromemployee
                 txtTP10.Text = PerquisiteResults.Taxablevalueofperquisite
+                Calculating = False
             ElseIf (Not Calculating) Then
                 txtTP10.Text = CheckNumericValue(txtMonInt10.Text) - CheckNumericValue(txtAmoRec10.Text)
             End If
@@ -124,7 +127,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 sender.Text = "0"
             End If
 
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut11" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim clsInterestFree As New DataAccessLayer.ClsSalaryCalculation.Perquisites
@@ -133,6 +136,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt11.Text = PerquisiteResults.Monthlyinterest
                 txtAmoRec11.Text = PerquisiteResults.Amountrecoveredfromemployee
                 txtTP11.Text = PerquisiteResults.Taxablevalueofperquisite
+                Calculating = False
             ElseIf (Not Calculating) Then
                 txtTP11.Text = CheckNumericValue(txtMonInt11.Text) - CheckNumericValue(txtAmoRec11.Text)
             End If
@@ -153,7 +157,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 sender.Text = "0"
             End If
 
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut12" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim clsInterestFree As New DataAccessLayer.ClsSalaryCalculation.Perquisites
@@ -162,6 +166,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt12.Text = PerquisiteResults.Monthlyinterest
                 txtAmoRec12.Text = PerquisiteResults.Amountrecoveredfromemployee
                 txtTP12.Text = PerquisiteResults.Taxablevalueofperquisite
+                Calculating = False
             ElseIf (Not Calculating) Then
                 txtTP12.Text = CheckNumericValue(txtMonInt12.Text) - CheckNumericValue(txtAmoRec12.Text)
             End If
