@@ -143,67 +143,67 @@ Partial Public Class frmInterestFreeConcessionPerquisite
 
     ''' <summary>
     ''' CheckBox2 also raises the shared row handler, which sets resetButton from all boxes in
-    ''' Panel2. This handler sets it from CheckBox2 alone. CheckBox3 to CheckBox24 below follow the
-    ''' same pattern.
+    ''' Panel2. This handler sets it the same way, from all boxes in Panel2. CheckBox3 to CheckBox24
+    ''' below follow the same pattern.
     ''' </summary>
     Private Sub CheckBox2_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckStateChanged
-        If CheckBox2.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox3_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckStateChanged
-        If CheckBox3.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox4_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox4.CheckStateChanged
-        If CheckBox4.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox5_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckStateChanged
-        If CheckBox5.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox6_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox6.CheckStateChanged
-        If CheckBox6.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox7_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox7.CheckStateChanged
-        If CheckBox7.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox8_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox8.CheckStateChanged
-        If CheckBox8.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox9_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox9.CheckStateChanged
-        If CheckBox9.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox10_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox10.CheckStateChanged
-        If CheckBox10.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
@@ -211,14 +211,14 @@ Partial Public Class frmInterestFreeConcessionPerquisite
     End Sub
 
     Private Sub CheckBox11_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox11.CheckStateChanged
-        If CheckBox11.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox12_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox12.CheckStateChanged
-        If CheckBox12.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
@@ -226,56 +226,56 @@ Partial Public Class frmInterestFreeConcessionPerquisite
     End Sub
 
     Private Sub CheckBox13_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox13.CheckStateChanged
-        If CheckBox13.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox14_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox14.CheckStateChanged
-        If CheckBox14.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox15_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox15.CheckStateChanged
-        If CheckBox15.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox16_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox16.CheckStateChanged
-        If CheckBox16.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox17_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox17.CheckStateChanged
-        If CheckBox17.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox18_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox18.CheckStateChanged
-        If CheckBox18.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox19_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox19.CheckStateChanged
-        If CheckBox19.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox20_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox20.CheckStateChanged
-        If CheckBox20.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
@@ -283,33 +283,42 @@ Partial Public Class frmInterestFreeConcessionPerquisite
     End Sub
 
     Private Sub CheckBox21_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox21.CheckStateChanged
-        If CheckBox21.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox22_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox22.CheckStateChanged
-        If CheckBox22.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox23_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox23.CheckStateChanged
-        If CheckBox23.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
     Private Sub CheckBox24_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox24.CheckStateChanged
-        If CheckBox24.Checked = True Then
+        If AnyRowChecked() = True Then
             resetButton.Enabled = True
         Else
             resetButton.Enabled = False
         End If
     End Sub
+
+    Private Function AnyRowChecked() As Boolean
+        For Each ctl As Control In Panel2.Controls
+            If TypeOf ctl Is CheckBox AndAlso CType(ctl, CheckBox).Checked Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 #End Region
 
 #Region "TotalFieldLocation"
