@@ -142,17 +142,20 @@ Public Class frmLetterToPayeePan
         Dim sr As OleDbDataReader
         Dim i As Integer = 0
         sr = rp.getPANEmployeeList(My.Settings.gCurrentOrgID.ToString(), gCurrentFinyear)
-        While sr.Read
-            ' Row i has just been added, so Items(i) is that new row. The counter must stay in
-            ' step with Items.Count.
-            lstview.Items.Add("")
-            lstview.Items(i).SubItems.Add(sr.Item(0).ToString)
-            lstview.Items(i).SubItems.Add(sr.Item(1))
-            lstview.Items(i).SubItems.Add(sr.Item(2))
-            i = i + 1
-        End While
-        ' Closing the reader releases it once every row is loaded.
-        sr.Close()
+        Try
+            While sr.Read
+                ' Row i has just been added, so Items(i) is that new row. The counter must stay in
+                ' step with Items.Count.
+                lstview.Items.Add("")
+                lstview.Items(i).SubItems.Add(sr.Item(0).ToString)
+                lstview.Items(i).SubItems.Add(sr.Item(1))
+                lstview.Items(i).SubItems.Add(sr.Item(2))
+                i = i + 1
+            End While
+        Finally
+            ' Closing the reader releases it whether or not every row loads.
+            sr.Close()
+        End Try
     End Sub
 
     Private Sub tstipClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tstipClose.Click
