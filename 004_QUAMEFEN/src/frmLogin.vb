@@ -96,7 +96,7 @@ Public Class frmLogin
     Private Sub cmdSign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSign.Click
         If (ChkRemMe.Checked = True) Then
             My.Settings.UserName = txtUser.Text.Trim
-            My.Settings.Password = ProtectPassword(txtPassword.Text.Trim)
+            My.Settings.Password = ProtectPassword(txtPassword.Text)
             My.Settings.RemME = True
             My.Settings.Save()
         Else
@@ -118,7 +118,7 @@ Public Class frmLogin
             UserAuthLevel = Convert.ToInt16(GetScalarValue(ReturnQueryStr("GetAccessLevel", strUser, "", "", "", "", False, "")))
             My.Settings.gCurrentUserID = strUser
             My.Settings.Save()
-            FrmTabMaster.LblDeducteesPANValue.Text = Trim(Replace(txtUser.Text, "'", "''"))
+            FrmTabMaster.LblDeducteesPANValue.Text = Trim(txtUser.Text)
             Me.DialogResult = DialogResult.OK
 
             '++ ====== IF current company has some value then just Go ahead =====
