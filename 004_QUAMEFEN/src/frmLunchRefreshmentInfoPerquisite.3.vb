@@ -273,7 +273,6 @@ Partial Class frmLunchRefreshmentInfoPerquisite
                 txtTP3.Text = NonNegativeValue(CheckNumericValue(txtSalary3.Text) - CheckNumericValue(txtAmoRec3.Text))
             Else
                 txtTP3.Text = 0
-                ShowMessageR()
             End If
             Me.LunchRefreshmentInfoPerquisiteDetails.MonthlyPerquisiteValue(2) = CheckNumericValue(txtTP3.Text)
             LunchRefreshmentInfoSumFunc()
