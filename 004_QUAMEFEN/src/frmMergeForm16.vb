@@ -17,7 +17,7 @@ Public Class frmMergeForm16
         For Each row As DataRow In DataTableFiles.Rows
             ' Option Compare Text makes these comparisons case-insensitive. "Multiple Files" and
             ' "Not Found" rows are skipped.
-            If Convert.ToString(row("PartA")) = "Found" And Convert.ToString(row("PartB")) = "Found" Then
+            If DataTableFiles.Columns.Contains("PartA") AndAlso (Convert.ToString(row("PartA")) = "Found" And Convert.ToString(row("PartB")) = "Found") Then
 
                 Dim MergedFilePath = Convert.ToString(row("FilePathA"))
                 ' Strips "parta" and any non-word characters, underscore or dash just before it,
@@ -54,6 +54,7 @@ Public Class frmMergeForm16
         Dim certString As String = PDF.certTextBox.Text
         Dim passwd As String = PDF.passwordBox.Text
 
+        PDF.Dispose()
         PDF = Nothing
 
         Dim ErrMsg As String = ""
@@ -102,13 +103,13 @@ Public Class frmMergeForm16
             Dim SignedFilePath As String = Convert.ToString(row("FilePathA"))
             SignedFileNewratty = SignedFilePath
 
-            If Not SignedFilePath.ToLower.Contains("signed") Then
+            If Not Path.GetFileName(SignedFilePath).ToLower.Contains("signed") Then
                 SignedFilePath = Path.Combine(Path.GetDirectoryName(SignedFilePath), Path.GetFileNameWithoutExtension(SignedFilePath) + "_Signed" + Path.GetExtension(SignedFilePath))
-                outFile = SignedFilePath
             End If
+            outFile = SignedFilePath
 
-            ' Special characters are removed only from the file name. The folder is kept.
-            SignedFileNewratty = Path.Combine(Path.GetDirectoryName(SignedFilePath), modCommon.RemoveSpecialCharactersFile(Path.GetFileNameWithoutExtension(SignedFileNewratty) + Path.GetExtension(SignedFileNewratty)))
+            ' Special characters are removed only from the output file name. The folder is kept.
+            SignedFileNewratty = Convert.ToString(row("FilePathA"))
             outFile = Path.Combine(Path.GetDirectoryName(SignedFilePath), modCommon.RemoveSpecialCharactersFile(Path.GetFileNameWithoutExtension(outFile) + Path.GetExtension(outFile)))
 
 
