@@ -225,9 +225,10 @@ Partial Public Class frmMotorCarPerquisite
             NumberOfPanelsLoader()
 
         Catch ex As Exception
-            ' Errors are only logged with their message and are not rethrown. If row k throws,
+            ' Errors are logged with their message, shown to the user, and are not rethrown. If row k throws,
             ' rows before k stay filled, later rows stay blank, and the form stays open.
             WriteToTextFile(CurDateTime, " InterestFreeConcessionalLoanFilll : - " & ex.Message())
+            ShowMessage("Motor car details could not be loaded completely. " & ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
