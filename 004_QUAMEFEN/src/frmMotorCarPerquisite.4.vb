@@ -169,133 +169,134 @@ Partial Public Class frmMotorCarPerquisite
                     ' rows.
                     ClsDLDataManager.SaveDT(MotorCarPerquisiteDetails.DSMotorCarPerquisite.Tables("PerquisiteCar"), "SELECT * FROM PerquisiteCar WHERE 1=2", "")
                     If CheckBox1.Checked Then
-                        ' For each ticked row, the info row is matched by ParentRefID and the
-                        ' row's NOP name, then the car row is matched by the ID kept in the
-                        ' checkbox Tag. The blocks for rows 2 to 24 follow the same pattern.
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP1.Text) & "'", True)
+                        ' For each ticked row, the info rows are matched by the car row ID kept in
+                        ' the checkbox Tag (the ID the info form saves them under), then the car
+                        ' row is matched by that ID. The blocks for rows 2 to 24 follow the same
+                        ' pattern.
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox1.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox1.Tag) & "'", True)
                         ' Unticking raises the shared CheckStateChanged handler, which clears the
                         ' master box and recomputes resetButton.Enabled.
                         CheckBox1.Checked = False
                     End If
                     If CheckBox2.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP2.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox2.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox2.Tag) & "'", True)
                         CheckBox2.Checked = False
                     End If
                     If CheckBox3.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP3.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox3.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox3.Tag) & "'", True)
                         CheckBox3.Checked = False
                     End If
                     If CheckBox4.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP4.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox4.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox4.Tag) & "'", True)
                         CheckBox4.Checked = False
                     End If
                     If CheckBox5.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP5.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox5.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox5.Tag) & "'", True)
                         CheckBox5.Checked = False
                     End If
                     If CheckBox6.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP6.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox6.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox6.Tag) & "'", True)
                         CheckBox6.Checked = False
                     End If
                     If CheckBox7.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP7.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox7.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox7.Tag) & "'", True)
                         CheckBox7.Checked = False
                     End If
                     If CheckBox8.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP8.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox8.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox8.Tag) & "'", True)
                         CheckBox8.Checked = False
                     End If
                     If CheckBox9.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP9.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox9.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox9.Tag) & "'", True)
                         CheckBox9.Checked = False
                     End If
                     If CheckBox10.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP10.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox10.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox10.Tag) & "'", True)
                         CheckBox10.Checked = False
                     End If
                     If CheckBox11.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP11.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox11.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox11.Tag) & "'", True)
                         CheckBox11.Checked = False
                     End If
                     If CheckBox12.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP12.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox12.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox12.Tag) & "'", True)
                         CheckBox12.Checked = False
                     End If
                     If CheckBox13.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP13.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox13.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox13.Tag) & "'", True)
                         CheckBox13.Checked = False
                     End If
                     If CheckBox14.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP14.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox14.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox14.Tag) & "'", True)
                         CheckBox14.Checked = False
                     End If
                     If CheckBox15.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP15.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox15.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox15.Tag) & "'", True)
                         CheckBox15.Checked = False
                     End If
                     If CheckBox16.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP16.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox16.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox16.Tag) & "'", True)
                         CheckBox16.Checked = False
                     End If
                     If CheckBox17.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP17.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox17.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox17.Tag) & "'", True)
                         CheckBox17.Checked = False
                     End If
                     If CheckBox18.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP18.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox18.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox18.Tag) & "'", True)
                         CheckBox18.Checked = False
                     End If
                     If CheckBox19.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP19.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox19.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox19.Tag) & "'", True)
                         CheckBox19.Checked = False
                     End If
                     If CheckBox20.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP20.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox20.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox20.Tag) & "'", True)
                         CheckBox20.Checked = False
                     End If
                     If CheckBox21.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP21.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox21.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox21.Tag) & "'", True)
                         CheckBox21.Checked = False
                     End If
                     If CheckBox22.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP22.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox22.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox22.Tag) & "'", True)
                         CheckBox22.Checked = False
                     End If
                     If CheckBox23.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP23.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox23.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox23.Tag) & "'", True)
                         CheckBox23.Checked = False
                     End If
                     If CheckBox24.Checked Then
-                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(ParentRefID) & "' AND PerquisiteName='" & SqlValue(NOP24.Text) & "'", True)
+                        ClsDLDataManager.executequery("DELETE FROM PerquisiteCarInfo WHERE PerquisiteCarInfoId='" & SqlValue(CheckBox24.Tag) & "'", True)
                         ClsDLDataManager.executequery("DELETE FROM PerquisiteCar WHERE ID='" & SqlValue(CheckBox24.Tag) & "'", True)
                         CheckBox24.Checked = False
                     End If
+                    ' The load handler runs only after the user confirmed the deletion.
+                    Call frmMotorCar_Load(sender, e)
                 End If
-                ' The load handler runs whether or not the user confirmed the deletion.
-                Call frmMotorCar_Load(sender, e)
             End If
     End Sub
 
@@ -415,13 +416,13 @@ Partial Public Class frmMotorCarPerquisite
 
     ''' <summary>
     ''' CheckBox2 also raises the shared handler above, so both run on each change. Whichever runs
-    ''' last decides resetButton.Enabled, and this one looks at CheckBox2 alone.
+    ''' last decides resetButton.Enabled; when CheckBox2 is unticked this one defers to the shared handler.
     ''' </summary>
     Private Sub CheckBox2_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckStateChanged
         If CheckBox2.Checked = True Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            Call CheckBox1_CheckStateChanged(sender, e)
         End If
     End Sub
 
@@ -430,14 +431,14 @@ Partial Public Class frmMotorCarPerquisite
 #Region "Check Box Reset Button Enabled [3]"
 
     ''' <summary>
-    ''' CheckBox3 also raises the shared handler, and this one sets the reset button from CheckBox3
-    ''' alone.
+    ''' CheckBox3 also raises the shared handler, and this one defers to it when CheckBox3 is
+    ''' unticked.
     ''' </summary>
     Private Sub CheckBox3_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckStateChanged
         If CheckBox3.Checked = True Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            Call CheckBox1_CheckStateChanged(sender, e)
         End If
     End Sub
 
@@ -446,14 +447,14 @@ Partial Public Class frmMotorCarPerquisite
 #Region "Check Box Reset Button Enabled [4]"
 
     ''' <summary>
-    ''' CheckBox4 also raises the shared handler, and this one sets the reset button from CheckBox4
-    ''' alone.
+    ''' CheckBox4 also raises the shared handler, and this one defers to it when CheckBox4 is
+    ''' unticked.
     ''' </summary>
     Private Sub CheckBox4_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox4.CheckStateChanged
         If CheckBox4.Checked = True Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            Call CheckBox1_CheckStateChanged(sender, e)
         End If
     End Sub
 
@@ -462,14 +463,14 @@ Partial Public Class frmMotorCarPerquisite
 #Region "Check Box Reset Button Enabled [5]"
 
     ''' <summary>
-    ''' CheckBox5 also raises the shared handler, and this one sets the reset button from CheckBox5
-    ''' alone.
+    ''' CheckBox5 also raises the shared handler, and this one defers to it when CheckBox5 is
+    ''' unticked.
     ''' </summary>
     Private Sub CheckBox5_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckStateChanged
         If CheckBox5.Checked = True Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            Call CheckBox1_CheckStateChanged(sender, e)
         End If
     End Sub
 #End Region
