@@ -9,22 +9,30 @@ Imports Telerik.WinControls.UI.Data
 Partial Public Class frmMotorCarPerquisite
     Inherits Telerik.WinControls.UI.RadForm
     ''' <summary>
-    ''' Each row's tick box sets resetButton from its own state alone: ticking it enables the
-    ''' button, and unticking it disables the button whatever the other boxes show. Only boxes 6 to
+    ''' Each row's tick box sets resetButton: ticking it enables the button, and unticking it
+    ''' leaves the button enabled only while another row's box is still ticked. Only boxes 6 to
     ''' 24 are handled here.
     ''' </summary>
+    Private Function AnyRowChecked() As Boolean
+        Return CheckBox1.Checked OrElse CheckBox2.Checked OrElse CheckBox3.Checked OrElse CheckBox4.Checked OrElse _
+            CheckBox5.Checked OrElse CheckBox6.Checked OrElse CheckBox7.Checked OrElse CheckBox8.Checked OrElse _
+            CheckBox9.Checked OrElse CheckBox10.Checked OrElse CheckBox11.Checked OrElse CheckBox12.Checked OrElse _
+            CheckBox13.Checked OrElse CheckBox14.Checked OrElse CheckBox15.Checked OrElse CheckBox16.Checked OrElse _
+            CheckBox17.Checked OrElse CheckBox18.Checked OrElse CheckBox19.Checked OrElse CheckBox20.Checked OrElse _
+            CheckBox21.Checked OrElse CheckBox22.Checked OrElse CheckBox23.Checked OrElse CheckBox24.Checked
+    End Function
     Private Sub CheckBox6_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox6.CheckStateChanged
         If CheckBox6.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
     End Sub
     Private Sub CheckBox7_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox7.CheckStateChanged
         If CheckBox7.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -32,7 +40,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox8.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -40,7 +48,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox9.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -48,7 +56,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox10.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -56,7 +64,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox11.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -64,7 +72,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox12.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -72,7 +80,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox13.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -80,7 +88,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox14.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -88,7 +96,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox15.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -96,7 +104,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox16.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -104,7 +112,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox17.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -112,7 +120,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox18.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -120,7 +128,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox19.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -128,7 +136,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox20.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -136,7 +144,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox21.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -144,7 +152,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox22.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -152,7 +160,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox23.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
@@ -160,7 +168,7 @@ Partial Public Class frmMotorCarPerquisite
         If CheckBox24.Checked Then
             resetButton.Enabled = True
         Else
-            resetButton.Enabled = False
+            resetButton.Enabled = AnyRowChecked()
         End If
 
     End Sub
