@@ -71,15 +71,16 @@ Public Class frmOrgEmployees
                 ShowMessage("No Employee Selected  to Print", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             ElseIf criteria = "Others" Then
                 ShowMessage("No Recipient Selected to Print", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            Else
+                getMessageBox("No Organization Selected to Print")
             End If
-            getMessageBox("No Organization Selected to Print")
             Exit Sub
         End If
         Dim frm As New frmrptorganisation
 
-        ' Takes the first selected cell as the organisation code and stores it as the current
-        ' organisation, which Load reads next time.
-        D_OrgCode = dgvOrganization.SelectedCells(0).Value.ToString
+        ' Takes the id column of the first selected cell's row as the organisation code and stores
+        ' it as the current organisation, which Load reads next time.
+        D_OrgCode = dgvOrganization.SelectedCells(0).OwningRow.Cells(0).Value.ToString
 
         My.Settings.gCurrentOrgID = D_OrgCode
         My.Settings.Save()
@@ -108,6 +109,9 @@ Public Class frmOrgEmployees
         frm.crv1.SelectionFormula = "{OrganizationBranchMaster.orgid} = '" & D_OrgCode.Replace("'", "''") & "'"
         frm.WindowState = FormWindowState.Maximized
         frm.ShowDialog(Me)
+        frm.Dispose()
+        rptDoc.Close()
+        rptDoc.Dispose()
     End Sub
 
     Private Sub dgvOrganization_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvOrganization.DoubleClick
