@@ -250,7 +250,7 @@ Partial Public Class frmOrganizationInfo
             ' Before the BSR lookup, this drops rows that have no value in column 3, except rows
             ' tagged "IsNew". A row whose Tag is Nothing throws on ToString, so the empty Catch
             ' leaves it in place.
-            For r As Integer = 0 To (dgvBankDetails.Rows.Count - 2)
+            For r As Integer = (dgvBankDetails.Rows.Count - 2) To 0 Step -1
                 Try
                     If Not (dgvBankDetails.Rows(r).Tag).ToString = "IsNew" Then
                         Try
@@ -551,6 +551,7 @@ Partial Public Class frmOrganizationInfo
 
         ' The ministry list is shown only for types starting with A, D, G, E, H, L or N. For other
         ' types, an empty dropdown takes its place and size.
+        If cmbOrgType.Text.Length = 0 Then Exit Sub
         If cmbOrgType.Text.Substring(0, 1) = "A" Or cmbOrgType.Text.Substring(0, 1) = "D" Or cmbOrgType.Text.Substring(0, 1) = "G" Or cmbOrgType.Text.Substring(0, 1) = "E" Or cmbOrgType.Text.Substring(0, 1) = "H" Or cmbOrgType.Text.Substring(0, 1) = "L" Or cmbOrgType.Text.Substring(0, 1) = "N" Then
             CmbMinistry.Visible = True
             cmbBlnk.Visible = False
