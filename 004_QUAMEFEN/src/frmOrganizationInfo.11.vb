@@ -27,8 +27,9 @@ Partial Public Class frmOrganizationInfo
             ' entry either.
             fillCombo(cmbGroup, "Select '' As ID, '' As GrpName From GroupMaster UNION select ID, id + '-' + name as GrpName from GroupMaster where id <> '99999'", "ID", "GrpName")
             cmbGroup.SelectedValue = GrpCode
+        Else
+            fillCombo(cmbGroup, "Select '' As ID, '' As GrpName From GroupMaster UNION select ID, id + '-' + name as GrpName from GroupMaster where id <> '99999'", "ID", "GrpName")
         End If
-        fillCombo(cmbGroup, "Select '' As ID, '' As GrpName From GroupMaster UNION select ID, id + '-' + name as GrpName from GroupMaster where id <> '99999'", "ID", "GrpName")
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
