@@ -131,6 +131,8 @@ Partial Public Class frmOrganizationInfo
             End If
         Catch ex As System.Exception
             ErrorFlag = True
+            getErrorMsg()
+            Clslogger.LogInfo(ex)
         End Try
         Return ErrorFlag
     End Function
@@ -398,7 +400,7 @@ Partial Public Class frmOrganizationInfo
                     ' Answering Yes resets the form and clears the current ID, so the next save
                     ' inserts again. Answering No makes the new organisation current.
                     If ShowMessage("Record has been successfully saved." & vbNewLine & "Do you wish to create another Organization", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                        Me.Dispose()
+                        ClearControls()
                         clear(Me)
                         clear(Me.GroupBox1)
 
