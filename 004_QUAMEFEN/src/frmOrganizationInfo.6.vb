@@ -37,7 +37,7 @@ Partial Public Class frmOrganizationInfo
         If BankCount = 0 Then objOrg.AddBAnkDetails()
 
         Try
-            For i = 0 To dgvBankDetails.RowCount - 1 Step 1
+            For i = dgvBankDetails.RowCount - 1 To 0 Step -1
 
                 If Not CStr(dgvBankDetails.Rows(i).Tag) = "IsNew" Then
                     Try
@@ -94,6 +94,7 @@ Partial Public Class frmOrganizationInfo
             Return Set_Bank_Properties
 
         Catch ex As Exception
+            Set_Bank_Properties = False
             getErrorMsg()
             Clslogger.LogInfo(ex)
         End Try
@@ -113,7 +114,7 @@ Partial Public Class frmOrganizationInfo
             Try
 
                 ' A Nothing name in column 2 goes to the last Else, which blanks the slot at the
-                ' grid index i.
+                ' packed index j when that slot exists.
                 If Not dgvAuthorised.Rows(i).Cells(2).Value() = "" Or Not IsNothing(dgvAuthorised.Rows(i).Cells(2).Value) Then
                     If Len(Trim(dgvAuthorised.Rows(i).Cells(2).Value)) > 0 And _
                         Len(Trim(dgvAuthorised.Rows(i).Cells(3).Value)) > 0 And _
@@ -216,30 +217,32 @@ Partial Public Class frmOrganizationInfo
 
                     End If
                 Else
-                    objOrg.PRId(i) = ""
-                    objOrg.NameSignatory(i) = ""
-                    objOrg.ResponPerson(i) = ""
-                    objOrg.PrPan(i) = ""
-                    objOrg.PRDesignation(i) = ""
-                    objOrg.PRFlatNo(i) = ""
-                    objOrg.PRPremises(i) = ""
-                    objOrg.PRRoad(i) = ""
-                    objOrg.PRArea(i) = ""
-                    objOrg.PRCity(i) = ""
-                    objOrg.PRState(i) = 0
-                    If Len(dgvAuthorised.Rows(i).Cells(12).Value) = 0 Then
-                        objOrg.PRPin(i) = 0
-                    Else
-                        objOrg.PRPin(i) = 0
+                    If j <= objOrg.AuthRows - 1 Then
+                        objOrg.PRId(j) = ""
+                        objOrg.NameSignatory(j) = ""
+                        objOrg.ResponPerson(j) = ""
+                        objOrg.PrPan(j) = ""
+                        objOrg.PRDesignation(j) = ""
+                        objOrg.PRFlatNo(j) = ""
+                        objOrg.PRPremises(j) = ""
+                        objOrg.PRRoad(j) = ""
+                        objOrg.PRArea(j) = ""
+                        objOrg.PRCity(j) = ""
+                        objOrg.PRState(j) = 0
+                        If Len(dgvAuthorised.Rows(i).Cells(12).Value) = 0 Then
+                            objOrg.PRPin(j) = 0
+                        Else
+                            objOrg.PRPin(j) = 0
+                        End If
+                        objOrg.PRFatherName(j) = ""
+                        objOrg.PRPhone(j) = ""
+                        objOrg.PRFax(j) = ""
+                        objOrg.PREmail(j) = ""
+                        objOrg.PRRemarks(j) = ""
+                        objOrg.PRAltStdCOde(j) = ""
+                        objOrg.PRAltPhone(j) = ""
+                        objOrg.PRAltEmail(j) = ""
                     End If
-                    objOrg.PRFatherName(i) = ""
-                    objOrg.PRPhone(i) = ""
-                    objOrg.PRFax(i) = ""
-                    objOrg.PREmail(i) = ""
-                    objOrg.PRRemarks(i) = ""
-                    objOrg.PRAltStdCOde(j) = ""
-                    objOrg.PRAltPhone(j) = ""
-                    objOrg.PRAltEmail(j) = ""
                 End If
             Catch ex As Exception
                 Set_AuthorizedPerson_Properties = False
@@ -310,7 +313,7 @@ Partial Public Class frmOrganizationInfo
                         ' This replaces the id that the Form 16 loop gave the same slot.
                         objOrg.SeriesID(j16A) = Convert.ToString(Guid.NewGuid)
                         objOrg.Series16A(j16A) = dgvForm16A.Rows(i16A).Cells(0).Value
-                        objOrg.Printed16A(j16A) = Val(dgvForm16A.Rows(i16A).Cells(0).Value)
+                        objOrg.Printed16A(j16A) = Val(dgvForm16A.Rows(i16A).Cells(1).Value)
                         j16A = j16A + 1
 
                     End If
@@ -369,6 +372,7 @@ Partial Public Class frmOrganizationInfo
                 If txtOrgName.Text.ToUpper.Trim <> frmTanverification.OrganizationName.ToUpper.Trim Then
                     txtOrgName.Text = frmTanverification.OrganizationName.ToUpper.Trim
                 End If
+                objfrmTanverification.Dispose()
                 objfrmTanverification = Nothing
                 intCount += 1
                 If IsError = True And intCount < 2 Then
@@ -421,6 +425,7 @@ Partial Public Class frmOrganizationInfo
                     sExp = ""
             End Select
             If Not sExp = "" Then
+                BankGotError = False
                 For i As Integer = 0 To dgvBankDetails.RowCount - 1
                     If Not IsNothing(dgvBankDetails.Rows(i).Cells(e.ColumnIndex).Value) Then
                         ' Empty cells are not tested, and any ErrorText they already had is left
@@ -453,7 +458,6 @@ Partial Public Class frmOrganizationInfo
                                 End If
                             Else
                                 dgvBankDetails.Rows(i).Cells(e.ColumnIndex).ErrorText = ""
-                                BankGotError = False
                             End If
                         End If
                     End If
