@@ -14,7 +14,7 @@ Partial Public Class frmOrganizationInfo
         ' Slots run from 0 to AuthRows - 1, so AuthPerson must hold at least AuthRows entries.
         ' Text fields are cleared to "", while state and pin are numeric and reset to 0.
         For k As Integer = 0 To objOrg.AuthRows - 1
-            If objOrg.ResponPerson(k) Is AuthPerson(k) Then
+            If objOrg.ResponPerson(k) = AuthPerson(k) Then
                 objOrg.PRId(k) = ""
                 objOrg.NameSignatory(k) = ""
                 objOrg.ResponPerson(k) = ""
@@ -70,7 +70,7 @@ Partial Public Class frmOrganizationInfo
             ' overwritten. Columns 13 and 18 are never touched.
             If e.ColumnIndex = 2 Then
                 ' For the new row the copy needs a non-blank value in column 2.
-                If e.RowIndex = dgvAuthorised.MasterView.TableAddNewRow.Index And e.Value.ToString.Trim.Length > 0 Then
+                If e.RowIndex = dgvAuthorised.MasterView.TableAddNewRow.Index AndAlso e.Value.ToString.Trim.Length > 0 Then
                     If dgvAuthorised.MasterView.TableAddNewRow.Cells(2).Value IsNot "" Then
                         ' Column 11 receives the state's display text, not an index.
                         dgvAuthorised.MasterView.TableAddNewRow.Cells(11).Value = cmbState.Text
@@ -96,7 +96,7 @@ Partial Public Class frmOrganizationInfo
                     End If
                 Else
                     Dim rowindex As Integer = e.RowIndex
-                    If dgvAuthorised.Rows(rowindex).Cells(2).Value IsNot "" Then
+                    If Convert.ToString(dgvAuthorised.Rows(rowindex).Cells(2).Value) <> "" Then
                         dgvAuthorised.Rows(rowindex).Cells(11).Value = cmbState.Text
                         dgvAuthorised.Rows(rowindex).Cells(6).Value = txtFlatNo.Text
                         dgvAuthorised.Rows(rowindex).Cells(7).Value = txtPremises.Text
@@ -197,13 +197,15 @@ Partial Public Class frmOrganizationInfo
             End Select
 
             ' The whole column is rechecked on every validation, not just the edited row. Null or
-            ' empty cells are skipped and keep whatever ErrorText they had.
+            ' empty cells are skipped and their ErrorText is cleared.
             If validateRegEx <> "" Then
+                BankGotError = False
                 For i As Integer = 0 To (grid.RowCount - 1)
+                    If Convert.ToString(grid.Rows(i).Cells(e.ColumnIndex).Value) = "" Then grid.Rows(i).Cells(e.ColumnIndex).ErrorText = ""
                     If Not IsNothing(grid.Rows(i).Cells(e.ColumnIndex).Value) Then
                         If Convert.ToString(grid.Rows(i).Cells(e.ColumnIndex).Value) <> "" Then
                             If Not System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(grid.Rows(i).Cells(e.ColumnIndex).Value), validateRegEx) Then
-                                ' ErrorText is set only for columns 2, 3, 11, 13, 14 and 15. A
+                                ' ErrorText is set only for columns 2, 3, 12, 14, 15 and 17. A
                                 ' mismatch in any other column leaves the cell unmarked.
                                 If e.ColumnIndex = 3 Then
                                     grid.Rows(i).Cells(e.ColumnIndex).ErrorText = "Length should be 7 and Only numeric characters are allowed"
@@ -213,15 +215,15 @@ Partial Public Class frmOrganizationInfo
                                     grid.Rows(i).Cells(e.ColumnIndex).ErrorText = "Only numeric characters are allowed"
                                     BankGotError = True
                                 End If
-                                If e.ColumnIndex = 15 Then
+                                If e.ColumnIndex = 17 Then
                                     grid.Rows(i).Cells(e.ColumnIndex).ErrorText = "Email ID is not in proper format"
                                     BankGotError = True
                                 End If
-                                If e.ColumnIndex = 11 Then
+                                If e.ColumnIndex = 12 Then
                                     grid.Rows(i).Cells(e.ColumnIndex).ErrorText = "Pin code in not in proper format"
                                     BankGotError = True
                                 End If
-                                If e.ColumnIndex = 13 Then
+                                If e.ColumnIndex = 15 Then
                                     grid.Rows(i).Cells(e.ColumnIndex).ErrorText = "Phone number is not in proper format"
                                     BankGotError = True
                                 End If
@@ -230,10 +232,9 @@ Partial Public Class frmOrganizationInfo
                                     BankGotError = True
                                 End If
                             Else
-                                ' Each matching row clears the flag, so after the loop
-                                ' BankGotError reflects the last non-empty row checked.
+                                ' The flag is cleared once before the loop, so after the loop
+                                ' BankGotError reflects every non-empty row checked.
                                 grid.Rows(i).Cells(e.ColumnIndex).ErrorText = ""
-                                BankGotError = False
                             End If
                         End If
                     End If
