@@ -450,7 +450,11 @@ Partial Public Class frmOrganizationInfo
 
         Dim sr As System.IO.StreamReader = New System.IO.StreamReader(filepath)
         Dim Strtext As String = ""
-        Strtext = sr.ReadLine()
+        Try
+            Strtext = sr.ReadLine()
+        Finally
+            sr.Close()
+        End Try
 
         If Strtext.IndexOf(bsrcode) > -1 Then
             BSRCheck = False
