@@ -100,15 +100,15 @@ Partial Public Class frmOtherSectionCalculation
         My.Settings.Save()
         ' If first time then only load the data
         If Not IsNothing(cmbChlnSerial.SelectedValue) Then
-            ' The subquery takes the latest dateTaxDeducted for this deductee and form across all
-            ' challans, and the outer query keeps only rows of the selected challan. If that
-            ' latest date belongs to another challan, no rows come back and the section is not
-            ' restored. Quotes are doubled so that names with apostrophes stay valid SQL.
-            str = "Select sectionCode,Option1 from Deducteetransactions where challanid = '" & Replace(CStr(cmbChlnSerial.SelectedValue), "'", "''") & "' and deducteeid='" & Replace(CStr(CboDeducteeCode.SelectedValue), "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' and dateTaxDeducted = (Select distinct top 1 dateTaxDeducted from Deducteetransactions where deducteeid='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' order by dateTaxDeducted desc) order by dateTaxDeducted desc"
+            ' The subquery takes the latest dateTaxDeducted for this deductee and form within the
+            ' selected challan, and the outer query keeps only rows of that challan and date.
+            ' Quotes are doubled so that names with apostrophes stay valid SQL.
+            str = "Select sectionCode,Option1 from Deducteetransactions where challanid = '" & Replace(CStr(cmbChlnSerial.SelectedValue), "'", "''") & "' and deducteeid='" & Replace(CStr(CboDeducteeCode.SelectedValue), "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' and dateTaxDeducted = (Select distinct top 1 dateTaxDeducted from Deducteetransactions where challanid = '" & Replace(CStr(cmbChlnSerial.SelectedValue), "'", "''") & "' and deducteeid='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "' and formcode = '" & Replace(formcode, "'", "''") & "' order by dateTaxDeducted desc) order by dateTaxDeducted desc"
             dt = ClsDLDataManager.getTable(str, True, Reccheck)
         End If
-        ' If no challan is selected, dt is still the empty new table. sectioncode and Optioncode
-        ' then keep the values from the previous call.
+        ' If no challan is selected, dt is still the empty new table. sectioncode then keeps the
+        ' value from the previous call, and Optioncode is cleared to Nothing (not "", which the
+        ' numeric option tests of OtherSectionTaxChange cannot convert).
         If dt.Rows.Count > 0 Then
             sectioncode = dt.Rows(0).Item(0)
             ' A null or empty option becomes "0" so that the auto-apply at the end is skipped.
@@ -123,6 +123,8 @@ Partial Public Class frmOtherSectionCalculation
             End If
 
             cmbOtherSectionCode.SelectedValue = sectioncode
+        Else
+            Optioncode = Nothing
         End If
 
         ' Option Compare Text makes these comparisons case-insensitive, so "1a" matches "1A".
