@@ -100,8 +100,8 @@ Partial Public Class frmOtherSectionCalculation
             End If
             fillchallanamount()
 
-            If Not (CboDeDeducteeName.SelectedValue).ToString = "System.Data.DataRowView" Then
-                txtRecptType.Text = RepientType.GetRecptType(Val((CboDeDeducteeName.SelectedValue).ToString))
+            If Not Convert.ToString(CboDeDeducteeName.SelectedValue) = "System.Data.DataRowView" Then
+                txtRecptType.Text = RepientType.GetRecptType(Val(Convert.ToString(CboDeDeducteeName.SelectedValue)))
             End If
             ' This restore overwrites the zeroes set just above, but the EC and SHEC boxes stay
             ' disabled.
@@ -163,9 +163,12 @@ Partial Public Class frmOtherSectionCalculation
         End If
         make0neg(sender)
         transactionObject.TotalTaxDeductedorCollected = Val(TextBox5.Text)
-        ' Writes back the parsed number, so text such as "12abc" becomes 12, since Val stops at
-        ' the first character that is not numeric.
-        TextBox5.Text = Val(TextBox5.Text)
+        ' When the text is not a plain number, writes back the parsed number, so text such as
+        ' "12abc" becomes 12, since Val stops at the first character that is not numeric.
+        Dim parsedTotal As Double
+        If Not Double.TryParse(TextBox5.Text, Globalization.NumberStyles.AllowLeadingSign Or Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, parsedTotal) Then
+            TextBox5.Text = Val(TextBox5.Text)
+        End If
     End Sub
 
     Private Sub TextBox6_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
