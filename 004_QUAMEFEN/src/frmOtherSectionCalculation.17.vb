@@ -440,6 +440,7 @@ Partial Public Class frmOtherSectionCalculation
         Catch ex As Exception
             ' Any error in the load shows the standard message and is logged, leaving the form
             ' partly filled. The leaving entry is always logged.
+            fetchingdata = False
             getErrorMsg()
             Clslogger.LogInfo(ex)
         Finally
