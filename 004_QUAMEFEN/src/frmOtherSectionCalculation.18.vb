@@ -299,6 +299,7 @@ Partial Public Class frmOtherSectionCalculation
             End If
 
         Catch ex As Exception
+            fetchingdata = False
             Call getErrorMsg()
             Call Clslogger.LogInfo(ex)
 
