@@ -278,9 +278,9 @@ Partial Public Class frmOtherSectionCalculation
                 TdsAmount = Val(TextBox12.Text)
                 cmbOtherSectionCode.SelectedValue = IIf(IsDBNull(dt.Rows(0).Item("SectionCode")) = True, "", dt.Rows(0).Item("SectionCode"))
                 bookentrygovt = dt.Rows(0).Item("Bookentry")
-                ' In SQL, interest+others is NULL when either column is NULL, so a single missing
-                ' value makes the deduction 0.
-                challanInterest = IIf(IsDBNull(dt.Rows(0).Item("intother")) = True, 0, dt.Rows(0).Item("intother"))
+                ' Interest and others are added from the values read above, where a missing value
+                ' counts as 0.
+                challanInterest = CDbl(ChInterest) + CDbl(ChOthers)
             End If
             'Total Challan Amount
             txtTotChlnAmount.Text = TotAmount
