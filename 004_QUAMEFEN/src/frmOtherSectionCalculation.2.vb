@@ -288,7 +288,7 @@ Partial Public Class frmOtherSectionCalculation
                 End Select
 
                 SelectOption2 = SelectOption
-                dsThreshold = getDataReader(ReturnQueryStr("MasterOtherTaxRate", "194A", SelectOption2, CStr(FinY), "", "", False, ""))
+                dsThreshold = getDataReader(ReturnQueryStr("MasterOtherTaxRate", "194D", SelectOption2, CStr(FinY), "", "", False, ""))
                 dsThreshold.Read()
                 If dsThreshold.HasRows Then
                     dTaxRateCheck = dsThreshold("TaxRate")
