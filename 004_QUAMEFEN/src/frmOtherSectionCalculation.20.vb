@@ -351,8 +351,9 @@ Partial Public Class frmOtherSectionCalculation
                     Exit Sub
                 End If
 
-                If txtOtherRateTDSOth.Text <> 0 Then
+                If Val(txtOtherRateTDSOth.Text) <> 0 Then
                     ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                    e.Cancel = True
                     txtOtherRateTDSOth.Focus()
                     Exit Sub
                 End If
@@ -426,7 +427,7 @@ ex0:
 
                 ' Y is accepted only for exactly the section codes listed in this condition.
                 If cmbOtherSectionCode.Text = "194" Or cmbOtherSectionCode.Text = "194A" Or cmbOtherSectionCode.Text = "194B" Or cmbOtherSectionCode.Text = "194BA" Or cmbOtherSectionCode.Text = "194BB" Or cmbOtherSectionCode.Text = "194BP" Or cmbOtherSectionCode.Text = "194BAP" Or cmbOtherSectionCode.Text = "194C" Or cmbOtherSectionCode.Text = "194D" Or cmbOtherSectionCode.Text = "194EE" Or cmbOtherSectionCode.Text = "194G" Or cmbOtherSectionCode.Text = "194H" Or cmbOtherSectionCode.Text = "194I" Or cmbOtherSectionCode.Text = "194J" Or cmbOtherSectionCode.Text = "194LA" Then
-                    If txtOtherRateTDSOth.Text <> 0 Then
+                    If Val(txtOtherRateTDSOth.Text) <> 0 Then
                         ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
                         txtOtherRateTDSOth.Focus()
                         Exit Sub
@@ -468,7 +469,9 @@ ex0:
                 End If
 
         End Select
-        transactionObject.ReasonforNonDeduction = CmbRemarks.Text
+        If Not e.Cancel Then
+            transactionObject.ReasonforNonDeduction = strValue
+        End If
     End Sub
 
     Private Sub CboDeDeducteeName_VisualListItemFormatting(ByVal sender As Object, ByVal args As Telerik.WinControls.UI.VisualItemFormattingEventArgs) Handles CboDeDeducteeName.VisualListItemFormatting
