@@ -98,6 +98,7 @@ Partial Public Class frmOtherSectionCalculation
         Label23.Text = dr1("SectionText5")
         Label24.Text = dr1("SectionText6")
         Label25.Text = dr1("SectionText7")
+        dr1.Close()
 
 
         Dim dr2 As OleDbDataReader
@@ -111,6 +112,7 @@ Partial Public Class frmOtherSectionCalculation
         Label29.Text = dr2("SectionText4")
         Label30.Text = dr2("SectionText5")
         Label31.Text = dr2("SectionText6")
+        dr2.Close()
 
     End Sub
 
