@@ -689,10 +689,10 @@ Partial Public Class frmOtherSectionCalculation
                             txtOtherRateSHECOth.Text = 0
                         End If
 
-                        ' Key 1 zeroes every rate while the payment is at most 200000. Above that
-                        ' it copies TaxRate, Surcharge, EducationCess and SHEC straight from the
-                        ' row, without CalcSurECSHEC, and sets only the TDS Oth field. A payment
-                        ' of 250000 takes the table rates; 150000 gives zero.
+                        ' Key 1 zeroes every rate while the payment is at most 200000. Above that,
+                        ' when a row was found, it copies TaxRate, Surcharge, EducationCess and
+                        ' SHEC straight from the row, without CalcSurECSHEC, and sets only the TDS
+                        ' Oth field. A payment of 250000 takes the table rates; 150000 gives zero.
                         If SelectOption2 = "1" Then
                             ' Val reads up to the first character it cannot parse. Empty text
                             ' gives 0, and a grouped amount such as 2,50,000 gives 2, so both fall
@@ -706,7 +706,7 @@ Partial Public Class frmOtherSectionCalculation
                                 txtOtherRateSurchargeOth.Text = 0
                                 txtOtherRateECOth.Text = 0
                                 txtOtherRateSHECOth.Text = 0
-                            ElseIf Val(TxtPaymentAmt.Text) > 200000 Then
+                            ElseIf Val(TxtPaymentAmt.Text) > 200000 And rstaxRate.HasRows = True Then
                                 dTaxRateCheck = CDbl(rstaxRate!TaxRate)
                                 txtOtherRateTDSAct.Text = rstaxRate!TaxRate
                                 txtOtherRateSurchargeAct.Text = rstaxRate!Surcharge
@@ -729,7 +729,7 @@ Partial Public Class frmOtherSectionCalculation
                                 txtOtherRateSurchargeOth.Text = 0
                                 txtOtherRateECOth.Text = 0
                                 txtOtherRateSHECOth.Text = 0
-                            ElseIf Val(TxtPaymentAmt.Text) > 500000 Then
+                            ElseIf Val(TxtPaymentAmt.Text) > 500000 And rstaxRate.HasRows = True Then
                                 dTaxRateCheck = CDbl(rstaxRate!TaxRate)
                                 txtOtherRateTDSAct.Text = rstaxRate!TaxRate
                                 txtOtherRateSurchargeAct.Text = rstaxRate!Surcharge
@@ -767,7 +767,7 @@ Partial Public Class frmOtherSectionCalculation
                         End If
                         boolradiocheck = True
 
-                        SelectOption2 = SelectOption + SelectOption1
+                        If Not (FinY >= 2012 And DateTimePicker1.Value >= "01-Jul-2012") Then SelectOption2 = SelectOption + SelectOption1
                         rstaxRate = clsDLDataManager.getDataReader(ReturnQueryStr("MasterOtherTaxRate", "K", SelectOption2, FinY, "", "", False, ""))
                         rstaxRate.Read()
                         If rstaxRate.HasRows = True Then
@@ -802,7 +802,7 @@ Partial Public Class frmOtherSectionCalculation
                                 txtOtherRateSurchargeOth.Text = 0
                                 txtOtherRateECOth.Text = 0
                                 txtOtherRateSHECOth.Text = 0
-                            ElseIf Val(TxtPaymentAmt.Text) > 200000 Then
+                            ElseIf Val(TxtPaymentAmt.Text) > 200000 And rstaxRate.HasRows = True Then
                                 dTaxRateCheck = CDbl(rstaxRate!TaxRate)
                                 txtOtherRateTDSAct.Text = rstaxRate!TaxRate
                                 txtOtherRateSurchargeAct.Text = rstaxRate!Surcharge
@@ -821,7 +821,7 @@ Partial Public Class frmOtherSectionCalculation
                                 txtOtherRateSurchargeOth.Text = 0
                                 txtOtherRateECOth.Text = 0
                                 txtOtherRateSHECOth.Text = 0
-                            ElseIf Val(TxtPaymentAmt.Text) > 500000 Then
+                            ElseIf Val(TxtPaymentAmt.Text) > 500000 And rstaxRate.HasRows = True Then
                                 dTaxRateCheck = CDbl(rstaxRate!TaxRate)
                                 txtOtherRateTDSAct.Text = rstaxRate!TaxRate
                                 txtOtherRateSurchargeAct.Text = rstaxRate!Surcharge
@@ -862,7 +862,7 @@ Partial Public Class frmOtherSectionCalculation
                                 End If
                             End If
                             boolradiocheck = True
-                            SelectOption2 = SelectOption + SelectOption1 + SelectOption3
+                            SelectOption2 = SelectOption + SelectOption1
                             rstaxRate = clsDLDataManager.getDataReader(ReturnQueryStr("MasterOtherTaxRate", cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                             rstaxRate.Read()
                             ' Only a found row changes the fields. With no row for the key they
