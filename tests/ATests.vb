@@ -65,6 +65,30 @@ Public Class ATests
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from GroupMaster where Name = 'SOUTH ZONE'"), [Is].EqualTo("1"))
     End Sub
 
+    ' The organisation screen's group button: a group added there and saved is the one its group list then shows.
+    <Test>
+    Public Sub Job13_AGroupAddedFromTheOrganisationScreenIsSelected()
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim info As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        Dim id As String = Nothing
+        Dialogs.Answer(Sub() CType(info.Controls.Find("btnAddGroup", True)(0), Object).PerformClick(),
+                       work:=Function(d As Form)
+                                 If TypeOf d IsNot QUAMEFEN.FrmAddGroup Then Return False
+                                 id = d.Controls.Find("txtgroupId", True)(0).Text
+                                 d.Controls.Find("txtGroupName", True)(0).Text = "EAST ZONE"
+                                 d.Controls.Find("txtGroupCategry", True)(0).Text = "BRANCHES"
+                                 d.BeginInvoke(New MethodInvoker(Sub() CType(d.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("cmdsave").PerformClick()))
+                                 Return True
+                             End Function)
+        Dim group = CType(info.Controls.Find("cmbGroup", True)(0), Telerik.WinControls.UI.RadDropDownList)
+        Dim shown As String = group.Text
+        mdi.Dispose()
+        Assert.That(ClsDLDataManager.GetScalarValue("select Name from GroupMaster where id = '" & id & "'"), [Is].EqualTo("EAST ZONE"))
+        Assert.That(shown, [Is].EqualTo(id & "-EAST ZONE"))
+    End Sub
+
     <Test>
     Public Sub Job9_NewDeductorIsRefusedWithABadTanThenSavedAndEdited()
         Dim mdi As New QUAMEFEN.FrmMDI
@@ -113,6 +137,32 @@ Public Class ATests
         Assert.That(ClsDLDataManager.GetScalarValue("select City from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("MUMBAI"))
         Assert.That(count(), [Is].EqualTo("1"))
         mdi.Dispose()
+    End Sub
+
+    ' A new deductor saved with "create another organisation" answered Yes: the screen stays, emptied, and saves the next one.
+    <Test>
+    Public Sub Job9_CreateAnotherAfterASaveKeepsTheScreenForTheNextDeductor()
+        Dim mdi As New QUAMEFEN.FrmMDI
+        Dialogs.Answer(Sub() mdi.Show())
+        CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim f As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        Dim left As New List(Of String)
+        For Each d In {({"GODAVARI MILLS", "PNEG22222G"}), ({"KAVERI MILLS", "PNEK33333K"})}
+            For Each v In {({"txtOrgName", d(0)}), ({"txtFlatNo", "7"}), ({"txtCity", "PUNE"}), ({"txtPinCode", "411001"}),
+                           ({"txtCountryName", "INDIA"}), ({"txtTAN", d(1)}), ({"txtPAN", "AABCG1234F"}), ({"txtEmailID", "tax@mills.in"})}
+                f.Controls.Find(v(0), True)(0).Text = v(1)
+            Next
+            Dim orgType = CType(f.Controls.Find("cmbOrgType", True)(0), Telerik.WinControls.UI.RadDropDownList)
+            orgType.SelectedIndex = orgType.Items.Count - 1
+            CType(f.Controls.Find("dgvAuthorised", True)(0), Telerik.WinControls.UI.RadGridView).Rows.Add(Nothing, Nothing, "ANIL SHARMA", "ANIL SHARMA",
+                "ABCPS1234A", "DIRECTOR", "12", "A WING", "MG ROAD", "CAMP", "PUNE", "MAHARASHTRA", "411001", "R SHARMA", "020", "24567890", "9876543210",
+                "anil@mills.in", "", "", "", "", "INDIA")
+            Dialogs.Answer(Sub() CType(f.Controls.Find("cmdOk1", True)(0), Button).PerformClick(), DialogResult.Yes)
+            left.Add(f.Controls.Find("txtOrgName", True)(0).Text)
+        Next
+        mdi.Dispose()
+        Assert.That(left, [Is].EqualTo({"", ""}))
+        Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from OrganizationMaster where OrgName in ('GODAVARI MILLS', 'KAVERI MILLS')"), [Is].EqualTo("2"))
     End Sub
 
     <Test>
