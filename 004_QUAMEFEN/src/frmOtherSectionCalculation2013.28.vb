@@ -38,7 +38,7 @@ Partial Public Class frmOtherSectionCalculation2013
                 End If
                 ' A nonzero rate does not cancel here. The remark stays selected, focus moves
                 ' to the rate box, and Exit Sub skips the final assignment. The rate checks
-                ' under O, Z and Y work the same way.
+                ' under O and Y work the same way.
                 If Not CDbl(txtOtherRateTDSOth.Text) = 0 Then
                     ShowMessage("No deduction is on account of payment being made to a person referred to in Board Circular no. 3 of 2002 dated 28th June, 2002 or Board Circular no. 11 of 2002 dated 22nd November, 2002 or Board Circular no. 18 of 2017 dated 28th May, 2017 ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                     txtOtherRateTDSOth.Focus()
@@ -96,8 +96,11 @@ Partial Public Class frmOtherSectionCalculation2013
                         FillRemarksCombo()
                         Exit Sub
                     End If
+                    ' Unlike E, O and Y, a nonzero rate refuses Z: the save checks no rate for Z.
                     If Not CDbl(txtOtherRateTDSOth.Text) = 0 Then
                         ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                        e.Cancel = True
+                        FillRemarksCombo()
                         txtOtherRateTDSOth.Focus()
                         Exit Sub
                     End If
