@@ -166,9 +166,8 @@ Public Class frmLeaveSalaryBenfits
             ' minus sign, so "-12.5" becomes 12.5. Anything left that is not
             ' numeric becomes 0.
             If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
-            ' Each change starts from a freshly loaded object, then copies every box value into
-            ' it.
-            LeaveSalaryBenfits = New ClsLeaveSalaryBenfits(ParentRefID, False, My.Settings.gCurrentUserID, False)
+            ' Every box value is copied into the object loaded by LeaveSalaryBenefitsFill (or
+            ' reloaded after a save), so the dates chosen in the service-length panel stay on it.
             Dim orgtype As String = ClsDLDataManager.GetOrgTypeByOrgID(My.Settings.gCurrentOrgID, False)
             If orgtype = "A" Or orgtype = "S" Then
                 ' For these org types only LeaveSalaryAtRetirementTime feeds the calculation.
