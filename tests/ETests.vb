@@ -874,6 +874,35 @@ Public Class ETests
     End Sub
 
     <Test>
+    Public Sub Job35_LeaveSalaryKeepsTheServiceDatesChosenBeforeTheAmount()
+        Dim emp As String = NewEmployee("VINOD MENON", "ABMPM6677V")
+        Settings("G_DeducteeID") = emp
+        Dim salaryId As String = Guid.NewGuid.ToString, summaryId As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & salaryId & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 0)", False)
+        ClsDLDataManager.executequery("insert into RetirementBenefitLeaveSalarySummary (ParentRefId, ID, IsComputed) values ('" & salaryId & "', '" & summaryId & "', 0)", False)
+        ' Dates as MyApplication_Startup sets them (en-US, day first). The length-of-service panel: 01/04/2000 to 31/03/2026
+        ' confirmed with OK, then the leave salary received typed, and Save & Close.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture, said As List(Of String)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US", False)
+        Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        Dim f As New QUAMEFEN.frmLeaveSalaryBenfits
+        Try
+            said = Dialogs.Answer(Sub() f.Show())
+            CType(f.Controls.Find("btnDurationofserviceperiod", True)(0), Button).PerformClick()
+            CType(f.Controls.Find("JoiningDate", True)(0), DateTimePicker).Value = New Date(2000, 4, 1)
+            CType(f.Controls.Find("RetirementDate", True)(0), DateTimePicker).Value = New Date(2026, 3, 31)
+            CType(f.Controls.Find("RadButton1", True)(0), Button).PerformClick()
+            f.Controls.Find("LeaveSalaryAtRetirementTime", True)(0).Text = "300000"
+            said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("save_grid_changes_and_exit", True)(0), Button).PerformClick()))
+        Finally
+            f.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Dim row As DataRow = ClsDLDataManager.ReturnDT("select JoiningDate, RetirementDate, LeaveSalaryAtRetirementTime from RetirementBenefitLeaveSalary where ParentRefId = '" & summaryId & "'").Rows(0)
+        Assert.That(row.ItemArray.Select(Function(v) If(TypeOf v Is Date, Format(v, "yyyy-MM-dd"), CStr(CDbl(If(IsDBNull(v), -1, v))))), [Is].EqualTo({"2000-04-01", "2026-03-31", "300000"}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
     Public Sub Job35_ChildrenEducationAllowanceForTwoChildrenExemptsTheCapOfEach()
         Dim emp As String = NewEmployee("MOHAN DAS", "ABMPD5566M")
         Settings("G_DeducteeID") = emp
