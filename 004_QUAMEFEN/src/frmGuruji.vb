@@ -107,11 +107,8 @@ Public Class frmGuruji
             Dim BkpFilename As String
             Dim sDir As String
             sDir = System.Windows.Forms.Application.StartupPath & "\ValrelixeData\Backup\Etds" & FirstCaption
-            If System.IO.Directory.Exists(sDir) Then
-                System.IO.Directory.Delete(sDir)
-            Else
-                System.IO.Directory.CreateDirectory(sDir)
-            End If
+            ' A folder left from the same second is reused; CreateDirectory does nothing then.
+            System.IO.Directory.CreateDirectory(sDir)
             BkpFilename = sDir & "\Etds" & FirstCaption & ".mdb"
 
             If Len(BkpFilename) > 0 Then
@@ -184,27 +181,26 @@ Public Class frmGuruji
                 Dim strMainServerName As String = ""
 
                 Try
-                    Dim connTmax As New OleDbConnection
-                    connTmax.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath.ToString _
-                                             & "\ValrelixeData\Etds2012_Client.mdb; Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
-                    connTmax.Open()
-                    Dim cmd As New OleDbCommand("UPDATE BaseVersion SET BaseVersion=" & CurrentBaseVersion & ", [Desc]='Updated as on 15 Feb, 2026', CurVer='" & CurrentBaseVersion & "' WHERE BaseVersion IN(2700,2700,2026," & CurrentBaseVersion & ")", connTmax)
+                    Using connTmax As New OleDbConnection
+                        connTmax.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath.ToString _
+                                                 & "\ValrelixeData\Etds2012_Client.mdb; Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
+                        connTmax.Open()
+                        Dim cmd As New OleDbCommand("UPDATE BaseVersion SET BaseVersion=" & CurrentBaseVersion & ", [Desc]='Updated as on 15 Feb, 2026', CurVer='" & CurrentBaseVersion & "' WHERE BaseVersion IN(2700,2700,2026," & CurrentBaseVersion & ")", connTmax)
 
-                    strMainServerName = Convert.ToString(cmd.ExecuteScalar)
+                        strMainServerName = Convert.ToString(cmd.ExecuteScalar)
 
-                    Dim cmd2 As New OleDbCommand("SELECT MAX(LiveUpdateNo) FROM etdsLiveUpdate", connTmax)
-                    ' An empty table gives DBNull, which Convert.ToInt16 rejects. The insert is
-                    ' then skipped and the error logged.
-                    Dim strLiveUpdateNo As Int16 = Convert.ToInt16(cmd2.ExecuteScalar)
-                    ' A version row is added only when the stored number is behind
-                    ' CurrentBaseVersion.
-                    If strLiveUpdateNo < CurrentBaseVersion Then
-                        Dim cmdLU As New OleDbCommand("INSERT INTO etdsLiveUpdate VALUES(" & CurrentBaseVersion & ", 'Updated as on 15 Feb, 2025', Date())", connTmax)
-                        cmdLU.ExecuteScalar()
-                    End If
+                        Dim cmd2 As New OleDbCommand("SELECT MAX(LiveUpdateNo) FROM etdsLiveUpdate", connTmax)
+                        ' An empty table gives DBNull, which Convert.ToInt16 rejects. The insert is
+                        ' then skipped and the error logged.
+                        Dim strLiveUpdateNo As Int16 = Convert.ToInt16(cmd2.ExecuteScalar)
+                        ' A version row is added only when the stored number is behind
+                        ' CurrentBaseVersion.
+                        If strLiveUpdateNo < CurrentBaseVersion Then
+                            Dim cmdLU As New OleDbCommand("INSERT INTO etdsLiveUpdate VALUES(" & CurrentBaseVersion & ", 'Updated as on 15 Feb, 2026', Date())", connTmax)
+                            cmdLU.ExecuteScalar()
+                        End If
 
-                    connTmax.Close()
-                    connTmax.Dispose()
+                    End Using
                 Catch ex As Exception
                     Clslogger.LogInfo("Error : " & ex.StackTrace)
                 End Try
@@ -352,16 +348,15 @@ ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
             ' The length is the UTF-8 byte count, not the character count. For example, "é" is one
             ' character but two bytes.
             request.ContentLength = bytes.Length
-            Dim outputStream = request.GetRequestStream()
-            outputStream.Write(bytes, 0, bytes.Length)
-            outputStream.Close()
+            Using outputStream = request.GetRequestStream()
+                outputStream.Write(bytes, 0, bytes.Length)
+            End Using
 
             ' The response is read and discarded. Any exception is swallowed, so a failed send
             ' leaves no trace.
-            Dim response = DirectCast(request.GetResponse(), HttpWebResponse)
-            Dim sr As New StreamReader(response.GetResponseStream())
-            Dim content As Object = sr.ReadToEnd()
-            sr.Close()
+            Using response = DirectCast(request.GetResponse(), HttpWebResponse), sr As New StreamReader(response.GetResponseStream())
+                sr.ReadToEnd()
+            End Using
 
         Catch ex As Exception
         End Try
