@@ -374,6 +374,36 @@ Public Class GTests
     End Sub
 
     <Test>
+    Public Sub Job47_FilesInASignedFolderAreSignedWhateverTheirNames()
+        ' A folder named "Signed..." and a copy's name with brackets: each file still gets its own signed copy,
+        ' and Merge pressed after signing finds no Part A/B rows and does nothing.
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Signed47")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        IO.Directory.CreateDirectory(folder)
+        Dim files As New List(Of String)
+        For Each name In {"ABCPN1234M (1)", "ABCPR5678K"}
+            Dim t As New DataTable("Form16") : t.Columns.Add("PAN") : t.Rows.Add(name.Substring(0, 10))
+            Dim r As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            r.Load("NewForm16All2023.rpt") : r.SetDataSource(t)
+            files.Add(IO.Path.Combine(folder, name & ".pdf"))
+            r.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, files.Last)
+        Next
+        Dim f As New QUAMEFEN.frmMergeForm16
+        Dialogs.Answer(Sub() f.Show())
+        Dim signWith = Function(d As Form)
+                           If d.GetType().Name = "frmDigitalSignature" Then
+                               CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
+                               CType(Member(d, "passwordBox"), Control).Text = "signer123"
+                           End If
+                           Return False
+                       End Function
+        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), String.Join(" ", files.Select(Function(x) """" & x & """")), signWith)
+        Assert.That(IO.Directory.GetFiles(folder, "*_Signed.pdf").Select(Function(x) IO.Path.GetFileName(x)), [Is].EquivalentTo({"ABCPN1234M 1_Signed.pdf", "ABCPR5678K_Signed.pdf"}))
+        Assert.That(Sub() CType(Member(f, "btnMerge"), Button).PerformClick(), Throws.Nothing)
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub Job41_Form16IsAskedForTheTickedEmployees()
         Dim org As String = OpenOrganisation("Salary Report Co")
         For Each emp In {({"KAVITA IYER", "900000"}), ({"SURESH PATIL", "650000"})}
