@@ -166,7 +166,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
             If sender.Text = "" Then
                 sender.Text = "0"
             End If
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
 
             ' Clamps the rate to 0–100; for example, 150 becomes 100 and -5 becomes 0.
             If CheckPercentValue(txtSBIInterestRate.Text) > 100 Then
@@ -202,7 +202,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
             If sender.Text = "" Then
                 sender.Text = "0"
             End If
-            sender.Text = Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
 
             If CheckPercentValue(txtInterestRecovered.Text) > 100 Then
                 txtInterestRecovered.Text = 100
