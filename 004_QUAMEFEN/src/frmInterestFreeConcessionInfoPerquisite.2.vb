@@ -215,7 +215,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
         If sender.Text = "" Then
             sender.Text = "0"
         End If
-        sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+        sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
 
         ' A change to the maximum outstanding balance recomputes interest, amount recovered and
         ' taxable value from the two rate boxes.

@@ -13,9 +13,9 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
             ' Setting Text here raises TextChanged again, so the handler runs once more with "0"
             ' before carrying on. An emptied box therefore counts as zero.
             If sender.Text = "" Then sender.Text = "0"
-            ' Removes runs of letters from the entry. The one character just before a run is
-            ' removed with it unless it is '@' or '.'.
-            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            ' Removes runs of letters from the entry that follow a character other than '@' or
+            ' '.'; the character before a run stays.
+            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             ' Option Compare Text makes these name checks case-insensitive. Only a change in the
             ' maximum outstanding balance recalculates the month from the rate; otherwise the
             ' interest and recovered boxes are taken as typed.
@@ -32,6 +32,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt5.Text = resultsMonth.Monthlyinterest
                 txtAmoRec5.Text = resultsMonth.Amountrecoveredfromemployee
                 txtTP5.Text = resultsMonth.Taxablevalueofperquisite
+                Calculating = False
 
             Else
                 ' On a manual edit, the taxable value is interest less the amount recovered, e.g.
@@ -56,7 +57,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
     Private Sub txtMonInt6_TextChanged(sender As Object, e As EventArgs) Handles txtMonInt6.TextChanged, txtAmoRec6.TextChanged, txtMaxMonOut6.TextChanged
         If IsFormLoaded Then
             If sender.Text = "" Then sender.Text = "0"
-            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut6" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim ClsPerq = New ClsSalaryCalculation.Perquisites
@@ -65,6 +66,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt6.Text = resultsMonth.Monthlyinterest
                 txtAmoRec6.Text = resultsMonth.Amountrecoveredfromemployee
                 txtTP6.Text = resultsMonth.Taxablevalueofperquisite
+                Calculating = False
 
             Else
                 If Not Calculating Then txtTP6.Text = CheckNumericValue(txtMonInt6.Text) - CheckNumericValue(txtAmoRec6.Text)
@@ -84,7 +86,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
     Private Sub txtMonInt7_TextChanged(sender As Object, e As EventArgs) Handles txtMonInt7.TextChanged, txtAmoRec7.TextChanged, txtMaxMonOut7.TextChanged
         If IsFormLoaded Then
             If sender.Text = "" Then sender.Text = "0"
-            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut7" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim ClsPerq = New ClsSalaryCalculation.Perquisites
@@ -93,6 +95,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt7.Text = resultsMonth.Monthlyinterest
                 txtAmoRec7.Text = resultsMonth.Amountrecoveredfromemployee
                 txtTP7.Text = resultsMonth.Taxablevalueofperquisite
+                Calculating = False
 
             Else
                 If Not Calculating Then txtTP7.Text = CheckNumericValue(txtMonInt7.Text) - CheckNumericValue(txtAmoRec7.Text)
@@ -112,7 +115,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
     Private Sub txtMonInt3_TextChanged(sender As Object, e As EventArgs) Handles txtMonInt3.TextChanged, txtAmoRec3.TextChanged, txtMaxMonOut3.TextChanged
         If IsFormLoaded Then
             If sender.Text = "" Then sender.Text = "0"
-            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut3" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim ClsPerq = New ClsSalaryCalculation.Perquisites
@@ -121,6 +124,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt3.Text = resultsMonth.Monthlyinterest
                 txtAmoRec3.Text = resultsMonth.Amountrecoveredfromemployee
                 txtTP3.Text = resultsMonth.Taxablevalueofperquisite
+                Calculating = False
             Else
                 If Not Calculating Then txtTP3.Text = CheckNumericValue(txtMonInt3.Text) - CheckNumericValue(txtAmoRec3.Text)
             End If
@@ -139,7 +143,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
     Private Sub txtMonInt4_TextChanged(sender As Object, e As EventArgs) Handles txtMonInt4.TextChanged, txtAmoRec4.TextChanged, txtMaxMonOut4.TextChanged
         If IsFormLoaded Then
             If sender.Text = "" Then sender.Text = "0"
-            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut4" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim ClsPerq = New ClsSalaryCalculation.Perquisites
@@ -148,6 +152,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt4.Text = resultsMonth.Monthlyinterest
                 txtAmoRec4.Text = resultsMonth.Amountrecoveredfromemployee
                 txtTP4.Text = resultsMonth.Taxablevalueofperquisite
+                Calculating = False
 
             Else
                 If Not Calculating Then txtTP4.Text = CheckNumericValue(txtMonInt4.Text) - CheckNumericValue(txtAmoRec4.Text)
@@ -167,7 +172,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
     Private Sub txtMonInt2_TextChanged(sender As Object, e As EventArgs) Handles txtMonInt2.TextChanged, txtAmoRec2.TextChanged, txtMaxMonOut2.TextChanged
         If IsFormLoaded Then
             If sender.Text = "" Then sender.Text = "0"
-            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "[^@\.][a-z-A-Z]+", "")
+            sender.Text = System.Text.RegularExpressions.Regex.Replace(sender.Text, "(?<=[^@\.])[a-z-A-Z]+", "")
             If sender.name = "txtMaxMonOut2" Or sender.name = "txtInterestRecovered" Then
                 Calculating = True
                 Dim ClsPerq = New ClsSalaryCalculation.Perquisites
@@ -176,6 +181,7 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
                 txtMonInt2.Text = resultsMonth.Monthlyinterest
                 txtAmoRec2.Text = resultsMonth.Amountrecoveredfromemployee
                 txtTP2.Text = resultsMonth.Taxablevalueofperquisite
+                Calculating = False
             Else
                 If Not Calculating Then txtTP2.Text = CheckNumericValue(txtMonInt2.Text) - CheckNumericValue(txtAmoRec2.Text)
             End If
