@@ -660,6 +660,32 @@ Public Class ETests
         Assert.That(CDbl(stored), [Is].EqualTo(1250.75), String.Join(" | ", saved.Item3))
     End Sub
 
+    <Test>
+    Public Sub Job35_InterestFreeLoanMonthKeepsTheDigitBeforeALetterAndTaxesInterestLessRecovered()
+        ' An other loan's details: November's outstanding typed key by key as 120000 and a stray x, then its interest 1500 and 500 recovered typed.
+        Dim shown As String = ""
+        Dim saved = PerquisiteRowSaved("KIRAN DAS", "ABMPD1357D", "btnPerquisiteInterestFreeConcessionalLoan", GetType(QUAMEFEN.frmInterestFreeConcessionPerquisite),
+            Function(d As Form)
+                If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
+                Dialogs.Answer(Sub() CType(d.Controls.Find("MI1", True)(0), Telerik.WinControls.UI.RadButton).PerformClick(), work:=
+                    Function(info As Form)
+                        If Not TypeOf info Is QUAMEFEN.frmInterestFreeConcessionInfoPerquisite Then Return info Is d OrElse TypeOf info Is QUAMEFEN.frmSalary2021
+                        info.BeginInvoke(New Action(Sub()
+                                                        CType(info.Controls.Find("AnyOtherLoanRadio", True)(0), RadioButton).PerformClick()
+                                                        info.Controls.Find("NameOfPerquisitetxt", True)(0).Text = "HOUSING LOAN KD"
+                                                        shown = TypedKeyByKey(CType(info.Controls.Find("txtMaxMonOut8", True)(0), Telerik.WinControls.UI.RadTextBox), "120000x")
+                                                        info.Controls.Find("txtMonInt8", True)(0).Text = "1500"
+                                                        info.Controls.Find("txtAmoRec8", True)(0).Text = "500"
+                                                        CType(info.Controls.Find("btnSave", True)(0), Telerik.WinControls.UI.RadButton).PerformClick()
+                                                    End Sub))
+                        Return True
+                    End Function)
+                Return True
+            End Function)
+        Dim month = ClsDLDataManager.ReturnDT("select i.MaxMonthlyOutstanding, i.PerquisiteValue from PerquisiteInterestFreeConcessionalLoanInfo i inner join PerquisiteInterestFreeConcessionalLoan l on i.PerquisiteInterestFreeConcessionalLoanSummaryId = l.ID where l.PerquisiteName = 'HOUSING LOAN KD' and i.PeriodTypeID = 8").Rows(0)
+        Assert.That({shown, CStr(saved.Item2), CDbl(month(0)).ToString, CDbl(month(1)).ToString}, [Is].EqualTo({"120000", "3", "120000", "1000"}), String.Join(" | ", saved.Item3))
+    End Sub
+
     ' Types text into box key by key, as a user does, and returns what the box then shows.
     Private Function TypedKeyByKey(box As Telerik.WinControls.UI.RadTextBox, text As String) As String
         Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
