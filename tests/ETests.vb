@@ -686,6 +686,39 @@ Public Class ETests
         Assert.That({shown, CStr(saved.Item2), CDbl(month(0)).ToString, CDbl(month(1)).ToString}, [Is].EqualTo({"120000", "3", "120000", "1000"}), String.Join(" | ", saved.Item3))
     End Sub
 
+    <Test>
+    Public Sub Job35_AMotorCarRowDeletedTakesItsMonthlyDetailsAlong()
+        ' Two cars held, the first with a month of details saved under its row's ID (as the car details form saves them).
+        ' Both rows ticked, the second unticked again, then Delete answered Yes.
+        Dim car1 As String = Guid.NewGuid.ToString, car2 As String = Guid.NewGuid.ToString, enabled As Boolean = False
+        Dim saved = PerquisiteRowSaved("TARUN BHATT", "ABMPB2468T", "btnPerquisiteCar", GetType(QUAMEFEN.frmMotorCarPerquisite),
+            Function(d As Form)
+                If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
+                Dim boxes = {1, 2}.Select(Function(k) CType(d.Controls.Find("CheckBox" & k, True)(0), CheckBox)).ToArray
+                Dim other = boxes.First(Function(b) CStr(b.Tag) <> car1)
+                ' Each box clicked as the user clicks it (Mono raises CheckStateChanged on a click, not on Checked set in code).
+                For Each b In {boxes(0), boxes(1), other}
+                    GetType(CheckBox).GetMethod("OnClick", BF).Invoke(b, {EventArgs.Empty})
+                Next
+                Dim reset = CType(d.Controls.Find("resetButton", True)(0), Telerik.WinControls.UI.RadButton)
+                enabled = reset.Enabled
+                Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+                Dialogs.Answer(Sub() reset.PerformClick(), DialogResult.Yes, work:=Function(x) before.Contains(x))
+                Return True
+            End Function,
+            setUp:=Sub(salaryId As String)
+                       Dim summary As String = Guid.NewGuid.ToString
+                       ClsDLDataManager.executequery("insert into PerquisiteCarSummary (ParentRefId, ID) values ('" & salaryId & "', '" & summary & "')", False)
+                       For Each car In {(car1, "HONDA CITY"), (car2, "MARUTI SWIFT")}
+                           ClsDLDataManager.executequery("insert into PerquisiteCar (ID, PerquisiteCarSummaryId, PerquisiteName, PerquisiteValue, IsPerquisiteComputed) values ('" & car.Item1 & "', '" & summary & "', '" & car.Item2 & "', 1800, 1)", False)
+                       Next
+                       ClsDLDataManager.executequery("insert into PerquisiteCarInfo (ID, PerquisiteCarInfoId, PerquisiteName, PeriodTypeId, PerquisiteValue) values ('" & Guid.NewGuid.ToString & "', '" & car1 & "', 'HONDA CITY', 1, 1800)", False)
+                   End Sub)
+        Dim left = ClsDLDataManager.GetScalarValue("select count(*) from PerquisiteCarInfo where PerquisiteCarInfoId = '" & car1 & "'")
+        Dim cars = ClsDLDataManager.GetScalarValue("select count(*) from PerquisiteCar where ID in ('" & car1 & "', '" & car2 & "')")
+        Assert.That({CStr(enabled), CStr(left), CStr(cars), CStr(saved.Item2)}, [Is].EqualTo({"True", "0", "1", "3"}), String.Join(" | ", saved.Item3))
+    End Sub
+
     ' Types text into box key by key, as a user does, and returns what the box then shows.
     Private Function TypedKeyByKey(box As Telerik.WinControls.UI.RadTextBox, text As String) As String
         Dim typed = CType(box.TextBoxElement.TextBoxItem.HostedControl, TextBox)
@@ -698,8 +731,8 @@ Public Class ETests
 
     ' A 2026 salary of 600,000 saved for a new employee; on its perquisite screen (or the one behind page, saved by
     ' pageSave) the row form behind button is opened, filled by fill once that returns True (False: not ready yet) and
-    ' saved, then the screen is saved. Returns the salary's ID, the stage reached (3: both saved) and the messages answered.
-    Private Function PerquisiteRowSaved(name As String, pan As String, button As String, rowForm As Type, fill As Func(Of Form, Boolean), Optional page As String = "btnPerquisite", Optional pageSave As String = "SavePerquisiteCloseBtn") As Tuple(Of String, Integer, List(Of String))
+    ' saved, then the screen is saved (setUp first gets the salary's ID to hold rows under). Returns the salary's ID, the stage reached (3: both saved) and the messages answered.
+    Private Function PerquisiteRowSaved(name As String, pan As String, button As String, rowForm As Type, fill As Func(Of Form, Boolean), Optional page As String = "btnPerquisite", Optional pageSave As String = "SavePerquisiteCloseBtn", Optional setUp As Action(Of String) = Nothing) As Tuple(Of String, Integer, List(Of String))
         Dim emp As String = NewEmployee(name, pan)
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(formName As String) CType(forms.GetType().GetProperty(formName, BF).GetValue(forms), Form)
@@ -713,6 +746,7 @@ Public Class ETests
         Dialogs.Answer(Sub() f.GetType().GetMethod("ToolStripButton3_Click", BF).Invoke(f, {Nothing, EventArgs.Empty}))
         Dim salaryId As String = ClsDLDataManager.GetScalarValue("select Salaryid from EmployeeSalaryDetails where EmpId = '" & emp & "' and FinYear = 2026").ToString
         ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, 600000, 600000)", False)
+        If setUp IsNot Nothing Then setUp(salaryId)
         Dim stage As Integer = 0, ticks As Integer = 0, said As New List(Of String)
         Dim watcher As New Timer With {.Interval = 100}
         AddHandler watcher.Tick,
