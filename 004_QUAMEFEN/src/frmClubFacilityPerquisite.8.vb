@@ -44,131 +44,130 @@ Partial Public Class frmClubFacilityPerquisite
                 ' supplies only the table's columns.
                 SaveDT(ClubFacilityPerquisiteDetails.DSClubFacilityPerquisite.Tables("PerquisiteClubFacility"), "SELECT * FROM PerquisiteClubFacility WHERE 1=2", "")
 
-                ' The same three steps repeat for rows 1 to 24: delete details by name, delete the
-                ' row by its Tag ID, then untick the box.
+                ' The same three steps repeat for rows 1 to 24: delete details by the row's Tag ID,
+                ' delete the row by that ID, then untick the box.
                 If CheckBox1.Checked = True Then
-                    ' Details are matched by summary ID plus the name typed in the row. Quotes are
-                    ' doubled to stay inside the SQL literal, so Members' Club is sent as
-                    ' Members'' Club.
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP1.Text, "'", "''") & "'", True)
+                    ' Details are matched by the row's ID, which the details form saves them under
+                    ' (in the column named PerquisiteClubFacilitySummaryId).
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox1.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox1.Tag & "'", True)
                     ' Unticking fires the row handler, which clears the header box and disables
                     ' resetButton once no box is left ticked.
                     CheckBox1.Checked = False
                 End If
                 If CheckBox2.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP2.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox2.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox2.Tag & "'", True)
                     CheckBox2.Checked = False
 
                 End If
                 If CheckBox3.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP3.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox3.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox3.Tag & "'", True)
                     CheckBox3.Checked = False
                 End If
                 If CheckBox4.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP4.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox4.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox4.Tag & "'", True)
                     CheckBox4.Checked = False
                 End If
                 If CheckBox5.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP5.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox5.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox5.Tag & "'", True)
                     CheckBox5.Checked = False
                 End If
                 If CheckBox6.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP6.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox6.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox6.Tag & "'", True)
                     CheckBox6.Checked = False
                 End If
                 If CheckBox7.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP7.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox7.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox7.Tag & "'", True)
                     CheckBox7.Checked = False
                 End If
                 If CheckBox8.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP8.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox8.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox8.Tag & "'", True)
                     CheckBox8.Checked = False
                 End If
                 If CheckBox9.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP9.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox9.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox9.Tag & "'", True)
                     CheckBox9.Checked = False
                 End If
                 If CheckBox10.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP10.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox10.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox10.Tag & "'", True)
                     CheckBox10.Checked = False
                 End If
                 If CheckBox11.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP11.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox11.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox11.Tag & "'", True)
                     CheckBox11.Checked = False
                 End If
                 If CheckBox12.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP12.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox12.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox12.Tag & "'", True)
                     CheckBox12.Checked = False
                 End If
                 If CheckBox13.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP13.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox13.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox13.Tag & "'", True)
                     CheckBox13.Checked = False
                 End If
                 If CheckBox14.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP14.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox14.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox14.Tag & "'", True)
                     CheckBox14.Checked = False
                 End If
                 If CheckBox15.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP15.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox15.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox15.Tag & "'", True)
                     CheckBox15.Checked = False
                 End If
                 If CheckBox16.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP16.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox16.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox16.Tag & "'", True)
                     CheckBox16.Checked = False
                 End If
                 If CheckBox17.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP17.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox17.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox17.Tag & "'", True)
                     CheckBox17.Checked = False
                 End If
                 If CheckBox18.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP18.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox18.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox18.Tag & "'", True)
                     CheckBox18.Checked = False
                 End If
                 If CheckBox19.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP19.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox19.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox19.Tag & "'", True)
                     CheckBox19.Checked = False
                 End If
                 If CheckBox20.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP20.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox20.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox20.Tag & "'", True)
                     CheckBox20.Checked = False
                 End If
                 If CheckBox21.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP21.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox21.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox21.Tag & "'", True)
                     CheckBox21.Checked = False
                 End If
                 If CheckBox22.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP22.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox22.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox22.Tag & "'", True)
                     CheckBox22.Checked = False
                 End If
                 If CheckBox23.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP23.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox23.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox23.Tag & "'", True)
                     CheckBox23.Checked = False
                 End If
                 If CheckBox24.Checked = True Then
-                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & ParentRefID & "' AND PerquisiteName='" & Replace(NOP24.Text, "'", "''") & "'", True)
+                    executequery("DELETE FROM PerquisiteClubFacilityInfo WHERE PerquisiteClubFacilitySummaryId='" & Replace(CStr(CheckBox24.Tag), "'", "''") & "'", True)
                     executequery("DELETE FROM PerquisiteClubFacility WHERE ID='" & CheckBox24.Tag & "'", True)
                     CheckBox24.Checked = False
                 End If

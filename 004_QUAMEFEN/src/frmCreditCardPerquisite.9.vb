@@ -41,128 +41,128 @@ Partial Public Class frmCreditCardPerquisite
                 ClsDLDataManager.SaveDT(CreditCardPerquisiteDetails.DSCreditCardPerquisite.Tables("PerquisiteCreditCard"), "SELECT * FROM PerquisiteCreditCard WHERE 1=2", "")
 
                 If CheckBox1.Checked Then
-                    ' Info rows are matched by the name currently in NOP1, and the card row by the
-                    ' ID held in CheckBox1.Tag. The same pattern repeats for all 24 rows. Each
-                    ' CheckBoxN.Tag must carry the ID of the row beside it, and NOPn must carry
-                    ' that row's stored name.
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP1.Text, "'", "''") & "'", True)
+                    ' Info rows and the card row are both matched by the ID held in CheckBox1.Tag
+                    ' (the info form saves its rows under the card row's ID). The same pattern
+                    ' repeats for all 24 rows. Each CheckBoxN.Tag must carry the ID of the row
+                    ' beside it.
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox1.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox1.Tag), "'", "''") & "'", True)
                     ' Unticking raises the shared CheckStateChanged handler. That handler clears
                     ' the select-all box and works out again whether reset stays enabled.
                     CheckBox1.Checked = False
                 End If
                 If CheckBox2.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP2.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox2.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox2.Tag), "'", "''") & "'", True)
                     CheckBox2.Checked = False
                 End If
                 If CheckBox3.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP3.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox3.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox3.Tag), "'", "''") & "'", True)
                     CheckBox3.Checked = False
                 End If
                 If CheckBox4.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP4.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox4.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox4.Tag), "'", "''") & "'", True)
                     CheckBox4.Checked = False
                 End If
                 If CheckBox5.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP5.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox5.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox5.Tag), "'", "''") & "'", True)
                     CheckBox5.Checked = False
                 End If
                 If CheckBox6.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP6.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox6.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox6.Tag), "'", "''") & "'", True)
                     CheckBox6.Checked = False
                 End If
                 If CheckBox7.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP7.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox7.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox7.Tag), "'", "''") & "'", True)
                     CheckBox7.Checked = False
                 End If
                 If CheckBox8.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP8.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox8.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox8.Tag), "'", "''") & "'", True)
                     CheckBox8.Checked = False
                 End If
                 If CheckBox9.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP9.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox9.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox9.Tag), "'", "''") & "'", True)
                     CheckBox9.Checked = False
                 End If
                 If CheckBox10.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP10.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox10.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox10.Tag), "'", "''") & "'", True)
                     CheckBox10.Checked = False
                 End If
                 If CheckBox11.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP11.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox11.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox11.Tag), "'", "''") & "'", True)
                     CheckBox11.Checked = False
                 End If
                 If CheckBox12.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP12.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox12.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox12.Tag), "'", "''") & "'", True)
                     CheckBox12.Checked = False
                 End If
                 If CheckBox13.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP13.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox13.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox13.Tag), "'", "''") & "'", True)
                     CheckBox13.Checked = False
                 End If
                 If CheckBox14.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP14.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox14.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox14.Tag), "'", "''") & "'", True)
                     CheckBox14.Checked = False
                 End If
                 If CheckBox15.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP15.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox15.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox15.Tag), "'", "''") & "'", True)
                     CheckBox15.Checked = False
                 End If
                 If CheckBox16.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP16.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox16.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox16.Tag), "'", "''") & "'", True)
                     CheckBox16.Checked = False
                 End If
                 If CheckBox17.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP17.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox17.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox17.Tag), "'", "''") & "'", True)
                     CheckBox17.Checked = False
                 End If
                 If CheckBox18.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP18.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox18.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox18.Tag), "'", "''") & "'", True)
                     CheckBox18.Checked = False
                 End If
                 If CheckBox19.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP19.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox19.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox19.Tag), "'", "''") & "'", True)
                     CheckBox19.Checked = False
                 End If
                 If CheckBox20.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP20.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox20.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox20.Tag), "'", "''") & "'", True)
                     CheckBox20.Checked = False
                 End If
                 If CheckBox21.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP21.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox21.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox21.Tag), "'", "''") & "'", True)
                     CheckBox21.Checked = False
                 End If
                 If CheckBox22.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP22.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox22.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox22.Tag), "'", "''") & "'", True)
                     CheckBox22.Checked = False
                 End If
                 If CheckBox23.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP23.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox23.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox23.Tag), "'", "''") & "'", True)
                     CheckBox23.Checked = False
                 End If
                 If CheckBox24.Checked Then
-                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(ParentRefID, "'", "''") & "' AND PerquisiteName='" & Replace(NOP24.Text, "'", "''") & "'", True)
+                    ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCardInfo WHERE PerquisiteCreditCardSummaryId='" & Replace(CStr(CheckBox24.Tag), "'", "''") & "'", True)
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteCreditCard WHERE ID='" & Replace(CStr(CheckBox24.Tag), "'", "''") & "'", True)
                     CheckBox24.Checked = False
                 End If
