@@ -54,20 +54,19 @@ Partial Class frmLeaveEntitledBenefit
     ''' </summary>
     Dim IsFormLoaded As Boolean
     ''' <summary>
-    ''' This starts as Nothing, not an empty string. Code that compares or concatenates it before
-    ''' assignment must allow for Nothing.
+    ''' The deductee whose leave salary screen opened this dialog.
     ''' </summary>
-    Dim empid As String
+    Dim empid As String = My.Settings.G_DeducteeID
     ''' <summary>
-    ''' This is Nothing until assigned. Calling a member on it earlier throws a
-    ''' NullReferenceException.
+    ''' Field initialisers run in declaration order before the form is built, so empid must come
+    ''' before SalaryObject, and SalaryObject before ParentRefID, which depends on it.
     ''' </summary>
-    Dim SalaryObject As DataAccessLayer.ClsDLSalaryDetails
+    Dim SalaryObject As New DataAccessLayer.ClsDLSalaryDetails(empid, gCurrentFinyear, False)
     ''' <summary>
-    ''' This is a public field, so any caller can write it at any time. It is Nothing unless a
-    ''' caller sets it.
+    ''' The ID of the RetirementBenefitLeaveSalary row of this salary, which the caller saves
+    ''' before opening the dialog; the detail rows hang on it and SaveData updates it.
     ''' </summary>
-    Public ParentRefID As String
+    Public ParentRefID As String = DataAccessLayer.ClsClientBenefitLeaveSalaryEntitledDetail.GetParentRefIDBySalaryID(SalaryObject.Salaryid)
     ''' <summary>
     ''' This is public and Nothing until a caller or the form assigns it. Reading members from it
     ''' before then throws a NullReferenceException.
