@@ -933,13 +933,21 @@ Public Class ETests
         Assert.That(shown, [Is].EqualTo({"True", "500000"}))
     End Sub
 
-    <Test>
-    Public Sub Job35_LeaveSalaryKeepsTheServiceDatesChosenBeforeTheAmount()
-        Dim emp As String = NewEmployee("VINOD MENON", "ABMPM6677V")
+    ' A 2026 salary of a new employee (with a monthly row of basic salary when given), made the current deductee, with its
+    ' leave salary summary; returns the summary's ID.
+    Private Function NewLeaveSalarySummary(ByVal name As String, ByVal pan As String, Optional ByVal basic As Integer = 0) As String
+        Dim emp As String = NewEmployee(name, pan)
         Settings("G_DeducteeID") = emp
         Dim salaryId As String = Guid.NewGuid.ToString, summaryId As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & salaryId & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 0)", False)
         ClsDLDataManager.executequery("insert into RetirementBenefitLeaveSalarySummary (ParentRefId, ID, IsComputed) values ('" & salaryId & "', '" & summaryId & "', 0)", False)
+        If basic > 0 Then ClsDLDataManager.executequery("insert into ScheduleSSalaryDetail (ID, ScheduleSId, PeriodTypeID, BasicSalary, Total) values ('" & Guid.NewGuid.ToString & "', '" & salaryId & "', 0, " & basic & ", " & basic & ")", False)
+        Return summaryId
+    End Function
+
+    <Test>
+    Public Sub Job35_LeaveSalaryKeepsTheServiceDatesChosenBeforeTheAmount()
+        Dim summaryId As String = NewLeaveSalarySummary("VINOD MENON", "ABMPM6677V")
         ' Dates as MyApplication_Startup sets them (en-US, day first). The length-of-service panel: 01/04/2000 to 31/03/2026
         ' confirmed with OK, then the leave salary received typed, and Save & Close.
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture, said As List(Of String)
@@ -960,6 +968,34 @@ Public Class ETests
         End Try
         Dim row As DataRow = ClsDLDataManager.ReturnDT("select JoiningDate, RetirementDate, LeaveSalaryAtRetirementTime from RetirementBenefitLeaveSalary where ParentRefId = '" & summaryId & "'").Rows(0)
         Assert.That(row.ItemArray.Select(Function(v) If(TypeOf v Is Date, Format(v, "yyyy-MM-dd"), CStr(CDbl(If(IsDBNull(v), -1, v))))), [Is].EqualTo({"2000-04-01", "2026-03-31", "300000"}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
+    Public Sub Job35_LeaveEntitledDuringServiceIsSavedFromTheLeaveSalaryScreen()
+        Dim summaryId As String = NewLeaveSalarySummary("ASHA NAIR", "ABMPN8899N", 600000)
+        ' The leave entitled during service, from the leave salary screen: 10 years of service at 30 days a year, Save & Close: 300 days.
+        Dim f As New QUAMEFEN.frmLeaveSalaryBenfits, said As List(Of String)
+        Try
+            said = Dialogs.Answer(Sub() f.Show())
+            said.AddRange(Dialogs.Answer(Sub() CType(f.Controls.Find("btnleaveentitledduring", True)(0), Button).PerformClick(), work:=
+                Function(d As Form)
+                    If TypeOf d IsNot QUAMEFEN.frmLeaveEntitledBenefit Then Return False
+                    d.BeginInvoke(New Action(Sub()
+                                                 Try
+                                                     d.Controls.Find("YearsOfService1", True)(0).Text = "10"
+                                                     d.Controls.Find("LeaveEntitledPerYear1", True)(0).Text = "30"
+                                                     CType(d.Controls.Find("save_grid_changes_and_exit", True)(0), Telerik.WinControls.UI.RadButton).PerformClick()
+                                                 Finally
+                                                     d.Close()
+                                                 End Try
+                                             End Sub))
+                    Return True
+                End Function))
+        Finally
+            f.Dispose()
+        End Try
+        Dim stored = ClsDLDataManager.ReturnDT("select l.LeaveDuringServicePeriod, d.TotalNoOfLeave from RetirementBenefitLeaveSalary l inner join RetirementBenefitLeaveSalaryEntitledDetail d on d.RetirementBenefitLeaveSalaryId = l.ID where l.ParentRefId = '" & summaryId & "' and d.TotalNoOfLeave > 0")
+        Assert.That(stored.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0)) & "/" & CDbl(r(1))), [Is].EqualTo({"300/300"}), String.Join(" | ", said))
     End Sub
 
     <Test>
