@@ -69,9 +69,7 @@ Public Class ATests
     <Test>
     Public Sub Job13_AGroupAddedFromTheOrganisationScreenIsSelected()
         Dim mdi As New QUAMEFEN.FrmMDI
-        Dialogs.Answer(Sub() mdi.Show())
-        CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
-        Dim info As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        Dim info As Control = OrganisationScreen(mdi)
         Dim id As String = Nothing
         Dialogs.Answer(Sub() CType(info.Controls.Find("btnAddGroup", True)(0), Object).PerformClick(),
                        work:=Function(d As Form)
@@ -143,9 +141,7 @@ Public Class ATests
     <Test>
     Public Sub Job9_CreateAnotherAfterASaveKeepsTheScreenForTheNextDeductor()
         Dim mdi As New QUAMEFEN.FrmMDI
-        Dialogs.Answer(Sub() mdi.Show())
-        CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
-        Dim f As Control = mdi.Controls.Find("frmOrganizationInfo", True)(0)
+        Dim f As Control = OrganisationScreen(mdi)
         Dim left As New List(Of String)
         For Each d In {({"GODAVARI MILLS", "PNEG22222G"}), ({"KAVERI MILLS", "PNEK33333K"})}
             For Each v In {({"txtOrgName", d(0)}), ({"txtFlatNo", "7"}), ({"txtCity", "PUNE"}), ({"txtPinCode", "411001"}),
@@ -164,6 +160,13 @@ Public Class ATests
         Assert.That(left, [Is].EqualTo({"", ""}))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from OrganizationMaster where OrgName in ('GODAVARI MILLS', 'KAVERI MILLS')"), [Is].EqualTo("2"))
     End Sub
+
+    ' The main window shown with its organisation page selected; returns the organisation screen on that page.
+    Private Function OrganisationScreen(mdi As QUAMEFEN.FrmMDI) As Control
+        Dialogs.Answer(Sub() mdi.Show())
+        CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView).SelectedPage = CType(mdi.Controls.Find("PageOrg", True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Return mdi.Controls.Find("frmOrganizationInfo", True)(0)
+    End Function
 
     <Test>
     Public Sub Job11_RegisterOnTracesLeavesNoIdleTracesWindow()

@@ -336,27 +336,12 @@ Public Class GTests
     Public Sub Job41_CertificatesAreSignedWithTheChosenCertificateFile()
         ' Signing from the merge screen (the Form 16 print dialog is stopped by demo mode first):
         ' frmDigitalSignature takes a certificate file, which stands for the signing token.
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Sign41")
-        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
-        IO.Directory.CreateDirectory(folder)
-        Dim files As New List(Of String)
-        For Each pan In {"ABCPN1234M", "ABCPR5678K"}
-            Dim t As New DataTable("Form16") : t.Columns.Add("PAN") : t.Rows.Add(pan)
-            Dim r As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            r.Load("NewForm16All2023.rpt") : r.SetDataSource(t)
-            files.Add(IO.Path.Combine(folder, pan & ".pdf"))
-            r.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, files.Last)
-        Next
+        Dim files As List(Of String) = Form16Pdfs("Sign41", {"ABCPN1234M", "ABCPR5678K"})
+        Dim folder As String = IO.Path.GetDirectoryName(files(0))
         Dim f As New QUAMEFEN.frmMergeForm16
         Dialogs.Answer(Sub() f.Show())
         Dim password As String = "wrong"
-        Dim signWith = Function(d As Form)
-                           If d.GetType().Name = "frmDigitalSignature" Then
-                               CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
-                               CType(Member(d, "passwordBox"), Control).Text = password
-                           End If
-                           Return False
-                       End Function
+        Dim signWith = CertificateAnswer(Function() password)
         Dim pick As String = String.Join(" ", files.Select(Function(x) """" & x & """"))
         ' A wrong password is refused and nothing is signed.
         SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), pick, signWith)
@@ -377,31 +362,42 @@ Public Class GTests
     Public Sub Job47_FilesInASignedFolderAreSignedWhateverTheirNames()
         ' A folder named "Signed..." and a copy's name with brackets: each file still gets its own signed copy,
         ' and Merge pressed after signing finds no Part A/B rows and does nothing.
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Signed47")
+        Dim files As List(Of String) = Form16Pdfs("Signed47", {"ABCPN1234M (1)", "ABCPR5678K"})
+        Dim folder As String = IO.Path.GetDirectoryName(files(0))
+        Dim f As New QUAMEFEN.frmMergeForm16
+        Dialogs.Answer(Sub() f.Show())
+        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), String.Join(" ", files.Select(Function(x) """" & x & """")), CertificateAnswer(Function() "signer123"))
+        Assert.That(IO.Directory.GetFiles(folder, "*_Signed.pdf").Select(Function(x) IO.Path.GetFileName(x)), [Is].EquivalentTo({"ABCPN1234M 1_Signed.pdf", "ABCPR5678K_Signed.pdf"}))
+        Assert.That(Sub() CType(Member(f, "btnMerge"), Button).PerformClick(), Throws.Nothing)
+        f.Close()
+    End Sub
+
+    ' A fresh folder in the temporary folder holding one Form 16 PDF a name (the PAN is the name's first ten letters).
+    Private Function Form16Pdfs(folderName As String, names As String()) As List(Of String)
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), folderName)
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
         Dim files As New List(Of String)
-        For Each name In {"ABCPN1234M (1)", "ABCPR5678K"}
+        For Each name In names
             Dim t As New DataTable("Form16") : t.Columns.Add("PAN") : t.Rows.Add(name.Substring(0, 10))
             Dim r As New CrystalDecisions.CrystalReports.Engine.ReportDocument
             r.Load("NewForm16All2023.rpt") : r.SetDataSource(t)
             files.Add(IO.Path.Combine(folder, name & ".pdf"))
             r.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, files.Last)
         Next
-        Dim f As New QUAMEFEN.frmMergeForm16
-        Dialogs.Answer(Sub() f.Show())
-        Dim signWith = Function(d As Form)
-                           If d.GetType().Name = "frmDigitalSignature" Then
-                               CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
-                               CType(Member(d, "passwordBox"), Control).Text = "signer123"
-                           End If
-                           Return False
-                       End Function
-        SaveAs(Sub() CType(Member(f, "btnPanvarify"), Button).PerformClick(), String.Join(" ", files.Select(Function(x) """" & x & """")), signWith)
-        Assert.That(IO.Directory.GetFiles(folder, "*_Signed.pdf").Select(Function(x) IO.Path.GetFileName(x)), [Is].EquivalentTo({"ABCPN1234M 1_Signed.pdf", "ABCPR5678K_Signed.pdf"}))
-        Assert.That(Sub() CType(Member(f, "btnMerge"), Button).PerformClick(), Throws.Nothing)
-        f.Close()
-    End Sub
+        Return files
+    End Function
+
+    ' Answers the signature screen with the test certificate file and the password that password gives at the time.
+    Private Function CertificateAnswer(password As Func(Of String)) As Func(Of Form, Boolean)
+        Return Function(d As Form)
+                   If d.GetType().Name = "frmDigitalSignature" Then
+                       CType(Member(d, "certTextBox"), Control).Text = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TestSigner.pfx")
+                       CType(Member(d, "passwordBox"), Control).Text = password()
+                   End If
+                   Return False
+               End Function
+    End Function
 
     <Test>
     Public Sub Job41_Form16IsAskedForTheTickedEmployees()
