@@ -180,29 +180,32 @@ Public Class frmGuruji
             Else
                 Dim strMainServerName As String = ""
 
+                Dim connTmax As New OleDbConnection
                 Try
-                    Using connTmax As New OleDbConnection
-                        connTmax.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath.ToString _
-                                                 & "\ValrelixeData\Etds2012_Client.mdb; Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
-                        connTmax.Open()
-                        Dim cmd As New OleDbCommand("UPDATE BaseVersion SET BaseVersion=" & CurrentBaseVersion & ", [Desc]='Updated as on 15 Feb, 2026', CurVer='" & CurrentBaseVersion & "' WHERE BaseVersion IN(2700,2700,2026," & CurrentBaseVersion & ")", connTmax)
+                    connTmax.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath.ToString _
+                                             & "\ValrelixeData\Etds2012_Client.mdb; Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
+                    connTmax.Open()
+                    Dim cmd As New OleDbCommand("UPDATE BaseVersion SET BaseVersion=" & CurrentBaseVersion & ", [Desc]='Updated as on 15 Feb, 2026', CurVer='" & CurrentBaseVersion & "' WHERE BaseVersion IN(2700,2700,2026," & CurrentBaseVersion & ")", connTmax)
 
-                        strMainServerName = Convert.ToString(cmd.ExecuteScalar)
+                    strMainServerName = Convert.ToString(cmd.ExecuteScalar)
 
-                        Dim cmd2 As New OleDbCommand("SELECT MAX(LiveUpdateNo) FROM etdsLiveUpdate", connTmax)
-                        ' An empty table gives DBNull, which Convert.ToInt16 rejects. The insert is
-                        ' then skipped and the error logged.
-                        Dim strLiveUpdateNo As Int16 = Convert.ToInt16(cmd2.ExecuteScalar)
-                        ' A version row is added only when the stored number is behind
-                        ' CurrentBaseVersion.
-                        If strLiveUpdateNo < CurrentBaseVersion Then
-                            Dim cmdLU As New OleDbCommand("INSERT INTO etdsLiveUpdate VALUES(" & CurrentBaseVersion & ", 'Updated as on 15 Feb, 2026', Date())", connTmax)
-                            cmdLU.ExecuteScalar()
-                        End If
+                    Dim cmd2 As New OleDbCommand("SELECT MAX(LiveUpdateNo) FROM etdsLiveUpdate", connTmax)
+                    ' An empty table gives DBNull, which Convert.ToInt16 rejects. The insert is
+                    ' then skipped and the error logged.
+                    Dim strLiveUpdateNo As Int16 = Convert.ToInt16(cmd2.ExecuteScalar)
+                    ' A version row is added only when the stored number is behind
+                    ' CurrentBaseVersion.
+                    If strLiveUpdateNo < CurrentBaseVersion Then
+                        Dim cmdLU As New OleDbCommand("INSERT INTO etdsLiveUpdate VALUES(" & CurrentBaseVersion & ", 'Updated as on 15 Feb, 2026', Date())", connTmax)
+                        cmdLU.ExecuteScalar()
+                    End If
 
-                    End Using
+                    connTmax.Close()
+                    connTmax.Dispose()
                 Catch ex As Exception
                     Clslogger.LogInfo("Error : " & ex.StackTrace)
+                Finally
+                    connTmax.Dispose()
                 End Try
 
             End If

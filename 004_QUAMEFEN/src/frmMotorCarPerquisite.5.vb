@@ -8,11 +8,7 @@ Imports Telerik.WinControls.UI
 Imports Telerik.WinControls.UI.Data
 Partial Public Class frmMotorCarPerquisite
     Inherits Telerik.WinControls.UI.RadForm
-    ''' <summary>
-    ''' Each row's tick box sets resetButton: ticking it enables the button, and unticking it
-    ''' leaves the button enabled only while another row's box is still ticked. Only boxes 6 to
-    ''' 24 are handled here.
-    ''' </summary>
+    ' True while any row's tick box is ticked.
     Private Function AnyRowChecked() As Boolean
         Return CheckBox1.Checked OrElse CheckBox2.Checked OrElse CheckBox3.Checked OrElse CheckBox4.Checked OrElse _
             CheckBox5.Checked OrElse CheckBox6.Checked OrElse CheckBox7.Checked OrElse CheckBox8.Checked OrElse _
@@ -21,6 +17,11 @@ Partial Public Class frmMotorCarPerquisite
             CheckBox17.Checked OrElse CheckBox18.Checked OrElse CheckBox19.Checked OrElse CheckBox20.Checked OrElse _
             CheckBox21.Checked OrElse CheckBox22.Checked OrElse CheckBox23.Checked OrElse CheckBox24.Checked
     End Function
+    ''' <summary>
+    ''' Each row's tick box sets resetButton: ticking it enables the button, and unticking it
+    ''' leaves the button enabled only while another row's box is still ticked. Only boxes 6 to
+    ''' 24 are handled here.
+    ''' </summary>
     Private Sub CheckBox6_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox6.CheckStateChanged
         If CheckBox6.Checked Then
             resetButton.Enabled = True
