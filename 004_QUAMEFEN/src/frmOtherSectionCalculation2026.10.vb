@@ -243,7 +243,7 @@ Partial Public Class frmOtherSectionCalculation2026
                     End If
 
 
-                    If (cmbOtherSectionCode.Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2019 And Convert.ToDouble(TxtPaymentAmtA.Text) > Convert.ToDouble(TxtPaymentAmt.Text) Then
+                    If (cmbOtherSectionCode.Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2019 And Convert.ToDouble(Val(TxtPaymentAmtA.Text)) > Convert.ToDouble(Val(TxtPaymentAmt.Text)) Then
                         If bolShowMessage Then ShowMessage("Amount of cash withdrawal in excess of Rs. 1 crore (720C) should be less than Amount of Payment/Credit (721)", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                         TxtPaymentAmt.Focus()
                         Exit Function
@@ -550,8 +550,9 @@ Partial Public Class frmOtherSectionCalculation2026
 
             ' IIf evaluates every branch. Result: SelectOption1 when SelectOption is empty;
             ' otherwise SelectOption2 when SelectOption1 is empty; otherwise SelectOption3 when
-            ' SelectOption2 is empty; otherwise SelectOption.
+            ' SelectOption2 is empty; otherwise SelectOption. An empty result falls back to SelectOption.
             ObjTransaction.Option1 = IIf(SelectOption = "", SelectOption1, IIf(SelectOption1 = "", SelectOption2, IIf(SelectOption2 = "", SelectOption3, SelectOption)))
+            If ObjTransaction.Option1 = "" Then ObjTransaction.Option1 = SelectOption
             ' This needs a selected challan. If SelectedValue is Nothing, ToString throws into the
             ' outer Catch.
             ObjTransaction.Challanid = cmbChlnSerial.SelectedValue.ToString
