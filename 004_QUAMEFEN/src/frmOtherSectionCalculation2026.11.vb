@@ -77,12 +77,14 @@ Partial Public Class frmOtherSectionCalculation2026
         ObjTransaction.Finyear = FinY
         ObjTransaction.SurchargeCheck = chkSurchargeCheck.Checked
 
-        ' CheckBox2 wins when both are checked. When a box is checked, only its own flag is
-        ' written and the other flag keeps its earlier value.
+        ' CheckBox2 wins when both are checked. When a box is checked, its own flag is
+        ' set and the other flag is cleared.
         If CheckBox2.Checked = True Then
             ObjTransaction.SurCheck2 = CheckBox2.Checked
+            ObjTransaction.SurCheck3 = False
         ElseIf CheckBox3.Checked = True Then
             ObjTransaction.SurCheck3 = CheckBox3.Checked
+            ObjTransaction.SurCheck2 = False
         Else
             ObjTransaction.SurCheck2 = False
             ObjTransaction.SurCheck3 = False
@@ -98,8 +100,10 @@ Partial Public Class frmOtherSectionCalculation2026
 
         If CheckBox2.Checked = True Then
             ObjTransaction.SurCheck2 = CheckBox2.Checked
+            ObjTransaction.SurCheck3 = False
         ElseIf CheckBox3.Checked = True Then
             ObjTransaction.SurCheck3 = CheckBox3.Checked
+            ObjTransaction.SurCheck2 = False
         Else
             ObjTransaction.SurCheck2 = False
             ObjTransaction.SurCheck3 = False
