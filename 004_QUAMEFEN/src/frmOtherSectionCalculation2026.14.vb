@@ -91,6 +91,7 @@ Partial Public Class frmOtherSectionCalculation2026
         ' Any exception from here on ends the method with no message. The boxes keep whatever
         ' values they had reached, and nothing reaches the caller.
         Try
+            If Not IsNumeric(txtOtherRateSurchargeAct.Text) Then txtOtherRateSurchargeAct.Text = "0"
 
             ' Below 2013 nothing is worked out. This Select and the one below read FinY and
             ' formcode, while the inner tests read gCurrentFinyear and gCurrentFormCode.
@@ -113,10 +114,8 @@ Partial Public Class frmOtherSectionCalculation2026
                                     OtherSC = Val(txt) * 0.02
                                 End If
                                 txtOtherRateSurchargeOth.Text = OtherSC
-                                ' CDbl raises on a blank or non-numeric box. The empty Catch at
-                                ' the end then swallows the error and skips every later step,
-                                ' including the final write-back, so the boxes are left only
-                                ' partly updated. When the box holds a non-zero amount, the amount
+                                ' A blank or non-numeric box is set to zero before the Select, so
+                                ' CDbl reads it as zero here. When the box holds a non-zero amount, the amount
                                 ' entered there is kept for the actual cess worked out below.
                                 If CDbl(txtOtherRateSurchargeAct.Text) = 0 Then
                                     txtOtherRateSurchargeAct.Text = OtherSC
