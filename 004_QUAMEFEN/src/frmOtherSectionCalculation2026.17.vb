@@ -241,7 +241,8 @@ Partial Public Class frmOtherSectionCalculation2026
                                 txtOtherRateECOth.Text = txtOtherRateECAct.Text
                                 txtOtherRateSHECOth.Text = txtOtherRateSHECAct.Text
                             Case 20
-                                txtOtherRateTDSAct.Text = 0 : txtOtherRateTDSOth.Text = txtOtherRateTDSAct.Text
+                                If Val(txtOtherRateTDSAct.Text) = 0 Then txtOtherRateTDSAct.Text = 20
+                                txtOtherRateTDSOth.Text = txtOtherRateTDSAct.Text
                                 Call SetHideBtnOtherSelectOption("")
                         End Select
                 End Select
