@@ -143,6 +143,11 @@ Partial Public Class frmOtherSectionCalculation2026
     End Sub
     Private Sub tlsBtnSaveNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tlsBtnSaveNext.Click
         SaveandNext = True
+        If cmbOtherSectionCode.SelectedItem Is Nothing Then
+            ShowMessage("No Section Selected, Kindly Select Section to save the transaction", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            cmbOtherSectionCode.Focus()
+            Exit Sub
+        End If
         Dim rowidxx As Int16 = cmbOtherSectionCode.SelectedItem.RowIndex
         If Len(CboDeDeducteeName.SelectedValue) > 0 Then
             Dim RowssCount As Int32 = FrmTransactionParameter.Dgv_Deductee.RowCount
@@ -206,6 +211,11 @@ Partial Public Class frmOtherSectionCalculation2026
         SaveandNext = False
         validtranscheck = True
         ' The selected section row is kept so it can be selected again after the reset below.
+        If cmbOtherSectionCode.SelectedItem Is Nothing Then
+            ShowMessage("No Section Selected, Kindly Select Section to save the transaction", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            cmbOtherSectionCode.Focus()
+            Exit Sub
+        End If
         Dim rowidxx As Int16 = cmbOtherSectionCode.SelectedItem.RowIndex
         Try
             If Len(CboDeDeducteeName.SelectedValue) > 0 Then
@@ -259,8 +269,9 @@ Partial Public Class frmOtherSectionCalculation2026
             End Try
             System.Threading.Thread.Sleep(1000)
         Catch ex As Exception
-            ' Errors in Save and New are logged, not shown to the user.
+            ' Errors in Save and New are logged and shown to the user.
             Clslogger.LogInfo(ex)
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 #End Region
