@@ -116,6 +116,10 @@ Partial Public Class frmOtherSectionCalculation2026
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
 
+                End Select
+
+                Select Case gCurrentFinyear
+
                     Case Is < 2017
 
                         If cmbOtherSectionCode.Text.Trim().ToUpper() = "194IB".ToUpper() Then
@@ -125,6 +129,10 @@ Partial Public Class frmOtherSectionCalculation2026
                         If cmbOtherSectionCode.Text.Trim().ToUpper() = "393(1)-3(ii)".ToUpper() Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+
+                End Select
+
+                Select Case gCurrentFinyear
 
                     Case Is < 2015
 
@@ -138,6 +146,10 @@ Partial Public Class frmOtherSectionCalculation2026
                             cmbOtherSectionCode.SelectedIndex += 1
                         End If
 
+                End Select
+
+                Select Case gCurrentFinyear
+
                     Case Is < 2014
 
                         If cmbOtherSectionCode.Text.Trim().ToUpper() = "393(1)-8(i)".ToUpper() Then
@@ -147,6 +159,10 @@ Partial Public Class frmOtherSectionCalculation2026
                         If cmbOtherSectionCode.Text.Trim().ToUpper() = "393(2)-6.E(a)".ToUpper() Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+
+                End Select
+
+                Select Case gCurrentFinyear
 
                     Case Is >= 2012
 
@@ -201,11 +217,19 @@ Partial Public Class frmOtherSectionCalculation2026
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
 
+                End Select
+
+                Select Case gCurrentFinyear
+
                     Case Is < 2014
 
                         If cmbOtherSectionCode.Text.Trim().ToUpper() = "393(2)-6.E(b)".ToUpper() Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+
+                End Select
+
+                Select Case gCurrentFinyear
 
                     Case 2012
 
