@@ -4,6 +4,8 @@ Imports DataAccessLayer
 Partial Public Class frmOtherSectionCalculation2026
     Inherits Telerik.WinControls.UI.RadForm
 
+    Private grossedUpBaseTop As Integer? = Nothing
+
     ''' <summary>
     ''' Relabels the entry screen for gCurrentFormCode and gCurrentFinyear. For 26Q and 27Q the
     ''' wording also follows RecptType1, the payment date and the selected section. A form code
@@ -185,7 +187,8 @@ Partial Public Class frmOtherSectionCalculation2026
                 SetHtmlText(Lbl3, "N. Date of payment/credit (dd/mm/yyyy)")
                 SetHtmlText(LblAmtPayment, "O. Amount paid/credited")
                 SetHtmlText(chkIsGrossedUp, "P. Is Amount Grossed up" & vbCrLf & "as per Sec.393(10)")
-                chkIsGrossedUp.Top = chkIsGrossedUp.Top + 10
+                If Not grossedUpBaseTop.HasValue Then grossedUpBaseTop = chkIsGrossedUp.Top
+                chkIsGrossedUp.Top = grossedUpBaseTop.Value + 10
                 SetHtmlText(LblAmtPaymentA, "Q. Amount of cash withdrawal in excess of Rs. 1 crore")
 
                 Select Case RecptType1
