@@ -82,8 +82,8 @@ Partial Public Class frmOtherSectionCalculation2026
                     End If
                 Next
 
-                ' dtDed(0) throws when the deductee is not in the table. The empty Catch then
-                ' leaves the contact fields unchanged.
+                ' dtDed(0) throws when the deductee is not in the table. The Catch then
+                ' clears the contact fields.
                 Try
                     Dim dtDed As DataRow() = dttempDed.Select("[DeducteeID]='" & ObjTransaction.Deducteeid & "'")
 
@@ -98,6 +98,11 @@ Partial Public Class frmOtherSectionCalculation2026
                     Me.txtDedEmailId.Text = dtDed(0)("EmailId").ToString
                     Me.txtDedTIN.Text = dtDed(0)("DedTIN").ToString
                 Catch ex As Exception
+                    Clslogger.LogInfo(ex)
+                    Me.txtDedContactNo.Text = String.Empty
+                    Me.txtDedAddress.Text = String.Empty
+                    Me.txtDedEmailId.Text = String.Empty
+                    Me.txtDedTIN.Text = String.Empty
                 End Try
             End If
         Catch ex As Exception
@@ -206,7 +211,9 @@ Partial Public Class frmOtherSectionCalculation2026
                 BalAmount = TxtChallanAmount.Text
             End If
         Catch ex As Exception
+            getErrorMsg()
             Clslogger.LogInfo(" Error GetChallanValue Sub routins in form FrfrmOtherSectionCalculation2026 ")
+            Clslogger.LogInfo(ex)
         End Try
     End Sub
     ''' <summary>
