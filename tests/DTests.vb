@@ -670,4 +670,75 @@ Public Class DTests
         Assert.That({c("cmbModOfInt").Text, c("txtPayablePeriod").Text}, [Is].EqualTo({"Monthly", "0"}))
         regular.Dispose()
     End Sub
+    ' A deduction entry opened from the 26Q (or 27Q) list of a new organisation with one deductee and one challan of the quarter.
+    Private Function OpenNewDeduction(orgName As String, form As String, name As String, pan As String) As Form
+        Dim org As String = NewOrganisation(orgName)
+        Dim ded As New ClsDLDeductee("", org, False)
+        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = name : ded.D_PAN = pan
+        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '" & form & "', 1, 0, 50000, 50000, '00051', '0510002', '2026-06-06')", False)
+        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim regular As Object = DefaultForm("FrmRegular")
+        Dialogs.Answer(Sub()
+                           regular.Show()
+                           regular.OpenTransaction(form)
+                       End Sub)
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
+        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
+        Application.DoEvents()
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").DroppedDown = True
+                           c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(name)
+                           c("CboDeDeducteeName").DroppedDown = False
+                           c("cmbChlnSerial").SelectedIndex = 1
+                       End Sub)
+        Return editor
+    End Function
+
+    <Test>
+    Public Sub Job30_CancelOnTheDeductionEntryClosesItAndAsksNothing()
+        Dim editor As Form = OpenNewDeduction("Cancel Entry Co", "26Q", "NEHA PATIL", "ABCPN7391K")
+        Dim said = Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnOtherCalcCancel", BF).GetValue(editor).PerformClick())
+        Dim closed As Boolean = editor.IsDisposed OrElse Not editor.Visible
+        Dialogs.Answer(Sub() CType(DefaultForm("FrmRegular"), Form).Dispose())
+        Assert.That({closed, said.Count = 0}, [Is].EqualTo({True, True}), String.Join(" | ", said))
+    End Sub
+
+    <Test>
+    Public Sub Job30_A27QCashWithdrawalIsSavedWithTheExcessBoxLeftBlank()
+        Dim editor As Form = OpenNewDeduction("Cash Withdrawal Co", "27Q", "KIRAN DESAI", "ABCPD7392K")
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim org As String = QUAMEFEN.My.MySettings.Default.gCurrentOrgID
+        ' Section 393(3)-5.D(a) (1064) ticked in the section popup.
+        Dim pick As New Timer With {.Interval = 100}
+        AddHandler pick.Tick, Sub()
+                                  Dim popup As Form = Application.OpenForms("popup")
+                                  If popup Is Nothing Then Return
+                                  pick.Stop()
+                                  Dim g = CType(popup.Controls(0), Telerik.WinControls.UI.RadGridView)
+                                  Dim r As Integer = Enumerable.Range(0, g.Rows.Count).First(Function(i) g.Rows(i).Cells("SecCode").Value.ToString = "1064")
+                                  GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, {New DataGridViewCellEventArgs(0, r)})
+                              End Sub
+        pick.Start()
+        GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "100000")
+        ' The country of residence and the nature of remittance picked from their lists; the box for the amount above Rs. 1 crore left blank.
+        Dialogs.Answer(Sub()
+                           c("CmbtxtCountryremittance").SelectedIndex = 1
+                           c("CmbtxtNatureRemittance").SelectedIndex = 1
+                           c("TxtPaymentAmtA").Text = ""
+                       End Sub)
+        ' Save and Close stores it (the box is optional): no error is raised at the save.
+        Dim said = Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(editor).PerformClick())
+        Dim saved As String = ClsDLDataManager.GetScalarValue("select SectionCode || ' ' || PaymentAmount from DeducteeTransactions2013 where Orgid = '" & org & "'")
+        Dialogs.Answer(Sub() CType(DefaultForm("FrmRegular"), Form).Dispose())
+        Assert.That(saved, [Is].EqualTo("1064 100000.0"), String.Join(" | ", said))
+    End Sub
 End Class
