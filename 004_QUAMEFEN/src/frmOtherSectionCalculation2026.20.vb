@@ -98,8 +98,8 @@ Partial Public Class frmOtherSectionCalculation2026
                     If cmdOptionReader.HasRows = True Then
                         Label18.Text = cmdOptionReader("SectionText1")
                         Label19.Text = cmdOptionReader("SectionText4")
-                        cmdOptionReader.Close()
                     End If
+                    cmdOptionReader.Close()
 
                 ' There is no master-table read for this section, so Label18 and Label19 keep
                 ' whatever text they already hold.
@@ -197,11 +197,14 @@ Partial Public Class frmOtherSectionCalculation2026
                     ' this code, reading SectionText1 throws, the Catch below logs it, and the
                     ' labels keep their old text.
                     cmdOptionReader = ClsDLDataManager.getDataReader(ClsDLDataManager.ReturnQueryStr("MasterOtherSectionHead", "393(1)-6(i).D(a)", "", "", "", "", False, ""))
-                    cmdOptionReader.Read()
-                    Label18.Text = cmdOptionReader("SectionText1")
-                    Label19.Text = cmdOptionReader("SectionText2")
-                    Label20.Text = cmdOptionReader("SectionText3")
-                    cmdOptionReader.Close()
+                    Try
+                        cmdOptionReader.Read()
+                        Label18.Text = cmdOptionReader("SectionText1")
+                        Label19.Text = cmdOptionReader("SectionText2")
+                        Label20.Text = cmdOptionReader("SectionText3")
+                    Finally
+                        cmdOptionReader.Close()
+                    End Try
 
                 ' Only positions and sizes change here; the label texts are not set.
                 Case "393(1)-1(i)"
