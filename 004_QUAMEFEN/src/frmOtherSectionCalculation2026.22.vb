@@ -345,9 +345,9 @@ Partial Public Class frmOtherSectionCalculation2026
 		Dim textBx As Telerik.WinControls.UI.RadTextBox
 		textBx = DirectCast(sender, Telerik.WinControls.UI.RadTextBox)
 		If FirstTimeLoad = False And textBx.Text <> "" Then
-			' Rates are capped at 100. After capping, the handler returns without recomputing the
-			' total.
-			If Val(textBx.Text) >= 100 Then
+			' Rates are capped at 100. After capping, the handler returns; setting the text to 100
+			' raises this handler again, which recomputes the total.
+			If Val(textBx.Text) > 100 Then
 				textBx.Text = 100
 				Exit Sub
 			ElseIf Val(textBx.Text) < 0 Then
