@@ -610,12 +610,10 @@ Partial Public Class frmOtherSectionCalculation2026
             Case "393(1)-8(ii)"
                 Section194QRates()
 
-            ' An empty Case runs nothing for this code. VB does not fall through to the next Case.
-            Case "393(1)-8(iv)"
-            Case "393(1)-8(iv)-Note 6"
+            ' VB does not fall through to the next Case, so codes sharing a routine share one Case.
+            Case "393(1)-8(iv)", "393(1)-8(iv)-Note 6"
                 Section194RRates()
-            Case "393(1)-8(vi)"
-            Case "393(1)-8(vi)-Note 6"
+            Case "393(1)-8(vi)", "393(1)-8(vi)-Note 6"
                 Section194SRates()
             ' Sections not listed above keep whatever rates are already shown. Only 393(1)-3(iii)
             ' without bPanCheck is looked up here.
