@@ -83,6 +83,7 @@ Partial Public Class frmOtherSectionCalculation2026
                     txtOtherRateSurchargeAct.Text = 0
                     txtOtherRateECAct.Text = 0
                     txtOtherRateSHECAct.Text = 0
+                    txtOtherRateTDSOth.Text = 0
                 End If
                 ' Closes whichever reader is current, including one reopened above.
                 Dreader.Close()
