@@ -80,7 +80,6 @@ Partial Public Class frmOtherSectionCalculation2026
                 ' HTML is passed as a string, so links to other files in the help folder are not
                 ' resolved relative to it.
                 Dialog1.WebBrowser1.DocumentText = strText
-            Case Is >= 1990 'FY 1990 onwards
             Case Is >= 2025
 
                 ' The tables below are built into the code. Doubled quotes inside each literal are
