@@ -108,7 +108,7 @@ Partial Public Class frmOtherSectionCalculation2026
 
             If (gCurrentFormCode = "26Q" Or gCurrentFormCode = "27Q") And gCurrentFinyear >= 2020 _
                 And DateTimePicker1.Value >= CDate("01/07/2020") _
-                And (cmbOtherSectionCode.Items(e.Position).Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Items(e.Position).Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Items(e.Position).Text = "194NFT") Then
+                And (cmbOtherSectionCode.Items(e.Position).Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Items(e.Position).Text = "194NFT") Then
                 chkBox194N3Preceeding.Left = Lbl14.Left
                 chkBox194N3Preceeding.Visible = False
                 If gCurrentFormCode = "26Q" Then
