@@ -65,8 +65,8 @@ Partial Public Class frmOtherSectionCalculation2026
                 CalcSurECSHEC(Val(Me.txtOtherRateTDSAct.Text), "")
             End If
             ' This block runs after every branch above, so from this date it overrides whatever
-            ' rate they set, including the 20 for a PAN placeholder. It must stay last.
-            If DateTimePicker1.Value >= "01/10/2024" Then
+            ' rate they set, except the 20 for a PAN placeholder. It must stay last.
+            If DateTimePicker1.Value >= "01/10/2024" And Not (bPanCheck = True And cmbOtherSectionCode.Text.Trim = "393(1)-8(i)") Then
                 Me.txtOtherRateTDSAct.Text = "2"
                 Me.txtOtherRateTDSOth.Text = "2"
                 dTxRate = "2"
@@ -491,6 +491,7 @@ Partial Public Class frmOtherSectionCalculation2026
 
         ' ShowDialog blocks until the popup closes, so the handlers above run while it is open.
         f.ShowDialog()
+        f.Dispose()
 
     End Sub
     Private Sub cmbOtherSectionCode_Click(sender As Object, e As EventArgs) Handles cmbOtherSectionCode26.Click
