@@ -280,6 +280,7 @@ Partial Public Class frmOtherSectionCalculation2026
         frm194N.ClientPAN = CboDeducteePAN.SelectedItem.Text
         frm194N.ClientPh = ""
         frm194N.ShowDialog()
+        frm194N.Dispose()
     End Sub
 
     Private Sub CboDeDeducteeName_VisualListItemFormatting(sender As Object, args As Telerik.WinControls.UI.VisualItemFormattingEventArgs) Handles CboDeDeducteeName.VisualListItemFormatting
