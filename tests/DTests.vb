@@ -347,6 +347,78 @@ Public Class DTests
         Assert.That({CInt(annexure.Rows(0)("fld16")), CInt(annexure.Rows(0)("fld17"))}, [Is].EqualTo({kept, 9000 - kept}), String.Join(" | ", said))
     End Sub
 
+    ' A blank 26Q deduction (New on the Annexure I list of quarter 1 of 2026) of a new organisation with one deductee and a
+    ' challan of 50000, the deductee picked, then the section ticked in the section popup.
+    Private Function NewDeductionFor(orgName As String, deductee As String, pan As String, code As String) As Form
+        Dim org As String = NewOrganisation(orgName)
+        Dim ded As New ClsDLDeductee("", org, False)
+        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = deductee : ded.D_PAN = pan
+        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
+        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
+        Dim challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.open_connect()
+        For Each query In {"insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values (?, ?, 2026, 5, '26Q', 1, 0, 50000, 50000, '00051', '0510002', '2026-06-06')",
+                         "insert into ChallanSerial (ChallnID, SerialNumber) select Challanid, 1 from HeadEntryTaxDeposit2013 where Orgid = ? and Challanid = ?"}
+            Using cmd As New OleDb.OleDbCommand(query, ClsDLDataManager.conn)
+                cmd.Parameters.AddWithValue("@org", org) : cmd.Parameters.AddWithValue("@challan", challan)
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
+        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
+        Dim regular As Object = OpenDeductionList()
+        Dim list As Form = DefaultForm("FrmTransactionParameter")
+        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
+        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
+        Application.DoEvents()
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").DroppedDown = True
+                           c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(deductee)
+                           c("CboDeDeducteeName").DroppedDown = False
+                           c("cmbChlnSerial").SelectedIndex = 1
+                       End Sub)
+        Dim pick As New Timer With {.Interval = 100}
+        AddHandler pick.Tick, Sub()
+                                  Dim popup As Form = Application.OpenForms("popup")
+                                  If popup Is Nothing Then Return
+                                  pick.Stop()
+                                  Dim g = CType(popup.Controls(0), Telerik.WinControls.UI.RadGridView)
+                                  Dim r As Integer = Enumerable.Range(0, g.Rows.Count).First(Function(i) g.Rows(i).Cells("SecCode").Value.ToString = code)
+                                  GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, {New DataGridViewCellEventArgs(0, r)})
+                              End Sub
+        pick.Start()
+        Dialogs.Answer(Sub() GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)}))
+        Return editor
+    End Function
+
+    <Test>
+    Public Sub Job30_RemarkQIsTakenForInterestOtherThanOnSecurities()
+        ' Section 393(1)-5(ii).D(a) (1020, interest other than on securities) is the one section of a 26Q return that remark Q
+        ' is for (as 194A on the 2013 screen): picked in the reason's list, it stays, with no notice.
+        Dim editor As Form = NewDeductionFor("Interest Remark Co", "ROHAN DAS", "ABCPD4455R", "1020")
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim said = Dialogs.Answer(Sub() c("CmbRemarks").SelectedIndex = c("CmbRemarks").FindStringExact("Q"))
+        Dim shown = {c("cmbOtherSectionCode").Text, c("CmbRemarks").Text}
+        Dialogs.Answer(Sub() DefaultForm("FrmRegular").Dispose())
+        Assert.That(shown, [Is].EqualTo({"393(1)-5(ii).D(a)", "Q"}), String.Join(" | ", said))
+        Assert.That(said, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub Job30_ARateOf100TypedInTheRateBoxIsAppliedToTheTax()
+        ' Section 1026 deducts 2% of 20000; the user types 100 in the rate box: the whole 20000 is the tax.
+        Dim editor As Form = NewDeductionFor("Full Rate Co", "KAVYA NAIR", "ABCPN6677K", "1026")
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "20000")
+        Dim before As String = c("TxtTDSPres").Text
+        Dialogs.Answer(Sub() c("txtOtherRateTDSOth").Text = "100")
+        Dim shown = {before, c("txtOtherRateTotalOth").Text, c("TxtTDSPres").Text}
+        Dialogs.Answer(Sub() DefaultForm("FrmRegular").Dispose())
+        Assert.That(shown, [Is].EqualTo({"400", "100.0000", "20000"}))
+    End Sub
+
     <Test>
     Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
