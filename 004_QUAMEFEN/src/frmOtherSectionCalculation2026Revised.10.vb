@@ -1257,11 +1257,11 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 Case "393(1)-8(iv)"
                 Case "393(1)-8(iv)-Note 6"
                     Section194RRates()
-                ' Here both "-Note 6" codes go to Section194RRates. The plain 393(1)-8(vi) code
-                ' does nothing.
+                ' Here the 393(1)-8(vi) "-Note 6" code goes to Section194SRates. The plain
+                ' 393(1)-8(vi) code does nothing.
                 Case "393(1)-8(vi)"
                 Case "393(1)-8(vi)-Note 6"
-                    Section194RRates()
+                    Section194SRates()
                 Case Else
                     Dim drOTRate As OleDbDataReader = ClsDLDataManager.getDataReader(ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", Me.cmbOtherSectionCode.Text, SelectOption2, FinY))
                     drOTRate.Read()
