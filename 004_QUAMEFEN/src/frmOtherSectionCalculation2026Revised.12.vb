@@ -54,7 +54,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             CheckBox5.Enabled = False
         End If
 
-        If (gCurrentFormCode = "27EQ") And CboDeducteePAN.Text = "PANNOTAVBL" Or CboDeducteePAN.Text = "PANINVALID" Or CboDeducteePAN.Text = "PANAPPLIED" Then
+        If (gCurrentFormCode = "27EQ") And (CboDeducteePAN.Text = "PANNOTAVBL" Or CboDeducteePAN.Text = "PANINVALID" Or CboDeducteePAN.Text = "PANAPPLIED") Then
             ' These two section codes keep their cess even in this PAN case.
             If (cmbOtherSectionCode.Text <> "394(1)-8.D(a)") And (cmbOtherSectionCode.Text <> "394(1)-7.D(a)") Then
                 ' From 2025 the cess is dropped only when the selected deductee's row in dttempDed
@@ -82,6 +82,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
         ' Any exception inside ends the method with no message. Fields already written keep their
         ' new values, and the tail writes are skipped.
         Try
+            If Trim(txtOtherRateSurchargeAct.Text) = "" Then txtOtherRateSurchargeAct.Text = 0
             ' Years before 2013 fall into the empty Case Else, so only the tail runs and writes
             ' whatever OtherSC, OtherEC and OtherSHEC already hold.
             Select Case FinY
