@@ -37,6 +37,10 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             Case "24Q"
                 TextBox12.Text = Val(TxtTDSPres.Text) + Val(TxtSurPres.Text) + Val(TxtECessPres.Text) + Val(TxtSHECPres.Text)
             Case Else
+                If (CheckBox1.Checked = True And gCurrentFormCode = "27EQ") Then
+                    txtOtherRateECOth.Text = 0
+                    txtOtherRateSHECOth.Text = 0
+                End If
                 If AmountChangeFromPayment = True Then
                     Dim IsNewCode As Boolean = False
                     Try
@@ -92,9 +96,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     End If
 
                 End If
-                ' The cess rates are cleared only after the amounts above were worked out. The
-                ' amounts from this pass still use the earlier rates, and only the total rate
-                ' reflects the zero.
+                ' The cess rates were cleared before the amounts above were worked out, so the
+                ' amounts and the total rate both reflect the zero.
                 If (CheckBox1.Checked = True And gCurrentFormCode = "27EQ") Then
                     txtOtherRateECOth.Text = 0
                     txtOtherRateSHECOth.Text = 0
