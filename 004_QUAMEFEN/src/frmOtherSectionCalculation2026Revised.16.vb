@@ -119,8 +119,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
 
     End Sub
     ''' <summary>
-    ''' Unlike the button handler, this checks neither payee nor section, and it closes whatever
-    ''' SaveData returns.
+    ''' Unlike the button handler, this checks neither payee nor section. It closes only when
+    ''' SaveData succeeds.
     ''' </summary>
     Sub SaveAndCloseForCalculation()
         SaveandNext = False
@@ -128,8 +128,9 @@ Partial Public Class frmOtherSectionCalculation2026Revised
         TxtSurPres.Text = If(roundoffanxflag, Math.Round(Val(TxtSurPres.Text), 0), Math.Round(Val(TxtSurPres.Text), roundingPoints))
         TxtECessPres.Text = If(roundoffanxflag, Math.Round(Val(TxtECessPres.Text), 0), Math.Round(Val(TxtECessPres.Text), roundingPoints))
         TxtSHECPres.Text = If(roundoffanxflag, Math.Round(Val(TxtSHECPres.Text), 0), Math.Round(Val(TxtSHECPres.Text), roundingPoints))
-        SaveData()
-        Me.Close()
+        If SaveData() = True Then
+            Me.Close()
+        End If
     End Sub
 
     Private Sub tlsBtnSaveNext_Click(sender As Object, e As EventArgs) Handles tlsBtnSaveNext.Click
