@@ -85,8 +85,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
         If FCodeNS = "26Q".ToUpper Then
 
 
-            ' Only the first matching Case runs, so the order of these year ranges decides which
-            ' checks apply to a given year.
+            ' Each year range below is checked on its own, so every range that matches a given year
+            ' applies its checks.
             Select Case arrStr
                 Case Is < 2020
 
@@ -106,6 +106,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
 
+            End Select
+            Select Case arrStr
                 Case Is < 2017
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194IB".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
@@ -113,6 +115,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(1)-3(ii)".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
+            End Select
+            Select Case arrStr
                 Case Is < 2015
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(1)-4(iii)".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
@@ -121,6 +125,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                         ' This code moves to the next item rather than back to the first.
                         cmbOtherSectionCode.SelectedIndex += 1
                     End If
+            End Select
+            Select Case arrStr
                 Case Is < 2014
 
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(1)-8(i)".ToUpper Then
@@ -130,6 +136,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(2)-6.E(a)".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
+            End Select
+            Select Case arrStr
                 Case Is >= 2012
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(1)-8(i)".ToUpper And DateTimePicker1.Value < "01-Oct-2014" Then
                         cmbOtherSectionCode.SelectedIndex = 0
@@ -140,7 +148,9 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     End If
 
 
-                Case Else
+            End Select
+            Select Case arrStr
+                Case Is < 2012
 
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LAA".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
@@ -175,15 +185,21 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(1)-4(iii)".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
+            End Select
+            Select Case arrStr
                 Case Is < 2014
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(2)-6.E(b)".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
+            End Select
+            Select Case arrStr
                 Case 2012
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(2)-3".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
 
                     End If
+            End Select
+            Select Case arrStr
                 Case Is < 2011
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "393(2)-2".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
