@@ -108,8 +108,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     If rs.HasRows Then
                         Label18.Text = rs.Item("SectionText1")
                         Label19.Text = rs.Item("SectionText4")
-                        rs.Close()
                     End If
+                    rs.Close()
 
                 Case "1029", "393(1)-7"
 
@@ -216,11 +216,14 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     ' reading Item fails and the Catch below reports and logs the error, leaving
                     ' the panel partly set up.
                     rs = ClsDLDataManager.getDataReader(ClsDLDataManager.ReturnQueryStr("MasterOtherSectionHead", "393(1)-6(i).D(a)", "", "", "", "", False, ""))
-                    rs.Read()
-                    Label18.Text = rs.Item("SectionText1")
-                    Label19.Text = rs.Item("SectionText2")
-                    Label20.Text = rs.Item("SectionText3")
-                    rs.Close()
+                    Try
+                        rs.Read()
+                        Label18.Text = rs.Item("SectionText1")
+                        Label19.Text = rs.Item("SectionText2")
+                        Label20.Text = rs.Item("SectionText3")
+                    Finally
+                        rs.Close()
+                    End Try
 
                 Case "393(1)-1(i)" 'Start Of Sec194D_Resident
                     ControlInVisible()
