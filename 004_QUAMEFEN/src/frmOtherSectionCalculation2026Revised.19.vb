@@ -344,6 +344,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                 SelectOption = 2
                             ElseIf RadioButton2.Checked = True Then
                                 SelectOption = 1
+                            ElseIf RadioButton3.Checked = True Then
+                                SelectOption = 3
                             Else
                                 SelectOption = 1
                             End If
@@ -423,6 +425,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     If dr13.HasRows OrElse Regex.IsMatch(SelectOption2, "[a-z]+", RegexOptions.IgnoreCase) = False Then
                         Exit Do
                     End If
+                    dr13.Close()
                     SelectOption2 = Regex.Replace(SelectOption2, "[a-z]+", "", RegexOptions.IgnoreCase)
                 Loop
 
@@ -517,6 +520,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 ' new values.
                 getErrorMsg()
                 Clslogger.LogInfo(ex)
+            Finally
+                BtnPanelOkClick = False
             End Try
             BtnPanelOkClick = False
         End If
