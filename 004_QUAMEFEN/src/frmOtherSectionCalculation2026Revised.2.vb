@@ -13,7 +13,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub tlsBtnOtherCalcCancel_Click(sender As Object, e As EventArgs) Handles tlsBtnOtherCalcCancel.Click
-        tlsBtnOtherCalcCancel.PerformClick()
+        Me.Close()
     End Sub
 
     Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
