@@ -22,6 +22,7 @@ Imports QUAMEFEN.clsApiIntegrationRevised
 
 Partial Public Class frmOtherSectionCalculation2026Revised
     Inherits Telerik.WinControls.UI.RadForm
+    Private grossedUpBaseTop As Integer? = Nothing
 #Region "Function"
     ''' <summary>
     ''' Text, tooltips and some positions are read from gCurrentFormCode, RecptType1,
@@ -193,7 +194,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
 
                 SetHtmlText(LblAmtPayment, "O. Amount paid/credited") 'Amount Paid Credit
                 SetHtmlText(chkIsGrossedUp, "P. Is Amount Grossed up" & vbCrLf & "as per Sec.393(10)")
-                chkIsGrossedUp.Top += 10
+                If Not grossedUpBaseTop.HasValue Then grossedUpBaseTop = chkIsGrossedUp.Top
+                chkIsGrossedUp.Top = grossedUpBaseTop.Value + 10
 
                 SetHtmlText(LblAmtPaymentA, "Q. Amount of cash withdrawal in excess of Rs. 1 crore")
                 Select Case RecptType1
