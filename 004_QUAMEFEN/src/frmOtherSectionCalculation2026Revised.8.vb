@@ -17,7 +17,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
 
 
                 qry = "SELECT HET.TotalAmount, HET.IncomeTax, HET.Surcharge, HET.EducationCess, HET.SHEC, HET.Interest, HET.Others, HET.Penalty, "
-                qry += " HET.BSRCode,  HET.DateDeposit, HET.ChallanNo,HET.SectionCode,HET.ChallanID,HET.BookEntry,(interest+others) as intother "
+                qry += " HET.BSRCode,  HET.DateDeposit, HET.ChallanNo,HET.SectionCode,HET.ChallanID,HET.BookEntry,(ISNULL(interest,0)+ISNULL(others,0)) as intother "
                 qry += " FROM (HeadEntryTaxDepositRevised AS HET INNER JOIN ChallanSerialRevised AS CTS ON HET.Challanid = CTS.ChallnID) "
                 qry += " where CTS.SerialNumber = " & Val(cmbChlnSerial.Text.ToString()) & " and HET.orgid='" & My.Settings.gCurrentOrgID & "' "
 
@@ -26,8 +26,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
 
 
                 dtChallan = DataAccessLayer.ClsDLDataManager.getTable(qry, True, False)
-                ' With no matching row, TotAmount and the Ch fields keep the values from the last
-                ' successful load, and the boxes below are filled from them.
+                ' With no matching row, TotAmount and the Ch fields are reset to 0, and the boxes
+                ' below are filled from them.
                 If dtChallan.Rows.Count > 0 Then
                     TotAmount = IIf(IsDBNull(dtChallan.Rows(0).Item("TotalAmount")), 0, dtChallan.Rows(0).Item("TotalAmount"))
                     ChTDS = IIf(IsDBNull(dtChallan.Rows(0).Item("IncomeTax")), 0, dtChallan.Rows(0).Item("IncomeTax"))
@@ -45,11 +45,22 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     TdsAmount = Val(TextBox12.Text)
                     Bookentrygovt = dtChallan.Rows(0).Item("Bookentry")
 
-                    ' SQL addition yields NULL when either Interest or Others is NULL, so one
-                    ' missing part makes the whole interest-plus-others deduction 0, not just that
-                    ' part.
+                    ' A NULL Interest or Others counts as 0 in the sum, so only that part is
+                    ' treated as 0.
                     TotalTaxDeposited = IIf(IsDBNull(dtChallan.Rows(0).Item("intother")), 0, dtChallan.Rows(0).Item("intother"))
 
+                Else
+                    TotAmount = 0
+                    ChTDS = 0
+                    ChSurcharge = 0
+                    ChEduCess = 0
+                    ChSHEC = 0
+                    ChInterest = 0
+                    ChOthers = 0
+                    ChPenalty = 0
+                    ChBSRCode = 0
+                    DateDeposit = 0
+                    ChallanNum = 0
                 End If
                 txtTotChlnAmount.Text = TotAmount
 
