@@ -396,6 +396,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             SetHtmlText(Label19, "B.  Long term capital gain referred to in section 115AB")
 
         ElseIf strSec = "393(2)-13" Then
+            tlslblSectionName.Text = "(Income from foreign currency bonds or shares of Indian company)"
             SetHtmlText(Label18, "A. Income by way of interest/Dividend in respect of bonds or GDR referred to in section 115AC")
             SetHtmlText(Label19, "B. Long term capital gain referred to in section 115AC")
         End If
