@@ -838,6 +838,22 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
+    ' C3 (job 62): Cancel on the deduction entry (opened with Add Transaction from the picked challan) closes it and
+    ' saves nothing.
+    <Test>
+    Public Sub Job62_CancelClosesTheNewDeductionUnsaved()
+        Dim revised As Form = OpenCorrection("PNEC62625A", "CANCEL CO")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62625A'")
+        Dim rows = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactionsRevised where OrgId = '" & org & "'")
+        Dim info As Form = FirstDeductionInModify(revised)
+        Assert.That(Dialogs.Answer(Sub() CType(Member(info, "AddTranMenu"), Object).PerformClick()), [Is].Empty)
+        Dim entry As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026Revised)().First()
+        Dim said = Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnOtherCalcCancel", BF).GetValue(entry).PerformClick())
+        Assert.That({entry.IsDisposed OrElse Not entry.Visible, CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026Revised)().Any(Function(x) x.Visible)}, [Is].EqualTo({True, False}), String.Join(" | ", said))
+        Assert.That(rows(), [Is].EqualTo("2"))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
     ' C3 (job 62): Validate on the transaction import screen (2024 26Q) lists reason C given with a real PAN, and a challan
     ' serial that has no saved challan (the row is not matched against itself, nor its total against another challan's).
     <Test>
