@@ -264,7 +264,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
         If FirstTimeLoad = False And TxtboxType.Text <> "" Then
             ' Rates are capped at 100. The reassignment re-enters this handler, and that pass does
             ' the total, so this pass exits.
-            If Val(TxtboxType.Text) >= 100 Then
+            If Val(TxtboxType.Text) > 100 Then
                 TxtboxType.Text = 100
                 Exit Sub
             End If
