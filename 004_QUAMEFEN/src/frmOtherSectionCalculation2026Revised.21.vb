@@ -58,8 +58,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     Case 7, 9, 10, 11, 3 '7->ForeignCompany/9->LocalAuthority/10->AnyotherArtificial/11->Firm/3->LLP
                         Dim amount As Double = Val(TxtPaymentAmt.Text)
                         ' Bands for this group: above 100,000,000 sets CheckBox3, and 10,000,001
-                        ' to 100,000,000 sets CheckBox2. Amounts of 10,000,000 or less match
-                        ' neither case.
+                        ' to 100,000,000 sets CheckBox2. Amounts of 10,000,000 or less clear
+                        ' all three boxes.
                         Select Case amount
                             Case Is > 100000000
                                 ' In this group CheckBox1 suppresses surcharge only on 27EQ. The
@@ -83,6 +83,10 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                     CheckBox3.Checked = False
                                     CheckBox2.Checked = True
                                 End If
+                            Case Else
+                                chkSurchargeCheck.Checked = False
+                                CheckBox3.Checked = False
+                                CheckBox2.Checked = False
                         End Select
                     Case 0, 5, 8, 12, 13, 14, 15, 16, 17, 18 '0->CooperativeSociety/5->Individual/8->AOP/12->ResidentCompany/13->HUF/14->GovernmentDeductor/16->BCCDeductor/17->Statutory
                         CheckBox2.Checked = False
@@ -606,13 +610,11 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 Section194ORates()
             Case "393(1)-8(ii)"
                 Section194QRates()
-            ' Visual Basic Select Case does not fall through. A case with no body matches its text
-            ' and does nothing before Calculate runs.
-            Case "393(1)-8(iv)"
-            Case "393(1)-8(iv)-Note 6"
+            ' Visual Basic Select Case does not fall through, so each section text is listed with
+            ' the routine it runs.
+            Case "393(1)-8(iv)", "393(1)-8(iv)-Note 6"
                 Section194RRates()
-            Case "393(1)-8(vi)"
-            Case "393(1)-8(vi)-Note 6"
+            Case "393(1)-8(vi)", "393(1)-8(vi)-Note 6"
                 Section194SRates()
 
             Case Else
