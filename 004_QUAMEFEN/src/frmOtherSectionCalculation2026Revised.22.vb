@@ -73,12 +73,13 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     txtOtherRateECAct.Text = OtherEC
                     txtOtherRateSHECAct.Text = OtherSHEC
                 Else
-                    ' With no master row for this code, option and year, the boxes drop to 0 and
-                    ' txtOtherRateTDSOth keeps its earlier value.
+                    ' With no master row for this code, option and year, the boxes drop to 0,
+                    ' txtOtherRateTDSOth included.
                     txtOtherRateTDSAct.Text = 0
                     txtOtherRateSurchargeAct.Text = 0
                     txtOtherRateECAct.Text = 0
                     txtOtherRateSHECAct.Text = 0
+                    txtOtherRateTDSOth.Text = 0
                 End If
                 rsOther.Close()
             End If
