@@ -170,7 +170,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 txtDedEmailId.Left = GroupBox4.Width / 2 - (txtDedEmailId.Width + 10)
                 txtDedAddress.Width = txtDedAddress.Width + 50
                 txtDedAddress.Left = GroupBox4.Width / 2 - (txtDedAddress.Width + 10)
-                txtDedContactNo.Width = txtDedTIN.Width + 50
+                txtDedContactNo.Width = txtDedContactNo.Width + 50
                 txtDedTIN.Width = txtDedTIN.Width + 50
                 lblDedTIN.Left = txtDedAddress.Left + 10 + txtDedAddress.Width
                 txtDedContactNo.Left = txtDedContactNo.Left - 50
