@@ -50,7 +50,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             CmbRemarks.SelectedIndex = 0
             CmbRemarks.SelectedValue = ""
             CmbRemarks.SelectedIndex = CmbRemarks.Items.IndexOf(0)
-        ElseIf gCurrentFinyear >= 2020 And (gCurrentFormCode = "27Q" Or gCurrentFormCode = "26Q") And CmbRemarks.Text = "Q" And (cmbOtherSectionCode.Text <> "393(1)-4(ii)" And cmbOtherSectionCode.Text <> "393(1)-4(ii)" And cmbOtherSectionCode.Text <> "194LBA(c)") Then
+        ElseIf gCurrentFinyear >= 2020 And (gCurrentFormCode = "27Q" Or gCurrentFormCode = "26Q") And CmbRemarks.Text = "Q" And (cmbOtherSectionCode.Text <> "393(1)-4(ii)" And cmbOtherSectionCode.Text <> "393(1)-4(ii)" And cmbOtherSectionCode.Text <> "194LBA(c)") And Not (gCurrentFinyear >= 2021 And gCurrentFormCode = "26Q" And cmbOtherSectionCode.Text = "393(1)-5(ii).D(a)") Then
             ShowMessage("This remarks is not applicable for selected section.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             CmbRemarks.Text = ""
             CmbRemarks.SelectedIndex = 0
