@@ -78,7 +78,6 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 ' stylesheet links inside the .htm files therefore have no folder to resolve
                 ' against.
                 Dialog1.WebBrowser1.DocumentText = helpContent
-            Case Is >= 1990
             Case Is >= 2025
                 If gCurrentFormCode = "24Q" Then
                     Dialog1.WebBrowser1.DocumentText = "<style>table, th, td { border: 1px solid black; vertical-align: top;}</style>" &
