@@ -257,8 +257,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
 
     Private Sub btn194NApplicability_Click(sender As Object, e As EventArgs) Handles btn194NApplicability.Click
         Dim newFrm As New frmVerify194NApplicability
-        ' Assumes a PAN item is selected, because SelectedItem.Text is read with no check.
-        newFrm.ClientPAN = CboDeducteePAN.SelectedItem.Text
+        ' The PAN shown in the box, empty when none is chosen; the dialog then asks for it.
+        newFrm.ClientPAN = CboDeducteePAN.Text
         ' The verification form is always opened with an empty phone value.
         newFrm.ClientPh = ""
         newFrm.ShowDialog()
