@@ -121,7 +121,6 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             End If
 
             If (gCurrentFormCode = "26Q" Or gCurrentFormCode = "27Q") And gCurrentFinyear >= 2020 And Me.DateTimePicker1.Value >= CDate("01/07/2020") And (cmbOtherSectionCode.Items(CType(e, Telerik.WinControls.UI.Data.PositionChangedEventArgs).Position).Text = "393(3)-5.D(a)" Or
-                cmbOtherSectionCode.Items(CType(e, Telerik.WinControls.UI.Data.PositionChangedEventArgs).Position).Text = "393(3)-5.D(b)" Or
                  cmbOtherSectionCode.Items(CType(e, Telerik.WinControls.UI.Data.PositionChangedEventArgs).Position).Text = "194NFT") Then
 
                 ' Line the checkbox up with Lbl14's column.
@@ -220,7 +219,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
 
             UpdateChallanDetailsWithRemarks()
         Catch ex As Exception
-
+            ShowMessage(ex.Message, System.Windows.Forms.MessageBoxButtons.OK, sProdName, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
         End Try
 
         ' From 2026 the second section list is drawn over the first.
