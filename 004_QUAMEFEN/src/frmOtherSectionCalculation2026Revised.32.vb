@@ -524,6 +524,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                     End Sub
 
         dlg.ShowDialog()
+        dlg.Dispose()
 
 
     End Sub
