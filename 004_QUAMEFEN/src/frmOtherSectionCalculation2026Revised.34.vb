@@ -206,7 +206,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                      MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
                         Exit Function
                     End If
-                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text = "393(3)-5.D(a)" And gCurrentFinyear >= 2019 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text = "393(3)-5.D(a)" And gCurrentFinyear >= 2019 And Convert.ToDouble(Val(TxtTDSPres.Text)) > 0 Then
                         ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, _
                                                         MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
 
@@ -230,14 +230,14 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                      MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
                         Exit Function
                     End If
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Convert.ToDouble(Val(TxtTDSPres.Text)) > 0 Then
                         ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, _
                                                         MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
 
                         TxtTDSPres.Focus()
                         Exit Function
                     End If
-                    If (cmbOtherSectionCode.Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2019 And Convert.ToDouble(TxtPaymentAmtA.Text) > Convert.ToDouble(TxtPaymentAmt.Text) Then
+                    If (cmbOtherSectionCode.Text = "393(3)-5.D(a)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2019 And Convert.ToDouble(Val(TxtPaymentAmtA.Text)) > Convert.ToDouble(Val(TxtPaymentAmt.Text)) Then
                         ShowMessage("Amount of cash withdrawal in excess of Rs. 1 crore (720C) should be less than Amount of Payment/Credit (721)", MessageBoxButtons.OK, sProdName, _
                                      MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                         TxtPaymentAmt.Focus()
@@ -291,14 +291,14 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                      MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
                         Exit Function
                     End If
-                    If (CmbRemarks.Text = "N") And cmbOtherSectionCode.Text = "393(3)-5.D(a)" And gCurrentFinyear >= 2019 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If (CmbRemarks.Text = "N") And cmbOtherSectionCode.Text = "393(3)-5.D(a)" And gCurrentFinyear >= 2019 And Convert.ToDouble(Val(TxtTDSPres.Text)) > 0 Then
                         ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, _
                                                         MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
 
                         TxtTDSPres.Focus()
                         Exit Function
                     End If
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "393(3)-5.D(b)" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Convert.ToDouble(Val(TxtTDSPres.Text)) > 0 Then
                         ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, _
                                                         MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
 
