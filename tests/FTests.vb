@@ -882,4 +882,58 @@ Public Class FTests
         Assert.That(errors, [Does].Contain("1: Invalid selection Option C should only be selected when Tax is deducted at higher rate due to non availabilty of PAN").And.Contain("2: Challan Serial Number mismatch from data"), String.Join(" | ", errors.Concat(said)))
         import.Dispose()
     End Sub
+
+    ' C3 (job 62): Add Transaction in Deductee Details opens the 2026 row editor, where the section of code secCode is
+    ' chosen in "Select New Section", then LATA SINGH, challan 1 and the amount paid, as the user does.
+    Private Function NewDeductionInC3(revised As Form, secCode As String, amount As String) As Form
+        Dim info As Form = FirstDeductionInModify(revised)
+        Assert.That(Dialogs.Answer(Sub() CType(Member(info, "AddTranMenu"), Object).PerformClick()), [Is].Empty)
+        Dim entry As Form = CType(Member(revised, "PnlMain"), Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026Revised)().First()
+        Dim c = Function(n As String) CObj(entry.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub() GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)}),
+                       work:=Function(f As Form)
+                                 If f.Name <> "popup" Then Return False
+                                 Dim g = f.Controls.OfType(Of Telerik.WinControls.UI.RadGridView)().First()
+                                 Dim row As Integer = g.Rows.First(Function(r) Convert.ToString(r.Cells("SecCode").Value) = secCode).Index
+                                 f.BeginInvoke(New MethodInvoker(Sub() GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, New Object() {New DataGridViewCellEventArgs(1, row)})))
+                                 Return True
+                             End Function)
+        Dialogs.Answer(Sub()
+                           c("CboDeDeducteeName").DroppedDown = True
+                           c("CboDeDeducteeName").SelectedIndex = 1
+                           c("CboDeDeducteeName").DroppedDown = False
+                           c("cmbChlnSerial").SelectedIndex = 1
+                           c("TxtPaymentAmt").Text = amount
+                       End Sub)
+        Return entry
+    End Function
+
+    ' C3 (job 62): a user TDS rate of 100 typed on a new deduction is taken: the total rate and the TDS follow it.
+    <Test>
+    Public Sub Job62_UserRateOf100IsTaken()
+        Dim revised As Form = OpenCorrection("PNGD92621A", "FULL RATE CO")
+        Dim entry As Form = NewDeductionInC3(revised, "1024", "2000")
+        Dim c = Function(n As String) CObj(entry.Controls.Find(n, True)(0))
+        Dialogs.Answer(Sub() c("txtOtherRateTDSOth").Text = "100")
+        Assert.That({c("txtOtherRateTotalOth").Text, Val(c("TxtTDSPres").Text).ToString()}, [Is].EqualTo({"100.0000", "2000"}))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
+
+    ' C3 (job 62): remark Q (no deduction, payee under section 194A(3)) chosen on a 26Q deduction of 393(1) 5(ii).D(a)
+    ' (interest, code 1020) is kept without a message and saved with it.
+    <Test>
+    Public Sub Job62_RemarkQIsKeptForInterestUnderSection194A()
+        Dim revised As Form = OpenCorrection("PNGD92622A", "REMARK Q CO")
+        Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNGD92622A'")
+        Dim entry As Form = NewDeductionInC3(revised, "1020", "3000")
+        Dim c = Function(n As String) CObj(entry.Controls.Find(n, True)(0))
+        Dim remarks = CType(c("CmbRemarks"), Telerik.WinControls.UI.RadDropDownList)
+        Dim said = Dialogs.Answer(Sub() remarks.SelectedIndex = Enumerable.Range(0, remarks.Items.Count).First(Function(i) remarks.Items(i).Text = "Q"))
+        Assert.That({remarks.Text, String.Join(" | ", said)}, [Is].EqualTo({"Q", ""}))
+        ' Nothing is deducted (the challan has no balance left): the user rate is set to 0.
+        Dialogs.Answer(Sub() c("txtOtherRateTDSOth").Text = "0")
+        Dim saved = Dialogs.Answer(Sub() entry.GetType().GetField("_tlsBtnSaveClose", BF).GetValue(entry).PerformClick())
+        Assert.That(ClsDLDataManager.GetScalarValue("select SectionCode + ':' + ReasonforNonDeduction from DeducteeTransactionsRevised where OrgId = '" & org & "' and RecordFlag = 'A'"), [Is].EqualTo("1020:Q"), String.Join(" | ", saved))
+        Dialogs.Answer(Sub() revised.Close())
+    End Sub
 End Class
