@@ -169,7 +169,7 @@ Partial Public Class frmOtherSectionCalculation2013
                         If cmbOtherSectionCode.Text = "194C" Then
                             Dim i As Integer
                             i = 1
-                            If Len(SelectOption) > 0 Then
+                            If Len(SelectOption) > 0 AndAlso IsNumeric(SelectOption) Then
 
                                 If CInt(SelectOption) > 3 Then
                                     SelectOption = ""
@@ -1377,7 +1377,7 @@ Partial Public Class frmOtherSectionCalculation2013
             Case "194R", "194RP"
                 Section194RRates()
             Case "194S", "194SP"
-                Section194RRates()
+                Section194SRates()
             Case Else
                 ' Default path: the master row is keyed by section, SelectOption2 and FinY.
                 Dim drRate As OleDb.OleDbDataReader
