@@ -57,7 +57,7 @@ Partial Public Class frmOtherSectionCalculation2013
 		End If
 		'///////////////////////////////////////////////////////////////////////////////////
 		'*SD255*
-		If gCurrentFormCode = "27EQ" And CboDeducteePAN.Text = "PANNOTAVBL" Or CboDeducteePAN.Text = "PANINVALID" Or CboDeducteePAN.Text = "PANAPPLIED" Then
+		If gCurrentFormCode = "27EQ" And (CboDeducteePAN.Text = "PANNOTAVBL" Or CboDeducteePAN.Text = "PANINVALID" Or CboDeducteePAN.Text = "PANAPPLIED") Then
 			' Sections O and Q keep the cess even without a usable PAN.
 			If cmbOtherSectionCode.Text <> "O" And cmbOtherSectionCode.Text <> "Q" Then
 				' From FY 2025 the cess is dropped only when the deductee's row in dttempDed has
@@ -113,10 +113,9 @@ Partial Public Class frmOtherSectionCalculation2013
 
 										txtOtherRateSurchargeOth.Text = OtherSC
 										' The Act surcharge is seeded only while it reads 0. Its
-										' text is converted to a number for this comparison, so
-										' blank or non-numeric text throws. The outer Catch then
-										' skips every later step, including the final write-back.
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										' text is read with Val for this comparison, so blank or
+										' non-numeric text counts as 0.
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 
@@ -214,7 +213,7 @@ Partial Public Class frmOtherSectionCalculation2013
 											End If
 										End If
 										txtOtherRateSurchargeOth.Text = OtherSC
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 										OtherEC = Format(((Val(txt) + OtherSC) * TstcT), "0.0000")
@@ -339,7 +338,7 @@ Partial Public Class frmOtherSectionCalculation2013
 
 
 										txtOtherRateSurchargeOth.Text = OtherSC
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 										OtherEC = Format(((Val(txt) + OtherSC) * TstcT), "0.0000")
@@ -445,7 +444,7 @@ Partial Public Class frmOtherSectionCalculation2013
 										End If
 
 										txtOtherRateSurchargeOth.Text = OtherSC
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 
@@ -524,7 +523,7 @@ Partial Public Class frmOtherSectionCalculation2013
 										End If
 
 										txtOtherRateSurchargeOth.Text = OtherSC
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 
@@ -621,7 +620,7 @@ Partial Public Class frmOtherSectionCalculation2013
 										End If
 
 										txtOtherRateSurchargeOth.Text = OtherSC
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 
@@ -706,7 +705,7 @@ Partial Public Class frmOtherSectionCalculation2013
 										End If
 
 										txtOtherRateSurchargeOth.Text = OtherSC
-										If txtOtherRateSurchargeAct.Text = 0 Then
+										If Val(txtOtherRateSurchargeAct.Text) = 0 Then
 											txtOtherRateSurchargeAct.Text = OtherSC
 										End If
 
