@@ -18,7 +18,13 @@ Partial Public Class frmOtherSectionCalculation2013
             txtOtherRateECAct.Text = 0
             txtOtherRateSHECAct.Text = 0
             txtOtherRateTDSOth.Text = 0
+            txtOtherRateSurchargeOth.Text = 0
+            txtOtherRateECOth.Text = 0
+            txtOtherRateSHECOth.Text = 0
             TxtTDSPres.Text = 0
+            TxtSurPres.Text = 0
+            TxtECessPres.Text = 0
+            TxtSHECPres.Text = 0
         End If
         Select Case gCurrentFormCode
             Case "24Q"
