@@ -386,10 +386,10 @@ Partial Public Class frmOtherSectionCalculation2013
                                 txtOtherRateECOth.Text = txtOtherRateECAct.Text
                                 txtOtherRateSHECOth.Text = txtOtherRateSHECAct.Text
 
-                            ' At exactly 20 the TDS rate is set to 0 here.
+                            ' At exactly 20 an entered rate is kept, and a zero rate becomes 20.
                             Case Is = 20
 
-                                txtOtherRateTDSAct.Text = 0
+                                If Val(txtOtherRateTDSAct.Text) = 0 Then txtOtherRateTDSAct.Text = 20
                                 txtOtherRateTDSOth.Text = txtOtherRateTDSAct.Text
                                 SetHideBtnOtherSelectOption("")
 
