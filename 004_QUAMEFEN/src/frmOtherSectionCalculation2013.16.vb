@@ -205,6 +205,11 @@ cont:
 
     Private Sub tlsBtnSaveNext_Click(sender As Object, e As EventArgs) Handles tlsBtnSaveNext.Click
         SaveandNext = True
+        If cmbOtherSectionCode.SelectedItem Is Nothing Then
+            ShowMessage("No Section Selected, Kindly Select Section to save the transaction", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            cmbOtherSectionCode.Focus()
+            Exit Sub
+        End If
         Dim rowIndex As Short
         rowIndex = CShort(cmbOtherSectionCode.SelectedItem.RowIndex)
 
@@ -287,6 +292,11 @@ cont:
     Private Sub TlsBtnSaveNew_Click(sender As Object, e As EventArgs) Handles TlsBtnSaveNew.Click
         SaveandNext = False
         validtranscheck = True
+        If cmbOtherSectionCode.SelectedItem Is Nothing Then
+            ShowMessage("No Section Selected, Kindly Select Section to save the transaction", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+            cmbOtherSectionCode.Focus()
+            Exit Sub
+        End If
         Dim rowIndex As Short
         rowIndex = CShort(cmbOtherSectionCode.SelectedItem.RowIndex)
 
