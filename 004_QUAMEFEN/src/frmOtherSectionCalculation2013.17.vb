@@ -93,21 +93,24 @@ Partial Public Class frmOtherSectionCalculation2013
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBA(c)".ToUpper And DateTimePicker1.Value < "01/04/2020" Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
-                ElseIf gCurrentFinyear < 2017 Then
+                End If
+                If gCurrentFinyear < 2017 Then
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194IB".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194IC".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
-                ElseIf gCurrentFinyear < 2015 Then
+                End If
+                If gCurrentFinyear < 2015 Then
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBB".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "192A".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex += 1
                     End If
-                ElseIf gCurrentFinyear < 2014 Then
+                End If
+                If gCurrentFinyear < 2014 Then
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194DA".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
@@ -151,11 +154,13 @@ Partial Public Class frmOtherSectionCalculation2013
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBB".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
-                ElseIf gCurrentFinyear < 2014 Then
+                End If
+                If gCurrentFinyear < 2014 Then
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBA(2)".ToUpper Then
                         cmbOtherSectionCode.SelectedIndex = 0
                     End If
-                ElseIf gCurrentFinyear = 2012 Then
+                End If
+                If gCurrentFinyear = 2012 Then
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LC".ToUpper Then
                     End If
                     If cmbOtherSectionCode.Text.Trim.ToUpper = "194LD".ToUpper Then
