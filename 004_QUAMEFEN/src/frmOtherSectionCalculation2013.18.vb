@@ -105,8 +105,8 @@ Partial Public Class frmOtherSectionCalculation2013
                     If oledbReader.HasRows Then
                         Label18.Text = oledbReader("SectionText1")
                         Label19.Text = oledbReader("SectionText4")
-                        oledbReader.Close()
                     End If
+                    oledbReader.Close()
                 Case "194"
                     ControlInVisible()
                     pnl193OptionSelect.Visible = True
@@ -196,11 +196,14 @@ Partial Public Class frmOtherSectionCalculation2013
                     ' Section 194C shows three options, so SectionText1 to SectionText3 fill the
                     ' three captions beside RadioButton1 to RadioButton3.
                     oledbReader = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherSectionHead", "194C", "", "", "", "", False, ""))
-                    oledbReader.Read()
-                    Label18.Text = oledbReader("SectionText1")
-                    Label19.Text = oledbReader("SectionText2")
-                    Label20.Text = oledbReader("SectionText3")
-                    oledbReader.Close()
+                    Try
+                        oledbReader.Read()
+                        Label18.Text = oledbReader("SectionText1")
+                        Label19.Text = oledbReader("SectionText2")
+                        Label20.Text = oledbReader("SectionText3")
+                    Finally
+                        oledbReader.Close()
+                    End Try
                 Case "194D"
                     ControlInVisible()
                     pnl193OptionSelect.Visible = True
