@@ -8,11 +8,12 @@ Partial Public Class frmOtherSectionCalculation2013
 
     ''' <summary>
     ''' BtnPanelOkClick blocks re-entry while this routine runs, for example when checking a radio
-    ''' button below raises an event that calls back in. It is cleared only after the outer Try.
+    ''' button below raises an event that calls back in. It is cleared when the outer Try ends.
     ''' </summary>
     Sub PerformtlsBtnPanelOkClick()
         If BtnPanelOkClick = False Then
             BtnPanelOkClick = True
+            Dim DataReader As OleDbDataReader = Nothing
             Try
                 ' The Oth TDS field is reset first because the no-row path does not set it.
                 ' Without this reset a value from the previous run would remain.
@@ -553,6 +554,8 @@ Partial Public Class frmOtherSectionCalculation2013
                                 SelectOption = 2
                             ElseIf RadioButton2.Checked = True Then
                                 SelectOption = 1
+                            ElseIf RadioButton3.Checked = True Then
+                                SelectOption = 3
                             Else
                                 SelectOption = 1
                             End If
@@ -632,14 +635,14 @@ Partial Public Class frmOtherSectionCalculation2013
 ' ends because, once the letters are gone, the pattern no longer matches and no further retry
 ' happens.
 RT:
-                Dim DataReader As OleDbDataReader
                 DataReader = getDataReader(ReturnQueryStr("MasterOtherTaxRate", cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                 DataReader.Read()
                 If DataReader.HasRows = True Then
 
                 Else
-                    If System.Text.RegularExpressions.Regex.IsMatch(SelectOption2, "[a-z]+") Then
+                    If System.Text.RegularExpressions.Regex.IsMatch(SelectOption2, "[a-z]+", RegexOptions.IgnoreCase) Then
                         SelectOption2 = Regex.Replace(SelectOption2, "[a-z]+", "", RegexOptions.IgnoreCase)
+                        DataReader.Close()
                         GoTo RT
                     End If
                 End If
@@ -663,6 +666,7 @@ RT:
                     Try
                         dSurRate = DataReader("Surcharge")
                     Catch ex As Exception
+                        DataReader.Close()
                         DataReader = getDataReader(ReturnQueryStr("MasterOtherTaxRate", cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                         DataReader.Read()
                         dSurRate = DataReader("Surcharge")
@@ -687,6 +691,7 @@ RT:
                     Try
                         dSurRate = DataReader("Surcharge")
                     Catch ex As Exception
+                        DataReader.Close()
                         DataReader = getDataReader(ReturnQueryStr("MasterOtherTaxRate", cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                         DataReader.Read()
                         dSurRate = DataReader("Surcharge")
@@ -778,6 +783,9 @@ RT:
                 ' a caught exception.
                 getErrorMsg()
                 Clslogger.LogInfo(ex)
+            Finally
+                If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
+                BtnPanelOkClick = False
             End Try
             BtnPanelOkClick = False
         End If
