@@ -4,7 +4,7 @@ Partial Public Class frmOtherSectionCalculation2013
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub tlsBtnOtherCalcCancel_Click(sender As Object, e As EventArgs) Handles tlsBtnOtherCalcCancel.Click
-        CType(tlsBtnOtherCalcCancel, Telerik.WinControls.RadItem).PerformClick()
+        Me.Close()
     End Sub
 
     ''' <summary>
