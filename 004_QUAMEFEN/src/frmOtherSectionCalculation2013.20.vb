@@ -293,9 +293,9 @@ Partial Public Class frmOtherSectionCalculation2013
         Dim txtCurrentRadTextbox As RadTextBox
         txtCurrentRadTextbox = sender
         If Not FirstTimeLoad And Not txtCurrentRadTextbox.Text = "" Then
-            ' Values of 100 or more are clamped to 100, and this pass exits before the total is
-            ' rebuilt or Calculate runs.
-            If Val(txtCurrentRadTextbox.Text) >= 100 Then 'Check text value is 100 or more
+            ' Values above 100 are clamped to 100, and this pass exits. The reassignment re-enters
+            ' this handler, which rebuilds the total and runs Calculate.
+            If Val(txtCurrentRadTextbox.Text) > 100 Then 'Check text value is more than 100
                 txtCurrentRadTextbox.Text = 100
                 Exit Sub
             End If
