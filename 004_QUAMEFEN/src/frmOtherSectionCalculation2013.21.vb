@@ -57,8 +57,8 @@ Partial Public Class frmOtherSectionCalculation2013
             ' surcharge.
             If FinY > 2016 And (formcode = "27Q" Or formcode = "27EQ") Then
                 Select Case Val(CboDeDeducteeName.SelectedValue)
-                    ' Val returns a Double, so an amount above 10000000 and below 10000001, such
-                    ' as 10000000.5, matches neither band. Amounts up to 10000000 leave CheckBox2
+                    ' Val returns a Double, so the bands compare the amount including paise.
+                    ' Amounts up to 10000000 leave CheckBox2
                     ' and CheckBox3 as cleared above.
                     Case 7, 9, 10, 11, 3
                         Select Case Val(TxtPaymentAmt.Text)
@@ -77,7 +77,7 @@ Partial Public Class frmOtherSectionCalculation2013
                                 End If
                             ' For example, 50000000 sets chkSurchargeCheck and CheckBox2, and
                             ' 200000000 sets chkSurchargeCheck and CheckBox3.
-                            Case 10000001 To 100000000
+                            Case Is > 10000000
                                 If CheckBox1.Checked = True And formcode = "27EQ" Then
                                     chkSurchargeCheck.Checked = False
                                     CheckBox2.Checked = False
@@ -109,7 +109,7 @@ Partial Public Class frmOtherSectionCalculation2013
                                     CheckBox3.Checked = False
                                     CheckBox2.Checked = True
                                 End If
-                            Case 5000001 To 10000000
+                            Case Is > 5000000
                                 If CheckBox1.Checked = True And (formcode = "27EQ" Or formcode = "27Q") Then
                                     chkSurchargeCheck.Checked = False
                                     CheckBox2.Checked = False
@@ -161,7 +161,7 @@ Partial Public Class frmOtherSectionCalculation2013
                                 chkSurchargeCheck.Checked = True
                                 CheckBox3.Checked = True
                                 CheckBox2.Checked = False
-                            Case 10000001 To 100000000
+                            Case Is > 10000000
                                 chkSurchargeCheck.Checked = True
                                 CheckBox3.Checked = False
                                 CheckBox2.Checked = True
@@ -187,7 +187,7 @@ Partial Public Class frmOtherSectionCalculation2013
                                 chkSurchargeCheck.Checked = True
                                 CheckBox3.Checked = True
                                 CheckBox2.Checked = False
-                            Case 10000001 To 100000000
+                            Case Is > 10000000
                                 chkSurchargeCheck.Checked = True
                                 CheckBox3.Checked = False
                                 CheckBox2.Checked = True
