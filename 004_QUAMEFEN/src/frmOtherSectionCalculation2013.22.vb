@@ -89,6 +89,7 @@ Partial Public Class frmOtherSectionCalculation2013
                     txtOtherRateSurchargeAct.Text = 0
                     txtOtherRateECAct.Text = 0
                     txtOtherRateSHECAct.Text = 0
+                    txtOtherRateTDSOth.Text = 0
 
                 End If
                 ' Closed on both the found and not-found paths.
