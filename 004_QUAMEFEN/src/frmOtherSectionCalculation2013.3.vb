@@ -24,7 +24,12 @@ Partial Public Class frmOtherSectionCalculation2013
             ' handler, the save is not triggered a second time.
             If modCommon.IsCydaRaUser And SaveDataBeforeClosingCydaRaUsers = False And Val(TxtPaymentAmt.Text) > 0 Then
                 SaveDataBeforeClosingCydaRaUsers = True
-                tlsBtnSaveClose.PerformClick()
+                Try
+                    tlsBtnSaveClose.PerformClick()
+                Catch saveEx As Exception
+                    modCommon.getErrorMsg()
+                    CLSLogger.LogInfo(saveEx)
+                End Try
             End If
         Catch ex As Exception
 
