@@ -432,6 +432,7 @@ Partial Public Class frmOtherSectionCalculation2013
 
             Fatcheditdata = False
         Catch ex As Exception
+            Fatcheditdata = False
             ' The form may be left partly filled when this runs.
             getErrorMsg()
             Clslogger.LogInfo(ex)
