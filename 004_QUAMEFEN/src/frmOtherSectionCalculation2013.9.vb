@@ -169,7 +169,7 @@ Partial Public Class frmOtherSectionCalculation2013
                 ' its start date. Sections not listed have no date check.
                 Select Case .Text
 
-                    Case "194LBA(a)", "194LBA(b)", "194LBA(c)", "194NF"
+                    Case "194LBA(a)", "194LBA(b)", "194LBA(c)"
                         If DateTimePicker1.Value < "01/04/2014" Then
                             If bolShowMessage = True Then
                                 ShowMessage(" Section " + cmbOtherSectionCode.Text + " effective from 01-Apr-2014  ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
@@ -300,7 +300,7 @@ Partial Public Class frmOtherSectionCalculation2013
                     Case "94P"
                         If gCurrentFormCode = "24Q" Then
                             If cmbOtherSectionCode.Text = "94P" Then
-                                If DateTimePicker1.Value < "01/04/2020" Then
+                                If DateTimePicker1.Value < "01/04/2021" Then
                                     If bolShowMessage = True Then
                                         ShowMessage(" Section " + cmbOtherSectionCode.Text + " effective from 01-April-2021  ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                                     End If
@@ -430,14 +430,14 @@ Partial Public Class frmOtherSectionCalculation2013
 
             Select Case gCurrentFormCode
                 Case "27Q"
-                    ' On 27Q from the 2019 year, remark N is accepted only with 194N or 194NFT.
-                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text <> "194N" And cmbOtherSectionCode.Text <> "194NFT" And gCurrentFinyear >= 2019 Then
+                    ' On 27Q from the 2019 year, remark N is accepted only with 194N, 194NFT or 194NC.
+                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text <> "194N" And cmbOtherSectionCode.Text <> "194NFT" And cmbOtherSectionCode.Text <> "194NC" And gCurrentFinyear >= 2019 Then
                         If bolShowMessage = True Then
                             ShowMessage("Remark " + CmbRemarks.Text + " will be applicable for section 194N ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Stop)
                         End If
                         Exit Function
                     End If
-                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text = "194N" And gCurrentFinyear >= 2019 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text = "194N" And gCurrentFinyear >= 2019 And Val(TxtTDSPres.Text) > 0 Then
                         If bolShowMessage = True Then
                             ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         End If
@@ -454,7 +454,7 @@ Partial Public Class frmOtherSectionCalculation2013
                         End If
                     End If
 
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And cmbOtherSectionCode.Text <> "194NFT" And gCurrentFinyear >= 2023 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And cmbOtherSectionCode.Text <> "194NFT" And cmbOtherSectionCode.Text <> "194NC" And cmbOtherSectionCode.Text <> "194N" And gCurrentFinyear >= 2023 Then
                         If bolShowMessage = True Then
                             ShowMessage("Remark " + CmbRemarks.Text + " will be applicable for section 194NFT ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Stop)
                         End If
@@ -464,7 +464,7 @@ Partial Public Class frmOtherSectionCalculation2013
 
                     ' Remark N or M on 194NC or 194NFT means no tax, so any positive TDS is
                     ' refused.
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Val(TxtTDSPres.Text) > 0 Then
                         If bolShowMessage = True Then
                             ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         End If
@@ -542,7 +542,7 @@ Partial Public Class frmOtherSectionCalculation2013
                         Exit Function
                     End If
                     '===============================End
-                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text = "194N" And gCurrentFinyear >= 2019 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If CmbRemarks.Text = "N" And cmbOtherSectionCode.Text = "194N" And gCurrentFinyear >= 2019 And Val(TxtTDSPres.Text) > 0 Then
                         If bolShowMessage = True Then
                             ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         End If
@@ -550,7 +550,7 @@ Partial Public Class frmOtherSectionCalculation2013
                         Exit Function
                     End If
 
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Convert.ToDouble(TxtTDSPres.Text) > 0 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NFT") And gCurrentFinyear >= 2023 And Val(TxtTDSPres.Text) > 0 Then
                         If bolShowMessage = True Then
                             ShowMessage("TDS Amount Must Be Zero", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         End If
