@@ -65,8 +65,10 @@ Partial Public Class frmOtherSectionCalculation2013Revised
         ' CheckBox2 takes precedence when both surcharge boxes are checked.
         If CheckBox2.Checked Then
             ObjTransactionRevised.SurCheck2 = CheckBox2.Checked
+            ObjTransactionRevised.SurCheck3 = False
         ElseIf CheckBox3.Checked Then
             ObjTransactionRevised.SurCheck3 = CheckBox3.Checked
+            ObjTransactionRevised.SurCheck2 = False
         Else
             ObjTransactionRevised.SurCheck2 = False
             ObjTransactionRevised.SurCheck3 = False
