@@ -144,7 +144,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
 
                         If Me.cmbOtherSectionCode.Text = "194C" Then
                             If Len(SelectOption) > 0 Then
-                                If CInt(SelectOption) > 3 Then
+                                If Val(SelectOption) > 3 Then
                                     SelectOption = ""
                                 End If
                             End If
@@ -552,8 +552,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                             If gCurrentFinyear > 2016 Then
                                 If Val(Me.TxtPaymentAmt.Text) > Val("10000000") Then
                                     chkSurchargeCheck.Checked = True
-                                    Me.CheckBox3.Checked = False
-                                    Me.CheckBox2.Checked = True
+                                    Me.CheckBox2.Checked = Not Me.CheckBox3.Checked
                                 Else
                                     If chkSurchargeCheck.Checked = False Then
                                         Me.CheckBox3.Checked = False
@@ -1128,7 +1127,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             Case "194R", "194RP"
                 Section194RRates()
             Case "194S", "194SP"
-                Section194RRates()
+                Section194SRates()
             Case Else
                 Dim dr As OleDb.OleDbDataReader
                 dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", Me.cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
@@ -1210,12 +1209,12 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", Me.cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                         dr.Read()
                     End If
-                    Me.txtOtherRateTDSAct.Text = GetCovid19Rates(CDbl(dr.Item("TaxRate")), Me.cmbOtherSectionCode.Text, DateTimePicker2.Value)
+                    If Not (FinY > 2016 And gCurrentFormCode = "27EQ" And bPanCheck = True) Then Me.txtOtherRateTDSAct.Text = GetCovid19Rates(CDbl(dr.Item("TaxRate")), Me.cmbOtherSectionCode.Text, DateTimePicker2.Value)
                     If dr.IsClosed = True Then
                         dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", Me.cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                         dr.Read()
                     End If
-                    If IsFormShown = True Then Me.txtOtherRateTDSOth.Text = GetCovid19Rates(CDbl(dr.Item("TaxRate")), Me.cmbOtherSectionCode.Text, DateTimePicker2.Value)
+                    If IsFormShown = True And Not (FinY > 2016 And gCurrentFormCode = "27EQ" And bPanCheck = True) Then Me.txtOtherRateTDSOth.Text = GetCovid19Rates(CDbl(dr.Item("TaxRate")), Me.cmbOtherSectionCode.Text, DateTimePicker2.Value)
                     If dr.IsClosed = True Then
                         dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", Me.cmbOtherSectionCode.Text, SelectOption2, FinY, "", "", False, ""))
                         dr.Read()
