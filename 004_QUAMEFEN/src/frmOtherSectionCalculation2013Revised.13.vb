@@ -44,9 +44,8 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             CheckBox4.Enabled = False
             CheckBox5.Enabled = False
         End If
-        ' An exception anywhere below is swallowed by the empty handler, for example when
-        ' non-numeric text is compared with 0. Fields already written keep their new values, and
-        ' the final writes to the actual fields are skipped.
+        ' An exception anywhere below is logged and shown by the handler. Fields already written
+        ' keep their new values, and the final writes to the actual fields are skipped.
         Try
             ' FinY and formcode choose the outer branches, while most inner tests read
             ' gCurrentFinyear and gCurrentFormCode. The two pairs are separate variables.
@@ -68,9 +67,9 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                         If CheckBox2.Checked = True Then OtherSC = Val(txt) * 0.02
                                         txtOtherRateSurchargeOth.Text = OtherSC
                                         ' The actual surcharge is filled only while it reads zero.
-                                        ' Non-numeric text in that field throws here and ends the
-                                        ' method through the handler.
-                                        If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                        ' Empty or non-numeric text in that field counts as
+                                        ' zero.
+                                        If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                         ' Cess is charged on base plus surcharge and formatted to
                                         ' four decimal places. Example: base 20, surcharge 0.4 and
                                         ' sec1 0.04 give (20 + 0.4) * 0.04 = 0.816, stored as
@@ -632,7 +631,8 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             txtOtherRateECAct.Text = OtherEC
             txtOtherRateSHECAct.Text = OtherSHEC
         Catch ex As Exception
-
+            Clslogger.LogInfo(ex)
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
