@@ -127,7 +127,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
 
     Private Sub tlsBtnSaveNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tlsBtnSaveNext.Click
         SaveandNext = True
-        Dim sectionCodeindex As Short = cmbOtherSectionCode.SelectedItem.RowIndex
+        Dim sectionCodeindex As Short = If(cmbOtherSectionCode.SelectedItem Is Nothing, -1, cmbOtherSectionCode.SelectedItem.RowIndex)
         If Len(CType(CboDeDeducteeName.SelectedValue, String)) > 0 Then
             Dim row As Integer = My.Forms.FrmTransactionParameter.Dgv_Deductee.RowCount
             Dim oldtransactionindex As Integer = My.Forms.FrmTransactionParameter.currentTransIndex
@@ -170,7 +170,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
         SaveandNext = False
         ' Only validtranscheck stops the reset below. A false result from SaveData alone does not.
         validtranscheck = True
-        Dim sectionCodeindex As Short = cmbOtherSectionCode.SelectedItem.RowIndex
+        Dim sectionCodeindex As Short = If(cmbOtherSectionCode.SelectedItem Is Nothing, -1, cmbOtherSectionCode.SelectedItem.RowIndex)
         Try
             If Len(CType(CboDeDeducteeName.SelectedValue, String)) > 0 Then
 
@@ -222,8 +222,9 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             cmbOtherSectionCode.SelectedIndex = sectionCodeindex
             Application.DoEvents()
         Catch ex As Exception
-            ' Errors are only logged; the user sees no message.
+            ' Errors are logged and shown to the user.
             Clslogger.LogInfo(ex)
+            ShowMessage(ex.Message, MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, Nothing)
         End Try
     End Sub
 
