@@ -5,7 +5,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub tlsBtnOtherCalcCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlsBtnOtherCalcCancel.Click
-        Me.tlsBtnOtherCalcCancel.PerformClick()
+        Me.Close()
     End Sub
     Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
         Me.Close()
