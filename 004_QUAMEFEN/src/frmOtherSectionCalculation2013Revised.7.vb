@@ -397,14 +397,19 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                 Next
 
                 Try
-                    ' If no row has this ID, dr is empty and dr(0) throws. The empty Catch then
-                    ' leaves the four contact boxes as they were.
+                    ' If no row has this ID, dr is empty and dr(0) throws. The Catch then logs it
+                    ' and clears the four contact boxes.
                     Dim dr() As DataRow = dttempDed.Select("[DeducteeID]='" & ObjTransactionRevised.Deducteeid & "'")
                     txtDedContactNo.Text = dr(0)("DedContact").ToString()
                     txtDedAddress.Text = dr(0)("DedAddress").ToString()
                     txtDedEmailId.Text = dr(0)("EmailId").ToString()
                     txtDedTIN.Text = dr(0)("DedTIN").ToString()
                 Catch ex As Exception
+                    Clslogger.LogInfo(ex)
+                    txtDedContactNo.Text = String.Empty
+                    txtDedAddress.Text = String.Empty
+                    txtDedEmailId.Text = String.Empty
+                    txtDedTIN.Text = String.Empty
                 End Try
 
             End If
