@@ -122,13 +122,13 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     End If
                 End If
 
-                If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2019) And Convert.ToDouble(TxtPaymentAmtA.Text) > Convert.ToDouble(TxtPaymentAmt.Text) Then
+                If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2019) And Convert.ToDouble(Val(TxtPaymentAmtA.Text)) > Convert.ToDouble(Val(TxtPaymentAmt.Text)) Then
                     ShowMessage("Cash withdrawal in excess of Rs. 1 crore (720A) should be less than Amount of Payment/Credit (721)", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                     TxtPaymentAmt.Focus()
                     Exit Function
                 End If
 
-                If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2020) And Convert.ToDouble(TxtPaymentAmtB.Text) > Convert.ToDouble(TxtPaymentAmt.Text) Then
+                If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2020) And Convert.ToDouble(Val(TxtPaymentAmtB.Text)) > Convert.ToDouble(Val(TxtPaymentAmt.Text)) Then
                     ShowMessage("Cash withdrawal in excess of Rs. 20 lakhs (720B) should be less than Amount of Payment/Credit (721)", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                     TxtPaymentAmt.Focus()
                     Exit Function
@@ -154,7 +154,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         Exit Function
                     End If
                 Case "MA", "MB", "MC", "MD", "ME", "MF", "MG", "MH", "MI", "MJ"
-                    If DateTimePicker1.Value < "01/01/2025" Then
+                    If DateTimePicker1.Value < "01/04/2025" Then
                         ShowMessage(" Section " + cmbOtherSectionCode.Text + " effective from 01-Apr-2025  ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         Exit Function
                     End If
@@ -236,7 +236,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                 Case "94P"
                     If gCurrentFormCode = "24Q" Then
                         If cmbOtherSectionCode.Text = "94P" Then
-                            If DateTimePicker1.Value < "01/04/2020" Then
+                            If DateTimePicker1.Value < "01/04/2021" Then
                                 ShowMessage(" Section " + cmbOtherSectionCode.Text + " effective from 01-April-2021  ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                                 Exit Function
                             End If
@@ -372,13 +372,13 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         Exit Function
                     End If
 
-                    If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2019) And Convert.ToDouble(TxtPaymentAmtA.Text) > Convert.ToDouble(TxtPaymentAmt.Text) Then
+                    If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2019) And Convert.ToDouble(Val(TxtPaymentAmtA.Text)) > Convert.ToDouble(Val(TxtPaymentAmt.Text)) Then
                         ShowMessage("Amount of cash withdrawal in excess of Rs. 1 crore (720C) should be less than Amount of Payment/Credit (721)", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         TxtPaymentAmt.Focus()
                         Exit Function
                     End If
 
-                    If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2020) And Convert.ToDouble(TxtPaymentAmtB.Text) > Convert.ToDouble(TxtPaymentAmt.Text) Then
+                    If (cmbOtherSectionCode.Text = "194N" Or cmbOtherSectionCode.Text = "194NC" Or cmbOtherSectionCode.Text = "194NF" Or cmbOtherSectionCode.Text = "194NFT") And (gCurrentFinyear >= 2020) And Convert.ToDouble(Val(TxtPaymentAmtB.Text)) > Convert.ToDouble(Val(TxtPaymentAmt.Text)) Then
                         ShowMessage("Amount of cash withdrawal in excess of Rs. 20 lakhs (720B) should be less than Amount of Payment/Credit (721)", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         TxtPaymentAmt.Focus()
                         Exit Function
@@ -415,7 +415,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         Exit Function
                     End If
 
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text) <> "194NC" And gCurrentFinyear >= 2023 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text) <> "194N" And (cmbOtherSectionCode.Text) <> "194NC" And (cmbOtherSectionCode.Text) <> "194NF" And (cmbOtherSectionCode.Text) <> "194NFT" And gCurrentFinyear >= 2023 Then
                         ShowMessage("Remark " + CmbRemarks.Text + " will be applicable for section 194NC ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
                         Exit Function
                     End If
@@ -425,12 +425,12 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         Exit Function
                     End If
 
-                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text) <> "194NFT" And gCurrentFinyear >= 2023 Then
+                    If (CmbRemarks.Text = "N" Or CmbRemarks.Text = "M") And (cmbOtherSectionCode.Text) <> "194N" And (cmbOtherSectionCode.Text) <> "194NC" And (cmbOtherSectionCode.Text) <> "194NF" And (cmbOtherSectionCode.Text) <> "194NFT" And gCurrentFinyear >= 2023 Then
                         ShowMessage("Remark " + CmbRemarks.Text + " will be applicable for section 194NFT ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
                         Exit Function
                     End If
 
-                    If CmbRemarks.Text = "M" And (cmbOtherSectionCode.Text) <> "194NFT" And gCurrentFinyear >= 2019 Then
+                    If CmbRemarks.Text = "M" And (cmbOtherSectionCode.Text) <> "194NF" And (cmbOtherSectionCode.Text) <> "194NFT" And gCurrentFinyear >= 2019 Then
                         ShowMessage("Remark " + CmbRemarks.Text + " will be applicable for section 194NFT ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error)
                         Exit Function
                     End If
