@@ -151,7 +151,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                             If CheckBox3.Checked = True Then OtherSC = Val(txt) * 0.12
                                         End If
                                         txtOtherRateSurchargeOth.Text = OtherSC
-                                        If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                        If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                         OtherEC = Format(((Val(txt) + OtherSC) * sec1), "0.0000")
                                         OtherSHEC = Format(((Val(txt) + OtherSC) * sec2), "0.0000")
                                         txtOtherRateECAct.Text = (Val(txtOtherRateTDSAct.Text) + Val(txtOtherRateSurchargeAct.Text)) * sec1
@@ -251,7 +251,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                                 End If
                                         End Select
                                         txtOtherRateSurchargeOth.Text = OtherSC
-                                        If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                        If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                         OtherEC = Format(((Val(txt) + OtherSC) * sec1), "0.0000")
                                         OtherSHEC = Format(((Val(txt) + OtherSC) * sec2), "0.0000")
                                         txtOtherRateECOth.Text = OtherEC
@@ -335,7 +335,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                             If CheckBox3.Checked = True Then OtherSC = Val(txt) * 0.05
                                             If CheckBox2.Checked = True Then OtherSC = Val(txt) * 0.02
                                             txtOtherRateSurchargeOth.Text = OtherSC
-                                            If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                            If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                             OtherEC = Format(((Val(txt) + OtherSC) * sec1), "0.0000")
                                             OtherSHEC = Format(((Val(txt) + OtherSC) * sec2), "0.0000")
                                             txtOtherRateECAct.Text = (Val(txtOtherRateTDSAct.Text) + Val(txtOtherRateSurchargeAct.Text)) * sec1
@@ -390,7 +390,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                             End Select
 
                                             txtOtherRateSurchargeOth.Text = OtherSC
-                                            If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                            If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                             OtherEC = Format(((Val(txt) + OtherSC) * sec1), "0.0000")
                                             OtherSHEC = Format(((Val(txt) + OtherSC) * sec2), "0.0000")
                                             txtOtherRateECOth.Text = OtherEC
@@ -464,7 +464,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                             If CheckBox3.Checked = True Then OtherSC = Val(txt) * 0.05
                                             If CheckBox2.Checked = True Then OtherSC = Val(txt) * 0.02
                                             txtOtherRateSurchargeOth.Text = OtherSC
-                                            If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                            If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                             OtherEC = Format(((Val(txt) + OtherSC) * sec1), "0.0000")
                                             OtherSHEC = Format(((Val(txt) + OtherSC) * sec2), "0.0000")
                                             txtOtherRateECAct.Text = (Val(txtOtherRateTDSAct.Text) + Val(txtOtherRateSurchargeAct.Text)) * sec1
@@ -526,7 +526,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                                 txtOtherRateTDSOth.Text = Val(txtOtherRateTDSAct.Text)
                                             End If
                                             txtOtherRateSurchargeOth.Text = OtherSC
-                                            If txtOtherRateSurchargeAct.Text = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
+                                            If Val(txtOtherRateSurchargeAct.Text) = 0 Then txtOtherRateSurchargeAct.Text = OtherSC
                                             OtherEC = Format(((Val(txt) + OtherSC) * sec1), "0.0000")
                                             OtherSHEC = Format(((Val(txt) + OtherSC) * sec2), "0.0000")
                                             txtOtherRateECOth.Text = OtherEC
