@@ -182,6 +182,7 @@ Partial Public Class frmOtherSectionCalculation2013
         ' The quarter combo index is zero-based, so the first item, index 0, is sent as quarter 1.
         m.iQtr = FrmTransactionParameter.TlsCmbQuarter.SelectedIndex + 1
         m.ShowDialog(Me)
+        m.Dispose()
     End Sub
     Public FromFDICalculation As Boolean = False
     ''' <summary>
