@@ -131,16 +131,15 @@ Partial Public Class frmOtherSectionCalculation2013
                     e.Cancel = True
                     Exit Sub
                 End If
-                ' Within this Case strRemark is always "C", so the inner If never runs. With
-                ' any other PAN the message is shown, the selection stands and control falls
-                ' through to the final assignment. With a placeholder PAN, Exit Sub returns
-                ' before that assignment.
+                ' Within this Case strRemark is always "C", so the inner If always runs. With
+                ' any other PAN the message is shown and the selection is cancelled. With a
+                ' placeholder PAN, Exit Sub returns before the final assignment.
                 Select Case CboDeducteePAN.Text
                     Case "PANNOTAVBL", "PANAPPLIED", "PANINVALID"
                         Exit Sub
                     Case Else
                         ShowMessage("Please select this option in case of deduction of tax at higher rate due to non-availability of PAN ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
-                        If strRemark <> "C" Then
+                        If strRemark = "C" Then
                             FillRemarksCombo()
                             e.Cancel = True
                             Exit Sub
@@ -251,10 +250,11 @@ Partial Public Class frmOtherSectionCalculation2013
 
     Private Sub btn194NApplicability_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn194NApplicability.Click
         Dim frmVerify As New frmVerify194NApplicability
-        ' Needs a selected PAN item, because SelectedItem is Nothing when none is selected.
-        frmVerify.ClientPAN = CboDeducteePAN.SelectedItem.Text
+        ' The PAN shown in the box, empty when none is chosen; the dialog then asks for it.
+        frmVerify.ClientPAN = CboDeducteePAN.Text
         frmVerify.ClientPh = ""
         frmVerify.ShowDialog()
+        frmVerify.Dispose()
     End Sub
 
     Private Sub CboDeDeducteeName_VisualListItemFormatting(ByVal sender As Object, ByVal args As Telerik.WinControls.UI.VisualItemFormattingEventArgs) Handles CboDeDeducteeName.VisualListItemFormatting
