@@ -125,9 +125,14 @@ Partial Public Class frmOtherSectionCalculation2013
                     Exit Sub
                 End If
 
-            ' Like D, this is a financial-year test, not a payment-date test.
+            ' Like D, this is a financial-year test; on 27EQ the payment date is also checked.
             Case "R"
                 If gCurrentFinyear < 2025 Then
+                    If gCurrentFormCode = "27EQ" And DateTimePicker1.Value < "01/10/2020" Then
+                        ShowMessage(" Section 206C(1H) effective from 01-October-2020  ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
+                        e.Cancel = True
+                        Exit Sub
+                    End If
 
                 Else
                     ShowMessage("206-R Collection at source on sale of goods is not applicable from 1st April, 2025", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1, Nothing)
