@@ -126,6 +126,7 @@ Partial Public Class frmOtherSectionCalculation2013
                     lblMsg26Q194I194A.Location = New System.Drawing.Point(11, 32)
                     lblMsg26Q194I194A.Visible = True
                     Lbl3.BringToFront()
+                    lblMsg26Q194I194A.Text = "Note: TDS will be applicable if aggregate payment exceeds Rs. 1crore"
 
                 Case "194N", "194NC", "194NFT"
                     LblAmtPayment.Location = New System.Drawing.Point(11, 11)
