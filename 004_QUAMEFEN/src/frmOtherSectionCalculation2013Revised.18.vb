@@ -74,6 +74,8 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBA(c)".ToUpper And DateTimePicker1.Value < "01/04/2020" Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is < 2017
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194IB".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
@@ -82,6 +84,8 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194IC".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is < 2015
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBB".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
@@ -89,6 +93,8 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "192A".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex += 1
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is < 2014
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194DA".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
@@ -97,6 +103,8 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBA(1)".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is >= 2012
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LAA".ToUpper Then
 
@@ -148,14 +156,20 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBA(c)".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is < 2015
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBB".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is < 2014
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LBA(2)".ToUpper Then
                             cmbOtherSectionCode.SelectedIndex = 0
                         End If
+                End Select
+                Select Case gCurrentFinyear
                     Case Is = 2012
                         If cmbOtherSectionCode.Text.Trim.ToUpper = "194LC".ToUpper Then
 
