@@ -93,13 +93,16 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     dRd = ClsDLDataManager.getDataReader("select * from MasterOtherSectionHead where Section1 = '193'")
                     ' Read runs before HasRows. With no row for 193, the labels keep whatever text
                     ' they already had. A DBNull column makes CStr throw into the Catch.
-                    dRd.Read()
-                    If dRd.HasRows = True Then
-                        Label18.Text = CStr(dRd.Item("SectionText1"))
-                        ' The second row shows SectionText4, not SectionText2.
-                        Label19.Text = CStr(dRd.Item("SectionText4"))
+                    Try
+                        dRd.Read()
+                        If dRd.HasRows = True Then
+                            Label18.Text = CStr(dRd.Item("SectionText1"))
+                            ' The second row shows SectionText4, not SectionText2.
+                            Label19.Text = CStr(dRd.Item("SectionText4"))
+                        End If
+                    Finally
                         dRd.Close()
-                    End If
+                    End Try
 
                 Case "194"
 
