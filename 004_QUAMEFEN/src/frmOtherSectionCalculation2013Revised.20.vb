@@ -19,6 +19,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
         If BtnPanelOkClick = False Then
 
             BtnPanelOkClick = True
+            Dim objDataReader As OleDbDataReader = Nothing
             Try
                 ' The other-rate TDS field is reset on every pass. In this method only the section
                 ' K exemption below writes it again.
@@ -390,9 +391,9 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                 RadioButton39.Checked = False And
                  RadioButton41.Checked = False And
                  RadioButton42.Checked = False Then
-                                ' When no button in any group is checked, the first option is
-                                ' selected on screen.
-                                RadioButton1.Checked = True
+                                ' When no button in any group is checked and the second group is
+                                ' not active, the first option is selected on screen.
+                                If I195Var <> 2 Then RadioButton1.Checked = True
                             End If
 
                             '2015-16
@@ -668,7 +669,6 @@ Partial Public Class frmOtherSectionCalculation2013Revised
 
                 End Select
 
-                Dim objDataReader As OleDbDataReader
                 ' The rate row is looked up by section, option key and FinY. If no row is found
                 ' and the key contains letters, every run of letters is removed and the lookup is
                 ' tried once more with the bare number. A key with no letters ends the loop
@@ -679,6 +679,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     objDataReader.Read()
                     If objDataReader.HasRows Then Exit Do
                     If (Regex.IsMatch(SelectOption2, "[a-z]+", RegexOptions.IgnoreCase)) = True Then
+                        objDataReader.Close()
                         SelectOption2 = Regex.Replace(SelectOption2, "[a-z]+", "", RegexOptions.IgnoreCase)
                     Else
                         Exit Do
@@ -777,8 +778,10 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             Catch ex As Exception
                 modCommon.getErrorMsg()
                 Clslogger.LogInfo(ex)
+            Finally
+                If objDataReader IsNot Nothing AndAlso Not objDataReader.IsClosed Then objDataReader.Close()
+                BtnPanelOkClick = False
             End Try
-            BtnPanelOkClick = False
         End If
     End Sub
 
