@@ -545,9 +545,11 @@ L3:
             Case "194Q"
                 Section194QRates()
             Case "194R"
+                Section194RRates()
             Case "194RP"
                 Section194RRates()
             Case "194S"
+                Section194SRates()
             Case "194SP"
                 Section194SRates()
             Case Else
