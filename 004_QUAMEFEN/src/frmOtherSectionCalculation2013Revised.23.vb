@@ -200,6 +200,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     txtOtherRateSurchargeAct.Text = 0
                     txtOtherRateECAct.Text = 0
                     txtOtherRateSHECAct.Text = 0
+                    txtOtherRateTDSOth.Text = 0
                 End If
 
                 msDR1.Close()
