@@ -177,7 +177,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                 txtDedAddress.Width = txtDedAddress.Width + 50
                 txtDedAddress.Left = GroupBox4.Width / 2 - (txtDedAddress.Width + 10)
 
-                txtDedContactNo.Width = txtDedTIN.Width + 50
+                txtDedContactNo.Width = txtDedContactNo.Width + 50
                 txtDedTIN.Width = txtDedTIN.Width + 50
 
 
