@@ -132,12 +132,14 @@ Partial Public Class frmOtherSectionCalculation2013Revised
     End Sub
 
     ''' <summary>
-    ''' Shared by CmbRemarks and cmbOtherSectionCode26, but the text is always read from CmbRemarks
-    ''' at e.Position, the index about to be selected. Setting e.Cancel keeps the current remark,
+    ''' Shared by CmbRemarks and cmbOtherSectionCode26; a cmbOtherSectionCode26 change is not checked.
+    ''' The text is read from CmbRemarks at e.Position, the index about to be selected. Setting
+    ''' e.Cancel keeps the current remark,
     ''' and FillRemarksCombo reloads the list after a refusal.
     ''' </summary>
     Private Sub CmbRemarks_SelectedIndexChanging(sender As Object, e As PositionChangingCancelEventArgs) Handles CmbRemarks.SelectedIndexChanging, cmbOtherSectionCode26.SelectedIndexChanging
 
+        If sender Is cmbOtherSectionCode26 OrElse e.Position < 0 Then Exit Sub
         Dim CmbText As String
         CmbText = CmbRemarks.Items(e.Position).Text
 
@@ -166,7 +168,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         Else
                             ' Only moves focus to the rate field. The selection is not cancelled,
                             ' and the remark is not recorded below.
-                            If txtOtherRateTDSOth.Text <> 0 Then
+                            If Val(txtOtherRateTDSOth.Text) <> 0 Then
                                 ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                                 txtOtherRateTDSOth.Focus()
                                 Exit Sub
@@ -184,9 +186,9 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     FillRemarksCombo()
                     Exit Sub
                 Else
-                    ' 'B' on 194DA in 26Q is refused for every year up to 2015 when the quarter is
-                    ' below 3.
-                    If gCurrentFormCode = "26Q" And cmbOtherSectionCode.Text = "194DA" And gCurrentQuarter < 3 And gCurrentFinyear <= 2015 And CmbRemarks.Items(e.Position).Text = "B" Then
+                    ' 'B' on 194DA in 26Q is refused for every year before 2015, and for 2015 when
+                    ' the quarter is below 3.
+                    If gCurrentFormCode = "26Q" And cmbOtherSectionCode.Text = "194DA" And (gCurrentFinyear < 2015 Or (gCurrentFinyear = 2015 And gCurrentQuarter < 3)) And CmbRemarks.Items(e.Position).Text = "B" Then
                         ShowMessage("Remark B is applicable for Section code 194DA for Form 26Q, FY 2015-16, Q3 onwards.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         e.Cancel = True
                         FillRemarksCombo()
@@ -218,7 +220,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                                 Exit Sub
                             Case Else
                                 ShowMessage("Please select this option in case of deduction of tax at higher rate due to non-availability of PAN ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
-                                If CmbRemarks.Items(e.Position).Text <> "C" Then
+                                If CmbRemarks.Items(e.Position).Text = "C" Then
                                     FillRemarksCombo()
                                     e.Cancel = True
                                     Exit Sub
@@ -276,7 +278,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                         e.Cancel = True
                         Exit Sub
                     End If
-                    If txtOtherRateTDSOth.Text <> 0 Then
+                    If Val(txtOtherRateTDSOth.Text) <> 0 Then
                         ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
                         txtOtherRateTDSOth.Focus()
                         Exit Sub
@@ -368,7 +370,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
     End Sub
     Private Sub btn194NApplicability_Click(sender As Object, e As EventArgs) Handles btn194NApplicability.Click
         Dim FrmVeryNApplcability_Obj As frmVerify194NApplicability = New frmVerify194NApplicability
-        FrmVeryNApplcability_Obj.ClientPAN = CboDeducteePAN.SelectedItem.Text
+        FrmVeryNApplcability_Obj.ClientPAN = CboDeducteePAN.Text
         FrmVeryNApplcability_Obj.ClientPh = ""
         FrmVeryNApplcability_Obj.ShowDialog()
     End Sub
