@@ -131,6 +131,12 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     e.Cancel = True
                     Exit Sub
                 End If
+                If gCurrentFormCode = "27EQ" And DateTimePicker1.Value < CDate("01/10/2020") Then
+                    ShowMessage(" Section 206C(1H) effective from 01-October-2020  ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                    IsSectionApplicable = False
+                    e.Cancel = True
+                    Exit Sub
+                End If
             ' Both gates apply: the financial year from 2017 rejects first, then a date before 1
             ' Jun 2016.
             Case "M", "N"
