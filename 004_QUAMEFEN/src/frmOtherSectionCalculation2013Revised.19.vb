@@ -208,13 +208,16 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                     ' No HasRows test here. If the query returns no row, Read returns False and
                     ' dRd.Item throws. The Catch then ends the layout with the labels half set.
                     dRd = ClsDLDataManager.getDataReader(ClsDLDataManager.ReturnQueryStr("MasterOtherSectionHead", "194C", "", "", "", "", False, ""))
+                    Try
                     dRd.Read()
                     ' SectionText1 to SectionText3 fill the three labels in row order, matching
                     ' RadioButton1 to RadioButton3.
                     Label18.Text = CStr(dRd.Item("SectionText1"))
                     Label19.Text = CStr(dRd.Item("SectionText2"))
                     Label20.Text = CStr(dRd.Item("SectionText3"))
-                    dRd.Close()
+                    Finally
+                        dRd.Close()
+                    End Try
 
                 Case "194D"
 
