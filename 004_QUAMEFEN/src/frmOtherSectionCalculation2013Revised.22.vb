@@ -603,6 +603,7 @@ L3:
                         txtOtherRateSurchargeAct.Text = 0
                         txtOtherRateECAct.Text = 0
                         txtOtherRateSHECAct.Text = 0
+                        txtOtherRateTDSOth.Text = 0
 
                     End If
                     RdrOthage.Close()
