@@ -373,6 +373,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
         FrmVeryNApplcability_Obj.ClientPAN = CboDeducteePAN.Text
         FrmVeryNApplcability_Obj.ClientPh = ""
         FrmVeryNApplcability_Obj.ShowDialog()
+        FrmVeryNApplcability_Obj.Dispose()
     End Sub
 
     Private Sub CmbtxtNatureRemittance_MouseHover(sender As System.Object, e As System.EventArgs) Handles CmbtxtNatureRemittance.MouseHover
