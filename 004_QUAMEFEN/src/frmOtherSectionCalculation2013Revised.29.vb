@@ -166,10 +166,11 @@ Partial Public Class frmOtherSectionCalculation2013Revised
                             FillRemarksCombo()
                             Exit Sub
                         Else
-                            ' Only moves focus to the rate field. The selection is not cancelled,
-                            ' and the remark is not recorded below.
+                            ' A nonzero rate refuses Z: the save (2013Revised.9) checks no rate for Z.
                             If Val(txtOtherRateTDSOth.Text) <> 0 Then
                                 ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information)
+                                e.Cancel = True
+                                FillRemarksCombo()
                                 txtOtherRateTDSOth.Focus()
                                 Exit Sub
                             End If
