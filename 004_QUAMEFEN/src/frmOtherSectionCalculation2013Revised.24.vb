@@ -145,7 +145,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
 
             Case Else
                 If Not AmountChangeFromPayment Then
-                    Dim Amount, TdsAmount As Int64
+                    Dim Amount, TdsAmount As Double
 
                     Amount = Val(TxtPaymentAmt.Text)
                     TdsAmount = Val(TxtTDSPres.Text)
