@@ -110,6 +110,7 @@ Partial Public Class frmOtherSectionCalculation
                                         ' From 2013 the surcharge rate comes from CheckBox3 and
                                         ' CheckBox2 rather than from the year.
                                         If gCurrentFinyear >= 2013 Then
+                                            OtherSC = 0.0
 
                                             If CheckBox3.Checked = True Then
                                                 SurchargeAmt1 = 0.5
@@ -201,6 +202,7 @@ Partial Public Class frmOtherSectionCalculation
                                     If chkSurchargeCheck.Checked = True Then
 
                                         If gCurrentFinyear >= 2013 Then
+                                            OtherSC = 0.0
 
                                             If CheckBox2.Checked = True Then
                                                 SurchargeAmt1 = 0.1
