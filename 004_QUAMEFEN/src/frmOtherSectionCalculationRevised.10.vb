@@ -303,8 +303,9 @@ Partial Public Class frmOtherSectionCalculationRevised
                     RateRS.Close()
                     Call OtherSectionTaxChange()
                 Case "194I"
-                    ' This branch never sets btnOtherSelOption.Visible, so it keeps whatever value
-                    ' it already had. That value then decides SelectOptionFlag below.
+                    ' The option button is hidden first, so its value here decides SelectOptionFlag
+                    ' below.
+                    btnOtherSelOption.Visible = False
                     If FinY = 2007 Or FinY = 2008 Then
                         Call CalcCheckbox()
                     End If
