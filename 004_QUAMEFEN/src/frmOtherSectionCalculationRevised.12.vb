@@ -52,6 +52,8 @@ Partial Public Class frmOtherSectionCalculationRevised
 
                 Me.TextBox16.ReadOnly = True
                 Me.TextBox19.ReadOnly = True
+                Me.TextBox23.Text = 0
+                Me.TextBox20.Text = 0
                 Me.TextBox23.ReadOnly = True
                 Me.TextBox20.ReadOnly = True
 
