@@ -145,9 +145,13 @@ Partial Public Class frmOtherSectionCalculationRevised
 
         Call make0neg(sender)
         transactionObject.TotalTaxDeductedorCollected = Val(TextBox5.Text)
-        ' Writing the value back normalises the text, for example "007" becomes "7" and "1,000"
-        ' becomes "1", because Val stops at the first character it cannot read.
-        TextBox5.Text = Val(TextBox5.Text)
+        ' When the text is not a plain number, writing the value back normalises it, for example
+        ' "1,000" becomes "1", because Val stops at the first character it cannot read. A plain
+        ' number such as "12." is left as typed so the fraction can still be entered.
+        Dim parsedTotal As Double
+        If Not Double.TryParse(TextBox5.Text, Globalization.NumberStyles.AllowLeadingSign Or Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, parsedTotal) Then
+            TextBox5.Text = Val(TextBox5.Text)
+        End If
     End Sub
 
     Private Sub TextBox6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox6.TextChanged
