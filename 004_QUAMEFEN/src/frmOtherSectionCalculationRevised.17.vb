@@ -63,9 +63,10 @@ Partial Public Class frmOtherSectionCalculationRevised
                                 transactionObject.SHECAmtUser = 0
                                 transactionObject.SHECRateUser = 0
                             Else
-                                ' Declining starts a new entry through the toolbar button, but the
-                                ' rest of this load still runs.
+                                ' Declining starts a new entry through the toolbar button, and the
+                                ' rest of this load is skipped.
                                 tlsBtnOtherCalcNew.PerformClick()
+                                Exit Sub
                             End If
                         End If
                     ElseIf (transactionObject.SectionCode = "195") Then
@@ -78,6 +79,7 @@ Partial Public Class frmOtherSectionCalculationRevised
                                     transactionObject.SurchargeRateUser = 0
                                 Else
                                     tlsBtnOtherCalcNew.PerformClick()
+                                    Exit Sub
                                 End If
                             End If
                         End If
@@ -89,6 +91,7 @@ Partial Public Class frmOtherSectionCalculationRevised
                                 transactionObject.SurchargeRateUser = 0
                             Else
                                 tlsBtnOtherCalcNew.PerformClick()
+                                Exit Sub
                             End If
                         End If
                     End If
@@ -284,6 +287,7 @@ Partial Public Class frmOtherSectionCalculationRevised
                 NewEditCheck = 1
             End If
         Catch ex As Exception
+            fetchingdata = False
             getErrorMsg()
             Clslogger.LogInfo(ex)
         Finally
