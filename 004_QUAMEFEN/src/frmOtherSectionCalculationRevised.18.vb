@@ -131,7 +131,7 @@ Partial Public Class frmOtherSectionCalculationRevised
 
         ' A bound combo with no selection can return the DataRowView itself as SelectedValue. Its
         ' ToString is the type name, and the value must not be passed on as a deductee code.
-        If (CboDeducteeCode.SelectedValue).ToString = "System.Data.DataRowView" Then
+        If CboDeducteeCode.SelectedValue Is Nothing OrElse (CboDeducteeCode.SelectedValue).ToString = "System.Data.DataRowView" Then
             Exit Sub
         End If
 
@@ -301,15 +301,17 @@ Partial Public Class frmOtherSectionCalculationRevised
 
     End Sub
     Private Sub tlsBtnOtherCalcPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlsBtnOtherCalcPrint.Click
+        Dim rptDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
+        Dim frm As frmrptorganisation = Nothing
         Try
 
 
-            Dim rptDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            rptDoc = New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
             Dim actfilepath As String
             actfilepath = Application.StartupPath & "\reports\TransactionNew.rpt"
 
-            Dim frm As New frmrptorganisation
+            frm = New frmrptorganisation
 
             ' The report path is checked before Load, so a missing file gives a message rather
             ' than a load exception.
@@ -332,8 +334,8 @@ Partial Public Class frmOtherSectionCalculationRevised
             rptDoc.DataDefinition.FormulaFields("DeducteeCode").Text = "'" & CboDeducteeCode.Text & "'"
             rptDoc.DataDefinition.FormulaFields("dateofPayment").Text = "'" & DateTimePicker1.Text & "'"
             rptDoc.DataDefinition.FormulaFields("Dateofded").Text = "'" & DateTimePicker2.Text & "'"
-            rptDoc.DataDefinition.FormulaFields("des_payment").Text = "'" & txtOtherDescPayment.Text & "'"
-            rptDoc.DataDefinition.FormulaFields("reasonNonDeduction").Text = "'" & CmbRemarks.Text & "'"
+            rptDoc.DataDefinition.FormulaFields("des_payment").Text = "'" & Replace(txtOtherDescPayment.Text, "'", "''") & "'"
+            rptDoc.DataDefinition.FormulaFields("reasonNonDeduction").Text = "'" & Replace(CmbRemarks.Text, "'", "''") & "'"
             rptDoc.DataDefinition.FormulaFields("total_amount_pres").Text = "'" & TextBox7.Text & "'"
             rptDoc.DataDefinition.FormulaFields("tdsratetdspres").Text = "'" & txtOtherRateTDSAct.Text & "'"
             rptDoc.DataDefinition.FormulaFields("OtherRateSurchargeAct").Text = "'" & txtOtherRateSurchargeAct.Text & "'"
@@ -390,6 +392,14 @@ Partial Public Class frmOtherSectionCalculationRevised
 
             RadCommandBar1.Visible = True
 
+        Finally
+            If frm IsNot Nothing Then
+                frm.Dispose()
+            End If
+            If rptDoc IsNot Nothing Then
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End If
         End Try
 
     End Sub
