@@ -288,7 +288,7 @@ Partial Public Class frmOtherSectionCalculationRevised
 
                 End Select
                 SelectOption2 = SelectOption
-                cm3 = getDataReader(ReturnQueryStr("MasterOtherTaxRate", "194A", SelectOption2, FinY, "", "", False, ""))
+                cm3 = getDataReader(ReturnQueryStr("MasterOtherTaxRate", "194D", SelectOption2, FinY, "", "", False, ""))
                 cm3.Read()
 
                 If cm3.HasRows = True Then
