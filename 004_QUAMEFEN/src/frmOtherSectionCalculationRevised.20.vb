@@ -209,6 +209,7 @@ Partial Public Class frmOtherSectionCalculationRevised
     ''' keeps the previous remark selected.
     ''' </summary>
     Private Sub CmbRemarks_SelectedIndexChanging(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangingCancelEventArgs) Handles CmbRemarks.SelectedIndexChanging
+        If e.Position < 0 Then Exit Sub
         Select Case CmbRemarks.Items(e.Position).Text
             Case Is = "A", "B"
                 ' A and B require a real PAN. The three placeholder PAN texts are rejected.
@@ -275,7 +276,7 @@ Partial Public Class frmOtherSectionCalculationRevised
                     End If
                     ' A non-zero rate shows the message and moves focus to the rate box, but the
                     ' selection is not cancelled.
-                    If txtOtherRateTDSOth.Text <> 0 Then
+                    If Val(txtOtherRateTDSOth.Text) <> 0 Then
                         ShowMessage("TDS Rate Must Be Zero ", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                         txtOtherRateTDSOth.Focus()
                         Exit Sub
