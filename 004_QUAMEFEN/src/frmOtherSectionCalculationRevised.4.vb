@@ -102,6 +102,7 @@ Partial Public Class frmOtherSectionCalculationRevised
         Label23.Text = dt("SectionText5")
         Label24.Text = dt("SectionText6")
         Label25.Text = dt("SectionText7")
+        dt.Close()
 
 
         dt1 = getDataReader(ReturnQueryStr("MasterOtherSectionHead", "195A", "", "", "", "", False, ""))
@@ -112,6 +113,7 @@ Partial Public Class frmOtherSectionCalculationRevised
         Label29.Text = dt1("SectionText4")
         Label30.Text = dt1("SectionText5")
         Label31.Text = dt1("SectionText6")
+        dt1.Close()
 
     End Sub
 
