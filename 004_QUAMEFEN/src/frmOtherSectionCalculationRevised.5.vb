@@ -124,7 +124,7 @@ Partial Public Class frmOtherSectionCalculationRevised
                             End If
 
                             If RadioButton1.Checked = False And RadioButton2.Checked = False And RadioButton3.Checked = False Then
-                                If transactionObject.Option1 IsNot "0" Then
+                                If transactionObject.Option1 <> "0" Then
 
                                     If SectionFromEdit = False Then
                                         ' The prompt appears only in quarters 1 and 2 and not
@@ -612,6 +612,7 @@ Partial Public Class frmOtherSectionCalculationRevised
                         ' On this path the key carries no surcharge flag, only the "1" or "2"
                         ' chosen above.
                         dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", "K", SelectOption2, FinY, "", "", False, ""))
+                        Try
                         dr.Read()
                         If dr.HasRows = True Then
                             If Len(gCurrentTransaction) < 1 Then
@@ -691,7 +692,9 @@ Partial Public Class frmOtherSectionCalculationRevised
                         End If
 
 
-                        dr.Close()
+                        Finally
+                            dr.Close()
+                        End Try
                     Else
                         btnOtherSelOption.Visible = True
                         If FinY >= 2012 And DateTimePicker1.Value >= "01-Jul-2012" Then
@@ -719,10 +722,10 @@ Partial Public Class frmOtherSectionCalculationRevised
                             End If
                         End If
                         boolradiocheck = True
-                        ' This replaces the 1 or 2 set above with the option and surcharge key.
-                        ' The threshold checks below apply only when this key is exactly "1" or
-                        ' "2".
-                        SelectOption2 = SelectOption + SelectOption1  ' base option & surcharge check
+                        ' When no bullion or jewellery option was taken above, the key is the
+                        ' option and surcharge key. The threshold checks below apply only when
+                        ' this key is exactly "1" or "2".
+                        If Not (FinY >= 2012 And DateTimePicker1.Value >= "01-Jul-2012" And (RadioButton1.Checked Or RadioButton2.Checked)) Then SelectOption2 = SelectOption + SelectOption1  ' base option & surcharge check
 
                         Dim dr As OleDb.OleDbDataReader
                         dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", "K", SelectOption2, FinY, "", "", False, ""))
