@@ -221,9 +221,9 @@ Partial Public Class frmOtherSectionCalculationRevised
             End If
             cmbChlnSerial.Focus()
             cmbChlnSerial.Select()
-            ' Index 1 needs at least two challan entries. Fewer throws, and the outer Catch
-            ' reports it.
-            cmbChlnSerial.SelectedIndex = 1
+            ' Index 1 is chosen when at least two challan entries exist; otherwise the last
+            ' available index is used.
+            cmbChlnSerial.SelectedIndex = Math.Min(1, cmbChlnSerial.Items.Count - 1)
             Try
                 TxtTotalValueofPurchase.TabIndex = 0
                 DateTimePicker1.TabIndex = 1
