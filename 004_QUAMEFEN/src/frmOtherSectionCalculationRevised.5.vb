@@ -729,6 +729,7 @@ Partial Public Class frmOtherSectionCalculationRevised
 
                         Dim dr As OleDb.OleDbDataReader
                         dr = DataAccessLayer.ClsDLDataManager.getDataReader(DataAccessLayer.ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", "K", SelectOption2, FinY, "", "", False, ""))
+                        Try
                         dr.Read()
                         If dr.HasRows = True Then
                             Me.txtOtherRateTDSAct.Text = dr.Item("TaxRate")
@@ -789,7 +790,9 @@ Partial Public Class frmOtherSectionCalculationRevised
                             RadioButton2.Checked = True
                         End If
 
-                        dr.Close()
+                        Finally
+                            dr.Close()
+                        End Try
                     End If
             End Select
         Catch ex As Exception
