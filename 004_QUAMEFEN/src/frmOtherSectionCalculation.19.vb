@@ -358,7 +358,7 @@ Partial Public Class frmOtherSectionCalculation
     End Sub
 
     Private Sub tlsBtnOtherCalcCancel_Click_1(sender As Object, e As EventArgs) Handles tlsBtnOtherCalcCancel.Click
-        tlsBtnOtherCalcCancel.PerformClick()
+        Me.Close()
     End Sub
 
     Private Sub BtnCreateEmp_Click(sender As Object, e As EventArgs) Handles BtnCreateEmp.Click
