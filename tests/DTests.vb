@@ -47,12 +47,12 @@ Public Class DTests
         Next
     End Sub
 
-    ' The workspace shown with the 26Q list of deductions (Annexure I) of the return set.
-    Private Function OpenDeductionList() As Object
+    ' The workspace shown with the 26Q (or other form's) list of deductions (Annexure I) of the return set.
+    Private Function OpenDeductionList(Optional form As String = "26Q") As Object
         Dim regular As Object = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub()
                            regular.Show()
-                           regular.OpenTransaction("26Q")
+                           regular.OpenTransaction(form)
                        End Sub)
         Return regular
     End Function
@@ -347,9 +347,9 @@ Public Class DTests
         Assert.That({CInt(annexure.Rows(0)("fld16")), CInt(annexure.Rows(0)("fld17"))}, [Is].EqualTo({kept, 9000 - kept}), String.Join(" | ", said))
     End Sub
 
-    ' A blank 26Q deduction (New on the Annexure I list of quarter 1 of 2026) of a new organisation with one deductee and a
-    ' challan of 50000, the deductee picked, then the section ticked in the section popup.
-    Private Function NewDeductionFor(orgName As String, deductee As String, pan As String, code As String) As Form
+    ' A blank 26Q (or 27Q) deduction (New on the Annexure I list of quarter 1 of 2026) of a new organisation with one
+    ' deductee and a challan of 50000, the deductee picked, then the section (if any) ticked in the section popup.
+    Private Function NewDeductionFor(orgName As String, deductee As String, pan As String, code As String, Optional form As String = "26Q") As Form
         Dim org As String = NewOrganisation(orgName)
         Dim ded As New ClsDLDeductee("", org, False)
         ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = deductee : ded.D_PAN = pan
@@ -357,17 +357,18 @@ Public Class DTests
         Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
         Dim challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.open_connect()
-        For Each query In {"insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values (?, ?, 2026, 5, '26Q', 1, 0, 50000, 50000, '00051', '0510002', '2026-06-06')",
+        For Each query In {"insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values (?, ?, 2026, 5, ?, 1, 0, 50000, 50000, '00051', '0510002', '2026-06-06')",
                          "insert into ChallanSerial (ChallnID, SerialNumber) select Challanid, 1 from HeadEntryTaxDeposit2013 where Orgid = ? and Challanid = ?"}
             Using cmd As New OleDb.OleDbCommand(query, ClsDLDataManager.conn)
                 cmd.Parameters.AddWithValue("@org", org) : cmd.Parameters.AddWithValue("@challan", challan)
+                If query.StartsWith("insert into HeadEntry") Then cmd.Parameters.AddWithValue("@form", form)
                 cmd.ExecuteNonQuery()
             End Using
         Next
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
-        Dim regular As Object = OpenDeductionList()
+        Dim regular As Object = OpenDeductionList(form)
         Dim list As Form = DefaultForm("FrmTransactionParameter")
         Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
         Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
@@ -379,6 +380,7 @@ Public Class DTests
                            c("CboDeDeducteeName").DroppedDown = False
                            c("cmbChlnSerial").SelectedIndex = 1
                        End Sub)
+        If code Is Nothing Then Return editor
         Dim pick As New Timer With {.Interval = 100}
         AddHandler pick.Tick, Sub()
                                   Dim popup As Form = Application.OpenForms("popup")
@@ -742,41 +744,9 @@ Public Class DTests
         Assert.That({c("cmbModOfInt").Text, c("txtPayablePeriod").Text}, [Is].EqualTo({"Monthly", "0"}))
         regular.Dispose()
     End Sub
-    ' A deduction entry opened from the 26Q (or 27Q) list of a new organisation with one deductee and one challan of the quarter.
-    Private Function OpenNewDeduction(orgName As String, form As String, name As String, pan As String) As Form
-        Dim org As String = NewOrganisation(orgName)
-        Dim ded As New ClsDLDeductee("", org, False)
-        ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = name : ded.D_PAN = pan
-        ded.D_Town = "PUNE" : ded.D_PinCode = 411001 : ded.D_State = 66 : ded.D_RecptType = 0
-        Assert.That(ded.save1("", True, False, "", 2026), [Is].True)
-        Dim challan As String = Guid.NewGuid.ToString
-        ClsDLDataManager.executequery("insert into HeadEntryTaxDeposit2013 (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, BookEntry, IncomeTax, TotalAmount, ChallanNo, BSRCode, DateDeposit) values ('" & org & "', '" & challan & "', 2026, 5, '" & form & "', 1, 0, 50000, 50000, '00051', '0510002', '2026-06-06')", False)
-        ClsDLDataManager.executequery("insert into ChallanSerial (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
-        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
-        QUAMEFEN.My.MySettings.Default.G_DeducteeID = ""
-        SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1)
-        Dim regular As Object = DefaultForm("FrmRegular")
-        Dialogs.Answer(Sub()
-                           regular.Show()
-                           regular.OpenTransaction(form)
-                       End Sub)
-        Dim list As Form = DefaultForm("FrmTransactionParameter")
-        Dialogs.Answer(Sub() list.GetType().GetField("_TlsNewTrns", BF).GetValue(list).PerformClick())
-        Dim editor As Form = CType(regular.PnlMain, Control).Controls.OfType(Of QUAMEFEN.frmOtherSectionCalculation2026)().Last()
-        Application.DoEvents()
-        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
-        Dialogs.Answer(Sub()
-                           c("CboDeDeducteeName").DroppedDown = True
-                           c("CboDeDeducteeName").SelectedIndex = c("CboDeDeducteeName").FindStringExact(name)
-                           c("CboDeDeducteeName").DroppedDown = False
-                           c("cmbChlnSerial").SelectedIndex = 1
-                       End Sub)
-        Return editor
-    End Function
-
     <Test>
     Public Sub Job30_CancelOnTheDeductionEntryClosesItAndAsksNothing()
-        Dim editor As Form = OpenNewDeduction("Cancel Entry Co", "26Q", "NEHA PATIL", "ABCPN7391K")
+        Dim editor As Form = NewDeductionFor("Cancel Entry Co", "NEHA PATIL", "ABCPN7391K", Nothing)
         Dim said = Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnOtherCalcCancel", BF).GetValue(editor).PerformClick())
         Dim closed As Boolean = editor.IsDisposed OrElse Not editor.Visible
         Dialogs.Answer(Sub() CType(DefaultForm("FrmRegular"), Form).Dispose())
@@ -785,21 +755,10 @@ Public Class DTests
 
     <Test>
     Public Sub Job30_A27QCashWithdrawalIsSavedWithTheExcessBoxLeftBlank()
-        Dim editor As Form = OpenNewDeduction("Cash Withdrawal Co", "27Q", "KIRAN DESAI", "ABCPD7392K")
+        ' Section 393(3)-5.D(a) (1064) ticked in the section popup.
+        Dim editor As Form = NewDeductionFor("Cash Withdrawal Co", "KIRAN DESAI", "ABCPD7392K", "1064", "27Q")
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
         Dim org As String = QUAMEFEN.My.MySettings.Default.gCurrentOrgID
-        ' Section 393(3)-5.D(a) (1064) ticked in the section popup.
-        Dim pick As New Timer With {.Interval = 100}
-        AddHandler pick.Tick, Sub()
-                                  Dim popup As Form = Application.OpenForms("popup")
-                                  If popup Is Nothing Then Return
-                                  pick.Stop()
-                                  Dim g = CType(popup.Controls(0), Telerik.WinControls.UI.RadGridView)
-                                  Dim r As Integer = Enumerable.Range(0, g.Rows.Count).First(Function(i) g.Rows(i).Cells("SecCode").Value.ToString = "1064")
-                                  GetType(DataGridView).GetMethod("OnCellClick", BF).Invoke(g, {New DataGridViewCellEventArgs(0, r)})
-                              End Sub
-        pick.Start()
-        GetType(Control).GetMethod("OnMouseDown", BF).Invoke(c("cmbOtherSectionCode26"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         Dialogs.Answer(Sub() c("TxtPaymentAmt").Text = "100000")
         ' The country of residence and the nature of remittance picked from their lists; the box for the amount above Rs. 1 crore left blank.
         Dialogs.Answer(Sub()
