@@ -554,13 +554,10 @@ Partial Public Class frmOtherSectionCalculation2013
             Case "194Q"
                 Section194QRates()
 
-            ' 194R and 194S have empty cases, so only 194RP and 194SP get their rates recalculated
-            ' here. The other two go straight to Calculate with the rates already in the boxes.
-            Case "194R"
-            Case "194RP"
+            ' VB does not fall through to the next Case, so codes sharing a routine share one Case.
+            Case "194R", "194RP"
                 Section194RRates()
-            Case "194S"
-            Case "194SP"
+            Case "194S", "194SP"
                 Section194SRates()
             Case "194IA"
                 ' 194IA is recalculated only when bPanCheck is False. An amount of 5000000 or more

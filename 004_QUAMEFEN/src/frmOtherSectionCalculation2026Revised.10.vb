@@ -65,14 +65,10 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                         Section194ORates()
                     Case "393(1)-8(ii)"
                         Section194QRates()
-                    ' The empty Case swallows 393(1)-8(iv), so only the "-Note 6" variant calls
-                    ' Section194RRates. The same applies to 393(1)-8(vi) two lines down with
-                    ' Section194SRates.
-                    Case "393(1)-8(iv)"
-                    Case "393(1)-8(iv)-Note 6"
+                    ' VB does not fall through to the next Case, so codes sharing a routine share one Case.
+                    Case "393(1)-8(iv)", "393(1)-8(iv)-Note 6"
                         Section194RRates()
-                    Case "393(1)-8(vi)"
-                    Case "393(1)-8(vi)-Note 6"
+                    Case "393(1)-8(vi)", "393(1)-8(vi)-Note 6"
                         Section194SRates()
                     Case Else
                         btnOtherSelOption.Visible = False
@@ -1252,15 +1248,10 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     Section194ORates()
                 Case "393(1)-8(ii)"
                     Section194QRates()
-                ' VB Select Case has no fall-through. An empty Case matches and does nothing, so
-                ' only the "-Note 6" code on the next Case reaches Section194RRates.
-                Case "393(1)-8(iv)"
-                Case "393(1)-8(iv)-Note 6"
+                ' VB does not fall through to the next Case, so codes sharing a routine share one Case.
+                Case "393(1)-8(iv)", "393(1)-8(iv)-Note 6"
                     Section194RRates()
-                ' Here the 393(1)-8(vi) "-Note 6" code goes to Section194SRates. The plain
-                ' 393(1)-8(vi) code does nothing.
-                Case "393(1)-8(vi)"
-                Case "393(1)-8(vi)-Note 6"
+                Case "393(1)-8(vi)", "393(1)-8(vi)-Note 6"
                     Section194SRates()
                 Case Else
                     Dim drOTRate As OleDbDataReader = ClsDLDataManager.getDataReader(ClsDLDataManager.ReturnQueryStr("MasterOtherTaxRate", Me.cmbOtherSectionCode.Text, SelectOption2, FinY))
