@@ -121,8 +121,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 Dim DedPan As String = ""
                 Try
                     Dim dRow As DataRow()
-                    ' Index 0 throws when the payee is not in dttempDed, and the empty Catch
-                    ' leaves the contact fields as they were.
+                    ' Index 0 throws when the payee is not in dttempDed, and the Catch then
+                    ' clears the contact fields.
                     dRow = dttempDed.Select("[DeducteeID]='" & ObjTransactionRevised.Deducteeid & "'")
                     ' A stored contact of "0" means no number, so the field is left blank instead
                     ' of showing "ISD-0".
@@ -136,6 +136,11 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                     txtDedTIN.Text = dRow(0)("DedTIN").ToString()
                     DedPan = dRow(0)("Pan").ToString()
                 Catch ex As Exception
+                    Clslogger.LogInfo(ex)
+                    txtDedContactNo.Text = String.Empty
+                    txtDedAddress.Text = String.Empty
+                    txtDedEmailId.Text = String.Empty
+                    txtDedTIN.Text = String.Empty
                 End Try
                 Try
                     Dim dR As Integer
