@@ -127,8 +127,7 @@ Partial Public Class frmOtherSectionCalculation2013
             Try 'chk
 
                 Dim DataRowDedCont() As System.Data.DataRow
-                ' If no row matches, indexing (0) throws and the empty Catch leaves the contact
-                ' fields showing the previous payee.
+                ' If no row matches, indexing (0) throws and the Catch clears the contact fields.
                 DataRowDedCont = dttempDed.Select("[DeducteeID]=" + "'" + ObjTransaction.Deducteeid + "'")
 
                 ' A stored contact of "0" is shown as blank.
@@ -144,6 +143,11 @@ Partial Public Class frmOtherSectionCalculation2013
                 PANNO_Ori = (DataRowDedCont(0)("Pan").ToString)
 
             Catch ex As Exception
+                Clslogger.LogInfo(ex)
+                txtDedContactNo.Text = String.Empty
+                txtDedAddress.Text = String.Empty
+                txtDedEmailId.Text = String.Empty
+                txtDedTIN.Text = String.Empty
             End Try
 
 

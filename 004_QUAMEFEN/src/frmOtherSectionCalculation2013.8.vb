@@ -94,7 +94,7 @@ Partial Public Class frmOtherSectionCalculation2013
                 Dim drcount() As DataRow
                 Try
                     ' Looks up the deductee chosen above. If there is no matching row, drcount(0)
-                    ' throws and is ignored, leaving the contact fields unchanged.
+                    ' throws and the Catch clears the contact fields.
                     drcount = dttempDed.Select("[DeducteeID]='" & ObjTransaction.Deducteeid & "'")
                     ' A stored contact of "0" is shown as blank.
                     If drcount(0).Item("DedContact").ToString = "0" Then
@@ -106,6 +106,11 @@ Partial Public Class frmOtherSectionCalculation2013
                     txtDedEmailId.Text = drcount(0).Item("EmailId").ToString
                     txtDedTIN.Text = drcount(0).Item("DedTIN").ToString
                 Catch ex As Exception
+                    Clslogger.LogInfo(ex)
+                    txtDedContactNo.Text = String.Empty
+                    txtDedAddress.Text = String.Empty
+                    txtDedEmailId.Text = String.Empty
+                    txtDedTIN.Text = String.Empty
                 End Try
             End If
         Catch ex As Exception

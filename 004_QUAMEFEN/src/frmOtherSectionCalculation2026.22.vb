@@ -184,8 +184,7 @@ Partial Public Class frmOtherSectionCalculation2026
 				If gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ" Or gCurrentFormCode = "26Q" Then
 					Dim DeducteePan As String = ""
 					Try
-						' If no row matches, reow(0) throws and the empty Catch leaves the contact
-						' fields as they were.
+						' If no row matches, reow(0) throws and the Catch clears the contact fields.
 						Dim reow() As DataRow = dttempDed.Select("[DeducteeID]='" & ObjTransaction.Deducteeid & "'")
 						If reow(0)("DedContact").ToString = "0" Or String.IsNullOrEmpty(reow(0)("DedContact").ToString) Then
 							txtDedContactNo.Text = String.Empty
@@ -199,6 +198,11 @@ Partial Public Class frmOtherSectionCalculation2026
 						DeducteePan = reow(0)("Pan").ToString()
 
 					Catch ex As Exception
+						Clslogger.LogInfo(ex)
+						txtDedContactNo.Text = String.Empty
+						txtDedAddress.Text = String.Empty
+						txtDedEmailId.Text = String.Empty
+						txtDedTIN.Text = String.Empty
 
 					End Try
 
