@@ -275,9 +275,9 @@ Partial Public Class frmOtherSectionCalculation2026
         ObjTransaction.ReasonforNonDeduction = CmbRemarks.Text 'Reason for non deduction
     End Sub
     Private Sub btn194NApplicability_Click(sender As Object, e As EventArgs) Handles btn194NApplicability.Click
-        ' The dialog gets the PAN text of the selected deductee and an empty phone value.
+        ' The dialog gets the PAN shown in the box (empty when none is chosen; it then asks for it) and an empty phone value.
         Dim frm194N As New frmVerify194NApplicability
-        frm194N.ClientPAN = CboDeducteePAN.SelectedItem.Text
+        frm194N.ClientPAN = CboDeducteePAN.Text
         frm194N.ClientPh = ""
         frm194N.ShowDialog()
         frm194N.Dispose()
