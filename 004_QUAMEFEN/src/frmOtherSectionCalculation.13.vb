@@ -39,12 +39,11 @@ Partial Public Class frmOtherSectionCalculation
         ' Keying in the TDS amount clears this flag; a payment change or a keypress in the TDS
         ' rate sets it. So the rate is derived only when the user typed the amount.
         If AmountChangeFromPayment = False Then
-            Dim Pay As Int64 = Val(TxtPaymentAmt.Text)
-            Dim TaxDed As Int64 = Val(TxtTDSPres.Text)
+            Dim Pay As Double = Val(TxtPaymentAmt.Text)
+            Dim TaxDed As Double = Val(TxtTDSPres.Text)
 
-            ' Rate is back-calculated as tax over payment, e.g. 5000 on 50000 gives 10. Val is
-            ' rounded to whole numbers by the Int64 variables first. A zero payment gives NaN
-            ' or infinity, which is reset to 0.
+            ' Rate is back-calculated as tax over payment, e.g. 5000 on 50000 gives 10. A zero
+            ' payment gives NaN or infinity, which is reset to 0.
             txtOtherRateTDSOth.Text = Math.Round(Val((TaxDed / Pay) * 100), 4)
             If Pay = 0 Then txtOtherRateTDSOth.Text = "0"
         End If

@@ -140,9 +140,8 @@ Partial Public Class frmOtherSectionCalculation2013
                 Calculate()
             Case Else
                 If AmountChangeFromPayment = False Then
-                    ' Assigning Val to a Long rounds to a whole number, e.g. 1000.6 becomes 1001.
-                    Dim dPaymentAmt As Long = Val(Me.TxtPaymentAmt.Text)
-                    Dim dTDSPres As Long = Val(Me.TxtTDSPres.Text)
+                    Dim dPaymentAmt As Double = Val(Me.TxtPaymentAmt.Text)
+                    Dim dTDSPres As Double = Val(Me.TxtTDSPres.Text)
                     ' Rate = TDS / payment * 100, e.g. 1000 / 50000 gives 2. A zero payment gives
                     ' Infinity, shown as 0. With zero TDS it gives NaN, which the next check turns
                     ' into "0".

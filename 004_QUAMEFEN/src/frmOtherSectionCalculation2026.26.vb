@@ -150,8 +150,8 @@ Partial Public Class frmOtherSectionCalculation2026
             Calculate()
             Exit Sub
         End If
-        Dim lAmt As Long
-        Dim ltax As Long
+        Dim lAmt As Double
+        Dim ltax As Double
         If AmountChangeFromPayment = False Then
             lAmt = Val(TxtPaymentAmt.Text)
             ltax = Val(TxtTDSPres.Text)

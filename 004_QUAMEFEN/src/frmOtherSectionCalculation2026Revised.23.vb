@@ -166,10 +166,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 ' payment amount leave the entered rate alone.
                 If AmountChangeFromPayment = False Then
 
-                    ' Both amounts are held as Long, so fractional amounts are rounded to whole
-                    ' rupees before the rate is derived.
-                    Dim TotalAmount As Long = Val(TxtPaymentAmt.Text)
-                    Dim CurrentAmount As Long = Val(TxtTDSPres.Text)
+                    Dim TotalAmount As Double = Val(TxtPaymentAmt.Text)
+                    Dim CurrentAmount As Double = Val(TxtTDSPres.Text)
                     ' Rate as a percentage of the payment, e.g. TDS 1000 on a payment of 50000
                     ' gives 2. A zero payment yields Infinity (amount over zero) or NaN (zero over
                     ' zero), and both are shown as 0.

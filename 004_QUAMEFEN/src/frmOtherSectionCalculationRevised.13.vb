@@ -50,10 +50,9 @@ Partial Public Class frmOtherSectionCalculationRevised
         If gCurrentFormCode = "24Q" Then AmountChangeFromPayment = True
         If AmountChangeFromPayment = False Then
             ' Works the TDS rate back from the amounts: TDS 5000 on a payment of 50000 gives 10.
-            ' Assigning to Long rounds away any paise. The 4-decimal result overwrites the
-            ' 2-decimal one.
-            Dim payment As Long = Val(TxtPaymentAmt.Text)
-            Dim percentage As Long = Val(TxtTDSPres.Text)
+            ' The 4-decimal result overwrites the 2-decimal one.
+            Dim payment As Double = Val(TxtPaymentAmt.Text)
+            Dim percentage As Double = Val(TxtTDSPres.Text)
             txtOtherRateTDSOth.Text = Math.Round(Val((percentage / payment * 100)), 2)
             txtOtherRateTDSOth.Text = Math.Round(Val((percentage / payment * 100)), 4)
 
