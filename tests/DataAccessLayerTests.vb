@@ -7,6 +7,12 @@ Imports DataAccessLayer
 <TestFixture>
 Public Class DataAccessLayerTests
 
+    ' The groups these tests add have ids that the program never gives (it numbers them), so they go again.
+    <TearDown>
+    Public Sub RemoveTheGroupsAdded()
+        ClsDLDataManager.executequery("delete from GroupMaster where ID in ('G1', 'G2', 'G3', 'U1')", False)
+    End Sub
+
     <Test>
     Public Sub DataManagerWritesAndReadsRows()
         Assert.That(ClsDLDataManager.executequery("insert into GroupMaster (ID, Name, Category) values ('G1', 'North', 'Branch')", False), [Is].True)
