@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' The start, administration and utilities (jobs 1-4, 8, 14, 75-79): signing in, switching user,
+' The start, administration and utilities: signing in, switching user,
 ' the connection check, registration, finding deductors, closing, backup, restore, cleaning the
 ' database, users and settings, through the program's own forms and calls.
 <TestFixture>
@@ -47,7 +47,7 @@ Public Class StartTests
         mdi.Dispose()
     End Sub
     <Test>
-    Public Sub Job13_14_TheSearchBarShowsEachControlInItsOrderInsideTheWindow()
+    Public Sub TheSearchBarShowsEachControlInItsOrderInsideTheWindow()
         Dim mdi = ShownMainWindow()
         Dim bar = mdi.Controls.Find("PnlSearch", True)(0)
         Dim right = 0
@@ -71,13 +71,13 @@ Public Class StartTests
     End Function
 
     <Test>
-    Public Sub Job1_TheStartGateRefusesAProviderThatIsNotSqlServersAndTakesTheFormsString()
+    Public Sub TheStartGateRefusesAProviderThatIsNotSqlServersAndTakesTheFormsString()
         Assert.That(QUAMEFEN.ServerCredentials.OleDbConnectionCheck("Provider=MSDASQL;Data Source=.\ETDS2021;Initial Catalog=eTDS2021;User ID=sa;Password=x;"), [Is].False)
         Assert.That(QUAMEFEN.ServerCredentials.OleDbConnectionCheck("Provider=SQLOLEDB;Data Source=.\ETDS2021;Initial Catalog=eTDS2021;User ID=sa;Password=x;"), [Is].True)
     End Sub
 
     <Test>
-    Public Sub Job1_TheConnectionTestRefusesAnEmptyOrForeignServerName()
+    Public Sub TheConnectionTestRefusesAnEmptyOrForeignServerName()
         Dim f As New QUAMEFEN.ServerCredentials
         Dialogs.Answer(Sub() f.Show())
         ' The message box's text, as Mono's message box keeps it.
@@ -116,14 +116,14 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job2_SignInAfterARefusedPasswordKeepsWorkingWhenTheCollectorRuns()
+    Public Sub SignInAfterARefusedPasswordKeepsWorkingWhenTheCollectorRuns()
         SignInAfterARefusedPassword()
         GC.Collect() : GC.WaitForPendingFinalizers() : GC.Collect()
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from UserMaster where LoginID = 'admin'"), [Is].EqualTo("1"))
     End Sub
 
     <Test>
-    Public Sub Job2_SwitchUserAppliesTheReadOnlyLevelAndAdminRestoresIt()
+    Public Sub SwitchUserAppliesTheReadOnlyLevelAndAdminRestoresIt()
         ClsDLDataManager.executequery("insert into UserMaster (UserID, LoginID, LGPassword, AccessLevel) values ('" & Guid.NewGuid.ToString & "', 'viewer', 'view1', 2)", False)
         Dim mdi = ShownMainWindow()
         Dim admin = CType(mdi.Controls.Find("PageAdmin", True)(0), Control)
@@ -143,7 +143,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job3_RegistrationRefusesAKeyThatIsNotTheProductsAndTheLicenceStaysDemo()
+    Public Sub RegistrationRefusesAKeyThatIsNotTheProductsAndTheLicenceStaysDemo()
         Dim program = GetType(QUAMEFEN.FrmMDI).Assembly, common = program.GetType("QUAMEFEN.modCommon")
         Dim f = CType(Activator.CreateInstance(program.GetType("QUAMEFEN.CyleVan_FrmUserRegistration"), True), Form)
         f.Show()
@@ -177,7 +177,7 @@ Public Class StartTests
     End Function
 
     <Test>
-    Public Sub Job6_7_LiveUpdateAndServicePackStartTheUpdaterBesideTheProgram()
+    Public Sub LiveUpdateAndServicePackStartTheUpdaterBesideTheProgram()
         Dim updater As String = IO.Path.Combine(Application.StartupPath, "eTdsLiveUpdate.exe")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eTdsLiveUpdate.exe"), updater, True)
         Dim mdi = ShownMainWindow()
@@ -194,7 +194,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job4_UserInformationShowsTheSavedRegistration()
+    Public Sub UserInformationShowsTheSavedRegistration()
         ClsDLDataManager.executequery("delete from UserRegistrationInfo", False)
         ClsDLDataManager.executequery("insert into UserRegistrationInfo (CDKey, FName, mobphone) values ('--', 'MEERA', '9840000000')", False)
         ' The details the licence's registration leaves in XML\UserInformation.xml.
@@ -211,7 +211,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job8_ClosingAsksForABackupAndToCloseAndStaysOpenOnNo()
+    Public Sub ClosingAsksForABackupAndToCloseAndStaysOpenOnNo()
         QUAMEFEN.My.MySettings.Default.GsBackupRem = True
         Dim mdi = ShownMainWindow()
         ' "i" and "I" typed into the first box name none of its buttons: it stays up, and "n" then answers No.
@@ -233,7 +233,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job75_76_ABackupIsWrittenWhereAskedAndRestoringItBringsBackADeletedDeductor()
+    Public Sub ABackupIsWrittenWhereAskedAndRestoringItBringsBackADeletedDeductor()
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'BACKUP TEST', 0)", False)
         Dim bak As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".bak")
@@ -248,7 +248,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job76_AnOrganisationBackupOfTwoDeductorsComesBackIntoTheCleanedDatabase()
+    Public Sub AnOrganisationBackupOfTwoDeductorsComesBackIntoTheCleanedDatabase()
         Dim ids As New List(Of String)
         For Each name In {"NARMADA ORG", "KAVERI ORG"}
             ids.Add(Guid.NewGuid.ToString)
@@ -281,7 +281,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job78_UserManagementRefusesUnequalPasswordsThenCreatesAReadOnlyUser()
+    Public Sub UserManagementRefusesUnequalPasswordsThenCreatesAReadOnlyUser()
         Dim f As New QUAMEFEN.frmUserinfo
         f.Show()
         CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip).Items("ttipCreateuser").PerformClick()
@@ -317,7 +317,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job79_GeneralSettingsAreSaved()
+    Public Sub GeneralSettingsAreSaved()
         Dim f As New QUAMEFEN.FrmGenSetting
         f.Show()
         Dim remind = CType(f.Controls.Find("ChkBackupRem", True)(0), Object)
@@ -329,7 +329,7 @@ Public Class StartTests
         f.Dispose()
     End Sub
     <Test>
-    Public Sub Job5_TheSplashRecordsThisVersionInADatabaseOfAnOlderOne()
+    Public Sub TheSplashRecordsThisVersionInADatabaseOfAnOlderOne()
         ClsDLDataManager.executequery("update etdsLiveUpdate set LiveUpdateNo = 2600", False)
         GetType(QUAMEFEN.FrmMDI).Assembly.GetType("QUAMEFEN.modCommon").GetField("connstr").SetValue(Nothing, ClsDLDataManager.filepath) ' as the start sets it
         Dim f As New QUAMEFEN.frmGuruji
@@ -338,7 +338,7 @@ Public Class StartTests
     End Sub
 
     <Test>
-    Public Sub Job81_TheRateChartIsADemoLimitAndShowsTheDemoNotice()
+    Public Sub TheRateChartIsADemoLimitAndShowsTheDemoNotice()
         Dim mdi = ShownMainWindow()
         Dim tree = CType(mdi.Controls.Find("RadTreeView3", True)(0), Telerik.WinControls.UI.RadTreeView)
         Dim node = CType(CType(tree, TreeView).Nodes.Find("NodeTdsRate", True)(0), Telerik.WinControls.UI.RadTreeNode)
@@ -347,7 +347,7 @@ Public Class StartTests
         mdi.Dispose()
     End Sub
     <Test>
-    Public Sub Job77_CleaningTheDatabaseTakesABackupAndEmptiesTheDeductors()
+    Public Sub CleaningTheDatabaseTakesABackupAndEmptiesTheDeductors()
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & Guid.NewGuid.ToString & "', 'CLEAN TEST', 0)", False)
         Dim mdi = ShownMainWindow()
         Dim tree = CType(mdi.Controls.Find("RadTreeView2", True)(0), TreeView)

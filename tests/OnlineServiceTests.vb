@@ -2,11 +2,11 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.IO
 
-' Online services (jobs 10, 19, 20, 25, 26, 31, 57, 58, 72, 73): the program's own dialogs, which start the helper
+' Online services: the program's own dialogs, which start the helper
 ' GetCsiApp.exe from the program folder (Application.StartupPath, here the test runner's folder) and read the
 ' files it writes there. The helper is the stand-in of stubs/GetCsiApp; its portal records are written here.
 <TestFixture>
-Public Class HTests
+Public Class OnlineServiceTests
     Private ReadOnly Folder As String = Application.StartupPath
     Private ReadOnly Placed As New List(Of String)
 
@@ -116,7 +116,7 @@ Public Class HTests
     End Function
 
     <Test>
-    Public Sub Job10_TanIsVerifiedWithTheMobileOtpAndGivesTheName()
+    Public Sub TanIsVerifiedWithTheMobileOtpAndGivesTheName()
         Dim f As New QUAMEFEN.frmTanverification("PNEA12345B", "K-Company", "MAHARASHTRA", "Asha Traders")
         f.Show()
         Find(f, "txtMobileNo").Text = "9876543210"
@@ -131,7 +131,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job19_PanIsVerifiedOnThePortal()
+    Public Sub PanIsVerifiedOnThePortal()
         Dim f As New QUAMEFEN.frmPanverification("AAKPL7777Q", "LATA", "", "KULKARNI", Nothing, False)
         f.Show()
         Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("Valid PAN")), [Is].True)
@@ -140,7 +140,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job19_ThePanCheckButtonOfTheDeducteeMasterVerifiesThePan()
+    Public Sub ThePanCheckButtonOfTheDeducteeMasterVerifiesThePan()
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'PAN CHECK CO', 0)", False)
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
@@ -162,7 +162,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job20_PanAadhaarLinkStatusIsShown()
+    Public Sub PanAadhaarLinkStatusIsShown()
         Dim f As New QUAMEFEN.frmPanAadharLinkStatus("ABCPD1234E", "123412341234", False)
         f.Show()
         Assert.That(WaitFor(Function() Find(f, "lblMessage").Text.Contains("linked")), [Is].True)
@@ -171,7 +171,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job57_CsiFileIsDownloadedWithTheRememberedLogin()
+    Public Sub CsiFileIsDownloadedWithTheRememberedLogin()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         QUAMEFEN.My.MySettings.Default.CsiToDate = New Date(2026, 6, 30)
         Dim f As New QUAMEFEN.frmCSIDownload("Frmfiling", "CSI", "Q1", 0)
@@ -195,7 +195,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job57_CsiLinkDownloadsTheTansChallansFromNsdl()
+    Public Sub CsiLinkDownloadsTheTansChallansFromNsdl()
         Dim url As String = FreeUrl("/oltas/servlet/"), records As String = Path.Combine(Path.GetTempPath(), "oltas57")
         Directory.CreateDirectory(records)
         File.WriteAllText(Path.Combine(records, "records.xml"), "<oltas>" &
@@ -230,7 +230,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job73_PreviousTokenNumberIsFetched()
+    Public Sub PreviousTokenNumberIsFetched()
         OpenReturn("PNEA12345B", "26Q", 2026, 1)
         Dim f As New QUAMEFEN.frmCSIDownload("SelectPersonResponsible", "gettoken", "Q1", 0)
         f.Show()
@@ -244,7 +244,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job58_ValidatedReturnIsUploadedAndGetsTheNextToken()
+    Public Sub ValidatedReturnIsUploadedAndGetsTheNextToken()
         OpenReturn("PNEA12345B", "26Q", 2026, 1)
         Dim fvu As String = Path.Combine(Path.GetTempPath(), "26Q_Q1.fvu")
         File.WriteAllText(fvu, "FH^NS1^R^14122026^1^D^PNEA12345B^1^^^^^^^^^^^^")
@@ -259,7 +259,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job31_Section194NRateComesFromThePortalAfterTheOtp()
+    Public Sub Section194NRateComesFromThePortalAfterTheOtp()
         Dim url As String = FreeUrl("/iec/")
         Dim records As String = Path.Combine(Path.GetTempPath(), "eportal194n")
         Directory.CreateDirectory(records)
@@ -286,7 +286,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job72_TracesChallanStatusIsWrittenToTheChallans()
+    Public Sub TracesChallanStatusIsWrittenToTheChallans()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 6, 5), {"00011", 15000D}, {"00012", 4000D})
         ' as FrmTracesAccount (request "Challan Status") hands them on
@@ -300,7 +300,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job72_TracesChallanStatusIsFoundUnderAFrenchCulture()
+    Public Sub TracesChallanStatusIsFoundUnderAFrenchCulture()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 6, 5), {"00013", 15000D})
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR", False)
@@ -314,7 +314,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job72_TracesChallanStatusOfAYearBefore2013IsWrittenToItsChallan()
+    Public Sub TracesChallanStatusOfAYearBefore2013IsWrittenToItsChallan()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2012, 1)
         Dim challan As New ClsDLChallan(org, 2012, 6)
         challan.FormCode = "26Q" : challan.ChallanNo = "00014" : challan.BSRCode = "0510002"
@@ -330,7 +330,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job26_BinViewMarksTheChallansFoundInTheBookEntries()
+    Public Sub BinViewMarksTheChallansFoundInTheBookEntries()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         ClsDLDataManager.executequery("update OrganizationMaster set AinCode = '1234567' where OrgId = '" & org & "'", False)
         Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 5, 7), {"00021", 700D}, {"00022", 800D})
@@ -362,7 +362,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job25_OltasStatusOfAllChallansIsWrittenToTheChallans()
+    Public Sub OltasStatusOfAllChallansIsWrittenToTheChallans()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         Dim ids As List(Of String) = SaveChallans(org, New Date(2026, 6, 5), {"00030", 400D}, {"00031", 1500D}, {"00032", 900D})
         Dim url As String = FreeUrl("/oltas/servlet/"), records As String = Path.Combine(Path.GetTempPath(), "oltas25")
@@ -413,7 +413,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job70_BulkPanVerificationOnTracesShowsAResultPerPan()
+    Public Sub BulkPanVerificationOnTracesShowsAResultPerPan()
         Dim org As String = OpenReturn("PNEA12345B", "26Q", 2026, 1)
         ' employees (the form shown first, 24Q) of the year's transactions; "PANNOTAVBL" is one the request leaves out
         For Each d In {({"ABCPD1234E", "RAVI"}), ({"AAKPL7777Q", "LATA"}), ({"AAAPZ9999Z", "ZUBIN"}), ({"PANNOTAVBL", "MOHAN"})}
@@ -456,7 +456,7 @@ Public Class HTests
     End Sub
 
     <Test>
-    Public Sub Job71_RequestedForm16FileIsDownloadedFromTraces()
+    Public Sub RequestedForm16FileIsDownloadedFromTraces()
         Dim org As String = OpenReturn("PNEA12345B", "24Q", 2026, 1)
         Dim f As New QUAMEFEN.FrmTracesAccount With {.tOrgID = org, .TanNo = "PNEA12345B", .iFinYear = "2026-27", .FinYearList = YearList}
         Dim stays As Boolean

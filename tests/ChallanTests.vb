@@ -2,10 +2,10 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.Reflection
 
-' Challans (jobs 23, 24, 27, 28, 29), through the program's own screens and modules. The program's
+' Challans, through the program's own screens and modules. The program's
 ' module and controls are Friend, so they are reached by reflection.
 <TestFixture>
-Public Class CTests
+Public Class ChallanTests
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
     Private ReadOnly Program As Assembly = GetType(QUAMEFEN.FrmChallanList).Assembly
 
@@ -40,7 +40,7 @@ Public Class CTests
     End Function
 
     <Test>
-    Public Sub Job23_ChallansEnteredFromTheChallanListAreSavedWithTheirBankAndSerials()
+    Public Sub ChallansEnteredFromTheChallanListAreSavedWithTheirBankAndSerials()
         ' Demo mode: the first tax year (2026-27) and its first quarter; New picks the 2026 form.
         Dim org As String = OpenReturn("Challan Entry Co", 2026, 1, "26Q")
         Dim regular As Form = ProgramForm("FrmRegular")
@@ -86,7 +86,7 @@ Public Class CTests
     End Sub
 
     <Test>
-    Public Sub Job23_ChallanFormListsTheUnlinkedDeductionsOfTheChosenMonth()
+    Public Sub ChallanFormListsTheUnlinkedDeductionsOfTheChosenMonth()
         Dim org As String = OpenReturn("Challan Month Co", 2026, 1, "26Q")
         ' Two deductions not yet on a challan: one paid in April 2026, one in January 2027 (same tax year).
         For Each d In {({"APRIL PAYEE", "2026-04-15"}), ({"JANUARY PAYEE", "2027-01-15"})}
@@ -108,7 +108,7 @@ Public Class CTests
     End Sub
 
     <Test>
-    Public Sub Job27_ChallanReportListsTheChallansAndFillsTheITNS281Form()
+    Public Sub ChallanReportListsTheChallansAndFillsTheITNS281Form()
         Dim org As String = OpenReturn("Challan Report Co", 2026, 1, "26Q", "PNER12345E")
         For Each c In {({"00091", "2600"}), ({"00092", "700"})}
             Dim challan As New ClsDLChallan(org, 2026, 2)
@@ -157,13 +157,13 @@ Public Class CTests
     ' The ITNS 281 form puts the challan amount's words by place into its boxes: an amount of exactly one hundred
     ' gave no words, so its hundreds box read Zero.
     <Test>
-    Public Sub Job27_ChallanAmountOfOneHundredIsSpelledInWords()
+    Public Sub ChallanAmountOfOneHundredIsSpelledInWords()
         Dim words As Object = Program.GetType("QUAMEFEN.modCommon").GetMethod("CurrencyToWordE_Challan").Invoke(Nothing, {"100"})
         Assert.That(words, Does.Contain("One Hundred"))
     End Sub
 
     <Test>
-    Public Sub Job24_ChallansExportedToExcelAreImportedIntoAnotherReturn()
+    Public Sub ChallansExportedToExcelAreImportedIntoAnotherReturn()
         Dim from As String = OpenReturn("Challan Export Co", 2026, 1, "26Q")
         Dim ids As New List(Of String)
         For Each c In {({"00077", "3"}), ({"00078", "4"})}
@@ -232,7 +232,7 @@ Public Class CTests
     End Function
 
     <Test>
-    Public Sub Job28_InterestOnLateDepositIsCalculatedIntoTheChallan()
+    Public Sub InterestOnLateDepositIsCalculatedIntoTheChallan()
         OpenReturn("Challan Interest Co", 2026, 1, "26Q")
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
@@ -263,7 +263,7 @@ Public Class CTests
     End Sub
 
     <Test>
-    Public Sub Job28_TcsInterestChargesLateCollectionAndLateDeposit()
+    Public Sub TcsInterestChargesLateCollectionAndLateDeposit()
         OpenReturn("Tcs Interest Co", 2026, 1, "27EQ")
         Dim regular As Form = ProgramForm("FrmRegular")
         regular.Show()
@@ -291,8 +291,8 @@ Public Class CTests
     End Sub
 
     <Test>
-    Public Sub Job29_GetAllChallansListsTheTansChallansFromOltas()
-        Dim url As String = HTests.FreeUrl("/oltas/servlet/")
+    Public Sub GetAllChallansListsTheTansChallansFromOltas()
+        Dim url As String = OnlineServiceTests.FreeUrl("/oltas/servlet/")
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "oltas29")
         IO.Directory.CreateDirectory(folder)
         IO.File.Delete(IO.Path.Combine(folder, "captcha.txt"))
@@ -301,7 +301,7 @@ Public Class CTests
             "<challan tan='PNES12345A' bsr='6390009' date='05/06/2026' serial='00082' amount='900' major='0020' minor='200' mode='B' section='194J'/>" &
             "<challan tan='PNES12345A' bsr='0510002' date='07/03/2026' serial='00083' amount='700' major='0020' minor='200' mode='B' section='194C'/>" &
             "<challan tan='MUMX12345B' bsr='0510002' date='07/06/2026' serial='00084' amount='800' major='0020' minor='200' mode='B' section='194C'/></oltas>")
-        Dim nsdl As Process = HTests.StartServer("Nsdl.exe", url, IO.Path.Combine(folder, "records.xml"))
+        Dim nsdl As Process = OnlineServiceTests.StartServer("Nsdl.exe", url, IO.Path.Combine(folder, "records.xml"))
         Dim oltas As FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", BF)
         Dim before As Object = oltas.GetValue(Nothing)
         Try

@@ -1,14 +1,14 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Deductors (jobs 9, 11, 12, 13, 14 and 15), through the code the main window and the return workspace
+' Deductors, through the code the main window and the return workspace
 ' run: the organisation form, the group master screen, the deletion FrmRegular.RemoveOrg calls and
 ' the workspace's Home.
 <TestFixture>
-Public Class ATests
+Public Class OrganisationTests
 
     <Test>
-    Public Sub Job12_DeletingAnOrganisationRemovesItsRows()
+    Public Sub DeletingAnOrganisationRemovesItsRows()
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'DELETE TEST', 0)", False)
         ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & org & "', 'AABCD1234E', 'PNED12345E')", False)
@@ -20,7 +20,7 @@ Public Class ATests
     End Sub
 
     <Test>
-    Public Sub Job13_GroupMasterSavesANewGroup()
+    Public Sub GroupMasterSavesANewGroup()
         Dim f As New QUAMEFEN.FrmAddGroup
         f.Show()
         Dim strip As ToolStrip = CType(f.Controls.Find("CommandBarStripElement1", True)(0), ToolStrip)
@@ -35,7 +35,7 @@ Public Class ATests
 
     ' The organisation screen's EDIT opens its chosen group; left with Cancel, the group master opened next adds a new group.
     <Test>
-    Public Sub Job13_GroupMasterAfterAnEditFromTheOrganisationScreenAddsANewGroup()
+    Public Sub GroupMasterAfterAnEditFromTheOrganisationScreenAddsANewGroup()
         ClsDLDataManager.executequery("insert into GroupMaster(id,Name,Category,Remarks) values('00071','NORTH ZONE','BRANCHES','')", False)
         Dim mdi As New QUAMEFEN.FrmMDI
         Dialogs.Answer(Sub() mdi.Show())
@@ -67,7 +67,7 @@ Public Class ATests
 
     ' The organisation screen's group button: a group added there and saved is the one its group list then shows.
     <Test>
-    Public Sub Job13_AGroupAddedFromTheOrganisationScreenIsSelected()
+    Public Sub AGroupAddedFromTheOrganisationScreenIsSelected()
         Dim mdi As New QUAMEFEN.FrmMDI
         Dim info As Control = OrganisationScreen(mdi)
         Dim id As String = Nothing
@@ -88,7 +88,7 @@ Public Class ATests
     End Sub
 
     <Test>
-    Public Sub Job9_NewDeductorIsRefusedWithABadTanThenSavedAndEdited()
+    Public Sub NewDeductorIsRefusedWithABadTanThenSavedAndEdited()
         Dim mdi As New QUAMEFEN.FrmMDI
         Dialogs.Answer(Sub() mdi.Show())
         Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
@@ -139,7 +139,7 @@ Public Class ATests
 
     ' A new deductor saved with "create another organisation" answered Yes: the screen stays, emptied, and saves the next one.
     <Test>
-    Public Sub Job9_CreateAnotherAfterASaveKeepsTheScreenForTheNextDeductor()
+    Public Sub CreateAnotherAfterASaveKeepsTheScreenForTheNextDeductor()
         Dim mdi As New QUAMEFEN.FrmMDI
         Dim f As Control = OrganisationScreen(mdi)
         Dim left As New List(Of String)
@@ -169,7 +169,7 @@ Public Class ATests
     End Function
 
     <Test>
-    Public Sub Job11_RegisterOnTracesLeavesNoIdleTracesWindow()
+    Public Sub RegisterOnTracesLeavesNoIdleTracesWindow()
         Dim mdi As New QUAMEFEN.FrmMDI
         Dialogs.Answer(Sub() mdi.Show())
         Dim pages = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
@@ -193,7 +193,7 @@ Public Class ATests
     End Sub
 
     <Test>
-    Public Sub Job14_15_ATabOfAnotherRowLeavesTheStripWholeAndHomeClosesTheWorkspace()
+    Public Sub ATabOfAnotherRowLeavesTheStripWholeAndHomeClosesTheWorkspace()
         Dim add = Sub(name As String, tan As String)
                       Dim id As String = Guid.NewGuid.ToString
                       ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & id & "', '" & name & "', 0)", False)
@@ -222,7 +222,7 @@ Public Class ATests
         pick.Dispose()
         Dim ws = Application.OpenForms.OfType(Of QUAMEFEN.FrmRegular)().Single()
         Assert.That(mdi.Visible, [Is].False)
-        ' Job 14: a tab of another row of the workspace strip is clicked where it is drawn; the strip on the screen is then as drawn whole.
+        ' A tab of another row of the workspace strip is clicked where it is drawn; the strip on the screen is then as drawn whole.
         Dim strip = CType(ws.Controls.Find("RadPageView1", True)(0), TabControl)
         Dim tab = strip.GetTabRect(strip.TabPages.IndexOfKey("PageHelp"))
         Assert.That(tab.Y, [Is].LessThan(strip.GetTabRect(strip.SelectedIndex).Y), "Help lies in another row")
@@ -243,7 +243,7 @@ Public Class ATests
                 Assert.That(stale, [Is].EqualTo(0), "pixels of the strip left from before")
             End Using
         End Using
-        ' Jobs 14/15: the 26Q tree's Challan Details and Annexure nodes, clicked while short processes start and end, open their pages
+        ' The 26Q tree's Challan Details and Annexure nodes, clicked while short processes start and end, open their pages
         ' with no message (each click reads the name of every process listed, some ended by then).
         Dim tree6 = CType(ws.Controls.Find("RadTreeView6", True)(0), TreeView), opened As New List(Of String)
         Dim sleeps = Process.Start("sh", "-c ""while :; do sleep 0.01; done""")

@@ -1,10 +1,10 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Salary (Annexure II) and its detailed computation (jobs 34, 35), through the program's own screens
+' Salary (Annexure II) and its detailed computation, through the program's own screens
 ' and the ClsSalaryCalculation / ClsClient*Details2021 classes they run.
 <TestFixture>
-Public Class ETests
+Public Class SalaryScreenTests
     Private Const BF As Reflection.BindingFlags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
     Private Shared ReadOnly Program As Reflection.Assembly = GetType(QUAMEFEN.FrmSalaryDetails2026).Assembly
     ''' <summary>The program's My.Settings.</summary>
@@ -92,7 +92,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_NewRegimeSalaryIsTaxedOnTheSlabsOf2026()
+    Public Sub NewRegimeSalaryIsTaxedOnTheSlabsOf2026()
         Dim emp As String = NewEmployee("ANITA SHARMA", "ABMPS1234K")
         Dim f As New QUAMEFEN.FrmSalaryDetails2026
         f.Show()
@@ -107,7 +107,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_ARoundedTaxableIncomeEndingInFiveGoesUpToTheNextTen()
+    Public Sub ARoundedTaxableIncomeEndingInFiveGoesUpToTheNextTen()
         Dim emp As String = NewEmployee("MEERA JOSHI", "ABMPJ1357M")
         ' The organisation rounds salary figures off (FrmMDI sets this from its ORoundOffSal).
         Dim round = Program.GetType("QUAMEFEN.modCommon").GetField("roundoffsalflag", BF)
@@ -154,7 +154,7 @@ Public Class ETests
     End Function
 
     <Test>
-    Public Sub Job34_AChapterVIADeductibleTypedAboveItsQualifyingAmountIsCutToIt()
+    Public Sub AChapterVIADeductibleTypedAboveItsQualifyingAmountIsCutToIt()
         ' An employer's NPS row: gross 50000, qualifying 30000, deductible typed as 40000, then the panel's OK.
         Dim typed = OthersRowTypedThenOK("LEELA NAIR", "ABMPN8642Q", False, {({"ColumnDescriptionOther", "Any other including 80CCD(2) [Employer's cont. to NPS]"}), ({"ColumnGrossAmtOther", "50000"}), ({"ColumnQualifyingAmtOther", "30000"}), ({"ColumnDeductibleAmtOther", "40000"})})
         Dim shown = {CStr(typed.Grid.Rows(0).Cells("ColumnDeductibleAmtOther").Value), typed.Salary.Controls.Find("TxtFld9II", True)(0).Text}
@@ -163,7 +163,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_An80EERowKeepsTheQualifyingAndDeductibleAmountsTyped()
+    Public Sub An80EERowKeepsTheQualifyingAndDeductibleAmountsTyped()
         ' The old regime, where 80EE counts: interest of 40000 under the 50000 cap, of which 30000 is typed as qualifying and
         ' deductible, then the panel's OK.
         Dim typed = OthersRowTypedThenOK("NEHA KAPOOR", "ABMPK9753S", True, {({"ColumnDescriptionOther", "Deduction under section 80EE"}), ({"ColumnGrossAmtOther", "40000"}), ({"ColumnQualifyingAmtOther", "30000"}), ({"ColumnDeductibleAmtOther", "30000"})})
@@ -173,7 +173,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_TheOldRegimeChosenFromTheListIsTaxedOnItsSlabs()
+    Public Sub TheOldRegimeChosenFromTheListIsTaxedOnItsSlabs()
         Dim emp As String = NewEmployee("KAVITA IYER", "ABMPI2468L")
         Dim f As New QUAMEFEN.FrmSalaryDetails2026
         f.Show()
@@ -194,7 +194,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_SuperannuationFundRepaymentIsSavedWithTheSalary()
+    Public Sub SuperannuationFundRepaymentIsSavedWithTheSalary()
         Dim emp As String = NewEmployee("USHA MENON", "ABMPM1357R")
         ' Annexure II > New: the salary list hosts the salary screen (its default instance) in the workspace.
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
@@ -227,7 +227,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_LandlordLenderAndSuperannuationRowsAreSavedWithTheSalaryByUpdate()
+    Public Sub LandlordLenderAndSuperannuationRowsAreSavedWithTheSalaryByUpdate()
         Dim emp As String = NewEmployee("MEERA PILLAI", "ABMPP3579M")
         Dim org As String = CStr(Settings("gCurrentOrgID"))
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
@@ -297,7 +297,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_TransportAllowanceReachesTheSalary()
+    Public Sub TransportAllowanceReachesTheSalary()
         Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK4321L")
         ' The salary list's New button hosts the salary screen (its default instance) in the workspace.
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
@@ -354,7 +354,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_EntertainmentAllowanceKeepsAnAmountTypedWithPaise()
+    Public Sub EntertainmentAllowanceKeepsAnAmountTypedWithPaise()
         ' The entertainment allowance's amount received typed key by key as 1250.75, then saved.
         Dim shown As String = ""
         Dim saved = PerquisiteRowSaved("ASHA PILLAI", "ABMPP1357P", "btnEntertAllowance", GetType(QUAMEFEN.frmEntertainmentAllowance),
@@ -373,7 +373,7 @@ Public Class ETests
     ' form, 3,00,000 as per the industrial dispute act and 8,00,000 received saved: 3,00,000 exempt, 5,00,000 taxable; on the
     ' Perquisite page a tour added by one user, its details (1200.50 pasted) saved by another: the tour keeps its creator.
     <Test>
-    Public Sub Job35_SalaryScreenAndItsFormsStoreWhatIsSaved()
+    Public Sub SalaryScreenAndItsFormsStoreWhatIsSaved()
         Dim emp As String = NewEmployee("ASHA VERMA", "ABMPV2468V")
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
@@ -459,7 +459,7 @@ Public Class ETests
     ' the grid's window, as the user's reach it); the panel's Save, then the salary's Save, which closes the screen: no message, the rows held and the
     ' one picked after the Delete are stored.
     <TestCase(0, 0, 4), TestCase(&HD, 1, 3), TestCase(&H9, 3, 4)>
-    Public Sub Job35_AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer, rows As Integer)
+    Public Sub AllowanceRowAddedThenDeletedLeavesTheSaveClean(key As Integer, times As Integer, rows As Integer)
         Dim held = OpenHeldAllowance("SUNIL RAO", "ABMPR8642S", rows)
         Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
         Dim said As New List(Of String)
@@ -506,7 +506,7 @@ Public Class ETests
     ' Section and Description. The same on the new-row line, its Section cell clicked twice first (the first click makes its
     ' type cell current: the second and the arrow's move within the line), then the held row clicked: no message, no row added.
     <TestCase(False), TestCase(True)>
-    Public Sub Job35_AllowanceTypeListClosedWithoutAPickKeepsTheRowsType(newLine As Boolean)
+    Public Sub AllowanceTypeListClosedWithoutAPickKeepsTheRowsType(newLine As Boolean)
         Dim held = OpenHeldAllowance("MEERA JOSHI", "ABMPJ1357M")
         Dim salaryId As String = held.SalaryId, workspace As Form = held.Workspace, f As Form = held.Salary, g As DataGridView = held.Grid
         Dim kind As String = "Other special allowances under section 10(14)"
@@ -551,7 +551,7 @@ Public Class ETests
     ' on the line's Amount cell and 5000 typed (to the window focused) show there; Enter, the track clicked left, a type picked on the row,
     ' the panel's Save. The salary's Save: no message, no blank row; the rows held and picked, and the gratuity row, are stored.
     <TestCase(False), TestCase(True)>
-    Public Sub Job35_AllowanceAddNewLineLeftEmptyAddsNoRow(held As Boolean)
+    Public Sub AllowanceAddNewLineLeftEmptyAddsNoRow(held As Boolean)
         Dim opened = OpenHeldAllowance("NEHA PILLAI", "ABMPP9753Q", If(held, 1, 0))
         Dim salaryId As String = opened.SalaryId, workspace As Form = opened.Workspace, f As Form = opened.Salary, g As DataGridView = opened.Grid
         Dim blank = Function() ClsDLDataManager.GetScalarValue("select count(*) from EmployeeAllowances where Salaryid = '' or Salaryid is null").ToString
@@ -622,7 +622,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_GasElectricityRowIsTypedAndSavedIntoThePerquisites()
+    Public Sub GasElectricityRowIsTypedAndSavedIntoThePerquisites()
         ' Electricity bought from outside at 24,000, 4,000 recovered; keys pressed while the row's particulars are still empty.
         Dim inside As Boolean = False
         Dim saved = PerquisiteRowSaved("ARJUN MENON", "ABMPM2468N", "btnPerquisiteGasWaterElectricity", GetType(QUAMEFEN.frmGasWaterElectricityPerquisite),
@@ -645,7 +645,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_ConveyanceMonthKeepsAnAmountTypedWithPaise()
+    Public Sub ConveyanceMonthKeepsAnAmountTypedWithPaise()
         ' The month-wise view of the conveyance perquisite; April's employer expenditure typed key by key as 1250.75.
         Dim shown As String = ""
         Dim saved = PerquisiteRowSaved("RAVI RAO", "ABMPR2468R", "btnPerquisiteAutomativeConveyance", GetType(QUAMEFEN.frmAutomotiveConveyancePerquisite),
@@ -661,7 +661,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_InterestFreeLoanMonthKeepsTheDigitBeforeALetterAndTaxesInterestLessRecovered()
+    Public Sub InterestFreeLoanMonthKeepsTheDigitBeforeALetterAndTaxesInterestLessRecovered()
         ' An other loan's details: November's outstanding typed key by key as 120000 and a stray x, then its interest 1500 and 500 recovered typed.
         Dim shown As String = ""
         Dim saved = PerquisiteRowSaved("KIRAN DAS", "ABMPD1357D", "btnPerquisiteInterestFreeConcessionalLoan", GetType(QUAMEFEN.frmInterestFreeConcessionPerquisite),
@@ -687,7 +687,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_AMotorCarRowDeletedTakesItsMonthlyDetailsAlong()
+    Public Sub AMotorCarRowDeletedTakesItsMonthlyDetailsAlong()
         ' Two cars held, the first with a month of details saved under its row's ID (as the car details form saves them).
         ' Both rows ticked, the second unticked again, then Delete answered Yes.
         Dim car1 As String = Guid.NewGuid.ToString, car2 As String = Guid.NewGuid.ToString, enabled As Boolean = False
@@ -778,7 +778,7 @@ Public Class ETests
     End Function
 
     <Test>
-    Public Sub Job35_SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
+    Public Sub SalaryScreenFitsTheWorkspaceAndItsPerquisiteRowFormsTakeKeys()
         Dim emp As String = NewEmployee("NEHA JOSHI", "ABMPJ1357J")
         Dim forms As Object = Program.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
         Dim defaultForm = Function(name As String) CType(forms.GetType().GetProperty(name, BF).GetValue(forms), Form)
@@ -853,7 +853,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_EditShowsTheStandardDeductionAndTaxableSalaryOfTheAmountsHeld()
+    Public Sub EditShowsTheStandardDeductionAndTaxableSalaryOfTheAmountsHeld()
         Dim emp As String = NewEmployee("MEERA IYER", "ABMPI5678M")
         ' As the sub-forms leave it: 17(1) raised to 13,27,000, the standard deduction and taxable salary of the first save of 1.
         ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a, fld1b, fld1c, fld2, fld337A, fld6, fld8, fld11, IsStandardDeduction, regime115BAC) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 1327000, 0, 0, 0, 1, 0, 0, 0, 1, 'Y')", False)
@@ -887,7 +887,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_GratuityUnderTheActCountsTheYearsOfServiceTypedLast()
+    Public Sub GratuityUnderTheActCountsTheYearsOfServiceTypedLast()
         Dim emp As String = NewEmployee("KIRAN RAO", "ABMPR1122K")
         Settings("G_DeducteeID") = emp
         ' 17(1) at 0, as Salary Details leaves it while no monthly breakdown is entered: the form still works on this salary.
@@ -911,7 +911,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_VoluntaryRetirementKeepsTheRule2BATickedBeforeTheAmount()
+    Public Sub VoluntaryRetirementKeepsTheRule2BATickedBeforeTheAmount()
         Dim emp As String = NewEmployee("ASHA IYER", "ABMPI3344L")
         Settings("G_DeducteeID") = emp
         Dim salaryId As String = Guid.NewGuid.ToString
@@ -946,7 +946,7 @@ Public Class ETests
     End Function
 
     <Test>
-    Public Sub Job35_LeaveSalaryKeepsTheServiceDatesChosenBeforeTheAmount()
+    Public Sub LeaveSalaryKeepsTheServiceDatesChosenBeforeTheAmount()
         Dim summaryId As String = NewLeaveSalarySummary("VINOD MENON", "ABMPM6677V")
         ' Dates as MyApplication_Startup sets them (en-US, day first). The length-of-service panel: 01/04/2000 to 31/03/2026
         ' confirmed with OK, then the leave salary received typed, and Save & Close.
@@ -971,7 +971,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_LeaveEntitledDuringServiceIsSavedFromTheLeaveSalaryScreen()
+    Public Sub LeaveEntitledDuringServiceIsSavedFromTheLeaveSalaryScreen()
         Dim summaryId As String = NewLeaveSalarySummary("ASHA NAIR", "ABMPN8899N", 600000)
         ' The leave entitled during service, from the leave salary screen: 10 years of service at 30 days a year, Save & Close: 300 days.
         Dim f As New QUAMEFEN.frmLeaveSalaryBenfits, said As List(Of String)
@@ -999,7 +999,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_ChildrenEducationAllowanceForTwoChildrenExemptsTheCapOfEach()
+    Public Sub ChildrenEducationAllowanceForTwoChildrenExemptsTheCapOfEach()
         Dim emp As String = NewEmployee("MOHAN DAS", "ABMPD5566M")
         Settings("G_DeducteeID") = emp
         Dim salaryId As String = Guid.NewGuid.ToString
@@ -1019,7 +1019,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job35_AccommodationOfAYearBefore2023IsValuedAtTheOldRateInSeptember()
+    Public Sub AccommodationOfAYearBefore2023IsValuedAtTheOldRateInSeptember()
         Dim emp As String = NewEmployee("LEELA PILLAI", "ABMPP7788P")
         Settings("G_DeducteeID") = emp
         Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2022)
@@ -1040,7 +1040,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_ACompanysSalaryEditedKeepsField4bShut()
+    Public Sub ACompanysSalaryEditedKeepsField4bShut()
         Dim emp As String = NewEmployee("NEHA GUPTA", "ABMPG1357N")
         Dim org As String = CStr(Settings("gCurrentOrgID"))
         ClsDLDataManager.executequery("update OrganizationMaster set OrgType = 'C' where OrgId = '" & org & "'", False)
@@ -1054,7 +1054,7 @@ Public Class ETests
     End Sub
 
     <Test>
-    Public Sub Job34_AnEmployeeWithoutAJoiningDateChosenOnTheSalaryOf2015KeepsHisBirthDate()
+    Public Sub AnEmployeeWithoutAJoiningDateChosenOnTheSalaryOf2015KeepsHisBirthDate()
         Dim emp As String = NewEmployee("RAVI KUMAR", "ABMPK1357M")
         ClsDLDataManager.executequery("update DeducteeMaster set DateOfJoining = null where DeducteeID = '" & emp & "'", False)
         Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear", BF).SetValue(Nothing, 2015)

@@ -2,11 +2,11 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.Reflection
 
-' Return generation and filing (jobs 54-57) and correction statements (jobs 59-66), through the
+' Return generation and filing and correction statements, through the
 ' program's own screens. The program's module, default forms and controls are Friend, so they are
 ' reached by reflection.
 <TestFixture>
-Public Class FTests
+Public Class ReturnAndCorrectionTests
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
     Private ReadOnly Program As Assembly = GetType(QUAMEFEN.frmRevisedM).Assembly
 
@@ -47,7 +47,7 @@ Public Class FTests
     End Function
 
     <Test>
-    Public Sub Job54_DemoModeRefusesTheReturnBeforeAnyFileIsWritten()
+    Public Sub DemoModeRefusesTheReturnBeforeAnyFileIsWritten()
         Dim org As String = OpenOrganisation("Filing Demo Co", "PNEF11111A")
         Dim filing As Form = DefaultForm("Frmfiling")
         filing.Show()
@@ -58,7 +58,7 @@ Public Class FTests
     End Sub
 
     <Test>
-    Public Sub Job57_CsiDownloadNeedsTheInternet()
+    Public Sub CsiDownloadNeedsTheInternet()
         OpenOrganisation("Csi Co", "PNEF57575A")
         Dim filing As Form = DefaultForm("Frmfiling")
         filing.Show()
@@ -69,9 +69,9 @@ Public Class FTests
         Assert.That(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "PNEF57575A.csi")), [Is].False)
     End Sub
 
-    ' Job 57 as demo mode lets it run: the correction's generation asks for the CSI file (the regular return's stops at the licence).
+    ' As demo mode lets it run, the correction's generation asks for the CSI file (the regular return's stops at the licence).
     <Test>
-    Public Sub Job57_ChosenCsiFileMustBeACsiFile()
+    Public Sub ChosenCsiFileMustBeACsiFile()
         Dim revised As Form = OpenCorrection("PNEC57571A", "CSI CHOICE CO")
         CorrectDeductorEmail(revised, "tds@csi.in")
         Dialogs.Answer(Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On)
@@ -104,7 +104,7 @@ Public Class FTests
     End Sub
 
     <Test>
-    Public Sub Job55_ReviewCountsTheMissingPanAndTheLateDepositAndExportsTheList()
+    Public Sub ReviewCountsTheMissingPanAndTheLateDepositAndExportsTheList()
         Dim org As String = OpenOrganisation("Review Co", "PNER55555A")
         ' Deducted on 10 May, deposited on 15 July (due 7 June); one deductee without a PAN.
         ChallanWithDeductions(org, "2026-07-15", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "PANNOTAVBL"})
@@ -131,7 +131,7 @@ Public Class FTests
     End Sub
 
     <Test>
-    Public Sub Job56_GridsAreExportedToOneWorkbook()
+    Public Sub GridsAreExportedToOneWorkbook()
         Dim org As String = OpenOrganisation("Export Grid Co", "PNEX56565A")
         ChallanWithDeductions(org, "2026-06-05", {"RAVI KUMAR", "ABCPK1234F"}, {"LATA SINGH", "ABCPL5678G"})
         Dim filing As Form = DefaultForm("Frmfiling")
@@ -161,7 +161,7 @@ Public Class FTests
         Return file
     End Function
 
-    ' Jobs 67 and 59 as the user runs them: the consolidated file is imported (import manager), then
+    ' As the user runs them, the consolidated file is imported (import manager), then
     ' ReturnType's correction branch has Dialog2 check the chosen file against it and opens frmRevisedM.
     Private Function OpenCorrection(tan As String, name As String, Optional form As String = "26Q") As Form
         SetGlobal("gCurrentFinyear", 2026) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", form)
@@ -189,7 +189,7 @@ Public Class FTests
     End Function
 
     <Test>
-    Public Sub Job59_CorrectionOpensOnTheImportedConsolidatedFile()
+    Public Sub CorrectionOpensOnTheImportedConsolidatedFile()
         Dim revised As Form = OpenCorrection("PNEC59591A", "CONSO TRADERS")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC59591A'")
         Assert.That(org, [Is].Not.Empty)
@@ -198,7 +198,7 @@ Public Class FTests
         Assert.That(revised.Visible, [Is].True)
         Assert.That(CType(Member(revised, "ToolStripStatusLabel4"), Object).Text, [Does].Contain("CONSO TRADERS"))
         Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
-        ' The deductor screen (job 9) opens on the imported organisation, whose OrgTDSDetail.Status the import leaves NULL.
+        ' The deductor screen opens on the imported organisation, whose OrgTDSDetail.Status the import leaves NULL.
         Dim settings As Object = Program.GetType("QUAMEFEN.My.MySettings").GetProperty("Default", BF).GetValue(Nothing)
         settings.GetType().GetProperty("gCurrentOrgID").SetValue(settings, org)
         Dim deductor As New QUAMEFEN.frmOrganizationInfo
@@ -207,11 +207,11 @@ Public Class FTests
         Dialogs.Answer(Sub() deductor.Close(), DialogResult.Yes)
     End Sub
 
-    ' Jobs 14 and 59 from the main window: the correction workspace opened through ReturnType (Correction, 140/26Q)
+    ' From the main window, the correction workspace opened through ReturnType (Correction, 140/26Q)
     ' and Dialog2 (the consolidated file chosen in its file dialog), then left with its Exit page, gives the main
     ' window back enabled.
     <Test>
-    Public Sub Job59_CorrectionWorkspaceLeftWithExitGivesTheMainWindowBack()
+    Public Sub CorrectionWorkspaceLeftWithExitGivesTheMainWindowBack()
         Dim file As String = ConsoFile("PNEC59592A", "EXIT CO")
         Dim import As Form = DefaultForm("FrmFVUImport")
         Dialogs.Answer(Sub()
@@ -275,7 +275,7 @@ Public Class FTests
         Return seen
     End Function
 
-    ' C1 (job 60): the deductor's e-mail (and state, by name) is corrected in frmOrgInfo and saved as the 'U' copy.
+    ' C1: the deductor's e-mail (and state, by name) is corrected in frmOrgInfo and saved as the 'U' copy.
     Private Sub CorrectDeductorEmail(revised As Form, email As String, Optional state As String = Nothing)
         CType(Member(revised, "RadToggleButton1"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
         Dim org As Form = DefaultForm("frmOrgInfo")
@@ -287,7 +287,7 @@ Public Class FTests
     End Sub
 
     <Test>
-    Public Sub Job60_DeductorCorrectionIsSavedBesideTheOriginal()
+    Public Sub DeductorCorrectionIsSavedBesideTheOriginal()
         Dim revised As Form = OpenCorrection("PNEC60601A", "DEDUCTOR CO")
         CorrectDeductorEmail(revised, "tds@deductor.in")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC60601A'")
@@ -302,14 +302,14 @@ Public Class FTests
     <TestCase("C5", "PNEC66662A")>
     <TestCase("C3", "PNEC66663A")>
     <TestCase("C9", "PNEC66664A")>
-    Public Sub Job66_GenerationSummarisesTheCorrections(batch As String, tan As String)
+    Public Sub GenerationSummarisesTheCorrections(batch As String, tan As String)
         Dim revised As Form = OpenCorrection(tan, "CORRECTION " & batch & " CO")
         Dim generate = Sub() CType(Member(revised, "RadToggleButton6"), Object).ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
         ' Nothing corrected yet: the program says there is no correction data.
         Assert.That(Dialogs.Answer(generate).Count, [Is].EqualTo(1))
         CorrectDeductorEmail(revised, "tds@correction.in", "TELANGANA")
         If batch = "C2" Then
-            ' C2: the challan's interest corrected (Enter on the list, Modify, Save), as in job 61.
+            ' C2: the challan's interest corrected (Enter on the list, Modify, Save).
             OpenStep(revised, "RadToggleButton2")
             Dim c2 As Form = DefaultForm("frmChallaninfo")
             c2.GetType().GetMethod("ModifyChallan", BF).Invoke(c2, Nothing)
@@ -317,7 +317,7 @@ Public Class FTests
             CType(Member(c2, "txtInstrest"), Control).Text = "10"
             Dialogs.Answer(Sub() CType(Member(c2, "btnSave"), Object).PerformClick())
         End If
-        ' Generated with C5 open on its second deductee (job 65): the PAN screen closes first.
+        ' Generated with C5 open on its second deductee: the PAN screen closes first.
         OpenStep(revised, "RadToggleButton5")
         Dim c5 As Form = DefaultForm("frmPaninfo")
         Dim pans = CType(Member(c5, "DGDeducteePan"), Telerik.WinControls.UI.RadGridView)
@@ -386,7 +386,7 @@ Public Class FTests
     End Function
 
     <Test>
-    Public Sub Job61_ChallanCorrectionListsTheStatementsChallans()
+    Public Sub ChallanCorrectionListsTheStatementsChallans()
         Dim revised As Form = OpenCorrection("PNEC61611A", "CHALLAN CO")
         Assert.That(OpenStep(revised, "RadToggleButton2"), [Is].Empty)
         Assert.That(GridRows("frmChallaninfo", "DGChallan"), [Is].EqualTo(1))
@@ -401,13 +401,13 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C4 (job 63) on a 24Q (form 138) statement: its employees have no Annexure II in quarter 1, so the
+    ' C4 on a 24Q (form 138) statement: its employees have no Annexure II in quarter 1, so the
     ' list says so; New opens the year's salary screen (modal), where an employee is picked by name and
     ' a salary saved ('A'); a salary listed is opened (double-click), corrected and updated.
     <Test>
-    Public Sub Job63_SalaryAddedAndCorrectedInC4()
+    Public Sub SalaryAddedAndCorrectedInC4()
         Dim revised As Form = OpenCorrection("PNEC63631A", "SALARY CO", "24Q")
-        ' The statement's employees are known by their Sr. No. as their employee codes, which the Annexure II import matches (job 36).
+        ' The statement's employees are known by their Sr. No. as their employee codes, which the Annexure II import matches.
         Dim codes = ClsDLDataManager.ReturnDT("select d.DeducteeCode, d.EMPCODE from DeducteeMaster d inner join OrganizationMaster o on o.OrgId = d.OrgID where o.OrgName = 'SALARY CO'").Rows.Cast(Of DataRow).ToList
         Assert.That(codes.Select(Function(r) r(1).ToString).ToArray, [Is].EqualTo(codes.Select(Function(r) r(0).ToString).ToArray).And.Not.Empty)
         Assert.That(OpenStep(revised, "RadToggleButton4").Count, [Is].EqualTo(1))
@@ -557,17 +557,17 @@ Public Class FTests
     End Sub
 
     <Test>
-    Public Sub Job65_PanUpdateListsTheDeducteesPans()
+    Public Sub PanUpdateListsTheDeducteesPans()
         Dim revised As Form = OpenCorrection("PNEC65651A", "PAN CO")
         Assert.That(OpenStep(revised, "RadToggleButton5"), [Is].Empty)
         Assert.That(GridRows("frmPaninfo", "DGDeducteePan"), [Is].EqualTo(2))
         Assert.That(Dialogs.Answer(Sub() revised.Close()), [Is].Empty)
     End Sub
 
-    ' Pension (job 64): the 26Q statement has no Annexure III, so the list says so; New opens the
+    ' Pension: the 26Q statement has no Annexure III, so the list says so; New opens the
     ' pension screen (modal), where RAM is typed, RAMESH KUMAR picked and a pension of 300000 saved.
     <Test>
-    Public Sub Job64_PensionerAddedToTheCorrection()
+    Public Sub PensionerAddedToTheCorrection()
         Dim revised As Form = OpenCorrection("PNEC64641A", "PENSION CO")
         Assert.That(OpenStep(revised, "RadToggleButton8").Count, [Is].EqualTo(1))
         Dim list As Form = DefaultForm("ShowPensioners")
@@ -610,10 +610,10 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' Pension (job 64): a pensioner with no joining date (none is asked of a pensioner) picked on
+    ' Pension: a pensioner with no joining date (none is asked of a pensioner) picked on
     ' the pension screen gets the rest of their details filled in, the gender among them.
     <Test>
-    Public Sub Job64_PensionerWithoutJoiningDateIsFilledWhenPicked()
+    Public Sub PensionerWithoutJoiningDateIsFilledWhenPicked()
         Dim revised As Form = OpenCorrection("PNEC64642A", "PENSION TWO")
         Assert.That(OpenStep(revised, "RadToggleButton8").Count, [Is].EqualTo(1))
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC64642A'")
@@ -659,10 +659,10 @@ Public Class FTests
         Next
     End Sub
 
-    ' C3 (job 62): bulk update picks the statement's challan and one deduction; that deduction is
+    ' C3: bulk update picks the statement's challan and one deduction; that deduction is
     ' corrected (first refused: deposited differs from deducted) and a new one is added.
     <Test>
-    Public Sub Job62_DeductionCorrectedAndAddedInC3()
+    Public Sub DeductionCorrectedAndAddedInC3()
         Dim revised As Form = OpenCorrection("PNEC62621A", "DEDUCTION CO")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62621A'")
         Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, TotalTaxDeposited from DeducteeTransactionsRevised where OrgId = '" & org & "' order by RecordFlag, PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
@@ -772,7 +772,7 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): Deductee Details' Bulk Update with the first challan ticked, on its deductions page; info: Deductee Details.
+    ' C3: Deductee Details' Bulk Update with the first challan ticked, on its deductions page; info: Deductee Details.
     Private Function BulkUpdateOnFirstChallan(revised As Form, ByRef info As Form) As Form
         Assert.That(OpenStep(revised, "RadToggleButton3"), [Is].Empty)
         Dim details As Form = DefaultForm("frmDeducteeinfo")
@@ -784,7 +784,7 @@ Public Class FTests
         Return bulk
     End Function
 
-    ' C3 (job 62): there the first deduction is ticked and picked as a click does; Enter enables Modify, which opens it.
+    ' C3: there the first deduction is ticked and picked as a click does; Enter enables Modify, which opens it.
     Private Function FirstDeductionInModify(revised As Form) As Form
         Dim info As Form = Nothing
         Dim bulk As Form = BulkUpdateOnFirstChallan(revised, info)
@@ -798,10 +798,10 @@ Public Class FTests
         Return info
     End Function
 
-    ' C3 (job 62): a cash withdrawal in excess of Rs. 1 crore larger than the amount paid (26Q from 2019) is refused
+    ' C3: a cash withdrawal in excess of Rs. 1 crore larger than the amount paid (26Q from 2019) is refused
     ' on Save, and the deduction stays as it was.
     <Test>
-    Public Sub Job62_CashWithdrawalAboveTheAmountPaidIsNotSaved()
+    Public Sub CashWithdrawalAboveTheAmountPaidIsNotSaved()
         Dim revised As Form = OpenCorrection("PNEC62623A", "CASH CO")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62623A'")
         Dim rows = Function() String.Join(" ", ClsDLDataManager.getTable("select RecordFlag, PaymentAmount, AmtPaidExeedOneCrore from DeducteeTransactionsRevised where OrgId = '" & org & "' order by PaymentAmount", True, False).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & ":" & r(2)))
@@ -814,9 +814,9 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): a deduction whose deductee name alone is corrected keeps its amounts unflagged (DTAmtFlag not "TU").
+    ' C3: a deduction whose deductee name alone is corrected keeps its amounts unflagged (DTAmtFlag not "TU").
     <Test>
-    Public Sub Job62_NameCorrectionLeavesTheAmountsUnflagged()
+    Public Sub NameCorrectionLeavesTheAmountsUnflagged()
         Dim revised As Form = OpenCorrection("PNEC62624A", "NAME ONLY CO")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62624A'")
         Dim info As Form = FirstDeductionInModify(revised)
@@ -826,9 +826,9 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): bulk update's search by date of payment (30/04/2026, day first) finds the challan's two deductions.
+    ' C3: bulk update's search by date of payment (30/04/2026, day first) finds the challan's two deductions.
     <Test>
-    Public Sub Job62_BulkUpdateFindsDeductionsByDateOfPayment()
+    Public Sub BulkUpdateFindsDeductionsByDateOfPayment()
         Dim revised As Form = OpenCorrection("PNEC62622A", "DATE SEARCH CO")
         Dim bulk As Form = BulkUpdateOnFirstChallan(revised, Nothing)
         CType(Member(bulk, "CboSearchType"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 5
@@ -838,10 +838,10 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): Cancel on the deduction entry (opened with Add Transaction from the picked challan) closes it and
+    ' C3: Cancel on the deduction entry (opened with Add Transaction from the picked challan) closes it and
     ' saves nothing.
     <Test>
-    Public Sub Job62_CancelClosesTheNewDeductionUnsaved()
+    Public Sub CancelClosesTheNewDeductionUnsaved()
         Dim revised As Form = OpenCorrection("PNEC62625A", "CANCEL CO")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNEC62625A'")
         Dim rows = Function() ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactionsRevised where OrgId = '" & org & "'")
@@ -854,10 +854,10 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): Validate on the transaction import screen (2024 26Q) lists reason C given with a real PAN, and a challan
+    ' C3: Validate on the transaction import screen (2024 26Q) lists reason C given with a real PAN, and a challan
     ' serial that has no saved challan (the row is not matched against itself, nor its total against another challan's).
     <Test>
-    Public Sub Job62_ImportValidateListsReasonCWithAPanAndAnUnknownChallanSerial()
+    Public Sub ImportValidateListsReasonCWithAPanAndAnUnknownChallanSerial()
         Dim org As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'VALIDATE CO', 0)", False)
         ClsDLDataManager.executequery("insert into HeadEntryTaxDepositRevised (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, TotalAmount) values ('" & org & "', '" & challan & "', 2024, 2, '26Q', 1, 5000)", False)
@@ -883,7 +883,7 @@ Public Class FTests
         import.Dispose()
     End Sub
 
-    ' C3 (job 62): Add Transaction in Deductee Details opens the 2026 row editor, where the section of code secCode is
+    ' C3: Add Transaction in Deductee Details opens the 2026 row editor, where the section of code secCode is
     ' chosen in "Select New Section", then LATA SINGH, challan 1 and the amount paid, as the user does.
     Private Function NewDeductionInC3(revised As Form, secCode As String, amount As String) As Form
         Dim info As Form = FirstDeductionInModify(revised)
@@ -908,9 +908,9 @@ Public Class FTests
         Return entry
     End Function
 
-    ' C3 (job 62): a user TDS rate of 100 typed on a new deduction is taken: the total rate and the TDS follow it.
+    ' C3: a user TDS rate of 100 typed on a new deduction is taken: the total rate and the TDS follow it.
     <Test>
-    Public Sub Job62_UserRateOf100IsTaken()
+    Public Sub UserRateOf100IsTaken()
         Dim revised As Form = OpenCorrection("PNGD92621A", "FULL RATE CO")
         Dim entry As Form = NewDeductionInC3(revised, "1024", "2000")
         Dim c = Function(n As String) CObj(entry.Controls.Find(n, True)(0))
@@ -919,10 +919,10 @@ Public Class FTests
         Dialogs.Answer(Sub() revised.Close())
     End Sub
 
-    ' C3 (job 62): remark Q (no deduction, payee under section 194A(3)) chosen on a 26Q deduction of 393(1) 5(ii).D(a)
+    ' C3: remark Q (no deduction, payee under section 194A(3)) chosen on a 26Q deduction of 393(1) 5(ii).D(a)
     ' (interest, code 1020) is kept without a message and saved with it.
     <Test>
-    Public Sub Job62_RemarkQIsKeptForInterestUnderSection194A()
+    Public Sub RemarkQIsKeptForInterestUnderSection194A()
         Dim revised As Form = OpenCorrection("PNGD92622A", "REMARK Q CO")
         Dim org As String = ClsDLDataManager.GetScalarValue("select OrgId from TDSRevisedDataFile where TanNo = 'PNGD92622A'")
         Dim entry As Form = NewDeductionInC3(revised, "1020", "3000")

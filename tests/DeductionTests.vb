@@ -2,9 +2,9 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.Reflection
 
-' Annexure I, II, III and Form 12BA (jobs 30, 34, 37, 38), through the program's own data calls and screens.
+' Annexure I, II, III and Form 12BA, through the program's own data calls and screens.
 <TestFixture>
-Public Class DTests
+Public Class DeductionTests
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
     <SetUp>
@@ -58,7 +58,7 @@ Public Class DTests
     End Function
 
     <Test>
-    Public Sub Job30_NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
+    Public Sub NewDeductionsAreSavedAgainstTheirChallanAtTheSectionRate()
         Dim org As String = NewOrganisation("Deduction Co")
         For Each d In {({"1", "ASHA RAO", "ABCPR1234A"}), ({"2", "VIKRAM SINGH", "PANNOTAVBL"})}
             Dim ded As New ClsDLDeductee("", org, False)
@@ -221,7 +221,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job30_RentOptionsOfSection194IAreCaptionedOnTheOptionPanel()
+    Public Sub RentOptionsOfSection194IAreCaptionedOnTheOptionPanel()
         Dim org As String = NewOrganisation("Rent Options Co")
         Dim ded As New ClsDLDeductee("", org, False)
         ded.D_DeducteeCode = 1 : ded.D_DeducteeType = 1 : ded.D_Name = "MEENA JOSHI" : ded.D_PAN = "ABCPJ4321M"
@@ -246,7 +246,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job30_TheListScrolledSidewaysIsDrawnAgainAfterRefreshAndDelete()
+    Public Sub TheListScrolledSidewaysIsDrawnAgainAfterRefreshAndDelete()
         Dim org As String = NewOrganisation("Scrolled List Co")
         Dim dedId As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
@@ -314,7 +314,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job30_A24QDeductionDeletedFromTheListLeavesTheEmployeesTaxDeductedInAnnexureII()
+    Public Sub A24QDeductionDeletedFromTheListLeavesTheEmployeesTaxDeductedInAnnexureII()
         Dim org As String = NewOrganisation("Salary Delete Co")
         Dim dedId As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'ANIL KUMAR', 'ABCPK1234A', 0)", False)
@@ -396,7 +396,7 @@ Public Class DTests
     End Function
 
     <Test>
-    Public Sub Job30_RemarkQIsTakenForInterestOtherThanOnSecurities()
+    Public Sub RemarkQIsTakenForInterestOtherThanOnSecurities()
         ' Section 393(1)-5(ii).D(a) (1020, interest other than on securities) is the one section of a 26Q return that remark Q
         ' is for (as 194A on the 2013 screen): picked in the reason's list, it stays, with no notice.
         Dim editor As Form = NewDeductionFor("Interest Remark Co", "ROHAN DAS", "ABCPD4455R", "1020")
@@ -409,7 +409,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job30_ARateOf100TypedInTheRateBoxIsAppliedToTheTax()
+    Public Sub ARateOf100TypedInTheRateBoxIsAppliedToTheTax()
         ' Section 1026 deducts 2% of 20000; the user types 100 in the rate box: the whole 20000 is the tax.
         Dim editor As Form = NewDeductionFor("Full Rate Co", "KAVYA NAIR", "ABCPN6677K", "1026")
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
@@ -422,7 +422,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job32_DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
+    Public Sub DeductionsExportedToTheSheetAreImportedBackOnceTheirMistakeIsMended()
         Dim org As String = NewOrganisation("Export Deductions Co")
         Dim dedId As String = Guid.NewGuid.ToString, tran As String = Guid.NewGuid.ToString, tran2 As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'RAVI SHARMA', 'ABCPS1234R', 0)", False)
@@ -505,7 +505,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job32_A27QDeductionImportedAfterAnotherWithSurchargeKeepsItsOwnAmounts()
+    Public Sub A27QDeductionImportedAfterAnotherWithSurchargeKeepsItsOwnAmounts()
         Dim org As String = NewOrganisation("Import Surcharge Co")
         Dim dedId As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'JOHN MILLER', 'ABCPM1234J', 0)", False)
@@ -550,7 +550,7 @@ Public Class DTests
     End Function
 
     <Test>
-    Public Sub Job32_RecipientsMissingFromA27QSheetAreCreatedWithCodesOfTheirOwn()
+    Public Sub RecipientsMissingFromA27QSheetAreCreatedWithCodesOfTheirOwn()
         Dim org As String = NewOrganisation("Import Recipients Co")
         Dim dedId As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & dedId & "', 1, 'JOHN MILLER', 'ABCPM1234J', 0)", False)
@@ -593,7 +593,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job33_FDInterestPageOpensTheUsersListAndSavesAnFD()
+    Public Sub FDInterestPageOpensTheUsersListAndSavesAnFD()
         Dim org As String = NewOrganisation("Zaltarel Bank Pune")
         QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
         QUAMEFEN.My.MySettings.Default.GroupName = "ZALTAREL BANK"
@@ -694,7 +694,7 @@ Public Class DTests
     End Function
 
     <Test>
-    Public Sub Job33_PickingTheFDDeducteeSetsTheFormCodeItsResidenceGives()
+    Public Sub PickingTheFDDeducteeSetsTheFormCodeItsResidenceGives()
         Dim regular As Object = Nothing
         Dim fd As Form = BlankFDForm("Zaltarel Bank Nashik", regular)
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
@@ -706,7 +706,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job33_EditingAnFDDeletedSinceTheListWasShownShowsNoError()
+    Public Sub EditingAnFDDeletedSinceTheListWasShownShowsNoError()
         Dim regular As Object = Nothing
         Dim list As Form = OpenFDInterestList("Zaltarel Bank Satara", regular)
         ' Another user deletes the FD while this list still shows it.
@@ -716,7 +716,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job33_FDMaturingOnAnEarlierDayOfTheMonthStillGetsItsInterest()
+    Public Sub FDMaturingOnAnEarlierDayOfTheMonthStillGetsItsInterest()
         Dim regular As Object = Nothing
         Dim fd As Form = BlankFDForm("Zaltarel Bank Pune", regular)
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
@@ -731,7 +731,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job33_FDMaturedBeforeTheQuarterHasNoInterestInIt()
+    Public Sub FDMaturedBeforeTheQuarterHasNoInterestInIt()
         Dim regular As Object = Nothing
         Dim fd As Form = BlankFDForm("Zaltarel Bank Nagpur", regular)
         Dim c = Function(n As String) CObj(fd.Controls.Find(n, True)(0))
@@ -745,7 +745,7 @@ Public Class DTests
         regular.Dispose()
     End Sub
     <Test>
-    Public Sub Job30_CancelOnTheDeductionEntryClosesItAndAsksNothing()
+    Public Sub CancelOnTheDeductionEntryClosesItAndAsksNothing()
         Dim editor As Form = NewDeductionFor("Cancel Entry Co", "NEHA PATIL", "ABCPN7391K", Nothing)
         Dim said = Dialogs.Answer(Sub() editor.GetType().GetField("_tlsBtnOtherCalcCancel", BF).GetValue(editor).PerformClick())
         Dim closed As Boolean = editor.IsDisposed OrElse Not editor.Visible
@@ -754,7 +754,7 @@ Public Class DTests
     End Sub
 
     <Test>
-    Public Sub Job30_A27QCashWithdrawalIsSavedWithTheExcessBoxLeftBlank()
+    Public Sub A27QCashWithdrawalIsSavedWithTheExcessBoxLeftBlank()
         ' Section 393(3)-5.D(a) (1064) ticked in the section popup.
         Dim editor As Form = NewDeductionFor("Cash Withdrawal Co", "KIRAN DESAI", "ABCPD7392K", "1064", "27Q")
         Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))

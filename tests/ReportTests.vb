@@ -2,11 +2,11 @@ Imports NUnit.Framework
 Imports DataAccessLayer
 Imports System.Reflection
 
-' Reports and certificates (jobs 40-53), through the report screens the return workspace opens.
+' Reports and certificates, through the report screens the return workspace opens.
 ' The program's module, settings and default form instances are Friend, so they are reached by
 ' reflection.
 <TestFixture>
-Public Class GTests
+Public Class ReportTests
     Private Const BF As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
     Private ReadOnly Program As Assembly = GetType(QUAMEFEN.FrmPivot).Assembly
 
@@ -51,7 +51,7 @@ Public Class GTests
     End Function
 
     <Test>
-    Public Sub Jobs40And43And44And53_ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
+    Public Sub ReportDialogsStopAtTheDemoNoticeBeforeBuildingAnything()
         ' Quarterly statement, Form 16, monthly schedule and 16A/27D all end in
         ' frmAuthorisedReportInfo's OK; the 10B audit report in frm10BReportInfo's OK.
         Dim org As String = OpenOrganisation("Demo Reports Co")
@@ -70,7 +70,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job44_Form27DListKeepsTheFirstQuarterOfTheDemo()
+    Public Sub Form27DListKeepsTheFirstQuarterOfTheDemo()
         OpenOrganisation("Quarter TCS Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub() workspace.Show())
@@ -83,7 +83,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job44_QuarterTwoChosenFromTheForm27DListBringsTheDemoNotice()
+    Public Sub QuarterTwoChosenFromTheForm27DListBringsTheDemoNotice()
         OpenOrganisation("Quarter Pick Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub() workspace.Show())
@@ -102,7 +102,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job42_AcknowledgementNumbersAreSavedForTheReturn()
+    Public Sub AcknowledgementNumbersAreSavedForTheReturn()
         Dim org As String = OpenOrganisation("Token Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
         ' Report -> Form 16A of the 26Q tree.
@@ -136,7 +136,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job42_Form16ReceiptNumbersAreTypedSavedAndShownAgain()
+    Public Sub Form16ReceiptNumbersAreTypedSavedAndShownAgain()
         OpenOrganisation("Form 16 Token Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub() workspace.Show())
@@ -153,7 +153,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job48_PayeesWithoutPanAreCopiedForTheirReport()
+    Public Sub PayeesWithoutPanAreCopiedForTheirReport()
         Dim org As String = OpenOrganisation("No PAN Co")
         ' The report tree refreshes EmployeeMaster, the table frmpannumber.rpt lists, before any node.
         Dim workspace As Form = DefaultForm("FrmRegular")
@@ -162,7 +162,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job50_EveryBlankFormListedShipsWithTheProgram()
+    Public Sub EveryBlankFormListedShipsWithTheProgram()
         Dim f As Form = DefaultForm("FrmBlankForms")
         Dialogs.Answer(Sub() f.Show())
         Dim grid = CType(Member(f, "Dgv"), Telerik.WinControls.UI.RadGridView)
@@ -175,7 +175,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job51_DepositsReportOffersTheOrganisationsPayees()
+    Public Sub DepositsReportOffersTheOrganisationsPayees()
         OpenOrganisation("Deposits Co")
         Dim f As Form = DefaultForm("frmEntryTaxReport")
         Dialogs.Answer(Sub() f.Show())
@@ -186,7 +186,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job51_WithChallanReportNarrowsToTheChosenChallan()
+    Public Sub WithChallanReportNarrowsToTheChosenChallan()
         OpenOrganisation("Challan Report Co")
         ' The report layouts lie beside the program; the tests run from the runner's folder.
         IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "reports"))
@@ -207,7 +207,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job52_PivotReportIsExportedToExcel()
+    Public Sub PivotReportIsExportedToExcel()
         OpenOrganisation("Pivot Co")
         Dim f As New QUAMEFEN.FrmPivot
         f.Show()
@@ -219,7 +219,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job45_TracesCertificatesAreMatchedToPayeesAndMailed()
+    Public Sub TracesCertificatesAreMatchedToPayeesAndMailed()
         Dim org As String = OpenOrganisation("Traces Mail Co")
         For Each d In {({"7", "MEERA NAIR", "ABCPN1234M", "meera@example.in"}), ({"8", "ZUBIN ZAVERI", "ABCPZ9999Z", "zubin@example.in"})}
             ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, DeducteeType, FirstName, PAN, EmailID) values ('" & org & "', '" & Guid.NewGuid.ToString & "', " & d(0) & ", 1, '" & d(1) & "', '" & d(2) & "', '" & d(3) & "')", False)
@@ -268,7 +268,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job47_PartsAAndBOfEachEmployeeAreMerged()
+    Public Sub PartsAAndBOfEachEmployeeAreMerged()
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Merge47")
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
         IO.Directory.CreateDirectory(folder)
@@ -299,7 +299,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job46_TracesConverterIsUnpackedAndStarted()
+    Public Sub TracesConverterIsUnpackedAndStarted()
         OpenOrganisation("Converter Co")
         ' The program is started from its own folder, where java.exe is found.
         Dim cwd As String = Environment.CurrentDirectory
@@ -333,7 +333,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job41_CertificatesAreSignedWithTheChosenCertificateFile()
+    Public Sub CertificatesAreSignedWithTheChosenCertificateFile()
         ' Signing from the merge screen (the Form 16 print dialog is stopped by demo mode first):
         ' frmDigitalSignature takes a certificate file, which stands for the signing token.
         Dim files As List(Of String) = Form16Pdfs("Sign41", {"ABCPN1234M", "ABCPR5678K"})
@@ -359,7 +359,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job47_FilesInASignedFolderAreSignedWhateverTheirNames()
+    Public Sub FilesInASignedFolderAreSignedWhateverTheirNames()
         ' A folder named "Signed..." and a copy's name with brackets: each file still gets its own signed copy,
         ' and Merge pressed after signing finds no Part A/B rows and does nothing.
         Dim files As List(Of String) = Form16Pdfs("Signed47", {"ABCPN1234M (1)", "ABCPR5678K"})
@@ -400,7 +400,7 @@ Public Class GTests
     End Function
 
     <Test>
-    Public Sub Job41_Form16IsAskedForTheTickedEmployees()
+    Public Sub Form16IsAskedForTheTickedEmployees()
         Dim org As String = OpenOrganisation("Salary Report Co")
         For Each emp In {({"KAVITA IYER", "900000"}), ({"SURESH PATIL", "650000"})}
             Dim id As String = Guid.NewGuid.ToString
@@ -409,7 +409,7 @@ Public Class GTests
         Next
         Dim workspace As Form = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub() workspace.Show())
-        ' Report Form 16 node: the salary list in report mode (the monthly schedule, job 43, takes the same path).
+        ' Report Form 16 node: the salary list in report mode (the monthly schedule takes the same path).
         Dialogs.Answer(Sub() workspace.GetType().GetMethod("ShowSelectedListType").Invoke(workspace, {""}))
         Dim salary As Form = DefaultForm("FrmEditSalary")
         Dim listed As Integer = -1, asked As String = Nothing
@@ -433,7 +433,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job41_Form16ForAllEmployeesReturnsToAUsableWorkspace()
+    Public Sub Form16ForAllEmployeesReturnsToAUsableWorkspace()
         Dim org As String = OpenOrganisation("Salary All Co")
         Dim ids As New List(Of String)
         For Each emp In {"LEELA MENON", "RAJ KAPUR"}
@@ -458,7 +458,7 @@ Public Class GTests
     End Sub
 
     <Test>
-    Public Sub Job49_PanLetterIsAskedForTheTickedPayeesAndStopsAtTheDemoNotice()
+    Public Sub PanLetterIsAskedForTheTickedPayeesAndStopsAtTheDemoNotice()
         Dim org As String = OpenOrganisation("PAN Letter Co")
         Dim workspace As Form = DefaultForm("FrmRegular")
         Dialogs.Answer(Sub() workspace.Show())

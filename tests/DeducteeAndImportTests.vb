@@ -1,10 +1,10 @@
 Imports NUnit.Framework
 Imports DataAccessLayer
 
-' Deductees (jobs 16, 18, 21) and the import of a return file (job 67), through the classes the
+' Deductees and the import of a return file, through the classes the
 ' deductee and import screens use.
 <TestFixture>
-Public Class BTests
+Public Class DeducteeAndImportTests
 
     <SetUp>
     Public Sub DatesAsTheProgramSetsThem()
@@ -21,7 +21,7 @@ Public Class BTests
     End Property
 
     <Test>
-    Public Sub Job16_TheDeducteeMasterFormSavesANewDeductee()
+    Public Sub TheDeducteeMasterFormSavesANewDeductee()
         ' A new deductee (no G_DeducteeID): loading presets the sample dates through DateTimePicker.Text.
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'MASTER TEST', 0)", False)
@@ -55,7 +55,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job16_StatesAreKeptOnReopenAfterTheImportScreenAndOnAnEditOfThePin()
+    Public Sub StatesAreKeptOnReopenAfterTheImportScreenAndOnAnEditOfThePin()
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'STATE TEST', 0)", False)
         ProgramSetting("gCurrentOrgID") = org
@@ -94,7 +94,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job16_AnEmployeeWithDeductionsCannotBeMadeRecipientAndEmployee()
+    Public Sub AnEmployeeWithDeductionsCannotBeMadeRecipientAndEmployee()
         Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'TYPE LOCK TEST', 0)", False)
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType, DateofBirth, DateofJoining) values ('" & org & "', '" & ded & "', 1, 'K NAIR', 'ABCPN4444N', 2, 0, '1980-05-10', '2010-06-01')", False)
@@ -111,7 +111,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job16_AnEmployeeInHisSixtiethYearShowsAsSeniorCitizen()
+    Public Sub AnEmployeeInHisSixtiethYearShowsAsSeniorCitizen()
         Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'AGE TEST', 0)", False)
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType, DateofBirth, DateofJoining) values ('" & org & "', '" & ded & "', 1, 'P MENON', 'ABCPM6565M', 2, 0, '1965-06-15', '1990-07-01')", False)
@@ -131,7 +131,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job18_DeducteesAreImportedFromAnExcelWorkbook()
+    Public Sub DeducteesAreImportedFromAnExcelWorkbook()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Deductee.xls")
         Dim head As String = "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,DateofBirth,DateofJoining,Gender,FatherName,EmailID,Designation,RecptType"
         Dim row As String() = {"RAVI VERMA", "1", "A BLOCK", "RING ROAD", "LAJPAT NAGAR", "NEW DELHI", "DELHI", "110024", "ABCPV1234R", "10/02/1985", "01/06/2015", "Male", "S VERMA", "ravi@x.in", "ACCOUNTANT", "Individual"}
@@ -161,7 +161,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job21_MergeMovesTheTransactionsToTheMasterDeductee()
+    Public Sub MergeMovesTheTransactionsToTheMasterDeductee()
         Dim org As String = Guid.NewGuid.ToString, src As String = Guid.NewGuid.ToString, dst As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & src & "', 1, 'A KUMAR', 'ABCPK1111K')", False)
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & dst & "', 2, 'A KUMAR', 'ABCPK1111K')", False)
@@ -171,7 +171,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job21_DeactivatingATickedDeducteeWhileItsBoxIsBeingEdited()
+    Public Sub DeactivatingATickedDeducteeWhileItsBoxIsBeingEdited()
         Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, 'N SEN', 'ABCPS7777S')", False)
         ProgramSetting("gCurrentOrgID") = org
@@ -188,7 +188,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job22_TheAttachScreenListsTheFilesOfTheChosenDeductee()
+    Public Sub TheAttachScreenListsTheFilesOfTheChosenDeductee()
         Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ATTACH TEST', 0)", False)
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType, RecptType) values ('" & org & "', '" & ded & "', 1, 'R RAO', 'ABCPR5555R', 1, 0)", False)
@@ -200,7 +200,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_TheImportTabIsInTheMainWindowsStripAndItsNodeOpensTheImportScreen()
+    Public Sub TheImportTabIsInTheMainWindowsStripAndItsNodeOpensTheImportScreen()
         Dim BF = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         QUAMEFEN.My.MySettings.Default.App_Single_User = True ' as the start sets it for a single-user licence
         Dim mdi As New QUAMEFEN.FrmMDI
@@ -220,7 +220,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_TheImportScreensBrowseRefusesACorrectionAndLeavesCloseUsable()
+    Public Sub TheImportScreensBrowseRefusesACorrectionAndLeavesCloseUsable()
         ' A correction (C) return picked with Browse on the import screen the main window shows: it is refused as not
         ' valid, Import stays off, and Close is usable again. (Under Mono a message box keeps its text in msgbox_text.)
         Dim BF = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
@@ -244,7 +244,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_AReturnFileCreatesTheOrganisationWithItsData()
+    Public Sub AReturnFileCreatesTheOrganisationWithItsData()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q.txt")
         IO.File.WriteAllLines(file, {
@@ -266,7 +266,7 @@ Public Class BTests
         Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54321B'")
         Assert.That(ClsDLDataManager.GetScalarValue("select OrgName from OrganizationMaster where OrgId = '" & org & "'"), [Is].EqualTo("IMPORTED TRADERS"))
         Assert.That(ClsDLDataManager.GetScalarValue("select FirstName from DeducteeMaster where OrgId = '" & org & "'"), [Is].EqualTo("RAMESH KUMAR"))
-        ' Known by its Sr. No. as its employee code too, which the Annexure II import matches (job 36).
+        ' Known by its Sr. No. as its employee code too, which the Annexure II import matches.
         Assert.That(ClsDLDataManager.GetScalarValue("select EMPCODE from DeducteeMaster where OrgId = '" & org & "'"), [Is].EqualTo(ClsDLDataManager.GetScalarValue("select DeducteeCode from DeducteeMaster where OrgId = '" & org & "'")))
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Orgid = '" & org & "'"), [Is].EqualTo("1"))
         ' The same return of another deductor, ending in a blank line as an editor may leave it, is imported all the same.
@@ -313,7 +313,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_AReturnOfADeductorAlreadyImportedKeepsItsPaoAndDdoCodes()
+    Public Sub AReturnOfADeductorAlreadyImportedKeepsItsPaoAndDdoCodes()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TESTPAO26Q.txt")
         Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
@@ -340,7 +340,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_TheDeductorTypeAskedOnAnImportTakesAPaoRegistrationNumberEndingIn5()
+    Public Sub TheDeductorTypeAskedOnAnImportTakesAPaoRegistrationNumberEndingIn5()
         ' A central government deductor of a return imported from Excel: 123457 mod 7 = 5, so 1234575 is a valid PAO registration number.
         Dim f As New QUAMEFEN.OrgTypeForImport With {.ExcImport = True}
         Dim c = Function(n As String) CObj(f.Controls.Find(n, True)(0))
@@ -358,7 +358,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_AReturnImportedAgainIsSavedWithItsPensioners()
+    Public Sub AReturnImportedAgainIsSavedWithItsPensioners()
         ' "Import again" (CheckImportsFileExits) saves through the revised branch of SaveData; a 94P line adds a pensioner.
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24QP.tds")
@@ -383,7 +383,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_ATextReturnsSalaryKeepsTheRebateOutOfTheOtherIncomeAndTheTax()
+    Public Sub ATextReturnsSalaryKeepsTheRebateOutOfTheOtherIncomeAndTheTax()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24QSAL.txt")
         ' An SD line as the return writer lays it out for 2024: item 17 house property, 23 tax with the 87A rebate,
@@ -419,7 +419,7 @@ Public Class BTests
     End Sub
 
     <Test>
-    Public Sub Job67_ATextReturnOf2026KeepsTheChallansMinorHeadInItsCorrectionCopy()
+    Public Sub ATextReturnOf2026KeepsTheChallansMinorHeadInItsCorrectionCopy()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST26Q2026.txt")
         ' A CD line of 41 fields as the return writer lays it out: the minor head in item 39, item 40 empty.
