@@ -911,7 +911,6 @@ Public Class clsReport
         Try
             Dim section_text_temp As String = ""
             section_text_temp = section_text
-            'Issue  16609 
             If formCode = "27Q" And sectionCode = "4BA" Then
                 section_text_temp = section_text_temp.Replace("194LBA(1)", "194LBA").Replace("194LBA(2)", "194LBA")
             ElseIf formCode = "26Q" And sectionCode = "4BA" Then

@@ -80,7 +80,7 @@ Partial Public Class FrmPensionDetails2021
                 ' For rows that are not 80C, the cap is 150000 from 2015 and 100000 before. For
                 ' example, entering 200000 in column 5 sets columns 6 and 7 to 150000 in 2015 but
                 ' to 100000 in 2014.
-                If DgvChapterVIA80C.CurrentRow.Cells(3).Value.ToString <> "80C" Then  'added section condition for Bug 9975 on 10/08/2017
+                If DgvChapterVIA80C.CurrentRow.Cells(3).Value.ToString <> "80C" Then
 
                     ' An edit in column 5 overwrites both columns 6 and 7. An edit in column 6
                     ' overwrites only column 7, so the order of entry across the columns matters.

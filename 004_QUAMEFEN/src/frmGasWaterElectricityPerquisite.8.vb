@@ -121,7 +121,7 @@ Partial Public Class frmGasWaterElectricityPerquisite
             Dim counter As Integer = 0
             For Each ctl As Control In Panel2.Controls
                 ' Only visible fields are marked mandatory, so hidden fields never block the save.
-                If ctl.Visible = True Then   '' 'This If Block is Added to Resolve Issue #282
+                If ctl.Visible = True Then
                     If ctl.Name.Contains("NOP") Then
                         ctl.Tag = "Mandatory"
                         ' The number after "NOP" picks the error provider. A name such as "NOP3"

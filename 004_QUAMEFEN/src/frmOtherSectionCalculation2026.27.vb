@@ -300,7 +300,6 @@ Partial Public Class frmOtherSectionCalculation2026
         Else
             CheckBox1.Checked = True
         End If
-        'bug 13039 starts here
         Try
             ' FindItemExact finds no row for an unlisted reason, so reading RowIndex fails and the
             ' error is swallowed. The next line still puts the saved text in the box.
@@ -331,7 +330,6 @@ Partial Public Class frmOtherSectionCalculation2026
         Else
             CmbtxtNatureRemittance.SelectedValue = CInt(ObjTransaction.Natureofremittance)
         End If
-        'bug bug 13039 ends 
         Application.DoEvents()
         ' This is set only after all saved values have been loaded.
         IsFormShown = True

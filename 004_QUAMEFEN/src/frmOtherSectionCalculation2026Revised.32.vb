@@ -134,7 +134,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 ' with it set, so the final state is the surcharged one.
                 CalcSurECSHEC(txtOtherRateTDSOth.Text)
                 chkSurchargeCheck.Checked = True
-                CalcSurECSHEC(txtOtherRateTDSOth.Text) 'Prod issue id-70762
+                CalcSurECSHEC(txtOtherRateTDSOth.Text)
             End If
             '9878
 
@@ -164,7 +164,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             chkSurchargeCheck.Checked = False
             CalcSurECSHEC(txtOtherRateTDSOth.Text)
             chkSurchargeCheck.Checked = True
-            CalcSurECSHEC(txtOtherRateTDSOth.Text) 'Prod issue id-70762
+            CalcSurECSHEC(txtOtherRateTDSOth.Text)
         End If
         '9878
         'Changes done on 02nd July 2015

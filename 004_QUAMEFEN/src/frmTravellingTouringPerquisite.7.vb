@@ -319,7 +319,7 @@ Partial Public Class frmTravellingTouringPerquisite
             CheckBoxMain.Checked = False
         End If
 
-        'ISSUE: 1083- ADD CLEAR PANEL/SELECTED KEY
+        'ADD CLEAR PANEL/SELECTED KEY
         Dim delcheckbox As Boolean = False
         ' Any ticked check box in Panel2 enables the reset button, whether its row is visible or
         ' not.
