@@ -1,4 +1,0 @@
-Partial Class FrmSalaryDetails2018
-    Inherits Telerik.WinControls.UI.RadForm
-
-End Class

@@ -1,4 +1,0 @@
-Partial Public Class frmAuthorisedReportInfo
-    Inherits Telerik.WinControls.UI.RadForm
-
-End Class
