@@ -1,5 +1,5 @@
 ''' <summary>
-''' A WebBrowser that also raises the browser's NewWindow2 event (sink DWebBrowserEvents2 in TaxChallan.6.vb),
+''' A WebBrowser that also raises the browser's NewWindow2 event (sink DWebBrowserEvents2 in TaxChallan.EFilingService.vb),
 ''' so that a pop-up can be handed to another browser through ppDisp, and exposes the browser's
 ''' Application and RegisterAsBrowser properties.
 ''' </summary>

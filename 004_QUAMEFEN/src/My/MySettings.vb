@@ -3,7 +3,7 @@ Namespace My
     ' The user settings the program reads and writes that MySettings.Designer.vb does not hold
     ' (kept per user in user.config, like the designer's own settings).
     Partial Public NotInheritable Class MySettings
-        ' Address of the ITR-V status web service (itrvstatusService, TaxChallan.6.vb), by default the service's namespace
+        ' Address of the ITR-V status web service (itrvstatusService, TaxChallan.EFilingService.vb), by default the service's namespace
         ' as its binding names it; an empty address stops the service's constructor (the pre-filing review makes one).
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl), Global.System.Configuration.DefaultSettingValueAttribute("https://incometaxindiaefiling.gov.in/ditws/ITRVStatus/v_1_0")>
         Public ReadOnly Property eTDS2012_ingovincometaxindiaefiling_itrvstatusService() As String

@@ -1,4 +1,4 @@
-' The allowance and gratuity grids' editor and end-of-edit handlers, as FrmSalaryDetails2026.9.vb has them.
+' The allowance and gratuity grids' editor and end-of-edit handlers, as FrmSalaryDetails2026.AllowancesGrid.vb has them.
 Option Compare Text
 
 Imports System.Math
