@@ -209,7 +209,7 @@ Partial Module modCommon
     End Function
     ''' <summary>
     ''' Database upgrade steps the splash (frmGuruji), restore (frmBackupRestore) and return
-    ''' generation call. The schema the program creates (002_DataAccessLayer Database\Schema.sql)
+    ''' generation call. The schema the program creates (DataAccessLayer Database\Schema.sql)
     ''' is the upgraded one, so each step adds only what an older database lacks.
     ''' </summary>
     Private Sub AddColumnIfMissing(ByVal sTable As String, ByVal sColumn As String, ByVal sType As String)
