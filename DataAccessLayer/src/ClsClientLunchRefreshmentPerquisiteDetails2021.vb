@@ -96,7 +96,7 @@ Public Class ClsClientLunchRefreshmentPerquisiteDetails2021
       If dtLunchRefreshmentRows.Rows.Count > PeriodTypeID Then
         Return CBool(IIf(IsDBNull(dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("IsPerquisiteComputed")), 0, dtLunchRefreshmentRows.Rows(PeriodTypeID).Item("IsPerquisiteComputed")))
       Else
-        Return CBool(0)
+        Return False
       End If
     End Get
     Set(ByVal Value As Boolean)

@@ -88,7 +88,7 @@ Public Class ClsClientOtherTaxableAllowanceDetails2021
             If dtOtherTaxableAllowanceMView.Rows.Count > PeriodTypeID Then
                 Return CBool(IIf(IsDBNull(dtOtherTaxableAllowanceMView.Rows(PeriodTypeID)("IsAllowanceComputed")) = True, 0, dtOtherTaxableAllowanceMView.Rows(PeriodTypeID)("IsAllowanceComputed")))
             Else
-                Return CBool(0)
+                Return False
             End If
         End Get
         Set(ByVal Value As Boolean)

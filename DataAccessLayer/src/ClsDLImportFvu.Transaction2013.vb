@@ -862,12 +862,12 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeCheck") = False
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = 0
                 ElseIf DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SectionCode").ToString = "195" Then
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSAmtUser") = Val(emitems(13))
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = 0
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeCheck") = IIf(Val(emitems(14)) > 1000000, True, False)
                 Else
                     If MsgShown2 = False Then
@@ -881,7 +881,7 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSAmtUser") = CDbl(Val(emitems(13)) + 0)
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                    DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = 0
                     DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeCheck") = CBool(0)
                 End If
             End If
@@ -899,13 +899,13 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeCheck") = CBool(0)
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = 0
 
                 ElseIf DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SectionCode").ToString = "195" Then
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSAmtUser") = Val(emitems(13))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = 0
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeCheck") = IIf(Val(emitems(14)) > 1000000, True, False)
 
                 Else
@@ -917,7 +917,7 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSAmtUser") = Val(emitems(13))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                    DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = 0
                     DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeCheck") = CBool(0)
 
                 End If
@@ -930,7 +930,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("TDSAmtUser") = Val(emitems(13))
                 DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                 DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SHECAmtUser") = 0
                 DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeCheck") = IIf(Val(emitems(14)) > 1000000, True, False)
                 If Val(emitems(14)) > 0 Then DatasetFVU.Tables("DeducteeTransactions2013").Rows(curIndex).Item("SurchargeCheck") = "True"
             End If
@@ -993,7 +993,7 @@ Partial Public Class ClsDLImportFvu
                 DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("TDSAmtUser") = Val(emitems(13))
                 DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeAmtUser") = Val(emitems(14))
                 DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("ECAmtUser") = Val(emitems(15))
-                DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = CInt(0)
+                DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SHECAmtUser") = 0
                 DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeCheck") = IIf(Val(emitems(14)) > 1000000, True, False)
                 If Val(emitems(14)) > 0 Then DatasetFVU.Tables("DeducteeTransactionsRevised").Rows(curIndex).Item("SurchargeCheck") = "True"
             End If

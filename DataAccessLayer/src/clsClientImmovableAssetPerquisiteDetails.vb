@@ -77,7 +77,7 @@ Public Class ClsClientUseOfMovableAssetPerquisiteDetails2021
 			If PerquisiteUseOfMovPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CBool(IIf(IsDBNull(PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed")), 0, PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("IsPerquisiteComputed")))
 			Else
-				Return CBool(0)
+				Return False
 			End If
 		End Get
 		Set(ByVal Value As Boolean)
@@ -92,7 +92,7 @@ Public Class ClsClientUseOfMovableAssetPerquisiteDetails2021
 			If PerquisiteUseOfMovPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("RentPaidByEmployer")), 0, PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("RentPaidByEmployer")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -105,7 +105,7 @@ Public Class ClsClientUseOfMovableAssetPerquisiteDetails2021
 			If PerquisiteUseOfMovPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("ActualCostOfAsset")), 0, PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("ActualCostOfAsset")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -143,7 +143,7 @@ Public Class ClsClientUseOfMovableAssetPerquisiteDetails2021
 			If PerquisiteUseOfMovPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -156,7 +156,7 @@ Public Class ClsClientUseOfMovableAssetPerquisiteDetails2021
 			If PerquisiteUseOfMovPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, PerquisiteUseOfMovPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -256,7 +256,7 @@ Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 			If dtUseOfMovableAssetPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("MovableAssetTypeId")), 0, dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("MovableAssetTypeId")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -269,7 +269,7 @@ Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 			If dtUseOfMovableAssetPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CBool(IIf(IsDBNull(dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("IsAssetUsedInMonth")), False, dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("IsAssetUsedInMonth")))
 			Else
-				Return CBool(False)
+				Return False
 			End If
 		End Get
 		Set(ByVal Value As Boolean)
@@ -284,7 +284,7 @@ Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 			If dtUseOfMovableAssetPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("RentPaidByEmployer")), 0, dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("RentPaidByEmployer")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -297,7 +297,7 @@ Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 			If dtUseOfMovableAssetPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")), 0, dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("AmountRecoveredFromEmployee")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)
@@ -310,7 +310,7 @@ Public Class ClsClientUseOfMovableAssetInfoPerquisiteDetails2021
 			If dtUseOfMovableAssetPerquisiteMView.Rows.Count > PeriodTypeID Then
 				Return CDbl(IIf(IsDBNull(dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")), 0, dtUseOfMovableAssetPerquisiteMView.Rows(PeriodTypeID)("PerquisiteValue")))
 			Else
-				Return CDbl(0)
+				Return 0
 			End If
 		End Get
 		Set(ByVal Value As Double)

@@ -10,8 +10,8 @@ Partial Public Class frmFDICalculation
         Try
             ' While the list is still binding, SelectedValue is a DataRowView whose ToString gives
             ' its type name, so this skips lookups until a real key is selected.
-            If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "System.Data.DataRowView" Then
-                If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "" Then
+            If Not CboDeDeducteeName.SelectedValue.ToString = "System.Data.DataRowView" Then
+                If Not CboDeDeducteeName.SelectedValue.ToString = "" Then
 
                     ' The type is read by the selected deductee code, not the name, and quotes are
                     ' doubled to keep the SQL literal valid.

@@ -185,7 +185,7 @@ Partial Public Class frmFDICalculation
         If gcurrentFormCode = "24Q" Then
             Try
                 If CboDeDeducteeName.SelectedValue.ToString() <> "System.Data.DataRowView" Then
-                    If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString()) <> "" Then
+                    If CboDeDeducteeName.SelectedValue.ToString() <> "" Then
                         ChkReciepent()
                     End If
                 End If
@@ -259,7 +259,7 @@ Partial Public Class frmFDICalculation
         If gcurrentFormCode = "24Q" Then
             Try
                 If CboDeDeducteeName.SelectedValue.ToString() <> "System.Data.DataRowView" Then
-                    If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString()) <> "" Then
+                    If CboDeDeducteeName.SelectedValue.ToString() <> "" Then
                         ChkReciepent()
                     End If
                 End If

@@ -4,7 +4,7 @@ Partial Public Class frmFreeEducationInfoPerquisite
     Inherits Telerik.WinControls.UI.RadForm
 
     Private Sub frmFreeEducationInfoPerquisite_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Call ChangeBackGroundImage(CType(Me, Form))
+        Call ChangeBackGroundImage(Me)
         ' Only the amount-recovered boxes get an error provider. The third argument runs 0 to 11
         ' in the same order as boxes 1 to 12.
         AddErrorProvider1(txtAmoRec1, ErrProv, 0)

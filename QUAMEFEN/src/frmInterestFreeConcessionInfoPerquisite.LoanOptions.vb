@@ -270,12 +270,12 @@ Partial Public Class frmInterestFreeConcessionInfoPerquisite
         Dim item As Control
         For Each item In Panel1.Controls
             If TypeOf item Is RadTextBox Then
-                item.Text = CStr("0")
+                item.Text = "0"
             End If
         Next
         For Each item In Panel3.Controls
             If TypeOf item Is RadTextBox Then
-                item.Text = CStr("0")
+                item.Text = "0"
             End If
         Next
     End Sub

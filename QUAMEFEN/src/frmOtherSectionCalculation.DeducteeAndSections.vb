@@ -334,7 +334,7 @@ Partial Public Class frmOtherSectionCalculation
             txtOtherRateTotalOth.Text = totaltxt
 
         ElseIf gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ" Or gCurrentFormCode = "26Q" Then
-            If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString()) <> "System.Data.DataRowView" Then
+            If CboDeDeducteeName.SelectedValue.ToString() <> "System.Data.DataRowView" Then
                 txtRecptType.Text = RepientType.GetRecptType(CInt(Val(CboDeDeducteeName.SelectedValue.ToString)))
             End If
 

@@ -94,7 +94,7 @@ Partial Public Class frmOtherSectionCalculation2013
             Try
                 ' A null SelectedValue throws here and is only logged, so ChkReciepent is skipped.
                 If Not CboDeDeducteeName.SelectedValue.ToString() = "System.Data.DataRowView" Then
-                    If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString()) = "" Then ChkReciepent()
+                    If Not CboDeDeducteeName.SelectedValue.ToString() = "" Then ChkReciepent()
                 End If
             Catch ev As Exception
 

@@ -193,8 +193,8 @@ Partial Public Class frmOtherSectionCalculation2013
     ''' </summary>
     Private Sub ChkReciepent()
         Try
-            If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) <> "System.Data.DataRowView" Then
-                If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) <> "" Then
+            If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+                If CboDeDeducteeName.SelectedValue.ToString <> "" Then
                     Dim RecpType As Integer = GetScalarValue("select recpttype from deducteemaster where deducteeid = '" & Replace(Convert.ToString(CboDeducteeCode.SelectedValue), "'", "''") & "'")
                     RecptType1 = RepientType.GetRecptType(Val(RecpType))
                 Else

@@ -65,7 +65,7 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             Dim OthTotalCopy As String = txtOtherRateTotalOth.Text
             Try
                 If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
-                    If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "" Then
+                    If Not CboDeDeducteeName.SelectedValue.ToString = "" Then
                         RecptType1 = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
                     Else
                         RecptType1 = ""
@@ -100,9 +100,9 @@ Partial Public Class frmOtherSectionCalculation2013Revised
             txtOtherRateTotalOth.Text = OthTotalCopy
         ElseIf gCurrentFormCode = "27Q" Or gCurrentFormCode = "27EQ" Or gCurrentFormCode = "26Q" Then
             Try
-                If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "System.Data.DataRowView" Then
+                If CboDeDeducteeName.SelectedValue.ToString = "System.Data.DataRowView" Then
                 Else
-                    If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "" Then
+                    If Not CboDeDeducteeName.SelectedValue.ToString = "" Then
                         RecptType1 = RepientType.GetRecptType(Val(CboDeDeducteeName.SelectedValue.ToString))
                     Else
                         RecptType1 = ""

@@ -147,7 +147,7 @@ Partial Public Class frmOtherSectionCalculation2026
 				Try
 					If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
 
-						If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = "" Then
+						If CboDeDeducteeName.SelectedValue.ToString = "" Then
 						Else
 							ChkReciepent()
 						End If

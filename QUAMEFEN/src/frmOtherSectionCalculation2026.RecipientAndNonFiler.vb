@@ -182,9 +182,9 @@ Partial Public Class frmOtherSectionCalculation2026
     Private Sub ChkReciepent()
         Try
 
-            If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = CStr("System.Data.DataRowView") Then
+            If Not CboDeDeducteeName.SelectedValue.ToString = "System.Data.DataRowView" Then
 
-                If Not Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) = CStr("") Then
+                If Not CboDeDeducteeName.SelectedValue.ToString = "" Then
                     Dim recpttype As Int32 = ClsDLDataManager.GetScalarValue("select recpttype from deducteemaster where deducteeid = '" & CboDeducteeCode.SelectedValue & "'")
                     RecptType1 = RepientType.GetRecptType(Val(recpttype))
                 Else

@@ -86,7 +86,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                 Dim TAMT As String = txtOtherRateTotalOth.Text
                 Try
                     If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
-                        If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) <> "" Then
+                        If CboDeDeducteeName.SelectedValue.ToString <> "" Then
                             ChkReciepent()
                         End If
                     End If

@@ -244,8 +244,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
             ' While binding is still in progress, SelectedValue can be the bound row itself rather
             ' than a key value. That case is skipped and RecptType1 keeps its previous value. If
             ' SelectedValue is Nothing, ToString throws; the exception is only logged.
-            If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) <> "System.Data.DataRowView" Then
-                If Convert.ToString(CboDeDeducteeName.SelectedValue.ToString) <> "" Then
+            If CboDeDeducteeName.SelectedValue.ToString <> "System.Data.DataRowView" Then
+                If CboDeDeducteeName.SelectedValue.ToString <> "" Then
                     ' The lookup uses the deductee code list's value, not the name list tested
                     ' above.
                     Dim recptType As Integer = ClsDLDataManager.GetScalarValue("select recpttype from DeducteeMaster where deducteeid = '" & Convert.ToString(CboDeducteeCode.SelectedValue).Replace("'", "''") & "'")

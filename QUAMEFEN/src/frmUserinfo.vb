@@ -359,11 +359,11 @@ Public Class frmUserinfo
             End If
             txtSecAns.Text = GetScalarValue("Select QuestAns From UserMaster Where UserID = '" & DataGridView1.SelectedRows(0).Cells("UserID").Value.ToString.Replace("'", "''") & "'")
 
-            If DataGridView1.SelectedRows(0).Cells("AccessLevel").Value = CInt(0) Then
+            If DataGridView1.SelectedRows(0).Cells("AccessLevel").Value = enumUserLegel.Admin Then
                 RadioButton1.Checked = True
-            ElseIf DataGridView1.SelectedRows(0).Cells("AccessLevel").Value = CInt(1) Then
+            ElseIf DataGridView1.SelectedRows(0).Cells("AccessLevel").Value = enumUserLegel.DataEntryUser Then
                 RadioButton2.Checked = True
-            ElseIf DataGridView1.SelectedRows(0).Cells("AccessLevel").Value = CInt(2) Then
+            ElseIf DataGridView1.SelectedRows(0).Cells("AccessLevel").Value = enumUserLegel.ReadOnlyUser Then
                 RadioButton3.Checked = True
             End If
         Catch ef As Exception
@@ -441,11 +441,11 @@ Public Class frmUserinfo
                 CmbSecurity1.SelectedIndex = QIndex
             End If
             txtSecAns2.Text = GetScalarValue("Select QuestAns From UserMaster Where UserID = '" & Convert.ToString(General.U_UserID).Replace("'", "''") & "'")
-            If General.U_AccessLevel = CInt(0) Then
+            If General.U_AccessLevel = enumUserLegel.Admin Then
                 RdbAdmin.Checked = True
-            ElseIf General.U_AccessLevel = CInt(1) Then
+            ElseIf General.U_AccessLevel = enumUserLegel.DataEntryUser Then
                 RdbDEntry.Checked = True
-            ElseIf General.U_AccessLevel = CInt(2) Then
+            ElseIf General.U_AccessLevel = enumUserLegel.ReadOnlyUser Then
                 RdbRV.Checked = True
             End If
         ElseIf WhatAction = 1 Then
