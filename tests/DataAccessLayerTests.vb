@@ -87,4 +87,15 @@ Public Class DataAccessLayerTests
         Assert.That(tran.saveTransaction("admin"), [Is].True)
         Assert.That(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeTransactions2013 where Challanid = '" & challan.ChallanID & "'"), [Is].EqualTo("1"))
     End Sub
+
+    <Test>
+    Public Sub DeducteeTypeChangesWhenOnlyAnotherDeducteeHasAnOldTransaction()
+        Dim org As String = Guid.NewGuid.ToString, other As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & other & "', 1, 'A RAO', 'ABCPR1111R', 1)", False)
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & ded & "', 2, 'B RAO', 'ABCPR2222R', 1)", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & other & "', 2012)", False)
+        Dim told = Dialogs.Answer(Sub() ClsDLOrganization.UpdateDeducteeType(2, ded, "B RAO"))
+        Assert.That(told, [Is].Empty)
+        Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeType from DeducteeMaster where DeducteeID = '" & ded & "'"), [Is].EqualTo("2"))
+    End Sub
 End Class

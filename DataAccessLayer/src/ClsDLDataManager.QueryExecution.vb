@@ -100,11 +100,15 @@ Partial Public Class ClsDLDataManager
 #End Region
 
 #Region " Function to return the Scalar value "
-    Public Shared Function GetScalarValue(ByVal qry As String) As String
+    Public Shared Function GetScalarValue(ByVal qry As String, ByVal ParamArray args() As Object) As String
         For i As Integer = 1 To 3 ' this loop added to rerun the scalar query three times.
             Try
                 open_connect()
                 cmd = New OleDbCommand(qry, conn)
+                ' Values for the ? marks of the query, in their order.
+                For Each a As Object In args
+                    cmd.Parameters.AddWithValue("?", a)
+                Next
                 cmd.CommandTimeout = 60
                 ' The Returns sit inside Try, so Finally still closes the connection on every
                 ' attempt. Null and DBNull give "", and so does a third failure, so callers cannot

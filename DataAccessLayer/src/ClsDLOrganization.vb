@@ -2102,7 +2102,7 @@ SERIES:     dt = DSOrg.Tables(4)
 
     Shared Function UpdateDeducteeType(ByVal deducteeType As Integer, ByVal id As String, Optional ByVal name As String = "") As Boolean
         UpdateDeducteeType = False
-        If ClsDLDataManager.GetScalarValue("select DeducteeId from DeducteeTransactions union Select DeducteeId from DeducteeTransactions2013 where deducteeid = '" & SqlLiteral(id) & "'") = "" Then
+        If ClsDLDataManager.GetScalarValue("select DeducteeId from DeducteeTransactions where deducteeid = ? union Select DeducteeId from DeducteeTransactions2013 where deducteeid = ?", id, id) = "" Then
             ClsDLDataManager.executequery("Update [DeducteeMaster] set [DeducteeType] =  " & deducteeType & " where [Deducteeid] = '" & SqlLiteral(id) & "'", True)
         Else
             If name = "" Then
