@@ -98,4 +98,15 @@ Public Class DataAccessLayerTests
         Assert.That(told, [Is].Empty)
         Assert.That(ClsDLDataManager.GetScalarValue("select DeducteeType from DeducteeMaster where DeducteeID = '" & ded & "'"), [Is].EqualTo("2"))
     End Sub
+
+    <Test>
+    Public Sub TheDeducteesTransactionListOfAnOlderYearIsRead()
+        Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & ded & "', 1, 'C DAS', 'ABCPD3333D')", False)
+        ClsDLDataManager.executequery("insert into DeducteeTransactions (Orgid, Transactionid, DeducteeId, Finyear, FormCode, SectionCode, PaymentAmount) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & ded & "', 2012, '26Q', '194C', 5000)", False)
+        ' The edit screens of the years before 2013 list a deductee's transactions with this query.
+        Dim dt As DataTable = ClsDLDataManager.getTable(ClsDLDataManager.ReturnQueryStr("Transaction", org, "2012", ded, "26Q", "", False, ""), False)
+        Assert.That(dt.Rows.Count, [Is].EqualTo(1))
+        Assert.That(dt.Rows(0)("FirstName"), [Is].EqualTo("C DAS"))
+    End Sub
 End Class

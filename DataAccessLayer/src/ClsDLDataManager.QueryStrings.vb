@@ -103,7 +103,7 @@ Partial Public Class ClsDLDataManager
                 QueryStr = "select * from MasterOtherSectionHead where Section1 = '" & Val1 & "'"
 
             ElseIf UCase(QueryType) = UCase("Transaction".Trim) Then
-                QueryStr = "SELECT DT.Transactionid, DM.FirstName, DT.SectionCode, DT.Finyear, DT.PaymentAmount, DT.DateTaxDeducted, DT.DateAmountPaid  FROM DeducteeMaster DM INNER JOIN DeducteeTransactions DT ON DM.DeducteeID = DT.DeducteeId  where DT.Orgid='" & Val1 & "' and DT.finyear=" & Val2 & " and DT.Deducteeid='" & Val3 & "' and DT.formcode='" & Val4 & "' order by DT.finyear,DT.DateTaxDeducted" & GetDeActiveUserQuery(Val1, Convert.ToInt16(Val4)).Replace("DeducteeID", "DT.DeducteeID")
+                QueryStr = "SELECT DT.Transactionid, DM.FirstName, DT.SectionCode, DT.Finyear, DT.PaymentAmount, DT.DateTaxDeducted, DT.DateAmountPaid  FROM DeducteeMaster DM INNER JOIN DeducteeTransactions DT ON DM.DeducteeID = DT.DeducteeId  where DT.Orgid='" & Val1 & "' and DT.finyear=" & Val2 & " and DT.Deducteeid='" & Val3 & "' and DT.formcode='" & Val4 & "'" & GetDeActiveUserQuery(Val1, Convert.ToInt16(Val2)).Replace("DeducteeID", "DT.DeducteeID") & " order by DT.finyear,DT.DateTaxDeducted"
 
             ElseIf UCase(QueryType.Trim) = UCase("DTChallanID".Trim) Then
                 QueryStr = "select challanid from DeducteeTransactions where transactionid='" & Val1 & "'"
