@@ -109,4 +109,13 @@ Public Class DataAccessLayerTests
         Assert.That(dt.Rows.Count, [Is].EqualTo(1))
         Assert.That(dt.Rows(0)("FirstName"), [Is].EqualTo("C DAS"))
     End Sub
+
+    <Test>
+    Public Sub APanWithAQuoteIsFoundAmongTheDeductorsDeductees()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 1, 'E PAUL', 'ABCP''1234E')", False)
+        ' The import from an older version looks up each PAN so that a deductee is not imported twice.
+        Dim found As String = ClsDLDataManager.GetScalarValue(ClsDLDataManager.ReturnQueryStr("PAN_Deductee", "ABCP'1234E", org, "", "", "", False, ""), "ABCP'1234E", org)
+        Assert.That(found, [Is].EqualTo("ABCP'1234E"))
+    End Sub
 End Class

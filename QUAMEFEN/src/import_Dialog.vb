@@ -144,7 +144,7 @@ Public Class import_Dialog
                                     My.Settings.gCurrentOrgID = orgotdsid
                                     My.Settings.Save()
                                     ' A DBNull PAN is looked up as an empty string.
-                                    If Not GetCompare(ClsDLDataManager.ReturnQueryStr("PAN_Deductee", IIf(IsDBNull(ec.Rows(I)(1)), "", ec.Rows(I)(1)), orgotdsid, "", "", "", False, ""), IIf(IsDBNull(ec.Rows(I)(1)), "", ec.Rows(I)(1)), True, False) Then
+                                    If Not GetCompare(ClsDLDataManager.GetScalarValue(ClsDLDataManager.ReturnQueryStr("PAN_Deductee", IIf(IsDBNull(ec.Rows(I)(1)), "", ec.Rows(I)(1)), orgotdsid, "", "", "", False, ""), IIf(IsDBNull(ec.Rows(I)(1)), "", ec.Rows(I)(1)), orgotdsid), IIf(IsDBNull(ec.Rows(I)(1)), "", ec.Rows(I)(1)), True, True) Then
                                         If ec.Rows(I)(1) = "" Then
                                             clsloggerDAL.Clslogger.LogInfo("Deductee " & CStr(ec.Rows(I)(2)) & " consists no PAN detail hence will not be imported")
                                         Else
