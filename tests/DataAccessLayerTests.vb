@@ -49,6 +49,23 @@ Public Class DataAccessLayerTests
         Assert.That(ClsDLDataManager.GetScalarValue("select Name from GroupMaster where ID = 'U1'"), [Is].EqualTo("Unit 1"))
     End Sub
 
+    ' A salary row saved again for the same employee and year (a new salary id) takes the place of the one before.
+    <Test>
+    Public Sub ARevisedSalarySavedAgainReplacesTheEmployeesRowOfThatYear()
+        Dim emp As String = Guid.NewGuid.ToString
+        Dim dt As New DataTable("EmployeesalaryDetailsRevised")
+        dt.Columns.Add("Empid", GetType(String)) : dt.Columns.Add("Salaryid", GetType(String))
+        dt.Columns.Add("FinYear", GetType(Integer)) : dt.Columns.Add("fld1a", GetType(Double))
+        dt.Rows.Add(emp, Guid.NewGuid.ToString, 2026, 100000)
+        dt.Rows.Add(emp, Guid.NewGuid.ToString, 2026, 120000)
+        Dim told = Dialogs.Answer(Sub()
+                                      Assert.That(ClsDLDataManager.SaveObjectRevised(dt, "admin", 0), [Is].True)
+                                      Assert.That(ClsDLDataManager.SaveObjectRevised(dt, "admin", 1), [Is].True)
+                                  End Sub)
+        Assert.That(told, [Is].Empty)
+        Assert.That(Val(ClsDLDataManager.GetScalarValue("select sum(fld1a) from EmployeesalaryDetailsRevised where Empid = '" & emp & "'")), [Is].EqualTo(120000))
+    End Sub
+
     <Test>
     Public Sub DeductorChallanAndDeductionAreSavedAndReadBack()
         ' A new deductor, saved the way frmOrganizationInfo saves it.

@@ -14,7 +14,7 @@ Partial Public Class ClsDLDataManager
 
                 If DTInsert.TableName.ToLower = "EmployeesalaryDetails".ToLower Or DTInsert.TableName.ToLower = "EmployeesalaryDetailsRevised".ToLower Then
 
-                    Dim strdelQuery As String = "Update  " & DTInsert.TableName & " where Empid = '" & Replace(Convert.ToString(DTInsert.Rows(rowNo)("EmpID")), "'", "''") & "' and FinYear = " & CInt(Convert.ToInt16(DTInsert.Rows(rowNo)("FinYear"))) & ""
+                    Dim strdelQuery As String = "Delete from " & DTInsert.TableName & " where Empid = '" & Replace(Convert.ToString(DTInsert.Rows(rowNo)("EmpID")), "'", "''") & "' and FinYear = " & CInt(Convert.ToInt16(DTInsert.Rows(rowNo)("FinYear"))) & ""
 
                     If trdb Is Nothing Then
                         executequery(strdelQuery, True)
