@@ -883,6 +883,43 @@ Public Class ReturnAndCorrectionTests
         import.Dispose()
     End Sub
 
+    ' C3: Import Transactions of a 2024 27Q: a sheet with one deduction of 10000 (TDS 1000) against challan 1 for each
+    ' payee named, all on file; the grid row at removeRow (if any) is deleted before Validate. Gives the names saved.
+    Private Function ImportDeductions27Q(names As String(), removeRow As Integer, ByRef told As List(Of String)) As List(Of String)
+        Dim org As String = Guid.NewGuid.ToString, challan As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'REMIT CO', 0)", False)
+        ClsDLDataManager.executequery("insert into HeadEntryTaxDepositRevised (Orgid, Challanid, FinYear, ChallanMonth, FormCode, CH_Qtr, TotalAmount) values ('" & org & "', '" & challan & "', 2024, 2, '27Q', 1, 50000)", False)
+        ClsDLDataManager.executequery("insert into ChallanSerialRevised (ChallnID, SerialNumber) values ('" & challan & "', 1)", False)
+        QUAMEFEN.My.MySettings.Default.gCurrentOrgID = org
+        SetGlobal("gCurrentFinyear", 2024) : SetGlobal("gCurrentQuarter", 1) : SetGlobal("gCurrentFormCode", "27Q") : ClsDLDataManager.gCurrentFinyear = 2024
+        Dim sheet As New DataTable("DeducteeTransactionsRevised")
+        For Each c In {"ChallanSerial", "Deductee Name", "PAN", "DeducteeCode", "SectionCode", "PaymentAmount", "AmtPaidExeedOneCrore", "AmtPaidExeedTwentyLakh", "DateTaxDeducted", "DateAmountPaid", "TDSAmtUser", "SurchargeAmtUser", "ECAmtUser", "SHECAmtUser", "TotalAmtUser", "TotalTaxDeductedorCollected", "ReasonForNonDeduction", "TotalValueofPurchase", "CertificateNo", "TDSDTAARate", "Natureofremittance", "UNIACKNO", "CountryMade", "RecordFlag", "DDNameT", "PanNoRv", "DDTypeT"}
+            sheet.Columns.Add(c)
+        Next
+        For i = 0 To names.Length - 1
+            Dim pan As String = "ABCPO" & (1234 + i) & "F"
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgID, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & Guid.NewGuid.ToString & "', " & (i + 1) & ", '" & names(i).Replace("'", "''") & "', '" & pan & "', 1)", False)
+            sheet.Rows.Add("1", names(i), pan, (i + 1).ToString, "195", "10000", "0", "0", "10/05/2024", "10/05/2024", "1000", "0", "0", "0", "1000", "1000", "", "0", "", "", "16", "", "9999", "A", "", "", "")
+        Next
+        sheet.AcceptChanges()
+        Dim ds As New DataSet
+        ds.Tables.Add(sheet)
+        Dim import As New QUAMEFEN.FrmImportExcelRevised With {.DSOrg = ds, .sImpType = "TRANSACTION"}
+        Dialogs.Answer(Sub() import.Show())
+        If removeRow >= 0 Then Grid(import, "dgv").Rows(removeRow).Delete()
+        told = Dialogs.Answer(Sub() CType(Member(import, "btnValidate"), Object).PerformClick())
+        If Not import.IsDisposed Then import.Dispose()
+        Return ClsDLDataManager.getTable("select DDNameT from DeducteeTransactionsRevised where OrgId = '" & org & "'", True, False).Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(0))).ToList()
+    End Function
+
+    ' C3: a row deleted from the import grid before Validate is left out, and the others are saved.
+    <Test>
+    Public Sub ImportSavesTheRowsLeftAfterOneIsDeletedFromTheGrid()
+        Dim told As List(Of String) = Nothing
+        Dim saved = ImportDeductions27Q({"RAVI KUMAR", "ANIL SHAH"}, 1, told)
+        Assert.That(saved, [Is].EqualTo({"RAVI KUMAR"}), String.Join(" | ", told))
+    End Sub
+
     ' C3: Add Transaction in Deductee Details opens the 2026 row editor, where the section of code secCode is
     ' chosen in "Select New Section", then LATA SINGH, challan 1 and the amount paid, as the user does.
     Private Function NewDeductionInC3(revised As Form, secCode As String, amount As String) As Form

@@ -81,22 +81,22 @@ Partial Public Class ClsDLTransaction
             End Try
             For i = 0 To DTDeductee.Tables(0).Rows.Count - 1
 
-                If Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")) = "" Then
-                    DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding") = "No"
-                End If
-
-                If Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurCheck4")) = "" Then
-                    DTDeductee.Tables(0).Rows(i)("SurCheck4") = "False"
-                End If
-
-                If Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurCheck5")) = "" Then
-                    DTDeductee.Tables(0).Rows(i)("SurCheck5") = "False"
-                End If
-
-                If Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")) = "" Then
-                    DTDeductee.Tables(0).Rows(i)("DDNameT") = DTDeductee.Tables(0).Rows(i)("Deductee Name")
-                End If
                 If DTDeductee.Tables(0).Rows(i).RowState <> DataRowState.Deleted Then
+                    If Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")) = "" Then
+                        DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding") = "No"
+                    End If
+
+                    If Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurCheck4")) = "" Then
+                        DTDeductee.Tables(0).Rows(i)("SurCheck4") = "False"
+                    End If
+
+                    If Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurCheck5")) = "" Then
+                        DTDeductee.Tables(0).Rows(i)("SurCheck5") = "False"
+                    End If
+
+                    If Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")) = "" Then
+                        DTDeductee.Tables(0).Rows(i)("DDNameT") = DTDeductee.Tables(0).Rows(i)("Deductee Name")
+                    End If
                     sFormCode = DTDeductee.Tables(0).Rows(i)("FormCode").ToString
                     sSectionCode = DTDeductee.Tables(0).Rows(i)("sectionCode").ToString
                     If sFormCode = "27EQ" Then
