@@ -912,6 +912,14 @@ Public Class ReturnAndCorrectionTests
         Return ClsDLDataManager.getTable("select DDNameT from DeducteeTransactionsRevised where OrgId = '" & org & "'", True, False).Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(0))).ToList()
     End Function
 
+    ' C3: a 27Q deduction imported for a payee whose name holds an apostrophe is saved with that name.
+    <Test>
+    Public Sub ImportedDeductionOfAPayeeNamedOBrienIsSaved()
+        Dim told As List(Of String) = Nothing
+        Dim saved = ImportDeductions27Q({"O'BRIEN"}, -1, told)
+        Assert.That(saved, [Is].EqualTo({"O'BRIEN"}), String.Join(" | ", told))
+    End Sub
+
     ' C3: a row deleted from the import grid before Validate is left out, and the others are saved.
     <Test>
     Public Sub ImportSavesTheRowsLeftAfterOneIsDeletedFromTheGrid()
