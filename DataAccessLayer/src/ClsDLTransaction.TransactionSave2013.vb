@@ -10,8 +10,8 @@ Partial Public Class ClsDLTransaction
 
     ''' <summary>
     ''' Saves every non-deleted row of Tables(0) as a transaction row plus a challan link row.
-    ''' Returns True only when both insert batches report success; otherwise ImportedTransactionIds
-    ''' is cleared and False is returned.
+    ''' Returns True only when the transaction rows and their link rows, sent as one batch, are all
+    ''' saved; otherwise ImportedTransactionIds is cleared and False is returned.
     ''' </summary>
     Public Shared Function saveTransDataToDB2013(ByVal currentuser As String, ByVal currentOrg As String, ByVal DTDeductee As DataSet, ByVal sFinyear As String, ByRef pbr As ProgressBar, Optional ByVal formcode1 As String = "", Optional quarter As String = "") As Boolean
         Dim sectioncode As String
@@ -301,16 +301,11 @@ Partial Public Class ClsDLTransaction
             Next
             clsloggerDAL.Clslogger.LogInfo("End point  " & Now.ToString)
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now.ToString)
-            ' The link rows are sent in a separate executeTransaction call, only after the
-            ' transaction batch returns True.
-            If ClsDLDataManager.executeTransaction(QueryArr) Then
-                If ClsDLDataManager.executeTransaction(QueryArr1) Then
+            ' The link rows go in the same executeTransaction call as the transaction rows, so
+            ' either both are saved or neither is.
+            If ClsDLDataManager.executeTransaction(QueryArr.Concat(QueryArr1).ToArray()) Then
                     clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now.ToString)
                     bSaving = True
-                Else
-                    ImportedTransactionIds = ""
-                    bSaving = False
-                End If
             Else
                 ImportedTransactionIds = ""
             End If

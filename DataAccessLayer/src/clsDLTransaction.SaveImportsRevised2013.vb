@@ -322,8 +322,9 @@ Partial Public Class ClsDLTransaction
             Next
             clsloggerDAL.Clslogger.LogInfo("End point  " & Date.Now)
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Date.Now)
-            If ClsDLDataManager.executeTransaction(insertarray) = True Then
-                If ClsDLDataManager.executeTransaction(challanquery) Then
+            ' The challan link rows go in the same executeTransaction call as the transaction rows, so
+            ' either both are saved or neither is.
+            If ClsDLDataManager.executeTransaction(insertarray.Concat(challanquery).ToArray()) = True Then
                     clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Date.Now)
 
                     Dim dtordercheck As New DataTable()
@@ -357,9 +358,6 @@ Partial Public Class ClsDLTransaction
                     dtordercheck1.Dispose()
                     dtordercheck.Dispose()
                     bool = True
-                Else
-                    bool = False
-                End If
             End If
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)
