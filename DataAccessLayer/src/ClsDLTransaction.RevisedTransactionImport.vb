@@ -201,8 +201,9 @@ Partial Public Class ClsDLTransaction
             Next
             Clslogger.LogInfo("End point  " & Now)
             Clslogger.LogInfo("Saving Strart point  " & Now)
-            If ClsDLDataManager.executeTransaction(sInserttransaction) Then
-                If ClsDLDataManager.executeTransaction(sInserttransactionserial) Then
+            ' The challan link rows go in the same executeTransaction call as the transaction rows, so
+            ' either both are saved or neither is.
+            If ClsDLDataManager.executeTransaction(sInserttransaction.Concat(sInserttransactionserial).ToArray()) Then
                     Clslogger.LogInfo("Saving End point  " & Now)
 
                     Dim DTcheckChallan As New DataTable
@@ -243,9 +244,6 @@ Partial Public Class ClsDLTransaction
 
                     DTcheckChallan.Dispose()
                     iFlag = True
-                Else
-                    iFlag = False
-                End If
             End If
         Catch ex As Exception
             getErrorMsg(ex)

@@ -286,15 +286,11 @@ label:
             clsloggerDAL.Clslogger.LogInfo("End point  " & Now)
 
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now)
-            ' The challan links run only after the transaction inserts succeed. The two batches
-            ' are separate calls, so a failure in the second does not undo the first here.
-            If ClsDLDataManager.executeTransaction(SQLs) Then
-                If ClsDLDataManager.executeTransaction(SQLs1) Then
+            ' The challan links go in the same executeTransaction call as the transaction inserts,
+            ' so either both are saved or neither is.
+            If ClsDLDataManager.executeTransaction(SQLs.Concat(SQLs1).ToArray()) Then
                     clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
                     bRet = True
-                Else
-                    bRet = False
-                End If
             End If
 
 
