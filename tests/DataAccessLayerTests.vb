@@ -135,4 +135,21 @@ Public Class DataAccessLayerTests
         Dim found As String = ClsDLDataManager.GetScalarValue(ClsDLDataManager.ReturnQueryStr("PAN_Deductee", "ABCP'1234E", org, "", "", "", False, ""), "ABCP'1234E", org)
         Assert.That(found, [Is].EqualTo("ABCP'1234E"))
     End Sub
+
+    ''' <summary>The amount the query finds (0 for none).</summary>
+    Private Shared Function Stored(ByVal sql As String) As Double
+        Return Val(ClsDLDataManager.GetScalarValue(sql))
+    End Function
+
+    ' The hilly area allowance of two salaries loaded one after the other: April's 1500 typed into the first is
+    ' stored with the first's summary when its rows are saved.
+    <Test>
+    Public Sub HillyAreaAllowanceTypedIntoTheFirstOfTwoLoadedIsSavedWithIt()
+        Dim first As String = Guid.NewGuid.ToString
+        Dim a As New ClsClientHillyAreaAllowanceDetails2021(first, False, "admin")
+        Dim b As New ClsClientHillyAreaAllowanceDetails2021(Guid.NewGuid.ToString, False, "admin")
+        a.MonthlyHRAReceived(0) = 1500
+        ClsDLDataManager.SaveDT(a.DSHillyAreaAllow.Tables("AllowanceHillyArea"), "SELECT * FROM AllowanceHillyArea WHERE 1=2")
+        Assert.That(Stored("select AllowanceReceived from AllowanceHillyArea where AllowanceHillyAreaSummaryId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(1500))
+    End Sub
 End Class

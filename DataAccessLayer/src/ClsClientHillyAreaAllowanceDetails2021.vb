@@ -4,12 +4,12 @@
 
 Public Class ClsClientHillyAreaAllowanceDetails2021
 
-    'This Shared datatable contains the yearly hillyArea allowance details.
-    Public Shared dtHillyAreaAllowanceAnnually As DataTable
-    'This Shared datatable contains the monthly hillyArea allowance details.
-    Public Shared dtHillyAreaAllowanceMView As DataTable
+    'This datatable contains the yearly hillyArea allowance details.
+    Public dtHillyAreaAllowanceAnnually As DataTable
+    'This datatable contains the monthly hillyArea allowance details.
+    Public dtHillyAreaAllowanceMView As DataTable
     ''' <summary>
-    ''' Shared like the allowance tables, so each new instance reloads it and every instance sees
+    ''' Shared, unlike the allowance tables, so each new instance reloads it and every instance sees
     ''' the latest list.
     ''' </summary>
     Public Shared AreaOfPostingType As DataTable
@@ -57,9 +57,9 @@ Public Class ClsClientHillyAreaAllowanceDetails2021
 
 
     ''' <summary>
-    ''' Reloads all Shared tables for this summary ID, replacing what earlier instances loaded;
-    ''' properties of any older instance then read the new data. A DataTable can belong to only one
-    ''' DataSet, so the tables added at the end must not already sit in another instance's DataSet.
+    ''' Loads this instance's tables for this summary ID and reloads the Shared posting-type list. A
+    ''' DataTable can belong to only one DataSet, so the tables added at the end must not already sit
+    ''' in another instance's DataSet.
     ''' </summary>
     Public Sub New(ParentRefId As String, Yearly As Boolean, strUsr As String, Optional Revised As Boolean = False)
         AreaOfPostingType = ClsDLDataManager.ReturnDT("SELECT ID, Name FROM AreaOfPostingType WHERE AllowanceTypeCode=1 ORDER BY ID")

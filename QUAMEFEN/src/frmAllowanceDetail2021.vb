@@ -171,7 +171,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.HillyArea
                 If first Then ParentRefID = ClsClientHillyAreaAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientHillyAreaAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientHillyAreaAllowanceDetails2021.dtHillyAreaAllowanceAnnually : dtMonth = ClsClientHillyAreaAllowanceDetails2021.dtHillyAreaAllowanceMView
+                dtYear = o.dtHillyAreaAllowanceAnnually : dtMonth = o.dtHillyAreaAllowanceMView
                 dtList = o.AreaOfPostingtypes
             Case ItemKind.TribalScheduledArea
                 If first Then ParentRefID = ClsClientTribalScheduledAreaAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
