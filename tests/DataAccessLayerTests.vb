@@ -152,4 +152,15 @@ Public Class DataAccessLayerTests
         ClsDLDataManager.SaveDT(a.DSHillyAreaAllow.Tables("AllowanceHillyArea"), "SELECT * FROM AllowanceHillyArea WHERE 1=2")
         Assert.That(Stored("select AllowanceReceived from AllowanceHillyArea where AllowanceHillyAreaSummaryId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(1500))
     End Sub
+
+    ' The same for the underground allowance: May's 2500 typed into the first of two loaded is stored with the first.
+    <Test>
+    Public Sub UndergroundAllowanceTypedIntoTheFirstOfTwoLoadedIsSavedWithIt()
+        Dim first As String = Guid.NewGuid.ToString
+        Dim a As New ClsClientUnderGroundAllowanceDetails2021(first, False, "admin")
+        Dim b As New ClsClientUnderGroundAllowanceDetails2021(Guid.NewGuid.ToString, False, "admin")
+        a.MonthlyHRAReceived(1) = 2500
+        ClsDLDataManager.SaveDT(a.DSUnderGroundAllow.Tables("AllowanceUnderGround"), "SELECT * FROM AllowanceUnderGround WHERE 1=2")
+        Assert.That(Stored("select AllowanceReceived from AllowanceUnderGround where AllowanceUnderGroundSummaryId = '" & first & "' and PeriodTypeID = 2"), [Is].EqualTo(2500))
+    End Sub
 End Class

@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class ClsClientUnderGroundAllowanceDetails2021
 
-    Public Shared dtUnderGroundAllowanceAnnually, dtUnderGroundAllowanceMView As DataTable
+    Public dtUnderGroundAllowanceAnnually, dtUnderGroundAllowanceMView As DataTable
     Public DSUnderGroundAllow As DataSet
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent() As Boolean

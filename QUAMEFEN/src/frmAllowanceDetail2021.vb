@@ -196,7 +196,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.Underground
                 If first Then ParentRefID = ClsClientUnderGroundAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientUnderGroundAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientUnderGroundAllowanceDetails2021.dtUnderGroundAllowanceAnnually : dtMonth = ClsClientUnderGroundAllowanceDetails2021.dtUnderGroundAllowanceMView
+                dtYear = o.dtUnderGroundAllowanceAnnually : dtMonth = o.dtUnderGroundAllowanceMView
             Case ItemKind.HighAltitude
                 If first Then ParentRefID = ClsClientHighAltitudeAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientHighAltitudeAllowanceDetails2021(ParentRefID, IsYearly, usr)
