@@ -163,4 +163,16 @@ Public Class DataAccessLayerTests
         ClsDLDataManager.SaveDT(a.DSUnderGroundAllow.Tables("AllowanceUnderGround"), "SELECT * FROM AllowanceUnderGround WHERE 1=2")
         Assert.That(Stored("select AllowanceReceived from AllowanceUnderGround where AllowanceUnderGroundSummaryId = '" & first & "' and PeriodTypeID = 2"), [Is].EqualTo(2500))
     End Sub
+
+    ' A salary's schedule loaded a second time, as the rent-free accommodation dialog does while the salary screen is
+    ' open: April's basic salary of 30000 typed into the first afterwards is stored when the first saves its rows.
+    <Test>
+    Public Sub SalaryScheduleTypedIntoTheFirstOfTwoLoadedIsSavedWithIt()
+        Dim first As String = Guid.NewGuid.ToString
+        Dim a As New ClsClientSalaryDetails2021(first, 0, False, "admin")
+        Dim b As New ClsClientSalaryDetails2021(first, 0, False, "admin")
+        a.txtBasicSalary(0) = 30000
+        ClsDLDataManager.SaveDT(a.DSSalary.Tables("ScheduleSSalaryDetail"), "SELECT * FROM ScheduleSSalaryDetail WHERE 1=2")
+        Assert.That(Stored("select BasicSalary from ScheduleSSalaryDetail where ScheduleSId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(30000))
+    End Sub
 End Class

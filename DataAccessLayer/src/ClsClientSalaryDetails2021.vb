@@ -2,11 +2,11 @@ Public Class ClsClientSalaryDetails2021
 
     ''' <summary>
     ''' Both tables are Shared, so every instance reads and writes the same two tables. Constructing
-    ''' another instance replaces them for all earlier instances, while each instance's DSSalary
-    ''' still holds the tables that existed when it was built.
+    ''' another instance replaces them for all earlier instances, and DSSalary, Shared too, with the
+    ''' DataSet that holds them, so an earlier instance saves the tables it reads and writes.
     ''' </summary>
     Public Shared dtClientSalary2021, dtClientSalaryAnnually2021 As DataTable
-    Public DSSalary As DataSet
+    Public Shared DSSalary As DataSet
     ''' <summary>
     ''' Shared, so the flag reflects the most recent construction in any instance.
     ''' </summary>
