@@ -175,4 +175,16 @@ Public Class DataAccessLayerTests
         ClsDLDataManager.SaveDT(a.DSSalary.Tables("ScheduleSSalaryDetail"), "SELECT * FROM ScheduleSSalaryDetail WHERE 1=2")
         Assert.That(Stored("select BasicSalary from ScheduleSSalaryDetail where ScheduleSId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(30000))
     End Sub
+
+    ' The monthly details of two interest-free loans loaded one after the other: April's outstanding of 200000 typed
+    ' into the first is stored with the first loan.
+    <Test>
+    Public Sub LoanDetailsTypedIntoTheFirstOfTwoLoadedAreSavedWithIt()
+        Dim first As String = Guid.NewGuid.ToString
+        Dim a As New ClsClientLoanFreeConcessionInfoPerquisiteDetails2021(first, "admin", "CAR LOAN", False)
+        Dim b As New ClsClientLoanFreeConcessionInfoPerquisiteDetails2021(Guid.NewGuid.ToString, "admin", "HOUSE LOAN", False)
+        a.MonthlyMaxMonthlyOutstanding(0) = 200000
+        ClsDLDataManager.SaveDT(a.DSLoanFreeConcessionInfoPerquisite.Tables("PerquisiteInterestFreeConcessionalLoanInfo"), "SELECT * FROM PerquisiteInterestFreeConcessionalLoanInfo WHERE 1=2")
+        Assert.That(Stored("select MaxMonthlyOutstanding from PerquisiteInterestFreeConcessionalLoanInfo where PerquisiteInterestFreeConcessionalLoanSummaryId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(200000))
+    End Sub
 End Class

@@ -1,6 +1,6 @@
 Public Class ClsClientLoanFreeConcessionInfoPerquisiteDetails2021
 
-    Public Shared dtLoanFreeConcessionInfoPerquisiteMView As DataTable
+    Public dtLoanFreeConcessionInfoPerquisiteMView As DataTable
     Public DSLoanFreeConcessionInfoPerquisite As DataSet
 
     Private mParentRefID As String
@@ -43,8 +43,8 @@ Public Class ClsClientLoanFreeConcessionInfoPerquisiteDetails2021
     Public Sub New(parentRefID As String, gCurrentUserID As String, PerquisiteName As String, v As Boolean)
 
         DSLoanFreeConcessionInfoPerquisite = New DataSet()
-        ' A blank id returns early, leaving this instance's DataSet empty and the shared table
-        ' still holding whatever an earlier instance loaded. A Nothing id throws on Trim.
+        ' A blank id returns early, leaving this instance's DataSet empty and its table unset. A
+        ' Nothing id throws on Trim.
         If parentRefID.Trim = "" Then
             Exit Sub
         End If
@@ -52,9 +52,8 @@ Public Class ClsClientLoanFreeConcessionInfoPerquisiteDetails2021
         strUsr = gCurrentUserID
         Me.PerquisiteName = PerquisiteName
         Me.v = v
-        ' This table is Shared, so building any instance replaces the table every other instance
-        ' reads and writes. Only periods above zero are loaded, ordered so row 0 is the lowest
-        ' period.
+        ' Each instance loads its own table. Only periods above zero are loaded, ordered so row 0 is
+        ' the lowest period.
         dtLoanFreeConcessionInfoPerquisiteMView = ClsDLDataManager.ReturnDT("Select aca.* from PerquisiteInterestFreeConcessionalLoanInfo aca Inner Join PeriodType pt on aca.PeriodTypeId=pt.ID where aca.PerquisiteInterestFreeConcessionalLoanSummaryId='" & Replace(parentRefID, "'", "''") & "' And PeriodTypeID > 0 order By PeriodTypeID")
         dtLoanFreeConcessionInfoPerquisiteMView.TableName = "PerquisiteInterestFreeConcessionalLoanInfo"
 
@@ -178,10 +177,10 @@ End Class
 Public Class ClsClientInterestFreeConcessionalLoanPerquisiteDetails2021
     Public Shared dtInterestFreeConcessionalLoanPerquisiteAnnually As DataTable
     ''' <summary>
-    ''' Shared like the table in the class above: a new instance replaces the rows seen by all
-    ''' instances.
+    ''' Each instance has its own table, like the class above, so a new instance leaves the rows of
+    ''' an earlier one as they are.
     ''' </summary>
-    Public Shared dtInterestFreeConcessionalLoanPerquisiteMView As DataTable
+    Public dtInterestFreeConcessionalLoanPerquisiteMView As DataTable
     Public DSInterestFreeConcessionalLoanPerquisite As DataSet
     Public Shared Function GetParentRefIDBySalaryID(ParentRefId As String) As String
         Dim IDOfVariableManager As String = ""
