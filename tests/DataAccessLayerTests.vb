@@ -187,4 +187,16 @@ Public Class DataAccessLayerTests
         ClsDLDataManager.SaveDT(a.DSLoanFreeConcessionInfoPerquisite.Tables("PerquisiteInterestFreeConcessionalLoanInfo"), "SELECT * FROM PerquisiteInterestFreeConcessionalLoanInfo WHERE 1=2")
         Assert.That(Stored("select MaxMonthlyOutstanding from PerquisiteInterestFreeConcessionalLoanInfo where PerquisiteInterestFreeConcessionalLoanSummaryId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(200000))
     End Sub
+
+    ' The transport allowance of two salaries loaded one after the other: April's 1600 typed into the first is stored
+    ' with the first's summary.
+    <Test>
+    Public Sub TransportAllowanceTypedIntoTheFirstOfTwoLoadedIsSavedWithIt()
+        Dim first As String = Guid.NewGuid.ToString
+        Dim a As New ClsClientTransportAllowanceDetailsU2021(first, False, "admin")
+        Dim b As New ClsClientTransportAllowanceDetailsU2021(Guid.NewGuid.ToString, False, "admin")
+        a.txtHraReceived(0) = 1600
+        ClsDLDataManager.SaveDT(a.DSAllowanceTR.Tables("AllowanceTransport"), "SELECT * FROM AllowanceTransport WHERE 1=2")
+        Assert.That(Stored("select AllowanceReceived from AllowanceTransport where AllowanceTransportSummaryId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(1600))
+    End Sub
 End Class

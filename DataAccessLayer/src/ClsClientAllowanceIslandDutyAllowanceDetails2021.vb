@@ -3,10 +3,10 @@
 ''' </summary>
 
 Public Class ClsClientAllowanceIslandDutyAllowanceDetails2021
-    'This Shared datatable contains the yearly islandduty allowance details.
-    Public Shared dtAllowanceIslandDutyAllowanceAnnually As DataTable
-    'This Shared datatable contains the monthly islandduty allowance details.
-    Public Shared dtAllowanceIslandDutyAllowanceMView As DataTable
+    'This datatable contains the yearly islandduty allowance details.
+    Public dtAllowanceIslandDutyAllowanceAnnually As DataTable
+    'This datatable contains the monthly islandduty allowance details.
+    Public dtAllowanceIslandDutyAllowanceMView As DataTable
     'Dataset containing datatables of islandduty allowance details.
     Public DSAllowanceIslandDutyAllow As New DataSet
     ''' <summary>
@@ -47,9 +47,8 @@ Public Class ClsClientAllowanceIslandDutyAllowanceDetails2021
     End Function
 
     ''' <summary>
-    ''' Replaces the Shared tables used by every instance, so older instances read this summary ID's
-    ''' data afterwards. A DataTable can belong to only one DataSet, so the tables added at the end
-    ''' must not already belong to another instance's DataSet.
+    ''' Loads this instance's tables for this summary ID. A DataTable can belong to only one DataSet,
+    ''' so the tables added at the end must not already belong to another instance's DataSet.
     ''' </summary>
     Public Sub New(ParentRefId As String, Yearly As Boolean, strUsr As String, Optional Revised As Boolean = False)
 

@@ -5,11 +5,11 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class ClsClientChildrenEducationInfoAllowanceDetails2021
     ''' <summary>
-    ''' These are Shared, so constructing another instance replaces the tables for every existing
-    ''' instance, and all instances then read the most recently loaded data.
+    ''' Each instance has its own tables, so constructing another instance leaves the rows of an
+    ''' earlier one as they are.
     ''' </summary>
-    Public Shared dtChildrenEducationInfoAllowanceAnnually As DataTable
-    Public Shared dtChildrenEducationInfoAllowanceMView As DataTable
+    Public dtChildrenEducationInfoAllowanceAnnually As DataTable
+    Public dtChildrenEducationInfoAllowanceMView As DataTable
 
     Public DSChildrenEducationInfoAllow As New DataSet()
     Public Shared NoOfChildernType As DataTable

@@ -2,12 +2,12 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Holds the yearly row (period 0) and the twelve monthly rows (periods 1 to 12) of one transport
-''' allowance summary. The tables and the DataPresent flag are Shared, so building a new instance
-''' replaces what every other instance reads and writes.
+''' allowance summary. Each instance has its own tables; the DataPresent flag is Shared, so building a
+''' new instance replaces what every other instance reports.
 ''' </summary>
 Public Class ClsClientTransportAllowanceDetailsU2021
-    Public Shared dtTransportAllowanceAnnually As DataTable
-    Public Shared dtTransportAllowanceMView As DataTable
+    Public dtTransportAllowanceAnnually As DataTable
+    Public dtTransportAllowanceMView As DataTable
     Public DSAllowanceTR As DataSet
 
     ''' <summary>

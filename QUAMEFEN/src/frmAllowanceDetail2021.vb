@@ -151,7 +151,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.Transport
                 If first Then ParentRefID = ClsClientTransportAllowanceDetailsU2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientTransportAllowanceDetailsU2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientTransportAllowanceDetailsU2021.dtTransportAllowanceAnnually : dtMonth = ClsClientTransportAllowanceDetailsU2021.dtTransportAllowanceMView
+                dtYear = o.dtTransportAllowanceAnnually : dtMonth = o.dtTransportAllowanceMView
             Case ItemKind.Conveyance
                 If first Then ParentRefID = ClsClientConveyanceAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientConveyanceAllowanceDetails2021(ParentRefID, IsYearly, usr)
@@ -209,7 +209,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.IslandDuty
                 If first Then ParentRefID = ClsClientAllowanceIslandDutyAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientAllowanceIslandDutyAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientAllowanceIslandDutyAllowanceDetails2021.dtAllowanceIslandDutyAllowanceAnnually : dtMonth = ClsClientAllowanceIslandDutyAllowanceDetails2021.dtAllowanceIslandDutyAllowanceMView
+                dtYear = o.dtAllowanceIslandDutyAllowanceAnnually : dtMonth = o.dtAllowanceIslandDutyAllowanceMView
             Case ItemKind.Daily
                 If first Then ParentRefID = ClsClientDailyAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientDailyAllowanceDetails2021(ParentRefID, IsYearly, usr)
@@ -221,7 +221,7 @@ Public Class frmAllowanceDetail2021
                 dtList = o.AreaOfPostingtypes
             Case ItemKind.ChildEducationInfo
                 Dim o As New ClsClientChildrenEducationInfoAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientChildrenEducationInfoAllowanceDetails2021.dtChildrenEducationInfoAllowanceAnnually : dtMonth = ClsClientChildrenEducationInfoAllowanceDetails2021.dtChildrenEducationInfoAllowanceMView
+                dtYear = o.dtChildrenEducationInfoAllowanceAnnually : dtMonth = o.dtChildrenEducationInfoAllowanceMView
                 dtList = o.NoOfChildernTypes
             Case ItemKind.ChildHostelInfo
                 Dim o As New ClsClientChildrenHostelInfoAllowanceDetails2021(ParentRefID, IsYearly, usr)
