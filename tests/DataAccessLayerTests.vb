@@ -199,4 +199,15 @@ Public Class DataAccessLayerTests
         ClsDLDataManager.SaveDT(a.DSAllowanceTR.Tables("AllowanceTransport"), "SELECT * FROM AllowanceTransport WHERE 1=2")
         Assert.That(Stored("select AllowanceReceived from AllowanceTransport where AllowanceTransportSummaryId = '" & first & "' and PeriodTypeID = 1"), [Is].EqualTo(1600))
     End Sub
+
+    <Test>
+    Public Sub ChapterVIALineOf80CCHIsDescribedAlikeInBothRowsOfTheJsonImport()
+        ' A bare 80CCH line of 5000: the original row and its revised partner both name the Agnipath deduction.
+        Dim imp As New ClsDLImportFvuJson
+        imp.FileFinYear = 2026
+        Assert.That(imp.getChapVIAData({"7", "C6A", "1", "1", "1", "80CCH", "5000"}, "O1", "S1", ""), [Is].True)
+        Dim data As Object = GetType(ClsDLImportFvuJson).GetField("DatasetFVUJson", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(imp)
+        Assert.That({data.EmployeeChapVIADetailsList(0).Description, data.EmployeeChapVIADetailsRevisedList(0).Description},
+                    [Is].EqualTo({"Deduction under section 80CCH (Agnipath Scheme)", "Deduction under section 80CCH (Agnipath Scheme)"}))
+    End Sub
 End Class

@@ -150,6 +150,9 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 ' The 80TTA code gets the 80TTB description when EmpCatgID is S or O.
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = IIf(EmpCatgID = "S" Or EmpCatgID = "O", "Deduction under section 80TTB", "Deduction under section 80TTA")
+            ElseIf strSection = "80CCH" Then
+                DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
+                DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCH (Agnipath Scheme)"
 
             Else
                 ' Every code not matched above lands here, including OTHERS and 80CCH(1), so their
@@ -172,8 +175,7 @@ Partial Public Class ClsDLImportFvuJson
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCH (Agnipath Scheme)"
             End If
-            ' Before 2023, 80CCH(1) keeps the 80GGC text set above. A bare 80CCH has no rule in
-            ' the original row and always keeps 80GGC.
+            ' Before 2023, 80CCH(1) keeps the 80GGC text set above.
             If FileFinYear >= 2023 And strSection = "80CCH(1)" Then
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Section = "Others"
                 DatasetFVUJson.EmployeeChapVIADetailsList.Item(intcnt7).Description = "Deduction under section 80CCH(1) (Agnipath Scheme by Central Government)"
@@ -221,7 +223,7 @@ Partial Public Class ClsDLImportFvuJson
             End If
             DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Description = "  "
 
-            ' The mapping matches the original row except for the 80CCH branches and the absent
+            ' The mapping matches the original row except for the 80CCH(1) branch and the absent
             ' 2023 rule.
             If strSection = "80CCE" Then
                 DatasetFVUJson.EmployeeChapVIADetailsRevisedList.Item(intcnt7).Section = "80C"
