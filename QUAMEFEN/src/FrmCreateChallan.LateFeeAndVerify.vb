@@ -33,8 +33,6 @@ Partial Public Class FrmCreateChallan
                                     ShowMessage("Section 194IA is applicable from 01-June-2013", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                                     CboSection.SelectedIndex = 0
                                 End If
-                            Else
-                                CboSection.SelectedIndex = 0
                             End If
                         Else
                             If Mid(CboSection.Text, 1, 5).Trim.ToUpper = "194IA".ToUpper Then
