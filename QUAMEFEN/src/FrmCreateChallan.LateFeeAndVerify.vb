@@ -24,10 +24,10 @@ Partial Public Class FrmCreateChallan
                         End If
                         If gCurrentFinyear >= 2013 Then
                             If Mid(CboSection.Text, 1, 5).Trim.ToUpper = "194IA".ToUpper Then
-                                ' From 2013, 194IA is kept only when the deposit month text is
-                                ' exactly "JUNE " followed by the year. Any other month shows the
-                                ' message and resets the choice.
-                                If cmbTaxDepositMonthValue.Text.Trim.ToUpper = "JUNE " & gCurrentFinyear Then
+                                ' From 2013, 194IA is kept unless the deposit month is April or
+                                ' May 2013, before the section applied. Those two months show the
+                                ' message and reset the choice.
+                                If cmbTaxDepositMonthValue.Text.Trim.ToUpper <> "APRIL 2013" And cmbTaxDepositMonthValue.Text.Trim.ToUpper <> "MAY 2013" Then
 
                                 Else
                                     ShowMessage("Section 194IA is applicable from 01-June-2013", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
