@@ -911,6 +911,30 @@ Public Class SalaryScreenTests
     End Sub
 
     <Test>
+    Public Sub GratuityUnderTheActCountsAPartYearOfMoreThanSixMonthsAsAYear()
+        Dim emp As String = NewEmployee("LATA PILLAI", "ABMPP3355L")
+        Settings("G_DeducteeID") = emp
+        ClsDLDataManager.executequery("insert into EmployeeSalaryDetails (Salaryid, Orgid, Empid, FinYear, fld1a) values ('" & Guid.NewGuid.ToString & "', '" & CStr(Settings("gCurrentOrgID")) & "', '" & emp & "', 2026, 0)", False)
+        Dim f As New QUAMEFEN.frmGratuity
+        Dialogs.Answer(Sub() f.Show())
+        Dialogs.Answer(Sub() CType(f.Controls.Find("IsCoveredUnderPaymentOfGratuityAct1972", True)(0), CheckBox).Checked = True)
+        ' The dates picked, then the length-of-service pop-up opened and taken with its OK.
+        Dim counted = Function(joined As Date, retired As Date) As String
+                          CType(f.Controls.Find("JoiningDate", True)(0), DateTimePicker).Value = joined
+                          CType(f.Controls.Find("RetirementDate", True)(0), DateTimePicker).Value = retired
+                          Dialogs.Answer(Sub()
+                                             CType(f.Controls.Find("btnTotServiceYears", True)(0), Button).PerformClick()
+                                             CType(f.Controls.Find("RadButton1", True)(0), Telerik.WinControls.UI.RadButton).PerformClick()
+                                         End Sub)
+                          Return f.Controls.Find("txtTotServiceYears", True)(0).Text
+                      End Function
+        ' 9 years 6 months is 9 years; 9 years 6 months 1 day and 9 years 7 months are 10.
+        Dim years = {counted(#3/15/2010#, #9/15/2019#), counted(#3/15/2010#, #9/16/2019#), counted(#3/15/2010#, #10/15/2019#)}
+        f.Close()
+        Assert.That(years, [Is].EqualTo({"9", "10", "10"}))
+    End Sub
+
+    <Test>
     Public Sub VoluntaryRetirementKeepsTheRule2BATickedBeforeTheAmount()
         Dim emp As String = NewEmployee("ASHA IYER", "ABMPI3344L")
         Settings("G_DeducteeID") = emp

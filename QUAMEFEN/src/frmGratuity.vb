@@ -386,10 +386,9 @@ Public Class frmGratuity
             ServiceLengthDays.Text = ServiceLengthDaysPopup.Text
 
             If IsCoveredUnderPaymentOfGratuityAct1972.Checked Then
-                ' Under the Act, a part year counts as a full year only when months are at least 6
-                ' and days at least 1. For example, 9y 6m 1d gives 10, while 9y 6m 0d and 9y 7m 0d
-                ' give 9.
-                txtTotServiceYears.Text = IIf(CheckNumericValue(ServiceLengthMonthPopup.Text) >= 6 And CheckNumericValue(ServiceLengthDaysPopup.Text) >= 1, CheckNumericValue(ServiceLengthYearPopup.Text) + 1, CheckNumericValue(ServiceLengthYearPopup.Text))
+                ' Under the Act, a part year counts as a full year only when it is more than 6
+                ' months. For example, 9y 6m 1d and 9y 7m 0d give 10, while 9y 6m 0d gives 9.
+                txtTotServiceYears.Text = IIf(CheckNumericValue(ServiceLengthMonthPopup.Text) > 6 Or (CheckNumericValue(ServiceLengthMonthPopup.Text) = 6 And CheckNumericValue(ServiceLengthDaysPopup.Text) >= 1), CheckNumericValue(ServiceLengthYearPopup.Text) + 1, CheckNumericValue(ServiceLengthYearPopup.Text))
             Else
                 txtTotServiceYears.Text = CheckNumericValue(ServiceLengthYearPopup.Text)
             End If
