@@ -188,6 +188,57 @@ Public Class DeducteeAndImportTests
     End Sub
 
     <Test>
+    Public Sub DeducteesDeleteAnsweredNoDeletesNothingAfterARefusedDelete()
+        ' The deductee list of the workspace: two deductees selected, the second one used by a transaction; Delete Deductee
+        ' of the grid's right-click menu, Yes: refused. Then the third one, Delete Deductee, No: all three stay.
+        Dim BF = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'DELETE NO TEST', 0)", False)
+        For i = 1 To 3
+            ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, DeducteeType) values ('" & org & "', '" & Guid.NewGuid.ToString & "', " & i & ", 'PAYEE " & i & "', 'ABCPD000" & i & "D', 1)", False)
+        Next
+        ProgramSetting("gCurrentOrgID") = org
+        Dim forms As Object = GetType(QUAMEFEN.FrmRegular).Assembly.GetType("QUAMEFEN.My.MyProject").GetProperty("Forms", BF).GetValue(Nothing)
+        Dim regular = CType(forms.GetType().GetProperty("FrmRegular", BF).GetValue(forms), Form)
+        Dialogs.Answer(Sub() regular.Show())
+        Dim tree = CType(regular.Controls.Find("RadTreeView2", True)(0), TreeView), node = tree.Nodes.Find("NodeData", True)(0)
+        Dialogs.Answer(Sub() GetType(TreeView).GetMethod("OnNodeMouseClick", BF).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, node.Bounds.X + 5, node.Bounds.Y + 5)}))
+        Dim list = regular.Controls.Find("PnlMain", True)(0).Controls.OfType(Of QUAMEFEN.FrmEditDeductee)().Single()
+        Dim grid = CType(list.Controls.Find("Dgv_Deductee", True)(0), DataGridView)
+        Dim ids = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("DeducteeID").Value)).ToList()
+        ClsDLDataManager.executequery("insert into DeducteeTransactions2013 (Orgid, Transactionid, DeducteeId, Finyear) values ('" & org & "', '" & Guid.NewGuid.ToString & "', '" & ids(1) & "', 2026)", False)
+        ' A right-click posted on the row's first cell, the rows selected, then a click on the menu's Delete Deductee.
+        Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI"), msg = xplat.Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post = xplat.GetMethod("PostMessage", BF, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim click = Sub(target As Control, down As Integer, at As Point)
+                        For Each m In {down, down + 1}
+                            post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, m), New IntPtr(If(m = down, If(down = &H201, 1, 2), 0)), New IntPtr(at.Y * 65536 + at.X)})
+                        Next
+                        For k = 1 To 10
+                            Threading.Thread.Sleep(20) : Application.DoEvents()
+                        Next
+                    End Sub
+        Dim delete = Sub(rows As Integer(), reply As DialogResult)
+                         Dim r = grid.GetCellDisplayRectangle(0, rows.Last(), False)
+                         Dialogs.Answer(Sub()
+                                            click(grid, &H204, New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                                            For Each row In rows
+                                                grid.Rows(row).Selected = True
+                                            Next
+                                            Dim strip = Array.Find(GetType(QUAMEFEN.FrmEditDeductee).GetFields(BF), Function(f) f.Name = "ctr").GetValue(list)
+                                            Dim item = CType(strip, ContextMenuStrip).Items(2).Bounds
+                                            GetType(Control).GetMethod("OnMouseClick", BF).Invoke(strip, {New MouseEventArgs(MouseButtons.Left, 1, item.X + item.Width \ 2, item.Y + item.Height \ 2, 0)})
+                                        End Sub, reply)
+                     End Sub
+        delete({0, 1}, DialogResult.Yes)
+        Dim afterRefusal = CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeMaster where OrgId = '" & org & "'"))
+        delete({2}, DialogResult.No)
+        Dim afterNo = CInt(ClsDLDataManager.GetScalarValue("select count(*) from DeducteeMaster where OrgId = '" & org & "'"))
+        Dialogs.Answer(Sub() regular.Dispose())
+        Assert.That({afterRefusal, afterNo}, [Is].EqualTo({3, 3}))
+    End Sub
+
+    <Test>
     Public Sub TheAttachScreenListsTheFilesOfTheChosenDeductee()
         Dim org As String = Guid.NewGuid.ToString, ded As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'ATTACH TEST', 0)", False)

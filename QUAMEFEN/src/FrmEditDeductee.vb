@@ -589,6 +589,9 @@ Public Class FrmEditDeductee
                         ' before anything is deleted.
                         Dim DeducteeUsed As String = "select distinct DeducteeId from (select DeducteeId from DeducteeTransactions union Select DeducteeId from DeducteeTransactions2013 UNION SELECT Empid AS DeducteeId FROM EmployeePensionDetails UNION SELECT Empid AS DeducteeId FROM EmployeePensionDetailsRevised) A"
                         Dim DuctDetail As DataTable = ClsDLDataManager.getTable(DeducteeUsed, True, False)
+                        ' The shared buffer is emptied first: only the deletes confirmed below run, not those
+                        ' left from an earlier delete.
+                        Array.Clear(GlobalRevisedFunction.str, 0, GlobalRevisedFunction.str.Length)
                         If (ShowMessage("Do you wish to delete the selected Deductee?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, Nothing)) = Windows.Forms.DialogResult.Yes Then
                             If Dgv_Deductee.SelectedRows.Count > 0 Then
 

@@ -499,6 +499,9 @@ Public Class FrmEditDeductee15GH
                         ' in memory below.
                         Dim SQl As String = "select distinct DeducteeId from (select DeducteeId from DeducteeTransactions union Select DeducteeId from DeducteeTransactions2013) A"
                         Dim dtDeductee As DataTable = ClsDLDataManager.getTable(SQl, True, False)
+                        ' The shared buffer is emptied first: only the deletes confirmed below run, not those
+                        ' left from an earlier delete.
+                        Array.Clear(GlobalRevisedFunction.str, 0, GlobalRevisedFunction.str.Length)
 
                         If ShowMessage("Do you wish to delete the selected Deductee?", MessageBoxButtons.YesNo, sProdName, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, Nothing) = System.Windows.Forms.DialogResult.Yes Then
                             If Dgv_Deductee.SelectedRows.Count > 0 Then
