@@ -67,11 +67,14 @@ Partial Public Class FrmPensionDetails2021
                                             .CurrentRow.Cells.Item(7).ReadOnly = False
                                         Case Else
                                             ' On the add-new row, an entry in column 5 that
-                                            ' matches none of these clears columns 6 and 7.
+                                            ' matches none of these clears columns 6 and 7 when
+                                            ' they hold the pair filled in for an earlier choice.
                                             ' Existing rows keep their values in that case.
-                                            .CurrentRow.Cells.Item(6).Value = ""
+                                            If Convert.ToString(.CurrentRow.Cells.Item(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells.Item(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells.Item(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                                .CurrentRow.Cells.Item(6).Value = ""
+                                                .CurrentRow.Cells.Item(7).Value = ""
+                                            End If
                                             .CurrentRow.Cells.Item(6).ReadOnly = False
-                                            .CurrentRow.Cells.Item(7).Value = ""
                                             .CurrentRow.Cells.Item(7).ReadOnly = False
                                     End Select
                                 End If

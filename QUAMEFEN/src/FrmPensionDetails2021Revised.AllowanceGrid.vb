@@ -75,9 +75,11 @@ Partial Public Class FrmPensionDetails2021Revised
                                         .CurrentRow.Cells(6).ReadOnly = False
                                         .CurrentRow.Cells(7).ReadOnly = False
                                     Else
-                                        .CurrentRow.Cells(6).Value = ""
+                                        If Convert.ToString(.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                            .CurrentRow.Cells(6).Value = ""
+                                            .CurrentRow.Cells(7).Value = ""
+                                        End If
                                         .CurrentRow.Cells(6).ReadOnly = False
-                                        .CurrentRow.Cells(7).Value = ""
                                         .CurrentRow.Cells(7).ReadOnly = False
                                     End If
                                 End If

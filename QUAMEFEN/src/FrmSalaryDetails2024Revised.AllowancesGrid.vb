@@ -76,11 +76,14 @@ Partial Public Class FrmSalaryDetails2024Revised
                                         .CurrentRow.Cells(7).ReadOnly = False
                                     Case Else
                                         ' Only the add-new row clears section and description for
-                                        ' an unrecognised allowance; an existing row keeps what it
-                                        ' holds.
-                                        .CurrentRow.Cells(6).Value = ""
+                                        ' an unrecognised allowance, and only when they hold the pair
+                                        ' filled in for an earlier choice; an existing row keeps what
+                                        ' it holds.
+                                        If Convert.ToString(.CurrentRow.Cells(6).Value) <> "" AndAlso Convert.ToString(.CurrentRow.Cells(7).Value).EndsWith(Convert.ToString(.CurrentRow.Cells(6).Value), StringComparison.OrdinalIgnoreCase) Then
+                                            .CurrentRow.Cells(6).Value = ""
+                                            .CurrentRow.Cells(7).Value = ""
+                                        End If
                                         .CurrentRow.Cells(6).ReadOnly = False
-                                        .CurrentRow.Cells(7).Value = ""
                                         .CurrentRow.Cells(7).ReadOnly = False
                                 End Select
                             End If
