@@ -280,6 +280,44 @@ Public Class StartTests
         IO.File.Delete(zip)
     End Sub
 
+    ' An organisation backup saved in a folder whose name holds ".zip", opened on the restore page and left for the
+    ' backup page: the working folder is the one named after the file, and the folder that the path without every
+    ' ".zip" names, with the user's own file in it, is left alone.
+    <Test>
+    Public Sub AnOrganisationBackupInAFolderNamedWithZipLeavesOtherFoldersAlone()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'TAPTI ORG', 0)", False)
+        ClsDLDataManager.executequery("insert into OrgTDSDetail (OrgId, PAN, TAN) values ('" & org & "', 'AAAPA1234A', 'PNET12345A')", False)
+        Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Dim zip As String = IO.Path.Combine(root, "mail.zip.saved", "tapti.zip")
+        Dim notes As String = IO.Path.Combine(root, "mail.saved", "tapti", "notes.txt")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(zip))
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(notes))
+        IO.File.WriteAllText(notes, "kept")
+        GetType(QUAMEFEN.FrmMDI).Assembly.GetType("QUAMEFEN.modCommon").GetField("strUser").SetValue(Nothing, ClsDLDataManager.GetScalarValue("select UserID from UserMaster where LoginID = 'admin'")) ' as the sign-in sets it
+        Dim mdi = ShownMainWindow()
+        Dim main = CType(mdi.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        Dialogs.Answer(Sub() main.SelectedPage = CType(mdi.Controls.Find("PageBack", True)(0), Telerik.WinControls.UI.RadPageViewPage))
+        Dim f = CType(mdi.Controls.Find("frmBackupRestore", True)(0), Form)
+        Dim pages = CType(f.Controls.Find("RadPageView1", True)(0), Telerik.WinControls.UI.RadPageView)
+        Dim page = Function(name As String) CType(f.Controls.Find(name, True)(0), Telerik.WinControls.UI.RadPageViewPage)
+        Dim button = Function(name As String) CType(f.GetType().GetField("_" & name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ToolStripItem)
+        pages.SelectedPage = page("RadPageViewPage2")
+        For Each r In CType(f.Controls.Find("DgvBack", True)(0), Telerik.WinControls.UI.RadGridView).Rows
+            If r.Cells(4).Value.ToString() = org Then r.Cells(0).Value = True
+        Next
+        Dialogs.Answer(Sub() button("CommandBarButton5").PerformClick(), fileName:=zip)
+        Dim kept As New List(Of Boolean) From {IO.File.Exists(zip), IO.File.Exists(notes)}
+        CType(f.Controls.Find("optRestore", True)(0), RadioButton).Checked = True
+        Dialogs.Answer(Sub() pages.SelectedPage = page("RadPageViewPage3"), fileName:=zip)
+        kept.AddRange({pages.SelectedPage Is page("RadPageViewPage3"), IO.File.Exists(notes)})
+        Dialogs.Answer(Sub() pages.SelectedPage = page("RadPageViewPage1"))
+        kept.AddRange({IO.File.Exists(notes), IO.Directory.Exists(IO.Path.Combine(root, "mail.zip.saved", "tapti"))})
+        mdi.Dispose()
+        IO.Directory.Delete(root, True)
+        Assert.That(kept, [Is].EqualTo({True, True, True, True, True, False}))
+    End Sub
+
     <Test>
     Public Sub UserManagementRefusesUnequalPasswordsThenCreatesAReadOnlyUser()
         Dim f As New QUAMEFEN.frmUserinfo

@@ -10,8 +10,8 @@ Partial Public Class frmBackupRestore
     Private Sub frmBackupRestore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Removes the folder named like ResFilePath minus its extension, along with everything in
         ' it; for example "C:\x\Res.mdb" maps to "C:\x\Res".
-        If IO.Directory.Exists(Replace(ResFilePath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(ResFilePath)), "")) Then
-            IO.Directory.Delete(Replace(ResFilePath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(ResFilePath)), ""), True)
+        If IO.Directory.Exists(System.IO.Path.ChangeExtension(ResFilePath, Nothing)) Then
+            IO.Directory.Delete(System.IO.Path.ChangeExtension(ResFilePath, Nothing), True)
         End If
         Me.optBackUp.Checked = False
         Me.optRepair.Checked = False

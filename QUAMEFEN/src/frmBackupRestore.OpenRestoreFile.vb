@@ -36,8 +36,8 @@ Partial Public Class frmBackupRestore
         ResFilePath = fpath
         ' Extraction goes to a folder named after the ZIP without its extension, e.g.
         ' D:\Backups\Org1.zip extracts to D:\Backups\Org1.
-        If Directory.Exists(Replace(fpath, Path.GetExtension(Path.GetFileName(fpath)), "")) = False Then
-            Directory.CreateDirectory(Replace(fpath, Path.GetExtension(Path.GetFileName(fpath)), ""))
+        If Directory.Exists(Path.ChangeExtension(fpath, Nothing)) = False Then
+            Directory.CreateDirectory(Path.ChangeExtension(fpath, Nothing))
         End If
         Try
             Try
@@ -57,7 +57,7 @@ Partial Public Class frmBackupRestore
             End Try
         Catch ex As Exception
             ShowMessage("Invalid File !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-            System.IO.Directory.Delete(Replace(fpath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(fpath)), ""), True)
+            System.IO.Directory.Delete(System.IO.Path.ChangeExtension(fpath, Nothing), True)
             Exit Function
         End Try
 
@@ -67,11 +67,11 @@ Partial Public Class frmBackupRestore
         Try
             ' The backup data is expected as an XML file named after the ZIP inside that folder,
             ' e.g. D:\Backups\Org1\Org1.xml.
-            rDs.ReadXml(Replace(fpath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(fpath)), "") & "\" & Replace(System.IO.Path.GetFileName(fpath), System.IO.Path.GetExtension(System.IO.Path.GetFileName(fpath)), "") & ".xml")
+            rDs.ReadXml(System.IO.Path.ChangeExtension(fpath, Nothing) & "\" & Replace(System.IO.Path.GetFileName(fpath), System.IO.Path.GetExtension(System.IO.Path.GetFileName(fpath)), "") & ".xml")
 
         Catch ex As Exception
             ShowMessage("Invalid File !!!", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-            System.IO.Directory.Delete(Replace(fpath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(fpath)), ""), True)
+            System.IO.Directory.Delete(System.IO.Path.ChangeExtension(fpath, Nothing), True)
             Exit Function
         End Try
 
@@ -152,7 +152,7 @@ Partial Public Class frmBackupRestore
 
         If NotEligibleForImport Then
             ShowMessage("You are using the older version of the organization. So it is not possible to restore the organization.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            System.IO.Directory.Delete(Replace(fpath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(fpath)), ""), True)
+            System.IO.Directory.Delete(System.IO.Path.ChangeExtension(fpath, Nothing), True)
             Exit Function
         End If
         Try

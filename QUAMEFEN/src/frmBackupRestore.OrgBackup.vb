@@ -54,8 +54,8 @@ Partial Public Class frmBackupRestore
                 FileName = Replace(Path.GetFileName(strName), Path.GetExtension(Path.GetFileName(strName)), "")
                 ' The working folder is the chosen path without its extension. C:\Bk\Data.zip
                 ' gives C:\Bk\Data. It is reused if it already exists.
-                If Directory.Exists(Replace(strName, Path.GetExtension(Path.GetFileName(strName)), "")) = False Then
-                    Directory.CreateDirectory(Replace(strName, Path.GetExtension(Path.GetFileName(strName)), ""))
+                If Directory.Exists(Path.ChangeExtension(strName, Nothing)) = False Then
+                    Directory.CreateDirectory(Path.ChangeExtension(strName, Nothing))
                 End If
                 ' A VB array bound of 151 gives 152 slots, 0 to 151. Only 0 to 150 are filled
                 ' below, so slot 151 always stays Nothing.
@@ -303,7 +303,7 @@ Partial Public Class frmBackupRestore
                 End Try
                 ' The schema is written with the data so that column types can be rebuilt from the
                 ' file alone. For C:\Bk\Data.zip this writes C:\Bk\Data\Data.xml.
-                ds.WriteXml(Replace(strName, Path.GetExtension(Path.GetFileName(strName)), "") + "\" & FileName & ".xml", XmlWriteMode.WriteSchema)
+                ds.WriteXml(Path.ChangeExtension(strName, Nothing) + "\" & FileName & ".xml", XmlWriteMode.WriteSchema)
                 Try
                     ' If zipping fails, PolarZIPLight.dll is registered silently with regsvr32 and
                     ' the zip is tried once more.
@@ -328,8 +328,8 @@ Partial Public Class frmBackupRestore
                     CreatePasswordZip(strName)
                 End Try
                 ' The working folder is deleted recursively, with everything inside it.
-                Directory.Delete(Replace(strName, Path.GetExtension(Path.GetFileName(strName)), ""), True)
-                ShowMessage("Backup taken successfully at " & Replace(strName, Path.GetExtension(Path.GetFileName(strName)), "") & "\" & FileName & ".zip !!!.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
+                Directory.Delete(Path.ChangeExtension(strName, Nothing), True)
+                ShowMessage("Backup taken successfully at " & Path.ChangeExtension(strName, Nothing) & "\" & FileName & ".zip !!!.", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
             End If
         End If
     End Sub

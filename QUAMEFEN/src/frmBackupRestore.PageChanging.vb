@@ -13,11 +13,11 @@ Partial Public Class frmBackupRestore
     Private Sub RadPageView1_SelectedPageChanging(sender As Object, e As RadPageViewCancelEventArgs) Handles RadPageView1.SelectedPageChanging
         Select Case DirectCast(e.Page, RadPageViewPage).Name
             Case "RadPageViewPage1"
-                ' The extraction folder is the restore file path with its extension removed,
-                ' compared case-insensitively. For example, "D:\Bak\data.ZIP" gives "D:\Bak\data".
+                ' The extraction folder is the restore file path with its extension removed.
+                ' For example, "D:\Bak\data.ZIP" gives "D:\Bak\data".
                 ' It is deleted recursively with everything in it.
-                If Directory.Exists(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text)) Then
-                    Directory.Delete(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text), True)
+                If Directory.Exists(Path.ChangeExtension(ResFilePath, Nothing)) Then
+                    Directory.Delete(Path.ChangeExtension(ResFilePath, Nothing), True)
                 End If
                 PartialBackup.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
                 PartialRestore.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
@@ -30,8 +30,8 @@ Partial Public Class frmBackupRestore
                 lblGuidance.Text = "To take Backup press Start Backup button."
                 optBackUp.Checked = True
             Case "RadPageViewPage2"
-                If Directory.Exists(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text)) Then
-                    Directory.Delete(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text), True)
+                If Directory.Exists(Path.ChangeExtension(ResFilePath, Nothing)) Then
+                    Directory.Delete(Path.ChangeExtension(ResFilePath, Nothing), True)
                 End If
                 PartialRestore.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
                 FullBackup.Visibility = Telerik.WinControls.ElementVisibility.Collapsed
@@ -39,8 +39,8 @@ Partial Public Class frmBackupRestore
                 PartialBackup.DesiredLocation = iLoc
                 LoadGrid()
             Case "RadPageViewPage3"
-                If Directory.Exists(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text)) Then
-                    Directory.Delete(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text), True)
+                If Directory.Exists(Path.ChangeExtension(ResFilePath, Nothing)) Then
+                    Directory.Delete(Path.ChangeExtension(ResFilePath, Nothing), True)
                 End If
                 ' If the restore file cannot be opened, the switch is cancelled and the toolbar is
                 ' left as it was.
@@ -53,8 +53,8 @@ Partial Public Class frmBackupRestore
                     PartialRestore.DesiredLocation = iLoc
                 End If
             Case "RadPageViewPage4"
-                If Directory.Exists(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text)) Then
-                    Directory.Delete(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text), True)
+                If Directory.Exists(Path.ChangeExtension(ResFilePath, Nothing)) Then
+                    Directory.Delete(Path.ChangeExtension(ResFilePath, Nothing), True)
                 End If
                 If OpenRestore(DgvResTDS) = False Then
                     e.Cancel = True
@@ -66,8 +66,8 @@ Partial Public Class frmBackupRestore
                 End If
 
             Case "RadPageViewPage5"
-                If Directory.Exists(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text)) Then
-                    Directory.Delete(Replace(ResFilePath, Path.GetExtension(Path.GetFileName(ResFilePath)), "", , , CompareMethod.Text), True)
+                If Directory.Exists(Path.ChangeExtension(ResFilePath, Nothing)) Then
+                    Directory.Delete(Path.ChangeExtension(ResFilePath, Nothing), True)
                 End If
                 RestoreMdbBackUpSqlDB()
                 ' fTab must be set before this page is chosen. It reloads the organisation list on

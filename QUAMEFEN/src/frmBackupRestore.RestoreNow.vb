@@ -344,8 +344,8 @@ Partial Public Class frmBackupRestore
 
         ' The temporary folder is the backup path with its extension removed. For example,
         ' Backup\Org1.zip gives the folder Backup\Org1, which is deleted with everything in it.
-        If System.IO.Directory.Exists(Strings.Replace(ResFilePath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(ResFilePath)), "", 1, -1, CompareMethod.Text)) Then
-            System.IO.Directory.Delete(Strings.Replace(ResFilePath, System.IO.Path.GetExtension(System.IO.Path.GetFileName(ResFilePath)), "", 1, -1, CompareMethod.Text), True)
+        If System.IO.Directory.Exists(System.IO.Path.ChangeExtension(ResFilePath, Nothing)) Then
+            System.IO.Directory.Delete(System.IO.Path.ChangeExtension(ResFilePath, Nothing), True)
         End If
         ' The loaded backup is released so the restored dataset is not used again after this
         ' point.

@@ -298,14 +298,14 @@ Partial Module modCommon
 
     ''' <summary>Zips the working folder of a backup (sZipFile without its extension) into sZipFile.</summary>
     Public Sub CreatePasswordZip(ByVal sZipFile As String)
-        Dim sFolder As String = Replace(sZipFile, Path.GetExtension(Path.GetFileName(sZipFile)), "")
+        Dim sFolder As String = Path.ChangeExtension(sZipFile, Nothing)
         If File.Exists(sZipFile) Then File.Delete(sZipFile)
         ZipFile.CreateFromDirectory(sFolder, sZipFile)
     End Sub
 
     ''' <summary>Extracts a backup zip into the folder of the same name beside it.</summary>
     Public Sub ExtractPasswordZip(ByVal sZipFile As String)
-        Dim sFolder As String = Replace(sZipFile, Path.GetExtension(Path.GetFileName(sZipFile)), "")
+        Dim sFolder As String = Path.ChangeExtension(sZipFile, Nothing)
         Using z As ZipArchive = ZipFile.OpenRead(sZipFile)
             For Each en As ZipArchiveEntry In z.Entries
                 Dim sOut As String = Path.Combine(sFolder, en.FullName)
