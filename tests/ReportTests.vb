@@ -206,6 +206,25 @@ Public Class ReportTests
         f.Close()
     End Sub
 
+    ' A layout whose report file is missing brings its error; the layout chosen next still gets its report.
+    <Test>
+    Public Sub ReportOfTheNextLayoutIsBuiltAfterALayoutWithoutItsFile()
+        Dim org As String = OpenOrganisation("Missing Layout Co")
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "reports"))
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(Program.Location), "reports", "frmTaxDepositReport2013.rpt"), IO.Path.Combine(Application.StartupPath, "reports", "frmTaxDepositReport2013.rpt"), True)
+        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "reports", "frmtaxchallandepositreport2016.rpt"))
+        Dim f As Form = DefaultForm("frmEntryTaxReport")
+        Dialogs.Answer(Sub() f.Show())
+        Dim layout = CType(Member(f, "tlscmbChallan"), Telerik.WinControls.UI.CommandBarDropDownList).List
+        Dim told = Dialogs.Answer(Sub() layout.SelectedIndex = layout.FindStringExact("With Deductee"))
+        Dialogs.Answer(Sub() layout.SelectedIndex = layout.FindStringExact("All"))
+        Dim shown = f.GetType().GetField("crTaxReportViewer", BF).GetValue(f).ReportSource
+        f.Close()
+        Assert.That(told, [Is].Not.Empty)
+        Assert.That(shown, [Is].Not.Null)
+        Assert.That(shown.RecordSelectionFormula, Does.Contain(org))
+    End Sub
+
     <Test>
     Public Sub PivotReportIsExportedToExcel()
         OpenOrganisation("Pivot Co")

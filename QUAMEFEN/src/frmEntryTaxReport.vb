@@ -22,8 +22,8 @@ Public Class frmEntryTaxReport
     Dim loadFlag As Boolean = False
 
     ''' <summary>
-    ''' Cleared while loadReport builds a report and set again only after the viewer has a source.
-    ''' loadReport does nothing while it is False.
+    ''' Cleared while loadReport builds a report and set again when the build ends, also when it
+    ''' fails. loadReport does nothing while it is False.
     ''' </summary>
     Dim reportflag As Boolean = True
     Dim sec As New GenricClass.Section
@@ -390,6 +390,7 @@ Public Class frmEntryTaxReport
             End If
 
         Catch ex As Exception
+            reportflag = True
             Call getErrorMsg()
             Clslogger.LogInfo(ex)
         End Try
