@@ -446,6 +446,8 @@ Retry:
             For Each c As Cookie In response.Cookies
                 pLocalCookeis.Add(c)
             Next
+            response.Close()
+            request = WebRequest.Create("https://onlineservices.tin.egov-nsdl.com/TIN/CaptchaEtbafServlet")
             request.KeepAlive = True
             request.ContentType = "application/x-www-form-urlencoded"
             request.CookieContainer = pLocalCookeis
