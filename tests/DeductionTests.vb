@@ -772,4 +772,15 @@ Public Class DeductionTests
         Dialogs.Answer(Sub() CType(DefaultForm("FrmRegular"), Form).Dispose())
         Assert.That(saved, [Is].EqualTo("1064 100000.0"), String.Join(" | ", said))
     End Sub
+    <Test>
+    Public Sub TheOptionPanelRefusedForWantOfAnOptionAsksAgainAtTheNextDateChange()
+        ' Section 393(2)-2 (1040) of a 27Q deduction: a change of the payment date confirms the option panel, which asks for
+        ' an option while none is ticked; the next change, still with none ticked, runs the confirm again and asks again.
+        Dim editor As Form = NewDeductionFor("Option Again Co", "ARUN MEHTA", "ABCPM5566A", "1040", "27Q")
+        Dim c = Function(n As String) CObj(editor.Controls.Find(n, True)(0))
+        Dim asked = Function(day As Integer) Dialogs.Answer(Sub() c("DateTimePicker1").Value = New Date(2026, 5, day)).Count
+        Dim counts = {asked(20), asked(21)}
+        Dialogs.Answer(Sub() DefaultForm("FrmRegular").Dispose())
+        Assert.That(counts, [Is].EqualTo({1, 1}))
+    End Sub
 End Class

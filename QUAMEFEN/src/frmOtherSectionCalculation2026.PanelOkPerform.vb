@@ -497,8 +497,9 @@ LoopHere:
             Catch ex As Exception
                 getErrorMsg()
                 Call Clslogger.LogInfo(ex)
+            Finally
+                BtnPanelOkClick = False
             End Try
-            BtnPanelOkClick = False
         End If
     End Sub
 End Class
