@@ -238,7 +238,7 @@ Partial Public Class frmOtherSectionCalculation2026
                             Case "UTI", "Life Insurance Corporation", "Banking/Financial Institution", "Non-Domestic Company", "Offshore Fund", "Foreign Institution"
                                 SelectOption1 = "1"
                             Case "Individual", "Non-Resident", "Non-Resident HUF", "Co-operative Society", "Firm", "Local Authority" '21 to 23 Resident non-corporate, HUF, firm, local authority,
-                                SelectOption1 = "1"
+                                SelectOption1 = "A"
                         End Select
                         SelectOption2 = SelectOption1 '2 for Others & 3) Foreign company
                     ElseIf FinY >= 2015 And formcode = "27Q" And (Me.cmbOtherSectionCode.Text = "393(2)-7" Or Me.cmbOtherSectionCode.Text = "393(2)-8") Then

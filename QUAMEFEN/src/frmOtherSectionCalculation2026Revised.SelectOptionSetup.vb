@@ -219,7 +219,7 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                                 Case "UTI", "Life Insurance Corporation", "Banking/Financial Institution", "Non-Domestic Company", "Offshore Fund", "Foreign Institution"
                                     SelectOption1 = "1"
                                 Case "Individual", "Non-Resident", "Non-Resident HUF", "Co-operative Society", "Firm", "Local Authority"
-                                    SelectOption1 = "1"
+                                    SelectOption1 = "A"
                             End Select
                             SelectOption2 = SelectOption1
                         ElseIf FinY >= 2015 And formcode = "27Q" And (cmbOtherSectionCode.Text = "393(2)-7" Or cmbOtherSectionCode.Text = "393(2)-8") Then
@@ -1148,7 +1148,8 @@ Partial Public Class frmOtherSectionCalculation2026Revised
                             Else
 
                                 ' SelectOption2 must be exactly "1" or "A" here. The earlier 27Q
-                                ' branch for this code sets "1" for the listed payee types.
+                                ' branch for this code sets "1" for company payees and "A" for
+                                ' the others listed.
                                 If SelectOption2 = "1" Then
                                     txtOtherRateTDSAct.Text = "40"
                                     If IsFormShown = True Then txtOtherRateTDSOth.Text = "40"
