@@ -128,6 +128,16 @@ Public Class DataAccessLayerTests
     End Sub
 
     <Test>
+    Public Sub TheRevisedSalaryListQueryReadsTheDeducteesSalary()
+        Dim org As String = Guid.NewGuid.ToString, emp As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into DeducteeMasterRevised (OrgId, DeducteeID, DeducteeCode, FirstName, PAN, Quarter) values ('" & org & "', '" & emp & "', 1, 'F KHAN', 'ABCPK5555F', 4)", False)
+        ClsDLDataManager.executequery("insert into EmployeesalaryDetails (Orgid, Empid, Salaryid, FinYear, fld1a) values ('" & org & "', '" & emp & "', '" & Guid.NewGuid.ToString & "', 2024, 500000)", False)
+        Dim dt As DataTable = Nothing
+        Dialogs.Answer(Sub() dt = ClsDLDataManager.getTable(ClsDLDataManager.ReturnQueryStr("EditSalary", org, "2024", "", "", "", True, "4"), False))
+        Assert.That(dt.Rows.Cast(Of DataRow)().Select(Function(r) r("FirstName").ToString()), [Is].EqualTo({"F KHAN"}))
+    End Sub
+
+    <Test>
     Public Sub APanWithAQuoteIsFoundAmongTheDeductorsDeductees()
         Dim org As String = Guid.NewGuid.ToString
         ClsDLDataManager.executequery("insert into DeducteeMaster (OrgId, DeducteeID, DeducteeCode, FirstName, PAN) values ('" & org & "', '" & Guid.NewGuid.ToString & "', 1, 'E PAUL', 'ABCP''1234E')", False)
