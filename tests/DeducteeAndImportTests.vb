@@ -434,6 +434,33 @@ Public Class DeducteeAndImportTests
     End Sub
 
     <Test>
+    Public Sub AnEmployeeNamedWithAnApostropheIsImportedOnceUnderThatName()
+        ' Two salary lines of one employee whose name has an apostrophe.
+        Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
+        Dim sd = rec(100, New Dictionary(Of Integer, String) From {{1, "SD"}, {2, "1"}, {3, "1"}, {4, "A"}, {6, "ABCPD1234S"}, {8, "PETER D'SOUZA"}, {9, "G"}, {10, "01042024"}, {11, "31032025"}, {12, "600000"}, {77, "0"}, {78, "0"}, {79, "N"}})
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24QAPOS.tds")
+        IO.File.WriteAllLines(file, {
+            rec(18, New Dictionary(Of Integer, String) From {{0, "1"}, {1, "FH"}, {2, "NS1"}, {3, "R"}, {4, "01042025"}, {5, "1"}, {6, "D"}, {7, "DELT54327B"}, {8, "1"}, {9, "VALRELIX"}}),
+            rec(72, New Dictionary(Of Integer, String) From {{0, "2"}, {1, "BH"}, {2, "1"}, {3, "1"}, {4, "24Q"}, {12, "DELT54327B"}, {14, "AAACT4327B"}, {16, "202425"}, {17, "Q4"}, {18, "APOSTROPHE TRADERS"}, {20, "12"}, {21, "MG ROAD"}, {23, "CP"}, {24, "NEW DELHI"}, {25, "9"}, {26, "110001"}, {27, "a@b.com"}, {28, "011"}, {29, "23456789"}, {30, "N"}, {31, "K"},
+                {32, "ANIL SHARMA"}, {33, "DIRECTOR"}, {34, "12"}, {35, "MG ROAD"}, {37, "CP"}, {38, "NEW DELHI"}, {39, "9"}, {40, "110001"}, {41, "a@b.com"}, {42, "9876543210"}, {43, "011"}, {44, "23456789"}, {45, "N"}, {47, "9876543210"}, {58, "ABCPS1234A"}}),
+            "3" & sd, "4" & sd})
+        Dim user As String = ClsDLDataManager.GetScalarValue("select top 1 UserId from UserMaster")
+        Dim imp As New ClsDLImportFvu
+        ClsDLImportFvu.IsOrgExistRevised = False
+        Dim ds As DataSet = Nothing, saved As Boolean
+        Dialogs.Answer(Sub()
+                           ds = imp.GetFVUinDataset(file, user, New ProgressBar)
+                           saved = imp.SaveData(user, New ProgressBar, 12)
+                       End Sub)
+        Assert.That({ds IsNot Nothing, saved}, [Is].EqualTo({True, True}))
+        Dim org As String = ClsDLDataManager.GetScalarValue("select Orgid from OrgTDSDetail where TAN = 'DELT54327B'")
+        Dim names = Function(table As String) ClsDLDataManager.getTable("select FirstName from " & table & " where Orgid = '" & org & "'", False).Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()).ToArray()
+        ' One employee, kept under the name in the file, and one correction copy of him.
+        Assert.That(names("DeducteeMaster"), [Is].EqualTo({"PETER D'SOUZA"}))
+        Assert.That(names("DeducteeMasterRevised"), [Is].EqualTo({"PETER D'SOUZA"}))
+    End Sub
+
+    <Test>
     Public Sub ATextReturnsSalaryKeepsTheRebateOutOfTheOtherIncomeAndTheTax()
         Dim rec = Function(n As Integer, vals As Dictionary(Of Integer, String)) String.Join("^", Enumerable.Range(0, n).Select(Function(i) If(vals.ContainsKey(i), vals(i), "")))
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "TEST24QSAL.txt")

@@ -151,7 +151,9 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("Empid") = DeducteeID
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeID") = DeducteeID
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PAN") = emitems(6)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("FirstName") = ReplaceExtraSpaces(emitems(8))
+                    ' The quotes that ReplaceExtraSpaces doubles are put back, so the name is stored as in
+                    ' the file and the name lookups above find it.
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("FirstName") = ReplaceExtraSpaces(emitems(8)).Replace("''", "'")
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeCode") = DeducteeCode
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Recordflag") = "O"
@@ -215,7 +217,7 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(Datarowno)("Empid") = DeducteeID
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeID") = DeducteeID
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("PAN") = emitems(6)
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("FirstName") = ReplaceExtraSpaces(emitems(8))
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("FirstName") = ReplaceExtraSpaces(emitems(8)).Replace("''", "'")
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("DeducteeCode") = FoundDeducteeCode
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(DRow)("Recordflag") = "O"

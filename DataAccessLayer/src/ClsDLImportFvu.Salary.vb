@@ -217,7 +217,9 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("EmployeesalaryDetails").Rows(j).Item("Empid") = Empid
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DeducteeID") = Empid
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("PAN") = emitems(6)
-                        DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("FirstName") = ReplaceExtraSpaces(emitems(8).Replace("'", "''").Replace("   ", "  ").Replace("  ", " "))
+                        ' The quotes that ReplaceExtraSpaces doubles are put back, so the name is stored as
+                        ' in the file and the name lookups above find it.
+                        DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("FirstName") = ReplaceExtraSpaces(emitems(8).Replace("   ", "  ").Replace("  ", " ")).Replace("''", "'")
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("Orgid") = Orgid
                         DatasetFVU.Tables("DeducteeMaster").Rows(i).Item("DeducteeCode") = DeducteeCode
                         ' No employee code of its own in the file: known by its Sr. No. (EMPCODE), as on the deductee form, for the Annexure II import.
@@ -239,7 +241,7 @@ Partial Public Class ClsDLImportFvu
                         DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("Empid") = Empid
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DeducteeID") = Empid
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("PAN") = emitems(6)
-                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("FirstName") = ReplaceExtraSpaces(emitems(8).Replace("'", "''").Replace("   ", "  ").Replace("  ", " "))
+                        DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("FirstName") = ReplaceExtraSpaces(emitems(8).Replace("   ", "  ").Replace("  ", " ")).Replace("''", "'")
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Orgid") = Orgid
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("DeducteeCode") = DeducteeCode
                         DatasetFVU.Tables("DeducteeMasterRevised").Rows(k).Item("Recordflag") = "O"
@@ -320,10 +322,9 @@ Partial Public Class ClsDLImportFvu
                     DatasetFVU.Tables("EmployeesalaryDetailsRevised").Rows(j).Item("Empid") = Empid
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DeducteeID") = Empid
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("PAN") = emitems(6)
-                    ' Runs of quotes are first cut to one and then doubled, so "D'''Souza" becomes
-                    ' "D''Souza". New rows above store the name after doubling without this
-                    ' collapse.
-                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("FirstName") = ReplaceExtraSpaces(Regex.Replace(emitems(8), "'+", "'")).Replace("'", "''").Replace("   ", "  ").Replace("  ", " ")
+                    ' Runs of quotes are first cut to one, so "D'''Souza" becomes "D'Souza". New rows
+                    ' above store the name without this collapse.
+                    DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("FirstName") = ReplaceExtraSpaces(Regex.Replace(emitems(8), "'+", "'")).Replace("''", "'").Replace("   ", "  ").Replace("  ", " ")
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("Orgid") = Orgid
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("DeducteeCode") = DeducteeCodeValue
                     DatasetFVU.Tables("DeducteeMasterRevised").Rows(c).Item("Recordflag") = "O"
