@@ -3,7 +3,7 @@
 ''' ones, and records which happened in DataPresent.
 ''' </summary>
 Public Class ClsClientAutomotiveConveyancePerquisiteDetails2021
-    Public Shared dtAutomotiveConveyancePerquisiteMView As DataTable
+    Public dtAutomotiveConveyancePerquisiteMView As DataTable
     Public DSAutomotiveConveyancePerquisite As New DataSet
     ''' <summary>
     ''' Shared: True after a constructor found stored rows, False after it had to build them. It
