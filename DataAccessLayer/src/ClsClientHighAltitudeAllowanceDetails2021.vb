@@ -7,10 +7,10 @@ Imports System.Data.SqlClient
 Public Class ClsClientHighAltitudeAllowanceDetails2021
 
     ''' <summary>
-    ''' These tables are Shared, so each new instance replaces them. Every instance then reads and
-    ''' writes the rows loaded by the latest constructor.
+    ''' Each instance has its own tables, so constructing another instance leaves the rows of an
+    ''' earlier one as they are.
     ''' </summary>
-    Public Shared dtHighAltitudeAllowanceAnnually, dtHighAltitudeAllowanceMView, RangeOfAltitudeType As DataTable
+    Public dtHighAltitudeAllowanceAnnually, dtHighAltitudeAllowanceMView, RangeOfAltitudeType As DataTable
     Public DSHighAltitudeAllow As DataSet
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent() As Boolean

@@ -200,7 +200,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.HighAltitude
                 If first Then ParentRefID = ClsClientHighAltitudeAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientHighAltitudeAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientHighAltitudeAllowanceDetails2021.dtHighAltitudeAllowanceAnnually : dtMonth = ClsClientHighAltitudeAllowanceDetails2021.dtHighAltitudeAllowanceMView
+                dtYear = o.dtHighAltitudeAllowanceAnnually : dtMonth = o.dtHighAltitudeAllowanceMView
                 dtList = o.RangeOfAltitudetypes
             Case ItemKind.HighlyActiveArea
                 If first Then ParentRefID = ClsClientHighlyActiveAreaAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
