@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Public Class ClsClientTravellingTouringInfoPerquisiteDetails2021
 
     Public DSTravelTourAccomodationInfoPerquisite As DataSet
-    Public Shared dtTravelTourAccomodationInfoPerquisiteMView As DataTable
+    Public dtTravelTourAccomodationInfoPerquisiteMView As DataTable
 
     ''' <summary>
     ''' Returns the ID of the first detail row under the summary found by ParentRefId, or a new
@@ -25,8 +25,8 @@ Public Class ClsClientTravellingTouringInfoPerquisiteDetails2021
     Public Sub New(ByVal parentRefID As String, ByVal gCurrentUserID As String, ByVal PerquisiteName As String, ByVal v As Boolean)
 
         DSTravelTourAccomodationInfoPerquisite = New DataSet
-        ' A blank ID or name leaves the DataSet empty and the Shared table untouched, so it still
-        ' holds whatever the previous instance loaded. A Nothing argument throws at Trim.
+        ' A blank ID or name leaves the DataSet empty and this instance's table unset. A Nothing
+        ' argument throws at Trim.
         If parentRefID.Trim = "" Then
             Exit Sub
         End If
