@@ -2,12 +2,12 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Holds the yearly row (period 0) and the twelve monthly rows (periods 1 to 12) of one tribal or
-''' scheduled-area allowance summary. The tables and DataPresent are Shared, so each new instance
-''' replaces the data every other instance sees.
+''' scheduled-area allowance summary. Each instance has its own tables; DataPresent is Shared, so
+''' each new instance replaces what every other instance reports.
 ''' </summary>
 Public Class ClsClientTribalScheduledAreaAllowanceDetails2021
-    Public Shared dtSpecialCompensatoryAllowanceAnnually As DataTable
-    Public Shared dtSpecialCompensatoryAllowanceMView As DataTable
+    Public dtSpecialCompensatoryAllowanceAnnually As DataTable
+    Public dtSpecialCompensatoryAllowanceMView As DataTable
     Public DSAllowanceTRIBAL As DataSet
     ''' <summary>
     ''' Set by the constructor. False means default rows were built in memory instead of loaded.

@@ -176,7 +176,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.TribalScheduledArea
                 If first Then ParentRefID = ClsClientTribalScheduledAreaAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientTribalScheduledAreaAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientTribalScheduledAreaAllowanceDetails2021.dtSpecialCompensatoryAllowanceAnnually : dtMonth = ClsClientTribalScheduledAreaAllowanceDetails2021.dtSpecialCompensatoryAllowanceMView
+                dtYear = o.dtSpecialCompensatoryAllowanceAnnually : dtMonth = o.dtSpecialCompensatoryAllowanceMView
             Case ItemKind.EmployeeTransport
                 If first Then ParentRefID = ClsClientEmployeeTransportAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientEmployeeTransportAllowanceDetails2021(ParentRefID, IsYearly, usr)
