@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class ClsClientUniformAllowanceDetails2021
 
-    Public Shared dtUniformAllowanceAnnually, dtUniformAllowanceMView As DataTable
+    Public dtUniformAllowanceAnnually, dtUniformAllowanceMView As DataTable
     Public DSUniformAllow As DataSet
     Public Shared DataPresent As Boolean = True
     Public Shared ReadOnly Property IsDataPresent() As Boolean

@@ -167,7 +167,7 @@ Public Class frmAllowanceDetail2021
             Case ItemKind.Uniform
                 If first Then ParentRefID = ClsClientUniformAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientUniformAllowanceDetails2021(ParentRefID, IsYearly, usr)
-                dtYear = ClsClientUniformAllowanceDetails2021.dtUniformAllowanceAnnually : dtMonth = ClsClientUniformAllowanceDetails2021.dtUniformAllowanceMView
+                dtYear = o.dtUniformAllowanceAnnually : dtMonth = o.dtUniformAllowanceMView
             Case ItemKind.HillyArea
                 If first Then ParentRefID = ClsClientHillyAreaAllowanceDetails2021.GetParentRefIDBySalaryID(sal)
                 Dim o As New ClsClientHillyAreaAllowanceDetails2021(ParentRefID, IsYearly, usr)
