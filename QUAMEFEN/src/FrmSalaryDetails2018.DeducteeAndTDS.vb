@@ -38,6 +38,7 @@ Partial Public Class FrmSalaryDetails2018
     End Sub
     Sub GetDeducteeData(ByVal DeducteeId As String)
         Dim dDR As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
 Read_DeducteeData:
             dDR = SalaryObject.getDeducteeDR(DeducteeId, False)
@@ -52,13 +53,16 @@ Read_DeducteeData:
                     Me.txtName.Text = Convert.ToString(dDR("FirstName"))
                     Me.TxtPAN.Text = Convert.ToString(dDR("PAN"))
                     ' If RecState cannot be read, it is set to 1 for the current deductee and the
-                    ' row is read again.
+                    ' row is read again once; a second failure goes on with the row as read.
                     Try
                         RecState = Convert.ToString(dDR("RecState"))
                     Catch ex As Exception
-                        dDR.Close()
-                        ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
-                        GoTo Read_DeducteeData
+                        If Not retried Then
+                            retried = True
+                            dDR.Close()
+                            ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
+                            GoTo Read_DeducteeData
+                        End If
                     End Try
                     ' A blank joining date is stored as 1-Jan-1900.
                     SalaryObject.DateOfjoin = If(Convert.ToString(dDR("DateOfJoining")).Trim = "", CDate("01-01-1900"), Convert.ToDateTime(dDR("DateOfJoining")))

@@ -45,13 +45,14 @@ Partial Public Class FrmSalaryDetails2018Revised
 
     Sub GetDeducteeData(ByVal DeducteeId As String)
         Dim rs As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
             Dim gen As Integer
             Dim dataFound As Boolean = False
 
-            ' Repeats only when RecState cannot be converted and a saved deductee ID exists: that
-            ' row is set to RecState=1 and the record is read again. With no saved ID the error is
-            ' ignored and the record is used as read.
+            ' Repeats once only when RecState cannot be converted and a saved deductee ID exists:
+            ' that row is set to RecState=1 and the record is read again. With no saved ID, or on a
+            ' second failure, the error is ignored and the record is used as read.
             While (1 = 1)
                 rs = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
                 ' An empty ID always takes the no-record path, even though the query has already
@@ -66,7 +67,8 @@ Partial Public Class FrmSalaryDetails2018Revised
                 Try
                     RecState = Convert.ToString(rs("RecState"))
                 Catch ex As Exception
-                    If My.Settings.G_DeducteeID <> "" Then
+                    If My.Settings.G_DeducteeID <> "" AndAlso Not retried Then
+                        retried = True
                         rs.Close()
                         ' Single quotes in the ID are doubled so the ID stays inside the SQL
                         ' string literal.

@@ -32,12 +32,13 @@ Partial Public Class FrmSalaryDetails2021
     End Sub
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
         Dim dr As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
             Dim temp As Integer
 
             ' Repeat until RecState can be read. When reading it fails, the row is set to
-            ' RecState=1 and queried again. With no current deductee ID, the loop stops and the
-            ' rest of the row is read anyway.
+            ' RecState=1 and queried again once. With no current deductee ID, or on a second
+            ' failure, the loop stops and the rest of the row is read anyway.
             While 1
                 dr = SalaryObject.getDeducteeDR(DeducteeId, False)
                 If Not dr Is Nothing Then
@@ -48,7 +49,8 @@ Partial Public Class FrmSalaryDetails2021
                             RecState = Convert.ToString(dr("RecState"))
                             Exit While
                         Catch ex As Exception
-                            If My.Settings.G_DeducteeID <> "" Then
+                            If My.Settings.G_DeducteeID <> "" AndAlso Not retried Then
+                                retried = True
                                 dr.Close()
                                 ' Single quotes are doubled so the ID stays a valid SQL string
                                 ' literal.

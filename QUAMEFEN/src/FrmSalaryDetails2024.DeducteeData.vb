@@ -25,10 +25,11 @@ Partial Public Class FrmSalaryDetails2024
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
         Dim Data As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
             ' Reads the deductee row. If RecState cannot be read, the row is marked RecState=1 and
-            ' read again. With no deductee ID set, the loop ends and loading continues with the
-            ' row already read.
+            ' read again once. With no deductee ID set, or on a second failure, the loop ends and
+            ' loading continues with the row already read.
             While 1
                 Data = SalaryObject.getDeducteeDR(DeducteeId, False)
                 ' With no record, only the birth date and gender get defaults, and the other
@@ -43,7 +44,8 @@ Partial Public Class FrmSalaryDetails2024
                     RecState = Convert.ToString(Data("RecState"))
                     Exit While
                 Catch ex As Exception
-                    If My.Settings.G_DeducteeID <> "" Then
+                    If My.Settings.G_DeducteeID <> "" AndAlso Not retried Then
+                        retried = True
                         Data.Close()
                         DataAccessLayer.ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & My.Settings.G_DeducteeID.Replace("'", "''") & "'", True)
                     Else

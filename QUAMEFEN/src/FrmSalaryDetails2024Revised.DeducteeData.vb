@@ -38,6 +38,7 @@ Partial Public Class FrmSalaryDetails2024Revised
 
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
         Dim dR As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
 1000:       dR = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
             ' An empty ID closes and discards the reader, so the form falls through to the default
@@ -51,12 +52,13 @@ Partial Public Class FrmSalaryDetails2024Revised
             Try
                 RecState = Convert.ToString(dR.Item("RecState"))
             Catch ex As Exception
-                If My.Settings.G_DeducteeID <> "" Then
+                If My.Settings.G_DeducteeID <> "" AndAlso Not retried Then
+                    retried = True
                     dR.Close()
                     ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
-                    ' Sets RecState to 1 for the deductee held in settings, then jumps back to
-                    ' reload the reader. If that setting is empty, loading carries on without a
-                    ' RecState.
+                    ' Sets RecState to 1 for the deductee held in settings, then jumps back once to
+                    ' reload the reader. If that setting is empty, or on a second failure, loading
+                    ' carries on without a RecState.
                     GoTo 1000
                 End If
             End Try

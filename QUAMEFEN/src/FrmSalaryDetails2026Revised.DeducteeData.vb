@@ -37,11 +37,12 @@ Partial Public Class FrmSalaryDetails2026Revised
     Public Sub GetDeducteeData(ByVal DeducteeId As String)
 
         Dim reader As OleDb.OleDbDataReader = Nothing
+        Dim retried As Boolean = False
         Try
 
             ' If reading RecState throws, RecState is set to 1 for the configured deductee and the
-            ' row is fetched again. With no configured deductee the loop exits and the row already
-            ' read is used.
+            ' row is fetched again once. With no configured deductee, or on a second failure, the
+            ' loop exits and the row already read is used.
             While (True)
                 reader = ObjSalaryRevised.getDeducteeDR(DeducteeId, True)
 
@@ -54,7 +55,8 @@ Partial Public Class FrmSalaryDetails2026Revised
                     Me.RecState = System.Convert.ToString(reader.Item("RecState"))
                     Exit While
                 Catch ex As Exception
-                    If My.Settings.G_DeducteeID <> "" Then
+                    If My.Settings.G_DeducteeID <> "" AndAlso Not retried Then
+                        retried = True
                         reader.Close()
                         ' Single quotes are doubled so the ID stays inside the SQL string literal.
                         DataAccessLayer.ClsDLDataManager.executequery("UPDATE DeducteeMaster SET RecState=1 WHERE DeducteeID='" & Replace(My.Settings.G_DeducteeID, "'", "''") & "'", True)
