@@ -1282,9 +1282,9 @@ Public Class frmAnnualQuarterReturns
                 ExtractZipFile(Path.Combine(My.Application.Info.DirectoryPath, "TRACESPDFUtility-Releasev22.zip"), False)
             End While
             TracesForm16PdfConverterUtility = "\TRACESPDFUtility-Releasev22\pdf_generation_utility.exe"
-            ' From 2026 the utility choice depends on gCurrentFormCode being 24Q. Earlier years
+            ' From 2026 the utility choice depends on gCurrentFormCode being 27D. Earlier years
             ' depend on SelectedCode being 27D.
-            proc11.StartInfo.FileName = My.Application.Info.DirectoryPath & IIf(gCurrentFormCode = "24Q", Traces27DPdfConverterUtility, TracesForm16PdfConverterUtility)
+            proc11.StartInfo.FileName = My.Application.Info.DirectoryPath & IIf(gCurrentFormCode = "27D", Traces27DPdfConverterUtility, TracesForm16PdfConverterUtility)
             proc11.StartInfo.WorkingDirectory = Path.Combine(My.Application.Info.DirectoryPath, "TRACESPDFUtility-Releasev22")
             proc11.StartInfo.Arguments = """C:\"" ""D:\"""
             proc11.StartInfo.WindowStyle = ProcessWindowStyle.Normal
