@@ -250,8 +250,6 @@ Partial Public Class FrmCreateChallan
                                     ShowMessage("Section 194IA is applicable from 01-June-2013", MessageBoxButtons.OK, sProdName, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, Nothing)
                                     e.Cancel = True
                                 End If
-                            Else
-                                e.Cancel = True
                             End If
                         Else
                             If Mid(CboSection.Items.Item(e.Position).Text, 1, 5).Trim.ToUpper = "194IA".ToUpper Then
