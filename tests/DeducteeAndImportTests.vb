@@ -131,6 +131,26 @@ Public Class DeducteeAndImportTests
     End Sub
 
     <Test>
+    Public Sub AnEditGivingADeducteeThePanOfAnotherActiveDeducteeIsNotSaved()
+        Dim org As String = Guid.NewGuid.ToString
+        ClsDLDataManager.executequery("insert into OrganizationMaster (OrgId, OrgName, ArchiveOrg) values ('" & org & "', 'DUPLICATE PAN TEST', 0)", False)
+        ProgramSetting("gCurrentOrgID") = org
+        GetType(QUAMEFEN.FrmDeducteeMaster).Assembly.GetType("QUAMEFEN.modCommon").GetField("gCurrentFinyear").SetValue(Nothing, 2026)
+        For Each d In {({"", "ASHA RAO", "ABCPR1212A"}), ({"", "VIJAY RAO", "ABCPR3434B"}), ({"VIJAY RAO", "VIJAY RAO", "ABCPR1212A"})}
+            ' The third pass edits the second deductee, giving it the first one's PAN.
+            ProgramSetting("G_DeducteeID") = If(d(0) = "", "", ClsDLDataManager.GetScalarValue("select DeducteeID from DeducteeMaster where OrgId = '" & org & "' and FirstName = '" & d(0) & "'"))
+            Dim f As New QUAMEFEN.FrmDeducteeMaster
+            Dialogs.Answer(Sub() f.Show())
+            For Each field In {({"txtName", d(1)}), ({"TextBoxPANNo", d(2)}), ({"txt_Town_City_Dist", "PUNE"}), ({"TextBoxPIN", "411001"}), ({"CmbState", "MAHARASHTRA"}), ({"txtDesigOfEmp", "CLERK"})}
+                f.Controls.Find(field(0), True)(0).Text = field(1)
+            Next
+            Dialogs.Answer(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick(), DialogResult.No)
+            If Not f.IsDisposed Then Dialogs.Answer(Sub() f.Close(), DialogResult.No)
+        Next
+        Assert.That(ClsDLDataManager.GetScalarValue("select PAN from DeducteeMaster where OrgId = '" & org & "' and FirstName = 'VIJAY RAO'"), [Is].EqualTo("ABCPR3434B"))
+    End Sub
+
+    <Test>
     Public Sub DeducteesAreImportedFromAnExcelWorkbook()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Deductee.xls")
         Dim head As String = "Name,FlatNo,Premises,Road,Area,city,State,PinCode,PAN,DateofBirth,DateofJoining,Gender,FatherName,EmailID,Designation,RecptType"

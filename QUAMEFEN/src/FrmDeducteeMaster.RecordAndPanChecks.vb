@@ -468,9 +468,9 @@ Partial Public Class FrmDeducteeMaster
             Dim sSql As String
             If My.Settings.G_DeducteeID <> "" Then
                 ' An existing record excludes itself and every record that has a DeducteeActive
-                ' row for the current year. Only other inactive records with the same PAN, type
-                ' and organisation count as duplicates.
-                sSql = "SELECT * FROM DeducteeMaster A INNER JOIN DeducteeActive B ON A.DeducteeID=B.DeduteeId WHERE PAN='" & Me.TextBoxPANNo.Text.Trim.Replace("'", "''") & "' AND DeducteeType=" & IntDeducType & " AND DeducteeID<>'" & My.Settings.G_DeducteeID & "' AND A.OrgID='" & My.Settings.gCurrentOrgID & "' AND A.DeducteeID NOT IN(SELECT DISTINCT DeducteeID FROM DeducteeActive WHERE ActiveYear=" & gCurrentFinyear & ")"
+                ' row (deactivated) for the current year. Only other records active this year with
+                ' the same PAN, type and organisation count as duplicates.
+                sSql = "SELECT * FROM DeducteeMaster A WHERE PAN='" & Me.TextBoxPANNo.Text.Trim.Replace("'", "''") & "' AND DeducteeType=" & IntDeducType & " AND DeducteeID<>'" & My.Settings.G_DeducteeID & "' AND A.OrgID='" & My.Settings.gCurrentOrgID & "' AND A.DeducteeID NOT IN(SELECT DISTINCT DeduteeId FROM DeducteeActive WHERE ActiveYear=" & gCurrentFinyear & ")"
                 If ClsDLDataManager.getTable(sSql, True, False).Rows.Count > 0 Then
                     setError("This PAN is already exists, please check.", "TextBoxPANNo", "")
                     ValidationCheck = False
