@@ -111,12 +111,19 @@ Public Class FrmEditOrganization
         DataGridViewOrgList.Height = Me.Height - 20
     End Sub
 
+    ' Enter moves the grid to the next row (not from the last row) before KeyPress runs, so the row
+    ' current when Enter went down is kept here for KeyPress.
+    Private EnterRowIndex As Integer
+    Private Sub DataGridViewOrgList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewOrgList.KeyDown
+        If e.KeyCode = Keys.Return AndAlso Not IsNothing(DataGridViewOrgList.CurrentRow) Then EnterRowIndex = DataGridViewOrgList.CurrentRow.Index
+    End Sub
+
     Private Sub DataGridViewOrgList_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DataGridViewOrgList.KeyPress
-        ' Enter opens the current row's organization and Escape closes this screen.
+        ' Enter opens the organization of the row it was pressed on and Escape closes this screen.
         If (Asc(e.KeyChar) = Keys.Return) Then
             If Not DataGridViewOrgList.ColumnCount > 5 Then Exit Sub
             If Not IsNothing(DataGridViewOrgList.CurrentRow) Then
-                My.Settings.gCurrentOrgID = Convert.ToString(DataGridViewOrgList(5, DataGridViewOrgList.CurrentRow.Index - 1).Value)
+                My.Settings.gCurrentOrgID = Convert.ToString(DataGridViewOrgList(5, EnterRowIndex).Value)
                 My.Settings.Save()
                 frmOrganizationInfo.WindowState = FormWindowState.Normal
                 frmOrganizationInfo.MdiParent = FrmTabMaster
