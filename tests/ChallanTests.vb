@@ -364,4 +364,54 @@ Public Class ChallanTests
             nsdl.Kill()
         End Try
     End Sub
+
+    <Test>
+    Public Sub ChallanVerifiedAtOltasShowsItsOwnRowAmongTheDaysChallans()
+        Dim url As String = OnlineServiceTests.FreeUrl("/oltas/servlet/")
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "oltas87")
+        IO.Directory.CreateDirectory(folder)
+        IO.File.Delete(IO.Path.Combine(folder, "captcha.txt"))
+        ' three challans of the bank on the day; the one verified is the last listed
+        IO.File.WriteAllText(IO.Path.Combine(folder, "records.xml"), "<oltas>" & String.Concat({"00091", "00092", "00093"}.Select(Function(serial) "<challan tan='PNEV12345A' bsr='0510002' date='15/06/2026' serial='" & serial & "' amount='900' major='0020' minor='200' mode='B' section='194C'/>")) & "</oltas>")
+        Dim nsdl As Process = OnlineServiceTests.StartServer("Nsdl.exe", url, IO.Path.Combine(folder, "records.xml"))
+        Dim oltas As FieldInfo = GetType(QUAMEFEN.FrmVerifyNsdl).GetField("OltasUrl", BF)
+        Dim before As Object = oltas.GetValue(Nothing)
+        Dim shown As String = Nothing
+        Try
+            oltas.SetValue(Nothing, url)
+            OpenReturn("Challan Verify Co", 2026, 1, "26Q", "PNEV12345A")
+            Program.GetType("QUAMEFEN.modCommon").GetField("gCurrentTaNNo", BF).SetValue(Nothing, "PNEV12345A")
+            Dim regular As Form = ProgramForm("FrmRegular")
+            regular.Show()
+            Dialogs.Answer(Sub() regular.GetType().GetMethod("OpenChallan").Invoke(regular, {"26Q"}))
+            Dialogs.Answer(Sub() CType(Member(ProgramForm("FrmChallanParameter"), "_TlsNewChln"), ToolStripItem).PerformClick())
+            Dim entry As Form = ProgramForm("FrmTaxDepositTrial2026")
+            For Each v In {({"_txtDtIncomeTax", "900"}), ({"_txtDtChallanNo", "00093"}), ({"_txtDtDateDeposit", "15/06/2026"}), ({"_txtDtBankCode", "0510002"})}
+                CType(Member(entry, v(0)), Control).Text = v(1)
+            Next
+            ' the user types the captcha shown, reads the challan found and closes the window; a window left open is closed after a minute
+            Dim giveUp As Date = Now.AddSeconds(60)
+            Dim user As New Timer With {.Interval = 100}
+            AddHandler user.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+                                          If TypeOf f Is QUAMEFEN.frmGetCaptcha Then
+                                              f.Controls.Find("txtcaptcha", True)(0).Text = IO.File.ReadAllLines(IO.Path.Combine(folder, "captcha.txt")).Last()
+                                              CType(f.Controls.Find("btnok", True)(0), Object).PerformClick()
+                                          ElseIf TypeOf f Is QUAMEFEN.FrmVerifyNsdl AndAlso (CType(Member(f, "_PnlControls"), Control).Visible OrElse Now > giveUp) Then
+                                              Dim grid = CType(Member(f, "_Dgv"), Telerik.WinControls.UI.RadGridView)
+                                              shown = If(grid.RowCount > 2, Convert.ToString(grid.Rows(2).Cells(1).Value), "")
+                                              f.Close()
+                                          End If
+                                      Next
+                                  End Sub
+            user.Start()
+            Dialogs.Answer(Sub() CType(Member(entry, "_TlChallanVerify"), Object).PerformClick(), work:=Function(d) TypeOf d Is QUAMEFEN.frmGetCaptcha OrElse TypeOf d Is QUAMEFEN.FrmVerifyNsdl)
+            user.Dispose()
+            regular.Dispose()
+        Finally
+            oltas.SetValue(Nothing, before)
+            nsdl.Kill()
+        End Try
+        Assert.That(shown, [Is].EqualTo("93"))
+    End Sub
 End Class

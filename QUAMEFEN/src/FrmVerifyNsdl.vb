@@ -232,8 +232,8 @@ Retry:
                 For Each dr As DataRow In ds.Tables(2).Rows
                     ChallanSrlNo += 1
                     ' ChallanSrlNo > 1 skips the first data row. The first later row with a
-                    ' non-empty BSR column fills the grid and ends the loop, whether or not it
-                    ' matched. Only a full match sets the major code and pay mode posted next.
+                    ' non-empty BSR column that matches the BSR code, challan number and date sets
+                    ' the major code and pay mode posted next, fills the grid and ends the loop.
                     If Not String.IsNullOrEmpty(dr(1).ToString()) And ChallanSrlNo > 1 Then
 
 
@@ -260,34 +260,34 @@ Retry:
                             Else
                                 RS_PAY_MODE = ""
                             End If
-                        End If
-                        ChSrlRow = ChallanSrlNo
-                        ' The grid has a fixed eight rows, with labels in column 0 and the
-                        ' selected row's values in column 1.
-                        Dgv.RowCount = 8
-                        Dgv.Rows(0).Cells(0).Value = "Serial No."
-                        Dgv.Rows(1).Cells(0).Value = "Section"
-                        Dgv.Rows(2).Cells(0).Value = "Challan No."
-                        Dgv.Rows(3).Cells(0).Value = "Challan Date"
-                        Dgv.Rows(4).Cells(0).Value = "OLTAS Date"
-                        Dgv.Rows(5).Cells(0).Value = "BSR Code"
-                        Dgv.Rows(6).Cells(0).Value = "Major Code"
-                        Dgv.Rows(7).Cells(0).Value = "Minor Code"
+                            ChSrlRow = ChallanSrlNo
+                            ' The grid has a fixed eight rows, with labels in column 0 and the
+                            ' selected row's values in column 1.
+                            Dgv.RowCount = 8
+                            Dgv.Rows(0).Cells(0).Value = "Serial No."
+                            Dgv.Rows(1).Cells(0).Value = "Section"
+                            Dgv.Rows(2).Cells(0).Value = "Challan No."
+                            Dgv.Rows(3).Cells(0).Value = "Challan Date"
+                            Dgv.Rows(4).Cells(0).Value = "OLTAS Date"
+                            Dgv.Rows(5).Cells(0).Value = "BSR Code"
+                            Dgv.Rows(6).Cells(0).Value = "Major Code"
+                            Dgv.Rows(7).Cells(0).Value = "Minor Code"
 
-                        Dgv.Rows(0).Cells(1).Value = dr(0).ToString
-                        Dgv.Rows(1).Cells(1).Value = dr(7).ToString
-                        Dgv.Rows(2).Cells(1).Value = dr(3).ToString
-                        Dgv.Rows(3).Cells(1).Value = dr(2).ToString
-                        Dgv.Rows(4).Cells(1).Value = dr(4).ToString
-                        Dgv.Rows(5).Cells(1).Value = dr(1).ToString
-                        If dr(5).ToString.Split("-").Length > 0 Then
-                            Dgv.Rows(6).Cells(1).Value = dr(5).ToString.Split("-")(0).Trim
-                        Else
-                            Dgv.Rows(6).Cells(1).Value = ""
+                            Dgv.Rows(0).Cells(1).Value = dr(0).ToString
+                            Dgv.Rows(1).Cells(1).Value = dr(7).ToString
+                            Dgv.Rows(2).Cells(1).Value = dr(3).ToString
+                            Dgv.Rows(3).Cells(1).Value = dr(2).ToString
+                            Dgv.Rows(4).Cells(1).Value = dr(4).ToString
+                            Dgv.Rows(5).Cells(1).Value = dr(1).ToString
+                            If dr(5).ToString.Split("-").Length > 0 Then
+                                Dgv.Rows(6).Cells(1).Value = dr(5).ToString.Split("-")(0).Trim
+                            Else
+                                Dgv.Rows(6).Cells(1).Value = ""
+                            End If
+                            Dgv.Rows(7).Cells(1).Value = dr(6).ToString
+                            PnlControls.Visible = True
+                            Exit For
                         End If
-                        Dgv.Rows(7).Cells(1).Value = dr(6).ToString
-                        PnlControls.Visible = True
-                        Exit For
                     End If
                 Next
                 ' This is the second pass. The confirm-amount form is built from the parsed search
