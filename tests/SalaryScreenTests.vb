@@ -687,6 +687,24 @@ Public Class SalaryScreenTests
     End Sub
 
     <Test>
+    Public Sub InterestFreeLoanResetAnsweredNoKeepsTheRowTicked()
+        ' A second loan row added (Alt+A), the first ticked, then Reset pressed and its question whether to delete the blank entries answered No.
+        Dim kept As Boolean = False
+        Dim saved = PerquisiteRowSaved("LATA PRABHU", "ABMPP9753L", "btnPerquisiteInterestFreeConcessionalLoan", GetType(QUAMEFEN.frmInterestFreeConcessionPerquisite),
+            Function(d As Form)
+                If Not CBool(d.GetType().GetField("IsFormLoaded", BF).GetValue(d)) Then Return False
+                d.GetType().GetMethod("OnKeyDown", BF).Invoke(d, {New KeyEventArgs(Keys.A Or Keys.Alt)})
+                Dim box = CType(d.Controls.Find("CheckBox1", True)(0), CheckBox)
+                GetType(CheckBox).GetMethod("OnClick", BF).Invoke(box, {EventArgs.Empty})
+                Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+                Dialogs.Answer(Sub() CType(d.Controls.Find("resetButton", True)(0), Telerik.WinControls.UI.RadButton).PerformClick(), DialogResult.No, work:=Function(x) before.Contains(x))
+                kept = box.Checked
+                Return True
+            End Function)
+        Assert.That(kept, [Is].True, String.Join(" | ", saved.Item3))
+    End Sub
+
+    <Test>
     Public Sub AMotorCarRowDeletedTakesItsMonthlyDetailsAlong()
         ' Two cars held, the first with a month of details saved under its row's ID (as the car details form saves them).
         ' Both rows ticked, the second unticked again, then Delete answered Yes.

@@ -239,10 +239,11 @@ Partial Public Class frmInterestFreeConcessionPerquisite
                     ClsDLDataManager.executequery("DELETE FROM PerquisiteInterestFreeConcessionalLoan WHERE ID='" & SqlText(CheckBox24.Tag) & "'", True)
                     CheckBox24.Checked = False
                 End If
+            Else
+                Exit Sub
             End If
-            ' This reload runs whether the user answered Yes or No to the prompt above, so unsaved
-            ' screen values are replaced by whatever the load handler reads back. The delete-all
-            ' branch reloads only after both confirmations.
+            ' This reload runs only after a Yes to the prompt above; a No leaves the screen as it
+            ' is. The delete-all branch reloads only after both confirmations.
             frmInterestFreeConcessionalLoan_Load(sender, e)
         End If
     End Sub
