@@ -376,6 +376,17 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub TheSplashUpgradesADatabaseLastUpdatedIn2013()
+        ClsDLDataManager.executequery("update etdsLiveUpdate set LiveUpdateNo = 2013", False)
+        QUAMEFEN.My.MySettings.Default.GsCurrentVersion = 2013
+        GetType(QUAMEFEN.FrmMDI).Assembly.GetType("QUAMEFEN.modCommon").GetField("connstr").SetValue(Nothing, ClsDLDataManager.filepath) ' as the start sets it
+        Dim f As New QUAMEFEN.frmGuruji
+        f.ShowDialog() ' it closes itself once its work is done
+        ' the version the splash records is taken as the program's
+        Assert.That(QUAMEFEN.My.MySettings.Default.GsCurrentVersion, [Is].EqualTo(2700))
+    End Sub
+
+    <Test>
     Public Sub TheRateChartIsADemoLimitAndShowsTheDemoNotice()
         Dim mdi = ShownMainWindow()
         Dim tree = CType(mdi.Controls.Find("RadTreeView3", True)(0), Telerik.WinControls.UI.RadTreeView)

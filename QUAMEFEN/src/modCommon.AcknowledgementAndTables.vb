@@ -490,7 +490,7 @@ Partial Module modCommon
         End If
         End Try
 
-        If ck = "2013" Then
+        If ck = "2013" AndAlso fname <> "" Then
             File.Delete(fname)
         End If
 
