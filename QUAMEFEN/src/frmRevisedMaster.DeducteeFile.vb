@@ -216,9 +216,9 @@ Partial Public Class frmRevisedMaster
                     End Select
 
                     ' This layout always sends the full address and responsible-person details,
-                    ' whatever orgupdate holds. It pads the batch number with a space on each side
+                    ' whatever orgupdate holds. It writes the batch number as it is
                     ' and leaves the second name field empty.
-                    sr.WriteLine(ilno & "^" & "BH" & "^" & " " & iBHno & " " & "^" & ChallanCount & "^" & gCurrentFormCode & "^" & "C3" & "^" & orgupdate & "^" & RegularAckNo & "^" & PreviousAckNo & "^" & "" & "^" & "" & "^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^" & "" & "^" &
+                    sr.WriteLine(ilno & "^" & "BH" & "^" & iBHno & "^" & ChallanCount & "^" & gCurrentFormCode & "^" & "C3" & "^" & orgupdate & "^" & RegularAckNo & "^" & PreviousAckNo & "^" & "" & "^" & "" & "^" & Convert.ToString(OrgTanrrr) & "^" & Convert.ToString(OrgTanrrr) & "^" & "" & "^" &
                         pan & "^" & FormatedAssessmentYearRevised() & "^" & FormatedFinancialYearRevised() & "^Q" & gCurrentQuarter & "^" & Convert.ToString(dtOrg.Rows(0)("OrgName").ToString) & "^" & "" & "^" &
                         Trim(Convert.ToString(dtOrg.Rows(0)("FlatNo").ToString)) & "^" &
                         Trim(Convert.ToString(dtOrg.Rows(0)("Premises").ToString)) & "^" &
