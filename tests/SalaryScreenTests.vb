@@ -1082,6 +1082,20 @@ Public Class SalaryScreenTests
     End Sub
 
     <Test>
+    Public Sub ClubFacilityMonthWhoseOfficialUseAndRecoveryMeetTheSpendSettles()
+        Settings("G_DeducteeID") = NewEmployee("ANIL MEHTA", "ABMPM2468A")
+        ' September: 6,604.96 spent, 2,103.97 of it for official use and 4,500.99 recovered leave nothing taxable.
+        Dim f As New QUAMEFEN.frmClubFacilityInfoPerquisite("Club", Guid.NewGuid.ToString)
+        Dialogs.Answer(Sub() f.Show())
+        For Each box In {({"txtAmountSpent6", "6604.96"}), ({"txtSalary6", "2103.97"}), ({"txtAmoRec6", "4500.99"})}
+            f.Controls.Find(box(0), True)(0).Text = box(1)
+        Next
+        Dim shown As Double = CDbl(f.Controls.Find("txtTP6", True)(0).Text)
+        f.Close()
+        Assert.That(shown, [Is].EqualTo(0).Within(0.005))
+    End Sub
+
+    <Test>
     Public Sub ACompanysSalaryEditedKeepsField4bShut()
         Dim emp As String = NewEmployee("NEHA GUPTA", "ABMPG1357N")
         Dim org As String = CStr(Settings("gCurrentOrgID"))

@@ -176,7 +176,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
             ' so a minus sign goes: "-12.50" becomes "12.50". Uppercase letters and underscores
             ' survive, and the result then becomes 0. Changing sender.Text raises this handler
             ' again for the same box.
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(0) = CheckNumericValue(txtAmountSpent1.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(0) = CheckNumericValue(txtSalary1.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(0) = CheckNumericValue(txtAmoRec1.Text)
@@ -198,7 +198,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     ''' </summary>
     Private Sub txtSalary2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary2.TextChanged, txtAmoRec2.TextChanged, txtAmountSpent2.TextChanged, txtTP2.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtAmountSpent2.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(1) = CheckNumericValue(txtSalary2.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(1) = CheckNumericValue(txtAmoRec2.Text)
@@ -211,7 +211,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     End Sub
     Private Sub txtSalary3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary3.TextChanged, txtAmoRec3.TextChanged, txtAmountSpent3.TextChanged, txtTP3.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtAmountSpent3.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(2) = CheckNumericValue(txtSalary3.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(2) = CheckNumericValue(txtAmoRec3.Text)
@@ -224,7 +224,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     End Sub
     Private Sub txtSalary4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary4.TextChanged, txtAmoRec4.TextChanged, txtAmountSpent4.TextChanged, txtTP4.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtAmountSpent4.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(3) = CheckNumericValue(txtSalary4.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(3) = CheckNumericValue(txtAmoRec4.Text)
@@ -237,7 +237,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     End Sub
     Private Sub txtSalary5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalary5.TextChanged, txtAmoRec5.TextChanged, txtAmountSpent5.TextChanged, txtTP5.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtAmountSpent5.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(4) = CheckNumericValue(txtSalary5.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(4) = CheckNumericValue(txtAmoRec5.Text)

@@ -21,8 +21,9 @@ Partial Public Class frmClubFacilityInfoPerquisite
         If IsFormLoaded Then
             ' The pattern removes lowercase letters and every run of non-word characters but '.', so
             ' ',' and '-' are dropped. For example "1,250.50" becomes "1250.50" before
-            ' CheckNumericValue sees it. Assigning sender.Text re-raises this handler.
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            ' CheckNumericValue sees it. Assigning sender.Text re-raises this handler. The computed
+            ' txtTP6 is not cleaned: a result such as 9.09494701772928E-13 would lose its minus.
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' Month N is stored at array index N-1, so month 6 is index 5. The txtSalary boxes
             ' hold the amount spent for official use, as the next line shows.
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(5) = CheckNumericValue(txtAmountSpent6.Text)
@@ -45,7 +46,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
 
     Private Sub txtSalary7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmoRec7.TextChanged, txtAmountSpent7.TextChanged, txtSalary7.TextChanged, txtTP7.TextChanged
         If IsFormLoaded Then
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(txtAmountSpent7.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(6) = CheckNumericValue(txtSalary7.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(6) = CheckNumericValue(txtAmoRec7.Text)
@@ -58,7 +59,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     End Sub
     Private Sub txtSalary8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmoRec8.TextChanged, txtAmountSpent8.TextChanged, txtSalary8.TextChanged, txtTP8.TextChanged
         If IsFormLoaded Then
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(7) = CheckNumericValue(txtAmountSpent8.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(7) = CheckNumericValue(txtSalary8.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(7) = CheckNumericValue(txtAmoRec8.Text)
@@ -73,7 +74,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
 
     Private Sub txtSalary9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmoRec9.TextChanged, txtAmountSpent9.TextChanged, txtSalary9.TextChanged, txtTP9.TextChanged
         If IsFormLoaded Then
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(txtAmountSpent9.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(8) = CheckNumericValue(txtSalary9.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(8) = CheckNumericValue(txtAmoRec9.Text)
@@ -87,7 +88,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
 
     Private Sub txtSalary10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmoRec10.TextChanged, txtAmountSpent10.TextChanged, txtSalary10.TextChanged, txtTP10.TextChanged
         If IsFormLoaded Then
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(txtAmountSpent10.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(9) = CheckNumericValue(txtSalary10.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(9) = CheckNumericValue(txtAmoRec10.Text)
@@ -100,7 +101,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     End Sub
     Private Sub txtSalary11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmoRec11.TextChanged, txtAmountSpent11.TextChanged, txtSalary11.TextChanged, txtTP11.TextChanged
         If IsFormLoaded Then
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(10) = CheckNumericValue(txtAmountSpent11.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(10) = CheckNumericValue(txtSalary11.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(10) = CheckNumericValue(txtAmoRec11.Text)
@@ -113,7 +114,7 @@ Partial Public Class frmClubFacilityInfoPerquisite
     End Sub
     Private Sub txtSalary12_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAmoRec12.TextChanged, txtAmountSpent12.TextChanged, txtSalary12.TextChanged, txtTP12.TextChanged
         If IsFormLoaded Then
-            If Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(11) = CheckNumericValue(txtAmountSpent12.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(11) = CheckNumericValue(txtSalary12.Text)
             ClubFacilityInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(11) = CheckNumericValue(txtAmoRec12.Text)
