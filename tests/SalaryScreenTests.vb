@@ -1096,6 +1096,23 @@ Public Class SalaryScreenTests
     End Sub
 
     <Test>
+    Public Sub ClubFacilityTwelfthRowWhoseOfficialUseAndRecoveryMeetTheSpendSettles()
+        Settings("G_DeducteeID") = NewEmployee("SUNIL BOSE", "ABMPB1357S")
+        Dim f As New QUAMEFEN.frmClubFacilityPerquisite
+        Dialogs.Answer(Sub() f.Show())
+        ' Eleven presses of "Add new row" bring in row 12: 6,604.96 spent, 2,103.97 of it for official use and 4,500.99 recovered.
+        For i As Integer = 1 To 11
+            f.GetType().GetMethod("AddNewRowLabel_LinkClicked", BF).Invoke(f, {Nothing, Nothing})
+        Next
+        Dim row = {"txtAmountSpent12", "txtSalary12", "txtAmoRec12"}.Select(Function(n) f.Controls.Find(n, True)(0)).ToArray
+        Dim open As Boolean = row.All(Function(b) b.Visible)
+        row(0).Text = "6604.96" : row(1).Text = "2103.97" : row(2).Text = "4500.99"
+        Dim shown As Double = CDbl(f.Controls.Find("txtTP12", True)(0).Text)
+        f.Close()
+        Assert.That({open, Math.Round(shown, 2) = 0}, [Is].EqualTo({True, True}))
+    End Sub
+
+    <Test>
     Public Sub ACompanysSalaryEditedKeepsField4bShut()
         Dim emp As String = NewEmployee("NEHA GUPTA", "ABMPG1357N")
         Dim org As String = CStr(Settings("gCurrentOrgID"))

@@ -12,9 +12,10 @@ Partial Public Class frmClubFacilityPerquisite
         ' Nothing is stored or recomputed until IsFormLoaded is True, so text placed in the boxes
         ' before then does not reach the details or the totals.
         If IsFormLoaded = True Then
-            ' Only the name box keeps free text. The test is on the control name, read late-bound
+            ' Only the name box keeps free text, and the computed txtTP1 its value as written (its
+            ' E-13 would lose the minus and loop). The test is on the control name, read late-bound
             ' through Object, so a control renamed without NOP would have its text stripped.
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 ' The pattern removes lowercase a to z and every run of non-word characters but the point, so
                 ' spaces, commas and a minus sign are all dropped. Only digits, points,
                 ' underscores and uppercase letters reach CheckNumericValue. Assigning a different
@@ -58,7 +59,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, NOP2.TextChanged, txtAmountSpent2.TextChanged, txtAmoRec2.TextChanged, txtTP2.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -87,7 +88,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, NOP3.TextChanged, txtAmountSpent3.TextChanged, txtAmoRec3.TextChanged, txtTP3.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -116,7 +117,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, NOP4.TextChanged, txtAmountSpent4.TextChanged, txtAmoRec4.TextChanged, txtTP4.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -145,7 +146,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, NOP5.TextChanged, txtAmountSpent5.TextChanged, txtAmoRec5.TextChanged, txtTP5.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -174,7 +175,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary6_TextChanged(sender As Object, e As EventArgs) Handles txtSalary6.TextChanged, NOP6.TextChanged, txtAmountSpent6.TextChanged, txtAmoRec6.TextChanged, txtTP6.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -203,7 +204,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary7_TextChanged(sender As Object, e As EventArgs) Handles txtSalary7.TextChanged, NOP7.TextChanged, txtAmountSpent7.TextChanged, txtAmoRec7.TextChanged, txtTP7.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -232,7 +233,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary8_TextChanged(sender As Object, e As EventArgs) Handles txtSalary8.TextChanged, NOP8.TextChanged, txtAmountSpent8.TextChanged, txtAmoRec8.TextChanged, txtTP8.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -261,7 +262,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary9_TextChanged(sender As Object, e As EventArgs) Handles txtSalary9.TextChanged, NOP9.TextChanged, txtAmountSpent9.TextChanged, txtAmoRec9.TextChanged, txtTP9.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -290,7 +291,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary10_TextChanged(sender As Object, e As EventArgs) Handles txtSalary10.TextChanged, NOP10.TextChanged, txtAmountSpent10.TextChanged, txtAmoRec10.TextChanged, txtTP10.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -319,7 +320,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary11_TextChanged(sender As Object, e As EventArgs) Handles txtSalary11.TextChanged, NOP11.TextChanged, txtAmountSpent11.TextChanged, txtAmoRec11.TextChanged, txtTP11.TextChanged
         If IsFormLoaded = True Then
-            If Not sender.name.ToString.Contains("NOP") Then
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 

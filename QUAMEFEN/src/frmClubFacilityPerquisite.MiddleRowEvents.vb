@@ -12,11 +12,12 @@ Partial Public Class frmClubFacilityPerquisite
         ' Until IsFormLoaded is set, edits are neither cleaned nor stored. Text placed in these
         ' boxes before then does not reach ClubFacilityPerquisiteDetails.
         If IsFormLoaded Then
-            ' Perquisite names are free text and are kept as typed. Every other box is stripped by
+            ' Perquisite names are free text and are kept as typed, and the computed txtTP12 as
+            ' written (its E-13 would lose the minus and loop). Every other box is stripped by
             ' a case-sensitive pattern that keeps only digits, capital letters, underscores and points, so
             ' "1,250.75" becomes "1250.75" before CheckNumericValue sees it. If the cleaned text
             ' differs, writing it back raises TextChanged again on the same box.
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' txtSalary12 supplies the official-use amount. The name is the only value stored
             ' without going through CheckNumericValue.
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(11) = CheckNumericValue(txtSalary12.Text)
@@ -53,7 +54,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec13.TextChanged, txtSalary13.TextChanged, txtTP13.TextChanged, txtAmountSpent13.TextChanged, NOP13.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(12) = CheckNumericValue(txtSalary13.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(12) = NOP13.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(12) = CheckNumericValue(txtAmountSpent13.Text)
@@ -76,7 +77,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec14.TextChanged, txtSalary14.TextChanged, txtTP14.TextChanged, txtAmountSpent14.TextChanged, NOP14.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(13) = CheckNumericValue(txtSalary14.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(13) = CheckNumericValue(txtAmountSpent14.Text)
@@ -100,7 +101,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary15_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec15.TextChanged, NOP15.TextChanged, txtSalary15.TextChanged, txtTP15.TextChanged, txtAmountSpent15.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(14) = CheckNumericValue(txtSalary15.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(14) = NOP15.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(14) = CheckNumericValue(txtAmountSpent15.Text)
@@ -123,7 +124,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec16.TextChanged, NOP16.TextChanged, txtSalary16.TextChanged, txtTP16.TextChanged, txtAmountSpent16.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(15) = CheckNumericValue(txtSalary16.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(15) = NOP16.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(15) = CheckNumericValue(txtAmountSpent16.Text)
@@ -146,7 +147,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec17.TextChanged, NOP17.TextChanged, txtSalary17.TextChanged, txtTP17.TextChanged, txtAmountSpent17.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(16) = CheckNumericValue(txtSalary17.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(16) = NOP17.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(16) = CheckNumericValue(txtAmountSpent17.Text)
@@ -169,7 +170,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec18.TextChanged, NOP18.TextChanged, txtSalary18.TextChanged, txtTP18.TextChanged, txtAmountSpent18.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(17) = CheckNumericValue(txtSalary18.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(17) = CheckNumericValue(txtAmountSpent18.Text)
@@ -192,7 +193,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec19.TextChanged, NOP19.TextChanged, txtSalary19.TextChanged, txtTP19.TextChanged, txtAmountSpent19.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(18) = CheckNumericValue(txtSalary19.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(18) = NOP19.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(18) = CheckNumericValue(txtAmountSpent19.Text)
@@ -215,7 +216,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec20.TextChanged, txtSalary20.TextChanged, txtTP20.TextChanged, NOP20.TextChanged, txtAmountSpent20.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(19) = CheckNumericValue(txtSalary20.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(19) = NOP20.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(19) = CheckNumericValue(txtAmountSpent20.Text)
@@ -240,7 +241,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary21_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec21.TextChanged, txtTP21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged, txtAmountSpent21.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(20) = CheckNumericValue(txtSalary21.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(20) = NOP21.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(20) = CheckNumericValue(txtAmountSpent21.Text)
@@ -265,7 +266,7 @@ Partial Public Class frmClubFacilityPerquisite
     ''' </summary>
     Private Sub txtSalary22_TextChanged(sender As Object, e As EventArgs) Handles txtAmoRec22.TextChanged, txtSalary22.TextChanged, txtTP22.TextChanged, NOP22.TextChanged, txtAmountSpent22.TextChanged
         If IsFormLoaded Then
-            If sender.name.ToString.Contains("NOP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(21) = CheckNumericValue(txtSalary22.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(21) = NOP22.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(21) = CheckNumericValue(txtAmountSpent22.Text)

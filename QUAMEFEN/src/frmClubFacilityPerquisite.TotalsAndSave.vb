@@ -17,10 +17,11 @@ Partial Public Class frmClubFacilityPerquisite
         txtSalary23.TextChanged,
         txtTP23.TextChanged, txtAmoRec23.TextChanged, NOP23.TextChanged, txtAmountSpent23.TextChanged
         If (IsFormLoaded) Then
-            ' The name box keeps free text. Every other box is rewritten so it holds only a
+            ' The name box keeps free text and the computed txtTP23 its value as written (its
+            ' E-13 would lose the minus and loop). Every other box is rewritten so it holds only a
             ' number, and anything left that is not numeric becomes 0. Writing sender.Text raises
             ' this handler again, but the second pass finds text that is already clean.
-            If Not sender.name.ToString.Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' Index 22 is row 23, because the arrays are zero-based.
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(22) = CheckNumericValue(txtSalary23.Text)
@@ -53,7 +54,7 @@ Partial Public Class frmClubFacilityPerquisite
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles _
         txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged, txtAmountSpent24.TextChanged
         If (IsFormLoaded) Then
-            If Not sender.name.ToString.Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString.Contains("NOP") AndAlso Not sender.name.ToString.Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentForOfficialUse(23) = CheckNumericValue(txtSalary24.Text)
             ClubFacilityPerquisiteDetails.MonthlyPerquisiteName(23) = NOP24.Text
             ClubFacilityPerquisiteDetails.MonthlyAmountSpentByEmployer(23) = CheckNumericValue(txtAmountSpent24.Text)
