@@ -485,7 +485,7 @@ Partial Public Class frmOtherSectionCalculation
                     Select Case txtRecptType.Text
                         ' These strings must match the recipient-type text exactly, apart from
                         ' letter case, because Option Compare Text makes Select Case ignore case.
-                        Case "Non-Domestic Company", "Foreign Institution", "Offshore Fund", "Banking/Financial Institution", "Individual", "Non resident", "Non redident HUF", "Co-op Society"
+                        Case "Non-Domestic Company", "Foreign Institution", "Offshore Fund", "Banking/Financial Institution", "Individual", "Non-Resident", "Non-Resident HUF", "Co-operative Society"
                             chkSurchargeCheck.Checked = False
                             chkSurchargeCheck.Visible = True
                         Case Else
