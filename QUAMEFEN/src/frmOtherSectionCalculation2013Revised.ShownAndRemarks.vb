@@ -280,10 +280,10 @@ Partial Public Class frmOtherSectionCalculation2013Revised
         Else
             lblChallanDeposited.Visible = False
             lblDateOfChallan.Visible = False
-            ' The else branch clears txtChallan and txtDateDeposit. It leaves the text in
-            ' txtChallanDeposited and txtDateOfChallan, which are only hidden.
-            txtChallan.Text = ""
-            txtDateDeposit.Text = ""
+            ' The else branch clears and hides txtChallanDeposited and txtDateOfChallan. The
+            ' challan's own number and date in txtChallan and txtDateDeposit stay.
+            txtChallanDeposited.Text = ""
+            txtDateOfChallan.Text = ""
             txtChallanDeposited.Visible = False
             txtDateOfChallan.Visible = False
 
