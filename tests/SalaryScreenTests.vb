@@ -1096,13 +1096,27 @@ Public Class SalaryScreenTests
     End Sub
 
     <Test>
+    Public Sub CreditCardMonthWhoseOfficialUseAndRecoveryMeetTheSpendSettles()
+        Settings("G_DeducteeID") = NewEmployee("RENU JOSHI", "ABMPJ8642R")
+        ' April: 6,604.96 spent, 2,103.97 of it for official use and 4,500.99 recovered leave nothing taxable.
+        Dim f As New QUAMEFEN.frmCreditCardInfoPerquisite("Card", Guid.NewGuid.ToString)
+        Dialogs.Answer(Sub() f.Show())
+        For Each box In {({"txtAmountSpent1", "6604.96"}), ({"txtSalary1", "2103.97"}), ({"txtAmoRec1", "4500.99"})}
+            f.Controls.Find(box(0), True)(0).Text = box(1)
+        Next
+        Dim shown As Double = CDbl(f.Controls.Find("txtTP1", True)(0).Text)
+        f.Close()
+        Assert.That(shown, [Is].EqualTo(0).Within(0.005))
+    End Sub
+
+    <Test>
     Public Sub ClubFacilityTwelfthRowWhoseOfficialUseAndRecoveryMeetTheSpendSettles()
         Settings("G_DeducteeID") = NewEmployee("SUNIL BOSE", "ABMPB1357S")
         Dim f As New QUAMEFEN.frmClubFacilityPerquisite
         Dialogs.Answer(Sub() f.Show())
-        ' Eleven presses of "Add new row" bring in row 12: 6,604.96 spent, 2,103.97 of it for official use and 4,500.99 recovered.
+        ' Eleven presses of Alt+A ("Add new row") bring in row 12: 6,604.96 spent, 2,103.97 of it for official use and 4,500.99 recovered.
         For i As Integer = 1 To 11
-            f.GetType().GetMethod("AddNewRowLabel_LinkClicked", BF).Invoke(f, {Nothing, Nothing})
+            f.GetType().GetMethod("OnKeyDown", BF).Invoke(f, {New KeyEventArgs(Keys.A Or Keys.Alt)})
         Next
         Dim row = {"txtAmountSpent12", "txtSalary12", "txtAmoRec12"}.Select(Function(n) f.Controls.Find(n, True)(0)).ToArray
         Dim open As Boolean = row.All(Function(b) b.Visible)

@@ -190,8 +190,8 @@ Partial Public Class frmCreditCardInfoPerquisite
         ' recalculated.
         If IsFormLoaded = False Then Exit Sub
         ' This strips lowercase letters and every run of non-word characters but the point, so "1,250" becomes
-        ' "1250". Anything left that is not numeric becomes 0.
-        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        ' "1250". Anything left that is not numeric becomes 0. The computed txtTP1 is not cleaned.
+        If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         ' The three inputs are stored first and the perquisite value after the calculation, so the
         ' stored month never mixes old and new inputs.
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(0) = CheckNumericValue(txtAmountSpent1.Text)
@@ -208,7 +208,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary2_TextChanged(sender As Object, e As EventArgs) Handles txtSalary2.TextChanged, txtTP2.TextChanged, txtAmoRec2.TextChanged, txtAmountSpent2.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(1) = CheckNumericValue(txtAmountSpent2.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(1) = CheckNumericValue(txtSalary2.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(1) = CheckNumericValue(txtAmoRec2.Text)
@@ -220,7 +220,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary3_TextChanged(sender As Object, e As EventArgs) Handles txtSalary3.TextChanged, txtTP3.TextChanged, txtAmoRec3.TextChanged, txtAmountSpent3.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(2) = CheckNumericValue(txtAmountSpent3.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(2) = CheckNumericValue(txtSalary3.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(2) = CheckNumericValue(txtAmoRec3.Text)
@@ -233,7 +233,7 @@ Partial Public Class frmCreditCardInfoPerquisite
 
     Private Sub txtSalary4_TextChanged(sender As Object, e As EventArgs) Handles txtSalary4.TextChanged, txtTP4.TextChanged, txtAmoRec4.TextChanged, txtAmountSpent4.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(3) = CheckNumericValue(txtAmountSpent4.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(3) = CheckNumericValue(txtSalary4.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(3) = CheckNumericValue(txtAmoRec4.Text)
@@ -246,7 +246,7 @@ Partial Public Class frmCreditCardInfoPerquisite
 
     Private Sub txtSalary5_TextChanged(sender As Object, e As EventArgs) Handles txtSalary5.TextChanged, txtTP5.TextChanged, txtAmoRec5.TextChanged, txtAmountSpent5.TextChanged
         If IsFormLoaded = False Then Exit Sub
-        If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+        If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(4) = CheckNumericValue(txtAmountSpent5.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(4) = CheckNumericValue(txtSalary5.Text)
         CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(4) = CheckNumericValue(txtAmoRec5.Text)

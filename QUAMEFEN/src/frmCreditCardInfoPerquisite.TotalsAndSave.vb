@@ -13,8 +13,9 @@ Partial Public Class frmCreditCardInfoPerquisite
         If IsFormLoaded = True Then
             ' Keeps digits, uppercase letters, underscores and '.'. Every other character, including
             ' '-', is removed before CheckNumericValue. If this changes the text,
-            ' TextChanged fires again for the same box.
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            ' TextChanged fires again for the same box. The computed txtTP6 is not cleaned: a result
+            ' such as 9.09494701772928E-13 would lose its minus.
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
 
             ' Box N maps to array index N - 1, so index 5 is month 6.
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(5) = CheckNumericValue(txtAmountSpent6.Text)
@@ -45,7 +46,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     ''' </summary>
     Private Sub txtSalary7_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmountSpent7.TextChanged, txtSalary7.TextChanged, txtTP7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(6) = CheckNumericValue(txtAmountSpent7.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(6) = CheckNumericValue(txtSalary7.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(6) = CheckNumericValue(txtAmoRec7.Text)
@@ -62,7 +63,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary8_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmountSpent8.TextChanged, txtSalary8.TextChanged, txtTP8.TextChanged, txtAmoRec8.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(7) = CheckNumericValue(txtAmountSpent8.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(7) = CheckNumericValue(txtSalary8.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(7) = CheckNumericValue(txtAmoRec8.Text)
@@ -78,7 +79,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary9_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmountSpent9.TextChanged, txtSalary9.TextChanged, txtTP9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(8) = CheckNumericValue(txtAmountSpent9.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(8) = CheckNumericValue(txtSalary9.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(8) = CheckNumericValue(txtAmoRec9.Text)
@@ -94,7 +95,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary10_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmountSpent10.TextChanged, txtSalary10.TextChanged, txtTP10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(9) = CheckNumericValue(txtAmountSpent10.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(9) = CheckNumericValue(txtSalary10.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(9) = CheckNumericValue(txtAmoRec10.Text)
@@ -110,7 +111,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary11_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmountSpent11.TextChanged, txtSalary11.TextChanged, txtTP11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(10) = CheckNumericValue(txtAmountSpent11.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(10) = CheckNumericValue(txtSalary11.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(10) = CheckNumericValue(txtAmoRec11.Text)
@@ -126,7 +127,7 @@ Partial Public Class frmCreditCardInfoPerquisite
     End Sub
     Private Sub txtSalary12_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAmountSpent12.TextChanged, txtSalary12.TextChanged, txtTP12.TextChanged, txtAmoRec12.TextChanged
         If IsFormLoaded = True Then
-            If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If sender.name.ToString.Contains("txtTP") = False AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentByEmployer(11) = CheckNumericValue(txtAmountSpent12.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountSpentForOfficialUse(11) = CheckNumericValue(txtSalary12.Text)
             CreditCardInfoPerquisiteDetails.MonthlyAmountRecoveredFromEmployee(11) = CheckNumericValue(txtAmoRec12.Text)

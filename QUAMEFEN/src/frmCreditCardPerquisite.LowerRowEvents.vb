@@ -14,13 +14,14 @@ Partial Public Class frmCreditCardPerquisite
         ' While IsFormLoaded is False, nothing is cleaned, stored or recomputed. Text placed in
         ' these fields before then reaches the arrays only on a later edit.
         If IsFormLoaded Then
-            ' The name field keeps free text. Every other field loses lowercase letters and all
+            ' The name field keeps free text, and the computed txtTP12 its value as written (its
+            ' E-13 would lose the minus and loop). Every other field loses lowercase letters and all
             ' non-word characters but the dot, minus included, so "1,250.50" becomes "1250.50" and
             ' "-300" becomes "300". Uppercase letters and underscores are not removed by this
             ' pattern and are left to CheckNumericValue. This runs before any field is read, so
             ' the values stored below come from the cleaned text. Assigning sender.Text re-enters
             ' this handler for the same row.
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             ' As stored here, txtSalary12 is the row's amount spent for official use.
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(11) = CheckNumericValue(txtSalary12.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(11) = NOP12.Text
@@ -47,7 +48,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary13_TextChanged(sender As Object, e As EventArgs) Handles txtSalary13.TextChanged, NOP13.TextChanged, txtAmoRec13.TextChanged, txtTP13.TextChanged, txtAmountSpent13.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(12) = CheckNumericValue(txtSalary13.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(12) = NOP13.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(12) = CheckNumericValue(txtAmountSpent13.Text)
@@ -67,7 +68,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary14_TextChanged(sender As Object, e As EventArgs) Handles NOP14.TextChanged, txtSalary14.TextChanged, txtAmoRec14.TextChanged, txtTP14.TextChanged, txtAmountSpent14.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(13) = CheckNumericValue(txtSalary14.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(13) = NOP14.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(13) = CheckNumericValue(txtAmountSpent14.Text)
@@ -87,7 +88,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary15_TextChanged(sender As Object, e As EventArgs) Handles NOP15.TextChanged, txtSalary15.TextChanged, txtAmoRec15.TextChanged, txtTP15.TextChanged, txtAmountSpent15.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(14) = CheckNumericValue(txtSalary15.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(14) = NOP15.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(14) = CheckNumericValue(txtAmountSpent15.Text)
@@ -107,7 +108,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary16_TextChanged(sender As Object, e As EventArgs) Handles NOP16.TextChanged, txtSalary16.TextChanged, txtAmoRec16.TextChanged, txtTP16.TextChanged, txtAmountSpent16.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(15) = CheckNumericValue(txtSalary16.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(15) = NOP16.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(15) = CheckNumericValue(txtAmountSpent16.Text)
@@ -127,7 +128,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary17_TextChanged(sender As Object, e As EventArgs) Handles NOP17.TextChanged, txtSalary17.TextChanged, txtAmoRec17.TextChanged, txtTP17.TextChanged, txtAmountSpent17.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(16) = CheckNumericValue(txtSalary17.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(16) = NOP17.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(16) = CheckNumericValue(txtAmountSpent17.Text)
@@ -147,7 +148,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary18_TextChanged(sender As Object, e As EventArgs) Handles NOP18.TextChanged, txtSalary18.TextChanged, txtAmoRec18.TextChanged, txtTP18.TextChanged, txtAmountSpent18.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(17) = CheckNumericValue(txtSalary18.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(17) = NOP18.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(17) = CheckNumericValue(txtAmountSpent18.Text)
@@ -167,7 +168,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary19_TextChanged(sender As Object, e As EventArgs) Handles txtTP19.TextChanged, txtAmoRec19.TextChanged, txtSalary19.TextChanged, NOP19.TextChanged, txtAmountSpent19.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(18) = CheckNumericValue(txtSalary19.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(18) = NOP19.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(18) = CheckNumericValue(txtAmountSpent19.Text)
@@ -187,7 +188,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary20_TextChanged(sender As Object, e As EventArgs) Handles txtTP20.TextChanged, txtAmoRec20.TextChanged, txtSalary20.TextChanged, NOP20.TextChanged, txtAmountSpent20.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(19) = CheckNumericValue(txtSalary20.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(19) = NOP20.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(19) = CheckNumericValue(txtAmountSpent20.Text)
@@ -207,7 +208,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary21_TextChanged(sender As Object, e As EventArgs) Handles txtTP21.TextChanged, txtAmoRec21.TextChanged, txtSalary21.TextChanged, NOP21.TextChanged, txtAmountSpent21.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(20) = CheckNumericValue(txtSalary21.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(20) = NOP21.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(20) = CheckNumericValue(txtAmountSpent21.Text)
@@ -227,7 +228,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary22_TextChanged(sender As Object, e As EventArgs) Handles txtSalary22.TextChanged, txtTP22.TextChanged, txtAmoRec22.TextChanged, NOP22.TextChanged, txtAmountSpent22.TextChanged
         If IsFormLoaded Then
-            If Not sender.name.ToString().Contains("NOP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
+            If Not sender.name.ToString().Contains("NOP") AndAlso Not sender.name.ToString().Contains("txtTP") AndAlso (Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+")) Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             CreditCardPerquisiteDetails.MonthlyAmountSpentForOfficialUse(21) = CheckNumericValue(txtSalary22.Text)
             CreditCardPerquisiteDetails.MonthlyPerquisiteName(21) = NOP22.Text
             CreditCardPerquisiteDetails.MonthlyAmountSpentByEmployer(21) = CheckNumericValue(txtAmountSpent22.Text)

@@ -7,10 +7,11 @@ Partial Public Class frmCreditCardPerquisite
 
     Private Sub txtSalary23_TextChanged(sender As Object, e As EventArgs) Handles txtSalary23.TextChanged, txtTP23.TextChanged, txtAmoRec23.TextChanged, NOP23.TextChanged, txtAmountSpent23.TextChanged
         If IsFormLoaded = True Then
-            ' The NOP box holds the row's name and keeps its text as typed. Every other box loses
+            ' The NOP box holds the row's name and keeps its text as typed, and the computed txtTP23
+            ' its value as written. Every other box loses
             ' lower-case letters and non-word characters but the point, and becomes 0 when what remains is not
             ' numeric.
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 
@@ -46,7 +47,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary24_TextChanged(sender As Object, e As EventArgs) Handles txtTP24.TextChanged, txtAmoRec24.TextChanged, txtSalary24.TextChanged, NOP24.TextChanged, txtAmountSpent24.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse System.Text.RegularExpressions.Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(System.Text.RegularExpressions.Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
 

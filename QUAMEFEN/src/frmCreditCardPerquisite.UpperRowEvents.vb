@@ -16,9 +16,10 @@ Partial Public Class frmCreditCardPerquisite
         ' Until IsFormLoaded is True, text changes are ignored, so setting box values before then
         ' neither rewrites the stored entry nor refreshes the totals.
         If IsFormLoaded = True Then
-            ' Name boxes (NOP) keep free text. Every other box in the row is stripped to digits
+            ' Name boxes (NOP) keep free text, and the computed txtTP1 its value as written (its E-13
+            ' would lose the minus and loop). Every other box in the row is stripped to digits
             ' before anything is stored.
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 ' The pattern drops lowercase letters and every non-word character but the point, so "1,250.75"
                 ' becomes "1250.75" before CheckNumericValue sees it. Uppercase letters and
                 ' underscores are word characters and stay. Writing sender.Text raises TextChanged
@@ -57,7 +58,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary2_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary2.TextChanged, NOP2.TextChanged, txtTP2.TextChanged, txtAmountSpent2.TextChanged, txtAmoRec2.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -84,7 +85,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary3_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary3.TextChanged, NOP3.TextChanged, txtTP3.TextChanged, txtAmountSpent3.TextChanged, txtAmoRec3.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -110,7 +111,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary4_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary4.TextChanged, NOP4.TextChanged, txtTP4.TextChanged, txtAmountSpent4.TextChanged, txtAmoRec4.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -135,7 +136,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary5_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary5.TextChanged, NOP5.TextChanged, txtTP5.TextChanged, txtAmountSpent5.TextChanged, txtAmoRec5.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -161,7 +162,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary6_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary6.TextChanged, NOP6.TextChanged, txtTP6.TextChanged, txtAmountSpent6.TextChanged, txtAmoRec6.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -185,7 +186,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary7_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary7.TextChanged, NOP7.TextChanged, txtTP7.TextChanged, txtAmountSpent7.TextChanged, txtAmoRec7.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -210,7 +211,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary8_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary8.TextChanged, NOP8.TextChanged, txtTP8.TextChanged, txtAmountSpent8.TextChanged, txtAmoRec8.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -234,7 +235,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary9_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary9.TextChanged, NOP9.TextChanged, txtTP9.TextChanged, txtAmountSpent9.TextChanged, txtAmoRec9.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -258,7 +259,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary10_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary10.TextChanged, NOP10.TextChanged, txtTP10.TextChanged, txtAmountSpent10.TextChanged, txtAmoRec10.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
@@ -283,7 +284,7 @@ Partial Public Class frmCreditCardPerquisite
     ''' </summary>
     Private Sub txtSalary11_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtSalary11.TextChanged, NOP11.TextChanged, txtTP11.TextChanged, txtAmountSpent11.TextChanged, txtAmoRec11.TextChanged
         If IsFormLoaded = True Then
-            If sender.name.ToString.Contains("NOP") = False Then
+            If sender.name.ToString.Contains("NOP") = False AndAlso sender.name.ToString.Contains("txtTP") = False Then
                 If Not IsNumeric(sender.Text) OrElse Regex.IsMatch(sender.Text, "[a-z]|[^\w.]+") Then sender.Text = CheckNumericValue(Regex.Replace(sender.Text, "[a-z]|[^\w.]+", ""))
             End If
             '-----(Objects)-----
