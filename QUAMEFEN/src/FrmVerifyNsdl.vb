@@ -260,33 +260,33 @@ Retry:
                             Else
                                 RS_PAY_MODE = ""
                             End If
-                            ChSrlRow = ChallanSrlNo
-                            ' The grid has a fixed eight rows, with labels in column 0 and the
-                            ' selected row's values in column 1.
-                            Dgv.RowCount = 8
-                            Dgv.Rows(0).Cells(0).Value = "Serial No."
-                            Dgv.Rows(1).Cells(0).Value = "Section"
-                            Dgv.Rows(2).Cells(0).Value = "Challan No."
-                            Dgv.Rows(3).Cells(0).Value = "Challan Date"
-                            Dgv.Rows(4).Cells(0).Value = "OLTAS Date"
-                            Dgv.Rows(5).Cells(0).Value = "BSR Code"
-                            Dgv.Rows(6).Cells(0).Value = "Major Code"
-                            Dgv.Rows(7).Cells(0).Value = "Minor Code"
+                        ChSrlRow = ChallanSrlNo
+                        ' The grid has a fixed eight rows, with labels in column 0 and the
+                        ' selected row's values in column 1.
+                        Dgv.RowCount = 8
+                        Dgv.Rows(0).Cells(0).Value = "Serial No."
+                        Dgv.Rows(1).Cells(0).Value = "Section"
+                        Dgv.Rows(2).Cells(0).Value = "Challan No."
+                        Dgv.Rows(3).Cells(0).Value = "Challan Date"
+                        Dgv.Rows(4).Cells(0).Value = "OLTAS Date"
+                        Dgv.Rows(5).Cells(0).Value = "BSR Code"
+                        Dgv.Rows(6).Cells(0).Value = "Major Code"
+                        Dgv.Rows(7).Cells(0).Value = "Minor Code"
 
-                            Dgv.Rows(0).Cells(1).Value = dr(0).ToString
-                            Dgv.Rows(1).Cells(1).Value = dr(7).ToString
-                            Dgv.Rows(2).Cells(1).Value = dr(3).ToString
-                            Dgv.Rows(3).Cells(1).Value = dr(2).ToString
-                            Dgv.Rows(4).Cells(1).Value = dr(4).ToString
-                            Dgv.Rows(5).Cells(1).Value = dr(1).ToString
-                            If dr(5).ToString.Split("-").Length > 0 Then
-                                Dgv.Rows(6).Cells(1).Value = dr(5).ToString.Split("-")(0).Trim
-                            Else
-                                Dgv.Rows(6).Cells(1).Value = ""
-                            End If
-                            Dgv.Rows(7).Cells(1).Value = dr(6).ToString
-                            PnlControls.Visible = True
-                            Exit For
+                        Dgv.Rows(0).Cells(1).Value = dr(0).ToString
+                        Dgv.Rows(1).Cells(1).Value = dr(7).ToString
+                        Dgv.Rows(2).Cells(1).Value = dr(3).ToString
+                        Dgv.Rows(3).Cells(1).Value = dr(2).ToString
+                        Dgv.Rows(4).Cells(1).Value = dr(4).ToString
+                        Dgv.Rows(5).Cells(1).Value = dr(1).ToString
+                        If dr(5).ToString.Split("-").Length > 0 Then
+                            Dgv.Rows(6).Cells(1).Value = dr(5).ToString.Split("-")(0).Trim
+                        Else
+                            Dgv.Rows(6).Cells(1).Value = ""
+                        End If
+                        Dgv.Rows(7).Cells(1).Value = dr(6).ToString
+                        PnlControls.Visible = True
+                        Exit For
                         End If
                     End If
                 Next
